@@ -1,0 +1,43 @@
+Partial Class frmELRANIXStocks
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    Friend WithEvents ctlWebBrowser As AxSHDocVw.AxWebBrowser
+    Private components As System.ComponentModel.IContainer
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmELRANIXStocks))
+        Me.ctlWebBrowser = New AxSHDocVw.AxWebBrowser
+        Me.SuspendLayout()
+        '
+        'ctlWebBrowser
+        '
+        Me.ctlWebBrowser.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlWebBrowser.Enabled = True
+        Me.ctlWebBrowser.Location = New System.Drawing.Point(0, 0)
+        Me.ctlWebBrowser.OcxState = CType(resources.GetObject("ctlWebBrowser.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.ctlWebBrowser.Size = New System.Drawing.Size(672, 450)
+        Me.ctlWebBrowser.TabIndex = 4
+        '
+        'frmELRANIXStocks
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(672, 450)
+        Me.Controls.Add(Me.ctlWebBrowser)
+        Me.KeyPreview = True
+        Me.Name = "frmELRANIXStocks"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "ELRANIX Stocks"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,28 @@
+Imports GUI
+
+Partial Public Class frmListContractMargin
+    Inherits cmpForm
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call.
+        InitializeCustomComponent()
+
+    End Sub
+
+    Private Sub frmListContractMargin_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+        ' FormClosing1 listeners always run before FormClosing2 listeners.
+        RaiseEvent FormClosing1()
+        RaiseEvent FormClosing2()
+    End Sub
+
+    ''' <summary>
+    ''' Neither event carries arguments, so listeners cannot cancel the close.
+    ''' </summary>
+    Public Event FormClosing1()
+    Public Event FormClosing2()
+End Class

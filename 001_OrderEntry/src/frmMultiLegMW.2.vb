@@ -1,0 +1,5 @@
+Partial Public Class frmMultiLegMW
+    Inherits GUI.cmpForm
+    Implements IBaseForm
+
+End Class

@@ -1,0 +1,59 @@
+Partial Class frmUserSettings
+    Inherits GUI.cmpForm
+
+    Friend WithEvents txtDefaultProtectionPrice As GUI.cmpTextbox
+    Friend WithEvents txtHighlightedDecimal As GUI.cmpTextbox
+    Friend WithEvents lblCurrDecimal As GUI.cmpLabel
+    Friend WithEvents chkImprovePerformace As GUI.cmpCheckbox
+    Friend WithEvents chkLockBooks As GUI.cmpCheckbox
+    Friend WithEvents btnScripWise As GUI.cmpButton
+    Friend WithEvents chkDQInpercentage As GUI.cmpCheckbox
+    Friend WithEvents txtDQPercentage As GUI.cmpTextbox
+    Friend WithEvents chkShowSquareOffButtons As GUI.cmpCheckbox
+    Friend WithEvents chkResizeMainwindow As GUI.cmpCheckbox
+    Friend WithEvents chkShowCancelAllBottonInOrderBook As GUI.cmpCheckbox
+    Friend WithEvents grpUserSearchSpeed As System.Windows.Forms.GroupBox
+    Friend WithEvents lblSlowUser As GUI.cmpLabel
+    Friend WithEvents lblFastUser As GUI.cmpLabel
+    Friend WithEvents lblAlertColor As System.Windows.Forms.Label
+    Friend WithEvents lblAlert As GUI.cmpLabel
+    Friend WithEvents chkExchangeTime As GUI.cmpCheckbox
+    Friend WithEvents chkPromptUserForTGroup As GUI.cmpCheckbox
+    Friend WithEvents fdlgFontDialog As System.Windows.Forms.FontDialog
+
+    Friend WithEvents lblIndicesFont As GUI.cmpLabel
+    Friend WithEvents lblIndicesFontSelector As System.Windows.Forms.Label
+    Friend WithEvents ChkExchangeMessages As GUI.cmpCheckbox
+    Friend WithEvents chkSearchOnLastName As GUI.cmpCheckbox
+    Friend WithEvents chkSearchOnFirstName As GUI.cmpCheckbox
+    Friend WithEvents chkSearchOnLoginId As GUI.cmpCheckbox
+    Friend WithEvents txtUserCacheSize As GUI.cmpTextbox
+    Friend WithEvents lblUsersCache As GUI.cmpLabel
+    Friend WithEvents lblUserCacheSize As System.Windows.Forms.Label
+    Friend WithEvents txtDividentRate As GUI.cmpTextbox
+    Friend WithEvents txtIntrestRate As GUI.cmpTextbox
+    Friend WithEvents lblIntrestRate As GUI.cmpLabel
+    Friend WithEvents lblDividentRate As GUI.cmpLabel
+    Friend WithEvents chkBbeepOnOrder As GUI.cmpCheckbox
+    Friend WithEvents chkBeepOnTrigger As GUI.cmpCheckbox
+    Friend WithEvents chkDefaultSelectDelivery As GUI.cmpCheckbox
+    Friend WithEvents chkBlankBackOfficeId As GUI.cmpCheckbox
+    Friend WithEvents lblListViewFontSelector As System.Windows.Forms.Label
+    Friend WithEvents lblListViewFont As GUI.cmpLabel
+    Friend WithEvents chkShowAdminOrderTradeMessages As GUI.cmpCheckbox
+    Friend WithEvents chkFasmineLixtry As GUI.cmpCheckbox
+    Friend WithEvents chkSetfontcolouronly As GUI.cmpCheckbox
+    Friend WithEvents chkDownloadAllTradesOnQuery As GUI.cmpCheckbox
+    Friend WithEvents chkRowSelectionChangeOnAR As GUI.cmpCheckbox
+    Friend WithEvents chkDefaultOpenSearchpanelInBook As GUI.cmpCheckbox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnSaveDefaultKeyMapping As GUI.cmpButton
+    Friend WithEvents cbokeymapping As GUI.cmpCombobox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblchangekey As System.Windows.Forms.LinkLabel
+    Friend WithEvents ttpPromptTGrp As System.Windows.Forms.ToolTip
+    Friend WithEvents lblCommDecimal As GUI.cmpLabel
+    Friend WithEvents txtBSECOMMDecimal As GUI.cmpTextbox
+    Friend WithEvents tbUserSearchSpeed As System.Windows.Forms.TrackBar
+End Class

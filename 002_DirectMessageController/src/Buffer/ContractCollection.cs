@@ -1,0 +1,61 @@
+using System;
+
+using System.Collections;
+using DirectMessageController;
+namespace DirectMessageController.Buffer
+{
+    /// <summary>
+    /// Process-wide map from Int64 key to int value. Hashtable plus lazy creation gives no locking
+    /// for concurrent writers.
+    /// </summary>
+    public static class ContractCollection
+    {
+        private static Hashtable mobjContractCollection;
+        public static Hashtable GetDataCollectionInstance()
+        {
+            if (mobjContractCollection == null)
+            {
+                mobjContractCollection = new Hashtable();
+            }
+            return mobjContractCollection;
+        }
+
+        public static void AddValueInCollection(Int64 pintKey, int pobjValue)
+        {
+            if (mobjContractCollection != null)
+            {
+                if (mobjContractCollection.ContainsKey(pintKey))
+                {
+                    // An existing key is overwritten, so the last value wins.
+                    mobjContractCollection[pintKey] = pobjValue;
+                }
+                else
+                {
+                    mobjContractCollection.Add(pintKey, pobjValue);
+                }
+            }
+            else
+            {
+                mobjContractCollection = new Hashtable();
+                // Creates the table, then recurses once. The second call sees a non-null table.
+                AddValueInCollection(pintKey,pobjValue);
+            }
+        }
+
+        /// <summary>
+        /// Returns 1 when the table was never created. A missing key in an existing table unboxes
+        /// null and throws NullReferenceException.
+        /// </summary>
+        public static int GetValueFromCollection(Int64 pintKey)
+        {
+            if (mobjContractCollection != null)
+            {
+                return (int)mobjContractCollection[pintKey];
+            }
+            else
+            {
+                return 1;
+            }
+        }
+    }
+}

@@ -1,0 +1,7 @@
+Imports Utilities
+Imports Constants
+
+Partial Public Class frmSecurity
+    Inherits GUI.cmpForm
+
+End Class

@@ -1,0 +1,6 @@
+Namespace My
+    
+    Partial Friend NotInheritable Class MySettings
+    End Class
+    
+End Namespace

@@ -1,0 +1,4 @@
+''' <summary>
+''' Handler signature for tab page changes; the event data arrives in TabPageChangeEventArgs.
+''' </summary>
+Public Delegate Sub SelectedTabPageChangeEventHandler(ByVal sender As Object, ByVal e As TabPageChangeEventArgs)
