@@ -2,7 +2,7 @@
 Imports System.Data
 Imports System.Data.Common
 Imports System.IO
-Imports Mono.Data.Sqlite
+Imports M = Mono.Data.Sqlite
 
 Namespace Finisar.SQLite
 
@@ -15,7 +15,7 @@ Namespace Finisar.SQLite
         Inherits DbConnection
 
         Private mstrConnectionString As String = ""
-        Friend ReadOnly Inner As New SqliteConnection()
+        Friend ReadOnly Inner As New M.SqliteConnection()
         Private mobjTransaction As SQLiteTransaction
 
         Public Sub New()
@@ -119,7 +119,7 @@ Namespace Finisar.SQLite
         End Function
 
         Protected Overrides Function BeginDbTransaction(isolationLevel As IsolationLevel) As DbTransaction
-            Dim lobjInner As SqliteTransaction
+            Dim lobjInner As M.SqliteTransaction
             If isolationLevel = IsolationLevel.Unspecified Then
                 lobjInner = Inner.BeginTransaction()
             Else

@@ -1,7 +1,7 @@
 ' A stand-in for the old Finisar.SQLite ADO.NET provider: SQLiteTransaction over Mono.Data.Sqlite.
 Imports System.Data
 Imports System.Data.Common
-Imports Mono.Data.Sqlite
+Imports M = Mono.Data.Sqlite
 
 Namespace Finisar.SQLite
 
@@ -13,10 +13,10 @@ Namespace Finisar.SQLite
         Inherits DbTransaction
 
         Private ReadOnly mobjConnection As SQLiteConnection
-        Friend ReadOnly Inner As SqliteTransaction
+        Friend ReadOnly Inner As M.SqliteTransaction
         Private mblnPending As Boolean = True
 
-        Friend Sub New(ByVal pobjConnection As SQLiteConnection, ByVal pobjInner As SqliteTransaction)
+        Friend Sub New(ByVal pobjConnection As SQLiteConnection, ByVal pobjInner As M.SqliteTransaction)
             mobjConnection = pobjConnection
             Inner = pobjInner
         End Sub
