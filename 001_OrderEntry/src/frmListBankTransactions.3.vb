@@ -163,9 +163,6 @@ Partial Public Class frmListBankTransactions
         End Try
     End Sub
 
-    Private Sub RefreshPaymentBook()
-        ListPaymnts(True, False, "", "", "", "", "", "", Nothing)
-    End Sub
 #End Region
 
     Public Sub OpenPaymentList(ByVal pobjEvents As KeyEventArgs)

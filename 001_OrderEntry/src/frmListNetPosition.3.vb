@@ -14,8 +14,6 @@ Partial Public Class frmListNetPosition
 
 #Region "Declarations"
 
-    Private Const LVCF_ORDER As Int32 = &H20&
-    Private Const LVM_SETCOLUMN As Int32 = &H1000 + 96
 
 #End Region 'Declarations
 

@@ -25,7 +25,7 @@ Partial Public Class frmListNetPosition
 
 #Region "Events declared for connector"
 
-    Private _IsStopAutoupdateThread As Boolean
+    Private _IsStopAutoupdateThread As Boolean = True
 
 #End Region
 

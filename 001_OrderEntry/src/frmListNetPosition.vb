@@ -102,7 +102,6 @@ Partial Public Class frmListNetPosition
     Private mobjTotalTokenColl As New ArrayList
 
     Private mobjCMPThread As Thread
-    Public Property IsStopAutoupdateThread As Boolean = True
     Private mobjUniqueCMP_MTM As New Hashtable
     Private mobjWrapperUniqueCMP_MTM As New Hashtable
     Private mobjUniqueLTP_PerScrip As New Hashtable

@@ -1,4 +1,4 @@
-Public Class frmModifyTrade
+Partial Public Class frmModifyTrade
     Inherits GUI.cmpForm
 
     'Form overrides dispose to clean up the component list.

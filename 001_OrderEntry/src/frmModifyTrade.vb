@@ -4,7 +4,7 @@ Imports CommonDialog
 Imports Infrastructure
 Imports Constants
 
-Public Class frmModifyTrade
+Partial Public Class frmModifyTrade
     Inherits GUI.cmpForm
 
 #Region " Global Variables "

@@ -244,7 +244,6 @@ Partial Public Class frmMultiLegMW
 #End Region
 
 #Region "Show Header Menu Click"
-    Public Shared Property SHOW_HEADER As Boolean
     Private Sub mntHeaderDisplay_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mntHeaderDisplay.Click
         ' SHOW_HEADER is Shared, so the toggle applies to every open window of this form. Only the
         ' saved setting changes here, and the grid is redrawn by HeaderDisplayHandler.

@@ -15,7 +15,10 @@ Partial Public Class frmOrderSlicing
     ''' </summary>
     Private Shared mobjScrip As SecurityBase
     Private Shared mstrOrderNo As String
-    Private Shared minmineLixtryState As Integer
+    ''' <summary>
+    ''' This starts at 1, not at the Integer default of 0.
+    ''' </summary>
+    Private Shared minmineLixtryState As Integer = 1
     Private Shared mlngToken As Long
     Private Shared mintExchangeId As Integer
 
@@ -32,15 +35,15 @@ Partial Public Class frmOrderSlicing
     Private Shared mstrMarketString As String
 
     'Equity, Currency
-    Private Shared mstrSymbol As String
+    Private Shared mstrSymbol As String = ""
     'Equity
-    Private Shared mstrSeries As String
+    Private Shared mstrSeries As String = ""
     'Futures, Options
-    Private Shared mstrExpiryDate As String
+    Private Shared mstrExpiryDate As String = ""
     'Options
-    Private Shared mstrOptionType As String
-    Private Shared mstrStrikePrice As String
-    Private Shared mstrInstrumentName As String
+    Private Shared mstrOptionType As String = ""
+    Private Shared mstrStrikePrice As String = ""
+    Private Shared mstrInstrumentName As String = ""
     Private Shared mstrContractDescriptor As String
 
 

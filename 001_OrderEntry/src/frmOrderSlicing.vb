@@ -84,13 +84,7 @@ Partial Public Class frmOrderSlicing
 
 #Region "Private Variables"
     Private mintMarketId As Integer
-    Private mstrSymbol As String = ""
-    Private mstrSeries As String = ""
-    Private mstrInstrumentName As String = ""
-    Private mstrExpiryDate As String = ""
     Private mstrStringExpiryDate As String = ""
-    Private mstrStrikePrice As String = ""
-    Private mstrOptionType As String = ""
     Private mstrKey As String
     Private mobjOrderEntry As ArrayList
     Private mstrLoginID As String
@@ -128,10 +122,6 @@ Partial Public Class frmOrderSlicing
 
     Private mintOrderPuncedCount As Integer
     Private mlbnOrderEntered As Boolean
-    ''' <summary>
-    ''' This starts at 1, not at the Integer default of 0.
-    ''' </summary>
-    Private minmineLixtryState As Integer = 1
 
     Private mobjSeries() As String
 

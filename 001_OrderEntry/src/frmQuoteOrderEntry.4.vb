@@ -13,7 +13,6 @@ Partial Public Class frmQuoteOrderEntry
     ''' Alias for the user32 SetFocus call, used after an order is entered to give keyboard focus
     ''' back to another window by its handle.
     ''' </summary>
-    Private Declare Ansi Function Putfocus Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
 #Region "Properties"
 #End Region

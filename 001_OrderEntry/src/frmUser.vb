@@ -6,7 +6,6 @@ Imports System.Web
 Imports GUI
 Imports BOConstants
 Imports System.Data.OleDb
-Imports INTEROP.ADODB
 
 Partial Public Class frmUser
     Inherits GUI.cmpForm
@@ -48,11 +47,6 @@ Partial Public Class frmUser
     ''' </summary>
     Private mintselectedcol As Int32
 
-    ''' <summary>
-    ''' Const is fixed when compiled and cannot be changed at run time. Changing it changes every
-    ''' place that uses it at the next build.
-    ''' </summary>
-    Private Const ROW_COUNT As Integer = 17
     Private mstrUSBackofficeId As String
 
     Private mstrUSLOGINID As String

@@ -39,15 +39,6 @@ Partial Module modMDI
 
     'Purpose : Declare Changed for StatusStrip
 
-    Public Structure Ticker
-        Public Visible As Boolean
-        Public XPos As Integer
-        Public YPos As Integer
-        Public Width As Integer
-        Public Height As Integer
-        Public MaxHeight As Integer
-        Public MaxWidth As Integer
-    End Structure
 
 #End Region
 

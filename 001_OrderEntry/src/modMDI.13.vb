@@ -358,7 +358,6 @@ Partial Module modMDI
         End If
     End Sub
 
-    Delegate Sub del_AlertUpdate(pobjUserAlertHitNotification As UserAlertHitNotification)
 
     Private Sub UpdateAlert(ByVal pobjUserAlertHitNotification As UserAlertHitNotification)
         'Add for locking

@@ -12,7 +12,7 @@ Partial Module modMDI
     ''' user is logged in or when any step throws. Returns True only after every write has
     ''' completed, including window layout when that is enabled.
     ''' </summary>
-    Private Function SaveUserSettings() As Boolean
+    Private Function SaveAllSettings() As Boolean
 
         Try
 

@@ -28,6 +28,12 @@ Partial Module modMDI
         Dim ExchangeId As String
         Dim SegmentId As String
         Dim Visible As Boolean
+        Public XPos As Integer
+        Public YPos As Integer
+        Public Width As Integer
+        Public Height As Integer
+        Public MaxHeight As Integer
+        Public MaxWidth As Integer
     End Structure
 
     ''' <summary>

@@ -176,7 +176,6 @@ Partial Module modMDI
         End Set
     End Property
 
-    Public Declare Function GetInputState Lib "user32" () As Long
 
     ''' <summary>
     ''' Purpose : To replace exchange shortnames with particular shortname for exchanges

@@ -153,7 +153,7 @@ Partial Public Class BuySellCashControl
     Public Delegate Sub SetFocusToOrderBookEventHandler()
     Public Delegate Sub SaveArbitrageOrderEventHandler(ByVal KeyPressed As Windows.Forms.Keys)
     Public Delegate Sub ForceFullOrderSentEventHandler(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
-    Private Delegate Sub IVRS_UserChangedEventHandler(ByVal pstrUserLoginID As String)
+    Public Delegate Sub IVRS_UserChangedEventHandler(ByVal pstrUserLoginID As String)
 #End Region
 
 

@@ -80,7 +80,7 @@ Namespace OrderEntry
 
 #Region "Delegate Declaration"
 
-        Private Delegate Sub IVRS_UserChangedEventHandler(ByVal pstrUserLoginID As String)
+        Public Delegate Sub IVRS_UserChangedEventHandler(ByVal pstrUserLoginID As String)
 
 
         Public Delegate Sub ReturnOrderValuesEventHandler(ByVal pstrValues() As String)
