@@ -1,0 +1,393 @@
+' Part of the trading-server stand-in: contracts and prices from data/contracts.txt, the order
+' book (an order that crosses its contract's bid/ask becomes a trade and a position), and the
+' broadcast servlet's polling replies.
+Imports System.Globalization
+Imports System.IO
+
+Namespace TradingServer
+
+    Public Class Contract
+        Public ExchangeId, MarketId, Token, Symbol, Series, Instrument, Expiry, Strike, OptionType As String
+        Public LotSize As Integer
+        Public Close, LTP, Bid, Ask, Open, High, Low As Decimal
+        Public Volume, LastQty, Trades As Long
+        Public LastTime As String = ""
+    End Class
+
+    Public Module Market
+        Public ReadOnly Contracts As New List(Of Contract)
+        Public ReadOnly Indices As New List(Of String())
+        Public ReadOnly OrderColumns As String() = {"Id", "OrderNo", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "ExpiryDate", "StrikePrice", "OptionType", "BuySell", "Quantity", "Price", "TriggerPrice", "DisclosedQuantity", "FilledQuantity", "PendingQuantity", "Status", "UserId", "LoginId", "BackOfficeId", "OrderTime"}
+        Public ReadOnly TradeColumns As String() = {"Id", "TradeNo", "OrderNo", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "ExpiryDate", "StrikePrice", "OptionType", "BuySell", "Quantity", "Price", "Value", "UserId", "LoginId", "BackOfficeId", "TradeTime"}
+        Public ReadOnly PositionColumns As String() = {"UserId", "LoginId", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "BuyQuantity", "BuyValue", "AvgBuyPrice", "SellQuantity", "SellValue", "AvgSellPrice", "NetQuantity", "LTP", "MTM"}
+        Private mlngOrderNo As Long = 1000000
+        Private mlngTradeNo As Long = 5000000
+
+        Private Function Dec(ByVal pstrValue As String) As Decimal
+            Dim ldecValue As Decimal
+            Decimal.TryParse(If(pstrValue, "").Trim, NumberStyles.Any, CultureInfo.InvariantCulture, ldecValue)
+            Return ldecValue
+        End Function
+
+        Private Function Txt(ByVal pdecValue As Decimal) As String
+            Return pdecValue.ToString("0.00##", CultureInfo.InvariantCulture)
+        End Function
+
+        Public Sub Load(ByVal pstrFolder As String)
+            For Each lstrLine As String In File.ReadAllLines(Path.Combine(pstrFolder, "contracts.txt"))
+                If lstrLine.Trim.Length = 0 OrElse lstrLine.StartsWith("#") Then Continue For
+                Dim f() As String = lstrLine.Split("|"c)
+                Dim lobjContract As New Contract With {.ExchangeId = f(0), .MarketId = f(1), .Token = f(2), .Symbol = f(3), .Series = f(4), .Instrument = f(5),
+                    .Expiry = f(6), .Strike = f(7), .OptionType = f(8), .LotSize = CInt(f(9)), .Close = Dec(f(10)), .LTP = Dec(f(11)), .Bid = Dec(f(12)), .Ask = Dec(f(13))}
+                lobjContract.Open = lobjContract.LTP : lobjContract.High = lobjContract.LTP : lobjContract.Low = lobjContract.LTP
+                Contracts.Add(lobjContract)
+            Next
+            Dim lstrIndices As String = Path.Combine(pstrFolder, "indices.txt")
+            If File.Exists(lstrIndices) Then
+                For Each lstrLine As String In File.ReadAllLines(lstrIndices)
+                    If lstrLine.Trim.Length > 0 AndAlso Not lstrLine.StartsWith("#") Then Indices.Add(lstrLine.Split("|"c))
+                Next
+            End If
+        End Sub
+
+        Public Function FindContract(ByVal pstrExchange As String, ByVal pstrToken As String) As Contract
+            Return Contracts.Find(Function(c) c.Token = If(pstrToken, "").Trim AndAlso (pstrExchange Is Nothing OrElse c.ExchangeId = pstrExchange.Trim))
+        End Function
+
+        ''' <summary>The contracts named by "DataType^ExchangeId^Token" (or "ExchangeId^Token") keys anywhere in the fields.</summary>
+        Public Function ContractsIn(ByVal pstrFields As IEnumerable(Of String)) As List(Of Contract)
+            Dim lobjFound As New List(Of Contract)
+            For Each lstrField As String In pstrFields
+                For Each lstrKey As String In lstrField.Split("~"c, ","c)
+                    Dim p() As String = lstrKey.Split("^"c)
+                    Dim lobjContract As Contract = Nothing
+                    If p.Length >= 3 Then
+                        lobjContract = FindContract(p(1), p(2))
+                    ElseIf p.Length = 2 Then
+                        lobjContract = If(FindContract(p(0), p(1)), FindContract(p(1), p(0)))
+                    End If
+                    If lobjContract IsNot Nothing AndAlso Not lobjFound.Contains(lobjContract) Then lobjFound.Add(lobjContract)
+                Next
+            Next
+            Return lobjFound
+        End Function
+
+        Private Function Side(ByVal pstrValue As String) As String
+            Select Case If(pstrValue, "").Trim.ToUpper
+                Case "1", "B", "BUY" : Return "BUY"
+                Case "2", "S", "SELL" : Return "SELL"
+            End Select
+            Return Nothing
+        End Function
+
+        Private Sub FillContractFields(ByVal pobjRow As Dictionary(Of String, String), ByVal pobjContract As Contract)
+            pobjRow("ExchangeId") = pobjContract.ExchangeId : pobjRow("MarketId") = pobjContract.MarketId : pobjRow("Token") = pobjContract.Token
+            pobjRow("Symbol") = pobjContract.Symbol : pobjRow("Series") = pobjContract.Series : pobjRow("InstrumentName") = pobjContract.Instrument
+            pobjRow("ExpiryDate") = pobjContract.Expiry : pobjRow("StrikePrice") = pobjContract.Strike : pobjRow("OptionType") = pobjContract.OptionType
+        End Sub
+
+        Public Function AddOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lobjContract As Contract = FindContract(pobjParams.Find({"exchangeid", "exchange", "exch"}), pobjParams.Find({"token", "scripcode", "securityid", "contractid"}, {"nse", "zalvitro"}))
+            If lobjContract Is Nothing Then Return Reply.Fail("Contract not found")
+            Dim lstrSide As String = Side(pobjParams.Find({"buysell", "buyorsell", "side", "bs"}))
+            If lstrSide Is Nothing Then Return Reply.Fail("Buy/Sell is missing")
+            Dim llngQty As Long = CLng(Dec(pobjParams.Find({"quantity", "qty", "volume", "totalquantity"}, {"disclosed", "min", "filled", "pending", "remaining"})))
+            If llngQty <= 0 Then Return Reply.Fail("Quantity must be greater than zero")
+            SyncLock Store.Tables
+                Dim lobjRow As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                mlngOrderNo += 1
+                lobjRow("OrderNo") = CStr(mlngOrderNo)
+                FillContractFields(lobjRow, lobjContract)
+                lobjRow("BuySell") = lstrSide
+                lobjRow("Quantity") = CStr(llngQty)
+                lobjRow("Price") = Txt(Dec(pobjParams.Find({"price", "limitprice", "orderprice", "rate"}, {"trigger", "strike", "market", "ltp"})))
+                lobjRow("TriggerPrice") = Txt(Dec(pobjParams.Find({"triggerprice", "trigger"})))
+                lobjRow("DisclosedQuantity") = CStr(CLng(Dec(pobjParams.Find({"disclosedquantity", "disclosedqty", "disclosed"}))))
+                lobjRow("FilledQuantity") = "0"
+                lobjRow("PendingQuantity") = CStr(llngQty)
+                lobjRow("Status") = "OPEN"
+                lobjRow("UserId") = pobjSession.UserId
+                lobjRow("LoginId") = pobjSession.User("LoginId")
+                lobjRow("BackOfficeId") = pobjSession.User("BackOfficeId")
+                lobjRow("OrderTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+                Store.GetTable("order").Insert(lobjRow)
+                Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_ENTRY_CONFIRM", "2073")))
+                Match(lobjRow, lobjContract)
+                Return Reply.List("Order placed successfully. Order No " & lobjRow("OrderNo"), OrderColumns, {lobjRow})
+            End SyncLock
+        End Function
+
+        Private Function TargetOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As Dictionary(Of String, String)
+            Dim lobjTable As Table = Store.GetTable("order")
+            For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
+                Dim lstrName As String = Params.Normal(lobjPair.Key)
+                If lstrName.Contains("order") OrElse lstrName = "id" Then
+                    Dim lobjRow As Dictionary(Of String, String) = lobjTable.Rows.Find(Function(r) r("OrderNo") = lobjPair.Value OrElse (lstrName = "id" AndAlso r("Id") = lobjPair.Value))
+                    If lobjRow IsNot Nothing AndAlso lobjRow("UserId") = pobjSession.UserId Then Return lobjRow
+                End If
+            Next
+            Return Nothing
+        End Function
+
+        Public Function ModifyOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjRow As Dictionary(Of String, String) = TargetOrder(pobjParams, pobjSession)
+                If lobjRow Is Nothing Then Return Reply.Fail("Order not found")
+                If lobjRow("Status") <> "OPEN" Then Return Reply.Fail("Order " & lobjRow("OrderNo") & " is " & lobjRow("Status") & " and can't be modified")
+                Dim lstrQty As String = pobjParams.Find({"quantity", "qty", "volume", "totalquantity"}, {"disclosed", "min", "filled", "pending", "remaining"})
+                If lstrQty IsNot Nothing Then
+                    Dim llngQty As Long = CLng(Dec(lstrQty))
+                    If llngQty <= CLng(lobjRow("FilledQuantity")) Then Return Reply.Fail("Quantity must exceed the filled quantity")
+                    lobjRow("Quantity") = CStr(llngQty)
+                    lobjRow("PendingQuantity") = CStr(llngQty - CLng(lobjRow("FilledQuantity")))
+                End If
+                Dim lstrPrice As String = pobjParams.Find({"price", "limitprice", "orderprice", "rate"}, {"trigger", "strike", "market", "ltp"})
+                If lstrPrice IsNot Nothing Then lobjRow("Price") = Txt(Dec(lstrPrice))
+                Dim lstrTrigger As String = pobjParams.Find({"triggerprice", "trigger"})
+                If lstrTrigger IsNot Nothing Then lobjRow("TriggerPrice") = Txt(Dec(lstrTrigger))
+                Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_MODIFY_CONFIRM", "2074")))
+                Match(lobjRow, FindContract(lobjRow("ExchangeId"), lobjRow("Token")))
+                Return Reply.List("Order " & lobjRow("OrderNo") & " modified", OrderColumns, {lobjRow})
+            End SyncLock
+        End Function
+
+        Public Function CancelOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjRow As Dictionary(Of String, String) = TargetOrder(pobjParams, pobjSession)
+                If lobjRow Is Nothing Then Return Reply.Fail("Order not found")
+                If lobjRow("Status") <> "OPEN" Then Return Reply.Fail("Order " & lobjRow("OrderNo") & " is " & lobjRow("Status") & " and can't be cancelled")
+                lobjRow("Status") = "CANCELLED"
+                Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_CANCEL_CONFIRM", "2075")))
+                Return Reply.List("Order " & lobjRow("OrderNo") & " cancelled", OrderColumns, {lobjRow})
+            End SyncLock
+        End Function
+
+        ''' <summary>A buy at or above the ask (or at price 0, a market order) fills at the ask; a sell at or below the bid fills at the bid.</summary>
+        Private Sub Match(ByVal pobjOrder As Dictionary(Of String, String), ByVal pobjContract As Contract)
+            If pobjContract Is Nothing OrElse pobjOrder("Status") <> "OPEN" Then Return
+            Dim ldecPrice As Decimal = Dec(pobjOrder("Price"))
+            Dim ldecFill As Decimal
+            If pobjOrder("BuySell") = "BUY" Then
+                If ldecPrice <> 0 AndAlso ldecPrice < pobjContract.Ask Then Return
+                ldecFill = pobjContract.Ask
+            Else
+                If ldecPrice <> 0 AndAlso ldecPrice > pobjContract.Bid Then Return
+                ldecFill = pobjContract.Bid
+            End If
+            Dim llngQty As Long = CLng(pobjOrder("PendingQuantity"))
+            pobjOrder("FilledQuantity") = CStr(CLng(pobjOrder("FilledQuantity")) + llngQty)
+            pobjOrder("PendingQuantity") = "0"
+            pobjOrder("Status") = "TRADED"
+            pobjContract.LTP = ldecFill
+            pobjContract.Volume += llngQty
+            pobjContract.LastQty = llngQty
+            pobjContract.Trades += 1
+            pobjContract.High = Math.Max(pobjContract.High, ldecFill)
+            pobjContract.Low = Math.Min(pobjContract.Low, ldecFill)
+            pobjContract.LastTime = DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture)
+            Dim lobjTrade As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            mlngTradeNo += 1
+            lobjTrade("TradeNo") = CStr(mlngTradeNo)
+            lobjTrade("OrderNo") = pobjOrder("OrderNo")
+            FillContractFields(lobjTrade, pobjContract)
+            lobjTrade("BuySell") = pobjOrder("BuySell")
+            lobjTrade("Quantity") = CStr(llngQty)
+            lobjTrade("Price") = Txt(ldecFill)
+            lobjTrade("Value") = Txt(ldecFill * llngQty)
+            lobjTrade("UserId") = pobjOrder("UserId")
+            lobjTrade("LoginId") = pobjOrder("LoginId")
+            lobjTrade("BackOfficeId") = pobjOrder("BackOfficeId")
+            lobjTrade("TradeTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+            Store.GetTable("trade").Insert(lobjTrade)
+            Users.Notify(pobjOrder("UserId"), TradeMessage(lobjTrade))
+        End Sub
+
+        Public Function ListOrders(ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Return Reply.List("", OrderColumns, Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId))
+            End SyncLock
+        End Function
+
+        Public Function ListTrades(ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Return Reply.List("", TradeColumns, Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId))
+            End SyncLock
+        End Function
+
+        ''' <summary>The user's net position per contract, summed from the trades and marked to the contract's LTP.</summary>
+        Public Function ListPositions(ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjPositions As New Dictionary(Of String, Dictionary(Of String, String))
+                For Each lobjTrade As Dictionary(Of String, String) In Store.GetTable("trade").Rows
+                    If lobjTrade("UserId") <> pobjSession.UserId Then Continue For
+                    Dim lstrKey As String = lobjTrade("ExchangeId") & "^" & lobjTrade("Token")
+                    Dim lobjRow As Dictionary(Of String, String) = Nothing
+                    If Not lobjPositions.TryGetValue(lstrKey, lobjRow) Then
+                        lobjRow = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                        FillContractFields(lobjRow, FindContract(lobjTrade("ExchangeId"), lobjTrade("Token")))
+                        lobjRow("UserId") = pobjSession.UserId : lobjRow("LoginId") = pobjSession.User("LoginId")
+                        lobjRow("BuyQuantity") = "0" : lobjRow("BuyValue") = "0" : lobjRow("SellQuantity") = "0" : lobjRow("SellValue") = "0"
+                        lobjPositions(lstrKey) = lobjRow
+                    End If
+                    Dim lstrSide As String = If(lobjTrade("BuySell") = "BUY", "Buy", "Sell")
+                    lobjRow(lstrSide & "Quantity") = CStr(CLng(lobjRow(lstrSide & "Quantity")) + CLng(lobjTrade("Quantity")))
+                    lobjRow(lstrSide & "Value") = Txt(Dec(lobjRow(lstrSide & "Value")) + Dec(lobjTrade("Value")))
+                Next
+                For Each lobjRow As Dictionary(Of String, String) In lobjPositions.Values
+                    Dim llngBuy As Long = CLng(lobjRow("BuyQuantity")), llngSell As Long = CLng(lobjRow("SellQuantity"))
+                    Dim ldecLTP As Decimal = FindContract(lobjRow("ExchangeId"), lobjRow("Token")).LTP
+                    lobjRow("AvgBuyPrice") = Txt(If(llngBuy = 0, 0D, Dec(lobjRow("BuyValue")) / llngBuy))
+                    lobjRow("AvgSellPrice") = Txt(If(llngSell = 0, 0D, Dec(lobjRow("SellValue")) / llngSell))
+                    lobjRow("NetQuantity") = CStr(llngBuy - llngSell)
+                    lobjRow("LTP") = Txt(ldecLTP)
+                    lobjRow("MTM") = Txt(Dec(lobjRow("SellValue")) - Dec(lobjRow("BuyValue")) + (llngBuy - llngSell) * ldecLTP)
+                Next
+                Return Reply.List("", PositionColumns, lobjPositions.Values)
+            End SyncLock
+        End Function
+
+        ''' <summary>
+        ''' The order-stream message: 72 '|' fields at the positions the client reads (its
+        ''' GetDataForStocks.ORDERS enum and the order books' name-to-position maps).
+        ''' </summary>
+        Public Function OrderMessage(ByVal pobjOrder As Dictionary(Of String, String), ByVal pstrActivity As String) As String
+            Dim f(71) As String
+            For lintI As Integer = 0 To f.Length - 1 : f(lintI) = "" : Next
+            f(0) = Setting("ORDER_STREAM_CODE", "52") : f(1) = pstrActivity : f(2) = pobjOrder("Id")
+            f(3) = Setting("EXCHANGE_NAME_" & pobjOrder("ExchangeId"), pobjOrder("ExchangeId"))
+            f(4) = Setting("SEGMENT_NAME_" & pobjOrder("MarketId"), pobjOrder("MarketId"))
+            f(5) = pobjOrder("Token") : f(6) = pobjOrder("MarketId") : f(7) = If(pobjOrder("BuySell") = "BUY", "1", "2")
+            f(8) = pobjOrder("OrderNo") : f(9) = pobjOrder("Id") : f(10) = pobjOrder("Quantity") : f(11) = pobjOrder("PendingQuantity")
+            f(12) = pobjOrder("DisclosedQuantity") : f(13) = pobjOrder("DisclosedQuantity") : f(14) = pobjOrder("FilledQuantity")
+            f(15) = pobjOrder("Price") : f(16) = pobjOrder("TriggerPrice") : f(27) = "0"
+            f(30) = pobjOrder("LoginId") : f(31) = "" : f(32) = pobjOrder("UserId") : f(33) = pobjOrder("LoginId") : f(34) = pobjOrder("OrderTime")
+            f(35) = pobjOrder("UserId") : f(36) = pobjOrder("LoginId") : f(37) = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+            f(42) = pobjOrder("Status") : f(43) = pobjOrder("ExchangeId") : f(44) = pobjOrder("MarketId") : f(45) = pobjOrder("MarketId")
+            f(52) = pobjOrder("UserId") : f(53) = pobjOrder("BackOfficeId") : f(54) = pobjOrder("InstrumentName") : f(55) = pobjOrder("Symbol")
+            f(56) = pobjOrder("Series") : f(57) = pobjOrder("ExpiryDate") : f(58) = pobjOrder("StrikePrice") : f(59) = pobjOrder("OptionType")
+            f(60) = pobjOrder("BuySell") : f(67) = pobjOrder("OrderTime") : f(69) = f(37) : f(70) = ""
+            For lintI As Integer = 0 To f.Length - 1 : f(lintI) = Reply.Clean(f(lintI)) : Next
+            Return String.Join("|", f)
+        End Function
+
+        ''' <summary>The trade-stream message: 47 '|' fields at the positions the trade books read.</summary>
+        Public Function TradeMessage(ByVal pobjTrade As Dictionary(Of String, String)) As String
+            Dim f(46) As String
+            For lintI As Integer = 0 To f.Length - 1 : f(lintI) = "" : Next
+            f(0) = Setting("TRADE_STREAM_CODE", "53") : f(1) = Setting("ACT_TRADE_CONFIRM", "2222") : f(2) = pobjTrade("Id")
+            f(3) = Setting("EXCHANGE_NAME_" & pobjTrade("ExchangeId"), pobjTrade("ExchangeId"))
+            f(4) = Setting("SEGMENT_NAME_" & pobjTrade("MarketId"), pobjTrade("MarketId"))
+            f(5) = pobjTrade("Token") : f(6) = pobjTrade("MarketId") : f(7) = If(pobjTrade("BuySell") = "BUY", "1", "2")
+            f(8) = pobjTrade("TradeNo") : f(9) = pobjTrade("Quantity") : f(10) = pobjTrade("Price") : f(11) = pobjTrade("OrderNo")
+            f(17) = pobjTrade("LoginId") : f(23) = pobjTrade("TradeTime") : f(31) = pobjTrade("UserId") : f(32) = pobjTrade("BackOfficeId")
+            f(35) = pobjTrade("InstrumentName") : f(36) = pobjTrade("Symbol") : f(37) = pobjTrade("Series") : f(38) = pobjTrade("ExpiryDate")
+            f(39) = pobjTrade("StrikePrice") : f(40) = pobjTrade("OptionType") : f(41) = pobjTrade("BuySell") : f(43) = pobjTrade("Value")
+            f(44) = CStr(FindContract(pobjTrade("ExchangeId"), pobjTrade("Token")).LotSize) : f(45) = pobjTrade("TradeTime") : f(46) = pobjTrade("TradeTime")
+            For lintI As Integer = 0 To f.Length - 1 : f(lintI) = Reply.Clean(f(lintI)) : Next
+            Return String.Join("|", f)
+        End Function
+
+        ''' <summary>The market-watch message (61) in the field order of the direct-broadcast part.</summary>
+        Public Function QuoteMessage(ByVal c As Contract) As String
+            Dim ldecChange As Decimal = If(c.Volume > 0 OrElse c.LTP <> c.Close, c.LTP - c.Close, 0D)
+            Dim lstrPercent As String = If(c.Close = 0, "0", (ldecChange * 100 / c.Close).ToString("0.00", CultureInfo.InvariantCulture))
+            Dim f() As String = {Setting("MARKET_WATCH_CODE", "61"), DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture), c.ExchangeId, c.MarketId, c.Token, "", "",
+                CStr(c.Volume), Txt(c.LTP), If(ldecChange >= 0, "+", "-"), Txt(ldecChange), lstrPercent, CStr(c.LastQty), c.LastTime, Txt(c.LTP),
+                CStr(c.LotSize), Txt(c.Bid), CStr(c.LotSize * 10), CStr(c.LotSize), Txt(c.Ask), CStr(c.LotSize * 10), Txt(c.Close), Txt(c.Open), Txt(c.High), Txt(c.Low),
+                Txt(c.Low), Txt(c.High), (c.Volume * c.LTP / 10000000D).ToString("0.00", CultureInfo.InvariantCulture), CStr(c.Trades),
+                Txt(c.Close * 1.2D), Txt(c.Close * 0.8D), c.ExchangeId, c.ExchangeId, Txt(Math.Abs(ldecChange)), "0", "0"}
+            Return String.Join("|", f)
+        End Function
+
+        ''' <summary>
+        ''' One poll of the broadcast servlet: MODE=CONNECT starts over; each MESSAGEn that starts with
+        ''' OPEN subscribes the contracts its keys name, with CLOSE or REMOVE unsubscribes them. The
+        ''' reply is "0|time|n" followed by one record per message: the time (74), the indices (72),
+        ''' a quote (61) per subscribed contract, then the user's queued order and trade messages.
+        ''' </summary>
+        Public Function Poll(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lobjMessages As New List(Of String)
+            SyncLock Store.Tables
+                If String.Equals(pobjParams.Find({"mode"}), "CONNECT", StringComparison.OrdinalIgnoreCase) Then pobjSession.Subscriptions.Clear()
+                For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
+                    If Not lobjPair.Key.ToUpper.StartsWith("MESSAGE") OrElse lobjPair.Key.ToUpper = "MESSAGECOUNT" OrElse lobjPair.Value Is Nothing Then Continue For
+                    Dim lstrFields() As String = lobjPair.Value.Split("|"c)
+                    Dim lstrVerb As String = lstrFields(0).Trim.ToUpper
+                    Dim lobjKeys As New List(Of String)(lstrFields)
+                    lobjKeys.RemoveAt(0)
+                    If lstrVerb.StartsWith("OPEN") Then
+                        For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Add(lobjContract) : Next
+                    ElseIf lstrVerb.StartsWith("CLOSE") OrElse lstrVerb.StartsWith("REMOVE") Then
+                        For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Remove(lobjContract) : Next
+                    End If
+                Next
+                lobjMessages.Add(Setting("TIME_CODE", "74") & "|" & DateTime.Now.ToString("HH:mm:ss.fff", CultureInfo.InvariantCulture) & "|99|1|")
+                For Each lstrIndex As String() In Indices
+                    Dim ldecValue As Decimal = Dec(lstrIndex(1)), ldecClose As Decimal = Dec(lstrIndex(5))
+                    lobjMessages.Add(Setting("INDEX_CODE", "72") & "||||" & String.Join("|", lstrIndex) & "|" & Txt(ldecValue - ldecClose))
+                Next
+                For Each lobjContract As Contract In pobjSession.Subscriptions
+                    lobjMessages.Add(QuoteMessage(lobjContract))
+                Next
+                While pobjSession.Pending.Count > 0
+                    lobjMessages.Add(pobjSession.Pending.Dequeue())
+                End While
+            End SyncLock
+            Return "0|" & DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture) & "|" & lobjMessages.Count & "~" & String.Join("~", lobjMessages)
+        End Function
+    End Module
+
+    ''' <summary>Routes a servlet: login, the session check, the broadcast servlet, orders/trades/positions, then the generic store by verb and entity.</summary>
+    Public Module Dispatcher
+        Private ReadOnly mstrAdd As String() = {"add", "insert", "create", "save", "place", "new"}
+        Private ReadOnly mstrList As String() = {"list", "get", "fetch", "search", "show", "view", "deltadownload", "download"}
+        Private ReadOnly mstrModify As String() = {"edit", "modify", "update", "change"}
+        Private ReadOnly mstrDelete As String() = {"delete", "remove", "cancel"}
+
+        Private Function InList(ByVal pstrName As String, ByVal pstrSetting As String) As Boolean
+            Return Array.Exists(Setting(pstrSetting).Split(","c), Function(s) String.Equals(s.Trim.TrimStart("/"c), pstrName, StringComparison.OrdinalIgnoreCase))
+        End Function
+
+        Public Function Handle(ByVal pstrServlet As String, ByVal pobjPairs As List(Of KeyValuePair(Of String, String))) As String
+            Dim lobjParams As New Params(pobjPairs)
+            If InList(pstrServlet, "LOGIN_SERVLETS") Then Return Users.Login(lobjParams)
+            Dim lobjSession As Session = Users.SessionOf(pobjPairs)
+            If lobjSession Is Nothing AndAlso Not InList(pstrServlet, "OPEN_SERVLETS") Then Return Reply.Fail("Invalid login key. Please login again")
+            If InList(pstrServlet, "BROADCAST_SERVLET") Then Return Market.Poll(lobjParams, lobjSession)
+            If InList(pstrServlet, "LOGOUT_SERVLETS") Then
+                SyncLock Store.Tables
+                    Users.Sessions.Remove(lobjSession.Key)
+                End SyncLock
+                Return Reply.Ok("Logged out")
+            End If
+
+            Dim lstrName As String = Params.Normal(pstrServlet)
+            Dim lstrVerb As String = ""
+            For Each lstrVerbs As String() In {mstrAdd, mstrList, mstrModify, mstrDelete}
+                For Each lstrEach As String In lstrVerbs
+                    If lstrName.StartsWith(lstrEach) AndAlso lstrEach.Length > lstrVerb.Length Then lstrVerb = lstrEach
+                Next
+            Next
+            Dim lstrEntity As String = lstrName.Substring(lstrVerb.Length)
+            If lstrEntity.EndsWith("s") AndAlso lstrEntity.Length > 1 Then lstrEntity = lstrEntity.Substring(0, lstrEntity.Length - 1)
+            If lstrEntity.Length = 0 Then lstrEntity = lstrName
+
+            Select Case lstrEntity
+                Case "order", "neworder"
+                    If Array.IndexOf(mstrAdd, lstrVerb) >= 0 Then Return Market.AddOrder(lobjParams, lobjSession)
+                    If Array.IndexOf(mstrModify, lstrVerb) >= 0 Then Return Market.ModifyOrder(lobjParams, lobjSession)
+                    If Array.IndexOf(mstrDelete, lstrVerb) >= 0 Then Return Market.CancelOrder(lobjParams, lobjSession)
+                    Return Market.ListOrders(lobjSession)
+                Case "trade", "tradebook"
+                    If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Market.ListTrades(lobjSession)
+                Case "netposition", "position"
+                    If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Market.ListPositions(lobjSession)
+            End Select
+            If Array.IndexOf(mstrAdd, lstrVerb) >= 0 Then Return Store.Add(lstrEntity, lobjParams, lobjSession)
+            If Array.IndexOf(mstrModify, lstrVerb) >= 0 Then Return Store.Modify(lstrEntity, lobjParams)
+            If Array.IndexOf(mstrDelete, lstrVerb) >= 0 Then Return Store.Delete(lstrEntity, lobjParams)
+            Return Store.List(lstrEntity, lobjParams)
+        End Function
+    End Module
+
+End Namespace
