@@ -300,20 +300,20 @@ Partial Public Class MainWindow
                 ' DataRow column lookup ignores case, so "TItle" matches Title. A feed gets its
                 ' title only after its insert (see txtAddurl_KeyDown), and feeds with a blank
                 ' title are not shown.
-                If ldtbl(lintCounter)("TItle").ToString.Trim.Length > 0 Then
+                If ldtbl.Rows(lintCounter)("TItle").ToString.Trim.Length > 0 Then
                     Dim lobjSelecCols As New ArrayList
                     lobjSelecCols.Add("SourceID")
                     Dim lobjSelecColsValue As New ArrayList
-                    lobjSelecColsValue.Add(ldtbl(lintCounter)("ID"))
+                    lobjSelecColsValue.Add(ldtbl.Rows(lintCounter)("ID"))
                     Dim ldtblItems As DataTable = RSSDataAccessLayer.SelectDataFromTable("ItemMaster", Nothing, lobjSelecCols, lobjSelecColsValue, "LastUpdateTime DESC")
 
                     If mblnIsHorizontalDisplay = True Then
                         SV = New NewsContainar(ldtblItems)
-                        SV.HeaderItems.Add(New HeaderItem(ldtbl(lintCounter)("TItle").ToString, ldtbl(lintCounter)("URL"), mobjHeaderBackGroundBrush))
+                        SV.HeaderItems.Add(New HeaderItem(ldtbl.Rows(lintCounter)("TItle").ToString, ldtbl.Rows(lintCounter)("URL"), mobjHeaderBackGroundBrush))
                         ' UpdateNewsItem finds containers by this name, so both places must build
                         ' it the same way. The NC_ prefix also keeps the name starting with a
                         ' letter, as WPF element names require.
-                        SV.Name = "NC_" & ldtbl(lintCounter)("ID")
+                        SV.Name = "NC_" & ldtbl.Rows(lintCounter)("ID")
                         If IsFavoritePage = True Then
                             SV.btnAdd.Visibility = Windows.Visibility.Hidden
                             SV.btnDelete.ToolTip = "Remove From Favorite"
@@ -322,15 +322,15 @@ Partial Public Class MainWindow
                             SV.btnDelete.ToolTip = "Delete Feed"
                         End If
 
-                        SV.ID = ldtbl(lintCounter)("ID")
+                        SV.ID = ldtbl.Rows(lintCounter)("ID")
                         SV.Height = mdblNewsitemHeight
                         NewsContainerCollection.Add(SV)
                     Else
 
                         Dim NCV = New NewsContainerVerti(ldtblItems)
-                        NCV.HeaderItems.Add(New HeaderItem(ldtbl(lintCounter)("TItle").ToString, ldtbl(lintCounter)("URL"), mobjHeaderBackGroundBrush))
-                        NCV.Name = "NC_" & ldtbl(lintCounter)("ID")
-                        NCV.ID = ldtbl(lintCounter)("ID")
+                        NCV.HeaderItems.Add(New HeaderItem(ldtbl.Rows(lintCounter)("TItle").ToString, ldtbl.Rows(lintCounter)("URL"), mobjHeaderBackGroundBrush))
+                        NCV.Name = "NC_" & ldtbl.Rows(lintCounter)("ID")
+                        NCV.ID = ldtbl.Rows(lintCounter)("ID")
                         If IsFavoritePage = True Then
                             NCV.btnAdd.Visibility = Windows.Visibility.Hidden
                             NCV.btnDelete.ToolTip = "Remove From Favorite"

@@ -1,0 +1,6 @@
+''' <summary>
+''' NewsPlus.exe: opens MainWindow.
+''' </summary>
+Class Application
+
+End Class
