@@ -50,8 +50,14 @@ Namespace TradingServer
             End If
         End Sub
 
+        ''' <summary>The contract with the exchange id and token; when the exchange isn't given as an id, the only contract with the token.</summary>
         Public Function FindContract(ByVal pstrExchange As String, ByVal pstrToken As String) As Contract
-            Return Contracts.Find(Function(c) c.Token = If(pstrToken, "").Trim AndAlso (pstrExchange Is Nothing OrElse c.ExchangeId = pstrExchange.Trim))
+            Dim lobjContract As Contract = Contracts.Find(Function(c) c.Token = If(pstrToken, "").Trim AndAlso (pstrExchange Is Nothing OrElse c.ExchangeId = pstrExchange.Trim))
+            If lobjContract Is Nothing AndAlso Not IsNumeric(pstrExchange) Then
+                Dim lobjSame As List(Of Contract) = Contracts.FindAll(Function(c) c.Token = If(pstrToken, "").Trim)
+                If lobjSame.Count = 1 Then lobjContract = lobjSame(0)
+            End If
+            Return lobjContract
         End Function
 
         ''' <summary>The contracts named by "DataType^ExchangeId^Token" (or "ExchangeId^Token") keys anywhere in the fields.</summary>
@@ -87,7 +93,7 @@ Namespace TradingServer
         End Sub
 
         Public Function AddOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            Dim lobjContract As Contract = FindContract(pobjParams.Find({"exchangeid", "exchange", "exch"}), pobjParams.Find({"token", "scripcode", "securityid", "contractid"}, {"nse", "zalvitro"}))
+            Dim lobjContract As Contract = FindContract(pobjParams.Find({"exchangeid", "exchange", "exch"}), pobjParams.Find({"token", "scripcode", "securityid", "contractid"}, {"nse", "bse", "zalvitro"}))
             If lobjContract Is Nothing Then Return Reply.Fail("Contract not found")
             Dim lstrSide As String = Side(pobjParams.Find({"buysell", "buyorsell", "side", "bs"}))
             If lstrSide Is Nothing Then Return Reply.Fail("Buy/Sell is missing")
@@ -111,7 +117,7 @@ Namespace TradingServer
                 lobjRow("BackOfficeId") = pobjSession.User("BackOfficeId")
                 lobjRow("OrderTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                 Store.GetTable("order").Insert(lobjRow)
-                Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_ENTRY_CONFIRM", "2073")))
+                Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_ENTRY_CONFIRM", Constants.StockConstants.ORDER_ENTRY_CONFIRMATION)))
                 Match(lobjRow, lobjContract)
                 Return Reply.List("Order placed successfully. Order No " & lobjRow("OrderNo"), OrderColumns, {lobjRow})
             End SyncLock
@@ -145,7 +151,7 @@ Namespace TradingServer
                 If lstrPrice IsNot Nothing Then lobjRow("Price") = Txt(Dec(lstrPrice))
                 Dim lstrTrigger As String = pobjParams.Find({"triggerprice", "trigger"})
                 If lstrTrigger IsNot Nothing Then lobjRow("TriggerPrice") = Txt(Dec(lstrTrigger))
-                Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_MODIFY_CONFIRM", "2074")))
+                Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_MODIFY_CONFIRM", Constants.StockConstants.ORDER_MODIFICATION_CONFIRMATION)))
                 Match(lobjRow, FindContract(lobjRow("ExchangeId"), lobjRow("Token")))
                 Return Reply.List("Order " & lobjRow("OrderNo") & " modified", OrderColumns, {lobjRow})
             End SyncLock
@@ -157,7 +163,7 @@ Namespace TradingServer
                 If lobjRow Is Nothing Then Return Reply.Fail("Order not found")
                 If lobjRow("Status") <> "OPEN" Then Return Reply.Fail("Order " & lobjRow("OrderNo") & " is " & lobjRow("Status") & " and can't be cancelled")
                 lobjRow("Status") = "CANCELLED"
-                Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_CANCEL_CONFIRM", "2075")))
+                Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_CANCEL_CONFIRM", Constants.StockConstants.ORDER_CANCELLATION_CONFIRMATION)))
                 Return Reply.List("Order " & lobjRow("OrderNo") & " cancelled", OrderColumns, {lobjRow})
             End SyncLock
         End Function
@@ -253,7 +259,7 @@ Namespace TradingServer
         Public Function OrderMessage(ByVal pobjOrder As Dictionary(Of String, String), ByVal pstrActivity As String) As String
             Dim f(71) As String
             For lintI As Integer = 0 To f.Length - 1 : f(lintI) = "" : Next
-            f(0) = Setting("ORDER_STREAM_CODE", "52") : f(1) = pstrActivity : f(2) = pobjOrder("Id")
+            f(0) = Setting("ORDER_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_ORDER_STREAM) : f(1) = pstrActivity : f(2) = pobjOrder("Id")
             f(3) = Setting("EXCHANGE_NAME_" & pobjOrder("ExchangeId"), pobjOrder("ExchangeId"))
             f(4) = Setting("SEGMENT_NAME_" & pobjOrder("MarketId"), pobjOrder("MarketId"))
             f(5) = pobjOrder("Token") : f(6) = pobjOrder("MarketId") : f(7) = If(pobjOrder("BuySell") = "BUY", "1", "2")
@@ -274,7 +280,7 @@ Namespace TradingServer
         Public Function TradeMessage(ByVal pobjTrade As Dictionary(Of String, String)) As String
             Dim f(46) As String
             For lintI As Integer = 0 To f.Length - 1 : f(lintI) = "" : Next
-            f(0) = Setting("TRADE_STREAM_CODE", "53") : f(1) = Setting("ACT_TRADE_CONFIRM", "2222") : f(2) = pobjTrade("Id")
+            f(0) = Setting("TRADE_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM) : f(1) = Setting("ACT_TRADE_CONFIRM", "2222") : f(2) = pobjTrade("Id")
             f(3) = Setting("EXCHANGE_NAME_" & pobjTrade("ExchangeId"), pobjTrade("ExchangeId"))
             f(4) = Setting("SEGMENT_NAME_" & pobjTrade("MarketId"), pobjTrade("MarketId"))
             f(5) = pobjTrade("Token") : f(6) = pobjTrade("MarketId") : f(7) = If(pobjTrade("BuySell") = "BUY", "1", "2")
@@ -340,7 +346,7 @@ Namespace TradingServer
     ''' <summary>Routes a servlet: login, the session check, the broadcast servlet, orders/trades/positions, then the generic store by verb and entity.</summary>
     Public Module Dispatcher
         Private ReadOnly mstrAdd As String() = {"add", "insert", "create", "save", "place", "new"}
-        Private ReadOnly mstrList As String() = {"list", "get", "fetch", "search", "show", "view", "deltadownload", "download"}
+        Private ReadOnly mstrList As String() = {"list", "get", "fetch", "search", "show", "view", "deltadownload", "download", "preedit", "preadd"}
         Private ReadOnly mstrModify As String() = {"edit", "modify", "update", "change"}
         Private ReadOnly mstrDelete As String() = {"delete", "remove", "cancel"}
 
@@ -353,7 +359,7 @@ Namespace TradingServer
             If InList(pstrServlet, "LOGIN_SERVLETS") Then Return Users.Login(lobjParams)
             Dim lobjSession As Session = Users.SessionOf(pobjPairs)
             If lobjSession Is Nothing AndAlso Not InList(pstrServlet, "OPEN_SERVLETS") Then Return Reply.Fail("Invalid login key. Please login again")
-            If InList(pstrServlet, "BROADCAST_SERVLET") Then Return Market.Poll(lobjParams, lobjSession)
+            If String.Equals(pstrServlet, Setting("BROADCAST_SERVLET", Constants.BroadcastMessageBean.URL_BROADCAST_SERVLET), StringComparison.OrdinalIgnoreCase) Then Return Market.Poll(lobjParams, lobjSession)
             If InList(pstrServlet, "LOGOUT_SERVLETS") Then
                 SyncLock Store.Tables
                     Users.Sessions.Remove(lobjSession.Key)
@@ -369,6 +375,17 @@ Namespace TradingServer
                 Next
             Next
             Dim lstrEntity As String = lstrName.Substring(lstrVerb.Length)
+            If lstrVerb.Length = 0 Then
+                For Each lstrVerbs As String() In {mstrAdd, mstrList, mstrModify, mstrDelete}
+                    For Each lstrEach As String In lstrVerbs
+                        If lstrName.EndsWith(lstrEach) AndAlso lstrEach.Length > lstrVerb.Length Then lstrVerb = lstrEach
+                    Next
+                Next
+                lstrEntity = lstrName.Substring(0, lstrName.Length - lstrVerb.Length)
+            End If
+            For Each lstrSuffix As String In {"details", "detail"}
+                If lstrEntity.EndsWith(lstrSuffix) AndAlso lstrEntity.Length > lstrSuffix.Length Then lstrEntity = lstrEntity.Substring(0, lstrEntity.Length - lstrSuffix.Length)
+            Next
             If lstrEntity.EndsWith("s") AndAlso lstrEntity.Length > 1 Then lstrEntity = lstrEntity.Substring(0, lstrEntity.Length - 1)
             If lstrEntity.Length = 0 Then lstrEntity = lstrName
 

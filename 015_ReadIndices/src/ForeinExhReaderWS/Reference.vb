@@ -29,8 +29,8 @@ Namespace ForeinExhReaderWS
 
         Public Sub New()
             MyBase.New
-            ' Default endpoint; assign Url to point at another server.
-            Me.Url = "http://www.marketdata.example/ForeinExhReaderWS/ForeignExchIndices.asmx"
+            ' Endpoint from the application setting; assign Url to point at another server.
+            Me.Url = Global.ReadIndices.My.MySettings.Default.ReadIndices_ForeinExhReaderWS_Service
             ' A localhost endpoint on port 1024 or above gets default credentials automatically;
             ' the flag stays false so a later Url change can undo that choice.
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
