@@ -27,6 +27,18 @@ Public Class MyContractFieldName
     Public Property SequenceId As String
     Public Property Numerator As String
     Public Property Denominator As String
+    ' Debt, repo and mutual-fund tables name these further columns when their map has them.
+    Public Property ISIN As String
+    Public Property SecurityType As String
+    Public Property SettlementType As String
+    Public Property Transferable As String
+    Public Property RepoTenure As String
+    Public Property MaturityDate As String
+    Public Property DisplayMaturityDate As String
+    Public Property SchemeCode As String
+    Public Property SchemeName As String
+    Public Property AMCCode As String
+    Public Property SchemeType As String
     Public Property ExchangeId As Integer
     Public Property MarketId As Integer
 End Class

@@ -12,7 +12,7 @@ Namespace UtilitiesHelper
     ''' GetDistinctSeries, GetDistinctGroup and GetNextMonthScript run without it.
     ''' </summary>
     <Serializable()> _
-    Public Class UtilityScript
+    Partial Public Class UtilityScript
         ''' <summary>
         ''' The one connection to the masters file (Masters.db in the program's folder). Each lookup
         ''' closes its reader in Finally before leaving the lock.
@@ -91,14 +91,14 @@ Namespace UtilitiesHelper
         End Sub
         ''' <summary>
         ''' Drops every Shared cache so the next lookups read the database again. Arrays already
-        ''' handed out to callers are not affected.
+        ''' handed out to callers are not affected. The indices are read again from the masters.
         ''' </summary>
         Public Sub InitializeCollections()
             mobjMyExpiryDates = New MyExpiryDatesHash()
             mobjMySymbols = New MySymbols()
             mobjContractsColl = New Hashtable
             mobjInstrumentTypes = New Hashtable
-
+            LoadIndices()
         End Sub
 
         ''' <summary>
@@ -430,9 +430,20 @@ Namespace UtilitiesHelper
         ''' Default property, so instance(exchangeId) or instance(exchangeId, marketId) returns the
         ''' symbol list.
         ''' </summary>
-        Default Public ReadOnly Property GetScriptSymbols(ByVal pintExchangeId As Integer, Optional ByVal pintMarketId As Integer = 0, Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrCompanyName As String = "") As String()
+        Default Public ReadOnly Property GetScriptSymbols(ByVal pintExchangeId As Integer, Optional ByVal pintMarketId As Integer = 0, Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrCompanyName As String = "", _
+                                                          Optional ByVal pblnShowNameInSymbol As Boolean = False, Optional ByVal pblnAllowBlank As Boolean = False, _
+                                                          Optional ByVal pstrMCFMNF As String = "", Optional ByVal pstrRollOver As String = "") As String()
             Get
-                Return GetSymbolsForScript(pintExchangeId, pintMarketId, pstrInstrumentName, pstrCompanyName)
+                ' With pblnShowNameInSymbol the contracts' Name column is listed instead of their
+                ' symbol; pblnAllowBlank puts one blank entry first; pstrMCFMNF keeps the contracts
+                ' whose series is that value. pstrRollOver is taken and not used to filter.
+                Dim lstrSymbols As String() = GetSymbolsForScript(pintExchangeId, pintMarketId, pstrInstrumentName, pstrCompanyName, pblnShowNameInSymbol, pstrMCFMNF)
+                If pblnAllowBlank AndAlso lstrSymbols IsNot Nothing Then
+                    Dim lobjList As New List(Of String)(lstrSymbols)
+                    lobjList.Insert(0, "")
+                    lstrSymbols = lobjList.ToArray()
+                End If
+                Return lstrSymbols
             End Get
         End Property
         ''' <summary>
@@ -555,7 +566,7 @@ Namespace UtilitiesHelper
             ' The strike price must not be Nothing here. The contract lookup trims it first, the
             ' exception is swallowed, and the result is False. A blank strike is accepted and
             ' searched as -1.
-            Dim lobjScript As Contract = Me.GetScript( _
+            Dim lobjScript As ContractBase = Me.GetScript( _
                                             pintExchangeId, _
                                             pintMarketId, _
                                             pstrSymbol, _
@@ -583,7 +594,7 @@ Namespace UtilitiesHelper
                     Return lobjSecurity
                 End If
             End If
-            Dim lobjScript As Contract = Nothing
+            Dim lobjScript As ContractBase = Nothing
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lstrQry As String = ""
@@ -601,7 +612,7 @@ Namespace UtilitiesHelper
                     ' A cached contract is returned without touching the database. Lookups that
                     ' find no row are not cached, so they query again each time.
                     If mobjContractsColl.ContainsKey(strKey) Then
-                        lobjScript = CType(mobjContractsColl(strKey), Contract)
+                        lobjScript = CType(mobjContractsColl(strKey), ContractBase)
                     Else
                         ' Nothing when the exchange and market pair has no mapping, and the script
                         ' is then Nothing.
@@ -626,7 +637,7 @@ Namespace UtilitiesHelper
                             End If
                             lobjRdr = lobjCmd.ExecuteReader()
                             If lobjRdr.Read Then
-                                lobjScript = New Contract()
+                                lobjScript = NewContract(pintExchangeId, pintMarketId)
                                 lobjScript.Id = CType(lobjRdr(lobjMyContractFieldInfoName.Id), Long)
                                 lobjScript.Token = CType(lobjRdr(lobjMyContractFieldInfoName.Token), Long)
                                 lobjScript.InstrumentName = CType(lobjRdr(lobjMyContractFieldInfoName.InstrumentName), String)
@@ -665,6 +676,7 @@ Namespace UtilitiesHelper
 
                                 lobjScript.ExchangeId = pintExchangeId
                                 lobjScript.MarketId = pintMarketId
+                                ReadContractExtras(lobjScript, lobjRdr, lobjMyContractFieldInfoName)
                                 ' Hashtable.Add throws on an existing key, so the key is checked
                                 ' again before adding.
                                 If Not mobjContractsColl.ContainsKey(strKey) Then
@@ -727,12 +739,14 @@ Namespace UtilitiesHelper
             ByVal pstrInstrumentName As String, _
             ByVal pstrExpiryDate As String, _
             ByVal pstrStrikePrice As String, _
-            ByVal pstrOptionType As String) _
+            ByVal pstrOptionType As String, _
+            Optional ByVal pblnSearchByName As Boolean = False) _
                         As IScript
-            ' Finds one contract by instrument, symbol, expiry, strike and option type. Returns
+            ' Finds one contract by instrument, symbol (or its Name column with pblnSearchByName),
+            ' expiry, strike and option type. Returns
             ' Nothing when no row matches, when the pair has no mapping, or on any error. Results
             ' are not cached.
-            Dim lobjScript As Contract = Nothing
+            Dim lobjScript As ContractBase = Nothing
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lstrQry As New StringBuilder()
@@ -752,7 +766,7 @@ Namespace UtilitiesHelper
 
                         lstrQry.Append("SELECT * FROM " + lobjMyContractFieldInfoName.TableName + " WHERE ")
                         lstrQry.Append(lobjMyContractFieldInfoName.InstrumentName + " = @InstrumentName AND ")
-                        lstrQry.Append(lobjMyContractFieldInfoName.Symbol + " = @Symbol AND ")
+                        lstrQry.Append(If(pblnSearchByName, lobjMyContractFieldInfoName.Name, lobjMyContractFieldInfoName.Symbol) + " = @Symbol AND ")
                         lstrQry.Append(lobjMyContractFieldInfoName.ExpiryDate & " = @ExpiryDate AND ")
                         lstrQry.Append(lobjMyContractFieldInfoName.StrikePrice & " = @StrikePrice AND ")
 
@@ -782,7 +796,7 @@ Namespace UtilitiesHelper
 
                         lobjRdr = lobjCmd.ExecuteReader()
                         If lobjRdr.Read Then
-                            lobjScript = New Contract()
+                            lobjScript = NewContract(pintExchangeId, pintMarketId)
                             lobjScript.Id = CType(lobjRdr(lobjMyContractFieldInfoName.Id), Long)
                             lobjScript.Token = CType(lobjRdr(lobjMyContractFieldInfoName.Token), Long)
 
@@ -813,6 +827,7 @@ Namespace UtilitiesHelper
 
                             lobjScript.ExchangeId = pintExchangeId
                             lobjScript.MarketId = pintMarketId
+                        ReadContractExtras(lobjScript, lobjRdr, lobjMyContractFieldInfoName)
                         End If
                     End If
                 Catch ex As Exception
@@ -851,7 +866,7 @@ Namespace UtilitiesHelper
         ''' Distinct non-blank series from Securities. Returns an empty array, never Nothing, when
         ''' the connection fails or the query errors.
         ''' </summary>
-        Public Function GetDistinctSeries() As System.Array
+        Public Function GetDistinctSeries(Optional ByVal pblnAllowBlank As Boolean = False) As System.Array
             Dim objList As New ArrayList
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
@@ -865,6 +880,9 @@ Namespace UtilitiesHelper
                     lobjCmd.CommandText = lstrQry.ToString()
 
                     lobjRdr = lobjCmd.ExecuteReader()
+                    If pblnAllowBlank Then
+                        objList.Add("")
+                    End If
                     Do While lobjRdr.Read()
                         If Not String.IsNullOrEmpty(lobjRdr(0).ToString().Trim()) Then
                             objList.Add(lobjRdr(0))
@@ -936,7 +954,7 @@ Namespace UtilitiesHelper
         ''' read so far are kept.
         ''' </summary>
         Public Function GetScrips(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String) As ScriptCollection
-            Dim lobjScript As Contract
+            Dim lobjScript As ContractBase
             Dim lobjScripts As New ScriptCollection()
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
@@ -961,7 +979,7 @@ Namespace UtilitiesHelper
 
                         lobjRdr = lobjCmd.ExecuteReader()
                         Do While lobjRdr.Read
-                            lobjScript = New Contract()
+                            lobjScript = NewContract(pintExchangeId, pintMarketId)
                             lobjScript.Id = CType(lobjRdr(lobjMyContractFieldInfoName.Id), Long)
                             lobjScript.Token = CType(lobjRdr(lobjMyContractFieldInfoName.Token), Long)
                             lobjScript.InstrumentName = CType(lobjRdr(lobjMyContractFieldInfoName.InstrumentName), String)
@@ -989,6 +1007,7 @@ Namespace UtilitiesHelper
 
                             lobjScript.ExchangeId = pintExchangeId
                             lobjScript.MarketId = pintMarketId
+                            ReadContractExtras(lobjScript, lobjRdr, lobjMyContractFieldInfoName)
                             lobjScripts.Add(lobjScript)
                         Loop
                     End If
@@ -1034,7 +1053,7 @@ Namespace UtilitiesHelper
             ByVal pstrOptionType As String) _
             As ScriptCollection
 
-            Dim lobjScript As Contract = Nothing
+            Dim lobjScript As ContractBase = Nothing
             Dim lobjScripts As New ScriptCollection()
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
@@ -1087,7 +1106,7 @@ Namespace UtilitiesHelper
                     lobjRdr = lobjCmd.ExecuteReader()
 
                     Do While lobjRdr.Read
-                        lobjScript = New Contract()
+                        lobjScript = NewContract(pintExchangeId, pintMarketId)
                         lobjScript.Id = CType(lobjRdr(lobjMyContractFieldInfoName.Id), Long)
                         lobjScript.Token = CType(lobjRdr(lobjMyContractFieldInfoName.Token), Long)
 
@@ -1113,6 +1132,7 @@ Namespace UtilitiesHelper
                         End If
                         lobjScript.ExchangeId = pintExchangeId
                         lobjScript.MarketId = pintMarketId
+                        ReadContractExtras(lobjScript, lobjRdr, lobjMyContractFieldInfoName)
                         lobjScripts.Add(lobjScript)
                     Loop
                 End If
@@ -1132,7 +1152,7 @@ Namespace UtilitiesHelper
         ''' ordered by instrument name. A pintAfterToken of 0 returns every token above 0.
         ''' </summary>
         Public Function GetContracts(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrExpDate As String, Optional ByVal pintAfterToken As Long = 0) As ScriptCollection
-            Dim lobjScript As Contract
+            Dim lobjScript As ContractBase
             Dim lobjScripts As New ScriptCollection()
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
@@ -1158,7 +1178,7 @@ Namespace UtilitiesHelper
 
                         lobjRdr = lobjCmd.ExecuteReader()
                         Do While lobjRdr.Read
-                            lobjScript = New Contract()
+                            lobjScript = NewContract(pintExchangeId, pintMarketId)
                             lobjScript.Id = CType(lobjRdr(lobjMyContractFieldInfoName.Id), Long)
                             lobjScript.Token = CType(lobjRdr(lobjMyContractFieldInfoName.Token), Long)
                             lobjScript.InstrumentName = CType(lobjRdr(lobjMyContractFieldInfoName.InstrumentName), String)
@@ -1186,6 +1206,7 @@ Namespace UtilitiesHelper
 
                             lobjScript.ExchangeId = pintExchangeId
                             lobjScript.MarketId = pintMarketId
+                            ReadContractExtras(lobjScript, lobjRdr, lobjMyContractFieldInfoName)
                             lobjScripts.Add(lobjScript)
                         Loop
                     End If
@@ -1267,7 +1288,7 @@ Namespace UtilitiesHelper
         ''' Returns Nothing when nothing matches, when the pair has no mapping, or on error.
         ''' </summary>
         Public Function GetExpiryDates(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
-                                       ByVal pstrInstType As String, ByVal pblnGetLongExpiryDates As Boolean, Optional ByVal pblnSearchByName As Boolean = False) As String()
+                                       Optional ByVal pstrInstType As String = "", Optional ByVal pblnGetLongExpiryDates As Boolean = False, Optional ByVal pblnSearchByName As Boolean = False) As String()
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lblnIsSymbolAdded As Boolean
@@ -1472,7 +1493,13 @@ Namespace UtilitiesHelper
         ''' for equity, by a company name prefix. Returns an empty array when the query finds
         ''' nothing and Nothing on error.
         ''' </summary>
-        Private Function GetSymbolsForScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrCompanyName As String = "") As String()
+        Private Function GetSymbolsForScript(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrCompanyName As String = "", _
+                                             Optional ByVal pblnShowNameInSymbol As Boolean = False, Optional ByVal pstrMCFMNF As String = "") As String()
+            If pstrInstrumentName Is Nothing Then pstrInstrumentName = ""
+            If pstrCompanyName Is Nothing Then pstrCompanyName = ""
+            If pstrMCFMNF Is Nothing Then pstrMCFMNF = ""
+            ' Only the plain list of an exchange and market is cached and served from the cache.
+            Dim lblnPlainList As Boolean = pstrInstrumentName.Trim.Length = 0 AndAlso pstrCompanyName.Trim.Length = 0 AndAlso Not pblnShowNameInSymbol AndAlso pstrMCFMNF.Trim.Length = 0
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lstrQry As String = ""
@@ -1486,7 +1513,7 @@ Namespace UtilitiesHelper
                     If (ConnectMasters()) Then
                         ' Non-equity lists without an instrument filter come from the symbols
                         ' cache when it holds them.
-                        If pintMarketId <> SELRANEX_EQUITY_VALUE AndAlso pstrInstrumentName.Trim.Length = 0 Then
+                        If pintMarketId <> SELRANEX_EQUITY_VALUE AndAlso lblnPlainList Then
                             lstrResult = mobjMySymbols.GetSymbols(pintExchangeId, pintMarketId)
                             If Not lstrResult Is Nothing Then
                                 Return lstrResult
@@ -1516,16 +1543,19 @@ Namespace UtilitiesHelper
                         objMyContractFieldInfoName = mobjMyContractFieldController.GetMyContractFieldNames(pintExchangeId, pintMarketId)
 
                         If lblnQuerySet = False AndAlso Not objMyContractFieldInfoName Is Nothing Then
-                            lstrQry = "SELECT DISTINCT " + objMyContractFieldInfoName.Symbol + " FROM " + objMyContractFieldInfoName.TableName
+                            lstrColumnName = If(pblnShowNameInSymbol AndAlso IsMappedColumn(objMyContractFieldInfoName.Name), objMyContractFieldInfoName.Name, objMyContractFieldInfoName.Symbol)
+                            lstrQry = "SELECT DISTINCT " + lstrColumnName + " FROM " + objMyContractFieldInfoName.TableName + " WHERE 1 = 1 "
 
                             If pstrInstrumentName.Trim.Length > 0 Then
-                                lstrQry = lstrQry & " WHERE " & objMyContractFieldInfoName.InstrumentName & " = @InstrumentName "
+                                lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.InstrumentName & " = @InstrumentName "
+                            End If
+                            If pstrMCFMNF.Trim.Length > 0 AndAlso IsMappedColumn(objMyContractFieldInfoName.Series) Then
+                                lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.Series & " = @MCFMNF "
                             End If
 
 
-                            lstrQry = lstrQry + " ORDER BY " & objMyContractFieldInfoName.Symbol + " ASC "
+                            lstrQry = lstrQry + " ORDER BY " & lstrColumnName + " ASC "
                             lblnQuerySet = True
-                            lstrColumnName = objMyContractFieldInfoName.Symbol
                         End If
 
                         If (lblnQuerySet = True) Then
@@ -1536,6 +1566,7 @@ Namespace UtilitiesHelper
                             ' them is used.
                             AddParameter(lobjCmd, "@CompanyName", If(pstrCompanyName, "").Trim & "%")
                             AddParameter(lobjCmd, "@InstrumentName", If(pstrInstrumentName, ""))
+                            AddParameter(lobjCmd, "@MCFMNF", pstrMCFMNF.Trim)
 
                             lobjRdr = lobjCmd.ExecuteReader()
                             objArray = New ArrayList()
@@ -1545,7 +1576,7 @@ Namespace UtilitiesHelper
                             lstrResult = CType(objArray.ToArray(GetType(String)), String())
                         End If
                         ' Results are cached under the exchange and market, empty arrays included.
-                        If Not lstrResult Is Nothing Then
+                        If Not lstrResult Is Nothing AndAlso lblnPlainList Then
                             mobjMySymbols.Add(lstrResult, pintExchangeId, pintMarketId)
                         End If
                     End If
@@ -2024,7 +2055,7 @@ Namespace UtilitiesHelper
         ''' stored strike order. The expiry filter applies only when plngExpiryDate is above 0.
         ''' Returns an empty array when nothing matches and Nothing on error.
         ''' </summary>
-        Public Function GetStrikePrices(ByVal pintExchangeId As String, ByVal pstrSymbol As String, ByVal pstrInstrumentName As String, ByVal plngExpiryDate As Long, ByVal pstrMarketId As String) As String()
+        Public Function GetStrikePrices(ByVal pintExchangeId As String, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pstrMarketId As String = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lstrQry As String
@@ -2047,8 +2078,12 @@ Namespace UtilitiesHelper
                         ' an integer column SQLite's integer division drops the remainder, so 1250
                         ' gives 12.
                         lstrQry = "SELECT DISTINCT ( " + objMyContractFieldInfoName.StrikePrice + " / 100 ) FROM " + objMyContractFieldInfoName.TableName
-                        lstrQry = lstrQry & " WHERE " & objMyContractFieldInfoName.InstrumentName & " = @InstrumentName "
-                        lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.Symbol & " = @Symbol "
+                        lstrQry = lstrQry & " WHERE 1 = 1 "
+                        ' A blank instrument (the option chain asks so) takes every instrument.
+                        If If(pstrInstrumentName, "").Trim.Length > 0 Then
+                            lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.InstrumentName & " = @InstrumentName "
+                        End If
+                        lstrQry = lstrQry & " AND " & If(pblnSearchByName, objMyContractFieldInfoName.Name, objMyContractFieldInfoName.Symbol) & " = @Symbol "
 
                         If plngExpiryDate > 0 Then
                             ' plngExpiryDate is a Long, so only digits and a sign enter the query
@@ -2091,7 +2126,7 @@ Namespace UtilitiesHelper
         ''' only when plngExpiryDate is above 0. Returns an empty array when nothing matches and
         ''' Nothing on error.
         ''' </summary>
-        Public Function GetOptionTypes(ByVal pintExchangeId As String, ByVal pstrSymbol As String, ByVal pstrInstrumentName As String, ByVal plngExpiryDate As Long, ByVal pstrMarketId As String) As String()
+        Public Function GetOptionTypes(ByVal pintExchangeId As String, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pstrMarketId As String = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lstrResult As String() = Nothing
@@ -2109,8 +2144,12 @@ Namespace UtilitiesHelper
                                     mobjMyContractFieldController.GetMyContractFieldNames(CInt(pintExchangeId), CInt(pstrMarketId))
 
                         lstrQry = "SELECT DISTINCT ( " + objMyContractFieldInfoName.OptionType + " ) FROM " + objMyContractFieldInfoName.TableName
-                        lstrQry = lstrQry & " WHERE " & objMyContractFieldInfoName.InstrumentName & " = @InstrumentName "
-                        lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.Symbol & " = @Symbol "
+                        lstrQry = lstrQry & " WHERE 1 = 1 "
+                        ' A blank instrument (the option chain asks so) takes every instrument.
+                        If If(pstrInstrumentName, "").Trim.Length > 0 Then
+                            lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.InstrumentName & " = @InstrumentName "
+                        End If
+                        lstrQry = lstrQry & " AND " & If(pblnSearchByName, objMyContractFieldInfoName.Name, objMyContractFieldInfoName.Symbol) & " = @Symbol "
 
                         If plngExpiryDate > 0 Then
                             lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.ExpiryDate & " = " & plngExpiryDate
