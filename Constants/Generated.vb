@@ -830,7 +830,7 @@ Namespace Constants
     End Class
 
     Public Class ScreenFieldBean
-        Public Const BACKOFFICE_ID As Integer = 1
+        Public Const BACKOFFICE_ID As String = "BACKOFFICE_ID"
         Public Const EXCHANGE As String = "EXCHANGE"
         Public Const IDENTIFIER As String = "IDENTIFIER"
         Public Const MARKET As String = "MARKET"
