@@ -292,7 +292,7 @@ Partial Public Class UserControl1
 
     End Sub
 
-    Dim pstrPath As String = String.Empty
+    Dim pstrPath As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("\"c, "/"c)
     Dim struser As String = String.Empty
     Dim ContexMenuRemove As New RibbonContextMenu
     Dim marraylist As New ArrayList
