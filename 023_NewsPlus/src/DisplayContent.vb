@@ -40,8 +40,7 @@ Public Class DisplayContent
 
     Public Sub Button1_Click()
         Background = ReadBrush
-        Item.SetBrush(NewsItem.BRUSH_READ)
-        BlackCrystal.ShowDetails(Item.Summary, Item.URL)
+        Item.Open()
     End Sub
 
 End Class

@@ -193,6 +193,7 @@ Partial Public Class MainWindow
             AddHandler NewsContainar.DisplayAllNews, AddressOf DisplayAllNews
             AddHandler NewsContainerVerti.DeleteMe, AddressOf RemoveContainerFromVerti
             AddHandler NewsContainerVerti.AddToHome, AddressOf AddToHomePageVerti
+            AddHandler NewsItem.ReadNews, AddressOf OnReadNews
 
             DisplayContent.ReadBrush = mobjReadBackGroundBrush
             DisplayContent.NewItemBrush = mobjNewBackGroundBrush

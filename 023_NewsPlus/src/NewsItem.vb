@@ -22,6 +22,11 @@ Public Class NewsItem
     Public Shared OLDBrush As Brush
     Public Shared ReadBrush As Brush
 
+    ''' <summary>
+    ''' Raised when the user opens an item, so that its ItemMaster row is marked read.
+    ''' </summary>
+    Public Shared Event ReadNews(ByVal IDURL As String)
+
     Public ReadOnly Property Title As String
     Public ReadOnly Property URL As String
     Public ReadOnly Property Summary As String
@@ -57,7 +62,15 @@ Public Class NewsItem
     End Sub
 
     Private Sub NewsItem_MouseLeftButtonUp(ByVal sender As Object, ByVal e As MouseButtonEventArgs) Handles Me.MouseLeftButtonUp
+        Open()
+    End Sub
+
+    ''' <summary>
+    ''' Marks the item read and shows its details in the window.
+    ''' </summary>
+    Public Sub Open()
         SetBrush(BRUSH_READ)
+        RaiseEvent ReadNews(URL)
         BlackCrystal.ShowDetails(Summary, URL)
     End Sub
 

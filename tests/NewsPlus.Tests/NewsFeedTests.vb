@@ -33,6 +33,10 @@ Public Class NewsFeedTests
         ' A second refresh finds nothing new.
         RSSReadClass.ReadRssFile("LocalNews.xml", "", "", "")
         Assert.Equal(3, Items.Rows.Count)
+
+        ' As MainWindow.OnReadNews: the opened item alone is marked read.
+        RSSDataAccessLayer.UpdateDataIntoTable("ItemMaster", New ArrayList From {"IsRead"}, New ArrayList From {1}, New ArrayList From {"URL"}, New ArrayList From {"http://127.0.0.1/news/2"})
+        Assert.Equal({0, 1, 0}, Items.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("IsRead"))).ToArray())
     End Sub
 
     <Fact>
