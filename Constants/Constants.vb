@@ -1,17 +1,16 @@
-' Members the code reads directly as Constants.X, and the small classes that do not fit the
-' generated list of field and servlet names.
+' Members the code reads directly as Constants.X, and small classes beside the generated lists.
 Namespace Constants
 
     Public Module DisplayDefaults
-        ' Record indexes used with RecordHelper (LEVEL_5 is the first data row of a list reply).
+        ' Record indexes used with RecordHelper in the bank-transaction book.
         Public Const LEVEL_2 As Integer = 2
         Public Const LEVEL_5 As Integer = 5
 
-        ' Default colours (ARGB values as text) of the market-by-price window.
-        Public Const MBPBUYColor As String = "-16776961"
-        Public Const MBPSELLColor As String = "-65536"
-        Public Const MBPBUYBackGroundColor As String = "-1"
-        Public Const MBPSELLBackGroundColor As String = "-1"
+        ' Default colours of the market-by-price window (ARGB values as text), as in General.
+        Public Const MBPBUYColor As String = General.MBPBUYColor
+        Public Const MBPSELLColor As String = General.MBPSELLColor
+        Public Const MBPBUYBackGroundColor As String = General.MBPBUYBackGroundColor
+        Public Const MBPSELLBackGroundColor As String = General.MBPSELLBackGroundColor
     End Module
 
     Public Class Constant
@@ -19,7 +18,7 @@ Namespace Constants
     End Class
 
     Public Class MTMPercentage
-        Public Const f_MTMADMIN As String = "MTMADMIN"
+        Public Const f_MTMADMIN As String = "USMTMAdmin"
     End Class
 
 End Namespace
