@@ -2055,7 +2055,9 @@ Namespace UtilitiesHelper
         ''' stored strike order. The expiry filter applies only when plngExpiryDate is above 0.
         ''' Returns an empty array when nothing matches and Nothing on error.
         ''' </summary>
-        Public Function GetStrikePrices(ByVal pintExchangeId As String, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pstrMarketId As String = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
+        Public Function GetStrikePrices(ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pobjMarketId As Object = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
+            ' The market comes as a number or as its text.
+            Dim pstrMarketId As String = If(pobjMarketId Is Nothing, "", CStr(pobjMarketId))
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lstrQry As String
@@ -2126,7 +2128,9 @@ Namespace UtilitiesHelper
         ''' only when plngExpiryDate is above 0. Returns an empty array when nothing matches and
         ''' Nothing on error.
         ''' </summary>
-        Public Function GetOptionTypes(ByVal pintExchangeId As String, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pstrMarketId As String = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
+        Public Function GetOptionTypes(ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pobjMarketId As Object = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
+            ' The market comes as a number or as its text.
+            Dim pstrMarketId As String = If(pobjMarketId Is Nothing, "", CStr(pobjMarketId))
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lstrResult As String() = Nothing

@@ -395,11 +395,13 @@ Namespace UtilitiesHelper
             Return DistinctValues(lobjMap, lobjMap.SecurityType)
         End Function
 
-        Public Function GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String) As String()
-            Dim lobjMap As MyContractFieldName = FieldMap(pintExchangeId, pintMarketId)
-            If lobjMap Is Nothing Then Return New String() {}
-            Return DistinctValues(lobjMap, lobjMap.Symbol, lobjMap.SecurityType, pstrSecurityType)
-        End Function
+        Public ReadOnly Property GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String) As String()
+            Get
+                Dim lobjMap As MyContractFieldName = FieldMap(pintExchangeId, pintMarketId)
+                If lobjMap Is Nothing Then Return New String() {}
+                Return DistinctValues(lobjMap, lobjMap.Symbol, lobjMap.SecurityType, pstrSecurityType)
+            End Get
+        End Property
 
         Public Function GetRepoSettlementType(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String, ByVal pstrSymbol As String) As String()
             Dim lobjMap As MyContractFieldName = FieldMap(pintExchangeId, pintMarketId)
