@@ -88,6 +88,13 @@ Public Class frmExport
         End If
     End Sub
 
+    ''' <summary>
+    ''' Releases an automation object; one that is no COM object (a stand-in) has nothing to release.
+    ''' </summary>
+    Private Shared Sub ReleaseComObject(ByVal pobjObject As Object)
+        If System.Runtime.InteropServices.Marshal.IsComObject(pobjObject) Then System.Runtime.InteropServices.Marshal.ReleaseComObject(pobjObject)
+    End Sub
+
     Private Sub CloseThreadAndForm(ByVal pstrMsg As String)
         Me.Close()
     End Sub
@@ -171,9 +178,9 @@ Public Class frmExport
                 objWB.Saved = True
                 ColumnArray.Clear()
                 ColumnArray = Nothing
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objXL)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objWB)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objWS)
+                ReleaseComObject(objXL)
+                ReleaseComObject(objWB)
+                ReleaseComObject(objWS)
                 mlobjLvw1 = Nothing
                 objXL = Nothing : objWB = Nothing : objWS = Nothing
                 GC.Collect()
@@ -345,9 +352,9 @@ Public Class frmExport
                 Invoke(mEvtSuccessFailure, New Object() {"S"})
                 objWD.Visible = True
                 objWD.Activate()
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objWDSelection)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objWD)
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(objWDCtl1)
+                ReleaseComObject(objWDSelection)
+                ReleaseComObject(objWD)
+                ReleaseComObject(objWDCtl1)
                 mlobjLvw1 = Nothing
                 objWDSelection = Nothing : objWD = Nothing : objWDCtl1 = Nothing
                 GC.Collect()
@@ -452,8 +459,8 @@ Public Class frmExport
             objTable.Rows(1).Range.Font.Bold = 1
             objTable.Rows(1).Range.Font.Name = "Tahoma"
             objTable.Rows(1).Range.Font.Size = 8
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objRange)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(objTable)
+            ReleaseComObject(objRange)
+            ReleaseComObject(objTable)
             NonEmptyColList.Clear()
             NonEmptyColList = Nothing
             lvoLvwObj = Nothing

@@ -99,4 +99,14 @@ Public Class ScreensConstants
         Public Shared EXCHANGE_POSITION As String = TYPE_STRING_LENGTH - 5
     End Class
 
+    ''' <summary>
+    ''' A screen field's alignment, from the alignment digit of its type: 0 left, 1 centre and 2
+    ''' right; the values are those of HorizontalAlignment.
+    ''' </summary>
+    Enum Alignment
+        Left = 0
+        Right = 1
+        Center = 2
+    End Enum
+
 End Class

@@ -59,7 +59,7 @@ Partial Public Class frmPortfolioMapping
             tokenInst = String.Join(",", arrKeys)
 
             Dim tmpRH As RecordSplitter.RecordHelper
-            tmpRH = GetDataForStocks.ArbitrageTransaction.GetListOfCashAndFuturePrice(tokenInst)
+            tmpRH = ArbitrageTransaction.GetListOfCashAndFuturePrice(tokenInst)
 
             ' Record 0 is never read; every later record is taken as field 0 = token key and field
             ' 1 = price.

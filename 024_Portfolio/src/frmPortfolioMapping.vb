@@ -95,7 +95,7 @@ Partial Public Class frmPortfolioMapping
         InitializeComponent()
 
         'Populate Objects 
-        GetDataForStocks = pobjGetDataForStocks
+        Portfolio.GetDataForStocks = pobjGetDataForStocks
 
     End Sub
 

@@ -54,6 +54,8 @@ Namespace FasTradeListview
         ''' <summary>The last object of the list is a totals row: sorting leaves it at the bottom.</summary>
         Public Property IsTotalIncluded As Boolean
         Public ReadOnly Property OverlayText As New TextAdornment
+        ''' <summary>Column index to header text of the totals row's numeric columns, as the list fills it.</summary>
+        Public ReadOnly Property ColumnIndexCollection As New Hashtable
         Public Property LastSortColumn As OLVColumn
         Public Property LastSortOrder As SortOrder = SortOrder.None
         Public Property ISScrolling As Boolean
