@@ -41,13 +41,13 @@ Namespace Constants
     End Class
 
     Public Class DGCXContractBean
-        Public Const f_ContractCode As String = "DGContractCode"
-        Public Const f_ExpiryDate As String = "DGExpiryDate"
-        Public Const f_Id As String = "DGId"
-        Public Const f_InstrumentName As String = "DGInstrumentName"
-        Public Const f_OptionType As String = "DGOptionType"
-        Public Const f_StrikePrice As String = "DGStrikePrice"
-        Public Const f_Token As String = "DGToken"
+        Public Const f_ContractCode As String = "DGCXContractIdentifire"
+        Public Const f_ExpiryDate As String = "DGCXIntExpiryDate"
+        Public Const f_Id As String = "DGCXId"
+        Public Const f_InstrumentName As String = "DGCXInstrument"
+        Public Const f_OptionType As String = "DGCXOptionType"
+        Public Const f_StrikePrice As String = "DGCXIntStrikePrice"
+        Public Const f_Token As String = "DGCXOrderbookId"
         Public Const SERVLET_NAME_DGCX_CONTRACTS_SEARCH As String = "SearchDgcxContracts"
         Public Const SERVLET_NAME_GET_DGCX_CONTRACT_DETAILS As String = "GetDgcxContractDetails"
     End Class
@@ -279,7 +279,7 @@ Namespace Constants
     Public Class NCDEXContractBean
         Public Const f_ExpiryDate As String = "NCDExpiryDate"
         Public Const f_Id As String = "NCDId"
-        Public Const f_InstrumentType As String = "NCDInstrumentType"
+        Public Const f_InstrumentType As String = "NCDInstrumentName"
         Public Const f_OptionType As String = "NCDOptionType"
         Public Const f_StrikePrice As String = "NCDStrikePrice"
         Public Const f_Symbol As String = "NCDSymbol"
@@ -292,7 +292,7 @@ Namespace Constants
         Public Const f_ExpiryDate As String = "NMExpiryDate"
         Public Const f_Id As String = "NMId"
         Public Const f_InstrumentType As String = "NMInstrumentType"
-        Public Const f_OptionStyle As String = "NMOptionStyle"
+        Public Const f_OptionStyle As String = "NMOptionType"
         Public Const f_SeriesCode As String = "NMSeriesCode"
         Public Const f_StrikePrice As String = "NMStrikePrice"
         Public Const f_Token As String = "NMToken"
@@ -301,13 +301,13 @@ Namespace Constants
     End Class
 
     Public Class NSECommContractBean
-        Public Const f_ExpiryDate As String = "NCMExpiryDate"
-        Public Const f_Id As String = "NCMId"
-        Public Const f_InstrumentName As String = "NCMInstrumentName"
-        Public Const f_OptionType As String = "NCMOptionType"
-        Public Const f_StrikePrice As String = "NCMStrikePrice"
-        Public Const f_Symbol As String = "NCMSymbol"
-        Public Const f_Token As String = "NCMToken"
+        Public Const f_ExpiryDate As String = "NCCExpiryDate"
+        Public Const f_Id As String = "NCCId"
+        Public Const f_InstrumentName As String = "NCCInstrumentName"
+        Public Const f_OptionType As String = "NCCOptionType"
+        Public Const f_StrikePrice As String = "NCCStrikePrice"
+        Public Const f_Symbol As String = "NCCContractCode"
+        Public Const f_Token As String = "NCCToken"
         Public Const SERVLET_NAME_GET_NSECOMM_CONTRACT_DETAILS As String = "GetNsecommContractDetails"
         Public Const SERVLET_NAME_NSECOMM_CONTRACTS_SEARCH As String = "SearchNsecommContracts"
     End Class
@@ -315,7 +315,7 @@ Namespace Constants
     Public Class NSEContractBean
         Public Const f_ExpiryDate As String = "NCNExpiryDate"
         Public Const f_Id As String = "NCNId"
-        Public Const f_InstrumentType As String = "NCNInstrumentType"
+        Public Const f_InstrumentType As String = "NCNInstrumentName"
         Public Const f_OptionType As String = "NCNOptionType"
         Public Const f_StrikePrice As String = "NCNStrikePrice"
         Public Const f_Symbol As String = "NCNSymbol"
@@ -819,13 +819,13 @@ Namespace Constants
     End Class
 
     Public Class ZALVITROCommContractBean
-        Public Const f_ContractCode As String = "BCMContractCode"
-        Public Const f_ExpiryDate As String = "BCMExpiryDate"
-        Public Const f_Id As String = "BCMId"
-        Public Const f_InstrumentName As String = "BCMInstrumentName"
-        Public Const f_OptionType As String = "BCMOptionType"
-        Public Const f_StrikePrice As String = "BCMStrikePrice"
-        Public Const f_Token As String = "BCMToken"
+        Public Const f_ContractCode As String = "BCCContractCode"
+        Public Const f_ExpiryDate As String = "BCCExpiryDate"
+        Public Const f_Id As String = "BCCId"
+        Public Const f_InstrumentName As String = "BCCInstrumentName"
+        Public Const f_OptionType As String = "BCCOptionType"
+        Public Const f_StrikePrice As String = "BCCStrikePrice"
+        Public Const f_Token As String = "BCCToken"
         Public Const SERVLET_NAME_BSECOMM_CONTRACTS_SEARCH As String = "SearchZalvitroCommContracts"
         Public Const SERVLET_NAME_GET_BSECOMM_CONTRACT_DETAILS As String = "GetZalvitroCommContractDetails"
     End Class
@@ -834,7 +834,7 @@ Namespace Constants
         Public Const f_ExpiryDate As String = "BCNExpiryDate"
         Public Const f_Id As String = "BCNId"
         Public Const f_InstrumentType As String = "BCNInstrumentType"
-        Public Const f_OptionStyle As String = "BCNOptionStyle"
+        Public Const f_OptionStyle As String = "BCNOptionType"
         Public Const f_SeriesCode As String = "BCNSeriesCode"
         Public Const f_StrikePrice As String = "BCNStrikePrice"
         Public Const f_Token As String = "BCNToken"
