@@ -703,7 +703,7 @@ Namespace Constants
         Public Const USER_TYPE_EMPLOYEE As String = "2"
         Public Const USER_TYPE_NORMAL As String = "1"
         Public Const USER_TYPE_NRI As String = "4"
-        Public Const USER_TYPE_PROFILE As String = "5"
+        Public Const USER_TYPE_PROFILE As String = "11"
     End Class
 
     Public Class UserDPBean

@@ -18,7 +18,7 @@ Namespace Constants
         Public Const BANK As String = "BANK"
         Public Const BCO As String = "BCO"
         Public Const BOLTPlus_VENDOR_CODE As String = "1007"
-        Public Const BUY As String = "Buy"
+        Public Const BUY As String = "BUY"
         Public Const BUY_VALUE As String = "1"
         Public Const BUYConfirmMsgColor As String = "-16776961"
         Public Const BUYTradeMsgColor As String = "-16744448"
@@ -166,7 +166,7 @@ Namespace Constants
         Public Const RETENTION_GFD As String = "GFD"
         Public Const ROW_COLUMN_NAME As Integer = 2
         Public Const ROW_DATA_START As Integer = 3
-        Public Const SELL As String = "Sell"
+        Public Const SELL As String = "SELL"
         Public Const SELL_VALUE As String = "2"
         Public Const SELLConfirmMsgColor As String = "-65536"
         Public Const SELLTradeMsgColor As String = "-8388608"
