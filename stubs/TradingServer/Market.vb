@@ -33,6 +33,18 @@ Namespace TradingServer
             Return pdecValue.ToString("0.00##", CultureInfo.InvariantCulture)
         End Function
 
+        ''' <summary>The name Constants.General gives an id: EX_x for EX_x_VALUE (exchanges), SELRANEX_x for SELRANEX_x_VALUE (markets).</summary>
+        Public Function IdName(ByVal pstrPrefix As String, ByVal pstrId As String) As String
+            Dim lobjType As Type = GetType(Constants.General)
+            For Each lobjField As Reflection.FieldInfo In lobjType.GetFields()
+                If lobjField.Name.StartsWith(pstrPrefix) AndAlso lobjField.Name.EndsWith("_VALUE") AndAlso CStr(lobjField.GetValue(Nothing)) = pstrId Then
+                    Dim lobjName As Reflection.FieldInfo = lobjType.GetField(lobjField.Name.Substring(0, lobjField.Name.Length - 6))
+                    If lobjName IsNot Nothing Then Return CStr(lobjName.GetValue(Nothing))
+                End If
+            Next
+            Return pstrId
+        End Function
+
         Public Sub Load(ByVal pstrFolder As String)
             For Each lstrLine As String In File.ReadAllLines(Path.Combine(pstrFolder, "contracts.txt"))
                 If lstrLine.Trim.Length = 0 OrElse lstrLine.StartsWith("#") Then Continue For
@@ -260,8 +272,8 @@ Namespace TradingServer
             Dim f(71) As String
             For lintI As Integer = 0 To f.Length - 1 : f(lintI) = "" : Next
             f(0) = Setting("ORDER_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_ORDER_STREAM) : f(1) = pstrActivity : f(2) = pobjOrder("Id")
-            f(3) = Setting("EXCHANGE_NAME_" & pobjOrder("ExchangeId"), pobjOrder("ExchangeId"))
-            f(4) = Setting("SEGMENT_NAME_" & pobjOrder("MarketId"), pobjOrder("MarketId"))
+            f(3) = IdName("EX_", pobjOrder("ExchangeId"))
+            f(4) = IdName("SELRANEX_", pobjOrder("MarketId"))
             f(5) = pobjOrder("Token") : f(6) = pobjOrder("MarketId") : f(7) = If(pobjOrder("BuySell") = "BUY", "1", "2")
             f(8) = pobjOrder("OrderNo") : f(9) = pobjOrder("Id") : f(10) = pobjOrder("Quantity") : f(11) = pobjOrder("PendingQuantity")
             f(12) = pobjOrder("DisclosedQuantity") : f(13) = pobjOrder("DisclosedQuantity") : f(14) = pobjOrder("FilledQuantity")
@@ -280,9 +292,9 @@ Namespace TradingServer
         Public Function TradeMessage(ByVal pobjTrade As Dictionary(Of String, String)) As String
             Dim f(46) As String
             For lintI As Integer = 0 To f.Length - 1 : f(lintI) = "" : Next
-            f(0) = Setting("TRADE_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM) : f(1) = Setting("ACT_TRADE_CONFIRM", "2222") : f(2) = pobjTrade("Id")
-            f(3) = Setting("EXCHANGE_NAME_" & pobjTrade("ExchangeId"), pobjTrade("ExchangeId"))
-            f(4) = Setting("SEGMENT_NAME_" & pobjTrade("MarketId"), pobjTrade("MarketId"))
+            f(0) = Setting("TRADE_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM) : f(1) = Setting("ACT_TRADE_CONFIRM", Constants.StockConstants.TRADE_CONFIRMATION) : f(2) = pobjTrade("Id")
+            f(3) = IdName("EX_", pobjTrade("ExchangeId"))
+            f(4) = IdName("SELRANEX_", pobjTrade("MarketId"))
             f(5) = pobjTrade("Token") : f(6) = pobjTrade("MarketId") : f(7) = If(pobjTrade("BuySell") = "BUY", "1", "2")
             f(8) = pobjTrade("TradeNo") : f(9) = pobjTrade("Quantity") : f(10) = pobjTrade("Price") : f(11) = pobjTrade("OrderNo")
             f(17) = pobjTrade("LoginId") : f(23) = pobjTrade("TradeTime") : f(31) = pobjTrade("UserId") : f(32) = pobjTrade("BackOfficeId")
@@ -306,40 +318,49 @@ Namespace TradingServer
         End Function
 
         ''' <summary>
-        ''' One poll of the broadcast servlet: MODE=CONNECT starts over; each MESSAGEn that starts with
-        ''' OPEN subscribes the contracts its keys name, with CLOSE or REMOVE unsubscribes them. The
-        ''' reply is "0|time|n" followed by one record per message: the time (74), the indices (72),
-        ''' a quote (61) per subscribed contract, then the user's queued order and trade messages.
+        ''' One poll of the broadcast servlet: MODE=CONNECT starts over, then each MESSAGEn is applied.
+        ''' The reply is "0|time|n" followed by one record per message (see Collect).
         ''' </summary>
         Public Function Poll(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            Dim lobjMessages As New List(Of String)
+            Dim lobjMessages As List(Of String)
             SyncLock Store.Tables
                 If String.Equals(pobjParams.Find({"mode"}), "CONNECT", StringComparison.OrdinalIgnoreCase) Then pobjSession.Subscriptions.Clear()
                 For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
-                    If Not lobjPair.Key.ToUpper.StartsWith("MESSAGE") OrElse lobjPair.Key.ToUpper = "MESSAGECOUNT" OrElse lobjPair.Value Is Nothing Then Continue For
-                    Dim lstrFields() As String = lobjPair.Value.Split("|"c)
-                    Dim lstrVerb As String = lstrFields(0).Trim.ToUpper
-                    Dim lobjKeys As New List(Of String)(lstrFields)
-                    lobjKeys.RemoveAt(0)
-                    If lstrVerb.StartsWith("OPEN") Then
-                        For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Add(lobjContract) : Next
-                    ElseIf lstrVerb.StartsWith("CLOSE") OrElse lstrVerb.StartsWith("REMOVE") Then
-                        For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Remove(lobjContract) : Next
-                    End If
+                    If lobjPair.Key.ToUpper.StartsWith("MESSAGE") AndAlso lobjPair.Key.ToUpper <> "MESSAGECOUNT" Then Apply(lobjPair.Value, pobjSession)
                 Next
-                lobjMessages.Add(Setting("TIME_CODE", "74") & "|" & DateTime.Now.ToString("HH:mm:ss.fff", CultureInfo.InvariantCulture) & "|99|1|")
-                For Each lstrIndex As String() In Indices
-                    Dim ldecValue As Decimal = Dec(lstrIndex(1)), ldecClose As Decimal = Dec(lstrIndex(5))
-                    lobjMessages.Add(Setting("INDEX_CODE", "72") & "||||" & String.Join("|", lstrIndex) & "|" & Txt(ldecValue - ldecClose))
-                Next
-                For Each lobjContract As Contract In pobjSession.Subscriptions
-                    lobjMessages.Add(QuoteMessage(lobjContract))
-                Next
-                While pobjSession.Pending.Count > 0
-                    lobjMessages.Add(pobjSession.Pending.Dequeue())
-                End While
+                lobjMessages = Collect(pobjSession)
             End SyncLock
             Return "0|" & DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture) & "|" & lobjMessages.Count & "~" & String.Join("~", lobjMessages)
+        End Function
+
+        ''' <summary>A message that starts with OPEN subscribes the contracts its keys name; one with CLOSE or REMOVE unsubscribes them.</summary>
+        Public Sub Apply(ByVal pstrMessage As String, ByVal pobjSession As Session)
+            If pstrMessage Is Nothing Then Return
+            Dim lobjKeys As New List(Of String)(pstrMessage.Split("|"c))
+            Dim lstrVerb As String = lobjKeys(0).Trim.ToUpper
+            lobjKeys.RemoveAt(0)
+            If lstrVerb.StartsWith("OPEN") Then
+                For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Add(lobjContract) : Next
+            ElseIf lstrVerb.StartsWith("CLOSE") OrElse lstrVerb.StartsWith("REMOVE") Then
+                For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Remove(lobjContract) : Next
+            End If
+        End Sub
+
+        ''' <summary>The time (74), the indices (72), a quote (61) per subscribed contract, then the user's queued order and trade messages.</summary>
+        Public Function Collect(ByVal pobjSession As Session) As List(Of String)
+            Dim lobjMessages As New List(Of String)
+            lobjMessages.Add(Setting("TIME_CODE", "74") & "|" & DateTime.Now.ToString("HH:mm:ss.fff", CultureInfo.InvariantCulture) & "|99|1|")
+            For Each lstrIndex As String() In Indices
+                Dim ldecValue As Decimal = Dec(lstrIndex(1)), ldecClose As Decimal = Dec(lstrIndex(5))
+                lobjMessages.Add(Setting("INDEX_CODE", "72") & "||||" & String.Join("|", lstrIndex) & "|" & Txt(ldecValue - ldecClose))
+            Next
+            For Each lobjContract As Contract In pobjSession.Subscriptions
+                lobjMessages.Add(QuoteMessage(lobjContract))
+            Next
+            While pobjSession.Pending.Count > 0
+                lobjMessages.Add(pobjSession.Pending.Dequeue())
+            End While
+            Return lobjMessages
         End Function
     End Module
 

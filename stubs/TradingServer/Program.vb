@@ -4,7 +4,9 @@
 ' orders against the prices in data/contracts.txt and answers the broadcast servlet's polling with
 ' quotes for the opened contracts and the user's order, trade and time messages. Files under
 ' files/ are served as they are (masters and screens downloads).
-' Usage: TradingServer.exe [--app <program folder>] [--port <n>] [--data <folder>]
+' Usage: TradingServer.exe [--app <program folder>] [--port <n>] [--socket-port <n>] [--data <folder>]
+' (--port alone, without --app, leaves the socket off unless --socket-port is given.)
+' The broadcast also goes over a TCP socket (Sockets.vb) on BROADCASTSERVERIP's port or SOCKET_PORT.
 Imports System.IO
 Imports System.Net
 Imports System.Text
@@ -17,6 +19,8 @@ Namespace TradingServer
         Public Settings As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         Public DataFolder As String
         Public FilesFolder As String
+        ''' <summary>The broadcast socket's port: BROADCASTSERVERIP of the program's ports file, else SOCKET_PORT.</summary>
+        Public SocketPort As Integer
 
         Public Function Setting(ByVal pstrKey As String, Optional ByVal pstrDefault As String = "") As String
             Dim lstrValue As String = Nothing
@@ -71,6 +75,8 @@ Namespace TradingServer
             End Select
             For Each lstrFile As String In New String() {lstrProfile & ".txt", lstrProfile.Replace(" ", "") & "ConnSettings.txt", "ConnSettings.txt", lstrPortsFile}
                 Dim lobjValues As Dictionary(Of String, String) = ReadKeyValues(Path.Combine(pstrAppFolder, lstrFile))
+                Dim lintSocket As Integer = PortOf(If(lobjValues.ContainsKey("BROADCASTSERVERIP"), lobjValues("BROADCASTSERVERIP"), Nothing))
+                If lintSocket > 0 Then SocketPort = lintSocket
                 For Each lstrKey As String In New String() {"SERVER", "INTERACTIVEIP"}
                     If lobjValues.ContainsKey(lstrKey) Then
                         Dim lintPort As Integer = PortOf(lobjValues(lstrKey))
@@ -104,12 +110,19 @@ Namespace TradingServer
             Market.Load(DataFolder)
             Users.Load(Path.Combine(DataFolder, "users.txt"))
 
+            If SocketPort = 0 Then SocketPort = CInt(Setting("SOCKET_PORT", "0"))
+            If lintPort > 0 AndAlso lstrAppFolder Is Nothing Then SocketPort = 0
+            For lintI As Integer = 0 To args.Length - 2
+                If args(lintI) = "--socket-port" Then SocketPort = CInt(args(lintI + 1))
+            Next
+            If SocketPort > 0 Then BroadcastSockets.Listen(SocketPort)
+
             Dim lobjListener As New HttpListener
             For Each lintEach As Integer In lobjPorts
                 lobjListener.Prefixes.Add("http://127.0.0.1:" & lintEach & "/")
             Next
             lobjListener.Start()
-            Console.WriteLine("TradingServer listening on 127.0.0.1 port(s) " & String.Join(",", lobjPorts))
+            Console.WriteLine("TradingServer listening on 127.0.0.1 port(s) " & String.Join(",", lobjPorts) & If(SocketPort > 0, ", broadcast socket " & SocketPort, ""))
             While True
                 Dim lobjContext As HttpListenerContext = lobjListener.GetContext()
                 ThreadPool.QueueUserWorkItem(AddressOf Serve, lobjContext)
