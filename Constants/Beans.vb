@@ -284,7 +284,7 @@ Namespace Constants
         Public Const f_StrikePrice As String = "NCDStrikePrice"
         Public Const f_Symbol As String = "NCDSymbol"
         Public Const f_Token As String = "NCDToken"
-        Public Const SERVLET_NAME_CONTRACTS_SEARCH As String = "SearchContracts"
+        Public Const SERVLET_NAME_CONTRACTS_SEARCH As String = "SearchNcdexContracts"
         Public Const SERVLET_NAME_LIST_NCDEX_CONTRACT As String = "ListNcdexContract"
     End Class
 
@@ -860,7 +860,7 @@ Namespace Constants
         Public Const f_Symbol As String = "BRCSymbol"
         Public Const f_Token As String = "BRCToken"
         Public Const SERVLET_NAME_GET_ZALVITRO_REPO_CONTRACT As String = "GetZalvitroRepoContract"
-        Public Const SERVLET_NAME_ZALVITRO_CONTRACTS_SEARCH As String = "SearchZalvitroContracts"
+        Public Const SERVLET_NAME_ZALVITRO_CONTRACTS_SEARCH As String = "SearchZalvitroRepoContracts"
     End Class
 
     Public Class ZALVITROSecurityBean
