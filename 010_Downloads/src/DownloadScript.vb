@@ -46,9 +46,7 @@ Friend Class DownloadScript
         ' Derives the directory of the executing assembly by removing the last path segment.
         ' C:\App\Client.exe becomes C:\App, with no trailing backslash. OpenDatabase adds the
         ' separator itself.
-        APPLICATION_STARTUP_PATH = System.Reflection.Assembly.GetExecutingAssembly.Location.ToString()
-        Dim s = APPLICATION_STARTUP_PATH.Split("\")
-        APPLICATION_STARTUP_PATH = APPLICATION_STARTUP_PATH.Replace("\" & s(s.Length - 1), "")
+        APPLICATION_STARTUP_PATH = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         WriteLog("Location = " & APPLICATION_STARTUP_PATH)
         ' A Nothing argument leaves the field unset. It then has to be assigned through
         ' GetDataForStocks before DeltaDownloadSecuritiesAndContracts; otherwise the request fails

@@ -414,7 +414,7 @@ Public Class frmDeltaDownload
 
 
                             If System.IO.File.Exists(mstrFtpScreensFileName) = True Then
-                                If UnZip() = False Then
+                                If UnZip(mstrFtpScreensFileName) = False Then
                                     lblnReturnStatus = False
                                 End If
                             End If
@@ -458,7 +458,7 @@ Public Class frmDeltaDownload
     ''' Extracts every entry of the archive into the application folder, overwriting files of
     ''' the same name. On the first error it logs and returns False; otherwise it returns True.
     ''' </summary>
-    Public Function UnZip() As Boolean
+    Public Function UnZip(Optional ByVal pstrZipFileName As String = Nothing) As Boolean
 
         Dim lstrEntry As ZipEntry
         Dim lintByte As Integer
@@ -467,7 +467,7 @@ Public Class frmDeltaDownload
         Dim lobjWriteFileStream As System.IO.FileStream = Nothing
         Dim lbytData() As Byte
         ' The file name is relative, so it resolves against the current directory.
-        lobjFileStream = New System.IO.FileStream(mstrFtpMastersFileName, IO.FileMode.Open, IO.FileAccess.Read)
+        lobjFileStream = New System.IO.FileStream(If(pstrZipFileName, mstrFtpMastersFileName), IO.FileMode.Open, IO.FileAccess.Read)
         lobjZipInputStream = New ZipInputStream(lobjFileStream)
         lbytData = New Byte(1023) {}
         Try
@@ -608,7 +608,7 @@ Public Class frmDeltaDownload
                 lobjScreensFTP.Dispose()
                 lobjScreensFTP = Nothing
             End If
-            lobjScreensFTP = New clsFTP
+            lobjScreensFTP = New clsFTP(pstrServerName, pstrFTPPath, pstrUserName, pstrPassword, 0, pstrFileName, Application.StartupPath)
 
 
             mFTPObjCol.Add("ScreensFiles", lobjScreensFTP)
