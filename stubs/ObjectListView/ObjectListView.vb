@@ -8,6 +8,7 @@ Namespace FasTradeListview
 
     Public Class ObjectListView
         Inherits ListView
+        Implements System.ComponentModel.ISupportInitialize
 
         Public Enum CellEditActivateMode
             None = 0
@@ -89,6 +90,15 @@ Namespace FasTradeListview
                 Return mobjDataSource
             End Get
         End Property
+
+        ''' <summary>The designer brackets its settings with these; layout waits until EndInit.</summary>
+        Public Sub BeginInit() Implements System.ComponentModel.ISupportInitialize.BeginInit
+            SuspendLayout()
+        End Sub
+
+        Public Sub EndInit() Implements System.ComponentModel.ISupportInitialize.EndInit
+            ResumeLayout()
+        End Sub
 
 #Region "Objects"
 
