@@ -228,6 +228,15 @@ Namespace UtilitiesHelper
         ''' Closes and releases the shared connection; the next lookup reopens it through
         ''' ConnectToSQLLiteMasters. Returns True when nothing was open.
         ''' </summary>
+        ''' <summary>The names the program calls: ConnectMasters and DisConnectMasters.</summary>
+        Public Function ConnectMasters() As Boolean
+            Return ConnectToSQLLiteMasters()
+        End Function
+
+        Public Function DisConnectMasters() As Boolean
+            Return DisConnectSQLLiteMasters()
+        End Function
+
         Public Function DisConnectSQLLiteMasters() As Boolean
             Dim blnRetVal As Boolean
             Try
@@ -493,11 +502,20 @@ Namespace UtilitiesHelper
 
         ''' <summary>
         ''' Default property, so instance(exchangeId) or instance(exchangeId, marketId) returns the
-        ''' symbol list.
+        ''' symbol list. The screens pass two flags as they do to UtilityScript: pblnAllowBlank puts a
+        ''' blank first; the SQL Server masters list symbols, not names, so pblnShowNameInSymbol
+        ''' changes nothing here.
         ''' </summary>
-        Default Public ReadOnly Property GetScriptSymbols(ByVal pintExchangeId As Integer, Optional ByVal pintMarketId As Integer = 0, Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrCompanyName As String = "") As String()
+        Default Public ReadOnly Property GetScriptSymbols(ByVal pintExchangeId As Integer, Optional ByVal pintMarketId As Integer = 0, Optional ByVal pstrInstrumentName As String = "", Optional ByVal pstrCompanyName As String = "", _
+                                                          Optional ByVal pblnShowNameInSymbol As Boolean = False, Optional ByVal pblnAllowBlank As Boolean = False) As String()
             Get
-                Return GetSymbolsForScript(pintExchangeId, pintMarketId, pstrInstrumentName, pstrCompanyName)
+                Dim lstrSymbols As String() = GetSymbolsForScript(pintExchangeId, pintMarketId, pstrInstrumentName, pstrCompanyName)
+                If pblnAllowBlank AndAlso lstrSymbols IsNot Nothing Then
+                    Dim lobjList As New List(Of String)(lstrSymbols)
+                    lobjList.Insert(0, "")
+                    lstrSymbols = lobjList.ToArray()
+                End If
+                Return lstrSymbols
             End Get
         End Property
         ''' <summary>
@@ -916,7 +934,7 @@ Namespace UtilitiesHelper
         ''' Distinct non-blank series from Securities. Returns an empty array, never Nothing, when
         ''' the connection fails or the query errors.
         ''' </summary>
-        Public Function GetDistinctSeries() As System.Array
+        Public Function GetDistinctSeries(Optional ByVal pblnAllowBlank As Boolean = False) As System.Array
             Dim objList As New ArrayList
             Dim lobjCmd As SqlCommand
             Dim lobjRdr As SqlDataReader = Nothing
@@ -930,6 +948,9 @@ Namespace UtilitiesHelper
                     lobjCmd.CommandText = lstrQry.ToString()
 
                     lobjRdr = lobjCmd.ExecuteReader()
+                    If pblnAllowBlank Then
+                        objList.Add("")
+                    End If
                     Do While lobjRdr.Read()
                         If Not String.IsNullOrEmpty(lobjRdr(0).ToString().Trim()) Then
                             objList.Add(lobjRdr(0))
@@ -1332,7 +1353,7 @@ Namespace UtilitiesHelper
         ''' Returns Nothing when nothing matches, when the pair has no mapping, or on error.
         ''' </summary>
         Public Function GetExpiryDates(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, _
-                                       ByVal pstrInstType As String, ByVal pblnGetLongExpiryDates As Boolean, Optional ByVal pblnSearchByName As Boolean = False) As String()
+                                       ByVal pstrInstType As String, Optional ByVal pblnGetLongExpiryDates As Boolean = False, Optional ByVal pblnSearchByName As Boolean = False) As String()
             Dim lobjCmd As SqlCommand
             Dim lobjRdr As SqlDataReader = Nothing
             Dim lblnIsSymbolAdded As Boolean
