@@ -3,7 +3,8 @@
 ' login from data/users.txt, keeps what the client adds in memory, lists from that store, matches
 ' orders against the prices in data/contracts.txt and answers the broadcast servlet's polling with
 ' quotes for the opened contracts and the user's order, trade and time messages. Files under
-' files/ are served as they are (masters and screens downloads).
+' files/ are served as they are (masters and screens downloads); the masters zip is made from the
+' contracts at start when files/ has none (Masters.vb).
 ' Usage: TradingServer.exe [--app <program folder>] [--port <n>] [--socket-port <n>] [--data <folder>]
 ' (--port alone, without --app, leaves the socket off unless --socket-port is given.)
 ' The broadcast also goes over a TCP socket (Sockets.vb) on BROADCASTSERVERIP's port or SOCKET_PORT.
@@ -109,6 +110,7 @@ Namespace TradingServer
 
             Market.Load(DataFolder)
             Users.Load(Path.Combine(DataFolder, "users.txt"))
+            Masters.Build(FilesFolder)
 
             If SocketPort = 0 Then SocketPort = CInt(Setting("SOCKET_PORT", "0"))
             If lintPort > 0 AndAlso lstrAppFolder Is Nothing Then SocketPort = 0

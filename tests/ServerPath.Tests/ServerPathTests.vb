@@ -139,6 +139,28 @@ Public Class ServerPathTests
     End Sub
 
     <Fact>
+    Public Sub MastersDownloadBringsTheStandInsContracts()
+        Dim lstrMasters As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "masters.db")
+        Dim lstrOld As String = IO.Directory.GetCurrentDirectory()
+        Dim lstrWork As String = IO.Path.Combine(IO.Path.GetTempPath(), "spmasters" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(lstrWork)
+        IO.Directory.SetCurrentDirectory(lstrWork)
+        Try
+            Dim lobjFtp As New Downloads.clsFTP
+            lobjFtp.HTTPDownload("Masters.zip", "http://127.0.0.1:" & mobjStandIns.TradingPort & "/files", Nothing)
+            Dim lobjConnection As New Finisar.SQLite.SQLiteConnection("Data Source=" & lstrMasters & ";New=False")
+            lobjConnection.Open()
+            Dim lobjCommand As Finisar.SQLite.SQLiteCommand = lobjConnection.CreateCommand()
+            lobjCommand.CommandText = "SELECT BSCScripCode FROM Securities WHERE SCSymbol = 'RELIANCE'"
+            Assert.Equal(500325L, CLng(lobjCommand.ExecuteScalar()))
+            lobjConnection.Close()
+        Finally
+            IO.Directory.SetCurrentDirectory(lstrOld)
+            IO.File.Delete(lstrMasters)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ServerSocketTakesAClientMessageAndTheClientReadsTheReply()
         Dim lintPort As Integer = StandIns.FreePort()
         Dim lobjServer As New ServerSocket("127.0.0.1", lintPort)

@@ -36,6 +36,9 @@ Public Class StandIns
     End Function
 
     Public Sub New()
+        ' Under Mono, once a settings class (015's web-service address) is read, appSettings come from
+        ' the runner's exe config; the Logger reads its keys from this assembly's config before that.
+        Infrastructure.Logger.WriteLog("ServerPath tests start")
         TradingPort = FreePort()
         SocketPort = FreePort()
         ' The indices service goes where 015's setting points the program; when start.sh already serves that port, that one is used.

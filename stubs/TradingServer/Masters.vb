@@ -1,0 +1,67 @@
+' Part of the trading-server stand-in: the masters download. At start it writes files/<MASTERS_FILE>
+' (default Masters.zip), a zip holding masters.db, a SQLite database of the contracts in
+' data/contracts.txt: equities in Securities (one row per symbol, with its NSE token and its other
+' exchange's scrip code), derivatives in Contracts, and an empty SecureServlets table.
+Imports System.Globalization
+Imports System.IO
+Imports System.IO.Compression
+Imports Finisar.SQLite
+
+Namespace TradingServer
+
+    Public Module Masters
+
+        Private Sub Execute(ByVal pobjConnection As SQLiteConnection, ByVal pstrSql As String, ParamArray pobjValues() As Object)
+            Dim lobjCommand As SQLiteCommand = pobjConnection.CreateCommand()
+            lobjCommand.CommandText = pstrSql
+            For lintI As Integer = 0 To pobjValues.Length - 1
+                Dim lobjParameter As Data.Common.DbParameter = lobjCommand.CreateParameter()
+                lobjParameter.ParameterName = "@p" & lintI
+                lobjParameter.Value = pobjValues(lintI)
+                lobjCommand.Parameters.Add(lobjParameter)
+            Next
+            lobjCommand.ExecuteNonQuery()
+        End Sub
+
+        Public Sub Build(ByVal pstrFilesFolder As String)
+            Dim lstrZip As String = Path.Combine(pstrFilesFolder, Setting("MASTERS_FILE", "Masters.zip"))
+            If File.Exists(lstrZip) Then Return
+            Directory.CreateDirectory(pstrFilesFolder)
+            Dim lstrDb As String = Path.Combine(Path.GetTempPath(), "masters" & Guid.NewGuid().ToString("N") & ".db")
+            Dim lobjConnection As New SQLiteConnection("Data Source=" & lstrDb & ";New=True;Compress=True;Synchronous=False")
+            lobjConnection.Open()
+            Execute(lobjConnection, "CREATE TABLE Securities (SCId INTEGER, SCSymbol VARCHAR(20), SCSeries VARCHAR(4), SCCompanyName VARCHAR(60), BSCScripCode INTEGER, NSCToken INTEGER, BSCBoardLot INTEGER, NSCBoardLotQuantity INTEGER, BSCTickSize INTEGER, NSCTickSize INTEGER, BSCScriptId VARCHAR(20), BSCScriptName VARCHAR(60), BSCGroupName VARCHAR(4), SCSequenceId INTEGER)")
+            Execute(lobjConnection, "CREATE TABLE Contracts (NCNID INTEGER, NCNToken INTEGER, NCNInstrumentName VARCHAR(10), NCNSymbol VARCHAR(20), NCNExpiryDate INTEGER, DisplayExpiryDate VARCHAR(20), NCNStrikePrice INTEGER, NCNOptionType VARCHAR(2), NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName VARCHAR(40), NCNSequenceId INTEGER)")
+            Execute(lobjConnection, "CREATE TABLE SecureServlets (ServletNames VARCHAR(100))")
+            Dim lintId As Integer = 0
+            Dim lobjSymbols As New List(Of String)
+            For Each lobjContract As Contract In Market.Contracts
+                If lobjContract.MarketId = Constants.General.SELRANEX_EQUITY_VALUE AndAlso Not lobjSymbols.Contains(lobjContract.Symbol) Then
+                    lobjSymbols.Add(lobjContract.Symbol)
+                    Dim lobjNse As Contract = Market.Contracts.Find(Function(c) c.Symbol = lobjContract.Symbol AndAlso c.MarketId = lobjContract.MarketId AndAlso c.ExchangeId = Constants.General.EX_NSE_VALUE)
+                    Dim lobjOther As Contract = Market.Contracts.Find(Function(c) c.Symbol = lobjContract.Symbol AndAlso c.MarketId = lobjContract.MarketId AndAlso c.ExchangeId <> Constants.General.EX_NSE_VALUE)
+                    lintId += 1
+                    Execute(lobjConnection, "INSERT INTO Securities VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, 5, 5, @p8, @p9, @p10, @p11)",
+                            lintId, lobjContract.Symbol, If(lobjNse IsNot Nothing, lobjNse.Series, "EQ"), lobjContract.Symbol,
+                            If(lobjOther IsNot Nothing, CLng(lobjOther.Token), -1L), If(lobjNse IsNot Nothing, CLng(lobjNse.Token), -1L),
+                            If(lobjOther IsNot Nothing, lobjOther.LotSize, 1), If(lobjNse IsNot Nothing, lobjNse.LotSize, 1),
+                            lobjContract.Symbol, lobjContract.Symbol.ToUpper, If(lobjOther IsNot Nothing, lobjOther.Series, ""), lintId)
+                ElseIf lobjContract.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
+                    lintId += 1
+                    Dim llngExpiry As Long = CLng(lobjContract.Expiry)
+                    Dim lstrDisplay As String = New DateTime(1980, 1, 1).AddSeconds(llngExpiry).ToString("dd MMM yyyy", CultureInfo.InvariantCulture)
+                    Execute(lobjConnection, "INSERT INTO Contracts VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 5, @p9, @p10)",
+                            lintId, CLng(lobjContract.Token), lobjContract.Instrument, lobjContract.Symbol, llngExpiry, lstrDisplay,
+                            If(lobjContract.OptionType = "", -1L, CLng(CDec(lobjContract.Strike) * 100)), If(lobjContract.OptionType = "", "XX", lobjContract.OptionType),
+                            lobjContract.LotSize, lobjContract.Symbol, lintId)
+                End If
+            Next
+            lobjConnection.Close()
+            Using lobjZip As ZipArchive = ZipFile.Open(lstrZip, ZipArchiveMode.Create)
+                lobjZip.CreateEntryFromFile(lstrDb, "masters.db")
+            End Using
+            File.Delete(lstrDb)
+        End Sub
+    End Module
+
+End Namespace
