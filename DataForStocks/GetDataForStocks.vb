@@ -65,10 +65,12 @@ Public Class GetDataForStocks
     ''' <summary>Servlet names (as keys) that go over https.</summary>
     Public SecureServletList As Hashtable
 
-    Public Shared Function GetInstance() As GetDataForStocks
-        If mobjInstance Is Nothing Then mobjInstance = New GetDataForStocks
-        Return mobjInstance
-    End Function
+    Public Shared ReadOnly Property GetInstance() As GetDataForStocks
+        Get
+            If mobjInstance Is Nothing Then mobjInstance = New GetDataForStocks
+            Return mobjInstance
+        End Get
+    End Property
 
     Public Sub InitializeGetDataForStock(ByVal pobjConnectionParameters As UtilityConnParameters, ByVal pobjSecureServlets As Hashtable)
         mobjConnectionParameters = pobjConnectionParameters
