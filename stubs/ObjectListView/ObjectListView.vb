@@ -231,12 +231,17 @@ Namespace FasTradeListview
 
         Protected Overrides Sub OnCacheVirtualItems(ByVal e As CacheVirtualItemsEventArgs)
             MyBase.OnCacheVirtualItems(e)
+            IndexOfFirstCachedItem = e.StartIndex
+            CacheLength = e.EndIndex - e.StartIndex
+            FillCache()
+        End Sub
+
+        ''' <summary>Builds the rows of the cache window (IndexOfFirstCachedItem to IndexOfFirstCachedItem + CacheLength) afresh.</summary>
+        Private Sub FillCache()
             InitializeCache()
             SyncLock myListViewItemHash
                 myListViewItemHash.Clear()
-                IndexOfFirstCachedItem = e.StartIndex
-                CacheLength = e.EndIndex - e.StartIndex
-                For i As Integer = e.StartIndex To Math.Min(e.EndIndex, mobjDisplay.Count - 1)
+                For i As Integer = IndexOfFirstCachedItem To Math.Min(IndexOfFirstCachedItem + CacheLength, mobjDisplay.Count - 1)
                     myListViewItemHash.Add(MakeListViewItem(i))
                 Next
             End SyncLock
@@ -247,20 +252,21 @@ Namespace FasTradeListview
             Dim modelObject As Object = GetModelObject(e.ItemIndex)
             Dim item As OLVListItem = Nothing
             If e.ItemIndex = lastRetrieveVirtualItemIndex AndAlso lastRetrieveVirtualItem IsNot Nothing AndAlso lastRetrieveVirtualItem.RowObject Is modelObject Then
-                item = lastRetrieveVirtualItem
-            Else
-                InitializeCache()
-                SyncLock myListViewItemHash
-                    Dim cacheIndex As Integer = e.ItemIndex - IndexOfFirstCachedItem
-                    If cacheIndex >= 0 AndAlso cacheIndex < myListViewItemHash.Count AndAlso myListViewItemHash(cacheIndex) IsNot Nothing AndAlso myListViewItemHash(cacheIndex).RowObject Is modelObject Then
-                        item = myListViewItemHash(cacheIndex)
-                    End If
-                End SyncLock
-                ' A cached row that no longer shows this index's object (rows inserted or removed) is rebuilt.
-                If item Is Nothing OrElse item.SubItems.Count <> Math.Max(1, Columns.Count) Then item = MakeListViewItem(modelObject)
-                lastRetrieveVirtualItemIndex = e.ItemIndex
-                lastRetrieveVirtualItem = item
+                e.Item = lastRetrieveVirtualItem
+                Return
             End If
+            InitializeCache()
+            Dim cacheIndex As Integer = e.ItemIndex - IndexOfFirstCachedItem
+            If cacheIndex >= 0 AndAlso cacheIndex <= CacheLength Then
+                ' A window row that is missing or shows another object (rows inserted or removed) refreshes the window.
+                If cacheIndex >= myListViewItemHash.Count OrElse myListViewItemHash(cacheIndex) Is Nothing OrElse myListViewItemHash(cacheIndex).RowObject IsNot modelObject OrElse myListViewItemHash(cacheIndex).SubItems.Count <> Math.Max(1, Columns.Count) Then FillCache()
+                SyncLock myListViewItemHash
+                    If cacheIndex < myListViewItemHash.Count Then item = myListViewItemHash(cacheIndex)
+                End SyncLock
+            End If
+            If item Is Nothing Then item = MakeListViewItem(modelObject)
+            lastRetrieveVirtualItemIndex = e.ItemIndex
+            lastRetrieveVirtualItem = item
             e.Item = item
         End Sub
 
@@ -487,6 +493,7 @@ Namespace FasTradeListview
                 mobjDisplay.AddRange(mobjDataSource.FilteredList)
             End If
             ClearCache()
+            FillCache()
             If VirtualListSize <> mobjDisplay.Count Then VirtualListSize = mobjDisplay.Count
             Invalidate()
         End Sub

@@ -106,4 +106,24 @@ Public Class ListViewTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub StreamedRowGoesOnTopAndAChangedCellIsRedrawn()
+        Dim lobjForm As Form = Nothing
+        Dim lobjList = ShowList("0||2|4|-1" & HEADER & "~TCS|10|3400.5|7~INFY|9|1500|8", lobjForm)
+        Try
+            Assert.True(lobjList.insertItem(New RecordSplitter.RecordHelper("0||1|4|-1" & HEADER & "~WIPRO|5|450.75|10")))
+            Assert.Equal({"WIPRO", "TCS", "INFY"}, Column(lobjList, 0))
+            Assert.Equal("450.75", lobjList.Items(0).SubItems(2).Text)
+
+            lobjList.SetModifiedValueToRecord("12", 1, 1, False)
+            lobjList.RefreshRow(1)
+            Assert.Equal("12", lobjList.Items(1).SubItems(1).Text)
+
+            lobjList.RemoveObjectAt(0)
+            Assert.Equal({"TCS", "INFY"}, Column(lobjList, 0))
+        Finally
+            lobjForm.Dispose()
+        End Try
+    End Sub
+
 End Class
