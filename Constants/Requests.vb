@@ -61,6 +61,8 @@ Namespace Constants
     End Class
 
     Public Class UserConstants
+        ' Shares the search parameters, so a form importing both classes names one member.
+        Inherits SearchConstants
         Public Const PARAMBUYSELL As String = "BUYSELL"
         Public Const PARAMCPFID1 As String = "CPFID1"
         Public Const PARAMCPFID2 As String = "CPFID2"
@@ -69,14 +71,10 @@ Namespace Constants
         Public Const PARAMEMPLOYEEADDUSERS As String = "EMPLOYEEADDUSERS"
         Public Const PARAMEMPLOYEEDELETEUSERS As String = "EMPLOYEEDELETEUSERS"
         Public Const PARAMEMPLOYEEUSERID As String = "EMPLOYEEUSERID"
-        Public Const PARAMEXCHANGE As String = "EXCHANGE"
-        Public Const PARAMEXPIRYDATE As String = "EXPIRYDATE"
         Public Const PARAMFROMDATE1 As String = "FROMDATE1"
         Public Const PARAMINSTTYPE As String = "INSTTYPE"
         Public Const PARAMIPADDRESSID As String = "IPADDRESSID"
-        Public Const PARAMMARKET As String = "MARKET"
         Public Const PARAMMTMADMINUSERID As String = "MTMADMINUSERID"
-        Public Const PARAMOPTIONTYPE As String = "OPTIONTYPE"
         Public Const PARAMPORTFOLIOTYPE1 As String = "PORTFOLIOTYPE1"
         Public Const PARAMPRICE As String = "PRICE"
         Public Const PARAMPRICE1 As String = "PRICE1"
@@ -84,11 +82,7 @@ Namespace Constants
         Public Const PARAMQUANTITY1 As String = "QUANTITY1"
         Public Const PARAMROWCOUNT As String = "ROWCOUNT"
         Public Const PARAMSAUDADATE As String = "SAUDADATE"
-        Public Const PARAMSERIES As String = "SERIES"
-        Public Const PARAMSTRIKEPRICE As String = "STRIKEPRICE"
-        Public Const PARAMSYMBOL As String = "SYMBOL"
         Public Const PARAMTODATE1 As String = "TODATE1"
-        Public Const PARAMTOKEN As String = "TOKEN"
         Public Const PARAMTRANSACTIONTYPE As String = "TRANSACTIONTYPE"
         Public Const PARAMUSERACCESSMODES As String = "USERACCESSMODES"
         Public Const PARAMUSERBACKOFFICEID As String = "USERBACKOFFICEID"
