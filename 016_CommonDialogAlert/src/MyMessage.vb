@@ -9,14 +9,26 @@ Namespace Global.CommonDialog
         Private Sub New()
         End Sub
 
-        ''' <summary>Show(message, title, heading, icon) with an OK button.</summary>
-        Public Shared Function Show(ByVal Text As String, Optional ByVal Title As String = "", Optional ByVal Heading As String = "", Optional ByVal Icon As CustomDialogIcons = CustomDialogIcons.Information) As CustomDialogResults
-            Return ShowMessage(Text, Title, Heading, CustomDialogButtons.OK, Icon)
-        End Function
-
-        ''' <summary>Show(message, title, heading, buttons, icon).</summary>
-        Public Shared Function Show(ByVal Text As String, ByVal Title As String, ByVal Heading As String, ByVal Buttons As CustomDialogButtons, ByVal Icon As CustomDialogIcons) As CustomDialogResults
-            Return ShowMessage(Text, Title, Heading, Buttons, Icon)
+        ''' <summary>
+        ''' Show(message, title, heading, icon) with an OK button, or Show(message, title, heading,
+        ''' buttons, icon). The fourth argument is the icon (also as a plain number), the buttons, or a
+        ''' text naming where the message comes from, shown in the heading after it; any of the
+        ''' arguments after the message may be left out.
+        ''' </summary>
+        Public Shared Function Show(ByVal Text As String, Optional ByVal Title As String = "", Optional ByVal Heading As String = "", Optional ByVal IconOrButtons As Object = Nothing, Optional ByVal Icon As CustomDialogIcons = CustomDialogIcons.Information) As CustomDialogResults
+            Dim lButtons As CustomDialogButtons = CustomDialogButtons.OK
+            If TypeOf IconOrButtons Is CustomDialogButtons Then
+                lButtons = IconOrButtons
+            ElseIf TypeOf IconOrButtons Is String Then
+                If String.IsNullOrEmpty(Heading) Then
+                    Heading = IconOrButtons
+                ElseIf IconOrButtons <> "" Then
+                    Heading = Heading & " - " & IconOrButtons
+                End If
+            ElseIf IconOrButtons IsNot Nothing Then
+                Icon = CType(CInt(IconOrButtons), CustomDialogIcons)
+            End If
+            Return ShowMessage(Text, Title, Heading, lButtons, Icon)
         End Function
 
         ''' <summary>Show(message, title, buttons) with no heading, as a question.</summary>
@@ -27,17 +39,6 @@ Namespace Global.CommonDialog
         ''' <summary>Show(message, title, buttons) with the buttons as a number (4 is Yes/No).</summary>
         Public Shared Function Show(ByVal Text As String, ByVal Title As String, ByVal Buttons As Integer) As CustomDialogResults
             Return Show(Text, Title, CType(Buttons, CustomDialogButtons))
-        End Function
-
-        ''' <summary>Show(message, title, heading, source, icon): the source (where the message comes
-        ''' from) is shown in the heading after it.</summary>
-        Public Shared Function Show(ByVal Text As String, ByVal Title As String, ByVal Heading As String, ByVal Source As String, ByVal Icon As CustomDialogIcons) As CustomDialogResults
-            If String.IsNullOrEmpty(Heading) Then
-                Heading = Source
-            ElseIf Not String.IsNullOrEmpty(Source) Then
-                Heading = Heading & " - " & Source
-            End If
-            Return ShowMessage(Text, Title, Heading, CustomDialogButtons.OK, Icon)
         End Function
 
         Private Shared Function ShowMessage(ByVal Text As String, ByVal Title As String, ByVal Heading As String, ByVal Buttons As CustomDialogButtons, ByVal Icon As CustomDialogIcons) As CustomDialogResults
