@@ -78,6 +78,12 @@ Public Class WindowLocationAndSize
     ''' </summary>
     Private mblnStateChanged As Boolean = False
 
+    Public Sub New(ByVal pstrName As String, ByVal pintX As Integer, ByVal pintY As Integer, ByVal pintWidth As Integer, ByVal pintHeight As Integer)
+        mstrName = pstrName
+        mobjLocation = New Point(pintX, pintY)
+        mobjSize = New Size(pintWidth, pintHeight)
+    End Sub
+
 
     Public Property Name() As String
         Get

@@ -655,6 +655,8 @@ Public Class cmpForm
                             Nothing, _
                             AddressOf MyMenuOnClick, _
                             CType(CInt(lstrKey), Keys))
+                            ' Mono's four-argument constructor drops the shortcut, so it is set again.
+                            lobjContextMenuItem.ShortcutKeys = CType(CInt(lstrKey), Keys)
                             lobjContextMenu.Items.Add(lobjContextMenuItem)
                         Catch ex As Exception
                             Logger.WriteLog("Context menu Error  " & lobjAction.Name & " .  KeyData is " & lstrKey & ". Exception = >" & ex.Message)

@@ -27,6 +27,23 @@ Namespace Vs2010TabControlLibrary.Controls
                         ControlStyles.ResizeRedraw Or ControlStyles.OptimizedDoubleBuffer, True)
         End Sub
 
+        Private mobjBackColor As Color = Color.Empty
+
+        ''' <summary>The Windows Forms tab control keeps one system colour; this one paints with the colour set.</summary>
+        Public Overrides Property BackColor As Color
+            Get
+                If Not mobjBackColor.IsEmpty Then Return mobjBackColor
+                If Me.Parent IsNot Nothing Then Return Me.Parent.BackColor
+                Return SystemColors.Control
+            End Get
+            Set(value As Color)
+                If mobjBackColor.Equals(value) Then Return
+                mobjBackColor = value
+                Me.OnBackColorChanged(EventArgs.Empty)
+                Me.Invalidate()
+            End Set
+        End Property
+
         ''' <summary>An active control draws its selected tab highlighted.</summary>
         Public Overridable Property Active As Boolean
             Get
@@ -146,9 +163,9 @@ Namespace Vs2010TabControlLibrary.Controls
         ''' <summary>
         ''' The native tab control reflects TCN_SELCHANGING (WM_NOTIFY) to the control before the
         ''' selection moves, and a result of 1 refuses the change. Mono's managed tab control sends no
-        ''' such message, so off Windows it is sent to WndProc here.
+        ''' such message, so off Windows it is sent to WndProc here, while the old tab is still selected.
         ''' </summary>
-        Protected Overrides Sub OnSelecting(e As TabControlCancelEventArgs)
+        Protected Overrides Sub OnDeselecting(e As TabControlCancelEventArgs)
             If Environment.OSVersion.Platform <> PlatformID.Win32NT AndAlso Me.IsHandleCreated Then
                 Dim lobjHeader As IntPtr = Marshal.AllocHGlobal(12)
                 Try
@@ -162,7 +179,7 @@ Namespace Vs2010TabControlLibrary.Controls
                     Marshal.FreeHGlobal(lobjHeader)
                 End Try
             End If
-            If Not e.Cancel Then MyBase.OnSelecting(e)
+            If Not e.Cancel Then MyBase.OnDeselecting(e)
         End Sub
 
     End Class
