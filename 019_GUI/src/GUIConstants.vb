@@ -63,4 +63,10 @@ Public Class Constants
     Public Const WEB_STARMF_REPORT_PARAM2 As String = "&LoginId="
     Public Const WEB_STARMF_REPORT_PARAM3 As String = "&UserId="
 
+    ' Code inside Namespace GUI finds this class before the Constants namespace, so
+    ' Constants.General.X from there reaches the shared General through this class.
+    Public Class General
+        Inherits Global.Constants.General
+    End Class
+
 End Class
