@@ -330,7 +330,7 @@ Public Class frmUserStocks
         strNames(16) = f_VolumeRemaining
         strNames(17) = f_DisclosedVolumeRemaining
         strNames(18) = f_AdminUsId
-        strNames(21) = f_Status
+        strNames(21) = OrderBean.f_Status
         strNames(22) = f_ProClientIndicator
         strNames(23) = f_ParticipantType
         strNames(24) = f_IntuitionalClient

@@ -87,7 +87,7 @@ Partial Public Class frmOptionAid
     ''' screen shows up in all the others.
     ''' </summary>
     Public Shared IsManualChecked As Boolean
-    Private mobjGetDataForStocks As Downloads.DataForStocks.GetDataForStocks
+    Private mobjGetDataForStocks As DataForStocks.GetDataForStocks
     ''' <summary>
     ''' Starts as True when the instance is created, before InitializeComponent runs in the
     ''' constructor.

@@ -17,10 +17,10 @@ Partial Class frmScripAdd
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
-    Friend WithEvents ctlScriptAdd As Utilities.ScripAddMultiLeggedDummy
+    Friend WithEvents ctlScriptAdd As ScripAddMultiLeggedDummy
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmScripAdd))
-        Me.ctlScriptAdd = New Utilities.ScripAddMultiLeggedDummy()
+        Me.ctlScriptAdd = New ScripAddMultiLeggedDummy()
         Me.SuspendLayout()
         '
         'ctlScriptAdd

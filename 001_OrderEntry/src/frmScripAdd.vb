@@ -59,7 +59,7 @@ Public Class frmScripAdd
     '*****************************************************************************
     '      Notes           :   Property that Returns the Scrip Add Control
     '*****************************************************************************
-    Public ReadOnly Property getctlScript() As Utilities.ScripAddMultiLeggedDummy
+    Public ReadOnly Property getctlScript() As ScripAddMultiLeggedDummy
         Get
             getctlScript = ctlScriptAdd
         End Get
@@ -158,11 +158,11 @@ Public Class frmScripAdd
         If mblnIsVELRORENScripADD = True Then
             ' In AddScript there is no Try, so a last control that is not a ScriptAddControl
             ' throws to the caller.
-            DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).mblnIsOnlyVELROREN = True
-            DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).SetnFixVELRORENMarket = pstrMarket
+            DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).mblnIsOnlyVELROREN = True
+            DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).SetnFixVELRORENMarket = pstrMarket
         Else
-            DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).mblnIsOnlyVELROREN = False
-            DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).ReleaseVELRORENMarket()
+            DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).mblnIsOnlyVELROREN = False
+            DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).ReleaseVELRORENMarket()
         End If
     End Sub
 
@@ -184,23 +184,23 @@ Public Class frmScripAdd
             If OrderEntry.BuySellControl.ALWAYS_USE_DEFAULT_EXCHANGE Then
                 ' The last control in ctlScriptAdd is taken to be the ScriptAddControl of the leg
                 ' just added by AddLegs.
-                DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).cboExchange.Focus()
+                DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).cboExchange.Focus()
             Else
 
                 ' Equity rows focus the symbol box and pin the form to 1000 x 70 by setting the
                 ' minimum and maximum sizes as well. Repo and other markets focus their contract
                 ' selector.
-                If (gobjUtilityEMS.GetMarketId(CType(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).Market) = Constants.General.SELRANEX_EQUITY_VALUE) Then
-                    CType(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).txtSymbol.Focus()
+                If (gobjUtilityEMS.GetMarketId(CType(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).Market) = Constants.General.SELRANEX_EQUITY_VALUE) Then
+                    CType(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).txtSymbol.Focus()
                     Me.SuspendLayout()
                     Me.MinimumSize = New Size(1000, 70)
                     Me.MaximumSize = New Size(1000, 70)
                     Me.Size = New Size(1000, 70)
                     Me.ResumeLayout()
-                ElseIf (CType(CType(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).cboMarket, System.Windows.Forms.ComboBox).Text.Trim = Constants.General.SELRANEX_REPO) Then
-                    DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).ctlRepoContractSelector.SetFocusToSymbol()
+                ElseIf (CType(CType(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).cboMarket, System.Windows.Forms.ComboBox).Text.Trim = Constants.General.SELRANEX_REPO) Then
+                    DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).ctlRepoContractSelector.SetFocusToSymbol()
                 Else
-                    DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), Utilities.ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
+                    DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
 
                 End If
             End If
