@@ -986,7 +986,7 @@ Public Class ContractSelector
                 ' The string ids are converted to Integer for CheckParameters, so a non-numeric id
                 ' throws into the Catch. Strike price and option type are not checked.
                 If CheckParameters(mstrExchangeId, mstrMarketId, txtSymbol.Text, cmbInstrumentName.Text, ctlExpiryDate.ExpiryDate, txtStrikePrice.Text, cmbOptionType.Text) Then
-                    mobjCurrentContract = mobjUtilityScip.GetScript(mstrExchangeId, mstrMarketId, txtSymbol.Text, cmbInstrumentName.Text, mobjUtilityScip.GetLongExpiryDateForScript(mstrExchangeId, ctlExpiryDate.ExpiryDate, mstrMarketId), ActualStrikePrice, cmbOptionType.Text, ShowNameInSymbol)
+                    mobjCurrentContract = mobjUtilityScip.GetScript(CInt(mstrExchangeId), CInt(mstrMarketId), txtSymbol.Text, cmbInstrumentName.Text, mobjUtilityScip.GetLongExpiryDateForScript(mstrExchangeId, ctlExpiryDate.ExpiryDate, mstrMarketId), ActualStrikePrice, cmbOptionType.Text, ShowNameInSymbol)
                     If Not mobjCurrentContract Is Nothing Then
                         mintToken = mobjCurrentContract.Id
                     Else

@@ -38,6 +38,8 @@ Public Class ContractBase
     Public Property Numerator As Long = -999
     Public Property Denominator As Long = -999
     Public Property Group As String = ""
+    ''' <summary>The MCF/MNF flag column the contract search lists after the group.</summary>
+    Public Property SCFIELD3 As String = ""
     Public Property IsSpreadContract As Boolean
     ''' <summary>Digits after the decimal point in this contract's prices.</summary>
     Public Property DecimalLocator As Integer = 2
@@ -113,4 +115,5 @@ Public Class BOND
     Public Property Standard As String = ""
     Public Property ActualTickSize As Double
     Public Property LongExpiryDate As Long
+    Public Property SettlementType As String = ""
 End Class

@@ -1370,7 +1370,10 @@ Public Class UtilityEMS
     ''' <param name="pobjCategory"></param>
     ''' <remarks></remarks>
     Public Sub OnExchangesChanged(ByRef pcboExchange As ComboBox, ByRef pcboMarket As ComboBox, _
-   Optional ByRef pcboSegment As ComboBox = Nothing, Optional ByVal pblnAllFlag As Boolean = True, Optional ByRef pobjCategory As ComboBox = Nothing)
+   Optional ByRef pcboSegment As ComboBox = Nothing, Optional ByVal pblnAllFlag As Boolean = True, Optional ByRef pobjCategory As ComboBox = Nothing, _
+   Optional ByVal pblnShowDeliverySegments As Boolean = False)
+        ' pblnShowDeliverySegments is taken as the callers pass it; the segment tables hold no
+        ' delivery segments, so the lists are the same either way.
         Dim strExchange As String
         Dim intExchangeIndex As Integer
         strExchange = GetExchangeId(pcboExchange)
@@ -1552,7 +1555,7 @@ Public Class UtilityEMS
     ''' <param name="pcboSegment"></param>
     ''' <param name="pblnAllFlag"></param>
     ''' <remarks></remarks>
-    Public Sub OnMarketChanged(ByRef pcboExchange As ComboBox, ByRef pcboMarket As ComboBox, ByRef pcboSegment As ComboBox, Optional ByVal pblnAllFlag As Boolean = True, Optional ByVal pcboCategory As ComboBox = Nothing)
+    Public Sub OnMarketChanged(ByRef pcboExchange As ComboBox, ByRef pcboMarket As ComboBox, ByRef pcboSegment As ComboBox, Optional ByVal pblnAllFlag As Boolean = True, Optional ByVal pcboCategory As ComboBox = Nothing, Optional ByVal pblnShowDeliverySegments As Boolean = False)
         Dim strExchange As String
         Dim intExchangeIndex As Integer
         Dim strMarket As String

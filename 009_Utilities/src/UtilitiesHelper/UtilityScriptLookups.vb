@@ -62,6 +62,7 @@ Namespace UtilitiesHelper
                 lobjBond.Accrued_Interest = Val(ColumnText(pobjRdr, pobjMap.PQFactor))
                 lobjBond.LongExpiryDate = pobjContract.ExpiryDate
                 lobjBond.ActualTickSize = pobjContract.TickSize / 100
+                lobjBond.SettlementType = ColumnText(pobjRdr, pobjMap.SettlementType)
             ElseIf TypeOf pobjContract Is BSEREPOContract Then
                 Dim lobjRepo As BSEREPOContract = CType(pobjContract, BSEREPOContract)
                 lobjRepo.SecurityType = ColumnText(pobjRdr, pobjMap.SecurityType)
@@ -395,7 +396,7 @@ Namespace UtilitiesHelper
             Return DistinctValues(lobjMap, lobjMap.SecurityType)
         End Function
 
-        Public ReadOnly Property GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSecurityType As String) As String()
+        Public ReadOnly Property GetScriptRepoSymbols(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, Optional ByVal pstrSecurityType As String = "") As String()
             Get
                 Dim lobjMap As MyContractFieldName = FieldMap(pintExchangeId, pintMarketId)
                 If lobjMap Is Nothing Then Return New String() {}
