@@ -901,6 +901,7 @@ Public Class cmpForm
             If DockObjReq = True Then
                 SetDockDetails()
             End If
+            gobjToolTipController.SetBalloonToolTip(Me)
         Catch ex As Exception
             Logger.WriteLog("Error in cmpForm_Load ." & ex.Message)
         End Try

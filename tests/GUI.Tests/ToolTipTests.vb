@@ -19,6 +19,16 @@ Public Class frmTipScreen
     End Function
 End Class
 
+''' <summary>A cmpForm screen with one text box.</summary>
+Public Class frmTipBase
+    Inherits GUI.cmpForm
+    Friend WithEvents txtQty As New TextBox() With {.Name = "txtQty"}
+    Public Sub New()
+        Me.Name = "frmTipScreen"
+        Me.Controls.Add(txtQty)
+    End Sub
+End Class
+
 Public Class ToolTipTests
 
     Private Shared Sub MakeTipDatabase(ByVal pstrName As String, ByVal pstrExclude As String)
@@ -46,6 +56,25 @@ Public Class ToolTipTests
                 lobjController.DestroyPopupWindow(lobjForm.txtQty, EventArgs.Empty)
             End Using
         Finally
+            File.Delete(Path.Combine(Application.StartupPath, lstrName & ".db"))
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EveryScreenGetsItsTipsWhenItLoads()
+        Dim lstrName As String = "TipTest" & Guid.NewGuid().ToString("N")
+        MakeTipDatabase(lstrName, "False")
+        Dim lobjShared As MyToolTipController = GUI.cmpForm.gobjToolTipController
+        Try
+            GUI.cmpForm.gobjToolTipController = New MyToolTipController(lstrName, "BalloonToolTip")
+            Using lobjForm As New frmTipBase()
+                lobjForm.Show()
+                Dim e As New KeyPressEventArgs("?"c)
+                GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lobjForm.txtQty, New Object() {e})
+                Assert.True(e.Handled)
+            End Using
+        Finally
+            GUI.cmpForm.gobjToolTipController = lobjShared
             File.Delete(Path.Combine(Application.StartupPath, lstrName & ".db"))
         End Try
     End Sub
