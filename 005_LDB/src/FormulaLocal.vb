@@ -3,7 +3,6 @@ Option Strict Off
 
 Imports Utilities.UtilitiesHelper
 Imports Utilities.LocalDbUtility
-Imports Utilities.LocalDbUtilitySQL
 Imports CommonDialog.XMLParameterDetails
 Imports Infrastructure
 

@@ -326,8 +326,8 @@ Public Class User
 
         Dim blnRet As Boolean = False
 
-        Dim mConnection As Data.OleDb.OleDbConnection = Nothing
-        Dim adp As System.Data.OleDb.OleDbDataAdapter = Nothing
+        Dim mConnection As OleDb.OleDbConnection = Nothing
+        Dim adp As OleDb.OleDbDataAdapter = Nothing
         Dim tblUsers As DataTable = New DataTable
 
         If DoseFileExists() Then
@@ -500,7 +500,7 @@ Public Class User
     ''' </summary>
     Public Function FetchUsersForSmartSearch(ByVal pstrCharactersPressed As String, Optional ByVal pblnSearch_InstitutionalClients As Boolean = False, Optional ByVal pblnCheckInstitutionalFlag As Boolean = False) As Utilities.UserDetails()
 
-        Dim adp As System.Data.OleDb.OleDbDataAdapter = Nothing
+        Dim adp As OleDb.OleDbDataAdapter = Nothing
 
         Dim lobjds As New DataSet
         Dim lstrUserDetailWithName As New ArrayList
@@ -563,7 +563,7 @@ Public Class User
 
                 myConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mstrFilePath & "\" & ";Extended Properties=""text;HDR=YES;FMT=Delimited""")
 
-                adp = New System.Data.OleDb.OleDbDataAdapter(lstrQuery.ToString, myConnection)
+                adp = New OleDb.OleDbDataAdapter(lstrQuery.ToString, myConnection)
                 ' OLE DB binds "?" placeholders by position and ignores the names. Four values are
                 ' added, one per placeholder, each being the typed text plus "%". For input AB,
                 ' every branch matches values starting with AB.

@@ -104,7 +104,7 @@ Imports System.Text
     ''' Converts a stored value to display text according to a ScreensConstants data type. Each type
     ''' is handled by one block below, and a type not listed returns empty.
     ''' </summary>
-    Public Shared Function GetFormattedValue(ByVal pobjValue As Object, ByVal pintDataType As Integer, ByVal pintPresion As Integer, ByVal pstrField3 As String) As String
+    Public Shared Function GetFormattedValue(ByVal pobjValue As Object, ByVal pintDataType As Integer, Optional ByVal pintPresion As Integer = 2, Optional ByVal pstrField3 As String = "") As String
 
         'This function is a wrapper function which is needed by the Database routines
         Dim lstrValue As String = ""

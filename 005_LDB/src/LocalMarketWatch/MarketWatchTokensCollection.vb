@@ -26,7 +26,7 @@ Public Class MarketWatchTokensCollection
     ''' <value>Marketwatch token</value>
     ''' <returns>Marketwatch token</returns>
     ''' <remarks></remarks>
-    Private Default ReadOnly Property MarketWatchToken(ByVal pintId As Integer) As MarketWatchToken
+    Friend Default ReadOnly Property MarketWatchToken(ByVal pintId As Integer) As MarketWatchToken
         Get
             'check the List.Count
             If MyBase.List.Count > 0 Then
@@ -37,7 +37,7 @@ Public Class MarketWatchTokensCollection
                     ' rejects a null add. That is why the cast and the Id read need no guard.
                     Dim lobj As MarketWatchToken = MyBase.List.Item(lint)
                     ' The first entry in list order wins, so if two tokens share an Id, the later
-                    ' one is never returned. The indexer is private, so outside code looks up by
+                    ' one is never returned. The indexer is not public, so outside code looks up by
                     ' leg, token and row instead.
                     If pintId = lobj.Id Then Return lobj
                 Next

@@ -3,7 +3,7 @@ Imports ZALRORO.Infrastructure.MDSInterfaces
 Imports ZALRORO
 Imports ZALRORO.ITSMDS
 
-Namespace Global.ZALRORO.LocalMarketWatch
+Namespace LocalMarketWatch
 
     ''' <summary>
     ''' These are Fields of Market Watch
