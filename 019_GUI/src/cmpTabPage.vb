@@ -41,6 +41,7 @@ Public Class cmpTabPage
             Return MyBase.ShowCloseButton
         End Get
         Set(ByVal value As Boolean)
+            mblnShowCloseButton = value
             MyBase.ShowCloseButton = value
         End Set
     End Property

@@ -114,6 +114,10 @@ Public Class ControlTests
             Assert.Equal(" Orders ", lobjPage.MyText)
             Assert.Equal(Color.Teal.ToArgb, lobjPage.BackColor.ToArgb)
             Assert.True(lobjPage.Font.Bold)
+            ' A page with a close button leaves room for it after the text as given.
+            lobjPage.ShowCloseButton = True
+            lobjPage.Text = " Orders "
+            Assert.Equal(" Orders      ", lobjPage.Text)
         End Using
     End Sub
 
