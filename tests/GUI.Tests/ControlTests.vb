@@ -135,6 +135,32 @@ Public Class ControlTests
     End Sub
 
     <Fact>
+    Public Sub ContainersButtonsAndChecksTakeTheirParentsLook()
+        Using lobjHost As New Panel() With {.BackColor = Color.Khaki, .ForeColor = Color.Maroon, .Font = New Font("Arial", 10, FontStyle.Italic)}
+            Dim lobjPanel As New cmpPanel()
+            Dim lobjGroup As New cmpGroupBox()
+            Dim lobjUser As New cmpUserControl()
+            Dim lobjButton As New cmpButton()
+            Dim lobjCheck As New cmpCheckbox()
+            Dim lobjRadio As New cmpRadioButton()
+            lobjHost.Controls.AddRange(New Control() {lobjPanel, lobjGroup, lobjUser, lobjButton, lobjCheck, lobjRadio})
+            Assert.True(lobjPanel.Font.Bold)
+            Assert.Equal(Color.Maroon.ToArgb, lobjPanel.ForeColor.ToArgb)
+            Assert.Equal(Color.Khaki.ToArgb, lobjGroup.BackColor.ToArgb)
+            Assert.Equal(Color.Khaki.ToArgb, lobjUser.BackColor.ToArgb)
+            Assert.True(lobjButton.Font.Bold)
+            Assert.Equal(FontStyle.Regular, lobjCheck.Font.Style)
+            Assert.Equal(Color.Maroon.ToArgb, lobjRadio.ForeColor.ToArgb)
+            lobjHost.BackColor = Color.Azure
+            Assert.Equal(Color.Azure.ToArgb, lobjGroup.BackColor.ToArgb)
+            Assert.Equal(Color.Azure.ToArgb, lobjCheck.BackColor.ToArgb)
+            Dim lobjButtonBack As Color = lobjButton.BackColor
+            lobjButton.BackColor = Color.Red
+            Assert.Equal(lobjButtonBack.ToArgb, lobjButton.BackColor.ToArgb)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MessageLogRestartsWithTheRecentLinesWhenFull()
         Using lobjLog As New MyRichTextBox() With {.MaxLineCount = 25}
             For lintLine As Integer = 1 To 27
