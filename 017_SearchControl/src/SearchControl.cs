@@ -29,7 +29,7 @@ namespace SearchControl
 						Utilities.ContractBase offlineToOnlineOrderFill;
 						for (count = 0; count <= theScripts.Count - 1; count++)
 						{
-							offlineToOnlineOrderFill = (Utilities.ContractBase)theScripts.Item(count);
+							offlineToOnlineOrderFill = (Utilities.ContractBase)theScripts[count];
 						}
 					}
 				}
@@ -150,7 +150,7 @@ namespace SearchControl
 			if (!Information.IsNothing(mobjUtilityEMS) && !Information.IsNothing(mobjUtilityScript))
 			{
 				string strMrktId = mobjUtilityEMS.GetMarketId(cmbMarket.Text);
-				txtSymbol.Choices = mobjUtilityScript.get_GetScriptSymbols(Conversions.ToInteger(mobjUtilityEMS.GetExchangeId(cmbExchanges.Text)), Conversions.ToInteger(strMrktId), "", "", false, false, "", "");
+				txtSymbol.Choices = mobjUtilityScript[Conversions.ToInteger(mobjUtilityEMS.GetExchangeId(cmbExchanges.Text)), Conversions.ToInteger(strMrktId), "", "", false, false, "", ""];
 				// A market id of zero or the equity market value counts as a non-contract market.
 				// Such a market gets the series box and no contract fields. Every other market
 				// gets contract fields and no series.
