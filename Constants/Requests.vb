@@ -20,7 +20,7 @@ Namespace Constants
         Public Const PARAMMARKET As String = "Market"
         Public Const PARAMOPTIONTYPE As String = "OptionType"
         Public Const PARAMORDERNUMBER As String = "OrderNumber"
-        Public Const PARAMSCRIPTCODE As String = "ScriptCode"
+        Public Const PARAMSCRIPTCODE As String = "BSCScripCode"
         Public Const PARAMSECURITYTOKENS As String = "SecurityTokens"
         Public Const PARAMSEGMENT As String = "Segment"
         Public Const PARAMSERIES As String = "Series"
