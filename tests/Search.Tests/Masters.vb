@@ -3,6 +3,9 @@ Imports System.Windows.Forms
 Imports Finisar.SQLite
 Imports Utilities.UtilitiesHelper
 
+' The masters connection and the exchange tables are shared by the program, so the test classes run one at a time.
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' A small masters file the search tests make: three NSE derivative contracts on two expiries and
 ''' two MCX commodity contracts, read through the field-name map UtilityScript seeds itself, and
