@@ -60,3 +60,36 @@ Partial Class MultiLegMW
         Next
     End Sub
 End Class
+
+Partial Class MultiLegMW
+
+    ''' <summary>
+    ''' Tells the server the grid no longer needs the broadcasts of its contracts: a Remove message
+    ''' (Remove|user|login key||leg keys joined with "~") goes out through the helpers'
+    ''' SendOpenCloseMessageToServer event, as DeleteRow sends it for one row. With
+    ''' pblnClearRows the rows are also taken off the grid.
+    ''' </summary>
+    Public Sub SendCloseBroadcast(ByVal pblnClearRows As Boolean)
+        If mobjMWRows Is Nothing OrElse mobjMWRows.Length = 0 Then Return
+        Dim lobjKeys As New List(Of String)
+        For Each lobjRow As MWRow In mobjMWRows
+            If lobjRow IsNot Nothing AndAlso lobjRow.KeysTEM IsNot Nothing Then lobjKeys.AddRange(lobjRow.KeysTEM)
+        Next
+        If lobjKeys.Count = 0 Then Return
+        Dim lobjData As DataForStocks.GetDataForStocks = DataForStocks.GetDataForStocks.GetInstance
+        Dim lstrLoginKey As String = ""
+        If lobjData.ConnectionParameters IsNot Nothing Then lstrLoginKey = lobjData.ConnectionParameters.LoginKeyValue
+        MarketWatchHelper.SendOpenCloseMessage("Remove|" & lobjData.UserId & "|" & lstrLoginKey & "||" & String.Join("~", lobjKeys))
+        If pblnClearRows Then
+            mobjMWRows = Nothing
+            mobjCellData = Nothing
+        End If
+    End Sub
+End Class
+
+Partial Class MarketWatchHelper
+    ''' <summary>Raises SendOpenCloseMessageToServer for a message the grid itself builds.</summary>
+    Friend Shared Sub SendOpenCloseMessage(ByVal pstrMessage As String)
+        RaiseEvent SendOpenCloseMessageToServer(pstrMessage)
+    End Sub
+End Class
