@@ -43,6 +43,8 @@ namespace SearchControl
 		{
 			mobjUtilityEMS = UtilityEMS.GetInstance;
 			mobjUtilityScript = UtilityScript.GetInstance;
+			// Before the login has handed over the exchange tables there is nothing to list.
+			if (mobjUtilityEMS.ValidExhangeIDs == null) return;
 			System.Windows.Forms.ComboBox lcboExchanges = cmbExchanges, lcboMarkets = cmbMarket;
 			mobjUtilityEMS.FillExchangeCombo(ref lcboExchanges, true);
 			mobjUtilityEMS.FillMarketCombo(ref lcboMarkets, true);

@@ -71,7 +71,7 @@ Public Class ScripSearchTests
 
         lfrmSearch = OpenOnNseDerivatives()
         Try
-            lfrmSearch.FindScrip("", "", "", "24 Feb 2011")
+            lfrmSearch.FindScrip("", "", "", "24-Feb-2011")
             Assert.Equal(New String() {"12"}, Listed(lfrmSearch).ToArray())
         Finally
             lfrmSearch.Dispose()

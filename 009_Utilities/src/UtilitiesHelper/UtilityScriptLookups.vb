@@ -277,11 +277,20 @@ Namespace UtilitiesHelper
             Dim lobjMap As MyContractFieldName = FieldMap(pintExchangeId, pintMarketId)
             If lobjMap Is Nothing Then Return New ScriptCollection()
             Dim lstrInstrumentColumn As String = If(pintMarketId = SELRANEX_REPO_VALUE, lobjMap.Name, lobjMap.InstrumentName)
-            Return FindContracts(pintExchangeId, pintMarketId, "", Nothing, _
+            ' The expiry is given as the expiry lists show it, which need not be the column's own
+            ' text, so it is matched on the shown form of each contract found.
+            Dim lobjFound As ScriptCollection = FindContracts(pintExchangeId, pintMarketId, "", Nothing, _
                                  lobjMap.Symbol, pstrSymbol, lobjMap.Name, pstrName, lstrInstrumentColumn, pstrInstrumentName, _
-                                 lobjMap.DisplayExpiryDate, pstrDisplayExpiryDate, lobjMap.OptionType, pstrOptionType, lobjMap.Series, pstrGroup, _
+                                 lobjMap.OptionType, pstrOptionType, lobjMap.Series, pstrGroup, _
                                  lobjMap.SecurityType, pstrSecurityType, lobjMap.SettlementType, pstrSettlementType, lobjMap.Transferable, pstrRepoType, _
                                  lobjMap.RepoTenure, pstrRepoTenure, lobjMap.Series, pstrMCFMNF)
+            If If(pstrDisplayExpiryDate, "").Trim.Length = 0 Then Return lobjFound
+            Dim lstrShownExpiry As String = GetFormatedExpiryDate(pstrDisplayExpiryDate.Trim)
+            Dim lobjScripts As New ScriptCollection()
+            For Each lobjContract As ContractBase In lobjFound
+                If lobjContract.DisplayExpiryDate.StartsWith(lstrShownExpiry, StringComparison.OrdinalIgnoreCase) Then lobjScripts.Add(lobjContract)
+            Next
+            Return lobjScripts
         End Function
 
         ''' <summary>
