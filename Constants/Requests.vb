@@ -227,6 +227,13 @@ Namespace Constants
         Public Const URL_LIST_USER_ALERT_MESSAGE As String = "ListUserAlertMessage"
     End Class
 
+    Public Class Brokers
+        Public Const SERVLET_NAME_ADD_BROKERS As String = "AddBrokers"
+        Public Const SERVLET_NAME_EDIT_BROKERS As String = "EditBrokers"
+        Public Const SERVLET_NAME_LIST_BROKERS As String = "ListBrokers"
+        Public Const SERVLET_NAME_PREEDIT_BROKERS As String = "PreEditBrokers"
+    End Class
+
     Public Class MarketConstants
         Public Const PARAMINDEXSEGMENT As String = "INDEXSEGMENT"
         Public Const PARAMINDEXSOURCE As String = "INDEXSOURCE"
