@@ -7,7 +7,7 @@ Imports Utilities.UtilitiesHelper
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' A small masters file the search tests make: three NSE derivative contracts on two expiries and
+''' A small masters file the search tests make: four NSE derivative contracts on two expiries and
 ''' two MCX commodity contracts, read through the field-name map UtilityScript seeds itself, and
 ''' the exchange tables the login would hand the program (NSE equity and derivatives, MCX
 ''' commodities and currency).
@@ -25,6 +25,7 @@ Public Class Masters
             "INSERT INTO Contracts VALUES (11, 35001, 'FUTIDX', 'NIFTY', 1296136800, '27 Jan 2011', -1, 'XX', 50, 5, 'NIFTY 50', 1)",
             "INSERT INTO Contracts VALUES (12, 35002, 'FUTIDX', 'NIFTY', 1298556000, '24 Feb 2011', -1, 'XX', 50, 5, 'NIFTY 50', 2)",
             "INSERT INTO Contracts VALUES (13, 35003, 'FUTSTK', 'RELIANCE', 1296136800, '27 Jan 2011', -1, 'XX', 250, 5, 'RELIANCE INDUSTRIES', 3)",
+            "INSERT INTO Contracts VALUES (14, 35004, 'OPTIDX', 'NIFTY', 1298556000, '24 Feb 2011', 580000, 'CE', 50, 5, 'NIFTY 50', 4)",
             "CREATE TABLE MCXContracts (MCID INTEGER, MCTOKEN INTEGER, MCINSTRUMENTNAME VARCHAR(10), MCCONTRACTCODE VARCHAR(20), MCEXPIRYDATE INTEGER, MCDisplayExpiryDate VARCHAR(20), MCSTRIKEPRICE INTEGER, MCOPTIONTYPE VARCHAR(2), MCBoardLot INTEGER, MCPriceTick INTEGER, MCPQFactor VARCHAR(10), MCTradingUnit VARCHAR(10), MCSequenceId INTEGER, MCGeneralNumerator INTEGER, MCGeneralDenominator INTEGER)",
             "INSERT INTO MCXContracts VALUES (21, 4001, 'FUTCOM', 'GOLD', 1296136800, '05 Feb 2011', -1, 'XX', 1, 100, '10 GRMS', '1 KG', 1, 1, 1)",
             "INSERT INTO MCXContracts VALUES (22, 4002, 'FUTCOM', 'SILVER', 1296136800, '05 Mar 2011', -1, 'XX', 1, 100, '1 KG', '30 KG', 2, 1, 1)"}
@@ -47,6 +48,9 @@ Public Class Masters
         Dim lintSegments(7, 9, 6) As Integer
         UtilityEMS.GetInstance.InitializeEMS(New Integer() {0, 0, 2, 0, 0, 5, 0, 0}, lintMarkets, lintSegments, 9, 6)
         Search.frmSearchContracts.BusinessLogic = Utilities.BusinessLogic.GetInstance
+        ' The program warms the symbol and expiry caches of each exchange and market at start.
+        UtilityScript.GetInstance.Initialize(2, "2")
+        UtilityScript.GetInstance.Initialize(5, "3")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

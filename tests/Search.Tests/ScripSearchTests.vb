@@ -72,7 +72,7 @@ Public Class ScripSearchTests
         lfrmSearch = OpenOnNseDerivatives()
         Try
             lfrmSearch.FindScrip("", "", "", "24-Feb-2011")
-            Assert.Equal(New String() {"12"}, Listed(lfrmSearch).ToArray())
+            Assert.Equal(New String() {"12", "14"}, Listed(lfrmSearch).ToArray())
         Finally
             lfrmSearch.Dispose()
         End Try
