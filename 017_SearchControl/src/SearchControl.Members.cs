@@ -74,11 +74,6 @@ namespace SearchControl
 			lfrmSearch.Show();
 		}
 
-		public void setFocusOnAccount()
-		{
-			txtAccount.Select();
-		}
-
 		// The expiry combo the segment and enable logic speak of is the expiry control itself.
 		private ExpiryDateControl.ExpiryDateControl cmbExpiryDate
 		{
