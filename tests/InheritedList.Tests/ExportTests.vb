@@ -44,8 +44,8 @@ Public Class ExportTests
             End While
             Assert.True(lobjExport.IsDisposed, "the export screen closes when done")
         Finally
-            lobjExport.Dispose()
-            lobjOwner.Dispose()
+            DisposeForm(lobjExport)
+            DisposeForm(lobjOwner)
         End Try
         Return Directory.GetFiles(mstrFolder).Single()
     End Function

@@ -87,7 +87,7 @@ Public Class ListViewTests
             lobjClick.Invoke(lobjList, {New ColumnClickEventArgs(1)})
             Assert.Equal({"SBIN", "TCS", "INFY", ""}, Column(lobjList, 0))
         Finally
-            lobjForm.Dispose()
+            DisposeForm(lobjForm)
         End Try
     End Sub
 
@@ -102,7 +102,7 @@ Public Class ListViewTests
             Assert.Equal({"TCS", "INFY"}, lobjChecked.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
             Assert.Equal({0, 1}, lobjList.CheckedIndices.ToArray())
         Finally
-            lobjForm.Dispose()
+            DisposeForm(lobjForm)
         End Try
     End Sub
 
@@ -122,7 +122,7 @@ Public Class ListViewTests
             lobjList.RemoveObjectAt(0)
             Assert.Equal({"TCS", "INFY"}, Column(lobjList, 0))
         Finally
-            lobjForm.Dispose()
+            DisposeForm(lobjForm)
         End Try
     End Sub
 

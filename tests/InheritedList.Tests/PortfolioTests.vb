@@ -80,7 +80,7 @@ Public Class PortfolioTests
             Assert.Equal({"RELIANCE", "TCS"}, lobjDetails.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(2).Text).ToArray())
             Assert.Contains("ListArbitragePortfolioDetail?APDAPID=1&LoginKey=k1&ThickClient=Y", mobjRequests)
         Finally
-            lobjForm.Dispose()
+            DisposeForm(lobjForm)
         End Try
     End Sub
 
