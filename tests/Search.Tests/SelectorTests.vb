@@ -30,6 +30,14 @@ Public Class SelectorTests
             Assert.Equal("5800", lctlSelector.DisplayStrikePrice)
             Assert.Equal("CE", lctlSelector.OptionType)
             Assert.Equal(35004L, lctlSelector.CurrentContract.Token)
+
+            ' A future has no strike: the masters' -1 leaves the strike blank.
+            lctlSelector.InstrumentName = "FUTIDX"
+            lctlSelector.Symbol = "NIFTY"
+            lctlSelector.ExpiryDate = "24-Feb-2011"
+            lctlSelector.PopulateCurrentToken()
+            Assert.Equal("-1", lctlSelector.ActualStrikePrice)
+            Assert.Equal(35002L, lctlSelector.CurrentContract.Token)
         Finally
             lfrmHost.Dispose()
         End Try

@@ -2076,10 +2076,11 @@ Namespace UtilitiesHelper
                         objMyContractFieldInfoName = _
                                     mobjMyContractFieldController.GetMyContractFieldNames(CInt(pintExchangeId), CInt(pstrMarketId))
 
-                        ' This division reverses GetActualStrikePrice for non-currency markets. On
-                        ' an integer column SQLite's integer division drops the remainder, so 1250
-                        ' gives 12.
-                        lstrQry = "SELECT DISTINCT ( " + objMyContractFieldInfoName.StrikePrice + " / 100 ) FROM " + objMyContractFieldInfoName.TableName
+                        ' This division reverses GetActualStrikePrice for non-currency markets. It
+                        ' divides by 100.0, so an integer column keeps the remainder (1250 gives
+                        ' 12.5) and a future's -1 stays below zero (-0.01), which the selectors
+                        ' show as no strike.
+                        lstrQry = "SELECT DISTINCT ( " + objMyContractFieldInfoName.StrikePrice + " / 100.0 ) FROM " + objMyContractFieldInfoName.TableName
                         lstrQry = lstrQry & " WHERE 1 = 1 "
                         ' A blank instrument (the option chain asks so) takes every instrument.
                         If If(pstrInstrumentName, "").Trim.Length > 0 Then
