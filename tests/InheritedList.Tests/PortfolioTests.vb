@@ -84,4 +84,33 @@ Public Class PortfolioTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub MappingFetchesBothPortfoliosAndTheirCashAndFuturePrices()
+        Const COLUMNS As String = "~Symbol|Series|Qty|Weightage|Cash Price|Future Price|Buy Price|Sell Price|Actual Lot|Lot|Expiry|Type|SecurityKey" &
+                                  "~SLA0|SLA0|SRN0|SRN0|SRN0|SRN0|SRN0|SRN0|SRN0|SRN0|SLA0|SRN0|SLA0~60|40|40|40|60|60|60|60|40|40|60|30|80~1|2|3|4|5|6|7|8|9|10|11|12|13"
+        mobjReplies("ListArbitragePortfolio") = "0||2~APID|APNAME|APFUTURELEG~1|NIFTY ARB|2~2|BANK ARB|1"
+        mobjReplies("ListArbitrageTransaction?APDAPID=1") = "0||1|13|-1" & COLUMNS & "~NIFTY|EQ|50|100|0|0|0|0|1|50|30DEC|2|C1,F1"
+        mobjReplies("ListArbitrageTransaction?APDAPID=2") = "0||1|13|-1" & COLUMNS & "~SBIN|EQ|100|100|0|0|0|0|1|100|30DEC|1|C2,F2"
+        mobjReplies("ListCashAndFuturePrice") = "0||4~C1|100,99,101~F1|102,101.5,102.5~C2|600,599,601~F2|603,602,604"
+
+        Dim lobjForm As New Portfolio.frmPortfolioMapping(GetDataForStocks.GetInstance())
+        Try
+            lobjForm.Show()
+            CType(lobjForm.Controls.Find("cboPortfolios1", True)(0), ComboBox).SelectedIndex = 0
+            CType(lobjForm.Controls.Find("cboPortfolios2", True)(0), ComboBox).SelectedIndex = 1
+            CType(lobjForm.Controls.Find("btnFetchPortfolioDetails", True)(0), Button).PerformClick()
+            CType(lobjForm.Controls.Find("btnFatchPrices", True)(0), Button).PerformClick()
+
+            Dim lobjFirst = CType(lobjForm.Controls.Find("lstPortfolio1", True)(0), ListView).Items(0)
+            Dim lobjSecond = CType(lobjForm.Controls.Find("lstPortfolio2", True)(0), ListView).Items(0)
+            ' Cash price from the cash token; future, buy and sell from the future token.
+            Assert.Equal({"100", "102", "101.5", "102.5"}, {4, 5, 6, 7}.Select(Function(c) lobjFirst.SubItems(c).Text).ToArray())
+            Assert.Equal({"600", "603", "602", "604"}, {4, 5, 6, 7}.Select(Function(c) lobjSecond.SubItems(c).Text).ToArray())
+            Dim lstrTokens As String = mobjRequests.Single(Function(r) r.StartsWith("ListCashAndFuturePrice?")).Split("&"c)(0)
+            Assert.Equal({"C1", "C2", "F1", "F2"}, Uri.UnescapeDataString(lstrTokens.Substring(lstrTokens.IndexOf("=") + 1)).Split(","c).OrderBy(Function(t) t).ToArray())
+        Finally
+            DisposeForm(lobjForm)
+        End Try
+    End Sub
+
 End Class
