@@ -1,0 +1,309 @@
+Imports Constants
+Imports Constants.General
+Imports Infrastructure
+Imports System.Threading
+
+''' <summary>
+''' The session's threads: the connection to the broadcast (a socket, or polling over HTTP when the
+''' ports file says BROADCASTOVERHTTP=Y), the heartbeat that reconnects a dropped socket, and the two
+''' message pumps that hand broadcast and order/trade messages to the open screens.
+''' </summary>
+Partial Public Class frmMDI
+
+    Private Const TIME_MESSAGE_CODE As String = "74"
+    Private Const INDEX_MESSAGE_CODE As String = "72"
+    Private Const HEARTBEAT_INTERVAL As Integer = 5000
+    Private Const HTTP_POLL_INTERVAL As Integer = 1000
+
+    Private mobjBroadcastQueue As Queue = Queue.Synchronized(New Queue)
+    Private mobjInteractiveQueue As Queue = Queue.Synchronized(New Queue)
+    Private mblnStopThreads As Boolean
+
+    Private Function NewThread(ByVal pobjStart As ThreadStart, ByVal pstrName As String) As Thread
+        Dim lobjThread As New Thread(pobjStart)
+        lobjThread.Name = pstrName
+        lobjThread.IsBackground = True
+        lobjThread.Start()
+        Return lobjThread
+    End Function
+
+    Private Sub StartThreads()
+        mblnStopThreads = False
+        gblnStopHTTPThread = False
+        mobjBroadcastQueue.Clear()
+        mobjInteractiveQueue.Clear()
+        gobjBroadCastMessagePumpThread = NewThread(AddressOf BroadcastMessagePump, "Broadcast message pump")
+        gobjInteractiveMessagePumpThread = NewThread(AddressOf InteractiveMessagePump, "Interactive message pump")
+        gobjConnectThread = NewThread(AddressOf ConnectToBroadcast, "Connect")
+        gobjHBThread = NewThread(AddressOf HeartBeat, "Heartbeat")
+    End Sub
+
+    ''' <summary>Stops every session thread and closes the broadcast socket.</summary>
+    Private Sub StopThreads()
+        mblnStopThreads = True
+        gblnStopHTTPThread = True
+        CloseBroadcastSocket()
+        For Each lobjThread As Thread In New Thread() {gobjConnectThread, gobjConnectOverHTTP, gobjHBThread, gobjBroadCastMessagePumpThread, gobjInteractiveMessagePumpThread}
+            If lobjThread IsNot Nothing AndAlso lobjThread IsNot Thread.CurrentThread Then lobjThread.Join(3000)
+        Next
+        gobjConnectThread = Nothing
+        gobjConnectOverHTTP = Nothing
+        gobjHBThread = Nothing
+        gobjBroadCastMessagePumpThread = Nothing
+        gobjInteractiveMessagePumpThread = Nothing
+        SetConnectionStatus("Disconnected")
+    End Sub
+
+    Public Sub Reconnect()
+        If Not mblnSessionStarted Then Return
+        StopThreads()
+        StartThreads()
+    End Sub
+
+    Public Sub Disconnect()
+        StopThreads()
+    End Sub
+
+    Private Sub SetConnectionStatus(ByVal pstrStatus As String)
+        If Me.IsDisposed Then Return
+        If Me.InvokeRequired Then
+            Try
+                Me.BeginInvoke(New System.Action(Of String)(AddressOf SetConnectionStatus), pstrStatus)
+            Catch ex As Exception
+            End Try
+            Return
+        End If
+        sbpConnection.Text = pstrStatus
+    End Sub
+
+#Region "Connection"
+
+    Private Sub ConnectToBroadcast()
+        If gblnBroadcastOverHTTP Then
+            gblnConnectOnHTTP = True
+            gobjConnectOverHTTP = NewThread(AddressOf PollBroadcastOverHTTP, "Broadcast over HTTP")
+        Else
+            gblnConnectOnHTTP = False
+            ConnectBroadcastSocket()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Opens the broadcast socket (BROADCASTSERVERIP "host:port"), names the session with the
+    ''' CONNECT message and subscribes what the open screens show.
+    ''' </summary>
+    Private Function ConnectBroadcastSocket() As Boolean
+        Dim lstrAddress As String = If(gstrBroadcastServerIP, "").Split(","c)(0).Trim
+        Dim lintColon As Integer = lstrAddress.LastIndexOf(":"c)
+        Dim lintPort As Integer
+        If lintColon <= 0 OrElse Not Integer.TryParse(lstrAddress.Substring(lintColon + 1), lintPort) Then
+            Logger.WriteLog("Broadcast server address has no port : " & lstrAddress)
+            SetConnectionStatus("Not connected")
+            Return False
+        End If
+        Dim lobjSocket As New SocketConnection.SocketHelper(lstrAddress.Substring(0, lintColon), lintPort, SocketCompressionType)
+        AddHandler lobjSocket.MessageArrived, AddressOf BroadcastSocketMessageArrived
+        If Not lobjSocket.Connect() Then
+            SetConnectionStatus("Not connected")
+            Return False
+        End If
+        gobjReceiveSocket = lobjSocket
+        gobjHBSocket = lobjSocket
+        lobjSocket.send(GetConnectMessage(), False)
+        For Each lstrMessage As String In SubscriptionMessages()
+            SendMessagesOverSocket(lstrMessage)
+        Next
+        gblnConnectedToServerEntered = True
+        SetConnectionStatus("Connected")
+        Return True
+    End Function
+
+    Private Function SubscriptionMessages() As List(Of String)
+        Dim lobjMessages As New List(Of String)
+        Try
+            lobjMessages.AddRange(GetOpenMWMessage())
+            lobjMessages.AddRange(GetOpenMBPMessage())
+            lobjMessages.AddRange(GetConcizeIndexMessageString(True))
+            lobjMessages.AddRange(GetOpenIndexFormMessage())
+        Catch ex As Exception
+            Logger.WriteLog("Error collecting subscriptions : " & ex.Message)
+        End Try
+        Return lobjMessages
+    End Function
+
+    Private Sub CloseBroadcastSocket()
+        Dim lobjSocket As SocketConnection.SocketHelper = gobjReceiveSocket
+        gobjReceiveSocket = Nothing
+        gobjHBSocket = Nothing
+        If lobjSocket IsNot Nothing Then
+            RemoveHandler lobjSocket.MessageArrived, AddressOf BroadcastSocketMessageArrived
+            lobjSocket.Disconnect()
+        End If
+    End Sub
+
+    Private Sub BroadcastSocketMessageArrived(ByVal sender As Object, ByVal e As SocketConnection.MessageArrivedEventArgs)
+        QueueMessage(e.MessageString)
+    End Sub
+
+    ''' <summary>
+    ''' Polls the broadcast servlet: each poll sends CONNECT and every open subscription
+    ''' (SendAllMessagesOverHTTP) and the reply "0|time|n~message~message..." brings the messages.
+    ''' </summary>
+    Private Sub PollBroadcastOverHTTP()
+        While Not mblnStopThreads AndAlso Not gblnStopHTTPThread
+            Try
+                Dim lobjDone As New ManualResetEvent(False)
+                Dim lobjHelper As New HTTPRequestHelper.HTTPHelper
+                lobjHelper.TimeOut = gintHTTPTimeOut
+                AddHandler lobjHelper.OnHTTPResponseCompleted, Sub(pstrResponse As String)
+                                                                   ReceiveHTTPBroadcast(pstrResponse)
+                                                                   lobjDone.Set()
+                                                               End Sub
+                If SendAllMessagesOverHTTP(lobjHelper) Is Nothing Then lobjDone.WaitOne(Math.Max(gintHTTPTimeOut, HTTP_POLL_INTERVAL))
+            Catch ex As Exception
+                Logger.WriteLog("Error in broadcast over HTTP : " & ex.Message)
+            End Try
+            Thread.Sleep(HTTP_POLL_INTERVAL)
+        End While
+    End Sub
+
+    Private Sub ReceiveHTTPBroadcast(ByVal pstrResponse As String)
+        If String.IsNullOrEmpty(pstrResponse) Then Return
+        Dim lstrRecords() As String = pstrResponse.Split(New Char() {"~"c})
+        Dim lstrStatus() As String = lstrRecords(0).Split("|"c)
+        If lstrStatus(0) <> SUCCESS_FLAG Then
+            SetConnectionStatus(If(lstrStatus.Length > 1, lstrStatus(1), "Not connected"))
+            Return
+        End If
+        SetConnectionStatus("Connected")
+        For lintIndex As Integer = 1 To lstrRecords.Length - 1
+            QueueMessage(lstrRecords(lintIndex))
+        Next
+    End Sub
+
+    ''' <summary>Order and trade streams go to the interactive pump, everything else to the broadcast pump.</summary>
+    Private Sub QueueMessage(ByVal pstrMessage As String)
+        If String.IsNullOrEmpty(pstrMessage) Then Return
+        Dim lstrCode As String = pstrMessage.Split("|"c)(0).Trim
+        If lstrCode = MessageIdentifiers.MESSAGE_ORDER_STREAM OrElse lstrCode = MessageIdentifiers.MESSAGE_TRADE_STREAM Then
+            mobjInteractiveQueue.Enqueue(pstrMessage)
+        Else
+            mobjBroadcastQueue.Enqueue(pstrMessage)
+        End If
+    End Sub
+
+    ''' <summary>Reconnects a dropped broadcast socket while the session runs.</summary>
+    Private Sub HeartBeat()
+        While Not mblnStopThreads
+            Thread.Sleep(HEARTBEAT_INTERVAL)
+            If mblnStopThreads OrElse gblnConnectOnHTTP Then Continue While
+            If gobjReceiveSocket Is Nothing OrElse Not gobjReceiveSocket.ConnectedToServer Then
+                SetConnectionStatus("Reconnecting")
+                If gblnUseForceFullReconnect Then
+                    CloseBroadcastSocket()
+                    ConnectBroadcastSocket()
+                End If
+            End If
+        End While
+    End Sub
+
+#End Region
+
+#Region "Message pumps"
+
+    Private Sub BroadcastMessagePump()
+        While Not mblnStopThreads
+            If mobjBroadcastQueue.Count > 0 Then
+                Dim lstrMessage As String = CStr(mobjBroadcastQueue.Dequeue())
+                Try
+                    DispatchBroadcast(lstrMessage)
+                Catch ex As Exception
+                    Logger.WriteLog("Error in broadcast pump : " & ex.Message)
+                End Try
+            Else
+                Thread.Sleep(Math.Max(gintSocketPoolFreqBroadcast, 10))
+            End If
+        End While
+    End Sub
+
+    Private Sub InteractiveMessagePump()
+        While Not mblnStopThreads
+            If mobjInteractiveQueue.Count > 0 Then
+                Dim lstrMessage As String = CStr(mobjInteractiveQueue.Dequeue())
+                Try
+                    If Not Me.IsDisposed Then Me.Invoke(New System.Action(Of String)(AddressOf DispatchInteractive), lstrMessage)
+                Catch ex As Exception
+                    Logger.WriteLog("Error in interactive pump : " & ex.Message)
+                End Try
+            Else
+                WriteNetPosInsertQueue()
+                Thread.Sleep(Math.Max(gintSocketPoolFreqInteractive, 10))
+            End If
+        End While
+    End Sub
+
+    ''' <summary>Hands a broadcast message to the alert controller and to the screens that show its kind.</summary>
+    Private Sub DispatchBroadcast(ByVal pstrMessage As String)
+        If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.AddBroadcast(pstrMessage)
+        Dim lstrFields() As String = pstrMessage.Split("|"c)
+        Select Case lstrFields(0).Trim
+            Case TIME_MESSAGE_CODE
+                If lstrFields.Length > 1 Then BeginInvoke(New System.Action(Sub() sbpTime.Text = lstrFields(1)))
+            Case INDEX_MESSAGE_CODE
+                BeginInvoke(New System.Action(Of String)(AddressOf UpdateIndices), pstrMessage)
+            Case MessageIdentifiers.MESSAGE_MARKET_WATCH_TEXT
+                For Each lfrmMW As frmMultiLegMW In gfrmMarketWatch.ToArray
+                    If lfrmMW IsNot Nothing AndAlso Not lfrmMW.IsDisposed Then lfrmMW.MessageArrived(pstrMessage)
+                Next
+                If gfrmOnlineMTMPL IsNot Nothing AndAlso Not gfrmOnlineMTMPL.IsDisposed Then gfrmOnlineMTMPL.UpdateOnlineMTM(pstrMessage)
+                If gobjfrmQuoteStrategies IsNot Nothing AndAlso Not gobjfrmQuoteStrategies.IsDisposed Then gobjfrmQuoteStrategies.UpdateLTP(pstrMessage)
+                For Each lfrmChild As Form In ChildScreens()
+                    If TypeOf lfrmChild Is frmListNetPosition Then CType(lfrmChild, frmListNetPosition).UpdateMTM(pstrMessage)
+                Next
+            Case MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_TEXT
+                If gobjfrmQuoteStrategies IsNot Nothing AndAlso Not gobjfrmQuoteStrategies.IsDisposed Then gobjfrmQuoteStrategies.ReceiveMBP_Message(pstrMessage)
+        End Select
+    End Sub
+
+    Private Function ChildScreens() As Form()
+        If Me.IsDisposed Then Return New Form() {}
+        If Me.InvokeRequired Then Return CType(Me.Invoke(New Func(Of Form())(AddressOf ChildScreens)), Form())
+        Return Me.MdiChildren.Concat(Me.OwnedForms).ToArray
+    End Function
+
+    ''' <summary>Index message 72 (name in field 4, value 5, change 10): the masters' index and its tiles.</summary>
+    Private Sub UpdateIndices(ByVal pstrMessage As String)
+        Dim lstrFields() As String = pstrMessage.Split("|"c)
+        If lstrFields.Length < 6 OrElse gobjUtilityScript Is Nothing OrElse gobjUtilityScript.gobjIndicesByName Is Nothing Then Return
+        Dim lobjIndice As Utilities.UtilitiesHelper.Indices = TryCast(gobjUtilityScript.gobjIndicesByName(lstrFields(4).Trim.ToUpper), Utilities.UtilitiesHelper.Indices)
+        If lobjIndice Is Nothing Then Return
+        lobjIndice.Value = lstrFields(5)
+        If lstrFields.Length > 10 Then lobjIndice.ChangeValue = lstrFields(10)
+        For Each lobjControl As Control In pnlIndicesContainer.Controls
+            If TypeOf lobjControl Is IndexInfoControl Then CType(lobjControl, IndexInfoControl).UpdateIndexControl(lobjIndice)
+        Next
+        If gobjfrmIndices IsNot Nothing AndAlso Not gobjfrmIndices.IsDisposed AndAlso gobjfrmIndices.Visible Then gobjfrmIndices.MessageArrived(pstrMessage)
+    End Sub
+
+    ''' <summary>An order (50) or trade (51) message: the broadcast line, the ticker and the screens that follow the streams.</summary>
+    Private Sub DispatchInteractive(ByVal pstrMessage As String)
+        Dim lobjRecord As New RecordSplitter.RecordHelper(pstrMessage)
+        Dim lstrCode As String = lobjRecord.getField(0, 0)
+        Dim lstrBuySell As String = If(lobjRecord.numberOfFields(0) > 7, lobjRecord.getField(0, 7), "")
+        If lstrCode = MessageIdentifiers.MESSAGE_ORDER_STREAM Then
+            If gblnShowOrderSent Then OrderSentShowBroadCastMsg("Order " & lobjRecord.getField(0, 8) & " " & lobjRecord.getField(0, 1) & " " & lobjRecord.getField(0, 55) & " " & lobjRecord.getField(0, 10) & " @ " & lobjRecord.getField(0, 15), lstrBuySell)
+        Else
+            OrderSentShowBroadCastMsg("Trade " & lobjRecord.getField(0, 8) & " " & lobjRecord.getField(0, 36) & " " & lobjRecord.getField(0, 9) & " @ " & lobjRecord.getField(0, 10), lstrBuySell)
+            If mobjTradeTickerController IsNot Nothing Then mobjTradeTickerController.SetMessageOnTicker(pstrMessage)
+            If gblnBeepOnTrade Then Microsoft.VisualBasic.Interaction.Beep()
+        End If
+        If gobjfrmQuoteStrategies IsNot Nothing AndAlso Not gobjfrmQuoteStrategies.IsDisposed Then gobjfrmQuoteStrategies.AutoRefresh(lobjRecord)
+        For Each lfrmChild As Form In ChildScreens()
+            If TypeOf lfrmChild Is frmListActivityLog Then CType(lfrmChild, frmListActivityLog).RunTimeUpdate(New RecordSplitter.RecordHelper(pstrMessage))
+            If lstrCode = MessageIdentifiers.MESSAGE_TRADE_STREAM AndAlso TypeOf lfrmChild Is frmAdminMarginSummary Then CType(lfrmChild, frmAdminMarginSummary).AutoRefresh(New RecordSplitter.RecordHelper(pstrMessage))
+        Next
+    End Sub
+
+#End Region
+
+End Class

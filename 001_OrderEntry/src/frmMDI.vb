@@ -1,0 +1,740 @@
+Imports CommonDialog
+Imports Constants
+Imports Constants.General
+Imports Infrastructure
+Imports System.IO
+
+''' <summary>
+''' The main window: an MDI container with the program's menu, the indices strip, the message board
+''' and broadcast line, the status bar and the trade ticker. It asks for the connection profile and
+''' the login, then opens the session (local databases, settings, key map, threads).
+''' </summary>
+Public Class frmMDI
+    Implements IMessageFilter
+
+    ''' <summary>Raised after a partial (delta) download so the open books reload from the local database.</summary>
+    Public Event RefreshTradeBookAfterPartialDownload()
+    Public Event RefreshNetPositionBookAfterPartialDownload()
+    Public Event RefreshActivityLogAfterPartialDownload()
+
+    Private mobjTradeTickerController As TradeTickerController
+    Private mdteLastActivity As Date = Date.Now
+    Private mblnSessionStarted As Boolean
+    Private mobjNetPosInsertQueue As Queue = Queue.Synchronized(New Queue)
+
+    Public Sub New()
+        InitializeComponent()
+        Me.Text = gstrMyTitle
+        ' Screens open as children of this window unless the user turns it off from the Window menu.
+        gblnMDIChild = True
+        BuildMenu()
+        Application.AddMessageFilter(Me)
+    End Sub
+
+#Region "Start: connection settings, login, session"
+
+    Private Sub ReadConnectionSettings()
+        getCurrSettingsFile()
+        ReadSettingsInGlobalVars()
+        ReadPortsInGlobalVar()
+    End Sub
+
+    ''' <summary>Shows the connection settings and reads back what was saved.</summary>
+    Public Sub ShowConnectionSettings(ByVal pobjOwner As IWin32Window)
+        Using lfrmConnection As New frmSetConnection
+            lfrmConnection.ShowDialog(pobjOwner)
+        End Using
+        ReadConnectionSettings()
+    End Sub
+
+    ''' <summary>
+    ''' The connection profile (asked for when none is saved or a value is missing), then the login.
+    ''' Returns False when the login is cancelled.
+    ''' </summary>
+    Public Function ShowLogin() As Boolean
+        If Not File.Exists(CURRENT_SETTINGS_FILE) Then ShowConnectionSettings(Nothing)
+        ReadConnectionSettings()
+        Dim lstrMissing As String = CheckIfAllConnectionValuesAvaiable()
+        If lstrMissing.Length > 0 Then
+            MyMessage.Show(lstrMissing, gstrMyTitle, "Connection Settings", CustomDialogIcons.Exclamation)
+            ShowConnectionSettings(Nothing)
+        End If
+
+        gobjMyCustomSetting.BeforeLogin(Me)
+        Using lfrmLogin As New frmLogin
+            If lfrmLogin.ShowDialog() <> DialogResult.OK Then Return False
+        End Using
+        StartSession()
+        Return True
+    End Function
+
+    ''' <summary>Everything that follows a good login: menu rights, local databases, settings, key map, strips and threads.</summary>
+    Public Sub StartSession()
+        gobjMyCustomSetting.AfterLogin(Me)
+        Me.Text = gstrMyTitle & " - " & gobjUtilityLoginDetails.UserLoginId
+        sbpUser.Text = gobjUtilityLoginDetails.UserLoginId
+        gobjUtilityEMS = gobjBusinessLogic.EMS
+        gblnTerminalLocked = False
+        mdteLastActivity = Date.Now
+
+        OpenLocalDatabases()
+        InitializeAdminJunior()
+        GetGlobalSettings()
+        GetUserSettings()
+        Try
+            gobjKeyMapController = New KeyMaps.KeyMapController(gobjUtilityLoginDetails.UserId, gstrMyTitle)
+            GUI.cmpForm.FormsHash = gobjKeyMapController.FormHash
+            GUI.cmpForm.FormColumnHash = gobjKeyMapController.FormColumnHash
+        Catch ex As Exception
+            gobjKeyMapController = Nothing
+            Logger.WriteLog("Key map not loaded : " & ex.Message)
+        End Try
+        Try
+            Dim lobjMenuData As New MenuDataAccess(gobjUtilityLoginDetails.UserId)
+            lobjMenuData.AssignShortCuts()
+        Catch ex As Exception
+            Logger.WriteLog("Menu short cuts not loaded : " & ex.Message)
+        End Try
+
+        mobjTradeTickerController = New TradeTickerController(sbarTradeTicker)
+        RefreshIndicesCollection()
+        LoadIndicesStrip()
+        SetLockTerminal()
+        CheckAndStartDirectBcastProcess()
+        InitializeServerSocket()
+        StartThreads()
+        mblnSessionStarted = True
+    End Sub
+
+    ''' <summary>The masters, screens, user settings, transaction and market-watch stores; a store that is missing is logged and left closed.</summary>
+    Private Sub OpenLocalDatabases()
+        ConnectToSQLLiteMasters()
+        ConnectToSQLLiteScreens()
+        Try
+            Utilities.LocalDbUtility.OpenDatabase(gobjGlobalUserScreeFieldsConnection, DATABASE_USER_SCREEN_FIELDS, False)
+            Utilities.LocalDbUtility.OpenUserSpecificDatabase(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId, DATABASE_USER_SCREEN_FIELDS, False)
+        Catch ex As Exception
+            Logger.WriteLog("User screen fields database not opened : " & ex.Message)
+        End Try
+        Try
+            Utilities.LocalDbUtility.OpenUserSpecificDatabase(gobjUserTransConn, gobjUtilityLoginDetails.UserId, DATABASE_TRANSACTION, False)
+        Catch ex As Exception
+            Logger.WriteLog("Transaction database not opened : " & ex.Message)
+        End Try
+        gobjMarketWatchColl = LDB.LocalMarketWatch.MarketWatch.GetMarketWatches(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId)
+        If gobjMarketWatchColl Is Nothing Then gobjMarketWatchColl = New LDB.LocalMarketWatch.MarketWatchCollection
+        gintNumberOfMarketWatch = gobjMarketWatchColl.Count
+    End Sub
+
+    ''' <summary>Ends the session: threads, sockets and helper processes stop, settings are saved, databases close.</summary>
+    Public Sub EndSession()
+        If Not mblnSessionStarted Then Return
+        mblnSessionStarted = False
+        StopThreads()
+        If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.StopBroadcastPump = True
+        gobjUserAlertController = Nothing
+        If gobjServerSocket IsNot Nothing Then
+            Try
+                gobjServerSocket.DisconnectSocket()
+            Catch ex As Exception
+            End Try
+        End If
+        Try
+            SaveUserSettings()
+            saveLastLoggedUser()
+        Catch ex As Exception
+            Logger.WriteLog("Error saving settings on log out : " & ex.Message)
+        End Try
+        KillDirectBcastProcess()
+        CloseChartExe()
+        For Each lfrmChild As Form In Me.MdiChildren
+            lfrmChild.Close()
+        Next
+        gfrmMarketWatch.Clear()
+        pnlIndicesContainer.Controls.Clear()
+        SetGlobalValuesToDefault()
+        sbpUser.Text = ""
+    End Sub
+
+    ''' <summary>Logs out on the server and ends the session; then either asks for a new login or closes.</summary>
+    Friend Sub LogOut(ByVal penmMode As LOG_OUT)
+        If penmMode <> LOG_OUT.BEFORE_LOGIN AndAlso mblnSessionStarted Then
+            Dim lstrNames() As String = {"", ""}
+            Dim lstrValues() As String = {"", ""}
+            GetDataFromServer("Logout", lstrNames, lstrValues)
+        End If
+        EndSession()
+        If penmMode = LOG_OUT.AFTER_LOGIN_SHOW_LOGIN OrElse penmMode = LOG_OUT.AFTER_LOGIN_EXIT_ELSE_LOGIN Then
+            Me.Hide()
+            If ShowLogin() Then
+                Me.Show()
+                Return
+            End If
+        End If
+        gblnMDIClosing = True
+        Me.Close()
+    End Sub
+
+    Private Sub frmMDI_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        gblnMDIClosing = True
+        EndSession()
+        Application.RemoveMessageFilter(Me)
+    End Sub
+
+#End Region
+
+#Region "Lock terminal"
+
+    ''' <summary>Any key or mouse press counts as activity for the lock and log-out intervals.</summary>
+    Public Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+        Select Case m.Msg
+            Case &H100, &H104, &H201, &H204, &H207
+                mdteLastActivity = Date.Now
+        End Select
+        Return False
+    End Function
+
+    ''' <summary>Applies the lock interval and log-out time of the connection settings.</summary>
+    Public Sub SetLockTerminal()
+        tmrLockTerminal.Enabled = mblnSessionStarted OrElse gobjUtilityLoginDetails IsNot Nothing
+    End Sub
+
+    Private Sub tmrLockTerminal_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrLockTerminal.Tick
+        If Not mblnSessionStarted Then Return
+        Dim ldblIdle As Double = (Date.Now - mdteLastActivity).TotalMilliseconds
+        If glngLogOutInterval > 0 AndAlso ldblIdle >= glngLogOutInterval Then
+            tmrLockTerminal.Enabled = False
+            LogOut(LOG_OUT.AFTER_LOGIN_SHOW_LOGIN)
+        ElseIf glngLockInterval > 0 AndAlso ldblIdle >= glngLockInterval AndAlso Not gblnTerminalLocked Then
+            LockTerminal()
+        End If
+    End Sub
+
+    ''' <summary>Locks the terminal until the user's password is given again.</summary>
+    Public Sub LockTerminal()
+        If gblnTerminalLocked OrElse Not mblnSessionStarted Then Return
+        gblnTerminalLocked = True
+        Try
+            If Not gblnDoNotCloseMWonLock Then
+                For Each lfrmChild As Form In Me.MdiChildren
+                    lfrmChild.Hide()
+                Next
+            End If
+            Using lfrmLock As New frmLockTerminal
+                lfrmLock.ShowDialog(Me)
+            End Using
+        Finally
+            gblnTerminalLocked = False
+            mdteLastActivity = Date.Now
+            For Each lfrmChild As Form In Me.MdiChildren
+                lfrmChild.Show()
+            Next
+        End Try
+    End Sub
+
+#End Region
+
+#Region "Messages: broadcast line, message board, message panel"
+
+    ''' <summary>Shows an order message on the broadcast line in the side's colour and adds it to the message board.</summary>
+    Public Sub OrderSentShowBroadCastMsg(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New System.Action(Of String, String)(AddressOf OrderSentShowBroadCastMsg), pstrMessage, pstrBuySellIndicator)
+            Return
+        End If
+        txtBroadcast.Text = pstrMessage
+        Dim lstrColor As String = Nothing
+        If pstrBuySellIndicator = BUY_VALUE OrElse pstrBuySellIndicator = BUY Then
+            lstrColor = gstrBUYConfirmMsgColor
+        ElseIf pstrBuySellIndicator = SELL_VALUE OrElse pstrBuySellIndicator = SELL Then
+            lstrColor = gstrSELLConfirmMsgColor
+        End If
+        txtBroadcast.ForeColor = SystemColors.WindowText
+        If Not String.IsNullOrEmpty(lstrColor) Then
+            Try
+                txtBroadcast.ForeColor = ColorTranslator.FromHtml(lstrColor)
+            Catch ex As Exception
+                Try
+                    txtBroadcast.ForeColor = Color.FromArgb(CInt(lstrColor))
+                Catch
+                End Try
+            End Try
+        End If
+        AddMessageToMessageBoard(pstrMessage)
+    End Sub
+
+    Public Sub AddMessageToMessageBoard(ByVal pstrMessage As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New System.Action(Of String)(AddressOf AddMessageToMessageBoard), pstrMessage)
+            Return
+        End If
+        lstMessageBoard.Items.Insert(0, Date.Now.ToString("HH:mm:ss") & "  " & pstrMessage)
+        While lstMessageBoard.Items.Count > gMaxMessagesCount * 25
+            lstMessageBoard.Items.RemoveAt(lstMessageBoard.Items.Count - 1)
+        End While
+    End Sub
+
+    Public Sub ShowHideMsgPnl()
+        pnlMessages.Visible = Not pnlMessages.Visible
+    End Sub
+
+    Public Sub setFocusToOrdFormParent()
+        If Me.ActiveMdiChild IsNot Nothing Then
+            Me.ActiveMdiChild.Activate()
+        ElseIf gfrmActiveMarketWatch IsNot Nothing AndAlso Not gfrmActiveMarketWatch.IsDisposed Then
+            gfrmActiveMarketWatch.Activate()
+        Else
+            Me.Activate()
+        End If
+    End Sub
+
+#End Region
+
+#Region "Indices strip"
+
+    ''' <summary>The names of the masters' indices, sorted, for the strip's menus.</summary>
+    Public Sub RefreshIndicesCollection()
+        gobjSortedIndicesByName = New ArrayList
+        If gobjUtilityScript Is Nothing OrElse gobjUtilityScript.gobjIndicesByName Is Nothing Then Return
+        For Each lstrName As Object In gobjUtilityScript.gobjIndicesByName.Keys
+            gobjSortedIndicesByName.Add(CStr(lstrName))
+        Next
+        gobjSortedIndicesByName.Sort()
+    End Sub
+
+    ''' <summary>One tile for each index of the user's default indices (comma separated).</summary>
+    Private Sub LoadIndicesStrip()
+        pnlIndicesContainer.Controls.Clear()
+        If String.IsNullOrEmpty(gstrDefaultIndices) Then Return
+        For Each lstrIndex As String In gstrDefaultIndices.Split(","c)
+            If lstrIndex.Trim.Length = 0 Then Continue For
+            Dim lobjTile As New IndexInfoControl
+            lobjTile.IndiceNameTag = lstrIndex.Trim.ToUpper
+            pnlIndicesContainer.Controls.Add(lobjTile)
+        Next
+    End Sub
+
+    ''' <summary>The indices shown in the strip, comma separated (saved as the default indices).</summary>
+    Public Function GetIndicesByTag() As String
+        Dim lobjNames As New List(Of String)
+        For Each lobjControl As Control In pnlIndicesContainer.Controls
+            If TypeOf lobjControl Is IndexInfoControl AndAlso Not String.IsNullOrEmpty(CType(lobjControl, IndexInfoControl).IndiceNameTag) Then
+                lobjNames.Add(CType(lobjControl, IndexInfoControl).IndiceNameTag)
+            End If
+        Next
+        Return String.Join(",", lobjNames.ToArray)
+    End Function
+
+    Public WriteOnly Property SetIndicesFont() As Font
+        Set(ByVal value As Font)
+            IndexInfoControl.IndicesFont = value
+        End Set
+    End Property
+
+    ''' <summary>Docks the indices strip under the menu (False) or floats it in its own window (True).</summary>
+    Public Sub ShowFloatingIndicesPnl(ByVal pblnFloating As Boolean)
+        gblnFloatingIndices = pblnFloating
+        Dim lfrmFloating As Form = TryCast(pnlIndicesContainer.Parent, Form)
+        If pblnFloating Then
+            If lfrmFloating IsNot Nothing AndAlso lfrmFloating IsNot Me Then Return
+            Dim lfrmIndices As New Form With {.Text = "Indices", .FormBorderStyle = FormBorderStyle.SizableToolWindow, .Size = New Size(600, 80), .ShowInTaskbar = False}
+            Me.Controls.Remove(pnlIndicesContainer)
+            lfrmIndices.Controls.Add(pnlIndicesContainer)
+            AddHandler lfrmIndices.FormClosing, Sub(s, ev) ShowFloatingIndicesPnl(False)
+            Me.AddOwnedForm(lfrmIndices)
+            lfrmIndices.Show()
+        ElseIf lfrmFloating IsNot Nothing AndAlso lfrmFloating IsNot Me Then
+            lfrmFloating.Controls.Remove(pnlIndicesContainer)
+            Me.Controls.Add(pnlIndicesContainer)
+            pnlIndicesContainer.SendToBack()
+            If Not lfrmFloating.Disposing Then lfrmFloating.Dispose()
+        End If
+    End Sub
+
+    ''' <summary>The concise-index subscriptions of the indices shown in the strip.</summary>
+    Public Function GetConcizeIndexMessageString(ByVal pblnOpen As Boolean) As String()
+        Dim lobjMessages As New List(Of String)
+        If gobjUtilityScript Is Nothing OrElse gobjUtilityScript.gobjIndicesByName Is Nothing Then Return lobjMessages.ToArray
+        Dim lobjKeys As New List(Of String)
+        For Each lstrName As String In GetIndicesByTag().Split(","c)
+            Dim lobjIndice As Utilities.UtilitiesHelper.Indices = TryCast(gobjUtilityScript.gobjIndicesByName(lstrName.Trim.ToUpper), Utilities.UtilitiesHelper.Indices)
+            If lobjIndice IsNot Nothing Then lobjKeys.Add(lobjIndice.Key)
+        Next
+        If lobjKeys.Count > 0 Then
+            lobjMessages.Add(If(pblnOpen, "OPENCONCISEINDEX", "CLOSECONCISEINDEX") & "|" & gobjUtilityLoginDetails.UserId & "|" & gobjUtilityConnParameters.LoginKeyValue & "|" & String.Join("~", lobjKeys.ToArray))
+        End If
+        Return lobjMessages.ToArray
+    End Function
+
+#End Region
+
+#Region "Open screens"
+
+    ''' <summary>
+    ''' Whether a child of the type is open; with pblnActivate it is brought to the front, with
+    ''' pblnRestore a minimised one is restored, with pblnClose it is closed.
+    ''' </summary>
+    Public Function IsFormAlreadyOpen(ByVal pobjType As Type, ByVal pblnActivate As Boolean, ByVal pblnRestore As Boolean, ByVal pblnClose As Boolean) As Boolean
+        For Each lfrmOpen As Form In Me.MdiChildren.Concat(Me.OwnedForms)
+            If lfrmOpen.GetType Is pobjType AndAlso Not lfrmOpen.IsDisposed Then
+                If pblnClose Then
+                    lfrmOpen.Close()
+                Else
+                    If pblnRestore AndAlso lfrmOpen.WindowState = FormWindowState.Minimized Then lfrmOpen.WindowState = FormWindowState.Normal
+                    If pblnActivate Then lfrmOpen.Activate()
+                End If
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' Opens the screen of the named type the program's way (GetFormFromString: the open one, or a
+    ''' new MDI child / owned window) and shows it.
+    ''' </summary>
+    Public Function OpenScreen(ByVal pstrFormTypeName As String) As Form
+        Dim lfrmScreen As Form = TryCast(GetFormFromString(pstrFormTypeName), Form)
+        If lfrmScreen Is Nothing Then Return Nothing
+        If Not gblnMDIChild AndAlso lfrmScreen.MdiParent Is Nothing AndAlso lfrmScreen.Owner Is Nothing Then lfrmScreen.Owner = Me
+        If TypeOf lfrmScreen Is GUI.cmpForm Then
+            Try
+                CType(lfrmScreen, GUI.cmpForm).SetFormDetails()
+            Catch ex As Exception
+                Logger.WriteLog("SetFormDetails of " & pstrFormTypeName & " : " & ex.Message)
+            End Try
+        End If
+        lfrmScreen.Show()
+        If lfrmScreen.WindowState = FormWindowState.Minimized Then lfrmScreen.WindowState = FormWindowState.Normal
+        lfrmScreen.Activate()
+        Return lfrmScreen
+    End Function
+
+    ''' <summary>Shows a screen kept in a global: the existing one when it is still open, else the new one made by pNew.</summary>
+    Private Function ShowKept(Of T As Form)(ByRef pfrmKept As T, ByVal pNew As Func(Of T)) As T
+        If pfrmKept Is Nothing OrElse pfrmKept.IsDisposed Then
+            pfrmKept = pNew()
+            If gblnMDIChild Then
+                pfrmKept.MdiParent = Me
+            Else
+                pfrmKept.Owner = Me
+            End If
+        End If
+        pfrmKept.Show()
+        If pfrmKept.WindowState = FormWindowState.Minimized Then pfrmKept.WindowState = FormWindowState.Normal
+        pfrmKept.Activate()
+        Return pfrmKept
+    End Function
+
+    Public Sub OpenOrderList(ByVal e As KeyEventArgs)
+        OpenBook("frmListOrders")
+    End Sub
+
+    Public Sub OpenTradeBook(ByVal e As KeyEventArgs)
+        OpenBook("frmListTrades")
+    End Sub
+
+    Public Sub OpenNetPosition(ByVal e As KeyEventArgs)
+        OpenBook("frmListNetPosition")
+    End Sub
+
+    ''' <summary>The books are kept in gfrmPopupWinColl by class name; an open one is brought forward.</summary>
+    Private Sub OpenBook(ByVal pstrFormTypeName As String)
+        Dim lfrmOpen As Form = TryCast(gfrmPopupWinColl(pstrFormTypeName), Form)
+        If lfrmOpen IsNot Nothing AndAlso Not lfrmOpen.IsDisposed Then
+            lfrmOpen.Show()
+            lfrmOpen.Activate()
+            Return
+        End If
+        OpenScreen(pstrFormTypeName)
+    End Sub
+
+    ''' <summary>The preferences; with pblnColorSettings the market-watch colour page is selected.</summary>
+    Public Sub OpenUserSettings(ByVal e As KeyEventArgs, Optional ByVal pblnColorSettings As Boolean = False)
+        Using lfrmSettings As New frmUserSettings
+            If pblnColorSettings Then
+                For Each lobjControl As Control In lfrmSettings.Controls
+                    If TypeOf lobjControl Is TabControl Then
+                        For Each lobjPage As TabPage In CType(lobjControl, TabControl).TabPages
+                            If lobjPage.Text.ToUpper.Contains("COLOR") OrElse lobjPage.Text.ToUpper.Contains("COLOUR") Then CType(lobjControl, TabControl).SelectedTab = lobjPage
+                        Next
+                    End If
+                Next
+            End If
+            lfrmSettings.ShowDialog(Me)
+        End Using
+    End Sub
+
+    Public Sub OpenKeyMappings(ByVal e As KeyEventArgs)
+        Using lfrmKeys As New KeyMaps.frmListShortCutKeys
+            lfrmKeys.ShowDialog(Me)
+        End Using
+        Try
+            gobjKeyMapController = New KeyMaps.KeyMapController(gobjUtilityLoginDetails.UserId, gstrMyTitle)
+        Catch ex As Exception
+            Logger.WriteLog("Key map not reloaded : " & ex.Message)
+        End Try
+    End Sub
+
+    Public Sub OpenAdminUserAlertMessages(ByVal e As KeyEventArgs)
+        Dim lfrmMessages As frmUserAlertMessages = CType(OpenScreen("frmUserAlertMessages"), frmUserAlertMessages)
+        If lfrmMessages IsNot Nothing Then lfrmMessages.setFormForAdminMessages()
+    End Sub
+
+    ''' <summary>The rights and limits of a user (pstrUserName is the login id to show).</summary>
+    Public Sub OpenRightLimits(ByVal e As KeyEventArgs, Optional ByVal pstrUserName As String = "")
+        Dim lfrmLimits As Form = OpenScreen("frmListRightLimits")
+        If lfrmLimits IsNot Nothing AndAlso pstrUserName.Length > 0 Then lfrmLimits.Text = lfrmLimits.Text & " - " & pstrUserName
+    End Sub
+
+    Public Sub OpenUploadBulkOrders(ByVal e As KeyEventArgs)
+        OpenScreen("frmUploadBulkOrders")
+    End Sub
+
+    Public Sub ShowMarketMovement(ByVal e As KeyEventArgs)
+        OpenScreen("frmListMarketByMovement")
+    End Sub
+
+    Public Sub ShowMarketByPrice(ByVal e As KeyEventArgs)
+        ShowKept(gfrmMarketByPrice, Function() New frmMarketByPrice)
+    End Sub
+
+    Public Sub ShowAuctionMarketByPrice(ByVal e As KeyEventArgs)
+        ShowKept(gfrmAuctionMBP, Function() New frmAuctionMBP)
+    End Sub
+
+#End Region
+
+#Region "Order entry from the selected contract"
+
+    Public Sub CMBuyOrder(ByVal e As KeyEventArgs)
+        OpenOrderEntry(SELRANEX_EQUITY_VALUE, BUY_VALUE)
+    End Sub
+
+    Public Sub CMSellOrder(ByVal e As KeyEventArgs)
+        OpenOrderEntry(SELRANEX_EQUITY_VALUE, SELL_VALUE)
+    End Sub
+
+    Public Sub FNOBuyOrder(ByVal e As KeyEventArgs)
+        OpenOrderEntry(SELRANEX_DERIVATIVE_VALUE, BUY_VALUE)
+    End Sub
+
+    Public Sub FNOSellOrder(ByVal e As KeyEventArgs)
+        OpenOrderEntry(SELRANEX_DERIVATIVE_VALUE, SELL_VALUE)
+    End Sub
+
+    Public Sub CommoditiesBuyOrder(ByVal e As KeyEventArgs)
+        OpenOrderEntry(SELRANEX_COMMODITIES_VALUE, BUY_VALUE)
+    End Sub
+
+    Public Sub CommoditiesSellOrder(ByVal e As KeyEventArgs)
+        OpenOrderEntry(SELRANEX_COMMODITIES_VALUE, SELL_VALUE)
+    End Sub
+
+    Public Sub CurrencyBuyOrder(ByVal e As KeyEventArgs)
+        OpenOrderEntry(SELRANEX_CURRENCY_VALUE, BUY_VALUE)
+    End Sub
+
+    Public Sub CurrencySellOrder(ByVal e As KeyEventArgs)
+        OpenOrderEntry(SELRANEX_CURRENCY_VALUE, SELL_VALUE)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the floating order window (kept in gfrmFloatingOrder, owned by this window) with an
+    ''' order for the contract selected in the market watch, or an empty one of the segment.
+    ''' </summary>
+    Private Sub OpenOrderEntry(ByVal pintSegment As Integer, ByVal pstrBuySell As String)
+        Dim lobjOrders As ArrayList
+        If pintSegment = SELRANEX_EQUITY_VALUE Then
+            Dim lstrExchange As String = If(gobjUtilityEMS IsNot Nothing, CStr(gobjUtilityEMS.GetExchangeId(gstrCMExchange)), gstrCMExchange)
+            lobjOrders = GetCurrentlySelectedScript(glngCMToken & "^" & lstrExchange & "^" & pintSegment, If(pstrBuySell = BUY_VALUE, 1, 2), 0, True, "", False)
+        Else
+            Dim lstrExchange As String = If(gobjUtilityEMS IsNot Nothing, CStr(gobjUtilityEMS.GetExchangeId(gstrFNOExchange)), gstrFNOExchange)
+            lobjOrders = GetCurrentlySelectedScript(glngFNOToken & "^" & lstrExchange & "^" & pintSegment, If(pstrBuySell = BUY_VALUE, 1, 2), 0, False, "", False)
+        End If
+        If gfrmFloatingOrder Is Nothing OrElse gfrmFloatingOrder.IsDisposed Then
+            gfrmFloatingOrder = New frmFloatingOrder
+            Me.AddOwnedForm(gfrmFloatingOrder)
+            gfrmFloatingOrder.SetMaxScreenBounds = gfrmFloatingOrder.ctlBuySellControl.Width
+            gfrmFloatingOrder.Show()
+        End If
+        If lobjOrders.Count > 0 Then
+            gfrmFloatingOrder.Addorder(lobjOrders)
+        Else
+            gfrmFloatingOrder.Show()
+            gfrmFloatingOrder.Activate()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The order of the contract named by the key ("token^exchangeId^marketId"): a cash order for
+    ''' the equity market, a derivatives order otherwise; pintTransaction 1 is buy, 2 sell.
+    ''' Returns an empty list when the contract isn't in the masters.
+    ''' </summary>
+    Public Function GetCurrentlySelectedScript(ByVal pstrKey As String, ByVal pintTransaction As Integer, ByVal plngVolume As Long, ByVal pblnCash As Boolean, ByVal pstrBackOfficeId As String, ByVal pblnSquareOff As Boolean) As ArrayList
+        Dim lobjOrders As New ArrayList
+        Try
+            Dim lstrParts() As String = pstrKey.Split("^"c)
+            If lstrParts.Length < 3 OrElse Not IsNumeric(lstrParts(0)) OrElse Not IsNumeric(lstrParts(1)) OrElse Not IsNumeric(lstrParts(2)) Then Return lobjOrders
+            Dim lintExchange As Integer = CInt(lstrParts(1)), lintMarket As Integer = CInt(lstrParts(2))
+            Dim llngToken As Long = CLng(lstrParts(0))
+            Dim lstrBuySell As String = If(pintTransaction = 2, SELL_VALUE, BUY_VALUE)
+            If lintMarket = SELRANEX_EQUITY_VALUE OrElse pblnCash Then
+                Dim lobjScript As Utilities.SecurityBase = gobjBusinessLogic.ScriptDetails.GetScript(lintExchange, llngToken, lintMarket)
+                If lobjScript Is Nothing Then Return lobjOrders
+                Dim lobjOrder As New OrderEntry.CashOrderInfo
+                lobjOrder.Exchange = CStr(lintExchange)
+                lobjOrder.Market = CStr(lintMarket)
+                lobjOrder.SecurityInfo = lobjScript
+                lobjOrder.Token = lobjScript.Id
+                lobjOrder.Symbol = lobjScript.Symbol
+                lobjOrder.Series = lobjScript.Series
+                lobjOrder.BuySellIndicator = lstrBuySell
+                If plngVolume > 0 Then lobjOrder.Volume = CStr(plngVolume)
+                If pstrBackOfficeId.Length > 0 Then lobjOrder.BackOfficeId = pstrBackOfficeId
+                lobjOrders.Add(lobjOrder)
+            Else
+                Dim lobjContract As Utilities.ContractBase = gobjBusinessLogic.ScriptDetails.GetScript(lintExchange, llngToken, lintMarket)
+                If lobjContract Is Nothing Then Return lobjOrders
+                Dim lobjOrder As New OrderEntry.DerivativesOrderInfo
+                lobjOrder.Exchange = CStr(lintExchange)
+                lobjOrder.Market = CStr(lintMarket)
+                lobjOrder.ContractInfo = lobjContract
+                lobjOrder.Token = llngToken
+                lobjOrder.BuySellIndicator = lstrBuySell
+                If plngVolume > 0 Then lobjOrder.Volume = CStr(plngVolume)
+                If pstrBackOfficeId.Length > 0 Then lobjOrder.BackOfficeId = pstrBackOfficeId
+                lobjOrders.Add(lobjOrder)
+            End If
+        Catch ex As Exception
+            Logger.WriteLog("Error in GetCurrentlySelectedScript : " & ex.Message)
+        End Try
+        Return lobjOrders
+    End Function
+
+    ''' <summary>The buy (1) or sell (2) price of the selected row of the active market watch.</summary>
+    Public Function GetCurrentlySelectedScriptPrice(ByVal pstrKey As String, ByVal pintSide As Integer) As String
+        If gfrmActiveMarketWatch Is Nothing OrElse gfrmActiveMarketWatch.IsDisposed Then Return "0"
+        Return gfrmActiveMarketWatch.GetPrice(If(pintSide = 1, "BUY", "SELL"), "", pstrKey)
+    End Function
+
+    ''' <summary>The last traded price of the selected row of the active market watch, for the protection-percentage check.</summary>
+    Public Function getLTPForProtectionPercn(ByVal pstrToken As String, ByVal pstrExchange As String, ByVal pstrMarket As String, ByVal pstrLegId As String) As Double
+        If gfrmActiveMarketWatch Is Nothing OrElse gfrmActiveMarketWatch.IsDisposed Then Return 0
+        Dim lstrLTP As String = gfrmActiveMarketWatch.GetLTP("", pstrToken & "^" & pstrExchange & "^" & pstrMarket)
+        Dim ldblLTP As Double
+        Double.TryParse(lstrLTP, ldblLTP)
+        Return ldblLTP
+    End Function
+
+#End Region
+
+#Region "Keys"
+
+    Public Sub frmMDI_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        If e.Handled Then Return
+        If CallKeyMappedFunction(e) Then e.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' Runs the menu command bound to the key in the user's key map (for the screen, else for this
+    ''' window). Returns True when a command ran.
+    ''' </summary>
+    Public Function CallKeyMappedFunction(ByVal e As KeyEventArgs, Optional ByVal pfrmCalledFrom As Form = Nothing) As Boolean
+        If gobjKeyMapController Is Nothing OrElse e Is Nothing Then Return False
+        Dim lobjMapping As KeyMaps.FormKeyMapping = Nothing
+        If pfrmCalledFrom IsNot Nothing Then lobjMapping = gobjKeyMapController.GetFormKeyCombination(pfrmCalledFrom.Name, CInt(e.KeyData))
+        If lobjMapping Is Nothing Then lobjMapping = gobjKeyMapController.GetFormKeyCombination(Me.Name, CInt(e.KeyData))
+        If lobjMapping Is Nothing Then Return False
+        Dim lobjAction As KeyMaps.ActionMaster = gobjKeyMapController.ActionMasterCollection.Find(Function(a) a.ActionID = lobjMapping.ActionCode)
+        If lobjAction Is Nothing Then Return False
+        Dim lobjItem As MenuItem = FindMenuItem(mnuMain.MenuItems, lobjAction.Name)
+        If lobjItem Is Nothing OrElse Not lobjItem.Enabled OrElse Not lobjItem.Visible Then Return False
+        lobjItem.PerformClick()
+        Return True
+    End Function
+
+#End Region
+
+#Region "Local database (net position and books after a delta download)"
+
+    ''' <summary>Writes a net-position row (message 82) to the transaction database and tells the open net-position books.</summary>
+    Public Sub insertDataIntoTables(ByVal pstrData As String, ByVal pstrMessageCode As String)
+        Try
+            If gobjUserTransConn Is Nothing Then Return
+            Dim lobjCommand As Finisar.SQLite.SQLiteCommand = gobjUserTransConn.CreateCommand()
+            lobjCommand.CommandText = "CREATE TABLE IF NOT EXISTS NetPositionMessages (MessageCode TEXT, Data TEXT, ReceivedAt TEXT)"
+            lobjCommand.ExecuteNonQuery()
+            lobjCommand.CommandText = "INSERT INTO NetPositionMessages (MessageCode, Data, ReceivedAt) VALUES (@Code, @Data, @ReceivedAt)"
+            For Each lobjValue As KeyValuePair(Of String, String) In New Dictionary(Of String, String) From {{"@Code", pstrMessageCode}, {"@Data", pstrData}, {"@ReceivedAt", Date.Now.ToString("yyyy-MM-dd HH:mm:ss")}}
+                Dim lobjParameter As Data.Common.DbParameter = lobjCommand.CreateParameter()
+                lobjParameter.ParameterName = lobjValue.Key
+                lobjParameter.Value = lobjValue.Value
+                lobjCommand.Parameters.Add(lobjParameter)
+            Next
+            lobjCommand.ExecuteNonQuery()
+        Catch ex As Exception
+            Logger.WriteLog("Error in insertDataIntoTables : " & ex.Message)
+        End Try
+        RaiseEvent RefreshNetPositionBookAfterPartialDownload()
+    End Sub
+
+    ''' <summary>Queues a net-position row; the interactive pump writes the queue.</summary>
+    Public Sub addDataIntoNetPosInsertQue(ByVal pstrData As String)
+        mobjNetPosInsertQueue.Enqueue(pstrData)
+    End Sub
+
+    Private Sub WriteNetPosInsertQueue()
+        While mobjNetPosInsertQueue.Count > 0
+            insertDataIntoTables(CStr(mobjNetPosInsertQueue.Dequeue()), "82")
+        End While
+    End Sub
+
+    Public Sub RaiseBooksRefreshAfterPartialDownload()
+        RaiseEvent RefreshTradeBookAfterPartialDownload()
+        RaiseEvent RefreshNetPositionBookAfterPartialDownload()
+        RaiseEvent RefreshActivityLogAfterPartialDownload()
+    End Sub
+
+    ''' <summary>Copies the SQLite database of the user into the SQL Express one (where SQL Express is configured).</summary>
+    Public Sub CopyDataBases(ByVal pstrExpressName As String, ByVal pstrSQLiteName As String, ByRef pobjExpressConn As SqlClient.SqlConnection, ByVal pblnGlobal As Boolean, ByVal plngUserId As Long, ByVal pblnOverwrite As Boolean)
+        Try
+            If pobjExpressConn Is Nothing Then Utilities.LocalDbUtilitySQL.OpenDatabase(pobjExpressConn, pstrExpressName, "")
+            Dim lobjSource As Finisar.SQLite.SQLiteConnection = Nothing
+            If pblnGlobal Then
+                Utilities.LocalDbUtility.OpenDatabase(lobjSource, pstrSQLiteName, False)
+            Else
+                Utilities.LocalDbUtility.OpenUserSpecificDatabase(lobjSource, plngUserId, pstrSQLiteName, False)
+            End If
+            Dim lobjTables As New List(Of String)
+            Dim lobjList As Finisar.SQLite.SQLiteCommand = lobjSource.CreateCommand()
+            lobjList.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table'"
+            Dim lobjReader As Finisar.SQLite.SQLiteDataReader = lobjList.ExecuteReader()
+            While lobjReader.Read()
+                lobjTables.Add(lobjReader.GetString(0))
+            End While
+            lobjReader.Close()
+            For Each lstrTable As String In lobjTables
+                Dim lobjRows As New DataTable
+                Dim lobjSelect As Finisar.SQLite.SQLiteCommand = lobjSource.CreateCommand()
+                lobjSelect.CommandText = "SELECT * FROM [" & lstrTable.Replace("]", "]]") & "]"
+                lobjRows.Load(lobjSelect.ExecuteReader())
+                If pblnOverwrite Then
+                    Using lobjDelete As New SqlClient.SqlCommand("DELETE FROM [" & lstrTable.Replace("]", "]]") & "]", pobjExpressConn)
+                        lobjDelete.ExecuteNonQuery()
+                    End Using
+                End If
+                Using lobjCopy As New SqlClient.SqlBulkCopy(pobjExpressConn)
+                    lobjCopy.DestinationTableName = "[" & lstrTable.Replace("]", "]]") & "]"
+                    lobjCopy.WriteToServer(lobjRows)
+                End Using
+            Next
+            lobjSource.Close()
+        Catch ex As Exception
+            Logger.WriteLog("Error in CopyDataBases : " & ex.Message)
+        End Try
+    End Sub
+
+#End Region
+
+End Class
