@@ -374,7 +374,12 @@ Partial Module modMDI
 
         ' DoEvents runs only when keyboard or mouse input is waiting, so the message queue is not
         ' pumped on every call.
-        lngVal = GetInputState()
+        Try
+            lngVal = GetInputState()
+        Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+            ' Where user32 isn't there (Mono on Linux) the queue is pumped on every call.
+            lngVal = 1
+        End Try
         If lngVal Then Application.DoEvents()
     End Sub
 
