@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 Imports System.Threading
 Imports Utilities
 

@@ -1,6 +1,5 @@
 Imports Utilities
 Imports GUI
-Imports System.Data.OleDb
 Imports Constants
 Imports System.Text
 Imports Infrastructure
