@@ -1,6 +1,17 @@
 Partial Class frmListBankTransactions
     Inherits GUI.cmpForm
 
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents plnSearchControlExtraControls As GUI.cmpPanel
+    Friend WithEvents lblNote As System.Windows.Forms.Label
+    Friend WithEvents lblfrmname As System.Windows.Forms.Label
+    Friend WithEvents btnCancel As GUI.cmpButton
+    Friend WithEvents pnlSearchResult As GUI.cmpPanel
+    Friend WithEvents lblTrades As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblStatus As GUI.cmpLabel
+    Friend WithEvents pnlSearch As GUI.cmpPanel
+    Friend WithEvents pnlSeach As GUI.cmpPanel
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.

@@ -29,7 +29,7 @@ Partial Public Class frmUserSettings
             ' writing. The writer then replaces the whole file rather than appending to it.
             If File.Exists(gstruserMWColorFile) = True Then File.SetAttributes(gstruserMWColorFile, FileAttributes.Normal)
             objStreamReader = New StreamWriter(gstruserMWColorFile)
-            mstrNames = mstrNames + "|" & Me.lblFont.AccessibleName & "|" & MWTickStyle
+            mstrNames = mstrNames + "|" & Me.lblFont.AccessibleName & "|" & Constant.GridConstants.MWTickStyle
             ' The font is stored as name,size,bold,italic. CInt of a VB Boolean gives -1 for True
             ' and 0 for False, so a bold, non-italic 9pt Arial is stored as "Arial,9,-1,0".
             mstrValues = mstrValues + "|" & Me.lblFont.Font.Name & Constants.Constant.COMMA & _
@@ -264,7 +264,7 @@ Partial Public Class frmUserSettings
     ''' user can still clear the box or move on.
     ''' </summary>
     Private Sub txtOrdKey1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOrdKey1.KeyDown, txtOrdKey2.KeyDown
-        If e.KeyCode <> Keys.Delete AndAlso e.KeyCode <> Keys.Back AndAlso e.KeyCode <> Keys.Tab Then
+        If e.KeyCode <> System.Windows.Forms.Keys.Delete AndAlso e.KeyCode <> System.Windows.Forms.Keys.Back AndAlso e.KeyCode <> System.Windows.Forms.Keys.Tab Then
             mstrKeydata = e.KeyCode.ToString()
         End If
     End Sub
@@ -273,7 +273,7 @@ Partial Public Class frmUserSettings
     ''' field shared by both boxes, so it must be read before another key goes down.
     ''' </summary>
     Private Sub txtOrdKey1_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtOrdKey1.KeyUp, txtOrdKey2.KeyUp
-        If e.KeyCode <> Keys.Delete AndAlso e.KeyCode <> Keys.Back AndAlso e.KeyCode <> Keys.Tab Then
+        If e.KeyCode <> System.Windows.Forms.Keys.Delete AndAlso e.KeyCode <> System.Windows.Forms.Keys.Back AndAlso e.KeyCode <> System.Windows.Forms.Keys.Tab Then
             CType(sender, GUI.cmpTextbox).Text = mstrKeydata
         End If
     End Sub
@@ -292,7 +292,7 @@ Partial Public Class frmUserSettings
 #Region "Numeric value checking"
     Private Sub txtHighlightedDecimal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHighlightedDecimal.KeyDown
         Select Case e.KeyData
-            Case Keys.D0, Keys.D1, Keys.D2, Keys.D4
+            Case System.Windows.Forms.Keys.D0, System.Windows.Forms.Keys.D1, System.Windows.Forms.Keys.D2, System.Windows.Forms.Keys.D4
             Case Else
                 e.Handled = False
         End Select
@@ -506,7 +506,7 @@ Partial Public Class frmUserSettings
 
     Private Sub txtBSECOMMDecimal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtBSECOMMDecimal.KeyDown
         Select Case e.KeyData
-            Case Keys.D0, Keys.D1, Keys.D2, Keys.D4
+            Case System.Windows.Forms.Keys.D0, System.Windows.Forms.Keys.D1, System.Windows.Forms.Keys.D2, System.Windows.Forms.Keys.D4
             Case Else
                 e.Handled = False
         End Select

@@ -112,7 +112,6 @@ Partial Public Class frmUserSettings
 #End Region
 
 #Region " Variables Declaration "
-    Private _IS_OpenedForMWColorSettings As Boolean
     Private mblnLoadComplete As Boolean
     Private mobjRecordHelper As RecordHelper
     Private mstrNames As String

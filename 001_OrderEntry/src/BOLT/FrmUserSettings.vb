@@ -1,4 +1,3 @@
-Namespace BOLT
 Partial Public Class frmUserSettings
     Inherits GUI.cmpForm
 
@@ -12,4 +11,3 @@ Partial Public Class frmUserSettings
 #End Region
 
 End Class
-End Namespace

@@ -1,4 +1,3 @@
-Namespace GUI
 Partial Class frmUserSettings
     Inherits GUI.cmpForm
 
@@ -771,4 +770,3 @@ Partial Class frmUserSettings
     End Sub
 
 End Class
-End Namespace

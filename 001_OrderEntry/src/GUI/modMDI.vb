@@ -16,9 +16,8 @@ Imports DownloadScripMaster
 Imports CommonDialog
 Imports GUI.MDIViews
 
-Namespace GUI
 
-Partial Public Module modMDI
+Partial Module modMDI
 
     ''' <summary>
     ''' Writes every per-user preference to the SQL settings store, one key per call. Returns True
@@ -182,7 +181,7 @@ Partial Public Module modMDI
                     ' This is opened on every save, whether or not the connection was already
                     ' open.
                     UserWindowSettingsSQL.OpenTable(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId)
-                    UserWindowSettingsSQL.SaveWindowsLocationAndSize(gobjUserScreenFieldsConn, FormDetails.WindowsLocationAndSize, True)
+                    UserWindowSettingsSQL.SaveWindowsLocationAndSize(gobjUserScreenFieldsConn, GUI.FormDetails.WindowsLocationAndSize, True)
                 End If
             Else
                 If gblnSaveWindowLocationAndState Then
@@ -192,7 +191,7 @@ Partial Public Module modMDI
                         UserSettings.OpenTable(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId)
                     End If
                     UserWindowSettings.OpenTable(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId)
-                    UserWindowSettings.SaveWindowsLocationAndSize(gobjSQLLiteUserScreenFieldsCon, FormDetails.WindowsLocationAndSize, True)
+                    UserWindowSettings.SaveWindowsLocationAndSize(gobjSQLLiteUserScreenFieldsCon, GUI.FormDetails.WindowsLocationAndSize, True)
                 End If
             End If
         Catch ex As Exception
@@ -226,4 +225,3 @@ Partial Public Module modMDI
 
 End Module
 
-End Namespace

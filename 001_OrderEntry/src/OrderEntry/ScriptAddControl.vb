@@ -712,7 +712,7 @@ Public Class ScriptAddControl
 
         ' The parent form must be a frmScripAdd. The search result comes back through that form's
         ' active market watch.
-        CType(Me.ParentForm, OrderEntry.frmScripAdd).setActiveMW.ScriptSearch(intExchangeId, intMarketId)
+        CType(Me.ParentForm, Global.frmScripAdd).setActiveMW.ScriptSearch(intExchangeId, intMarketId)
     End Sub
 
     Private Sub ReceiveSelectedInterfaceScript(ByVal sender As Object, ByVal e As Search.ISearchEventArgs)

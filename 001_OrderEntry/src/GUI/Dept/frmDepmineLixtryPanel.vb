@@ -1,77 +1,7 @@
 Imports Utilities
 
-Namespace GUI.Dept
 Partial Public Class frmDepmineLixtryPanel
-    Inherits cmpForm
-
-    Friend WithEvents pnlTop As cmpPanel
-    Friend WithEvents pnlBottom As cmpPanel
-    Friend WithEvents pnlSymbol As cmpPanel
-    Friend WithEvents txtSymbol As AutoCompleteTextBox
-    Friend WithEvents lblSymbol As cmpLabel
-    Friend WithEvents pnlValue As cmpPanel
-    Friend WithEvents txtValue As cmpTextbox
-    Friend WithEvents lblValue As cmpLabel
-    Friend WithEvents pnlPrice As cmpPanel
-    Friend WithEvents txtPrice As System.Windows.Forms.TextBox
-    Friend WithEvents lblPrice As cmpLabel
-    Friend WithEvents pnlQuantity As cmpPanel
-    Friend WithEvents txtVolume As cmpTextbox
-    Friend WithEvents lblQuantity As cmpLabel
-    Friend WithEvents pnlBackOfficeId As cmpPanel
-    Friend WithEvents ctlBackOfficeId As LoginBackOfficeIdControl.BackOffice
-    Friend WithEvents pnlTextBox As cmpPanel
-    Friend WithEvents lblBackOfficeId As cmpLabel
-    Friend WithEvents pnlAON As cmpPanel
-    Friend WithEvents chkAON As cmpCheckbox
-    Friend WithEvents pnlDisclosedQty As GUI.cmpPanel
-    Friend WithEvents txtDisclosedVolume As System.Windows.Forms.TextBox
-    Friend WithEvents lblDisclosedQty As GUI.cmpLabel
-    Friend WithEvents pnlGoogTill As GUI.cmpPanel
-    Friend WithEvents dtpGoodTillDate As System.Windows.Forms.DateTimePicker
-    Friend WithEvents txtGTD As System.Windows.Forms.TextBox
-    Friend WithEvents pnlOrderRetention As GUI.cmpPanel
-    Friend WithEvents cboGoodTillCancel As GUI.cmpCombobox
-    Friend WithEvents lblOrderRetention As GUI.cmpLabel
-    Friend WithEvents pnlSettlementType As GUI.cmpPanel
-    Friend WithEvents cboSettlementType As GUI.cmpCombobox
-    Friend WithEvents lblSettlementType As GUI.cmpLabel
-    Friend WithEvents pnlISIN As cmpPanel
-    Friend WithEvents txtISIN As AutoCompleteTextBox
-    Friend WithEvents lblISIN As cmpLabel
-    Friend WithEvents pnlEstAccuredInterest As cmpPanel
-    Friend WithEvents txtAccruedInterest As System.Windows.Forms.TextBox
-    Friend WithEvents lblAccruedInterest As cmpLabel
-    Friend WithEvents pnlConsideration As cmpPanel
-    Friend WithEvents txtConsideration As System.Windows.Forms.TextBox
-    Friend WithEvents lblConsideration As cmpLabel
-    Friend WithEvents pnlBuySellButton As cmpPanel
-    Friend WithEvents btnBuySell As System.Windows.Forms.Button
-    Friend WithEvents pnlClientType As cmpPanel
-    Friend WithEvents cboClientType As cmpCombobox
-    Friend WithEvents lblClientType As cmpLabel
-    Friend WithEvents pnlYield As cmpPanel
-    Friend WithEvents txtYield As System.Windows.Forms.TextBox
-    Friend WithEvents lblYield As cmpLabel
-    Friend WithEvents pnlDisclosedValue As cmpPanel
-    Friend WithEvents txtDisclosedValue As System.Windows.Forms.TextBox
-    Friend WithEvents lblDisclosedValue As cmpLabel
-    Friend WithEvents pnlSegment As cmpPanel
-    Friend WithEvents lblSegment As cmpLabel
-    Friend WithEvents txtSegment As System.Windows.Forms.TextBox
-    Friend WithEvents pnlFaceValue As cmpPanel
-    Friend WithEvents txtFaceValue As System.Windows.Forms.TextBox
-    Friend WithEvents lblFaceValue As cmpLabel
-    Friend WithEvents pnlNegotiate As cmpPanel
-    Friend WithEvents chkNegotiate As cmpCheckbox
-    Friend WithEvents pnlNegotiatingClients As cmpPanel
-    Friend WithEvents txtNegotiateClients As System.Windows.Forms.TextBox
-    Friend WithEvents pnlMarket As cmpPanel
-    Friend WithEvents cboMarket As cmpCombobox
-    Friend WithEvents lblMarket As cmpLabel
-
-    Public Event OrderSent As OrderSentEventHandler
-    Public Event ForceFullOrderSent As ForceFullOrderSentEventHandler
+    Inherits GUI.cmpForm
 
 #Region " Private Methods "
 
@@ -94,7 +24,7 @@ Partial Public Class frmDepmineLixtryPanel
         ' The entry is keyed by Me.Name, the same key SaveWinSizenLoc writes, so renaming the form
         ' loses the stored position.
         If (Not oHashTable Is Nothing) AndAlso oHashTable.ContainsKey(Me.Name) Then
-            Dim owls As WindowLocationAndSize
+            Dim owls As GUI.WindowLocationAndSize
             owls = oHashTable(Me.Name)
             Me.Location = owls.Location
             owls = Nothing
@@ -116,7 +46,7 @@ Partial Public Class frmDepmineLixtryPanel
 #Region " SaveWinSizenLoc "
     'Type in other Windows position and size Code 
     Public Sub SaveWinSizenLoc()
-        Dim owls As WindowLocationAndSize
+        Dim owls As GUI.WindowLocationAndSize
         Dim oHashTable As Hashtable
 
         Try
@@ -128,7 +58,7 @@ Partial Public Class frmDepmineLixtryPanel
             End If
 
             ' Width and height are stored as well, but SetSizeNLoc restores only the location.
-            owls = New WindowLocationAndSize(Me.Name, mCurrFormLocation.X, mCurrFormLocation.Y, Me.Size.Width, Me.Size.Height)
+            owls = New GUI.WindowLocationAndSize(Me.Name, mCurrFormLocation.X, mCurrFormLocation.Y, Me.Size.Width, Me.Size.Height)
             oHashTable.Add(Me.Name, owls)
 
             If gblnLDBSelf OrElse gblnLDBAll Then
@@ -217,14 +147,13 @@ Partial Public Class frmDepmineLixtryPanel
 
     End Sub
     Private Sub SelectSettlementType()
-        If mobjDepmineLixtry.SettlementType = General.SettlementType.T1 Then
+        If mobjDepmineLixtry.SettlementType = Constants.General.SettlementType.T1 Then
             ' These strings must match the items added in FillSettlementTypeBasedOnSegment
             ' exactly, or the combo shows no matching entry.
             cboSettlementType.Text = "T+1"
-        ElseIf mobjDepmineLixtry.SettlementType = General.SettlementType.T2 Then
+        ElseIf mobjDepmineLixtry.SettlementType = Constants.General.SettlementType.T2 Then
             cboSettlementType.Text = "T+2"
         End If
     End Sub
 
 End Class
-End Namespace
