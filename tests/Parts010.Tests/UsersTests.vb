@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Windows.Forms
 Imports LoginBackOfficeIdControl
 Imports Utilities
 Imports Xunit
@@ -122,5 +123,34 @@ Public Class UsersTests
         Assert.Equal(1, lobjFound.Length)
         Assert.Null(lobjFound(0))
         Assert.Empty(User.UserCollection)
+    End Sub
+
+    <Fact>
+    Public Sub PickerListsTheSubUsersAndNarrowsThemAsTheUserTypes()
+        User.FilePath = WriteUsersFolder(SampleRows)
+        User.InitializeUserCollection()
+        Using lobjForm As New Form
+            Dim lobjPicker As New BackOffice
+            lobjForm.Controls.Add(lobjPicker)
+            lobjForm.Show()
+            Dim lobjLogin As UtilitiesHelper.UtilityLoginDetails = UtilitiesHelper.UtilityLoginDetails.GETInstance
+            lobjLogin.UserType = Constants.UserBean.USER_TYPE_ADMINISTRATOR
+            lobjLogin.HasSubUsers = True
+            lobjLogin.NumberOfSubUsers = User.UserCollection.Count
+            lobjLogin.SubUserDetailsForSmartSearch = User.UserCollection.ToArray()
+
+            lobjPicker.LoginDetails = lobjLogin
+            Dim lobjCombo As GUI.SmartCombo = Find(Of GUI.SmartCombo)(lobjPicker)
+
+            Assert.True(lobjCombo.Visible)
+            Assert.Equal(4, lobjCombo.Items.Count)
+
+            lobjCombo.Text = "M"
+            lobjPicker.SearchUser()
+
+            Assert.Equal(1, lobjCombo.Items.Count)
+            Assert.Equal("MR04-T5", lobjPicker.SubUserLoginId)
+            Assert.Equal("BO40", lobjPicker.SubUserBackOfficeId)
+        End Using
     End Sub
 End Class
