@@ -1,0 +1,70 @@
+Imports GUI
+Imports Infrastructure
+Imports CommonDialog
+Imports Constants
+
+''' <summary>
+''' Lists the brokers (servlet ListBrokers) and opens frmBroker to add or edit one; frmBroker
+''' calls RefreshMe and Show on this list when it closes.
+''' </summary>
+Public Class frmListBrokers
+
+    Private Sub frmListBrokers_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        RefreshMe()
+    End Sub
+
+    ''' <summary>
+    ''' Fetches the broker list from the server and fills the list.
+    ''' </summary>
+    Public Sub RefreshMe()
+        Dim lstrNames(1), lstrValues(1) As String
+        Dim lobjRecordHelper As RecordSplitter.RecordHelper
+        Try
+            Cursor = Cursors.WaitCursor
+            lobjRecordHelper = New RecordSplitter.RecordHelper(GetDataFromServer(Brokers.SERVLET_NAME_LIST_BROKERS, lstrNames, lstrValues, False, Nothing, False, ""))
+            If CInt(lobjRecordHelper.getField(0, 0)) > 0 Then
+                Cursor = Cursors.Default
+                MyMessage.Show(lobjRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Error)
+            Else
+                ctlInheritedList.SetMessage(lobjRecordHelper)
+            End If
+        Catch ex As Exception
+            Logger.WriteLog("frmListBrokers.RefreshMe : " & ex.Message)
+        End Try
+        Cursor = Cursors.Default
+    End Sub
+
+    Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
+        RefreshMe()
+    End Sub
+
+    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+        OpenBroker(General.ADD_MODE)
+    End Sub
+
+    Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click, ctlInheritedList.DoubleClick
+        If ctlInheritedList.SelectedItems.Count = 0 Then
+            MyMessage.Show("Please select a Broker to Edit.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+            Exit Sub
+        End If
+        ' Column 0 holds the broker id, as in the other list screens.
+        OpenBroker(CInt(ctlInheritedList.SelectedItems(0).SubItems(0).Text))
+    End Sub
+
+    Private Sub OpenBroker(ByVal pintId As Integer)
+        Try
+            Dim lobjBroker As New frmBroker
+            lobjBroker.Id = pintId
+            lobjBroker.GetFrmListBroker = Me
+            If gblnMDIChild Then lobjBroker.MdiParent = Me.MdiParent
+            lobjBroker.Show()
+        Catch ex As Exception
+            Logger.WriteLog("frmListBrokers.OpenBroker : " & ex.Message)
+        End Try
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+
+End Class
