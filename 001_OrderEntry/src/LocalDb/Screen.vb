@@ -69,7 +69,7 @@ Namespace LocalDb
         Private mstrHeaderFull As String
 
         Private mobjScreenFieldsHashColl As New Hashtable
-        Private mobjScreenFieldsColl As New InheritedList.LocalDb.ScreenFieldsArraylist
+        Private mobjScreenFieldsColl As New ScreenFieldsArraylist
         Private mobjUserScreenFieldsColl As New ArrayList
 
 
@@ -2155,7 +2155,7 @@ Namespace LocalDb
                     lobjRows = lobjScreenFields.Tables(0).Rows
                     lobjColumns = lobjScreenFields.Tables(0).Columns
                     If Not lobjRows Is Nothing AndAlso Not lobjColumns Is Nothing Then
-                        mobjScreenFieldsColl = New InheritedList.LocalDb.ScreenFieldsArraylist
+                        mobjScreenFieldsColl = New ScreenFieldsArraylist
                         mobjScreenFieldsHashColl = New Hashtable
                         mblnAggregateFunctionIsPresent = IsColumnPresentInTable(lobjColumns, "SFAggregateFunction")
                         For Each lobjRow In lobjRows

@@ -1587,7 +1587,7 @@ Public Class ScreenSQL
                 lobjDataColumns = lobjDs.Tables(0).Columns
 
                 If Not lobjDataRows Is Nothing AndAlso Not lobjDataColumns Is Nothing Then
-                    mobjScreenFieldsColl = New InheritedList.LocalDb.ScreenFieldsArraylistSQL
+                    mobjScreenFieldsColl = New ScreenFieldsArraylistSQL
                     mobjScreenFieldsHashColl = New Hashtable
                     mblnAggregateFunctionIsPresent = IsColumnPresentInTable(lobjDataColumns, "SFAggregateFunction")
 
@@ -2025,7 +2025,7 @@ Public Class ScreenSQL
     Private mstrHeaderFull As String
 
     Private mobjScreenFieldsHashColl As New Hashtable
-    Private mobjScreenFieldsColl As New InheritedList.LocalDb.ScreenFieldsArraylistSQL
+    Private mobjScreenFieldsColl As New ScreenFieldsArraylistSQL
     Private mobjUserScreenFieldsColl As New ArrayList
 
     Private mobjDtResult As New DataTable
