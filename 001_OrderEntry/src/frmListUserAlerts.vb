@@ -38,6 +38,7 @@ Public Class frmListUserAlerts
                             Next
                             ' Exchange and market are shown by name.
                             lstrFields(3) = gobjUtilityEMS.GetExchangeString(lstrFields(3))
+                            lstrFields(4) = gobjUtilityEMS.GetMarketString(lstrFields(4))
                             lobjRows.Append("~").Append(String.Join("|", lstrFields))
                             lintCount += 1
                         End While

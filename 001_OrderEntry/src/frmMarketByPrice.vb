@@ -60,6 +60,8 @@ Public Class frmMarketByPrice
     ''' <summary>The contract shown, "market||token||exchange"; empty when none.</summary>
     Private mstrTokenString As String = ""
     Private mblnLoadCompleted As Boolean
+    ''' <summary>A snapshot that arrived before the window had a handle; shown on Load.</summary>
+    Private mstrPendingSnapshot() As String
 
 #End Region
 
@@ -97,6 +99,10 @@ Public Class frmMarketByPrice
             gfrmPopupWinColl.Add(Me.Name, Me)
         End If
         ApplySettings()
+        If mstrPendingSnapshot IsNot Nothing Then
+            ShowValues(mstrPendingSnapshot, SNAPSHOT_OFFSET)
+            mstrPendingSnapshot = Nothing
+        End If
         mblnLoadCompleted = True
     End Sub
 
@@ -110,10 +116,10 @@ Public Class frmMarketByPrice
     End Sub
 
     ''' <summary>
-    ''' Closing unsubscribes the contract and hides the window, so the shared instance can be shown
-    ''' again for another contract.
+    ''' Closing unsubscribes the contract; a close by the user only hides the window, so the
+    ''' shared instance can be shown again for another contract.
     ''' </summary>
-    Private Sub frmMarketByPrice_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMarketByPrice_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             If mstrTokenString.Length > 0 Then SendSubscription(False, mstrTokenString)
         Catch ex As Exception
@@ -122,8 +128,10 @@ Public Class frmMarketByPrice
         mstrTokenString = ""
         ClearValues()
         If gfrmSwitchPopupWinColl IsNot Nothing Then gfrmSwitchPopupWinColl.Remove(Me)
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
 
 #End Region
@@ -221,7 +229,11 @@ Public Class frmMarketByPrice
                                              Dim lobjRH As New RecordHelper(GetDataFromServer("GetMarketByPrice", lstrNames, lstrValues, False, Nothing, False, ""))
                                              If lobjRH.getField(0, 0) <> General.SUCCESS_FLAG OrElse lobjRH.numberOfRecords <= SNAPSHOT_ROW Then Exit Sub
                                              If lstrTokenString <> mstrTokenString OrElse Me.IsDisposed Then Exit Sub
-                                             Me.BeginInvoke(New DataUpdate(AddressOf ShowValues), New Object() {lobjRH.getRecord(SNAPSHOT_ROW), SNAPSHOT_OFFSET})
+                                             If Me.IsHandleCreated Then
+                                                 Me.BeginInvoke(New DataUpdate(AddressOf ShowValues), New Object() {lobjRH.getRecord(SNAPSHOT_ROW), SNAPSHOT_OFFSET})
+                                             Else
+                                                 mstrPendingSnapshot = lobjRH.getRecord(SNAPSHOT_ROW)
+                                             End If
                                          Catch ex As Exception
                                              Logger.WriteLog("frmMarketByPrice.GetSnapshot : " & ex.Message)
                                          End Try

@@ -21,6 +21,7 @@ Partial Class frmSortIPs
         Me.lstIPs = New System.Windows.Forms.ListBox()
         Me.btnUp = New GUI.cmpButton(Me.components)
         Me.btnDown = New GUI.cmpButton(Me.components)
+        Me.btnSort = New GUI.cmpButton(Me.components)
         Me.btnOk = New GUI.cmpButton(Me.components)
         Me.btnCancel = New GUI.cmpButton(Me.components)
         Me.SuspendLayout()
@@ -56,6 +57,14 @@ Partial Class frmSortIPs
         Me.btnDown.TabIndex = 3
         Me.btnDown.Text = "Move &Down"
         '
+        'btnSort
+        '
+        Me.btnSort.Location = New System.Drawing.Point(238, 84)
+        Me.btnSort.Name = "btnSort"
+        Me.btnSort.Size = New System.Drawing.Size(70, 22)
+        Me.btnSort.TabIndex = 6
+        Me.btnSort.Text = "&Sort"
+        '
         'btnOk
         '
         Me.btnOk.Location = New System.Drawing.Point(160, 172)
@@ -82,6 +91,7 @@ Partial Class frmSortIPs
         Me.Controls.Add(Me.lstIPs)
         Me.Controls.Add(Me.btnUp)
         Me.Controls.Add(Me.btnDown)
+        Me.Controls.Add(Me.btnSort)
         Me.Controls.Add(Me.btnOk)
         Me.Controls.Add(Me.btnCancel)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -98,6 +108,7 @@ Partial Class frmSortIPs
     Friend WithEvents lstIPs As System.Windows.Forms.ListBox
     Friend WithEvents btnUp As GUI.cmpButton
     Friend WithEvents btnDown As GUI.cmpButton
+    Friend WithEvents btnSort As GUI.cmpButton
     Friend WithEvents btnOk As GUI.cmpButton
     Friend WithEvents btnCancel As GUI.cmpButton
 End Class
