@@ -1,5 +1,8 @@
 Imports Infrastructure
 
+' The start's tests (tests/App.Tests) drive the login and the main window through the program's module globals.
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("App.Tests")>
+
 ''' <summary>
 ''' The program's start: the logger, crash handlers and single-instance check, the configuration
 ''' check, the splash, then the main window, which asks for the connection settings and the login

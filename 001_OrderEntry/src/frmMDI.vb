@@ -633,7 +633,12 @@ Public Class frmMDI
 
     Public Sub frmMDI_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.Handled Then Return
-        If CallKeyMappedFunction(e) Then e.Handled = True
+        If Me.Menu Is Nothing AndAlso e.KeyCode = Keys.Menu Then
+            Me.Menu = mnuMain
+            e.Handled = True
+        ElseIf CallKeyMappedFunction(e) Then
+            e.Handled = True
+        End If
     End Sub
 
     ''' <summary>
