@@ -216,7 +216,8 @@ Partial Public Class frmMDI
             If mobjBroadcastQueue.Count > 0 Then
                 Dim lstrMessage As String = CStr(mobjBroadcastQueue.Dequeue())
                 Try
-                    DispatchBroadcast(lstrMessage)
+                    If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.AddBroadcast(lstrMessage)
+                    If Not Me.IsDisposed Then Me.BeginInvoke(New System.Action(Of String)(AddressOf DispatchBroadcast), lstrMessage)
                 Catch ex As Exception
                     Logger.WriteLog("Error in broadcast pump : " & ex.Message)
                 End Try
@@ -242,15 +243,14 @@ Partial Public Class frmMDI
         End While
     End Sub
 
-    ''' <summary>Hands a broadcast message to the alert controller and to the screens that show its kind.</summary>
+    ''' <summary>Hands a broadcast message (on the window's thread) to the screens that show its kind.</summary>
     Private Sub DispatchBroadcast(ByVal pstrMessage As String)
-        If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.AddBroadcast(pstrMessage)
         Dim lstrFields() As String = pstrMessage.Split("|"c)
         Select Case lstrFields(0).Trim
             Case TIME_MESSAGE_CODE
-                If lstrFields.Length > 1 Then BeginInvoke(New System.Action(Sub() sbpTime.Text = lstrFields(1)))
+                If lstrFields.Length > 1 Then sbpTime.Text = lstrFields(1)
             Case INDEX_MESSAGE_CODE
-                BeginInvoke(New System.Action(Of String)(AddressOf UpdateIndices), pstrMessage)
+                UpdateIndices(pstrMessage)
             Case MessageIdentifiers.MESSAGE_MARKET_WATCH_TEXT
                 For Each lfrmMW As frmMultiLegMW In gfrmMarketWatch.ToArray
                     If lfrmMW IsNot Nothing AndAlso Not lfrmMW.IsDisposed Then lfrmMW.MessageArrived(pstrMessage)
@@ -261,13 +261,12 @@ Partial Public Class frmMDI
                     If TypeOf lfrmChild Is frmListNetPosition Then CType(lfrmChild, frmListNetPosition).UpdateMTM(pstrMessage)
                 Next
             Case MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_TEXT
+                If gfrmMarketByPrice IsNot Nothing AndAlso Not gfrmMarketByPrice.IsDisposed Then gfrmMarketByPrice.UpdateMBP(pstrMessage)
                 If gobjfrmQuoteStrategies IsNot Nothing AndAlso Not gobjfrmQuoteStrategies.IsDisposed Then gobjfrmQuoteStrategies.ReceiveMBP_Message(pstrMessage)
         End Select
     End Sub
 
     Private Function ChildScreens() As Form()
-        If Me.IsDisposed Then Return New Form() {}
-        If Me.InvokeRequired Then Return CType(Me.Invoke(New Func(Of Form())(AddressOf ChildScreens)), Form())
         Return Me.MdiChildren.Concat(Me.OwnedForms).ToArray
     End Function
 

@@ -495,8 +495,20 @@ Public Class frmMDI
         OpenScreen("frmListMarketByMovement")
     End Sub
 
+    ''' <summary>The market depth window (owned by this window) for the contract selected in the market watch.</summary>
     Public Sub ShowMarketByPrice(ByVal e As KeyEventArgs)
-        ShowKept(gfrmMarketByPrice, Function() New frmMarketByPrice)
+        If gfrmMarketByPrice Is Nothing OrElse gfrmMarketByPrice.IsDisposed Then gfrmMarketByPrice = New frmMarketByPrice
+        If gfrmMarketByPrice.Owner Is Nothing Then gfrmMarketByPrice.Owner = Me
+        Dim lstrTokenString As String = ""
+        If gintCurrentSegment = SELRANEX_EQUITY_VALUE AndAlso glngCMToken > 0 Then
+            lstrTokenString = gintCurrentSegment & "||" & glngCMToken & "||" & gstrCMExchange
+        ElseIf gintCurrentSegment > 0 AndAlso glngFNOToken > 0 Then
+            lstrTokenString = gintCurrentSegment & "||" & glngFNOToken & "||" & gstrFNOExchange
+        End If
+        gfrmMarketByPrice.SetFormDetails()
+        gfrmMarketByPrice.Show()
+        gfrmMarketByPrice.Activate()
+        If lstrTokenString.Length > 0 Then gfrmMarketByPrice.UpdateMBPUsingTokenString(lstrTokenString, False, False, True)
     End Sub
 
     Public Sub ShowAuctionMarketByPrice(ByVal e As KeyEventArgs)
