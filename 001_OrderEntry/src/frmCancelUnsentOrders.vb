@@ -48,7 +48,7 @@ Public Class frmCancelUnsentOrders
 
     Private mstrListOrderValues(14) As String
 
-    Private mobjOrderScreen As LocalDb.ScreenSQL
+    Private mobjOrderScreen As InheritedList.LocalDb.ScreenSQL
 
     Private Sub IntializeComponent_Custom()
         btnDelete.Tag = ""
@@ -96,7 +96,7 @@ Public Class frmCancelUnsentOrders
                 ' The screen object and its connection handler are created once. Later calls reuse
                 ' them, so the handler is never attached twice.
                 If mobjOrderScreen Is Nothing Then
-                    mobjOrderScreen = New LocalDb.ScreenSQL(pintUserId, ScreenConstants.SCREEN_LIST_ORDER, gobjSQLScreensConn, gobjUserScreenFieldsConn)
+                    mobjOrderScreen = New InheritedList.LocalDb.ScreenSQL(pintUserId, ScreenConstants.SCREEN_LIST_ORDER, gobjSQLScreensConn, gobjUserScreenFieldsConn)
                     AddHandler mobjOrderScreen.GetDatabaseConnection, AddressOf GetOrdersDbConnection
                 End If
 

@@ -23,7 +23,7 @@ Partial Public Class frmListBankTransactions
 
     Dim mstrValueParameters() As String
     Dim mstrTradeValueParameters() As String
-    Dim mobjOrderScreen As LocalDb.ScreenSQL
+    Dim mobjOrderScreen As InheritedList.LocalDb.ScreenSQL
     Dim mblnLoadComplete As Boolean
     ''' <summary>
     ''' Maps an upper-cased display name to its column index, stored as text. It is Shared, so all
@@ -93,7 +93,7 @@ Partial Public Class frmListBankTransactions
     ''' comparison with 0.
     ''' </summary>
     Private Function ISOrderTraded(ByVal pobjRecordHelper As RecordSplitter.RecordHelper) As Boolean
-        Dim lobjScreenfield As LocalDb.ScreenSQL.ScreenField
+        Dim lobjScreenfield As InheritedList.LocalDb.ScreenSQL.ScreenField
         Dim lstrPendingQty As String
         Dim llngX As Integer
         For llngX = 0 To mobjOrderScreen.GetUserScreenFields.Count - 1

@@ -16,7 +16,7 @@ Public Class frmListFormula
     Dim mstrListFormulaParameters(4) As String
     Dim mstrListFormulaValues(4) As String
     Dim mobjDelegate As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshBook)
-    Dim mobjFormulaScreen As LocalDb.ScreenSQL
+    Dim mobjFormulaScreen As InheritedList.LocalDb.ScreenSQL
     Dim mobjFormulaMasterConn As SQLiteConnection
     Dim mintOriginalColumnWidths() As Integer
     Dim mobjFrmFormulaEvaluator As frmFormulaBuilder
@@ -78,7 +78,7 @@ Public Class frmListFormula
                     ' The local screen object is built once, so its connection handler is attached
                     ' only once.
                     If mobjFormulaScreen Is Nothing Then
-                        mobjFormulaScreen = New LocalDb.ScreenSQL(gobjUtilityLoginDetails.UserId, CInt(Constants.ScreenConstants.SCREEN_LIST_FORMULA), gobjSQLScreensConn, gobjUserScreenFieldsConn)
+                        mobjFormulaScreen = New InheritedList.LocalDb.ScreenSQL(gobjUtilityLoginDetails.UserId, CInt(Constants.ScreenConstants.SCREEN_LIST_FORMULA), gobjSQLScreensConn, gobjUserScreenFieldsConn)
                         AddHandler mobjFormulaScreen.GetDatabaseConnection, AddressOf GetFormulasDbConnection
                     End If
                     ' The local path fills the list only, while the formula cache is filled from

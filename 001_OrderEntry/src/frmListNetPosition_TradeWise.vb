@@ -122,7 +122,7 @@ Public Class frmListNetPosition_TradeWise
     Private mstrValueParameters(19) As String
     Private NUMBER_OF_COLUMNS As Integer = 25
     Private mblnAggregateData As Boolean
-    Private mobjNetPositionScreen As LocalDb.ScreenSQL
+    Private mobjNetPositionScreen As InheritedList.LocalDb.ScreenSQL
     Private mblnRefreshNetPosOnCheckBoxClick As Boolean
     Private mblnLoadCompleted As Boolean
     Private mblnIsColResized As Boolean = True
@@ -1318,7 +1318,7 @@ Public Class frmListNetPosition_TradeWise
                             ' Created once per form; afterwards the screen object asks
                             ' GetNetPositionsDbConnection for its connection.
                             If mobjNetPositionScreen Is Nothing Then
-                                mobjNetPositionScreen = New LocalDb.ScreenSQL(gobjUtilityLoginDetails.UserId, GetRecordTypeFilter(), gobjSQLScreensConn, gobjUserScreenFieldsConn)
+                                mobjNetPositionScreen = New InheritedList.LocalDb.ScreenSQL(gobjUtilityLoginDetails.UserId, GetRecordTypeFilter(), gobjSQLScreensConn, gobjUserScreenFieldsConn)
                                 AddHandler mobjNetPositionScreen.GetDatabaseConnection, AddressOf GetNetPositionsDbConnection
                                 AddHandler ctlInheritedList.ColumnResizePositionComplete, AddressOf onColoPositonsChanged
                                 NetPositions.mstrAppPath = Application.StartupPath

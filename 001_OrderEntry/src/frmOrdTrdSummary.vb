@@ -7,7 +7,7 @@ Imports Constants
 Imports LDB
 
 Imports HTTPRequestHelper.HTTPHelper
-Imports LocalDb.ScreenSQL
+Imports InheritedList.LocalDb.ScreenSQL
 
 Public Class frmOrdTrdSummary
     Inherits GUI.cmpForm
@@ -19,7 +19,7 @@ Public Class frmOrdTrdSummary
     ''' </summary>
     Private mstrNameParameters(22) As String
     Private mstrValueParameters(22) As String
-    Private mobjOrdTrdScreen As LocalDb.ScreenSQL
+    Private mobjOrdTrdScreen As InheritedList.LocalDb.ScreenSQL
     Private mblnDockpnlstate As Boolean
     Private mblnLoadComplete As Boolean
 
@@ -251,7 +251,7 @@ Public Class frmOrdTrdSummary
             ' The screen object is created on the first local fetch and then kept. The connection
             ' handler is attached only at creation, so it is never added twice.
             If mobjOrdTrdScreen Is Nothing Then
-                mobjOrdTrdScreen = New LocalDb.ScreenSQL(gobjUtilityLoginDetails.UserId, CInt(ScreenConstants.SCREEN_ORDER_TRADE_SUMMARY), gobjSQLScreensConn, gobjUserScreenFieldsConn)
+                mobjOrdTrdScreen = New InheritedList.LocalDb.ScreenSQL(gobjUtilityLoginDetails.UserId, CInt(ScreenConstants.SCREEN_ORDER_TRADE_SUMMARY), gobjSQLScreensConn, gobjUserScreenFieldsConn)
                 AddHandler mobjOrdTrdScreen.GetDatabaseConnection, AddressOf GetOrdersDbConnection
             End If
 
