@@ -368,6 +368,55 @@ Public Class frmMDI
 
 #End Region
 
+#Region "Window tabs (TabMenu: one tab for each open screen, tagged 1)"
+
+    Private mobjTabForms As New Dictionary(Of TabPage, Form)
+    Private mblnSyncingTabs As Boolean
+
+    Private Sub frmMDI_MdiChildActivate(ByVal sender As Object, ByVal e As EventArgs) Handles Me.MdiChildActivate
+        SyncWindowTabs()
+    End Sub
+
+    Private Sub SyncWindowTabs()
+        mblnSyncingTabs = True
+        Try
+            For Each lfrmChild As Form In Me.MdiChildren
+                If Not mobjTabForms.ContainsValue(lfrmChild) Then
+                    Dim lobjPage As New TabPage(lfrmChild.Text) With {.Tag = "1"}
+                    mobjTabForms.Add(lobjPage, lfrmChild)
+                    TabMenu.TabPages.Add(lobjPage)
+                    AddHandler lfrmChild.FormClosed, Sub(s, ev) RemoveWindowTab(lobjPage)
+                    AddHandler lfrmChild.TextChanged, Sub(s, ev) lobjPage.Text = lfrmChild.Text
+                End If
+            Next
+            For Each lobjPair As KeyValuePair(Of TabPage, Form) In mobjTabForms
+                If lobjPair.Value Is Me.ActiveMdiChild Then TabMenu.SelectedTab = lobjPair.Key
+            Next
+            TabMenu.Visible = TabMenu.TabCount > 0
+        Finally
+            mblnSyncingTabs = False
+        End Try
+    End Sub
+
+    Private Sub RemoveWindowTab(ByVal pobjPage As TabPage)
+        mblnSyncingTabs = True
+        Try
+            mobjTabForms.Remove(pobjPage)
+            TabMenu.TabPages.Remove(pobjPage)
+            TabMenu.Visible = TabMenu.TabCount > 0
+        Finally
+            mblnSyncingTabs = False
+        End Try
+    End Sub
+
+    Private Sub TabMenu_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabMenu.SelectedIndexChanged
+        If mblnSyncingTabs OrElse TabMenu.SelectedTab Is Nothing Then Return
+        Dim lfrmChild As Form = Nothing
+        If mobjTabForms.TryGetValue(TabMenu.SelectedTab, lfrmChild) AndAlso Not lfrmChild.IsDisposed Then lfrmChild.Activate()
+    End Sub
+
+#End Region
+
 #Region "Open screens"
 
     ''' <summary>
