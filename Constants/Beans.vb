@@ -2,9 +2,20 @@
 ' field), with the servlet names that serve each kind of record.
 Namespace Constants
 
+    Public Class ActionBean
+        Public Const SERVLET_GET_ACTIONS As String = "GetActions"
+    End Class
+
     Public Class AddressBean
         Public Const f_EntityType As String = "ADEntityType"
         Public Const f_Type As String = "ADType"
+    End Class
+
+    Public Class AddUserBankTransaction
+        Public Const f_BankName As String = "UBBankName"
+        Public Const f_Field1 As String = "UBField1"
+        Public Const f_Field2 As String = "UBField2"
+        Public Const SERVLET_NAME_ADDUSERBANKDETAIL As String = "AddUserBankDetail"
     End Class
 
     Public Class AuctionBean

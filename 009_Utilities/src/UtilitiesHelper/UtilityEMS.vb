@@ -201,7 +201,9 @@ Public Class UtilityEMS
         Next
     End Sub
 
-    Public Sub FillSegmentCombo(ByRef pcboSegment As ComboBox, Optional ByVal pblnAddBlankValue As Boolean = True)
+    Public Sub FillSegmentCombo(ByRef pcboSegment As ComboBox, Optional ByVal pblnAddBlankValue As Boolean = True, Optional ByVal pblnShowDeliverySegments As Boolean = False)
+        ' pblnShowDeliverySegments is taken as the callers pass it; the segment tables hold no
+        ' delivery segments, so the list is the same either way.
         Dim intExchangeCounter, intMarketCounter, intSegmentCounter As Integer
 
         pcboSegment.Items.Clear()
@@ -1218,7 +1220,9 @@ Public Class UtilityEMS
     ''' <param name="pstrInstrumentType"></param>
     ''' <returns>Segment id</returns>
     ''' <remarks></remarks>
-    Public Shared Function GetSegmentIDBasedonInstrument(ByVal pstrInstrumentType As String) As Integer
+    Public Shared Function GetSegmentIDBasedonInstrument(ByVal pstrInstrumentType As String, Optional ByVal pstrDeliveryFlag As String = "N") As Integer
+        ' pstrDeliveryFlag is taken as the callers pass it ("N"); the segment tables hold no
+        ' delivery segments, so the id is the same either way.
         Try
             ' Nothing gives 0, a blank name gives 1 and an unrecognised name gives 0. A caller
             ' cannot tell Nothing from an unknown name.
