@@ -27,7 +27,7 @@ Public Class ContractBase
     Public Property DisplayExpiryDate As String = ""
     Public Property StrikePrice As Double = -1
     Public Property OptionType As String = ""
-    Public Property BoardLotQuantity As Long
+    Public Property BoardLotQuantity As Long Implements IScript.BoardLotQuantity
     Public Property TickSize As Long
     Public Property PQFactor As String = ""
     Public Property TradingUnit As String = ""
@@ -42,7 +42,7 @@ Public Class ContractBase
     Public Property SCFIELD3 As String = ""
     Public Property IsSpreadContract As Boolean
     ''' <summary>Digits after the decimal point in this contract's prices.</summary>
-    Public Property DecimalLocator As Integer = 2
+    Public Property DecimalLocator As Integer = 2 Implements IScript.DecimalLocator
 
     Public ReadOnly Property DisplayStrikePrice As String
         Get

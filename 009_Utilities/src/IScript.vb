@@ -20,4 +20,7 @@ Public Interface IScript
     Property defaultPrice() As String
     Property defaultProtPer() As String
     Property IsDefaultOrdSettings() As Boolean
+    Property BoardLotQuantity() As Long
+    ''' <summary>Digits after the decimal point in the script's prices.</summary>
+    Property DecimalLocator() As Integer
 End Interface

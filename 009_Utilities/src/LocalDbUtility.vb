@@ -144,8 +144,8 @@ Public Class LocalDbUtility
     ''' <returns>modified value as string</returns>
     Public Shared Function GetFormattedValue(ByVal pobjValue As Object, _
                                                 ByVal pintDataType As Integer, _
-                                                ByVal pintPresion As Integer, _
-                                                ByVal pstrField3 As String) As String
+                                                Optional ByVal pintPresion As Integer = 2, _
+                                                Optional ByVal pstrField3 As String = "") As String
         ' The data type checks below are separate If blocks, not one chain. A type that matches
         ' none of them returns an empty string.
         Dim strReturnValue As String = ""

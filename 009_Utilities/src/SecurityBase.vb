@@ -18,8 +18,10 @@ Public Class SecurityBase
     Public Property Series As String = ""
     Public Property CompanyName As String = ""
     Public Property ISIN As String = ""
-    Public Property BoardLotQuantity As Long
+    Public Property BoardLotQuantity As Long Implements IScript.BoardLotQuantity
     Public Property TickSize As Long
+    ''' <summary>Digits after the decimal point in the security's prices.</summary>
+    Public Property DecimalLocator As Integer = 2 Implements IScript.DecimalLocator
 
     Public Overrides Function ToString() As String
         Return Symbol
