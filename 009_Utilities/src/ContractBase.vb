@@ -89,6 +89,17 @@ Public Class ZALVITROContract
     Public Property Field3 As String = ""
 End Class
 
+''' <summary>
+''' A VELROREN-market contract. RollOver is "action id,near token,far token" where the contract can
+''' be rolled over, else blank.
+''' </summary>
+<Serializable()> _
+Public Class VELRORENContract
+    Inherits ContractBase
+
+    Public Property RollOver As String = ""
+End Class
+
 ''' <summary>A ZALVITRO repo contract: a security type, symbol, settlement and tenure to maturity.</summary>
 <Serializable()> _
 Public Class BSEREPOContract

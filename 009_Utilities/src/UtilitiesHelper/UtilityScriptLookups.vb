@@ -36,6 +36,7 @@ Namespace UtilitiesHelper
         Private Shared Function NewContract(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer) As ContractBase
             If pintMarketId = SELRANEX_DEBT_VALUE OrElse pintMarketId = MARKET_DEBT_T0 Then Return New BOND()
             If pintMarketId = SELRANEX_REPO_VALUE Then Return New BSEREPOContract()
+            If pintMarketId = SELRANEX_VELROREN_VALUE Then Return New VELRORENContract()
             If pintExchangeId = EX_NSE_VALUE Then Return New NSEContract()
             If pintExchangeId = EX_ZALVITRO_VALUE Then Return New ZALVITROContract()
             Return New Contract()
