@@ -37,6 +37,11 @@ Namespace LocalMarketWatch
 
 #Region "Constructor"
 
+        ''' <summary>A controller over the signed-in user's own database, with no list loaded.</summary>
+        Public Sub New()
+            Me.New(Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance.UserId, Nothing)
+        End Sub
+
         Public Sub New(ByVal plngUserId As Long, ByVal pobjConnection As SQLiteConnection, Optional ByVal pintMarketWatchId As Integer = 0)
 
             mlngUsId = plngUserId
@@ -311,6 +316,50 @@ Namespace LocalMarketWatch
             Else
                 Return False
             End If
+        End Function
+
+        ''' <summary>
+        ''' Deletes every stored token of the list and returns how many there were (0 when none or
+        ''' when the delete fails).
+        ''' </summary>
+        Public Function DeleteMarketWatchTokens(ByVal pintMarketWatchID As Integer) As Long
+            If pintMarketWatchID <= 0 OrElse mobjConnection Is Nothing Then Return 0
+            Dim lobjTokens As MarketWatchTokensCollection = MarketWatchToken.GetTokens(mobjConnection, pintMarketWatchID)
+            If Not MarketWatchToken.DeleteTokens(mobjConnection, pintMarketWatchID) Then Return 0
+            If lobjTokens Is Nothing Then Return 0
+            Return lobjTokens.Count
+        End Function
+
+        ''' <summary>
+        ''' Stores the grid rows of a multi-leg list in the signed-in user's database, one token per
+        ''' row and leg (row number = position in the array), and returns how many were stored.
+        ''' </summary>
+        Public Shared Function SaveArbitrageTokens(ByVal pintMarketWatchID As Integer, ByVal pobjRows() As MultiLegMW.MWRow) As Integer
+            If pintMarketWatchID <= 0 OrElse pobjRows Is Nothing Then Return 0
+            Dim lobjConnection As SQLiteConnection = Nothing
+            Dim lintSaved As Integer = 0
+            Try
+                Utilities.LocalDbUtility.OpenUserSpecificDatabase(lobjConnection, Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance.UserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False)
+                If lobjConnection Is Nothing Then Return 0
+                For lintRow As Integer = 0 To pobjRows.Length - 1
+                    For lintLeg As Integer = 0 To pobjRows(lintRow).Tokens.Length - 1
+                        Dim lobjToken As New MarketWatchToken
+                        lobjToken.MarketWatchId = pintMarketWatchID
+                        lobjToken.RowNumber = lintRow
+                        lobjToken.LegId = lintLeg
+                        lobjToken.ExchangeId = pobjRows(lintRow).GetExchangeId(lintLeg)
+                        lobjToken.SegmentId = pobjRows(lintRow).GetMarketId(lintLeg)
+                        lobjToken.Token = CInt(Val(pobjRows(lintRow).Tokens(lintLeg)))
+                        lobjToken.RowState = pobjRows(lintRow).RowStates(lintLeg)
+                        If MarketWatchToken.AddToken(lobjConnection, lobjToken) Then lintSaved += 1
+                    Next
+                Next
+            Catch ex As Exception
+                Infrastructure.Logger.WriteLog("Error in SaveArbitrageTokens : " & ex.Message)
+            Finally
+                If lobjConnection IsNot Nothing Then lobjConnection.Close()
+            End Try
+            Return lintSaved
         End Function
 
 #End Region

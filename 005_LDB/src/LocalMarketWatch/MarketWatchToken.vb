@@ -15,6 +15,13 @@ Namespace LocalMarketWatch
 ''' </summary>
 Public Class MarketWatchToken
     ''' <summary>
+    ''' Row state of a stored token; GetTokens reads only tokens whose state is above 0.
+    ''' </summary>
+    Public Enum RowStates
+        IsNewRow = 1
+    End Enum
+
+    ''' <summary>
     ''' Positions start at 1, so slot 0 of the arrays built from this enum is left empty. SIZE must
     ''' equal the highest position, because the arrays are dimensioned with it and GetInsertQuery is
     ''' given it as the column count. Adding a column means adding a member and raising SIZE.
