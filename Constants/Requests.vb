@@ -227,6 +227,10 @@ Namespace Constants
         Public Const URL_LIST_USER_ALERT_MESSAGE As String = "ListUserAlertMessage"
     End Class
 
+    Public Class AuctionConstants
+        Public Const URL_PREADD_AUCTION_ORDER As String = "PreAddAuctionOrder"
+    End Class
+
     Public Class Brokers
         Public Const SERVLET_NAME_ADD_BROKERS As String = "AddBrokers"
         Public Const SERVLET_NAME_EDIT_BROKERS As String = "EditBrokers"

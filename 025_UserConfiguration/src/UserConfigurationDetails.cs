@@ -65,6 +65,17 @@ namespace UserConfiguration
         /// <summary>The request object the settings are read and sent through.</summary>
         public DataForStocks.GetDataForStocks GetDataFromServer { get; set; }
         public Button GetAcceptButton { get { return btnSave; } }
+        /// <summary>Whether Save becomes the holding form's accept button (when it has none).</summary>
+        public bool UseAcceptButton { get; set; } = true;
+        /// <summary>Set by the designers as on the other editors; this control has no cancel button.</summary>
+        public bool UseCancelButton { get; set; } = true;
+
+        protected override void OnParentChanged(EventArgs e)
+        {
+            Form lobjForm = FindForm();
+            if (lobjForm != null && lobjForm.AcceptButton == null && UseAcceptButton) lobjForm.AcceptButton = btnSave;
+            base.OnParentChanged(e);
+        }
 
         private Dictionary<string, string> Owner()
         {
