@@ -336,7 +336,7 @@ Partial Public Class frmListOrders
                             mstrUnsentOrdersValueParameters(0) = SelectedNodes(True)
                             mstrUnsentOrdersValueParameters(1) = "cancelunsent"
                             lstrStatus = GetDataFromServer("ManageUnSentOrders", mstrUnsentOrdersNameParameters, mstrUnsentOrdersValueParameters, False, Nothing, False, "")
-                            GetDataByCallingServlet("ManageUnSentOrders", mstrUnsentOrdersNameParameters, mstrUnsentOrdersValueParameters, "CANCELUNSEND", "", "")
+                            GetDataByCallingServlet("ManageUnSentOrders", mstrUnsentOrdersNameParameters, mstrUnsentOrdersValueParameters, False, "CANCELUNSEND", "")
                         End If
 
                         ' The broadcast appears on every path that reaches here, whether or not a

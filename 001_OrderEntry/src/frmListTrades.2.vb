@@ -353,7 +353,7 @@ Partial Public Class frmListTrades
     ''' populated.
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub PopulateTradeNameLocationMapColl()
+    Private Shared Sub PopulateTradeNameLocationMapColl()
         ' The map is built only once. Hashtable.Add throws on a duplicate key, so each header may
         ' appear only once. Several headers intentionally share a location: TRID and Internal Ref.
         ' No. both use 2, and Market and Segment both use 4.

@@ -28,7 +28,7 @@ Partial Public Class frmListTrades
     Public mStrBookType(,) As String = {{"-1", "All"}, {"1", "Normal"}, {"7", "Auction"}}
 
     Dim mblnisAutoRefresh As Boolean = False
-    Dim mobjTradeNameLocationMap As Hashtable
+    Shared mobjTradeNameLocationMap As Hashtable
     Private mblnFetching As Boolean
     Dim mstrOldWhereClause As String
     ''' <summary>

@@ -254,7 +254,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                     Dim strResult As String = ""
                     strResult = GetDataFromServer("ManageUnSentOrders", mstrUnsentOrdersNameParameters, mstrUnsentOrdersValueParameters, False, Nothing, False, "")
 
-                    GetDataByCallingServlet("ManageUnSentOrders", mstrUnsentOrdersNameParameters, mstrUnsentOrdersValueParameters, "CANCELUNSEND", "", "")
+                    GetDataByCallingServlet("ManageUnSentOrders", mstrUnsentOrdersNameParameters, mstrUnsentOrdersValueParameters, False, "CANCELUNSEND", "")
 
                 End If
                 ' This notice is shown on every path that reached the send, whatever the server
@@ -508,7 +508,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
         ' the task or checks its result.
         Task.Factory.StartNew(
              Sub()
-                 ctlInheritedList.SaveSetting()
+                 ctlInheritedList.SaveColumnsettingsWithoutOpenForm()
              End Sub)
     End Sub
 

@@ -1,0 +1,236 @@
+Imports Infrastructure
+Imports RecordSplitter
+
+''' <summary>
+''' The order book's listing: the search properties, the fetch of the order (and, in the combined
+''' view, the trade) list from the server, the reply handling and the cached column positions.
+''' </summary>
+Partial Public Class frmListOrders
+
+    ''' <summary>
+    ''' Upper-cased column name of the order book reply mapped to its place in an order message
+    ''' (GetDataForStocks.ORDERS); modMDI turns book replies into socket messages with it.
+    ''' </summary>
+    Private Shared mobjOrderLocationHash As Hashtable
+
+    Public WriteOnly Property SetSymbol() As String
+        Set(ByVal Value As String)
+            ctlSearchControl.SelectedSymbol = Value
+            ctlSearchControl.ShowSymbol = True
+        End Set
+    End Property
+
+    Public WriteOnly Property SetSeries() As String
+        Set(ByVal Value As String)
+            ctlSearchControl.SelectedSeries = Value
+            ctlSearchControl.ShowSeries = True
+        End Set
+    End Property
+
+    Public WriteOnly Property SetInstrumentName() As String
+        Set(ByVal Value As String)
+            ctlSearchControl.SelectedInstrumentName = Value
+            ctlSearchControl.ShowInstrumentType = True
+        End Set
+    End Property
+
+    Public Shared ReadOnly Property OrderLocationHash() As Hashtable
+        Get
+            If mobjOrderLocationHash Is Nothing Then
+                Dim lobjMap As New Hashtable
+                lobjMap.Add("OEID", 2)
+                lobjMap.Add("EXCH", 3)
+                lobjMap.Add("SEGMENT", 4)
+                lobjMap.Add("TOKEN", 5)
+                lobjMap.Add("EX. ORDER NO", DataForStocks.GetDataForStocks.ORDERS.EXCHANGE_ORDER_NO)
+                lobjMap.Add("QTY", DataForStocks.GetDataForStocks.ORDERS.QUANTITY)
+                lobjMap.Add("PENDING QTY", 11)
+                lobjMap.Add("DISC QTY", DataForStocks.GetDataForStocks.ORDERS.DISCLOSED_QUANTITY)
+                lobjMap.Add("PRICE", DataForStocks.GetDataForStocks.ORDERS.LIMIT_PRICE)
+                lobjMap.Add("TRIGGER PRICE", DataForStocks.GetDataForStocks.ORDERS.TRIGGER_PRICE)
+                lobjMap.Add("INST TYPE", DataForStocks.GetDataForStocks.ORDERS.SCRIP_TYPE)
+                lobjMap.Add("SYMBOL", DataForStocks.GetDataForStocks.ORDERS.SYMBOL)
+                lobjMap.Add("SERIES", DataForStocks.GetDataForStocks.ORDERS.SERIES)
+                lobjMap.Add("STRIKE PRICE", DataForStocks.GetDataForStocks.ORDERS.STRIKE_PRICE)
+                lobjMap.Add("OPTION TYPE", DataForStocks.GetDataForStocks.ORDERS.OPTION_TYPE)
+                mobjOrderLocationHash = lobjMap
+            End If
+            Return mobjOrderLocationHash
+        End Get
+    End Property
+
+    ''' <summary>The trade book's column name to trade message place map.</summary>
+    Public Shared ReadOnly Property TradeLocationHash() As Hashtable
+        Get
+            Return frmListTrades.TradeNameLocationMap
+        End Get
+    End Property
+
+    Public Sub showCombinedBook(ByVal pblnvalue As Boolean)
+        ShowBookPanels(pblnvalue)
+    End Sub
+
+    ''' <summary>
+    ''' True shows the trade panel under the orders with the splitter between them; False gives the
+    ''' whole window to the orders.
+    ''' </summary>
+    Private Sub ShowBookPanels(ByVal pblnValue As Boolean)
+        If pblnValue = True Then
+            pnlOrder.Dock = DockStyle.Top
+            SplitterDtls.Visible = True
+            pnlSeperator.Visible = True : pnlTrade.Visible = True
+        Else
+            SplitterDtls.Visible = False
+            pnlSeperator.Visible = False : pnlTrade.Visible = False
+            pnlOrder.Dock = DockStyle.Fill
+        End If
+    End Sub
+
+    Public Sub ListOrder(Optional ByVal pblnGetValuesFromControl As Boolean = True, Optional ByVal pblnSetPrefix As Boolean = True, Optional ByVal pstrOrdNum As String = "", Optional ByVal pstrUsId As String = "", Optional ByVal pstrExch As String = "", Optional ByVal pstrToken As String = "", Optional ByVal pstrTrdNum As String = "", Optional ByVal pstrOrdTrnsCd As String = "", Optional ByVal pobjRecordHelper As RecordHelper = Nothing)
+        ListOrders(pblnGetValuesFromControl, pblnSetPrefix, pstrOrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdNum, pstrOrdTrnsCd, pobjRecordHelper)
+    End Sub
+
+    ''' <summary>
+    ''' Fetches the order list for the current filter; in the combined view the trade list too. A
+    ''' broadcast (an order number or a record) reloads the book with the filter already set.
+    ''' </summary>
+    Public Sub ListOrders(ByVal pblnGetValuesFromControl As Boolean, ByVal pblnSetPrefix As Boolean, ByVal pstrOrdNum As String, ByVal pstrUsId As String, ByVal pstrExch As String, ByVal pstrToken As String, ByVal pstrTrdNum As String, ByVal pstrOrdTrnsCd As String, ByVal pobjRecordHelper As RecordHelper)
+        If mblnLoadComplete = False Then Exit Sub
+        If Me.InvokeRequired Then
+            Me.Invoke(New del_ListOrders(AddressOf ListOrders), New Object() {pblnGetValuesFromControl, pblnSetPrefix, pstrOrdNum, pstrUsId, pstrExch, pstrToken, pstrTrdNum, pstrOrdTrnsCd, pobjRecordHelper})
+            Exit Sub
+        End If
+        Try
+            If pblnSetPrefix AndAlso LoginBackOfficeIdControl.BackOffice.AccountPrefix.Trim.Length > 0 AndAlso ctlSearchControl.SelectedAccount.Trim.Length = 0 Then
+                ctlSearchControl.SelectedAccount = LoginBackOfficeIdControl.BackOffice.AccountPrefix
+            End If
+            If pblnGetValuesFromControl Then
+                SetValueParametersFromControl()
+            End If
+            GetDataByCallingServlet(Constants.OrderConstants.URL_LIST_ORDER, mstrNameParameters, mstrValueParameters, False, "", pstrOrdNum)
+            If chkShowCombinedBook.Checked Then
+                GetDataByCallingServlet(Constants.OrderConstants.URL_LIST_TRADE, mstrTradeNameParameters, mstrTradeValueParameters, True, "", "")
+            End If
+        Catch ex As Exception
+            Logger.WriteLog("frmListOrders ListOrders Exception " & ex.Message)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sends the request on a worker thread. "" lists orders (or trades); "CANCELALL" and
+    ''' "RELEASEALL" go through AsynchronousCancellALL, which relists the orders on success;
+    ''' "CANCELUNSEND" sends without a reply handler. Anything else sends nothing and returns False.
+    ''' </summary>
+    Private Function GetDataByCallingServlet(ByVal pstrServletName As String, ByVal pstrParameterNames() As String, ByVal pstrParameterValues() As String, _
+                                             ByVal pblnCalled_For_Trade As Boolean, Optional ByVal pstrCancelledFrom As String = "", Optional ByVal pstrOrderNumber As String = "") As Boolean
+        Try
+            Dim lobjCallBackDelg As [Delegate] = Nothing
+            Dim lblnAutoRefresh As Boolean = False
+            Dim lblnSend As Boolean = True
+            EnabledDisable(False)
+
+            Select Case pstrCancelledFrom
+                Case ""
+                    If pblnCalled_For_Trade = False Then
+                        lobjCallBackDelg = New HTTPRequestHelper.HTTPHelper.ResponseReturnedForOrder(AddressOf RefreshForm)
+                        lblnAutoRefresh = True
+                    Else
+                        lobjCallBackDelg = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshTradeBook)
+                    End If
+                Case "CANCELALL", "RELEASEALL"
+                    lobjCallBackDelg = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf AsynchronousCancellALL)
+                Case "CANCELUNSEND"
+                Case Else
+                    lblnSend = False
+            End Select
+
+            If lblnSend Then
+                If pstrCancelledFrom = "CANCELALL" AndAlso gblnSendOrderOverInteractiveIP Then
+                    GetDataFromInteractiveServer(pstrServletName, pstrParameterNames, pstrParameterValues, False, lobjCallBackDelg, lblnAutoRefresh, pstrOrderNumber)
+                Else
+                    GetDataFromServer(pstrServletName, pstrParameterNames, pstrParameterValues, False, lobjCallBackDelg, lblnAutoRefresh, pstrOrderNumber)
+                End If
+            End If
+            If lobjCallBackDelg Is Nothing Then EnabledDisable(True)
+            Return lblnSend
+        Catch ex As Exception
+            EnabledDisable(True)
+            Logger.WriteLog("frmListOrders GetDataByCallingServlet Exception " & ex.Message)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Loads an order list reply. A positive status in field (0,0) shows the message in field (0,1)
+    ''' and empties the list. The text after the last "~" carries the totals.
+    ''' </summary>
+    Public Sub RefreshForm(ByVal pstrResult As String, ByVal pstrOrdNumber As String)
+        If mblnLoadComplete = False Then Exit Sub
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New del_RefreshForm(AddressOf RefreshForm), pstrResult, pstrOrdNumber)
+            Exit Sub
+        End If
+        SyncLock Me
+            Dim lobjDumpVariable As RecordHelper = Nothing
+            Try
+                If pstrResult.LastIndexOf("~") > 0 Then
+                    lobjDumpVariable = New RecordHelper(pstrResult.Substring(0, pstrResult.LastIndexOf("~")))
+                Else
+                    lobjDumpVariable = New RecordHelper(pstrResult)
+                End If
+                If CInt(lobjDumpVariable.getField(0, 0)) > 0 Then
+                    MessageBox_Show(Me, lobjDumpVariable.getField(0, 1), gstrMyTitle, Me.Text, MessageBoxIcon.Warning)
+                    ClearList(lobjDumpVariable)
+                Else
+                    lobjDumpVariable.setField(0, 4, CStr(-1))
+                    If lobjDumpVariable.records.Length > 5 Then
+                        Try
+                            Dim lobjExtraRecordHelper As New RecordHelper("~" & pstrResult.Substring(pstrResult.LastIndexOf("~"), (pstrResult.Length - pstrResult.LastIndexOf("~"))) & "~~~")
+                            lobjExtraRecordHelper.records(1) = lobjDumpVariable.getRecord(1)
+                            lobjExtraRecordHelper.records(Constants.LEVEL_5) = lobjExtraRecordHelper.records(Constants.LEVEL_2)
+                            mlngTotalQty = IIf(lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Qty", 1) = "", 0, lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Qty", 1))
+                            mlngTotalPendingQty = IIf(lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Pending Qty", 1) = "", 0, lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Pending Qty", 1))
+                            mdmlTotalOrderValue = IIf(lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Value", 1) = "", 0, lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Value", 1))
+                        Catch ex As Exception
+                        End Try
+                    End If
+                    ctlInheritedList.SetMessageForOrderBook(lobjDumpVariable, glstRemarksColl, "")
+                    mblnFocusOnOrdList = True
+                End If
+                ClearOrderStatusStrip()
+            Catch ex As Exception
+                Logger.WriteLog("frmListOrders RefreshForm Exception " & ex.Message)
+            End Try
+            Try
+                InitializeColumnIndexes()
+                EnabledDisable(True)
+                GetLablelNSetFocus(Nothing)
+            Catch ex As Exception
+                Logger.WriteLog("frmListOrders RefreshForm Exception1 " & ex.Message)
+            End Try
+        End SyncLock
+    End Sub
+
+    Private Sub InitializeColumnIndexes()
+        With ctlInheritedList
+            mintOrderIDIndex = .GetColumnIndex("OEID")
+            mintExOrderNoIndex = .GetColumnIndex("Ex. Order No")
+            mintQtyColumnIndex = .GetColumnIndex("Qty")
+            mintPendingQtyColumnIndex = .GetColumnIndex("Pending Qty")
+            mintValueColumnIndex = .GetColumnIndex("Value")
+            mintTotaQtyIndex = mintQtyColumnIndex
+            mintTotalPenQtyColIndx = mintPendingQtyColumnIndex
+            mintTotalValueIndex = mintValueColumnIndex
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Run when the book is closed (hidden): the rows it holds are dropped with their totals, so
+    ''' the next opening lists afresh.
+    ''' </summary>
+    Private Sub DiscardAllPendingActiveOrderMessages()
+        ctlInheritedList.ClearObjects()
+        ClearOrderStatusStrip()
+    End Sub
+
+End Class
