@@ -430,7 +430,7 @@ Partial Public Class frmListBankTransactions
                 End If
                 ' Only the first character of the contract's option type is tested against the
                 ' start of the filter, so contract "XY" and filter "XZ" count as the same.
-                If (mstrFilterParam(7) IsNot Nothing AndAlso mstrFilterParam(7).Trim.Length > 0 AndAlso Not String.IsNullOrWhiteSpace(lobjContract.OptionType)) AndAlso Not mstrFilterParam(7).Trim.StartsWith(lobjContract.OptionType.ToCharArray(0)) Then
+                If (mstrFilterParam(7) IsNot Nothing AndAlso mstrFilterParam(7).Trim.Length > 0 AndAlso Not String.IsNullOrWhiteSpace(lobjContract.OptionType)) AndAlso Not mstrFilterParam(7).Trim.StartsWith(lobjContract.OptionType.ToCharArray()(0)) Then
                     lblnIsScripSelChanged = True
                 End If
             End If

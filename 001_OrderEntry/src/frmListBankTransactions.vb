@@ -30,7 +30,7 @@ Partial Public Class frmListBankTransactions
     ''' instances of this form use one map.
     ''' </summary>
     Shared mobjOrderNameLocationMap As Hashtable
-    Private mobjEarlyTrades As Dictionary(Of String, RecordSplitter.RecordHelper)
+    Private mobjEarlyTrades As New Dictionary(Of String, RecordSplitter.RecordHelper)
     'This variable holds the internal remarks of that particular stock 
     Private mstrInternalRemarks As String
     Dim mblnFocusOnOrdList As Boolean

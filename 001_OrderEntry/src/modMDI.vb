@@ -264,6 +264,8 @@ Partial Module modMDI
 
     Public gfrmExchangeTime As frmExchangeTime
     Public gblnSaveWindowLocationAndState As Boolean
+    ' True while a screen layout is being loaded or saved; the books then skip their refresh.
+    Public gblnLoadSaveLayOut As Boolean
 
     Public gblnSpeculative As Boolean = True
 
