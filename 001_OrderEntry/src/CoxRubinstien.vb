@@ -5,6 +5,9 @@
 ''' </summary>
 Public Class CoxRubinstien
 
+    ' Value of pEuropeanAmericanFlag for a European option (0, as the multi-leg calculator passes).
+    Private Const EURPOEAN As Integer = 0
+
 #Region "Public Functions"
 
 

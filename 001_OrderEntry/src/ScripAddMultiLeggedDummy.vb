@@ -138,9 +138,9 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
         Dim lintWidth As Int32
 
         If Not Me.DesignMode Then
-            Dim lclsScriptAddControl As ScriptAddControl
+            Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
             For lintLoopIndex = 0 To (NumberOfLegs - 1)
-                lclsScriptAddControl = New ScriptAddControl
+                lclsScriptAddControl = New OrderEntry.ScriptAddControl
                 With lclsScriptAddControl
                     .BusinessLogic = mobjBusinessLogic
                     .LegID = lintLoopIndex
@@ -189,10 +189,10 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
                     ' This lets a repeated AddLegs call, after ClearControls removed the panel's
                     ' children, restore the legs the user already filled in.
                     If Not (mobjScriptAddControlCollection Is Nothing) AndAlso mobjScriptAddControlCollection.Count = mintNumberOfLegs Then
-                        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(.LegID), ScriptAddControl)
+                        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(.LegID), OrderEntry.ScriptAddControl)
                         Me.Controls.Add(lclsScriptAddControl)
                     ElseIf Not (mobjScriptAddControlCollection Is Nothing) AndAlso mobjScriptAddControlCollection.Count > mintNumberOfLegs Then
-                        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(.LegID), ScriptAddControl)
+                        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(.LegID), OrderEntry.ScriptAddControl)
                         Me.Controls.Add(lclsScriptAddControl)
                     Else
                         Me.Controls.Add(lclsScriptAddControl)
@@ -242,7 +242,7 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
             ' A Hashtable does not guarantee any enumeration order, so the leg number in the
             ' message counts enumeration position and may not match LegID. Checking stops at the
             ' first invalid leg.
-            For Each lobjControl As ScriptAddControl In mobjScriptAddControlCollection.Values
+            For Each lobjControl As OrderEntry.ScriptAddControl In mobjScriptAddControlCollection.Values
                 i += 1
                 lstrValidateMsg = ""
                 If Not lobjControl.ValidateValues(lstrValidateMsg) Then
@@ -255,11 +255,11 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
             RaiseEvent ValidationFinished()
 
             ' Leg 0 must be in the collection, so AddLegs must have run before Enter is handled.
-            If CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).Market = Constants.General.SELRANEX_EQUITY Then
-                CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).txtSymbol.Focus()
+            If CType(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).Market = Constants.General.SELRANEX_EQUITY Then
+                CType(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).txtSymbol.Focus()
             Else
-                CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).ctlContractSelector.SelectFirstInstrumentName()
-                CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
+                CType(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).ctlContractSelector.SelectFirstInstrumentName()
+                CType(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
 
             End If
 
@@ -272,7 +272,7 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
         ' Every child of the panel is cast to ScriptAddControl, so adding any other kind of
         ' control here raises an InvalidCastException. Leg numbers follow the order of the
         ' Controls collection.
-        For Each lobjControl As ScriptAddControl In Me.Controls
+        For Each lobjControl As OrderEntry.ScriptAddControl In Me.Controls
             i += 1
             lstrValidateMsg = ""
             If Not lobjControl.ValidateValues(lstrValidateMsg) Then
@@ -284,10 +284,10 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
 
         RaiseEvent ValidationFinished()
 
-        If CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).Market = Constants.General.SELRANEX_EQUITY Then
-            CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).txtSymbol.Focus()
+        If CType(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).Market = Constants.General.SELRANEX_EQUITY Then
+            CType(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).txtSymbol.Focus()
         Else
-            CType(mobjScriptAddControlCollection.Item(0), ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
+            CType(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
         End If
 
 
@@ -297,7 +297,7 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
         ' Any exception raised while clearing is swallowed, so this method never throws.
         Try
             Try
-                For Each lobjControl As ScriptAddControl In mobjScriptAddControlCollection.Values
+                For Each lobjControl As OrderEntry.ScriptAddControl In mobjScriptAddControlCollection.Values
                     lobjControl.ClearControls()
                 Next
 
@@ -325,51 +325,51 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
     ''' follows then throws.
     ''' </summary>
     Public Function GetExchange(ByVal pintLegId As Int32) As String
-        Dim lclsScriptAddControl As ScriptAddControl
-        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
+        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return lclsScriptAddControl.Exchange
     End Function
 
     Public Function GetSeries(ByVal pintLegId As Int32) As String
-        Dim lclsScriptAddControl As ScriptAddControl
-        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
+        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return lclsScriptAddControl.Series
     End Function
 
     Public Function GetMarket(ByVal pintLegId As Int32) As String
-        Dim lclsScriptAddControl As ScriptAddControl
-        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
+        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return lclsScriptAddControl.Market
     End Function
 
     Public Function GetSymbol(ByVal pintLegId As Int32) As String
-        Dim lclsScriptAddControl As ScriptAddControl
-        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
+        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return lclsScriptAddControl.Symbol
     End Function
 
     Public Function GetInstrumentName(ByVal pintLegId As Int32) As String
-        Dim lclsScriptAddControl As ScriptAddControl
-        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
+        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return lclsScriptAddControl.InstrumentName
     End Function
 
     Public Function GetExipiryDate(ByVal pintLegId As Int32) As String
-        Dim lclsScriptAddControl As ScriptAddControl
-        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
+        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return lclsScriptAddControl.ExipiryDate
 
     End Function
 
     Public Function GetStrikePrice(ByVal pintLegId As Int32) As String
-        Dim lclsScriptAddControl As ScriptAddControl
-        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
+        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return lclsScriptAddControl.StrikePrice
     End Function
 
     Public Function GetToken(ByVal pintLegId As Int32) As String
-        Dim lclsScriptAddControl As ScriptAddControl
-        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
+        lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return lclsScriptAddControl.Token
     End Function
 
@@ -377,10 +377,10 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
         'arraylist(0) LegID
         'arraylist(1) Symbol
         Set(ByVal Value As ArrayList)
-            Dim lclsScriptAddControl As ScriptAddControl
+            Dim lclsScriptAddControl As OrderEntry.ScriptAddControl
             ' Item 0 must be an Int32 equal to the leg's LegID, because the keys are stored as
             ' boxed Int32 values.
-            lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(Value.Item(0)), ScriptAddControl)
+            lclsScriptAddControl = CType(mobjScriptAddControlCollection.Item(Value.Item(0)), OrderEntry.ScriptAddControl)
             lclsScriptAddControl.Symbol = Value.Item(1)
         End Set
     End Property
@@ -469,8 +469,8 @@ Public Class ScripAddMultiLeggedDummy : Inherits cmpUserControl
     ''' </summary>
     Public Function GetValuesArray(ByVal pintLegId As Int32) As ArrayList
         Dim larrTempList As New ArrayList
-        Dim lobjScriptAddControl As ScriptAddControl
-        lobjScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim lobjScriptAddControl As OrderEntry.ScriptAddControl
+        lobjScriptAddControl = CType(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         larrTempList.Insert(Parameters.MWTMWID, mintMarketWatchId.ToString())
         ' Market and exchange names are sent as their EMS ids. Expiry is converted to its long
         ' form and strike through GetActualStrikePrice.

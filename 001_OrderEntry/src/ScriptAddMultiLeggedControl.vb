@@ -154,7 +154,7 @@ Public Class ScriptAddMultiLeggedControl
     Private Sub AddLegs()
         Dim intCount As Integer = 0
         Dim intTotalScriptAddControlHeight As Integer = 0
-        Dim objScriptAddControl As ScriptAddControl
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
 
         If Me.DesignMode = False Then
             ' Child index decides docking order for the Bottom-docked controls, so pnlCommon is
@@ -163,7 +163,7 @@ Public Class ScriptAddMultiLeggedControl
             ' When Markets, Exchanges or LegNames is non-empty, it must hold an entry for every
             ' leg index, or the indexer throws. An entry of "" or 0 means no default for that leg.
             For intCount = 0 To mintNumberOfLegs - 1
-                objScriptAddControl = New ScriptAddControl
+                objScriptAddControl = New OrderEntry.ScriptAddControl
                 objScriptAddControl.BusinessLogic = mobjBusinessLogic
                 objScriptAddControl.LegID = intCount
 
@@ -270,7 +270,7 @@ Public Class ScriptAddMultiLeggedControl
         'compulsory entry in field
         If e.KeyCode = Keys.Enter Then
             Dim intCount As Integer = 0
-            Dim objScriptAddControl As ScriptAddControl
+            Dim objScriptAddControl As OrderEntry.ScriptAddControl
             Dim strValidationMessage As String = ""
             Dim strMessage As String
 
@@ -292,17 +292,17 @@ Public Class ScriptAddMultiLeggedControl
 
             ' Focus returns to leg 0 for the next entry. This needs at least one leg, since
             ' Item(0) is Nothing otherwise.
-            If DirectCast(mobjScriptAddControlCollection.Item(0), ScriptAddControl).Market = SELRANEX_EQUITY Then
-                DirectCast(mobjScriptAddControlCollection.Item(0), ScriptAddControl).txtSymbol.Focus()
+            If DirectCast(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).Market = SELRANEX_EQUITY Then
+                DirectCast(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).txtSymbol.Focus()
             Else
-                DirectCast(mobjScriptAddControlCollection.Item(0), ScriptAddControl).ctlContractSelector.SelectFirstInstrumentName()
-                DirectCast(mobjScriptAddControlCollection.Item(0), ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
+                DirectCast(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).ctlContractSelector.SelectFirstInstrumentName()
+                DirectCast(mobjScriptAddControlCollection.Item(0), OrderEntry.ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
             End If
         End If
     End Sub
 
     Public Sub ClearControls()
-        Dim objScriptAddControl As ScriptAddControl
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
 
         For Each objScriptAddControl In mobjScriptAddControlCollection.Values
             objScriptAddControl.ClearControls()
@@ -317,50 +317,50 @@ Public Class ScriptAddMultiLeggedControl
     ''' pintLegId must be an existing LegID. Hashtable returns Nothing for an unknown key.
     ''' </summary>
     Public Function GetExchange(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl
-        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
+        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return objScriptAddControl.Exchange
     End Function
 
     Public Function GetSeries(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl
-        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
+        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return objScriptAddControl.Series
     End Function
 
     Public Function GetMarket(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl
-        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
+        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return objScriptAddControl.Market
     End Function
 
     Public Function GetSymbol(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl
-        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
+        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return objScriptAddControl.Symbol
     End Function
 
     Public Function GetInstrumentName(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl
-        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
+        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return objScriptAddControl.InstrumentName
     End Function
 
     Public Function GetExipiryDate(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl
-        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
+        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return objScriptAddControl.ExipiryDate
     End Function
 
     Public Function GetStrikePrice(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl
-        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
+        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return objScriptAddControl.StrikePrice
     End Function
 
     Public Function GetToken(ByVal pintLegId As Integer) As String
-        Dim objScriptAddControl As ScriptAddControl
-        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
+        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
         Return CStr(objScriptAddControl.Token)
     End Function
 
@@ -374,8 +374,8 @@ Public Class ScriptAddMultiLeggedControl
     ''' </summary>
     Public WriteOnly Property SetSymbol() As ArrayList
         Set(ByVal Value As ArrayList)
-            Dim objScriptAddControl As ScriptAddControl
-            objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(Value(0)), ScriptAddControl)
+            Dim objScriptAddControl As OrderEntry.ScriptAddControl
+            objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(Value(0)), OrderEntry.ScriptAddControl)
             objScriptAddControl.Symbol = Value(1)
         End Set
     End Property
@@ -467,8 +467,8 @@ Public Class ScriptAddMultiLeggedControl
     ''' </summary>
     Public Function GetValuesArray(ByVal pintLegId As Integer) As ArrayList
         Dim arrValues As New ArrayList
-        Dim objScriptAddControl As ScriptAddControl
-        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), ScriptAddControl)
+        Dim objScriptAddControl As OrderEntry.ScriptAddControl
+        objScriptAddControl = DirectCast(mobjScriptAddControlCollection.Item(pintLegId), OrderEntry.ScriptAddControl)
 
         arrValues.Insert(0, mintMarketWatchId.ToString)
         ' Market and exchange names are converted to ids through EMS.

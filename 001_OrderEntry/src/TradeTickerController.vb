@@ -92,7 +92,7 @@ Public Class TradeTickerController
             mobjTickerData = Nothing
             strBuffString = Nothing
         Catch ex As Exception
-            Logger.WriteLog("Error in SetMessageOnTicker:" & ex.Message)
+            Infrastructure.Logger.WriteLog("Error in SetMessageOnTicker:" & ex.Message)
         End Try
     End Sub
 

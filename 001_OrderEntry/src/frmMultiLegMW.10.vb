@@ -484,6 +484,14 @@ Partial Public Class frmMultiLegMW
         OpenMWInExcelAPI(False)
     End Sub
 
+    ''' <summary>
+    ''' Thread entry of the API export: the start parameter (True from the menu) says whether the
+    ''' order-quantity columns, notes and add-in sheets are written too.
+    ''' </summary>
+    Public Sub OpenMWInExcelNormalView(ByVal pobjRegisterAddin As Object)
+        OpenMWInExcelAPI(CBool(pobjRegisterAddin))
+    End Sub
+
     Private Sub FillExcelScriptCollection()
         Try
             ' Here we modifying the Dictionary in order to trigger mast excel parameters like ltp,close,ltq etc.

@@ -172,6 +172,35 @@ Partial Public Class frmMultiLegMW
         ' dsfg must not rely on order.
         Parallel.For(0, mobjMarketWatchHelper.MW_Datahash.Values.Count, AddressOf dsfg)
     End Sub
+
+    ''' <summary>
+    ''' Blanks the market data of the pintIndex-th contract of MW_Datahash: the identity fields
+    ''' (message id, time, exchange, market and the three tokens, the first seven) stay, every later
+    ''' field is emptied with no up/down state, and the contract's cells are repainted.
+    ''' </summary>
+    Private Sub dsfg(ByVal pintIndex As Integer)
+        Dim lobjContracts As New ArrayList(mobjMarketWatchHelper.MW_Datahash.Values)
+        Dim lobjMWRef As MWRef = CType(lobjContracts(pintIndex), MWRef)
+        If lobjMWRef Is Nothing OrElse lobjMWRef.MWDataArray Is Nothing Then Return
+        SyncLock lobjMWRef
+            For lintField As Integer = 7 To lobjMWRef.MWDataArray.Length - 1
+                If lobjMWRef.MWDataArray(lintField) IsNot Nothing Then
+                    lobjMWRef.MWDataArray(lintField).Value = ""
+                    lobjMWRef.MWDataArray(lintField).State = Constant.GridConstants.CellState.CELL_NO_CHANGE
+                End If
+            Next
+            If ctlMarketWatchControl.IsActive Then mobjMarketWatchHelper.PaintTick(lobjMWRef)
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Runs after a load: evaluates the formula columns of every loaded contract, so formula cells
+    ''' hold values before the first broadcast arrives.
+    ''' </summary>
+    Private Sub dddf()
+        If mobjMarketWatchHelper Is Nothing OrElse mobjMarketWatchHelper.MW_Formula_Columns Is Nothing Then Return
+        EvaluateFormulasFromBroadcast(New ArrayList(mobjMarketWatchHelper.MW_Datahash.Values))
+    End Sub
     Public Sub ForceRefresh()
         Me.ctlMarketWatchControl.FillData(True)
     End Sub
@@ -260,13 +289,13 @@ Partial Public Class frmMultiLegMW
                     ' container gets focus.
                     For lintCtr = 0 To CInt(gfrmScripAdd.getctlScript.Controls.Count - 1)
 
-                        If gfrmScripAdd.getctlScript.Controls(lintCtr).GetType Is GetType(ScriptAddControl) Then
-                            If CType(gfrmScripAdd.getctlScript.Controls(lintCtr), ScriptAddControl).LegID = 0 Then
-                                If CType(gfrmScripAdd.getctlScript.Controls(lintCtr), ScriptAddControl).Market.Trim.Length > 0 Then
-                                    If CType(gfrmScripAdd.getctlScript.Controls(lintCtr), ScriptAddControl).Market = Constants.General.SELRANEX_EQUITY Then
-                                        CType(gfrmScripAdd.getctlScript.Controls(lintCtr), ScriptAddControl).txtSymbol.Focus()
+                        If gfrmScripAdd.getctlScript.Controls(lintCtr).GetType Is GetType(OrderEntry.ScriptAddControl) Then
+                            If CType(gfrmScripAdd.getctlScript.Controls(lintCtr), OrderEntry.ScriptAddControl).LegID = 0 Then
+                                If CType(gfrmScripAdd.getctlScript.Controls(lintCtr), OrderEntry.ScriptAddControl).Market.Trim.Length > 0 Then
+                                    If CType(gfrmScripAdd.getctlScript.Controls(lintCtr), OrderEntry.ScriptAddControl).Market = Constants.General.SELRANEX_EQUITY Then
+                                        CType(gfrmScripAdd.getctlScript.Controls(lintCtr), OrderEntry.ScriptAddControl).txtSymbol.Focus()
                                     Else
-                                        CType(gfrmScripAdd.getctlScript.Controls(lintCtr), ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
+                                        CType(gfrmScripAdd.getctlScript.Controls(lintCtr), OrderEntry.ScriptAddControl).ctlContractSelector.SetFocusToSymbol()
                                     End If
                                     Exit For
                                 Else

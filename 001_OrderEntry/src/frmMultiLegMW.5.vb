@@ -225,7 +225,7 @@ Partial Public Class frmMultiLegMW
     ''' so the current on-screen column order becomes the saved order. The message appears only if
     ''' the save succeeds and pblnShowMessage is True.
     ''' </summary>
-    Private Sub SaveScreenSettingsLocal(Optional ByVal pblnSuppressMessage As Boolean = False, Optional ByVal pblnShowMessage As Boolean = True)
+    Private Sub SaveScreenSettings(Optional ByVal pblnSuppressMessage As Boolean = False, Optional ByVal pblnShowMessage As Boolean = True)
         Dim arrColumns() As MultiLegMW.MWColumn = ctlMarketWatchControl.MW_Columns_Array
         Dim intIndex As Short
         ' The Short loop counter means CShort overflows beyond 32768 columns.
@@ -318,7 +318,7 @@ Partial Public Class frmMultiLegMW
         Parallel.For(0, gfrmMarketWatch.Count,
              Sub(i As Integer)
                  With (gfrmMarketWatch(i))
-                     If (CType(gfrmMarketWatch(i), frmMultiLegMW)).IsActive = True Then
+                     If (CType(gfrmMarketWatch(i), frmMultiLegMW)).ctlMarketWatchControl.IsActive = True Then
                      Else
                          If (CType(gfrmMarketWatch(i), frmMultiLegMW)).ctlMarketWatchControl.MaxRow > 0 Then
                              CType(gfrmMarketWatch(i), frmMultiLegMW).ctlMarketWatchControl.SendCloseBroadcast(False)

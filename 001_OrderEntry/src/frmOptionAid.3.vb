@@ -254,12 +254,12 @@ Partial Public Class frmOptionAid
             Dim lobjOptionCalculator As New OptionCalculator
             lobjOptionCalculator.SpotPrice = CDbl(nudAssetPrice.Value)
             lobjOptionCalculator.StrikePrice = CType(Me.txtStrikePrice.Text.ToString, Double)
-            lobjOptionCalculator.DividentYield = CDbl(mintDividentRate)
+            lobjOptionCalculator.DividentYield = CDbl(MarketWatchHelper.mintDividentRate)
 
             If rdoManual.Checked = True Then
                 lobjOptionCalculator.IntrestRate = CDbl(nudIntRate.Value)
             Else
-                lobjOptionCalculator.IntrestRate = CDbl(mintIntrestRate)
+                lobjOptionCalculator.IntrestRate = CDbl(MarketWatchHelper.mintIntrestRate)
             End If
             lobjOptionCalculator.TimeToExpiry = CalculateDay(CDate(ContractSelector1.ExpiryDate))
 
@@ -316,10 +316,10 @@ Partial Public Class frmOptionAid
             Dim lobjOptionCalculator As New OptionCalculator
             lobjOptionCalculator.SpotPrice = CDbl(nudAssetPrice.Value)
             lobjOptionCalculator.StrikePrice = CType(Me.txtStrikePrice.Text.ToString, Double)
-            lobjOptionCalculator.DividentYield = CDbl(mintDividentRate)
+            lobjOptionCalculator.DividentYield = CDbl(MarketWatchHelper.mintDividentRate)
             ' Unlike CalculateOutPutValuesAndDisplay, the stored rate is used here even in manual
             ' mode, and expiry days come from txtExpDays rather than from the contract date.
-            lobjOptionCalculator.IntrestRate = CDbl(mintIntrestRate)
+            lobjOptionCalculator.IntrestRate = CDbl(MarketWatchHelper.mintIntrestRate)
             lobjOptionCalculator.TimeToExpiry = CType(txtExpDays.Text.ToString, Double)
 
             lobjOptionCalculator.ActualValue = pdblBidlPrice
@@ -503,7 +503,7 @@ Partial Public Class frmOptionAid
                         ' The future is found by the option's instrument name with OPT replaced by
                         ' FUT, no strike and option type XX, e.g. OPTSTK becomes FUTSTK.
                         lobjFAOScript = _
-                            gobjUtilityScript.GetScript(pobjContract.ExchangeId, SELRANEX_DERIVATIVE_VALUE, _
+                            gobjUtilityScript.GetScript(pobjContract.ExchangeId, CInt(SELRANEX_DERIVATIVE_VALUE), _
                                                     pobjContract.Name.ToString(), pobjContract.InstrumentName.Replace("OPT", "FUT").ToString(), _
                                                     pobjContract.ExpiryDate.ToString(), "", "XX", True)
                     Else

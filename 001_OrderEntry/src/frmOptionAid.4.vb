@@ -225,9 +225,9 @@ Partial Public Class frmOptionAid
 
 
             lobjCalculator.StrikePrice = CDbl(txtStrikePrice.Text.ToString)
-            lobjCalculator.DividentYield = mintDividentRate
+            lobjCalculator.DividentYield = MarketWatchHelper.mintDividentRate
 
-            lobjCalculator.IntrestRate = mintIntrestRate
+            lobjCalculator.IntrestRate = MarketWatchHelper.mintIntrestRate
             lobjCalculator.TimeToExpiry = txtExpDays.Text.ToString
             lobjCalculator.Volatility = CDbl(nudVolatility.Value)
             ' Greeks and fair values for every point share one calculator. Only SpotPrice changes
@@ -298,9 +298,9 @@ Partial Public Class frmOptionAid
             Dim lobjCalculator As New OptionCalculator
 
             lobjCalculator.StrikePrice = txtStrikePrice.Text.ToString
-            lobjCalculator.DividentYield = mintDividentRate
+            lobjCalculator.DividentYield = MarketWatchHelper.mintDividentRate
 
-            lobjCalculator.IntrestRate = mintIntrestRate
+            lobjCalculator.IntrestRate = MarketWatchHelper.mintIntrestRate
             lobjCalculator.TimeToExpiry = txtExpDays.Text.ToString
             lobjCalculator.Volatility = CDbl(nudVolatility.Value)
 
@@ -581,9 +581,9 @@ Partial Public Class frmOptionAid
             Dim lobjCalculator As New OptionCalculator
             lobjCalculator.SpotPrice = nudAssetPrice.Value
             lobjCalculator.StrikePrice = CDbl(txtStrikePrice.Text.ToString)
-            lobjCalculator.DividentYield = mintDividentRate
+            lobjCalculator.DividentYield = MarketWatchHelper.mintDividentRate
 
-            lobjCalculator.IntrestRate = mintIntrestRate
+            lobjCalculator.IntrestRate = MarketWatchHelper.mintIntrestRate
             lobjCalculator.TimeToExpiry = CDbl(txtExpDays.Text.ToString)
             nudExpOptionPrice.Value = CDec(mdblOptionPrice)
             lobjCalculator.ActualValue = mdblOptionPrice

@@ -727,12 +727,12 @@ Partial Module modMDI
 
                         'Update the control values
                         If pobjCallerForm IsNot Nothing Then
-                            If pobjCallerForm.GetType Is GetType(ScriptAddControl) Then
-                                objSearchFormObject.ExchangeId = gobjUtilityEMS.GetExchangeId(CType(pobjCallerForm, ScriptAddControl).Exchange)
+                            If pobjCallerForm.GetType Is GetType(OrderEntry.ScriptAddControl) Then
+                                objSearchFormObject.ExchangeId = gobjUtilityEMS.GetExchangeId(CType(pobjCallerForm, OrderEntry.ScriptAddControl).Exchange)
                                 If objSearchFormObject.ExchangeId > 0 Then
                                     objSearchFormObject.FixExchange()
                                 End If
-                                objSearchFormObject.MarketId = gobjUtilityEMS.GetMarketId(CType(pobjCallerForm, ScriptAddControl).Market)
+                                objSearchFormObject.MarketId = gobjUtilityEMS.GetMarketId(CType(pobjCallerForm, OrderEntry.ScriptAddControl).Market)
 
                                 If objSearchFormObject.MarketId > 0 Then
                                     objSearchFormObject.FixMarket()

@@ -137,7 +137,7 @@ Partial Module modMDI
                 ' missing-method case is caught below, so any other exception from the target goes
                 ' back to the raiser of SelectionFinished.
                 objForm.GetType.InvokeMember(e.ReceiveScripFuncName, InvokeFlags, Nothing, objForm, strInvokingValue)
-            ElseIf objForm IsNot Nothing AndAlso objForm.GetType Is GetType(ScriptAddControl) Then
+            ElseIf objForm IsNot Nothing AndAlso objForm.GetType Is GetType(OrderEntry.ScriptAddControl) Then
                 objForm.GetType.InvokeMember(e.ReceiveScripFuncName, InvokeFlags, Nothing, objForm, strInvokingValue)
             End If
         Catch ex As System.MissingMethodException

@@ -16,6 +16,7 @@ Namespace Excel
         Public Shared Property OutputFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Exports")
 
         Public ReadOnly Property Workbooks As New Workbooks
+        Public ReadOnly Property WorksheetFunction As New WorksheetFunction
         Public Property UserControl As Boolean
 
         Public Property Visible As Boolean
@@ -34,6 +35,27 @@ Namespace Excel
 
         Public Sub Quit()
         End Sub
+    End Class
+
+    ''' <summary>The sheet functions the program calls, worked out here.</summary>
+    Public Class WorksheetFunction
+        ''' <summary>
+        ''' The normal distribution with the given mean and standard deviation at x: the
+        ''' cumulative probability when pblnCumulative, else the density.
+        ''' </summary>
+        Public Function NormDist(ByVal x As Double, ByVal mean As Double, ByVal standardDev As Double, ByVal pblnCumulative As Boolean) As Double
+            If standardDev <= 0 Then Throw New ArgumentException("NormDist needs a standard deviation above 0.")
+            Dim z As Double = (x - mean) / standardDev
+            If Not pblnCumulative Then Return Math.Exp(-z * z / 2) / (standardDev * Math.Sqrt(2 * Math.PI))
+            Return 0.5 * (1 + Erf(z / Math.Sqrt(2)))
+        End Function
+
+        ' Error function (Abramowitz and Stegun 7.1.26, absolute error below 1.5E-7).
+        Private Shared Function Erf(ByVal x As Double) As Double
+            Dim t As Double = 1 / (1 + 0.3275911 * Math.Abs(x))
+            Dim y As Double = 1 - (((((1.061405429 * t - 1.453152027) * t) + 1.421413741) * t - 0.284496736) * t + 0.254829592) * t * Math.Exp(-x * x)
+            Return If(x >= 0, y, -y)
+        End Function
     End Class
 
     Public Class Workbooks
