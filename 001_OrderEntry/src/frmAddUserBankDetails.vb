@@ -91,15 +91,15 @@ Partial Public Class frmAddUserBankDetails
             ' A response code above zero counts as success, and only then are the fields cleared.
             ' The server message is shown in both cases. A non-numeric code makes ToInt16 throw,
             ' which is caught below.
-            If Convert.ToInt16(lrhRecord.getField(0, FieldNumbers.ResponseCode)) > 0 Then
+            If Convert.ToInt16(lrhRecord.getField(0, RecordHelper.RecordIndex.ResponseCode)) > 0 Then
                 Cursor = Cursors.Default
-                CommonDialog.MyMessage.Show(lrhRecord.getField(0, FieldNumbers.ResponseMessage), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Exclamation)
+                CommonDialog.MyMessage.Show(lrhRecord.getField(0, RecordHelper.RecordIndex.ResponseMessage), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Exclamation)
                 Clear_TextFields()
 
 
             Else
                 Cursor = Cursors.Default
-                CommonDialog.MyMessage.Show(lrhRecord.getField(0, FieldNumbers.ResponseMessage), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Exclamation)
+                CommonDialog.MyMessage.Show(lrhRecord.getField(0, RecordHelper.RecordIndex.ResponseMessage), gstrMyTitle, Text, CommonDialog.CustomDialogIcons.Exclamation)
 
             End If
 

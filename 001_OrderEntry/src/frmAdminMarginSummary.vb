@@ -725,7 +725,7 @@ Public Class frmAdminMarginSummary
                         mobjCachedTradeClients = New List(Of String)
                         ' A due time of 2000 with a period of 0 fires once, 2 seconds after the
                         ' first trade of a batch, on a thread-pool thread.
-                        mobjLoadOptimizer = New System.Threading.Timer(AddressOf MarginSummaryLoadOptimizer, Nothing, 2000, 0)
+                        mobjLoadOptimizer = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf MarginSummaryLoadOptimizer), Nothing, 2000, 0)
                     End If
                     Try
                         If Not mobjCachedTradeClients.Contains(lstrTradeClientID) Then

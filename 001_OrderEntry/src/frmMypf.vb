@@ -41,6 +41,28 @@ Public Class frmMypf
     End Sub
 
     ''' <summary>
+    ''' Names the portfolio request's parameters in the slots setData fills, and starts on the
+    ''' first exchange, market and portfolio type for today, with the add panel closed.
+    ''' </summary>
+    Private Sub frmMypf_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        ctlBackOffice.LoginDetails = gobjUtilityLoginDetails
+        mstrNameParameters(0) = "exchange"
+        mstrNameParameters(1) = Constants.UserConstants.PARAMPORTFOLIOTYPE1
+        mstrNameParameters(2) = "USBackOfficeId"
+        mstrNameParameters(3) = Constants.UserConstants.PARAMFROMDATE1
+        mstrNameParameters(4) = Constants.UserConstants.PARAMTODATE1
+        mstrNameParameters(5) = "Market"
+        cmbExchange.SelectedIndex = 0
+        cmbMarket.SelectedIndex = 0
+        cmbPFType.SelectedIndex = 0
+        frmdate.Value = Date.Today
+        todate.Value = Date.Today
+        pnlAdd.Visible = False
+        btnScriptdelete.Hide()
+        btnEdit.Enabled = False
+    End Sub
+
+    ''' <summary>
     ''' Receive Selected User
     ''' </summary>
     ''' <param name="sender"></param>

@@ -51,7 +51,7 @@ Public Class frmRecoverpwd
 
     End Sub
     Private Sub frmRecoverpwd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        mstrNameParameters(0) = PARAMLoginID
+        mstrNameParameters(0) = PARAMUSERLOGINID
     End Sub
 
     ''' -----------------------------------------------------------------------------

@@ -125,7 +125,7 @@ Partial Public Class frmUserDeposit
 
         ' The ad hoc box is usable when either ad hoc checkbox is ticked. When neither is ticked,
         ' it is emptied so no old value feeds the sums below.
-        If mchkUserAddAdhoc.Item(intIndex).Checked Or mchkUserAddAdhocToMTM.Item(intIndex).Checked Then
+        If mchkUserAddAdhoc(intIndex).Checked Or mchkUserAddAdhocToMTM(intIndex).Checked Then
             mtxtUserAdhocDeposit(intIndex).Enabled = True
         Else
             mtxtUserAdhocDeposit(intIndex).Text = ""
@@ -135,7 +135,7 @@ Partial Public Class frmUserDeposit
         ' A lone "-" or "." is a partial entry the key handlers allow. Parsing it would fail, so
         ' the row waits until more is typed.
         If mtxtUserActualDepositAmount(intIndex).Text.Trim = "-" Or _
-        mtxtUserMTMFactor.Item(intIndex).Text.Trim = "-" Or _
+        mtxtUserMTMFactor(intIndex).Text.Trim = "-" Or _
         mtxtUserAdhocDeposit(intIndex).Text.Trim = "-" Or _
         mtxtUserMultiplicationFactor(intIndex).Text.Trim = "-" Or _
         mtxtUserMTMEffAmt(intIndex).Text.Trim = "-" Then
@@ -143,7 +143,7 @@ Partial Public Class frmUserDeposit
         End If
 
         If mtxtUserActualDepositAmount(intIndex).Text.Trim = "." Or _
-        mtxtUserMTMFactor.Item(intIndex).Text.Trim = "." Or _
+        mtxtUserMTMFactor(intIndex).Text.Trim = "." Or _
         mtxtUserAdhocDeposit(intIndex).Text.Trim = "." Or _
         mtxtUserMultiplicationFactor(intIndex).Text.Trim = "." Or _
         mtxtUserMTMEffAmt(intIndex).Text.Trim = "." Then
@@ -154,37 +154,37 @@ Partial Public Class frmUserDeposit
         ' delete tick and both derived amounts keep their previous values.
         If Decimal.TryParse(mtxtUserActualDepositAmount(intIndex).Text.Trim, 0) Then
 
-            If mtxtUserActualDepositAmount.Item(intIndex).Text.Trim = "" Then
+            If mtxtUserActualDepositAmount(intIndex).Text.Trim = "" Then
                 dblUserActDepositAmount = 0
             Else
                 dblUserActDepositAmount = CType(mtxtUserActualDepositAmount(intIndex).Text.Trim, Double)
             End If
 
-            If Not mtxtUserActualDepositAmount.Item(intIndex).Text.Trim = "" Then
+            If Not mtxtUserActualDepositAmount(intIndex).Text.Trim = "" Then
                 ' Any non-empty actual amount ticks this row's delete checkbox.
-                mchkUserDelete.Item(intIndex).Checked = True
+                mchkUserDelete(intIndex).Checked = True
             Else
-                mchkUserDelete.Item(intIndex).Checked = False
+                mchkUserDelete(intIndex).Checked = False
             End If
 
         End If
 
-        If Decimal.TryParse(mtxtUserActualDepositAmount(intIndex).Text.Trim, 0) And Decimal.TryParse(mtxtUserMTMFactor.Item(intIndex).Text.Trim, 0) Then
+        If Decimal.TryParse(mtxtUserActualDepositAmount(intIndex).Text.Trim, 0) And Decimal.TryParse(mtxtUserMTMFactor(intIndex).Text.Trim, 0) Then
             If mchkUserAddAdhocToMTM(intIndex).Checked And Not mtxtUserAdhocDeposit(intIndex).Text.Trim = "" Then
                 If Not mtxtUserMTMFactor(intIndex).Text = "" Then
-                    mtxtUserMTMEffAmt.Item(intIndex).Text = ""
+                    mtxtUserMTMEffAmt(intIndex).Text = ""
                     ' (actual + ad hoc) * MTM factor, rounded to 2 places. For example, (1000 +
                     ' 200) * 1.5 = 1800. The ad hoc text is converted here without a TryParse
                     ' check.
-                    dblUserEffAmount = CType((dblUserActDepositAmount + CType(mtxtUserAdhocDeposit(intIndex).Text, Double)) * CType(mtxtUserMTMFactor.Item(intIndex).Text, Double), Double)
-                    mtxtUserMTMEffAmt.Item(intIndex).Text = Math.Round(dblUserEffAmount, 2)
+                    dblUserEffAmount = CType((dblUserActDepositAmount + CType(mtxtUserAdhocDeposit(intIndex).Text, Double)) * CType(mtxtUserMTMFactor(intIndex).Text, Double), Double)
+                    mtxtUserMTMEffAmt(intIndex).Text = Math.Round(dblUserEffAmount, 2)
                 End If
             Else
                 If Not mtxtUserMTMFactor(intIndex).Text = "" Then
-                    mtxtUserMTMEffAmt.Item(intIndex).Text = ""
+                    mtxtUserMTMEffAmt(intIndex).Text = ""
                     ' Without ad hoc, this is MTM factor * actual, for example 0.8 * 1000 = 800.
-                    dblUserEffAmount = CType(mtxtUserMTMFactor.Item(intIndex).Text, Double) * dblUserActDepositAmount
-                    mtxtUserMTMEffAmt.Item(intIndex).Text = Math.Round(dblUserEffAmount, 2)
+                    dblUserEffAmount = CType(mtxtUserMTMFactor(intIndex).Text, Double) * dblUserActDepositAmount
+                    mtxtUserMTMEffAmt(intIndex).Text = Math.Round(dblUserEffAmount, 2)
                 End If
             End If
         End If
@@ -196,12 +196,12 @@ Partial Public Class frmUserDeposit
                     ' (actual + ad hoc) * multiplication factor, for example (500 + 100) * 2 =
                     ' 1200. Math.Round rounds half to even, so 0.125 becomes 0.12.
                     dblUserDepositAmount = CType(dblUserActDepositAmount + CType(mtxtUserAdhocDeposit(intIndex).Text.Trim, Double), Double) * CType(mtxtUserMultiplicationFactor(intIndex).Text, Double)
-                    mtxtUserDepositAmount.Item(intIndex).Text = Math.Round(dblUserDepositAmount, 2)
+                    mtxtUserDepositAmount(intIndex).Text = Math.Round(dblUserDepositAmount, 2)
                 End If
             Else
                 If Not mtxtUserMultiplicationFactor(intIndex).Text = "" Then
-                    mtxtUserDepositAmount.Item(intIndex).Text = ""
-                    dblUserDepositAmount = CType(mtxtUserMultiplicationFactor.Item(intIndex).Text, Double) * dblUserActDepositAmount
+                    mtxtUserDepositAmount(intIndex).Text = ""
+                    dblUserDepositAmount = CType(mtxtUserMultiplicationFactor(intIndex).Text, Double) * dblUserActDepositAmount
                     mtxtUserDepositAmount(intIndex).Text = Math.Round(dblUserDepositAmount, 2)
                 End If
             End If
@@ -218,8 +218,8 @@ Partial Public Class frmUserDeposit
         intIndex = Convert.ToInt16(strControlName.Substring(strControlName.IndexOf("_") + 1))
 
         ' A row's MTM factor is cleared whenever that row's MTM effective amount box holds text.
-        If Not mtxtMTMEffAmt.Item(intIndex).Text.Trim = "" Then
-            mtxtMTMFactor.Item(intIndex).Text = ""
+        If Not mtxtMTMEffAmt(intIndex).Text.Trim = "" Then
+            mtxtMTMFactor(intIndex).Text = ""
         End If
 
     End Sub
@@ -273,7 +273,7 @@ Partial Public Class frmUserDeposit
         dblDepositAmount = 0
         dblActDepositAmount = 0
 
-        If mchkAddAdhoc.Item(intIndex).Checked Or mchkAddAdhocToMTM.Item(intIndex).Checked Then
+        If mchkAddAdhoc(intIndex).Checked Or mchkAddAdhocToMTM(intIndex).Checked Then
             mtxtAdhocDeposit(intIndex).Enabled = True
         Else
             mtxtAdhocDeposit(intIndex).Text = ""
@@ -281,7 +281,7 @@ Partial Public Class frmUserDeposit
         End If
 
         If mtxtActualDepositAmount(intIndex).Text.Trim = "-" Or _
-           mtxtMTMFactor.Item(intIndex).Text.Trim = "-" Or _
+           mtxtMTMFactor(intIndex).Text.Trim = "-" Or _
            mtxtAdhocDeposit(intIndex).Text.Trim = "-" Or _
            mtxtMultiplicationFactor(intIndex).Text.Trim = "-" Or _
            mtxtMTMEffAmt(intIndex).Text.Trim = "-" Then
@@ -289,7 +289,7 @@ Partial Public Class frmUserDeposit
         End If
 
         If mtxtActualDepositAmount(intIndex).Text.Trim = "." Or _
-           mtxtMTMFactor.Item(intIndex).Text.Trim = "." Or _
+           mtxtMTMFactor(intIndex).Text.Trim = "." Or _
            mtxtAdhocDeposit(intIndex).Text.Trim = "." Or _
            mtxtMultiplicationFactor(intIndex).Text.Trim = "." Or _
            mtxtMTMEffAmt(intIndex).Text.Trim = "." Then
@@ -298,34 +298,34 @@ Partial Public Class frmUserDeposit
 
         If Decimal.TryParse(mtxtActualDepositAmount(intIndex).Text.Trim, 0) Then
 
-            If mtxtActualDepositAmount.Item(intIndex).Text.Trim = "" Then
+            If mtxtActualDepositAmount(intIndex).Text.Trim = "" Then
                 dblActDepositAmount = 0
             Else
                 dblActDepositAmount = CType(mtxtActualDepositAmount(intIndex).Text.Trim, Double)
             End If
 
-            If Not mtxtActualDepositAmount.Item(intIndex).Text.Trim = "" Then
-                mchkDelete.Item(intIndex).Checked = True
+            If Not mtxtActualDepositAmount(intIndex).Text.Trim = "" Then
+                mchkDelete(intIndex).Checked = True
             Else
-                mchkDelete.Item(intIndex).Checked = False
+                mchkDelete(intIndex).Checked = False
             End If
 
         End If
 
         ' Validity is checked with Decimal.TryParse, but the values are converted to Double for
         ' the arithmetic.
-        If Decimal.TryParse(mtxtActualDepositAmount(intIndex).Text.Trim, 0) And Decimal.TryParse(mtxtMTMFactor.Item(intIndex).Text.Trim, 0) Then
+        If Decimal.TryParse(mtxtActualDepositAmount(intIndex).Text.Trim, 0) And Decimal.TryParse(mtxtMTMFactor(intIndex).Text.Trim, 0) Then
             If mchkAddAdhocToMTM(intIndex).Checked And Not mtxtAdhocDeposit(intIndex).Text.Trim = "" Then
                 If Not mtxtMTMFactor(intIndex).Text = "" Or Not mtxtMTMFactor(intIndex).Text = "0" Or Not mtxtMTMFactor(intIndex).Text = "-1" Then
-                    mtxtMTMEffAmt.Item(intIndex).Text = ""
-                    dblEffAmount = CType((dblActDepositAmount + CType(mtxtAdhocDeposit(intIndex).Text, Double)) * CType(mtxtMTMFactor.Item(intIndex).Text, Double), Double)
-                    mtxtMTMEffAmt.Item(intIndex).Text = Math.Round(dblEffAmount, 2)
+                    mtxtMTMEffAmt(intIndex).Text = ""
+                    dblEffAmount = CType((dblActDepositAmount + CType(mtxtAdhocDeposit(intIndex).Text, Double)) * CType(mtxtMTMFactor(intIndex).Text, Double), Double)
+                    mtxtMTMEffAmt(intIndex).Text = Math.Round(dblEffAmount, 2)
                 End If
             Else
                 If Not mtxtMTMFactor(intIndex).Text = "" Or Not mtxtMTMFactor(intIndex).Text = "0" Or Not mtxtMTMFactor(intIndex).Text = "-1" Then
-                    mtxtMTMEffAmt.Item(intIndex).Text = ""
-                    dblEffAmount = CType(mtxtMTMFactor.Item(intIndex).Text, Double) * dblActDepositAmount
-                    mtxtMTMEffAmt.Item(intIndex).Text = Math.Round(dblEffAmount, 2)
+                    mtxtMTMEffAmt(intIndex).Text = ""
+                    dblEffAmount = CType(mtxtMTMFactor(intIndex).Text, Double) * dblActDepositAmount
+                    mtxtMTMEffAmt(intIndex).Text = Math.Round(dblEffAmount, 2)
                 End If
             End If
         End If
@@ -333,13 +333,13 @@ Partial Public Class frmUserDeposit
         If Decimal.TryParse(mtxtActualDepositAmount(intIndex).Text.Trim, 0) And Decimal.TryParse(mtxtMultiplicationFactor(intIndex).Text.Trim, 0) Then
             If mchkAddAdhoc(intIndex).Checked And Not mtxtAdhocDeposit(intIndex).Text.Trim = "" Then
                 If Not mtxtMultiplicationFactor(intIndex).Text = "" And Not mtxtAdhocDeposit(intIndex).Text.Trim = "" Then
-                    mtxtDepositAmount.Item(intIndex).Text = ""
+                    mtxtDepositAmount(intIndex).Text = ""
                     dblDepositAmount = CType(dblActDepositAmount + CType(mtxtAdhocDeposit(intIndex).Text.Trim, Double), Double) * CType(mtxtMultiplicationFactor(intIndex).Text, Double)
                     mtxtDepositAmount(intIndex).Text = Math.Round(dblDepositAmount, 2)
                 End If
             Else
                 If Not mtxtMultiplicationFactor(intIndex).Text.Trim = "" Then
-                    mtxtDepositAmount.Item(intIndex).Text = ""
+                    mtxtDepositAmount(intIndex).Text = ""
                     dblDepositAmount = CType(mtxtMultiplicationFactor(intIndex).Text, Double) * dblActDepositAmount
                     mtxtDepositAmount(intIndex).Text = Math.Round(dblDepositAmount, 2)
                 End If

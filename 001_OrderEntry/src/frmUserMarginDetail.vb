@@ -28,6 +28,14 @@ Partial Public Class frmUserMarginDetail
 
         SIZE
     End Enum
+
+    ''' <summary>
+    ''' Where ShowDockableMsgPnl docks the search panel: All is the left edge, where every search
+    ''' panel docks.
+    ''' </summary>
+    Public Enum FilterTypes
+        All = Crownwood.Magic.Docking.State.DockLeft
+    End Enum
 #End Region
     Private mobjDetails As RecordSplitter.RecordHelper
     Private mstrMarginDetailsData() As String

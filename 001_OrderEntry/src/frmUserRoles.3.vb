@@ -178,7 +178,7 @@ Partial Public Class frmUserRoles
         ' looked up again.
         If mobjRecordHelper.getField(0, 0) <> 0 Then
 
-            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, WARNING)
+            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.WARNING)
 
             FillActionList(False)
 
@@ -191,7 +191,7 @@ Partial Public Class frmUserRoles
 
         Else
 
-            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, INFORMATION)
+            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
             ' A reply with fewer than three fields in its first record carries no role-action
             ' count, so the screen just reloads.
             If mobjRecordHelper.numberOfFields(0) < 3 Then
@@ -290,7 +290,7 @@ Partial Public Class frmUserRoles
             FillActionList(False)
             GetRoleDetails()
         Else
-            CommonDialog.MyMessage.Show(" Please Select a Role ", gstrMyTitle, Text, INFORMATION)
+            CommonDialog.MyMessage.Show(" Please Select a Role ", gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
             Exit Sub
         End If
 
@@ -325,7 +325,7 @@ Partial Public Class frmUserRoles
             txtRoleName.Text = mobjEditRole.Text
             SaveRoleActionDetails()
         Else
-            CommonDialog.MyMessage.Show("Please Enter a RoleName ", gstrMyTitle, Text, INFORMATION)
+            CommonDialog.MyMessage.Show("Please Enter a RoleName ", gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
 
         End If
 
@@ -357,8 +357,8 @@ Partial Public Class frmUserRoles
             selectedRole = CType(lstRoles.SelectedItems(0), Role)
             Dim result As CommonDialog.CustomDialogResults
 
-            result = CommonDialog.MyMessage.Show("Delete Role :  " & selectedRole.Text, gstrMyTitle, Text, TWO_BUTTONS, QUESTION)
-            If result = YES Then
+            result = CommonDialog.MyMessage.Show("Delete Role :  " & selectedRole.Text, gstrMyTitle, Text, CommonDialog.CustomDialogButtons.YesNo, CommonDialog.CustomDialogIcons.QUESTION)
+            If result = CommonDialog.CustomDialogResults.YES Then
                 Dim values As String
                 EnableRoleActionsSelectButtons(False)
                 ClearRoleActionLists()
@@ -386,7 +386,7 @@ Partial Public Class frmUserRoles
 
                 If mobjRecordHelper.getField(0, 0) <> 0 Then
 
-                    CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, WARNING)
+                    CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.WARNING)
 
                     FillActionList(False)
                     'tap user actions & roles refresh
@@ -395,7 +395,7 @@ Partial Public Class frmUserRoles
                     lstRoles.Items.Clear()
                     lstRoles.Columns.Clear()
                 Else
-                    CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, INFORMATION)
+                    CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
 
                     lstRoles.Items.Remove(selectedRole)
 
@@ -414,7 +414,7 @@ Partial Public Class frmUserRoles
 
         Else
 
-            CommonDialog.MyMessage.Show(" Please Select a Role to be Deleted", gstrMyTitle, Text, INFORMATION)
+            CommonDialog.MyMessage.Show(" Please Select a Role to be Deleted", gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
             Exit Sub
 
         End If
@@ -503,7 +503,7 @@ Partial Public Class frmUserRoles
         Cursor = Cursors.Default
 
         If mobjRecordHelper.getField(0, 0) <> 0 Then
-            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, WARNING)
+            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.WARNING)
             Exit Sub
         Else
             lstUserRoles.Enabled = True
@@ -523,7 +523,7 @@ Partial Public Class frmUserRoles
                     Next
                 End If
             Else
-                CommonDialog.MyMessage.Show("No Such Role Present", gstrMyTitle, Text, INFORMATION)
+                CommonDialog.MyMessage.Show("No Such Role Present", gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
                 Exit Sub
             End If
 
@@ -590,7 +590,7 @@ Partial Public Class frmUserRoles
                 lstUserRoles.SelectedItems.Clear()
                 lstAssignedUserRoles.SelectedItems.Clear()
             Else
-                CommonDialog.MyMessage.Show(" Please select the Roles to be Assigned", gstrMyTitle, Text, INFORMATION)
+                CommonDialog.MyMessage.Show(" Please select the Roles to be Assigned", gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
                 Exit Sub
             End If
 
@@ -615,7 +615,7 @@ Partial Public Class frmUserRoles
                 lstAssignedUserRoles.SelectedItems.Clear()
                 lstUserRoles.SelectedItems.Clear()
             Else
-                CommonDialog.MyMessage.Show(" Please select the Roles to be Assigned", gstrMyTitle, Text, INFORMATION)
+                CommonDialog.MyMessage.Show(" Please select the Roles to be Assigned", gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
                 Exit Sub
             End If
 
@@ -627,8 +627,8 @@ Partial Public Class frmUserRoles
 
         If lstAssignedUserRoles.Items.Count > 0 Then
             Dim result As CommonDialog.CustomDialogResults
-            result = CommonDialog.MyMessage.Show("Remove All the Assigned Roles", gstrMyTitle, Text, TWO_BUTTONS, QUESTION)
-            If result = YES Then
+            result = CommonDialog.MyMessage.Show("Remove All the Assigned Roles", gstrMyTitle, Text, CommonDialog.CustomDialogButtons.YesNo, CommonDialog.CustomDialogIcons.QUESTION)
+            If result = CommonDialog.CustomDialogResults.YES Then
                 lstAssignedUserRoles.Items.Clear()
             End If
         End If
@@ -664,7 +664,7 @@ Partial Public Class frmUserRoles
 
             If mobjRecordHelper.getField(0, 0) <> 0 Then
 
-                CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, WARNING)
+                CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.WARNING)
 
                 'tap user actions & roles refresh
                 RefreshTapUserRoles()
@@ -711,7 +711,7 @@ Partial Public Class frmUserRoles
 
         Else
 
-            CommonDialog.MyMessage.Show(" Please select a User", gstrMyTitle, Text, INFORMATION)
+            CommonDialog.MyMessage.Show(" Please select a User", gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
             Exit Sub
 
         End If
@@ -806,10 +806,10 @@ Partial Public Class frmUserRoles
 
         If mobjRecordHelper.getField(0, 0) <> 0 Then
 
-            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, WARNING)
+            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.WARNING)
 
         Else
-            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, INFORMATION)
+            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.INFORMATION)
 
         End If
 

@@ -433,10 +433,10 @@ Partial Public Class frmUserSettings
 
             gfrmMDIMain.ShowFloatingIndicesPnl(False)
 
-            ' Queued rather than called directly: mSaveUserSettings runs from the message loop
-            ' once it next pumps. That can happen while the modal success box below is open, so it
-            ' is not part of this handler's own sequence.
-            Me.BeginInvoke(New MethodInvoker(AddressOf mSaveUserSettings))
+            ' Queued rather than called directly: SaveSettings runs from the message loop once it
+            ' next pumps. That can happen while the modal success box below is open, so it is not
+            ' part of this handler's own sequence.
+            Me.BeginInvoke(New MethodInvoker(AddressOf SaveSettings))
 
             MessageBox_Show(Me, "Successfully saved the record", gstrMyTitle, gstrMyTitle, MessageBoxIcon.Information)
             Me.Close()
