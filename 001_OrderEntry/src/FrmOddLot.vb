@@ -487,7 +487,7 @@ Public Class FrmOddLot
     Private Sub SetValuesFromControlCash(Optional ByVal isGrab As Boolean = False, Optional ByVal pintRowIndex As Integer = -1)
         ' Arbitrage mode builds the order the same way as Add.
         If Mode = OrderEntry.BuySellCashControl.MODES.Add OrElse Mode = OrderEntry.BuySellCashControl.MODES.Arbitrage Then
-            mobjCashOrderInfo.Mode = OrderEntry.CashOrderEntry.ORDER_MODE.Add
+            mobjCashOrderInfo.Mode = OrderEntry.CashOrderEntry.MODES.Add
             mobjCashOrderInfo.DisclosedVolume = CType(0, String)
             If isGrab Then
                 If IsGrabBuy Then

@@ -566,7 +566,7 @@ Public Class frmAddBasketOrders
                     lstrValues(FNOBuySellParameters.Source) = lobjBasketOrder.Value.lobjIScript.ExchangeId
                     lstrValues(FNOBuySellParameters.Market) = lobjBasketOrder.Value.lobjIScript.MarketId
                     lstrValues(FNOBuySellParameters.Symbol) = lobjBasketOrder.Value.lobjIScript.Symbol
-                    lstrValues(FNOBuySellParameters.Series) = lobjBasketOrder.Value.lobjIScript.Series
+                    lstrValues(FNOBuySellParameters.Series) = CType(lobjBasketOrder.Value.lobjIScript, Utilities.SecurityBase).Series
                     lstrValues(FNOBuySellParameters.Volume) = CStr(lobjBasketOrder.Value.lintQty)
                     lstrValues(FNOBuySellParameters.DisclosedVolume) = ""
                     lstrValues(FNOBuySellParameters.Price) = "0"
@@ -585,7 +585,7 @@ Public Class frmAddBasketOrders
                     ' GetNamesContract names. Each is packed as Symbol|Series|Qty| |0|Name|. With
                     ' three scripts, the second lands at 42 (ScriptInfo2) and the third at 43
                     ' (ScriptInfo3). The first script is the first one the dictionary enumerates.
-                    lstrValues(FNOBuySellParameters.BasketName + lintRecord) = lobjBasketOrder.Value.lobjIScript.Symbol + "|" + lobjBasketOrder.Value.lobjIScript.Series + "|" + CStr(lobjBasketOrder.Value.lintQty) + "| |0|" + lobjBasketOrder.Value.lobjIScript.Name + "|"
+                    lstrValues(FNOBuySellParameters.BasketName + lintRecord) = lobjBasketOrder.Value.lobjIScript.Symbol + "|" + CType(lobjBasketOrder.Value.lobjIScript, Utilities.SecurityBase).Series + "|" + CStr(lobjBasketOrder.Value.lintQty) + "| |0|" + lobjBasketOrder.Value.lobjIScript.Name + "|"
                 End If
                 lintRecord += 1
             Next

@@ -16,7 +16,7 @@ Partial Public Class frmFasmineLixtryPanel
     ''' Starts from the shared BuySellControl setting and is read again on each non-edit fill.
     ''' </summary>
     Private RETAIN_CLIENT As Boolean = BuySellControl.RETAIN_CLIENT
-    Private BACKOFFICE_ID_OF_PREVIOUS_ORDER As String = ""
+    Public Shared BACKOFFICE_ID_OF_PREVIOUS_ORDER As String = ""
     Private CLIENT_TYPE_OF_PREVIOUS_ORDER As String = ""
     Private IsSpreadContract As Boolean = False
     Private mstrMsgCode As String = "          "

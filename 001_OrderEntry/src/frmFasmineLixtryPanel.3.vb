@@ -106,9 +106,9 @@ Partial Public Class frmFasmineLixtryPanel
         If PRO_CLIENT_INDICATOR AndAlso mblnInstitutionalClient Then
 
             cboClientType.Items.Clear()
-            ' C23 is never offered on ZALVITRO.
+            ' The blank client type is never offered on ZALVITRO.
             If mintExchangeId <> EX_ZALVITRO_VALUE Then
-                cboClientType.Items.Add(C23)
+                cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(INSTITUTION)
             cboClientType.Items.Add(CLIENT)
@@ -117,7 +117,7 @@ Partial Public Class frmFasmineLixtryPanel
 
             cboClientType.Items.Clear()
             If mintExchangeId <> EX_ZALVITRO_VALUE Then
-                cboClientType.Items.Add(C23)
+                cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(CLIENT)
             cboClientType.Items.Add(SPLCLI)
@@ -125,7 +125,7 @@ Partial Public Class frmFasmineLixtryPanel
         ElseIf PRO_CLIENT_INDICATOR = False AndAlso mblnInstitutionalClient Then
             cboClientType.Items.Clear()
             If mintExchangeId <> EX_ZALVITRO_VALUE Then
-                cboClientType.Items.Add(C23)
+                cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(INSTITUTION)
             cboClientType.Items.Add(CLIENT)
@@ -134,7 +134,7 @@ Partial Public Class frmFasmineLixtryPanel
         ElseIf PRO_CLIENT_INDICATOR = False AndAlso mblnInstitutionalClient = False Then
             cboClientType.Items.Clear()
             If mintExchangeId <> EX_ZALVITRO_VALUE Then
-                cboClientType.Items.Add(C23)
+                cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(CLIENT)
             cboClientType.Items.Add(SPLCLI)
@@ -409,7 +409,7 @@ Partial Public Class frmFasmineLixtryPanel
     Private Sub SetValuesFromControlCash()
         ' Add and Arbitrage read the screen the same way. Both post the order as a new order.
         If (Mode = OrderEntry.BuySellCashControl.MODES.Add OrElse Mode = OrderEntry.BuySellCashControl.MODES.Arbitrage) Then
-            mobjCashOrderInfo.Mode = OrderModes.Add
+            mobjCashOrderInfo.Mode = OrderEntry.BuySellCashControl.MODES.Add
             mobjCashOrderInfo.Volume = txtVolume.Text.Trim()
             mobjCashOrderInfo.DisclosedVolume = txtDisclosedVolume.Text.Trim()
             mobjCashOrderInfo.Price = txtPrice.Text.Trim()

@@ -51,7 +51,7 @@ Partial Public Class frmFasmineLixtryPanel
             End If
         End If
 
-        strValidation = ValidateVolume(mobjDerOrderInfo.Volume, 9999999999, 1, 0, False)
+        strValidation = UtilityValidateChar.ValidateVolume(mobjDerOrderInfo.Volume, 9999999999, 1, 0, False)
 
         ' Any text other than "Success", in any case and with surrounding spaces trimmed, is taken
         ' as the error message.
@@ -160,9 +160,9 @@ Partial Public Class frmFasmineLixtryPanel
 
         'For price 
         If mintMarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-            strValidation = ValidatePrice(mobjDerOrderInfo.Price, 9999999999, -9999999999, 4, True)
+            strValidation = UtilityValidateChar.ValidatePrice(mobjDerOrderInfo.Price, 9999999999, -9999999999, 4, True)
         Else
-            strValidation = ValidatePrice(mobjDerOrderInfo.Price, 9999999999, -9999999999, 2, True)
+            strValidation = UtilityValidateChar.ValidatePrice(mobjDerOrderInfo.Price, 9999999999, -9999999999, 2, True)
         End If
 
         If strValidation.Trim.ToUpper() <> "Success".ToUpper() Then
@@ -199,15 +199,15 @@ Partial Public Class frmFasmineLixtryPanel
                     ' For the USE currency market the value is also multiplied by the board lot
                     ' and divided by 100. A shifted price of 745000 with quantity 2 and board lot
                     ' 1000 gives 745000 × 2 × 1000 / 100 = 14900000.
-                    lngValue = CLng((Long.Parse(ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume)) * mobjDerOrderInfo.ContractInfo.BoardLotQuantity / 100)
+                    lngValue = CLng((Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume)) * mobjDerOrderInfo.ContractInfo.BoardLotQuantity / 100)
                 Else
-                    lngValue = (Long.Parse(ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume))
+                    lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume))
                 End If
             Else
                 ' The maximum value is held in hundredths, since the message divides it by 100 to
                 ' show it. If the price text is shifted two places, 250.50 for quantity 10 gives
                 ' 25050 × 10 = 250500, which shows as 2505.00.
-                lngValue = (Long.Parse(ShiftDecimalInText(mobjDerOrderInfo.Price, 2))) * (Long.Parse(mobjDerOrderInfo.Volume))
+                lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 2))) * (Long.Parse(mobjDerOrderInfo.Volume))
             End If
 
             ' Only pblnAllowValueAboveMaxValue waives this limit; the quantity flag has no effect
@@ -230,21 +230,21 @@ Partial Public Class frmFasmineLixtryPanel
                         ' places for currency, four for ZALVITRO commodities, and two (paise)
                         ' otherwise. With a tick of 5 paise, 100.05 gives 10005 and passes, while
                         ' 100.03 gives 10003 and fails.
-                        If CLng(ShiftDecimalInText(mobjDerOrderInfo.Price, 7)) Mod mobjDerOrderInfo.ContractInfo.TickSize <> 0 Then
+                        If CLng(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 7)) Mod mobjDerOrderInfo.ContractInfo.TickSize <> 0 Then
                             'message error
                             pstrError = "Please enter a valid Price which is a multiple of " & mobjDerOrderInfo.ContractInfo.TickSize / 10000000 & " Rupees "
                             txtPrice.Focus()
                             Return False
                         End If
                     ElseIf mintExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso mintMarketId = Constants.General.SELRANEX_COMMODITIES_VALUE Then
-                        If CLng(ShiftDecimalInText(mobjDerOrderInfo.Price, 4)) Mod mobjDerOrderInfo.ContractInfo.TickSize <> 0 Then
+                        If CLng(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 4)) Mod mobjDerOrderInfo.ContractInfo.TickSize <> 0 Then
                             'message error
                             pstrError = "Please enter a valid Price which is a multiple of " & mobjDerOrderInfo.ContractInfo.TickSize / 10000 & " Rupees "
                             txtPrice.Focus()
                             Return False
                         End If
                     Else
-                        If CLng(ShiftDecimalInText(mobjDerOrderInfo.Price, 2)) Mod mobjDerOrderInfo.ContractInfo.TickSize <> 0 Then
+                        If CLng(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 2)) Mod mobjDerOrderInfo.ContractInfo.TickSize <> 0 Then
                             'message error
                             pstrError = "Please enter a valid Price which is a multiple of " & mobjDerOrderInfo.ContractInfo.TickSize & " paise"
                             txtPrice.Focus()
@@ -257,11 +257,11 @@ Partial Public Class frmFasmineLixtryPanel
 
         'For Trigger Price
         If mintExchangeId = Constants.General.EX_NMCE_VALUE Then
-            strValidation = ValidatePrice(mobjDerOrderInfo.TriggerPrice, 99.9, 0, 4, True)
+            strValidation = UtilityValidateChar.ValidatePrice(mobjDerOrderInfo.TriggerPrice, 99.9, 0, 4, True)
         ElseIf mintMarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-            strValidation = ValidatePrice(mobjDerOrderInfo.TriggerPrice, 9999999999, -9999999999, 4, True)
+            strValidation = UtilityValidateChar.ValidatePrice(mobjDerOrderInfo.TriggerPrice, 9999999999, -9999999999, 4, True)
         Else
-            strValidation = ValidatePrice(mobjDerOrderInfo.TriggerPrice, 9999999999, -9999999999, 2, True)
+            strValidation = UtilityValidateChar.ValidatePrice(mobjDerOrderInfo.TriggerPrice, 9999999999, -9999999999, 2, True)
         End If
 
         If strValidation.Trim.ToUpper() <> "Success".ToUpper() Then
@@ -365,7 +365,7 @@ Partial Public Class frmFasmineLixtryPanel
                     ' while the price check gives four places to ZALVITRO alone. All other triggers use
                     ' two places. There is no positive-value guard here, but a zero trigger leaves
                     ' no remainder and passes.
-                    If CLng(ShiftDecimalInText(mobjDerOrderInfo.TriggerPrice, 7)) Mod (mobjDerOrderInfo.ContractInfo.TickSize) <> 0 Then
+                    If CLng(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.TriggerPrice, 7)) Mod (mobjDerOrderInfo.ContractInfo.TickSize) <> 0 Then
                         'message error
                         pstrError = "Please enter a valid Trigger Price which is a multiple of " & mobjDerOrderInfo.ContractInfo.TickSize / 10000000 & " Rupees "
                         txtTriggerPrice.Focus()
@@ -373,14 +373,14 @@ Partial Public Class frmFasmineLixtryPanel
                     End If
                 Else
                     If (mintExchangeId = Constants.General.EX_ZALVITRO_VALUE OrElse mintExchangeId = Constants.General.EX_NSE_VALUE) AndAlso mintMarketId = Constants.General.SELRANEX_COMMODITIES_VALUE Then
-                        If CLng(ShiftDecimalInText(mobjDerOrderInfo.TriggerPrice, 4)) Mod (mobjDerOrderInfo.ContractInfo.TickSize) <> 0 Then
+                        If CLng(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.TriggerPrice, 4)) Mod (mobjDerOrderInfo.ContractInfo.TickSize) <> 0 Then
                             'message error
                             pstrError = "Please enter a valid Trigger Price which is a multiple of " & mobjDerOrderInfo.ContractInfo.TickSize / 10000 & " paise "
                             txtTriggerPrice.Focus()
                             Return False
                         End If
                     Else
-                        If CLng(ShiftDecimalInText(mobjDerOrderInfo.TriggerPrice, 2)) Mod (mobjDerOrderInfo.ContractInfo.TickSize) <> 0 Then
+                        If CLng(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.TriggerPrice, 2)) Mod (mobjDerOrderInfo.ContractInfo.TickSize) <> 0 Then
                             'message error
                             pstrError = "Please enter a valid Trigger Price which is a multiple of " & mobjDerOrderInfo.ContractInfo.TickSize & " paise"
                             txtTriggerPrice.Focus()

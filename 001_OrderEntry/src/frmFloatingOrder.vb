@@ -238,6 +238,25 @@ Public Class frmFloatingOrder
     End Sub
 
     ''' <summary>
+    ''' The window can also be dragged by its body: the press keeps the offset of the pointer in
+    ''' the window, and each move while the button is held places the window under the pointer.
+    ''' </summary>
+    Private Sub frmFloatingOrder_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button = MouseButtons.Left Then
+            mblnClick = True
+            mouse_offset = New Point(-e.X, -e.Y)
+        End If
+    End Sub
+
+    Private Sub frmFloatingOrder_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If mblnClick AndAlso e.Button = MouseButtons.Left Then
+            newLocation = Control.MousePosition
+            newLocation.Offset(mouse_offset.X, mouse_offset.Y)
+            Me.Location = newLocation
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Any resize forces the Normal state so the window cannot stay minimized or maximized.
     ''' </summary>
     Protected Overrides Sub OnResize(ByVal e As System.EventArgs)

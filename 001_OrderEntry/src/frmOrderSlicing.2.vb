@@ -13,7 +13,7 @@ Partial Public Class frmOrderSlicing
     ''' Shared fields are common to every open instance of this form. Two slicing windows therefore
     ''' share one scrip, token, tick and lot. The market id on its own is per instance.
     ''' </summary>
-    Private Shared mobjScrip As SecurityBase
+    Private Shared mobjScrip As IScript
     Private Shared mstrOrderNo As String
     ''' <summary>
     ''' This starts at 1, not at the Integer default of 0.
@@ -377,4 +377,65 @@ Partial Public Class frmOrderSlicing
 
         End If
     End Sub
+
+    ''' <summary>
+    ''' Reads the scrip fields of the current market from the selectors into the shared fields.
+    ''' The fields of the other market type are cleared first, so a series never stays with a
+    ''' contract. With pblnUpdateScripObject the scrip and token are looked up as well.
+    ''' </summary>
+    Private Sub PopulateVariablesFromControl(Optional ByVal pblnUpdateScripObject As Boolean = False)
+        mstrSymbol = ""
+        mstrSeries = ""
+        mstrInstrumentName = ""
+        mstrExpiryDate = ""
+        mstrStrikePrice = ""
+        mstrOptionType = ""
+        If mintMarketId = Constants.General.SELRANEX_EQUITY_VALUE Then
+            mstrSymbol = ctlSymbol.Text.Trim.ToUpper
+            mstrSeries = ctlSeries.Text.Trim.ToUpper
+        Else
+            mstrSymbol = ctlContractSelector.Symbol
+            mstrInstrumentName = ctlContractSelector.InstrumentName
+            mstrStringExpiryDate = ctlContractSelector.ExpiryDate
+            If gblnLDBAll OrElse gblnLDBSelf Then
+                mstrExpiryDate = gobjUtilitySQLScript.GetLongExpiryDateForScript(mintExchangeId, mstrStringExpiryDate, mintMarketId)
+            Else
+                mstrExpiryDate = gobjUtilityScript.GetLongExpiryDateForScript(mintExchangeId, mstrStringExpiryDate, mintMarketId)
+            End If
+            mstrStrikePrice = ctlContractSelector.ActualStrikePrice
+            mstrOptionType = ctlContractSelector.OptionType
+        End If
+        If pblnUpdateScripObject AndAlso mstrSymbol.Trim.Length > 0 Then
+            If gblnLDBAll OrElse gblnLDBSelf Then
+                mobjScrip = gobjUtilitySQLScript.GetScript(mintExchangeId, mintMarketId, mstrSymbol, mstrInstrumentName, mstrExpiryDate, mstrStrikePrice, mstrOptionType, mstrSeries)
+            Else
+                mobjScrip = gobjUtilityScript.GetScript(mintExchangeId, mintMarketId, mstrSymbol, mstrInstrumentName, mstrExpiryDate, mstrStrikePrice, mstrOptionType, mstrSeries)
+            End If
+            If mobjScrip IsNot Nothing Then mlngToken = mobjScrip.Id Else mlngToken = 0
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Empties the entry boxes before a new scrip is loaded.
+    ''' </summary>
+    Private Sub ClearControls()
+        ctlSymbol.Text = ""
+        txtQuantity.Text = ""
+        txtPrice.Text = ""
+        txtTriggerPrice.Text = ""
+        txtRounds.Text = ""
+        txtMaxSliceQuantity.Text = ""
+        txtQtyPerSlice.Text = ""
+    End Sub
+
+    Private Shared mobjTokenColl As New ArrayList
+    ''' <summary>
+    ''' The token^exchange^market keys whose market picture order slicing keeps open; other screens
+    ''' closing their market picture leave these subscribed (modMDI).
+    ''' </summary>
+    Public Shared ReadOnly Property TokenColl() As ArrayList
+        Get
+            Return mobjTokenColl
+        End Get
+    End Property
 End Class

@@ -100,7 +100,7 @@ Partial Public Class frmQuoteOrderEntry
                 End If
             End If
             lblConfirm.Visible = False
-            minmineLixtryState = OrderEntryStates.ControlsEmpty
+            minmineLixtryState = Constants.EltaDorConstants.LoadedFromScripBar
             ' RETAIN_CLIENT and the previous back-office id are shared by all instances of this
             ' form. A retained client therefore carries over to the next order entered in any of
             ' them.
@@ -412,9 +412,9 @@ Partial Public Class frmQuoteOrderEntry
         pobjStrategyDetails.Status = "I"
         pobjStrategyDetails.Pro_Cli = GetProClientIndicator(chkProClient.Checked)
         pobjStrategyDetails.User_For_Strategy = ctlUserControl.SubUserLoginId
-        ' In single-order mode the chosen user id is also written into txtUserID. The order
+        ' For a new strategy the chosen user id is also written into txtUserID. The order
         ' entries built later read their UserId from that box.
-        If mintMode = OrderEntryModes.OESingleOrder Then
+        If mintMode = modMDI.enumBOLMineLixtryMode.Add Then
             pobjStrategyDetails.UserId = ctlUserControl.SubSelectedUserID
             txtUserID.Text = ctlUserControl.SubSelectedUserID
         Else

@@ -442,4 +442,243 @@ Partial Public Class frmQuoteOrderEntry
 
 #End Region
 
+#Region "Quote entry keys, summary and strategy start"
+
+    ''' <summary>
+    ''' Frequency ids as the strategy table stores them (LDB.StrategyDetails.GetFrequecyId).
+    ''' </summary>
+    Public Enum OrderEntryFrequencies As Short
+        None = 0
+        Unlimited = 1
+        LimitedTime = 2
+        LimitedOrders = 3
+    End Enum
+
+    ''' <summary>
+    ''' Pro/client indicator as the strategy table stores it (LDB.StrategyDetails.GetProClientIndicator).
+    ''' </summary>
+    Public Enum OrderEntryClientType As Short
+        NonProClient = 1
+        ProClient = 2
+    End Enum
+
+    ''' <summary>
+    ''' Walks the whole control tree so every nested control sends its KeyDown to ControlKeyDown.
+    ''' </summary>
+    Private Sub SetKeyDownControl(ByRef pobjControls As Control.ControlCollection)
+        For Each objControl As Control In pobjControls
+            RemoveHandler objControl.KeyDown, AddressOf Me.ControlKeyDown
+            AddHandler objControl.KeyDown, AddressOf Me.ControlKeyDown
+            If objControl.Controls.Count > 0 Then
+                SetKeyDownControl(objControl.Controls)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Manual entry keys: Enter (or the first custom key) builds and saves the buy and sell
+    ''' orders; while they wait for confirmation, Ctrl (or the second custom key) sends them and
+    ''' Escape drops them. Escape otherwise hides the window.
+    ''' </summary>
+    Private Sub ControlKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        If e.Handled Then Exit Sub
+        If lblConfirm.Visible AndAlso mobjOrderEntry IsNot Nothing Then
+            If IsConfirmKey(e) Then
+                SaveOrder()
+                e.Handled = True
+            ElseIf e.KeyCode = Keys.Escape Then
+                mobjOrderEntry = Nothing
+                lblConfirm.Visible = False
+                EnableDisableControls(True)
+                e.Handled = True
+            End If
+        ElseIf e.KeyCode = Keys.Return OrElse (gblnCustomOrderEntryKeys AndAlso gstrOrderKey1 <> "" AndAlso e.KeyCode.ToString = gstrOrderKey1) Then
+            Start()
+            e.Handled = True
+        ElseIf e.KeyCode = Keys.Escape Then
+            Me.Hide()
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Shared Function IsConfirmKey(ByVal e As KeyEventArgs) As Boolean
+        If gblnCustomOrderEntryKeys AndAlso gstrOrderKey2 <> "" Then
+            Return e.KeyCode.ToString = gstrOrderKey2
+        End If
+        Return gblnControlOnOrderEntry AndAlso e.KeyCode = Keys.ControlKey
+    End Function
+
+    ''' <summary>
+    ''' Checks what Save and Start need: a strategy name outside manual entry, a client, a scrip
+    ''' found in the masters, a quantity, both prices and the count of the chosen frequency. The
+    ''' first failure is returned in pstrMessage.
+    ''' </summary>
+    Private Function ValidateControls(ByRef pstrMessage As String) As Boolean
+        If Not mblnIsManualEntry AndAlso txtStrategyName.Text.Trim.Length = 0 Then
+            pstrMessage = "Please enter the Strategy Name."
+            txtStrategyName.Focus()
+        ElseIf ctlUserControl.SubUserBackOfficeId Is Nothing OrElse ctlUserControl.SubUserBackOfficeId.Trim.Length = 0 Then
+            pstrMessage = "Please select a valid Client."
+            ctlUserControl.Focus()
+        ElseIf mobjScrip Is Nothing OrElse mlngToken <= 0 Then
+            pstrMessage = "Please select a valid Scrip."
+        ElseIf Not IsNumeric(txtQuantity.Text) OrElse CDbl(txtQuantity.Text) <= 0 Then
+            pstrMessage = "Please enter a valid Quantity."
+            txtQuantity.Focus()
+        ElseIf Not IsNumeric(txtBuyPrice.Text) Then
+            pstrMessage = "Please enter a valid Buy Price."
+            txtBuyPrice.Focus()
+        ElseIf Not IsNumeric(txtSellPrice.Text) Then
+            pstrMessage = "Please enter a valid Sell Price."
+            txtSellPrice.Focus()
+        ElseIf GetFrequecyId(cboFrequency.Text) = OrderEntryFrequencies.LimitedOrders AndAlso (Not IsNumeric(txtRounds.Text) OrElse CDbl(txtRounds.Text) <= 0) Then
+            pstrMessage = "Please enter the No. Of Rounds."
+            txtRounds.Focus()
+        ElseIf GetFrequecyId(cboFrequency.Text) = OrderEntryFrequencies.LimitedTime AndAlso (Not IsNumeric(txtDuration.Text) OrElse CDbl(txtDuration.Text) <= 0) Then
+            pstrMessage = "Please enter the Duration In Mins."
+            txtDuration.Focus()
+        Else
+            Return True
+        End If
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The summary labels: any indicator other than BUY_VALUE updates the sell label.
+    ''' </summary>
+    Private Sub UpdateExecutedQty(ByVal pintBuySellIndicator As Short, ByVal plngValue As Long)
+        If pintBuySellIndicator = BUY_VALUE Then
+            lblBuyExecutedLots.Text = plngValue
+        Else
+            lblSellExecutedLots.Text = plngValue
+        End If
+    End Sub
+
+    Private Sub UpdateExecutedRounds(ByVal pintBuySellIndicator As Short, ByVal plngValue As Long)
+        If pintBuySellIndicator = BUY_VALUE Then
+            lblBuyExecutedRounds.Text = plngValue
+        Else
+            lblSellExecutedRounds.Text = plngValue
+        End If
+    End Sub
+
+    Private Sub UpdatePendingRounds(ByVal pintBuySellIndicator As Short, ByVal plngValue As Long)
+        If pintBuySellIndicator = BUY_VALUE Then
+            lblBuyPendingRounds.Text = plngValue
+        Else
+            lblSellPendingRounds.Text = plngValue
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The buy and the sell order of the quote for the scrip on screen, in that order: SendOrders
+    ''' prices the BUY one at the buy price and the other at the sell price. An empty list, after
+    ''' a message, when the scrip is not in the masters.
+    ''' </summary>
+    Private Function GetCurrentlySelectedScript(ByVal pstrBackOfficeId As String, ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, _
+                                               ByVal pstrInstrumentName As String, ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, _
+                                               ByVal pstrOptionType As String, ByVal pstrSymbol As String, ByVal pstrSeries As String) As ArrayList
+        Dim lobjList As New ArrayList
+        Dim lobjScript As IScript
+        Dim lobjOrderInfo As OrderEntry.OrderInfo
+        If gblnLDBSelf OrElse gblnLDBAll Then
+            lobjScript = gobjUtilitySQLScript.GetScript(pintExchangeId, pintMarketId, pstrSymbol, pstrInstrumentName, pstrExpiryDate, pstrStrikePrice, pstrOptionType, pstrSeries)
+        Else
+            lobjScript = gobjUtilityScript.GetScript(pintExchangeId, pintMarketId, pstrSymbol, pstrInstrumentName, pstrExpiryDate, pstrStrikePrice, pstrOptionType, pstrSeries)
+        End If
+        If lobjScript Is Nothing Then
+            MyMessage.Show("Scrip Not found.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+            Return lobjList
+        End If
+        For Each lstrSide As String In New String() {BUY, SELL}
+            If pintMarketId = SELRANEX_EQUITY_VALUE Then
+                lobjOrderInfo = New OrderEntry.CashOrderInfo
+                CType(lobjOrderInfo, OrderEntry.CashOrderInfo).SecurityInfo = lobjScript
+                CType(lobjOrderInfo, OrderEntry.CashOrderInfo).Symbol = lobjScript.Symbol
+                CType(lobjOrderInfo, OrderEntry.CashOrderInfo).Series = pstrSeries
+            Else
+                lobjOrderInfo = New OrderEntry.DerivativesOrderInfo
+                With CType(lobjOrderInfo, OrderEntry.DerivativesOrderInfo)
+                    .ContractInfo = lobjScript
+                    .Symbol = .ContractInfo.Symbol
+                    .InstrumentName = .ContractInfo.InstrumentName
+                    .ExpiryDate = .ContractInfo.ExpiryDate
+                    .StrikePrice = .ContractInfo.StrikePrice
+                    .OptionType = .ContractInfo.OptionType
+                End With
+            End If
+            lobjOrderInfo.BuySellIndicator = lstrSide
+            lobjOrderInfo.LoginId = pstrBackOfficeId
+            lobjOrderInfo.BackOfficeId = pstrBackOfficeId
+            lobjOrderInfo.Exchange = gobjUtilityEMS.GetExchangeString(pintExchangeId)
+            lobjOrderInfo.Market = gobjUtilityEMS.GetMarketString(pintMarketId)
+            lobjOrderInfo.Token = lobjScript.Id
+            lobjList.Add(lobjOrderInfo)
+        Next
+        Return lobjList
+    End Function
+
+    Private Sub OrderSentToServer(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
+        RaiseEvent ForceFullOrderSent(pstrMessage, pstrBuySellIndicator)
+    End Sub
+
+    ''' <summary>
+    ''' Starts the saved strategy on its own thread with the orders SendOrders built, or resumes it
+    ''' when it is paused. The strategy is kept in gobjActiveStrategyCache under
+    ''' user^exchange^market^token, the key Pause and Stop look it up by, and its counters are
+    ''' shown in the summary labels.
+    ''' </summary>
+    Private Function AutoQuoteEntry() As Boolean
+        Dim lstrKey As String = txtUserID.Text & "^" & mintExchangeId & "^" & mintMarketId & "^" & mlngToken
+        Dim lobjStrategy As Strategy
+        Dim lstrMessage As String = String.Empty
+        Dim llngRounds As Long = 0
+        Dim ldblDuration As Double = 0
+        Dim ldblPriceDifference As Double = 0
+
+        If gobjActiveStrategyCache.ContainsKey(lstrKey) Then
+            lobjStrategy = CType(gobjActiveStrategyCache(lstrKey), Strategy)
+            If mintMode = modMDI.enumBOLMineLixtryMode.Pause Then
+                lobjStrategy.ResumeThread()
+                Return True
+            End If
+            MyMessage.Show("The Strategy is already running for this scrip.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+            Return False
+        End If
+        If mobjOrderEntry Is Nothing OrElse mobjOrderEntry.Count = 0 Then Return False
+
+        Select Case GetFrequecyId(cboFrequency.Text)
+            Case OrderEntryFrequencies.LimitedOrders
+                llngRounds = CLng(txtRounds.Text)
+            Case OrderEntryFrequencies.LimitedTime
+                ldblDuration = CDbl(txtDuration.Text)
+        End Select
+        If IsNumeric(txtSellPriceDiff.Text) Then ldblPriceDifference = CDbl(txtSellPriceDiff.Text)
+
+        lobjStrategy = New Strategy(mobjOrderEntry, txtStrategyName.Text.Trim, llngRounds, ldblDuration, CLng(txtQuantity.Text), _
+                                    mintExchangeId & "^" & mintMarketId & "^" & mlngToken, ldblPriceDifference)
+        lobjStrategy.OrderEntryForm = Me
+        lobjStrategy.StrategyDetails = mobjStrategyDetails
+        lobjStrategy.StartTime = Now
+        lobjStrategy.StrategyThread = New System.Threading.Thread(AddressOf lobjStrategy.Run)
+        AddHandler lobjStrategy.Event_ExecutedQtyChanged, Sub(pintSide As Short, plngValue As Long) BeginInvoke(Sub() UpdateExecutedQty(pintSide, plngValue))
+        AddHandler lobjStrategy.Event_PendingQtyChanged, Sub(pintSide As Short, plngValue As Long) BeginInvoke(Sub() UpdatePendingQty(pintSide, plngValue))
+        AddHandler lobjStrategy.Event_ExecutedRoundsChanged, Sub(pintSide As Short, plngValue As Long) BeginInvoke(Sub() UpdateExecutedRounds(pintSide, plngValue))
+        AddHandler lobjStrategy.Event_PendingRoundsChanged, Sub(pintSide As Short, plngValue As Long) BeginInvoke(Sub() UpdatePendingRounds(pintSide, plngValue))
+        AddHandler lobjStrategy.ValidationFailed, Sub(pstrMessage As String) BeginInvoke(Sub() HandleValidation(pstrMessage))
+        lobjStrategy.StrategyStarted = True
+        gobjActiveStrategyCache(lstrKey) = lobjStrategy
+        lblTime.Text = Now.ToString("HH:mm:ss")
+
+        lobjStrategy.StartThread(lstrMessage)
+        If lstrMessage.Trim.Length > 0 Then
+            gobjActiveStrategyCache.Remove(lstrKey)
+            MyMessage.Show("Failed to Start. " & lstrMessage, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+            Return False
+        End If
+        Return True
+    End Function
+
+#End Region
+
 End Class

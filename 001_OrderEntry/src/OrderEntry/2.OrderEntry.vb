@@ -366,7 +366,7 @@ Namespace OrderEntry
                     End If
                     ' Seconds from the exchange's epoch to local midnight today. MCX and DGCX
                     ' count from 1970, the others from 1980.
-                    Dim lngCurrentDate As Int64 = DateDiff(DateInterval.Second, BenchDate, Today) 'number of seconds since the bench date
+                    Dim lngCurrentDate As Int64 = DateDiff(DateInterval.Second, CDate(BenchDate), Today) 'number of seconds since the bench date
                     Dim lngExpDate As Int64
                     Dim lnGTDDate As Int64
                     ' Rounding, then stepping back a day when that overshoots, gives the start of

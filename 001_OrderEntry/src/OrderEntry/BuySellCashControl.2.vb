@@ -58,7 +58,7 @@ Namespace OrderEntry
 
         Public Sub ForcefullySetOrderModeToEdit()
             ' The next SetValuesFromControl will then take the modify path.
-            mobjOrderEntry.Mode = ControlMode.MODIFY
+            mobjOrderEntry.Mode = MODES.Edit
         End Sub
 
         Public Sub setPriceNQty(ByVal pobjOrderInfo As OrderInfo)
@@ -319,9 +319,9 @@ Namespace OrderEntry
 
         Private Sub SetValuesFromControl()
             ' A repeated order is turned into a new one, with every field taken from the controls.
-            If (mobjOrderEntry.Mode = ControlMode.ADD) OrElse mobjOrderEntry.Mode = ControlMode.REPEAT Then
+            If (mobjOrderEntry.Mode = MODES.Add) OrElse mobjOrderEntry.Mode = MODES.Arbitrage Then
 
-                mobjOrderEntry.Mode = ControlMode.ADD
+                mobjOrderEntry.Mode = MODES.Add
                 mobjOrderEntry.Exchange = cboExchange.Text
                 ' ZALVITRO symbols come from one box and all other exchanges from the NSE box.
                 If mobjOrderEntry.Exchange = Constants.General.EX_ZALVITRO Then
@@ -378,7 +378,7 @@ Namespace OrderEntry
                 ' Order type and book type both come from the same combo.
                 mobjOrderEntry.OrderType = cboBookType.Text.Trim()
                 mobjOrderEntry.BookType = cboBookType.Text.Trim()
-            ElseIf mobjOrderEntry.Mode = ControlMode.MODIFY Then
+            ElseIf mobjOrderEntry.Mode = MODES.Edit Then
                 mobjOrderEntry.Volume = txtVolume.Text.Trim()
                 mobjOrderEntry.DisclosedVolume = txtDisclosedVolume.Text.Trim()
                 mobjOrderEntry.Price = txtPrice.Text.Trim()

@@ -73,14 +73,14 @@ Partial Public Class BuySellCashControl
         ' start with the account prefix, and RETAIN_CLIENT then replaces it with the previous
         ' order's ID for new and arbitrage orders.
         If gblnIVRS_Configured = False Then
-            If mobjOrderEntry.Mode = OrderEntry.OrderInfo.eMode.NEW_ORDER AndAlso gstrAccountPrefix.Trim.Length > 0 Then
+            If mobjOrderEntry.Mode = MODES.Add AndAlso gstrAccountPrefix.Trim.Length > 0 Then
                 ctlBackOfficeId.SetTxtBackOfficeId = gstrAccountPrefix
             Else
                 ctlBackOfficeId.SetTxtBackOfficeId = mobjOrderEntry.BackOfficeId
             End If
             If RETAIN_CLIENT Then
-                If mobjOrderEntry.Mode = OrderEntry.OrderInfo.eMode.NEW_ORDER _
-                    OrElse mobjOrderEntry.Mode = OrderEntry.OrderInfo.eMode.ARBITRAGE _
+                If mobjOrderEntry.Mode = MODES.Add _
+                    OrElse mobjOrderEntry.Mode = MODES.Arbitrage _
                     Then
                     If BACKOFFICE_ID_OF_PREVIOUS_ORDER.Trim.Length > 0 Then
                         ctlBackOfficeId.SetTxtBackOfficeId = BACKOFFICE_ID_OF_PREVIOUS_ORDER
@@ -103,7 +103,7 @@ Partial Public Class BuySellCashControl
         chkDelivery.Checked = mobjOrderEntry.Delivery
         ' Only a modify keeps the order's delivery flag. New and arbitrage orders take the global
         ' default.
-        If mobjOrderEntry.Mode <> OrderEntry.OrderInfo.eMode.MODIFY_ORDER Then
+        If mobjOrderEntry.Mode <> MODES.Edit Then
             chkDelivery.Checked = gblnDefaultSettingOfDelivery
         End If
 
@@ -178,7 +178,7 @@ Partial Public Class BuySellCashControl
             Else
                 txtTriggerPrice.Text = mobjOrderEntry.TriggerPrice
                 txtTriggerPrice.Enabled = True
-                If mobjOrderEntry.Mode = OrderEntry.OrderInfo.eMode.MODIFY_ORDER AndAlso gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange) = EX_ZALVITRO_VALUE Then
+                If mobjOrderEntry.Mode = MODES.Edit AndAlso gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange) = EX_ZALVITRO_VALUE Then
                     cboBookType.Enabled = False
                 End If
             End If
@@ -197,7 +197,7 @@ Partial Public Class BuySellCashControl
         ' DMA hides the pro-client panel and shows the broker panel except on modify.
         If IS_DMA Then
             pnlProClient.Visible = False
-            If mobjOrderEntry.Mode = OrderEntry.OrderInfo.eMode.MODIFY_ORDER Then
+            If mobjOrderEntry.Mode = MODES.Edit Then
                 pnlDMA_Brokers.Visible = False
             Else
                 pnlDMA_Brokers.Visible = True
@@ -207,7 +207,7 @@ Partial Public Class BuySellCashControl
             pnlProClient.Visible = True
             pnlDMA_Brokers.Visible = False
         End If
-        If mobjOrderEntry.Mode = OrderEntry.OrderInfo.eMode.MODIFY_ORDER Then
+        If mobjOrderEntry.Mode = MODES.Edit Then
             txtVolume.Focus()
             ' FillSegmentValues has already bound the list and selected the first item. This
             ' selection only takes effect if the order's value is in the bound list.
@@ -408,7 +408,7 @@ Partial Public Class BuySellCashControl
                     ctlBackOfficeId.ShowAccountPrefix = True
                 End If
                 lblConfirm.Visible = False
-                pobjCashOrderInfo.Mode = OrderEntry.OrderInfo.eMode.NEW_ORDER
+                pobjCashOrderInfo.Mode = MODES.Add
 
                 ' With pblnPrcNQty True, the current control values are kept instead of cleared.
                 If pblnPrcNQty = False Then
@@ -447,7 +447,7 @@ Partial Public Class BuySellCashControl
         Try
             If Not pobjCashOrderInfo Is Nothing Then
                 lblConfirm.Visible = False
-                pobjCashOrderInfo.Mode = OrderEntry.OrderInfo.eMode.ARBITRAGE
+                pobjCashOrderInfo.Mode = MODES.Arbitrage
                 Call ClearControls()
                 mlbnOrderEntered = False
 
@@ -537,7 +537,7 @@ Partial Public Class BuySellCashControl
             chkRetainClient.Visible = RETAIN_CLIENT
             If (RETAIN_CLIENT) Then
                 If BACKOFFICE_ID_OF_PREVIOUS_ORDER.Trim.Length > 0 AndAlso _
-                   mobjOrderEntry.Mode <> OrderInfo.eMode.MODIFY_ORDER Then
+                   mobjOrderEntry.Mode <> MODES.Edit Then
                     ' An account prefix takes precedence over the previous back-office ID, and the
                     ' retain box is then left as is.
                     If gstrAccountPrefix.Length > 0 Then
@@ -572,7 +572,7 @@ Partial Public Class BuySellCashControl
                 If txtPrice.Text = "0.00" OrElse txtPrice.Text = "0" OrElse txtPrice.Text.Trim.Length = 0 OrElse txtPrice.Text.Trim = "/" Then
                     lblTriggerPrice.Text = "Prot %"
                     ' On a modify, the protection field keeps its current enabled state.
-                    If mobjOrderEntry.Mode <> OrderEntry.OrderInfo.eMode.MODIFY_ORDER Then
+                    If mobjOrderEntry.Mode <> MODES.Edit Then
                         txtTriggerPrice.Enabled = True
                     End If
                 Else

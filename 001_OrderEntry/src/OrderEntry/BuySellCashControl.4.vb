@@ -348,7 +348,7 @@ Partial Public Class BuySellCashControl
         ' rebroadcast. Renaming SetAccount turns the guard off.
         If st.ToString.IndexOf("SetAccount") = -1 Then
             'If SetAccount called then ignore this event
-            If mobjOrderEntry.Mode = Enums.ScreenModes.SourceOrder Then
+            If mobjOrderEntry.Mode = MODES.Arbitrage Then
                 ' The flag is raised only for the duration of the broadcast, so
                 ' ReceiveBackOfficeIdChange on this panel ignores any echo that comes back from a
                 ' linked panel during it.
@@ -385,7 +385,7 @@ Partial Public Class BuySellCashControl
 #End Region
 #Region "Quantity related"
     Private Sub txtVolume_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtVolume.TextChanged
-        If mobjOrderEntry.Mode = Enums.ScreenModes.SourceOrder Then
+        If mobjOrderEntry.Mode = MODES.Arbitrage Then
             RaiseEvent QuantityChanged(Me, txtVolume.Text)
         End If
     End Sub

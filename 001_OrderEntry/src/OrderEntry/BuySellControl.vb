@@ -653,7 +653,7 @@ Partial Public Class BuySellControl
                 If (lintControlsCount > 1) Then
                     Logger.WriteLog("Mode Set to Arbitrage in BuySellControl OnControlAdded , meaning there are more than one Order Entry Panel in our form. " & DateTime.Now.ToString & "." & DateTime.Now.Millisecond.ToString)
                     AddHandler CType(lctrControl, BuySellCashControl).SaveArbitrageOrder, AddressOf SaveArbitrageOrder
-                    CType(lctrControl, BuySellCashControl).OrderInfo.Mode = OrderEntryMode.Arbitrage
+                    CType(lctrControl, BuySellCashControl).OrderInfo.Mode = BuySellCashControl.MODES.Arbitrage
                 End If
 
                 ' Copies this class's shared settings to the row class so a newly added row starts
@@ -668,7 +668,7 @@ Partial Public Class BuySellControl
                 If (lintControlsCount > 1) Then
                     Logger.WriteLog("Mode Set to Arbitrage in BuySellControl OnControlAdded , meaning there are more than one Order Entry Panel in our form. " & DateTime.Now.ToString & "." & DateTime.Now.Millisecond.ToString)
                     AddHandler CType(lctrControl, BuySellFuturesControl).SaveArbitrageOrder, AddressOf SaveArbitrageOrder
-                    CType(lctrControl, BuySellFuturesControl).OrderInfo.Mode = OrderEntryMode.Arbitrage
+                    CType(lctrControl, BuySellFuturesControl).OrderInfo.Mode = BuySellFuturesControl.MODES.Arbitrage
                 End If
                 BuySellFuturesControl.RETAIN_CLIENT = RETAIN_CLIENT
                 BuySellFuturesControl.BACKOFFICE_ID_OF_PREVIOUS_ORDER = BACKOFFICE_ID_OF_PREVIOUS_ORDER
@@ -913,10 +913,10 @@ Partial Public Class BuySellControl
             ' normal mode and stops reporting arbitrage saves.
             If lintControlsCount = 2 Then
                 If lctrControl.GetType Is GetType(BuySellCashControl) Then
-                    CType(lctrControl, BuySellCashControl).OrderInfo.Mode = OrderEntryMode.Normal
+                    CType(lctrControl, BuySellCashControl).OrderInfo.Mode = BuySellCashControl.MODES.Add
                     RemoveHandler CType(lctrControl, BuySellCashControl).SaveArbitrageOrder, AddressOf SaveArbitrageOrder
                 ElseIf lctrControl.GetType Is GetType(BuySellFuturesControl) Then
-                    CType(lctrControl, BuySellFuturesControl).OrderInfo.Mode = OrderEntryMode.Normal
+                    CType(lctrControl, BuySellFuturesControl).OrderInfo.Mode = BuySellFuturesControl.MODES.Add
                     RemoveHandler CType(lctrControl, BuySellFuturesControl).SaveArbitrageOrder, AddressOf SaveArbitrageOrder
                 End If
             End If

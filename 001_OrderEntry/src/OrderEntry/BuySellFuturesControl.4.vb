@@ -144,7 +144,7 @@ DefaultControlCollection:
 
 EndOfControlCollection:                           'Label to determine start of code
                 SetValuesToControl(pblnAddOrderEntery)
-                If mobjOrderEntry.Mode = CommonEnums.OrderConfirmationMode.Add OrElse mobjOrderEntry.Mode = CommonEnums.OrderConfirmationMode.Modify Then
+                If mobjOrderEntry.Mode = MODES.Add OrElse mobjOrderEntry.Mode = MODES.Arbitrage Then
                     If cboBookType.Items.Count > 0 Then
                         ' Add and Modify always start on the first book type. The protection-price
                         ' handler must run after this so the trigger label reads "Prot %" before
@@ -170,7 +170,7 @@ EndOfControlCollection:                           'Label to determine start of c
                     ' Add and Modify on MCX or DGCX always start as good-for-a-day.
                     If modMDI.gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange) = EX_MCX_VALUE OrElse modMDI.gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange) = EX_DGCX_VALUE Then cboGoodTillCancel.Text = GOOD_FOR_A_DAY 'for set default of good tillcancel
                 End If
-                If mobjOrderEntry.Mode = CommonEnums.OrderConfirmationMode.PreviousOrders Then
+                If mobjOrderEntry.Mode = MODES.Edit Then
                     ' For previous orders the book type stays editable only for NSE derivatives or
                     ' for SL and OCO orders.
                     If modMDI.gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange) = EX_NSE_VALUE AndAlso modMDI.gobjUtilityEMS.GetMarketId(mobjOrderEntry.Market) = SELRANEX_DERIVATIVE_VALUE Then
@@ -211,7 +211,7 @@ EndOfControlCollection:                           'Label to determine start of c
                 ' not reviewing previous orders.
                 If LoginBackOfficeIdControl.BackOffice.IS_DMA Then
                     Me.pnlProClient.Visible = False
-                    If mobjOrderEntry.Mode = CommonEnums.OrderConfirmationMode.PreviousOrders Then
+                    If mobjOrderEntry.Mode = MODES.Edit Then
                         Me.pnlDMA_Brokers.Visible = False
                     Else
                         Me.pnlDMA_Brokers.Visible = True
@@ -247,7 +247,7 @@ EndOfControlCollection:                           'Label to determine start of c
 
             ' Add and Modify copy the whole contract and order. Previous orders copy only the
             ' editable fields, and any other mode copies nothing.
-            If mobjOrderEntry.Mode = CommonEnums.OrderConfirmationMode.Add OrElse mobjOrderEntry.Mode = CommonEnums.OrderConfirmationMode.Modify Then
+            If mobjOrderEntry.Mode = MODES.Add OrElse mobjOrderEntry.Mode = MODES.Arbitrage Then
                 mobjOrderEntry.Exchange = cboExchange.Text       'Assigning the value of "cboExchange" to objOrderEntryObject's Exchange
 
                 mobjOrderEntry.InstrumentName = ctlContractSelector.InstrumentName
@@ -334,7 +334,7 @@ EndOfControlCollection:                           'Label to determine start of c
                 mobjOrderEntry.Delivery = chkdelivery.Checked
                 mobjOrderEntry.ParticipantCode = Me.txtParticipantCode.Text
 
-            ElseIf mobjOrderEntry.Mode = CommonEnums.OrderConfirmationMode.PreviousOrders Then
+            ElseIf mobjOrderEntry.Mode = MODES.Edit Then
 
                 mobjOrderEntry.Volume = txtVolume.Text.Trim               'Assigning the value of "txtCashVolume" to objOrderEntryObject's Volume
                 mobjOrderEntry.DisclosedVolume = txtDisclosedVolume.Text.Trim               'Assigning the value of "txtCashDisclosedVolume" to objOrderEntryObject's DisclosedVolume

@@ -38,7 +38,7 @@ Namespace OrderEntry
             VisibleInvisiblePanel(mobjOrderEntry.Exchange, mobjOrderEntry.Market)
             ctlContractSelector.SelectFirstExpiryDate = True
 
-            If mobjOrderEntry.Mode = OrderWindowParameters.Modes.[NEW] Then
+            If mobjOrderEntry.Mode = MODES.Add Then
                 ' This runs after VisibleInvisiblePanel, so for NMCE, ZALVITRO and USE new orders it
                 ' hides a good-till panel the panel setup may have shown.
                 If gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange) = EX_NMCE_VALUE OrElse gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange) = EX_ZALVITRO_VALUE OrElse gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange) = gobjUtilityEMS.GetExchangeId(EX_USE) Then
@@ -50,7 +50,7 @@ Namespace OrderEntry
 
             ' Outside modify mode the pro-client panel is enabled only when PRO_CLIENT_INDICATOR
             ' allows it.
-            If mobjOrderEntry.Mode <> OrderWindowParameters.Modes.MODIFY Then
+            If mobjOrderEntry.Mode <> MODES.Edit Then
                 pnlProClient.Enabled = PRO_CLIENT_INDICATOR
             End If
             ctlBackOfficeId.IS_INOrderEntryPanel = True
@@ -207,7 +207,7 @@ VenusCorp:
             chkRetainClient.Visible = RETAIN_CLIENT
             ' The client is pre-filled only when IVRS is not configured, retain-client is on, the
             ' previous ID is not blank, and the window is not in modify mode.
-            If Not gblnIVRS_Configured AndAlso RETAIN_CLIENT AndAlso BACKOFFICE_ID_OF_PREVIOUS_ORDER.Trim.Length > 0 AndAlso mobjOrderEntry.Mode <> OrderWindowParameters.Modes.MODIFY Then
+            If Not gblnIVRS_Configured AndAlso RETAIN_CLIENT AndAlso BACKOFFICE_ID_OF_PREVIOUS_ORDER.Trim.Length > 0 AndAlso mobjOrderEntry.Mode <> MODES.Edit Then
                 ' A previous ID of "BROKER" (in any case) or a ticked pro-client box clears the
                 ' box instead.
                 If BACKOFFICE_ID_OF_PREVIOUS_ORDER.Trim.ToUpper <> "BROKER" AndAlso chkProClient.Checked = False Then
@@ -299,7 +299,7 @@ VenusCorp:
 
             ' Only new orders derive quantity from lots. MCX and ZALVITRO commodities multiply lots by
             ' BoardLotQuantity, NSE commodities by TradingLot; for example 3 lots of 100 give 300.
-            If mobjOrderEntry.Mode = OrderWindowParameters.Modes.[NEW] Then
+            If mobjOrderEntry.Mode = MODES.Add Then
                 If mobjOrderEntry.ExchangeID = EX_MCX_VALUE AndAlso lblQuantity.Text = "Lot" Then
                     ' CInt rounds half to even, so 2.5 lots of 3 (7.5) give 8, while 6.5 lots of 1
                     ' give 6.
@@ -349,7 +349,7 @@ VenusCorp:
             pnlProClient.Enabled = pblnEnable
             ' This must follow the lines above: outside modify mode, PRO_CLIENT_INDICATOR
             ' overrides the plain enable.
-            If mobjOrderEntry.Mode <> OrderWindowParameters.Modes.MODIFY Then
+            If mobjOrderEntry.Mode <> MODES.Edit Then
                 If (pblnEnable = True) Then
                     pnlProClient.Enabled = PRO_CLIENT_INDICATOR
                 End If

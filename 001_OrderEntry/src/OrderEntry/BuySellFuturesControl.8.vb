@@ -314,9 +314,9 @@ SETVISIBILITY:
         Dim strOrderType As String = String.Empty
         Try
             ' New orders start with no order type selected.
-            If mobjOrderEntry.Mode = OrderMode.Add Then
+            If mobjOrderEntry.Mode = MODES.Add Then
                 strOrderType = ""
-            ElseIf mobjOrderEntry.Mode = OrderMode.Modify Then
+            ElseIf mobjOrderEntry.Mode = MODES.Edit Then
                 'Exch-NSE
                 If gobjUtilityEMS.GetExchangeId(cboExchange.Text) = EX_NSE_VALUE Or gobjUtilityEMS.GetExchangeId(cboExchange.Text) = EX_NCDEX_VALUE Or gobjUtilityEMS.GetExchangeId(cboExchange.Text) = EX_MCX_VALUE Then
                     ' For NSE, NCDEX and MCX the type is derived from the trigger price: empty or

@@ -869,13 +869,13 @@ Namespace OrderEntry
                     If blnSentInBatch = False Then
                         If Mode = MODES.Add OrElse Mode = MODES.Edit Then
                             ' The message from GetFakeMessage is raised at once, before any server
-                            ' reply. The side comes from BuySell.OrderSide, not from
+                            ' reply. The side comes from OrderSide, not from
                             ' BuySellIndicator.
                             If gblnShowOrderSent = True Then
                                 If BuySellIndicator.Trim.ToUpper = "BUY" Then
-                                    RaiseEvent OrderSent(GetFakeMessage(), CStr(BuySell.OrderSide.Buy))
+                                    RaiseEvent OrderSent(GetFakeMessage(), CStr(OrderSide.Buy))
                                 Else
-                                    RaiseEvent OrderSent(GetFakeMessage(), CStr(BuySell.OrderSide.Sell))
+                                    RaiseEvent OrderSent(GetFakeMessage(), CStr(OrderSide.Sell))
                                 End If
                             End If
                             Return True
@@ -885,9 +885,9 @@ Namespace OrderEntry
                         If blnSentInBatch = True Then
                             If gblnShowOrderSent = True Then
                                 If BuySellIndicator.Trim.ToUpper = "BUY" Then
-                                    RaiseEvent OrderSent(GetFakeMessage(), CStr(BuySell.OrderSide.Buy))
+                                    RaiseEvent OrderSent(GetFakeMessage(), CStr(OrderSide.Buy))
                                 Else
-                                    RaiseEvent OrderSent(GetFakeMessage(), CStr(BuySell.OrderSide.Sell))
+                                    RaiseEvent OrderSent(GetFakeMessage(), CStr(OrderSide.Sell))
                                 End If
                             End If
                             Return True
@@ -911,9 +911,9 @@ Namespace OrderEntry
             Dim objRecordHelper As New RecordHelper(pstrResponse)
             If objRecordHelper.getField(0, 0) <> Constants.General.SUCCESS_FLAG Then
                 If objRecordHelper.getField(0, 1).Trim.ToUpper.IndexOf("BUY") > 0 Then
-                    RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(BuySell.OrderSide.Buy))
+                    RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(OrderSide.Buy))
                 Else
-                    RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(BuySell.OrderSide.Sell))
+                    RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(OrderSide.Sell))
                 End If
             End If
         End Sub

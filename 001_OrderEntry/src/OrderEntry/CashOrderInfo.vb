@@ -175,11 +175,11 @@ Public Class CashOrderInfo
         Dim lobjStringBuilder As New System.Text.StringBuilder
 
         Select Case Mode
-            Case ModeOrderEntry.Normal, ModeOrderEntry.Copy
+            Case CashOrderEntry.MODES.Add, CashOrderEntry.MODES.Arbitrage
                 ' Both messages begin with a space, so the text can be appended straight after
                 ' other text.
                 lobjStringBuilder.Append(" Order Submitted")
-            Case ModeOrderEntry.Modify
+            Case CashOrderEntry.MODES.Edit
                 lobjStringBuilder.Append(" Order Submitted For Modification ")
         End Select
 

@@ -36,6 +36,12 @@ Namespace UtilitiesHelper
         Public Property SubUserBackOfficeIds As String()
         Public Property SubUserDetailsForSmartSearch As UserDetails()
         Public Property InstitutionalClients As UserDetails()
+        ''' <summary>True when the user may act for institutional clients, so order entry offers INSTITUTION.</summary>
+        Public ReadOnly Property InstitutionalClient As Boolean
+            Get
+                Return InstitutionalClients IsNot Nothing AndAlso InstitutionalClients.Length > 0
+            End Get
+        End Property
         Public Property DMA_Brokers As String()
     End Class
 
