@@ -40,7 +40,7 @@ Partial Class frmListTrades
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lblBookType As GUI.cmpLabel
     Friend WithEvents cboBookType As GUI.cmpCombobox
-    Protected WithEvents ctlSearchControl As SearchControl.SearchControl
+    Friend WithEvents ctlSearchControl As SearchControl.SearchControl
     Friend WithEvents pnlSearchResult As GUI.cmpPanel
     Friend WithEvents pnlButtons As GUI.cmpPanel
     Protected WithEvents lblNote As System.Windows.Forms.Label

@@ -147,7 +147,7 @@ Partial Module modMDI
 
 
     Public Sub OpenWebReport(ByVal pstrURL As String, ByVal pstrTitle As String)
-        Dim appSettings As New Configuration.AppSettingsReader
+        Dim appSettings As New System.Configuration.AppSettingsReader
         Dim blnOpenReportInBrowser As Boolean
         ' A null or blank URL does nothing.
         If Not (pstrURL Is Nothing OrElse Not pstrURL.Trim.Length > 0) Then
