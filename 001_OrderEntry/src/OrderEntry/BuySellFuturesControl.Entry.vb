@@ -33,8 +33,11 @@ Namespace OrderEntry
         ''' </summary>
         Private Sub ControlKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
             If e.Handled Then Exit Sub
-            Dim lblnConfirm As Boolean = mobjOrderEntry.OrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation AndAlso lblConfirm.Visible AndAlso IsConfirmKey(e)
-            Dim lblnPlace As Boolean = e.KeyCode = Keys.Return OrElse (gblnCustomOrderEntryKeys AndAlso gstrOrderKey1 <> "" AndAlso e.KeyCode.ToString = gstrOrderKey1)
+            ' While the order waits for confirmation only the confirm key goes on, so a second
+            ' Enter cannot send it.
+            Dim lblnWaiting As Boolean = mobjOrderEntry.OrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation AndAlso lblConfirm.Visible
+            Dim lblnConfirm As Boolean = lblnWaiting AndAlso IsConfirmKey(e)
+            Dim lblnPlace As Boolean = Not lblnWaiting AndAlso (e.KeyCode = Keys.Return OrElse (gblnCustomOrderEntryKeys AndAlso gstrOrderKey1 <> "" AndAlso e.KeyCode.ToString = gstrOrderKey1))
             If Not lblnConfirm AndAlso Not lblnPlace Then Exit Sub
             e.Handled = True
             SyncLock mobjLockObject
@@ -46,6 +49,13 @@ Namespace OrderEntry
             Else
                 SaveOrder()
             End If
+        End Sub
+
+        ''' <summary>
+        ''' The Buy/Sell and Modify buttons place the order as Enter does.
+        ''' </summary>
+        Private Sub btnSaveOrder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveOrder.Click, btnSaveModifiedOrder.Click
+            ControlKeyDown(sender, New KeyEventArgs(Keys.Return))
         End Sub
 
         Private Shared Function IsConfirmKey(ByVal e As KeyEventArgs) As Boolean
