@@ -638,7 +638,7 @@ Partial Public Class frmQuoteOrderEntry
 
         If gobjActiveStrategyCache.ContainsKey(lstrKey) Then
             lobjStrategy = CType(gobjActiveStrategyCache(lstrKey), Strategy)
-            If mintMode = modMDI.enumBOLMineLixtryMode.Pause Then
+            If mintMode = modMDI.enumBOLMineLixtryMode.Pause OrElse GetStatusID(lblStatus.Text) = "P" Then
                 lobjStrategy.ResumeThread()
                 Return True
             End If
