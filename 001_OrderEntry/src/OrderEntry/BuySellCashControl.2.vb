@@ -194,7 +194,7 @@ Namespace OrderEntry
                 End If
             End If
 
-            If cboInstitutionalClient.Text <> "Constants.General.CLIENT" Then
+            If cboInstitutionalClient.Text <> Constants.General.CLIENT Then
                 cboInstitutionalClient.Text = CLIENT_TYPE_OF_PREVIOUS_ORDER
             End If
             If CmbSegment.Text <> "" Then
