@@ -310,12 +310,12 @@ Public Class frmCancelUnsentOrders
     Private Sub GetOrdersDbConnection(ByRef pobjDatabaseConn As SqlConnection, ByVal pintScreenId As Integer)
         ' If the shared order connection is not open it is reopened for the current user. The
         ' caller always receives it back through the ByRef argument.
-        If gobjOrdTransactionConn.State <> ConnectionState.Open Then
+        If gobjOrdTransactionConn Is Nothing OrElse gobjOrdTransactionConn.State <> ConnectionState.Open Then
             If gobjOrdTransactionConn IsNot Nothing Then
                 gobjOrdTransactionConn = Nothing
             End If
 
-            OpenUserSpecificDatabase(gobjOrdTransactionConn, gobjUtilityLoginDetails.UserId, DATABASE_TRANSACTION, Application.StartupPath, "")
+            LocalDbUtilitySQL.OpenUserSpecificDatabase(gobjOrdTransactionConn, gobjUtilityLoginDetails.UserId, DATABASE_TRANSACTION, Application.StartupPath, "")
         End If
 
         pobjDatabaseConn = gobjOrdTransactionConn

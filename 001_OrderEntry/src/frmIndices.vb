@@ -468,7 +468,7 @@ Public Class frmIndices
             Exit Sub
         End If
         Dim mstrSelectedScripCode As String = DirectCast(gobjUtilityScript.gobjIndicesByName.Item(ctlIndices.GetCellData(ctlIndices.CurRow, ctlIndices.GetColumnIndexFromName("Name")).ToUpper), Indices).Id
-        Dim mstrSearchBy As String = eSearchBy.Indices & "^" & mstrSelectedScripCode
+        Dim mstrSearchBy As String = UserAlertsController.Security_Index.Index & "^" & mstrSelectedScripCode
         Dim objfrmAddAlert As New frmUserAlerts()
         ' An existing alert for this index opens for editing by its id. Otherwise the form opens
         ' in add mode, keyed by "search type^index id".

@@ -25,4 +25,12 @@ Partial Public Class frmListContractMargin
     ''' </summary>
     Public Event FormClosing1()
     Public Event FormClosing2()
+    ''' <summary>
+    ''' The hosted list takes this form as its parent form, as an MDI child.
+    ''' </summary>
+    Private Sub InitializeCustomComponent()
+        Me.ctlListContractMargin.GetParentForm = Me
+        Me.ctlListContractMargin.IsMdiChild = True
+    End Sub
+
 End Class

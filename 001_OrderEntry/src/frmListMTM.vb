@@ -27,4 +27,13 @@ Public Class frmListMTM
         RaiseEvent FormClosing1()
         RaiseEvent FormClosing2()
     End Sub
+
+    ''' <summary>
+    ''' The hosted list takes this form as its parent form, as an MDI child.
+    ''' </summary>
+    Private Sub InitializeCustomComponent()
+        Me.ctlListMarkToMarket.GetParentForm = Me
+        Me.ctlListMarkToMarket.IsMdiChild = True
+    End Sub
+
 End Class

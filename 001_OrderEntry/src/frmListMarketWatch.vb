@@ -139,7 +139,7 @@ Public Class frmListMarketWatch
                 ' whatever their type. Example: with a count of 3 and 5 entries, the last two
                 ' never appear even if they are Arbitrary.
                 If count <= gintNumberOfMarketWatch Then
-                    If objMarketWatch.Type = EnumMarketWatchType.Arbitrary Then
+                    If objMarketWatch.Type = MarketWatch.MWType.UserDefined Then
                         cmbMarketWatch.Items.Add(New ComboBoxItem(objMarketWatch.Id, objMarketWatch.Name))
 
                     End If
@@ -573,7 +573,7 @@ CloseMW:
         If Not mobjMWController Is Nothing Then
             If Not mobjMWController.MarketWatchCollection Is Nothing Then
                 For Each objMarketWatch As MarketWatch In mobjMWController.MarketWatchCollection
-                    If (objMarketWatch.Type = EnumMarketWatchType.Arbitrary) Then
+                    If (objMarketWatch.Type = MarketWatch.MWType.UserDefined) Then
                         cmbMarketWatch.Items.Add(New ComboBoxItem(objMarketWatch.Id, objMarketWatch.Name))
                     End If
                 Next
@@ -705,7 +705,7 @@ CloseMW:
                 ' and returns early.
                 mobjScripColl = gobjBusinessLogic.ScriptDetails.GetContracts(EX_ZALVITRO_VALUE, SELRANEX_CURRENCY_VALUE, "31 Dec 1969", 10000000L)
                 If Not (mobjScripColl Is Nothing) AndAlso mobjScripColl.Count > 0 Then
-                    mobjSearchEventArg = New Search.SearchEventArgs(mobjScripColl, Nothing)
+                    mobjSearchEventArg = New Search.SearchEventArgs(mobjScripColl, Nothing, "")
                     mobjTempMW = New TemporaryMW(pstrMWName, mobjSearchEventArg)
                     Me.Close()
                     Exit Sub
@@ -724,7 +724,7 @@ CloseMW:
                 If (CInt(objRecordHelper.getField(0, RecordIndex.ResponseRowCount))) > pintMimDtRowCnt Then
                     PopulateScripColl(objRecordHelper, strFormName)
                     If Not (mobjScripColl Is Nothing) AndAlso mobjScripColl.Count > 0 Then
-                        mobjSearchEventArg = New Search.SearchEventArgs(mobjScripColl, Nothing)
+                        mobjSearchEventArg = New Search.SearchEventArgs(mobjScripColl, Nothing, "")
                         mobjTempMW = New TemporaryMW(pstrMWName, mobjSearchEventArg)
                         Me.Close()
                     Else
@@ -1062,7 +1062,7 @@ NEW_ID:
                     Dim objMWTemp As New MarketWatch
                     objMWTemp.Id = CInt(objRecordHelper.getField(1, 0))
                     objMWTemp.Name = objRecordHelper.getField(1, 2)
-                    objMWTemp.Type = EnumMarketWatchType.Arbitrary
+                    objMWTemp.Type = MarketWatch.MWType.UserDefined
                     gobjMarketWatchColl.Add(objMWTemp)
                     lngId = objRecordHelper.getField(1, 0)
                     gintNumberOfMarketWatch = gintNumberOfMarketWatch + 1
@@ -1293,7 +1293,7 @@ NEW_ID:
             ' The form closes only when contracts were found; otherwise it stays open for another
             ' choice. The title ends with the strike or expiry text shown in the combo.
             If Not (mobjScripColl Is Nothing) AndAlso mobjScripColl.Count > 0 Then
-                mobjSearchEventArg = New Search.SearchEventArgs(mobjScripColl, Nothing)
+                mobjSearchEventArg = New Search.SearchEventArgs(mobjScripColl, Nothing, "")
                 If radBasedOnStrikePrice.Checked = True Then
 
                     mobjTempMW = New TemporaryMW("Option Chain (" & lstrAlias & ") " & lstrStrikePrice, mobjSearchEventArg, "OPTIONCHAIN", True)

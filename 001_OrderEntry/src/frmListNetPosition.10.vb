@@ -104,7 +104,7 @@ Partial Public Class frmListNetPosition
                                         .stopFlicker = True
                                         Dim lintColIndx As Short
                                         ' The column count comes from field 3 of the first record.
-                                        For lintColIndx = 0 To CType(lobjBroadRefRecordHelper.getField(0, 3), Integer) - 1
+                                        For lintColIndx = 0 To CShort(CType(lobjBroadRefRecordHelper.getField(0, 3), Integer) - 1)
 
                                             ' The BF quantity, value and average price columns are
                                             ' never overwritten from the message. The CMP, MTM and

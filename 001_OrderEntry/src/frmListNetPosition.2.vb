@@ -169,6 +169,14 @@ Partial Public Class frmListNetPosition
         End SyncLock
     End Sub
 
+    ''' <summary>
+    ''' Takes the window off the screen after its close was cancelled; the instance stays in
+    ''' gfrmPopupWinColl, where the next opening finds it.
+    ''' </summary>
+    Private Sub destroyWindow()
+        Me.Hide()
+    End Sub
+
     Private Sub ctlInheritedList_ColumnResizePositionComplete() Handles ctlInheritedList.ColumnResizePositionComplete
         ' With a local database the screen query is told about the new column layout. Otherwise
         ' the list is fetched again from the server.

@@ -559,7 +559,7 @@ Public Class frmListNetPosition_TradeWise
                 If gobjUtilityLoginDetails.HasSubUsers = False Then
                     mstrValueParameters(Net_Pos_Parameters.Account) = gobjUtilityLoginDetails.UserId
                 Else
-                    mstrValueParameters(Net_Pos_Parameters.Account) = User.GetUserId(pstrBackOfficeId)
+                    mstrValueParameters(Net_Pos_Parameters.Account) = LDB.User.GetUserId(pstrBackOfficeId)
                 End If
             Else
                 mstrValueParameters(Net_Pos_Parameters.Account) = pstrBackOfficeId

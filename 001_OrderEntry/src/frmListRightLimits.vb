@@ -30,4 +30,13 @@ Public Class frmListRightLimits
         RaiseEvent FormClosing1()
         RaiseEvent FormClosing2()
     End Sub
+
+    ''' <summary>
+    ''' The hosted list takes this form as its parent form, as an MDI child.
+    ''' </summary>
+    Private Sub InitializeCustomComponent()
+        Me.ctlListRightLimits.GetParentForm = Me
+        Me.ctlListRightLimits.IsMdiChild = True
+    End Sub
+
 End Class

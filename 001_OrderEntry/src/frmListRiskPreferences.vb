@@ -22,4 +22,13 @@ Public Class frmListRiskPreferences
         RaiseEvent FormClosing1()
         RaiseEvent FormClosing2()
     End Sub
+
+    ''' <summary>
+    ''' The hosted list takes this form as its parent form, as an MDI child.
+    ''' </summary>
+    Private Sub InitializeCustomComponent()
+        Me.ctlListRiskPreferences.GetParentForm = Me
+        Me.ctlListRiskPreferences.IsMdiChild = True
+    End Sub
+
 End Class

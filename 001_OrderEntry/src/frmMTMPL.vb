@@ -1383,6 +1383,25 @@ Public Class frmMTMPL
         mblnClick = False
     End Sub
 
+    ''' <summary>
+    ''' Starts a drag: keeps the window's offset from the pointer, so the window moves with it
+    ''' whichever label was pressed.
+    ''' </summary>
+    Private Sub frmMTMPL_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button = MouseButtons.Left Then
+            mblnClick = True
+            mouse_offset = New Point(Me.Left - Control.MousePosition.X, Me.Top - Control.MousePosition.Y)
+        End If
+    End Sub
+
+    Private Sub frmMTMPL_MouseMOve(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If mblnClick AndAlso e.Button = MouseButtons.Left Then
+            newLocation = Control.MousePosition
+            newLocation.Offset(mouse_offset.X, mouse_offset.Y)
+            Me.Location = newLocation
+        End If
+    End Sub
+
 
 #End Region
 

@@ -164,7 +164,7 @@ Public Class frmOrdTrdSummary
         ' decides again from the selected account.
         ctlInheritedList.FetchNSaveToLDB = modMDI.FetchFromLocalDatabase(gobjUtilityLoginDetails.UserId, gobjUtilityLoginDetails.UserBackOfficeId)
 
-        ShowDockableMsgPnl(Me, pnlSearch, "Order Trade Summary.", DockpnlDesc.Search, pnlSearchResult, dockmanger)
+        ShowDockableMsgPnl(Me, pnlSearch, "Order Trade Summary.", 3, pnlSearchResult, dockmanger)
         ' This is set before the search panel is shown. RefreshForm ignores responses until then.
         mblnLoadComplete = True
         ShowHideSearchPnl(dockmanger, mblnDockpnlstate)

@@ -65,6 +65,12 @@ Namespace FasTradeListview
             MyBase.New()
             Me.RowObject = rowObject
         End Sub
+
+        ''' <summary>The sub item of the given column, or Nothing past the last one.</summary>
+        Public Function GetSubItem(ByVal index As Integer) As ListViewSubItem
+            If index >= 0 AndAlso index < SubItems.Count Then Return SubItems(index)
+            Return Nothing
+        End Function
     End Class
 
     ''' <summary>A group of rows sharing one value of the grouping column. A collapsed group hides its rows.</summary>

@@ -338,16 +338,24 @@ Namespace UtilitiesHelper
         End Function
 
         ''' <summary>
-        ''' The option chain: the symbol's option contracts of one expiry (as displayed), after the
-        ''' given token, by strike price.
+        ''' The option chain: the symbol's option contracts of one expiry (as displayed), or of one
+        ''' strike price (as stored) across the expiries, by expiry and strike price.
         ''' </summary>
-        Public Function GetOptionContracts(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, ByVal pstrDisplayExpiryDate As String, Optional ByVal plngAfterToken As Long = 0) As ScriptCollection
+        Public Function GetOptionContracts(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, ByVal pstrSymbol As String, Optional ByVal pstrDisplayExpiryDate As String = "", Optional ByVal plngStrikePrice As Long = 0) As ScriptCollection
             Dim lobjMap As MyContractFieldName = FieldMap(pintExchangeId, pintMarketId)
             Dim lobjScripts As New ScriptCollection()
             If lobjMap Is Nothing Then Return lobjScripts
-            Dim lobjParameters As New Dictionary(Of String, Object) From {{"@Symbol", If(pstrSymbol, "").Trim}, {"@Expiry", CLng(Val(GetLongExpiryDateForScript(pintExchangeId, If(pstrDisplayExpiryDate, ""), CStr(pintMarketId))))}, {"@Token", plngAfterToken}}
-            Dim lstrQuery As String = "SELECT * FROM " & lobjMap.TableName & " WHERE " & lobjMap.InstrumentName & " LIKE 'OPT%' AND " & lobjMap.Symbol & " = @Symbol AND " & _
-                                      lobjMap.ExpiryDate & " = @Expiry AND " & lobjMap.Token & " > @Token ORDER BY " & lobjMap.StrikePrice & ", " & lobjMap.OptionType
+            Dim lobjParameters As New Dictionary(Of String, Object) From {{"@Symbol", If(pstrSymbol, "").Trim}}
+            Dim lstrQuery As String = "SELECT * FROM " & lobjMap.TableName & " WHERE " & lobjMap.InstrumentName & " LIKE 'OPT%' AND " & lobjMap.Symbol & " = @Symbol"
+            If Not String.IsNullOrWhiteSpace(pstrDisplayExpiryDate) Then
+                lobjParameters.Add("@Expiry", CLng(Val(GetLongExpiryDateForScript(pintExchangeId, pstrDisplayExpiryDate, CStr(pintMarketId)))))
+                lstrQuery &= " AND " & lobjMap.ExpiryDate & " = @Expiry"
+            End If
+            If plngStrikePrice <> 0 Then
+                lobjParameters.Add("@Strike", plngStrikePrice)
+                lstrQuery &= " AND " & lobjMap.StrikePrice & " = @Strike"
+            End If
+            lstrQuery &= " ORDER BY " & lobjMap.ExpiryDate & ", " & lobjMap.StrikePrice & ", " & lobjMap.OptionType
             ReadRows(lstrQuery, lobjParameters, Sub(r) lobjScripts.Add(ReadContract(r, lobjMap, pintExchangeId, pintMarketId)))
             Return lobjScripts
         End Function
