@@ -58,7 +58,24 @@ Public Class frmMasters
     ''' SetParent from user32 moves a form's window inside a panel's window. The book forms draw
     ''' inside the panels but stay separate Form objects, not members of the panel's Controls.
     ''' </summary>
-    <System.Runtime.InteropServices.DllImport("user32", CharSet:=System.Runtime.InteropServices.CharSet.Auto, SetLastError:=True)> Public Shared Function SetParent(ByVal hWndChild As IntPtr, ByVal nWndPArent As IntPtr) As Integer
+    <System.Runtime.InteropServices.DllImport("user32", EntryPoint:="SetParent", CharSet:=System.Runtime.InteropServices.CharSet.Auto, SetLastError:=True)> Private Shared Function NativeSetParent(ByVal hWndChild As IntPtr, ByVal nWndPArent As IntPtr) As Integer
+    End Function
+
+    ''' <summary>
+    ''' Puts the form's window inside the panel's window through user32. Where user32 has no
+    ''' SetParent (Mono), the form becomes a child control of the panel instead.
+    ''' </summary>
+    Public Shared Function SetParent(ByVal hWndChild As IntPtr, ByVal nWndPArent As IntPtr) As Integer
+        Try
+            Return NativeSetParent(hWndChild, nWndPArent)
+        Catch ex As Exception When TypeOf ex Is EntryPointNotFoundException OrElse TypeOf ex Is DllNotFoundException
+            Dim lobjChild As Control = Control.FromHandle(hWndChild)
+            Dim lobjParent As Control = Control.FromHandle(nWndPArent)
+            If lobjChild Is Nothing OrElse lobjParent Is Nothing Then Return 0
+            If TypeOf lobjChild Is Form Then DirectCast(lobjChild, Form).TopLevel = False
+            lobjParent.Controls.Add(lobjChild)
+            Return 1
+        End Try
     End Function
 
     Private Sub frmMasters_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

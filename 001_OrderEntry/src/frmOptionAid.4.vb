@@ -469,9 +469,8 @@ Partial Public Class frmOptionAid
         Dim lobjApp As Excel.Application
         ' The Excel object is created before the Try blocks below, so a failure to create it is
         ' not caught in this handler.
-        Dim lobjGUID As New Guid("00024500-0000-0000-C000-000000000046")
-        ' Create instance of excel
-        lobjApp = CType(Activator.CreateInstance((Type.GetTypeFromCLSID(lobjGUID))), Excel.Application)
+        ' Create instance of excel (by its ProgId, which the Excel stand-in answers where there is no COM)
+        lobjApp = CType(CreateObject("Excel.Application"), Excel.Application)
         Try
             If nudExpPrice.Value <= 0 Then
                 strAlertMessage = "Invalid Price Enter Valid Price! "
