@@ -551,7 +551,7 @@ Partial Class frmOptionAid
         '
         'lblCostom
         '
-        Me.lblCostom.Text = "(custom strike may be typed)"
+        Me.lblCostom.Text = "Custom"
         Me.lblCostom.Anchor = System.Windows.Forms.AnchorStyles.Left
         Me.lblCostom.Name = "lblCostom"
         Me.lblCostom.TabIndex = 25
