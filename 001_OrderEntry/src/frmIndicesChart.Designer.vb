@@ -17,33 +17,23 @@ Partial Class frmIndicesChart
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
-        Dim Series1 As System.Windows.Forms.DataVisualization.Charting.Series = New System.Windows.Forms.DataVisualization.Charting.Series()
-        Me.crtIndex = New System.Windows.Forms.DataVisualization.Charting.Chart()
+        Me.pnlChart = New GUI.cmpPanel(Me.components)
         Me.pnlTop = New GUI.cmpPanel(Me.components)
         Me.lblValueCaption = New GUI.cmpLabel(Me.components)
         Me.lblValue = New GUI.cmpLabel(Me.components)
         Me.lblChangeCaption = New GUI.cmpLabel(Me.components)
         Me.lblChange = New GUI.cmpLabel(Me.components)
         Me.tmrRefresh = New System.Windows.Forms.Timer(Me.components)
-        CType(Me.crtIndex, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.pnlTop.SuspendLayout()
         Me.SuspendLayout()
         '
-        'crtIndex
+        'pnlChart
         '
-        ChartArea1.AxisX.LabelStyle.Format = "HH:mm:ss"
-        ChartArea1.AxisY.IsStartedFromZero = False
-        ChartArea1.Name = "ChartArea1"
-        Me.crtIndex.ChartAreas.Add(ChartArea1)
-        Me.crtIndex.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.crtIndex.Name = "crtIndex"
-        Series1.ChartArea = "ChartArea1"
-        Series1.ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Line
-        Series1.Name = "Value"
-        Series1.XValueType = System.Windows.Forms.DataVisualization.Charting.ChartValueType.DateTime
-        Me.crtIndex.Series.Add(Series1)
-        Me.crtIndex.TabIndex = 1
+        Me.pnlChart.BackColor = System.Drawing.Color.White
+        Me.pnlChart.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pnlChart.Name = "pnlChart"
+        Me.pnlChart.SkipBackColorOverride = True
+        Me.pnlChart.TabIndex = 1
         '
         'pnlTop
         '
@@ -89,18 +79,17 @@ Partial Class frmIndicesChart
         'frmIndicesChart
         '
         Me.ClientSize = New System.Drawing.Size(520, 320)
-        Me.Controls.Add(Me.crtIndex)
+        Me.Controls.Add(Me.pnlChart)
         Me.Controls.Add(Me.pnlTop)
         Me.KeyPreview = True
         Me.MyText = "Index Chart"
         Me.Name = "frmIndicesChart"
         Me.Text = "Index Chart"
-        CType(Me.crtIndex, System.ComponentModel.ISupportInitialize).EndInit()
         Me.pnlTop.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents crtIndex As System.Windows.Forms.DataVisualization.Charting.Chart
+    Friend WithEvents pnlChart As GUI.cmpPanel
     Friend WithEvents pnlTop As GUI.cmpPanel
     Friend WithEvents lblValueCaption As GUI.cmpLabel
     Friend WithEvents lblValue As GUI.cmpLabel

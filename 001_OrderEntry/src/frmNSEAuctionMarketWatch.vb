@@ -12,7 +12,11 @@ Public Class frmNSEAuctionMarketWatch
 
     Private Sub frmNSEAuctionMarketWatch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         RefreshMe()
-        SendMessagesOverSocket(GetMessageString(True))
+        Try
+            SendMessagesOverSocket(GetMessageString(True))
+        Catch ex As Exception
+            Logger.WriteLog("frmNSEAuctionMarketWatch_Load : " & ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
