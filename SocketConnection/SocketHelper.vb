@@ -31,7 +31,7 @@ End Class
 
 ''' <summary>
 ''' A client connection to the broadcast, heartbeat or interactive server. Messages travel as
-''' lines ending in a line feed; a line starting with GZIP_PREFIX carries a gzip-compressed,
+''' lines ending in a line feed; a line starting with GZIP_PREFIX (DEFLATE_PREFIX) carries a gzip- (deflate-) compressed,
 ''' base64-encoded message. Each message read raises MessageArrived and is kept in
 ''' SocketMessagesCollection.
 ''' </summary>
@@ -39,7 +39,9 @@ Public Class SocketHelper
 
     Public Const Compression_Normal As String = "NORMAL"
     Public Const Compression_GZip As String = "GZIP"
+    Public Const Compression_Deflate As String = "DEFLATE"
     Public Const GZIP_PREFIX As String = "GZ:"
+    Public Const DEFLATE_PREFIX As String = "DF:"
 
     Public Event MessageArrived(ByVal sender As Object, ByVal e As MessageArrivedEventArgs)
     Public Event Disconnected(ByVal sender As Object)
@@ -56,7 +58,7 @@ Public Class SocketHelper
     Public MarketWatchSent As Boolean
 
     Public Shared Function GetCompressionTypes() As SocketCompressionTypes()
-        Return New SocketCompressionTypes() {New SocketCompressionTypes(Compression_Normal, "Normal"), New SocketCompressionTypes(Compression_GZip, "GZip")}
+        Return New SocketCompressionTypes() {New SocketCompressionTypes(Compression_Normal, "Normal"), New SocketCompressionTypes(Compression_GZip, "GZip"), New SocketCompressionTypes(Compression_Deflate, "Deflate")}
     End Function
 
     Public Sub New(ByVal pstrHost As String, ByVal pintPort As Integer, Optional ByVal pstrCompression As String = Compression_Normal)
@@ -104,6 +106,7 @@ Public Class SocketHelper
         If Not ConnectedToServer OrElse pstrMessage Is Nothing Then Return False
         Dim lstrLine As String = pstrMessage
         If pblnCompress AndAlso mstrCompression = Compression_GZip Then lstrLine = GZIP_PREFIX & Compress(pstrMessage)
+        If pblnCompress AndAlso mstrCompression = Compression_Deflate Then lstrLine = DEFLATE_PREFIX & Compress(pstrMessage, True)
         Dim lbytData() As Byte = Encoding.UTF8.GetBytes(lstrLine.Replace(vbLf, " ") & vbLf)
         Try
             SyncLock mobjSendLock
@@ -122,6 +125,7 @@ Public Class SocketHelper
                 Dim lstrLine As String = lobjReader.ReadLine()
                 While lstrLine IsNot Nothing
                     If lstrLine.StartsWith(GZIP_PREFIX) Then lstrLine = Decompress(lstrLine.Substring(GZIP_PREFIX.Length))
+                    If lstrLine.StartsWith(DEFLATE_PREFIX) Then lstrLine = Decompress(lstrLine.Substring(DEFLATE_PREFIX.Length), True)
                     If lstrLine.Length > 0 Then
                         Dim lobjArgs As New MessageArrivedEventArgs(lstrLine)
                         SocketMessagesCollection.AddArrivedMessage(lobjArgs)
@@ -136,9 +140,9 @@ Public Class SocketHelper
         RaiseEvent Disconnected(Me)
     End Sub
 
-    Public Shared Function Compress(ByVal pstrText As String) As String
+    Public Shared Function Compress(ByVal pstrText As String, Optional ByVal pblnDeflate As Boolean = False) As String
         Using lobjOut As New MemoryStream
-            Using lobjZip As New GZipStream(lobjOut, CompressionMode.Compress)
+            Using lobjZip As Stream = If(pblnDeflate, CType(New DeflateStream(lobjOut, CompressionMode.Compress), Stream), New GZipStream(lobjOut, CompressionMode.Compress))
                 Dim lbytData() As Byte = Encoding.UTF8.GetBytes(pstrText)
                 lobjZip.Write(lbytData, 0, lbytData.Length)
             End Using
@@ -146,8 +150,9 @@ Public Class SocketHelper
         End Using
     End Function
 
-    Public Shared Function Decompress(ByVal pstrBase64 As String) As String
-        Using lobjZip As New GZipStream(New MemoryStream(Convert.FromBase64String(pstrBase64)), CompressionMode.Decompress)
+    Public Shared Function Decompress(ByVal pstrBase64 As String, Optional ByVal pblnDeflate As Boolean = False) As String
+        Dim lobjData As New MemoryStream(Convert.FromBase64String(pstrBase64))
+        Using lobjZip As Stream = If(pblnDeflate, CType(New DeflateStream(lobjData, CompressionMode.Decompress), Stream), New GZipStream(lobjData, CompressionMode.Decompress))
             Using lobjReader As New StreamReader(lobjZip, Encoding.UTF8)
                 Return lobjReader.ReadToEnd()
             End Using

@@ -37,6 +37,7 @@ Namespace TradingServer
                     Dim lstrLine As String = lobjReader.ReadLine()
                     While lstrLine IsNot Nothing
                         If lstrLine.StartsWith("GZ:") Then lstrLine = Unzip(lstrLine.Substring(3))
+                        If lstrLine.StartsWith("DF:") Then lstrLine = Unzip(lstrLine.Substring(3), True)
                         Dim lstrFields() As String = lstrLine.Split("|"c)
                         SyncLock Store.Tables
                             If lstrFields(0).Trim.ToUpper = "CONNECT" AndAlso lstrFields.Length > 2 Then
@@ -82,8 +83,9 @@ Namespace TradingServer
             End Try
         End Sub
 
-        Private Function Unzip(ByVal pstrBase64 As String) As String
-            Using lobjZip As New Compression.GZipStream(New MemoryStream(Convert.FromBase64String(pstrBase64)), Compression.CompressionMode.Decompress)
+        Private Function Unzip(ByVal pstrBase64 As String, Optional ByVal pblnDeflate As Boolean = False) As String
+            Dim lobjData As New MemoryStream(Convert.FromBase64String(pstrBase64))
+            Using lobjZip As Stream = If(pblnDeflate, CType(New Compression.DeflateStream(lobjData, Compression.CompressionMode.Decompress), Stream), New Compression.GZipStream(lobjData, Compression.CompressionMode.Decompress))
                 Return New StreamReader(lobjZip, Encoding.UTF8).ReadToEnd()
             End Using
         End Function
