@@ -10,6 +10,69 @@ Partial Public Class frmListBankTransactions
     ''' <summary>The servlet that lists the user's bank payment transactions.</summary>
     Private Const URL_LIST_PAYMENTS As String = "ListPayments"
 
+    ''' <summary>
+    ''' Builds the designer's controls, puts the totals on the status strip and joins the form's,
+    ''' the buttons' and the lists' events to their handlers (none of them carries a Handles
+    ''' clause).
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        sbarStatusStrip.Items.Add(sbpQty)
+        sbarStatusStrip.Items.Add(sbpPendingQty)
+        sbarStatusStrip.Items.Add(sbpValue)
+        sbarStatusStrip.Items.Add(sbpTradesTotal)
+        sbarStatusStrip.Items.Add(sbpTradedValue)
+        AddHandler Me.Load, AddressOf frmListBankTransactions_Load
+        AddHandler Me.KeyDown, AddressOf frmListBankTransactions_KeyDown
+        AddHandler Me.Closing, AddressOf frmListBankTransactions_Closing
+        AddHandler Me.Activated, AddressOf frmListBankTransactions_Activated
+        AddHandler Me.GotFocus, AddressOf frmListBankTransactions_GotFocus
+        AddHandler cmdFind.Click, AddressOf cmdFind_Click
+        AddHandler btnResend.Click, AddressOf ResendRequest
+        AddHandler btnCancel.Click, AddressOf btnCancel_Click
+        AddHandler ctlInheritedList.GotFocus, AddressOf ctlInheritedList_GotFocus
+        AddHandler ctlInheritedList.LostFocus, AddressOf ctlInheritedList_LostFocus
+        AddHandler ctlInheritedList.ColumnResizePositionComplete, AddressOf ctlInheritedList_ColumnResizePositionComplete
+        AddHandler ctlTradeInheritedListview.ColumnResizePositionComplete, AddressOf ctlTradeInheritedListview_ColumnResizePositionComplete
+    End Sub
+
+    ''' <summary>
+    ''' Sizes the request arrays (two spare slots at the end for the login key and client pairs),
+    ''' fills the status list, sets up the search panel and shows the payment list alone.
+    ''' </summary>
+    Private Sub frmListBankTransactions_Load(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            ReDim mstrNameParameters(OrderList.SIZE + 1)
+            ReDim mstrValueParameters(OrderList.SIZE + 1)
+            ReDim mstrTradeValueParameters(TradeList.SIZE + 1)
+            ReDim mstrFilterParam(7)
+            mStrBookType = New String(,) {{"-1", "All"}, {"1", "Normal"}, {"7", "Auction"}}
+            mStrStatus = New String(,) {{"-1", "All"}}
+            For lintRow As Integer = 0 To mStrStatus.GetUpperBound(0)
+                cboStatus.Items.Add(mStrStatus(lintRow, 1))
+            Next
+            cboStatus.SelectedIndex = 0
+
+            ctlSearchControl.LoginDetails = gobjUtilityLoginDetails
+            modMDI.FillSearchControlDefaults(ctlSearchControl)
+            Me.AcceptButton = cmdFind
+            SetNameParameters()
+            ctlInheritedList.FetchNSaveToLDB = modMDI.FetchFromLocalDatabase(gobjUtilityLoginDetails.UserId, gobjUtilityLoginDetails.UserBackOfficeId)
+            ShowDockableMsgPnl(Me, pnlSearch, "Payment Book Search.", 3, pnlSearchResult, dockmanger)
+            showCombinedBook(False)
+            mblnLoadComplete = True
+            If gblnDefaultOpenSearchPanelInBooks = False Then
+                ShowHideSearchPnl(dockmanger, mblnDockpnlstate)
+            End If
+        Catch ex As Exception
+            Logger.WriteLog("Error while loading Payment Book ." & ex.Message)
+        End Try
+    End Sub
+
+    Private Sub cmdFind_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ListPaymnts(True, True, "", "", "", "", "", "", Nothing)
+    End Sub
+
     Public WriteOnly Property SetSymbol() As String
         Set(ByVal Value As String)
             ctlSearchControl.SelectedSymbol = Value

@@ -13,6 +13,95 @@ Partial Public Class frmListOrders
     ''' </summary>
     Private Shared mobjOrderLocationHash As Hashtable
 
+    ''' <summary>
+    ''' Builds the designer's controls, puts the totals on the status strip and joins the form's,
+    ''' the buttons' and the lists' events to their handlers (none of them carries a Handles
+    ''' clause).
+    ''' </summary>
+    Public Sub New()
+        InitializeComponent()
+        sbarStatusStrip.Items.Add(sbpQty)
+        sbarStatusStrip.Items.Add(sbpPendingQty)
+        sbarStatusStrip.Items.Add(sbpValue)
+        sbarStatusStrip.Items.Add(sbpTradesTotal)
+        sbarStatusStrip.Items.Add(sbpTradedValue)
+        AddHandler Me.Load, AddressOf frmListOrders_Load
+        AddHandler Me.KeyDown, AddressOf frmListOrders_KeyDown
+        AddHandler Me.Closing, AddressOf frmListOrders_Closing
+        AddHandler Me.Activated, AddressOf frmListOrders_Activated
+        AddHandler Me.GotFocus, AddressOf frmListOrders_GotFocus
+        AddHandler cmdFind.Click, AddressOf cmdFind_Click
+        AddHandler btnDelete.Click, AddressOf CancelSelectedOrder
+        AddHandler btnDeleteAll.Click, AddressOf CancelAllOrders
+        AddHandler btnEditorder.Click, AddressOf EditOrder
+        AddHandler btnRelease.Click, AddressOf btnRelease_Click
+        AddHandler btnReleaseAll.Click, AddressOf btnReleaseAll_Click
+        AddHandler btnCancel.Click, AddressOf btnCancel_Click
+        AddHandler chkShowCombinedBook.CheckedChanged, AddressOf chkShowCombinedBook_CheckedChanged
+        AddHandler ctlInheritedList.GotFocus, AddressOf ctlInheritedList_GotFocus
+        AddHandler ctlInheritedList.LostFocus, AddressOf ctlInheritedList_LostFocus
+        AddHandler ctlInheritedList.ColumnResizePositionComplete, AddressOf ctlInheritedList_ColumnResizePositionComplete
+        AddHandler ctlInheritedList.ColumnResizePositionComplete, AddressOf frmListOrders_GoBack
+        AddHandler ctlTradeInheritedListview.ColumnResizePositionComplete, AddressOf ctlTradeInheritedListview_ColumnResizePositionComplete
+    End Sub
+
+    ''' <summary>
+    ''' Sizes the request arrays (two spare slots at the end for the login key and client pairs),
+    ''' fills the book type and status lists (status row 1, pending, is the one selected), sets up
+    ''' the search panel and, with BookAutoRefresh set, lists the book at once.
+    ''' </summary>
+    Private Sub frmListOrders_Load(ByVal sender As Object, ByVal e As EventArgs)
+        Try
+            ReDim mstrNameParameters(OrderList.SIZE + 1)
+            ReDim mstrValueParameters(OrderList.SIZE + 1)
+            ReDim mstrTradeNameParameters(TradeList.SIZE + 1)
+            ReDim mstrTradeValueParameters(TradeList.SIZE + 1)
+            ReDim mstrUnsentOrdersNameParameters(3)
+            ReDim mstrUnsentOrdersValueParameters(3)
+            ReDim mstrFilterParam(7)
+            mStrBookType = New String(,) {{"-1", "All"}, {"1", "Normal"}, {"7", "Auction"}}
+            mStrStatus = New String(,) {{"-1", "All"}, {"5", "Pending"}}
+            For lintRow As Integer = 0 To mStrBookType.GetUpperBound(0)
+                cboBookType.Items.Add(mStrBookType(lintRow, 1))
+            Next
+            cboBookType.SelectedIndex = 0
+            For lintRow As Integer = 0 To mStrStatus.GetUpperBound(0)
+                cboStatus.Items.Add(mStrStatus(lintRow, 1))
+            Next
+            cboStatus.SelectedIndex = 1
+
+            ctlSearchControl.LoginDetails = gobjUtilityLoginDetails
+            modMDI.FillSearchControlDefaults(ctlSearchControl)
+            Me.AcceptButton = cmdFind
+            SetNameParameters()
+            ctlInheritedList.FetchNSaveToLDB = modMDI.FetchFromLocalDatabase(gobjUtilityLoginDetails.UserId, gobjUtilityLoginDetails.UserBackOfficeId)
+            ctlInheritedList.RetainListViewEvenAfterClosingForm = True
+            AddHandler txtOrderNumber.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
+            ShowDockableMsgPnl(Me, pnlSearch, "Order Book Search.", 3, pnlSearchResult, dockmanger)
+            showCombinedBook(chkShowCombinedBook.Checked)
+            mblnLoadComplete = True
+            If gblnDefaultOpenSearchPanelInBooks = False Then
+                ShowHideSearchPnl(dockmanger, mblnDockpnlstate)
+            End If
+            Try
+                If CBool(New System.Configuration.AppSettingsReader().GetValue("BookAutoRefresh", GetType(System.Boolean))) = True Then
+                    ListOrder(True, True, "", "", "", "", "", "", Nothing)
+                End If
+            Catch ex As Exception
+            End Try
+        Catch ex As Exception
+            Logger.WriteLog("Error while loading Order Book ." & ex.Message)
+        End Try
+    End Sub
+
+    Private Sub cmdFind_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ListOrder(True, True, "", "", "", "", "", "", Nothing)
+    End Sub
+
+    Private Sub chkShowCombinedBook_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+        showCombinedBook(chkShowCombinedBook.Checked)
+    End Sub
+
     Public WriteOnly Property SetSymbol() As String
         Set(ByVal Value As String)
             ctlSearchControl.SelectedSymbol = Value
