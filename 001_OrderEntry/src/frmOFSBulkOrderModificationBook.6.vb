@@ -68,6 +68,10 @@ Partial Public Class frmOFSBulkOrderModificationBook
             modMDI.FillSearchControlDefaults(ctlSearchControl)
             Me.AcceptButton = cmdFind
             SetNameParameters()
+            ' With the local database the column changes are told to the order screen's fields.
+            If gblnLDBAll OrElse gblnLDBSelf Then
+                mobjOrderScreen = New LocalDb.ScreenSQL(gobjUtilityLoginDetails.UserId, Constants.ScreenConstants.SCREEN_LIST_ORDER, gobjSQLScreensConn, gobjUserScreenFieldsConn)
+            End If
             ctlInheritedList.FetchNSaveToLDB = modMDI.FetchFromLocalDatabase(gobjUtilityLoginDetails.UserId, gobjUtilityLoginDetails.UserBackOfficeId)
             ctlInheritedList.RetainListViewEvenAfterClosingForm = True
             AddHandler txtOrderNumber.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
