@@ -210,9 +210,9 @@ Partial Public Class frmListOrders
     End Sub
 
     ''' <summary>
-    ''' Sends the request on a worker thread. "" lists orders (or trades); "CANCELALL" and
-    ''' "RELEASEALL" go through AsynchronousCancellALL, which relists the orders on success;
-    ''' "CANCELUNSEND" sends without a reply handler. Anything else sends nothing and returns False.
+    ''' Sends the request on a worker thread. "" lists orders (or trades); the replies to "CANCELALL",
+    ''' "RELEASEALL" and "CANCELUNSEND" go through AsynchronousCancellALL, which relists the orders on
+    ''' success. Anything else sends nothing and returns False.
     ''' </summary>
     Private Function GetDataByCallingServlet(ByVal pstrServletName As String, ByVal pstrParameterNames() As String, ByVal pstrParameterValues() As String, _
                                              ByVal pblnCalled_For_Trade As Boolean, Optional ByVal pstrCancelledFrom As String = "", Optional ByVal pstrOrderNumber As String = "") As Boolean
@@ -230,9 +230,8 @@ Partial Public Class frmListOrders
                     Else
                         lobjCallBackDelg = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshTradeBook)
                     End If
-                Case "CANCELALL", "RELEASEALL"
+                Case "CANCELALL", "RELEASEALL", "CANCELUNSEND"
                     lobjCallBackDelg = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf AsynchronousCancellALL)
-                Case "CANCELUNSEND"
                 Case Else
                     lblnSend = False
             End Select
