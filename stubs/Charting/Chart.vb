@@ -14,7 +14,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Private Shared ReadOnly FireColors As Color() = {Color.Gold, Color.Red, Color.DeepPink, Color.Crimson, Color.DarkOrange, Color.Magenta, Color.Yellow, Color.OrangeRed, Color.MediumVioletRed, Color.FromArgb(221, 226, 33)}
 
         Public Sub New()
-            SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint, True)
+            SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.SupportsTransparentBackColor, True)
             BackColor = Color.White
             ChartAreas = New ChartNamedElementCollection(Of ChartArea)(Me, "ChartArea")
             Series = New ChartNamedElementCollection(Of Series)(Me, "Series")
@@ -208,7 +208,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             Else
                 ldblXStep = NiceRange(ldblXMin, ldblXMax, False)
             End If
-            Dim ldblYStep As Double = NiceRange(ldblY(0)(0), ldblY(0)(1), area.AxisY.IsStartedFromZero OrElse lblnColumns)
+            Dim ldblYStep As Double = NiceRange(ldblY(0)(0), ldblY(0)(1), area.AxisY.IsStartedFromZero)
             Dim lblnY2 As Boolean = llstSeries.Any(Function(s) s.YAxisType = AxisType.Secondary)
             Dim ldblY2Step As Double = NiceRange(ldblY(1)(0), ldblY(1)(1), area.AxisY2.IsStartedFromZero)
             Dim lblnDates As Boolean = llstSeries.Any(Function(s) s.XValueType = ChartValueType.DateTime OrElse s.XValueType = ChartValueType.Date OrElse s.XValueType = ChartValueType.Time)
