@@ -18,18 +18,18 @@ Namespace TradingServer
         Public ReadOnly Contracts As New List(Of Contract)
         Public ReadOnly Indices As New List(Of String())
         Public ReadOnly OrderColumns As String() = {"Id", "OrderNo", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "ExpiryDate", "StrikePrice", "OptionType", "BuySell", "Quantity", "Price", "TriggerPrice", "DisclosedQuantity", "FilledQuantity", "PendingQuantity", "Status", "UserId", "LoginId", "BackOfficeId", "OrderTime"}
-        Public ReadOnly TradeColumns As String() = {"Id", "TradeNo", "OrderNo", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "ExpiryDate", "StrikePrice", "OptionType", "BuySell", "Quantity", "Price", "Value", "UserId", "LoginId", "BackOfficeId", "TradeTime"}
-        Public ReadOnly PositionColumns As String() = {"UserId", "LoginId", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "BuyQuantity", "BuyValue", "AvgBuyPrice", "SellQuantity", "SellValue", "AvgSellPrice", "NetQuantity", "LTP", "MTM"}
+        Public ReadOnly TradeColumns As String() = {"Id", "TradeNo", "OrderNo", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "ExpiryDate", "StrikePrice", "OptionType", "BuySell", "Quantity", "Price", "Value", "UserId", "LoginId", "BackOfficeId", "TradeTime", "TradeToDelivery"}
+        Public ReadOnly PositionColumns As String() = {"UserId", "LoginId", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "BuyQuantity", "BuyValue", "AvgBuyPrice", "SellQuantity", "SellValue", "AvgSellPrice", "NetQuantity", "LTP", "MTM", "TradeToDelivery"}
         Private mlngOrderNo As Long = 1000000
         Private mlngTradeNo As Long = 5000000
 
-        Private Function Dec(ByVal pstrValue As String) As Decimal
+        Friend Function Dec(ByVal pstrValue As String) As Decimal
             Dim ldecValue As Decimal
             Decimal.TryParse(If(pstrValue, "").Trim, NumberStyles.Any, CultureInfo.InvariantCulture, ldecValue)
             Return ldecValue
         End Function
 
-        Private Function Txt(ByVal pdecValue As Decimal) As String
+        Friend Function Txt(ByVal pdecValue As Decimal) As String
             Return pdecValue.ToString("0.00##", CultureInfo.InvariantCulture)
         End Function
 
@@ -80,7 +80,9 @@ Namespace TradingServer
                     Dim p() As String = lstrKey.Split("^"c)
                     Dim lobjContract As Contract = Nothing
                     If p.Length >= 3 Then
+                        ' "market^exchange^token" (market watch) or "token^exchange^market" (market depth)
                         lobjContract = FindContract(p(1), p(2))
+                        If lobjContract Is Nothing OrElse lobjContract.MarketId <> p(0).Trim Then lobjContract = If(FindContract(p(1), p(0)), lobjContract)
                     ElseIf p.Length = 2 Then
                         lobjContract = If(FindContract(p(0), p(1)), FindContract(p(1), p(0)))
                     End If
@@ -90,7 +92,7 @@ Namespace TradingServer
             Return lobjFound
         End Function
 
-        Private Function Side(ByVal pstrValue As String) As String
+        Friend Function Side(ByVal pstrValue As String) As String
             Select Case If(pstrValue, "").Trim.ToUpper
                 Case "1", "B", "BUY" : Return "BUY"
                 Case "2", "S", "SELL" : Return "SELL"
@@ -98,7 +100,7 @@ Namespace TradingServer
             Return Nothing
         End Function
 
-        Private Sub FillContractFields(ByVal pobjRow As Dictionary(Of String, String), ByVal pobjContract As Contract)
+        Friend Sub FillContractFields(ByVal pobjRow As Dictionary(Of String, String), ByVal pobjContract As Contract)
             pobjRow("ExchangeId") = pobjContract.ExchangeId : pobjRow("MarketId") = pobjContract.MarketId : pobjRow("Token") = pobjContract.Token
             pobjRow("Symbol") = pobjContract.Symbol : pobjRow("Series") = pobjContract.Series : pobjRow("InstrumentName") = pobjContract.Instrument
             pobjRow("ExpiryDate") = pobjContract.Expiry : pobjRow("StrikePrice") = pobjContract.Strike : pobjRow("OptionType") = pobjContract.OptionType
@@ -216,6 +218,7 @@ Namespace TradingServer
             lobjTrade("LoginId") = pobjOrder("LoginId")
             lobjTrade("BackOfficeId") = pobjOrder("BackOfficeId")
             lobjTrade("TradeTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+            lobjTrade("TradeToDelivery") = "N"
             Store.GetTable("trade").Insert(lobjTrade)
             Users.Notify(pobjOrder("UserId"), TradeMessage(lobjTrade))
         End Sub
@@ -226,24 +229,29 @@ Namespace TradingServer
             End SyncLock
         End Function
 
+        Friend Function NextTradeNo() As String
+            mlngTradeNo += 1
+            Return CStr(mlngTradeNo)
+        End Function
+
         Public Function ListTrades(ByVal pobjSession As Session) As String
             SyncLock Store.Tables
                 Return Reply.List("", TradeColumns, Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId))
             End SyncLock
         End Function
 
-        ''' <summary>The user's net position per contract, summed from the trades and marked to the contract's LTP.</summary>
+        ''' <summary>The user's net position per contract and delivery flag (TradeToDelivery), summed from the trades and marked to the contract's LTP.</summary>
         Public Function ListPositions(ByVal pobjSession As Session) As String
             SyncLock Store.Tables
                 Dim lobjPositions As New Dictionary(Of String, Dictionary(Of String, String))
                 For Each lobjTrade As Dictionary(Of String, String) In Store.GetTable("trade").Rows
                     If lobjTrade("UserId") <> pobjSession.UserId Then Continue For
-                    Dim lstrKey As String = lobjTrade("ExchangeId") & "^" & lobjTrade("Token")
+                    Dim lstrKey As String = lobjTrade("ExchangeId") & "^" & lobjTrade("Token") & "^" & lobjTrade("TradeToDelivery")
                     Dim lobjRow As Dictionary(Of String, String) = Nothing
                     If Not lobjPositions.TryGetValue(lstrKey, lobjRow) Then
                         lobjRow = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
                         FillContractFields(lobjRow, FindContract(lobjTrade("ExchangeId"), lobjTrade("Token")))
-                        lobjRow("UserId") = pobjSession.UserId : lobjRow("LoginId") = pobjSession.User("LoginId")
+                        lobjRow("UserId") = pobjSession.UserId : lobjRow("LoginId") = pobjSession.User("LoginId") : lobjRow("TradeToDelivery") = lobjTrade("TradeToDelivery")
                         lobjRow("BuyQuantity") = "0" : lobjRow("BuyValue") = "0" : lobjRow("SellQuantity") = "0" : lobjRow("SellValue") = "0"
                         lobjPositions(lstrKey) = lobjRow
                     End If
@@ -333,20 +341,24 @@ Namespace TradingServer
             Return "0|" & DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture) & "|" & lobjMessages.Count & "~" & String.Join("~", lobjMessages)
         End Function
 
-        ''' <summary>A message that starts with OPEN subscribes the contracts its keys name; one with CLOSE or REMOVE unsubscribes them.</summary>
+        ''' <summary>A message that starts with OPEN subscribes the contracts its keys name; one with CLOSE or REMOVE unsubscribes them (OPENMBP/CLOSEMBP: market depth).</summary>
         Public Sub Apply(ByVal pstrMessage As String, ByVal pobjSession As Session)
             If pstrMessage Is Nothing Then Return
             Dim lobjKeys As New List(Of String)(pstrMessage.Split("|"c))
             Dim lstrVerb As String = lobjKeys(0).Trim.ToUpper
             lobjKeys.RemoveAt(0)
-            If lstrVerb.StartsWith("OPEN") Then
+            If lstrVerb = "OPENMBP" Then
+                For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.DepthSubscriptions.Add(lobjContract) : Next
+            ElseIf lstrVerb = "CLOSEMBP" Then
+                For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.DepthSubscriptions.Remove(lobjContract) : Next
+            ElseIf lstrVerb.StartsWith("OPEN") Then
                 For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Add(lobjContract) : Next
             ElseIf lstrVerb.StartsWith("CLOSE") OrElse lstrVerb.StartsWith("REMOVE") Then
                 For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Remove(lobjContract) : Next
             End If
         End Sub
 
-        ''' <summary>The time (74), the indices (72), a quote (61) per subscribed contract, then the user's queued order and trade messages.</summary>
+        ''' <summary>The time (74), the indices (72), a quote (61) per subscribed contract, the depth (60) per contract opened with OPENMBP, then the user's queued order and trade messages.</summary>
         Public Function Collect(ByVal pobjSession As Session) As List(Of String)
             Dim lobjMessages As New List(Of String)
             lobjMessages.Add(Setting("TIME_CODE", "74") & "|" & DateTime.Now.ToString("HH:mm:ss.fff", CultureInfo.InvariantCulture) & "|99|1|")
@@ -356,6 +368,9 @@ Namespace TradingServer
             Next
             For Each lobjContract As Contract In pobjSession.Subscriptions
                 lobjMessages.Add(QuoteMessage(lobjContract))
+            Next
+            For Each lobjContract As Contract In pobjSession.DepthSubscriptions
+                lobjMessages.Add(String.Join("|", Depth.DepthFields(lobjContract)))
             Next
             While pobjSession.Pending.Count > 0
                 lobjMessages.Add(pobjSession.Pending.Dequeue())
@@ -410,6 +425,14 @@ Namespace TradingServer
             If lstrEntity.EndsWith("s") AndAlso lstrEntity.Length > 1 Then lstrEntity = lstrEntity.Substring(0, lstrEntity.Length - 1)
             If lstrEntity.Length = 0 Then lstrEntity = lstrName
 
+            Select Case lstrName
+                Case "searchuser" : Return Admin.SearchUsers(lobjParams)
+                Case "searchsecurity" : Return Admin.SearchSecurities(lobjParams)
+                Case "searchcontracts" : Return Admin.SearchContracts(lobjParams)
+                Case "transferinstitutionalposition" : Return Books.TransferPosition(lobjParams)
+                Case "positionconversion" : Return Books.ConvertPosition(lobjParams, lobjSession)
+                Case "uploadbulkorders" : Return Books.UploadBulkOrders(lobjParams, lobjSession)
+            End Select
             Select Case lstrEntity
                 Case "order", "neworder"
                     If Array.IndexOf(mstrAdd, lstrVerb) >= 0 Then Return Market.AddOrder(lobjParams, lobjSession)
@@ -420,6 +443,16 @@ Namespace TradingServer
                     If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Market.ListTrades(lobjSession)
                 Case "netposition", "position"
                     If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Market.ListPositions(lobjSession)
+                Case "marketbyprice"
+                    If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Depth.Snapshot(lobjParams)
+                Case "auction"
+                    If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Depth.ListAuctions(lobjParams)
+                Case "securitygroup"
+                    If Array.IndexOf(mstrAdd, lstrVerb) >= 0 Then Return Admin.SaveSecurityGroup(lobjParams, True)
+                    If Array.IndexOf(mstrModify, lstrVerb) >= 0 Then Return Admin.SaveSecurityGroup(lobjParams, False)
+                    If Array.IndexOf(mstrDelete, lstrVerb) >= 0 Then Return Admin.DeleteSecurityGroup(lobjParams)
+                    If lstrVerb = "get" Then Return Admin.SecurityGroupDetails(lobjParams)
+                    Return Admin.ListSecurityGroups(lobjParams)
             End Select
             If Array.IndexOf(mstrAdd, lstrVerb) >= 0 Then Return Store.Add(lstrEntity, lobjParams, lobjSession)
             If Array.IndexOf(mstrModify, lstrVerb) >= 0 Then Return Store.Modify(lstrEntity, lobjParams)

@@ -23,6 +23,26 @@ Namespace TradingServer
             lobjCommand.ExecuteNonQuery()
         End Sub
 
+        ''' <summary>The masters' id of each contract, numbered in file order as Build numbers them: one per equity symbol (SCId), one per derivative (NCNID).</summary>
+        Public Function MasterIds() As Dictionary(Of Contract, Integer)
+            Dim lobjIds As New Dictionary(Of Contract, Integer)
+            Dim lobjSymbols As New Dictionary(Of String, Integer)
+            Dim lintId As Integer = 0
+            For Each lobjContract As Contract In Market.Contracts
+                If lobjContract.MarketId = Constants.General.SELRANEX_EQUITY_VALUE Then
+                    If Not lobjSymbols.ContainsKey(lobjContract.Symbol) Then
+                        lintId += 1
+                        lobjSymbols(lobjContract.Symbol) = lintId
+                    End If
+                    lobjIds(lobjContract) = lobjSymbols(lobjContract.Symbol)
+                ElseIf lobjContract.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
+                    lintId += 1
+                    lobjIds(lobjContract) = lintId
+                End If
+            Next
+            Return lobjIds
+        End Function
+
         Public Sub Build(ByVal pstrFilesFolder As String)
             Dim lstrZip As String = Path.Combine(pstrFilesFolder, Setting("MASTERS_FILE", "Masters.zip"))
             If File.Exists(lstrZip) Then Return

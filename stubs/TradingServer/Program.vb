@@ -163,7 +163,7 @@ Namespace TradingServer
             End Try
         End Sub
 
-        ''' <summary>The query string's and the form body's pairs, in the order sent (multipart fields included, file parts skipped).</summary>
+        ''' <summary>The query string's and the form body's pairs, in the order sent (multipart fields included, a file part as its field name and the file's text).</summary>
         Private Function ReadParameters(ByVal pobjRequest As HttpListenerRequest) As List(Of KeyValuePair(Of String, String))
             Dim lobjParams As New List(Of KeyValuePair(Of String, String))
             AddPairs(lobjParams, pobjRequest.Url.Query.TrimStart("?"c))
@@ -180,7 +180,7 @@ Namespace TradingServer
                         If lintHeadEnd < 0 Then Continue For
                         Dim lstrHead As String = lstrPart.Substring(0, lintHeadEnd)
                         Dim lintName As Integer = lstrHead.IndexOf("name=""")
-                        If lintName < 0 OrElse lstrHead.Contains("filename=") Then Continue For
+                        If lintName < 0 Then Continue For
                         Dim lstrName As String = lstrHead.Substring(lintName + 6, lstrHead.IndexOf(""""c, lintName + 6) - lintName - 6)
                         Dim lstrValue As String = lstrPart.Substring(lintHeadEnd + 4)
                         If lstrValue.EndsWith(vbCrLf) Then lstrValue = lstrValue.Substring(0, lstrValue.Length - 2)

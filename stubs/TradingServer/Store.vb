@@ -94,6 +94,8 @@ Namespace TradingServer
         Public Key As String
         Public User As Dictionary(Of String, String)
         Public ReadOnly Subscriptions As New HashSet(Of Contract)
+        ''' <summary>The contracts opened with OPENMBP: a market-by-price message (60) each poll.</summary>
+        Public ReadOnly DepthSubscriptions As New HashSet(Of Contract)
         Public ReadOnly Pending As New Queue(Of String)
         Public ReadOnly Property UserId As String
             Get
@@ -127,8 +129,8 @@ Namespace TradingServer
             If lstrLoginId Is Nothing Then Return Reply.Fail("Login id is missing")
             SyncLock Store.Tables
                 For Each lobjUser As Dictionary(Of String, String) In Store.GetTable("user").Rows
-                    If String.Equals(lobjUser("LoginId"), lstrLoginId, StringComparison.OrdinalIgnoreCase) Then
-                        If lobjUser("Password") <> lstrPassword Then Exit For
+                    If String.Equals(Books.Field(lobjUser, "LoginId"), lstrLoginId, StringComparison.OrdinalIgnoreCase) Then
+                        If Books.Field(lobjUser, "Password") <> lstrPassword Then Exit For
                         Dim lobjSession As New Session With {.User = lobjUser}
                         lobjSession.Key = mobjRandom.Next().ToString("x8") & mobjRandom.Next().ToString("x8")
                         Sessions(lobjSession.Key) = lobjSession

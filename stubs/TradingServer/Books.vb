@@ -1,0 +1,158 @@
+' Part of the trading-server stand-in: the position servlets and the bulk order upload. A position is
+' the sum of a user's trades (Market.ListPositions), so a transfer moves trade quantity from one client
+' to the other, and a conversion re-marks trade quantity as delivery (TradeToDelivery Y) or intraday (N).
+' An uploaded order file is a header line naming the order fields (the names AddOrder takes, e.g.
+' OEExchange,OEToken,OEBuySellIndicator,OEVolume,OEPrice) and one order a line, fields separated by
+' commas, "|" or tabs; each order is placed as AddOrder places it.
+Imports System.Globalization
+
+Namespace TradingServer
+
+    Public Module Books
+
+        ''' <summary>The first of the columns that the row has (the stand-in's own names and the client's).</summary>
+        Public Function Field(ByVal pobjRow As Dictionary(Of String, String), ParamArray pstrNames() As String) As String
+            For Each lstrName As String In pstrNames
+                Dim lstrValue As String = Nothing
+                For Each lobjPair As KeyValuePair(Of String, String) In pobjRow
+                    If String.Equals(lobjPair.Key, lstrName, StringComparison.OrdinalIgnoreCase) Then lstrValue = lobjPair.Value
+                Next
+                If Not String.IsNullOrEmpty(lstrValue) Then Return lstrValue
+            Next
+            Return ""
+        End Function
+
+        ''' <summary>The stored user whose id, login id or back office id is the value.</summary>
+        Private Function FindUser(ByVal pstrValue As String) As Dictionary(Of String, String)
+            If String.IsNullOrEmpty(pstrValue) Then Return Nothing
+            For Each lstrColumn As String() In {New String() {"Id", "USId"}, New String() {"BackOfficeId", "USBackOfficeId"}, New String() {"LoginId", "USLoginId"}}
+                Dim lobjUser As Dictionary(Of String, String) = Store.GetTable("user").Rows.Find(Function(u) String.Equals(Field(u, lstrColumn), pstrValue.Trim, StringComparison.OrdinalIgnoreCase))
+                If lobjUser IsNot Nothing Then Return lobjUser
+            Next
+            Return Nothing
+        End Function
+
+        ''' <summary>Takes the quantity off the trades (last first): whole trades are removed, or, where pstrFlag is given, re-marked with it; a trade taken in part is split.</summary>
+        Private Sub TakeQuantity(ByVal pobjTrades As List(Of Dictionary(Of String, String)), ByVal plngQty As Long, ByVal pstrFlag As String)
+            Dim lobjTable As Table = Store.GetTable("trade")
+            For lintI As Integer = pobjTrades.Count - 1 To 0 Step -1
+                If plngQty <= 0 Then Exit For
+                Dim lobjTrade As Dictionary(Of String, String) = pobjTrades(lintI)
+                Dim llngQty As Long = CLng(lobjTrade("Quantity"))
+                Dim llngTaken As Long = Math.Min(llngQty, plngQty)
+                plngQty -= llngTaken
+                If llngTaken = llngQty Then
+                    If pstrFlag Is Nothing Then lobjTable.Rows.Remove(lobjTrade) Else lobjTrade("TradeToDelivery") = pstrFlag
+                    Continue For
+                End If
+                lobjTrade("Quantity") = CStr(llngQty - llngTaken)
+                lobjTrade("Value") = Market.Txt(Market.Dec(lobjTrade("Price")) * (llngQty - llngTaken))
+                If pstrFlag IsNot Nothing Then
+                    Dim lobjPart As New Dictionary(Of String, String)(lobjTrade, StringComparer.OrdinalIgnoreCase)
+                    lobjPart.Remove("Id")
+                    lobjPart("Quantity") = CStr(llngTaken)
+                    lobjPart("Value") = Market.Txt(Market.Dec(lobjTrade("Price")) * llngTaken)
+                    lobjPart("TradeToDelivery") = pstrFlag
+                    lobjTable.Insert(lobjPart)
+                End If
+            Next
+        End Sub
+
+        ''' <summary>
+        ''' TransferInstitutionalPosition: the quantity of the client's (old back office id) bought or sold
+        ''' position in the contract (exchange, market, symbol, series) leaves that client's trades and
+        ''' becomes a trade of the institutional client (back office id) at the price given.
+        ''' </summary>
+        Public Function TransferPosition(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lobjFrom As Dictionary(Of String, String) = FindUser(pobjParams.Find({"troldusbackofficeid"}))
+                Dim lobjTo As Dictionary(Of String, String) = FindUser(pobjParams.Find({"trusbackofficeid"}))
+                If lobjFrom Is Nothing OrElse lobjTo Is Nothing Then Return Reply.Fail("Client not found")
+                Dim lstrSide As String = Market.Side(pobjParams.Find({"trbuysellindicator"}))
+                Dim lstrExchange As String = pobjParams.Find({"trexchange"}), lstrMarket As String = pobjParams.Find({"trmarket"})
+                Dim lstrSymbol As String = If(pobjParams.Find({"trsymbol"}), ""), lstrSeries As String = If(pobjParams.Find({"trseries"}), "")
+                Dim c As Contract = Market.Contracts.Find(Function(x) x.ExchangeId = lstrExchange AndAlso x.MarketId = lstrMarket AndAlso
+                    String.Equals(x.Symbol, lstrSymbol.Trim, StringComparison.OrdinalIgnoreCase) AndAlso (lstrSeries.Trim = "" OrElse String.Equals(x.Series, lstrSeries.Trim, StringComparison.OrdinalIgnoreCase)))
+                If c Is Nothing OrElse lstrSide Is Nothing Then Return Reply.Fail("Contract not found")
+                Dim llngQty As Long = CLng(Market.Dec(pobjParams.Find({"trvolume"})))
+                Dim ldecPrice As Decimal = Market.Dec(pobjParams.Find({"trprice"}))
+                Dim lobjTrades As List(Of Dictionary(Of String, String)) = Store.GetTable("trade").Rows.FindAll(Function(t) t("UserId") = lobjFrom("Id") AndAlso t("ExchangeId") = c.ExchangeId AndAlso t("Token") = c.Token AndAlso t("BuySell") = lstrSide)
+                Dim llngHeld As Long = 0
+                For Each lobjTrade As Dictionary(Of String, String) In lobjTrades : llngHeld += CLng(lobjTrade("Quantity")) : Next
+                If llngQty <= 0 OrElse llngQty > llngHeld Then Return Reply.Fail("The client's " & lstrSide.ToLower & " position in " & c.Symbol & " is " & llngHeld)
+                TakeQuantity(lobjTrades, llngQty, Nothing)
+                Dim lobjTrade2 As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                lobjTrade2("TradeNo") = Market.NextTradeNo()
+                lobjTrade2("OrderNo") = ""
+                Market.FillContractFields(lobjTrade2, c)
+                lobjTrade2("BuySell") = lstrSide
+                lobjTrade2("Quantity") = CStr(llngQty)
+                lobjTrade2("Price") = Market.Txt(ldecPrice)
+                lobjTrade2("Value") = Market.Txt(ldecPrice * llngQty)
+                lobjTrade2("UserId") = lobjTo("Id")
+                lobjTrade2("LoginId") = Field(lobjTo, "LoginId", "USLoginId")
+                lobjTrade2("BackOfficeId") = Field(lobjTo, "BackOfficeId", "USBackOfficeId")
+                lobjTrade2("TradeTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+                lobjTrade2("TradeToDelivery") = "N"
+                Store.GetTable("trade").Insert(lobjTrade2)
+                Users.Notify(lobjTo("Id"), Market.TradeMessage(lobjTrade2))
+                Return Reply.List("Position transferred", Market.TradeColumns, {lobjTrade2})
+            End SyncLock
+        End Function
+
+        ''' <summary>
+        ''' PositionConversion: the quantity of the user's net position in the contract (token, exchange id
+        ''' or name) that is not yet of the kind asked for (TRTradeToDelivery Y delivery, N intraday) is
+        ''' re-marked as that kind.
+        ''' </summary>
+        Public Function ConvertPosition(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim c As Contract = Market.FindContract(pobjParams.Find({"trexchange"}), pobjParams.Find({"trtoken"}))
+                If c Is Nothing AndAlso pobjParams.Find({"trexchange"}) IsNot Nothing Then c = Market.FindContract(Nothing, pobjParams.Find({"trtoken"}))
+                If c Is Nothing Then Return Reply.Fail("Contract not found")
+                Dim lobjUser As Dictionary(Of String, String) = If(FindUser(pobjParams.Find({"trusid"})), pobjSession.User)
+                Dim lstrFlag As String = If(String.Equals(pobjParams.Find({"trtradetodelivery"}), "Y", StringComparison.OrdinalIgnoreCase), "Y", "N")
+                Dim llngQty As Long = CLng(Market.Dec(pobjParams.Find({"trvolume"})))
+                Dim lobjTrades As List(Of Dictionary(Of String, String)) = Store.GetTable("trade").Rows.FindAll(Function(t) t("UserId") = lobjUser("Id") AndAlso t("ExchangeId") = c.ExchangeId AndAlso t("Token") = c.Token AndAlso t("TradeToDelivery") <> lstrFlag)
+                Dim llngNet As Long = 0
+                For Each lobjTrade As Dictionary(Of String, String) In lobjTrades
+                    llngNet += If(lobjTrade("BuySell") = "BUY", 1, -1) * CLng(lobjTrade("Quantity"))
+                Next
+                If llngQty <= 0 OrElse llngQty > Math.Abs(llngNet) Then Return Reply.Fail("The open position to convert is " & Math.Abs(llngNet))
+                Dim lstrSide As String = If(llngNet > 0, "BUY", "SELL")
+                TakeQuantity(lobjTrades.FindAll(Function(t) t("BuySell") = lstrSide), llngQty, lstrFlag)
+                Return Reply.Ok(llngQty & " of " & c.Symbol & " converted to " & If(lstrFlag = "Y", "delivery", "intraday"))
+            End SyncLock
+        End Function
+
+        ''' <summary>UploadBulkOrders with BULKORDERMODE UPLOAD: each order of the posted file placed as AddOrder places it.</summary>
+        Public Function UploadBulkOrders(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            If Not String.Equals(pobjParams.Find({"bulkordermode"}), "UPLOAD", StringComparison.OrdinalIgnoreCase) Then Return Reply.Fail("No uploaded orders are held for release")
+            Dim lstrFile As String = pobjParams.Find({"file"})
+            If String.IsNullOrEmpty(lstrFile) Then Return Reply.Fail("The order file is missing")
+            Dim lstrLines As New List(Of String)(lstrFile.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
+            lstrLines.RemoveAll(Function(l) l.Trim.Length = 0)
+            If lstrLines.Count < 2 Then Return Reply.Fail("The order file holds no orders")
+            Dim lchrSeparator As Char = If(lstrLines(0).Contains(vbTab), CChar(vbTab), If(lstrLines(0).Contains("|"), "|"c, ","c))
+            Dim lstrNames() As String = lstrLines(0).Split(lchrSeparator)
+            Dim lintPlaced As Integer = 0
+            Dim lobjFailed As New List(Of String)
+            For lintLine As Integer = 1 To lstrLines.Count - 1
+                Dim lstrValues() As String = lstrLines(lintLine).Split(lchrSeparator)
+                Dim lobjPairs As New List(Of KeyValuePair(Of String, String))
+                For lintI As Integer = 0 To Math.Min(lstrNames.Length, lstrValues.Length) - 1
+                    lobjPairs.Add(New KeyValuePair(Of String, String)(lstrNames(lintI).Trim, lstrValues(lintI).Trim))
+                Next
+                Dim lstrReply As String = Market.AddOrder(New Params(lobjPairs), pobjSession)
+                If lstrReply.StartsWith("0|") Then
+                    lintPlaced += 1
+                Else
+                    lobjFailed.Add("line " & (lintLine + 1) & ": " & lstrReply.Split("|"c)(1))
+                End If
+            Next
+            Dim lstrMessage As String = lintPlaced & " of " & (lstrLines.Count - 1) & " orders placed" & If(lobjFailed.Count > 0, " (" & String.Join("; ", lobjFailed) & ")", "")
+            Return If(lintPlaced > 0, Reply.Ok(lstrMessage), Reply.Fail(lstrMessage))
+        End Function
+    End Module
+
+End Namespace

@@ -1,0 +1,145 @@
+' Part of the trading-server stand-in: market depth and auctions. The depth of a contract is five
+' bid and five offer levels: its own bid and ask from data/contracts.txt stepped away by the tick
+' size (ten lots more at each step) merged with the open priced orders in the store, summed by
+' price. It goes out as the market-by-price broadcast (60, the field order of the direct-broadcast
+' part's market-picture message) and as the GetMarketByPrice snapshot (six contract fields, then
+' the same fields). Auctions are listed from data/auctions.txt.
+Imports System.Globalization
+Imports System.IO
+
+Namespace TradingServer
+
+    Public Module Depth
+        Private Const DEPTH_LEVELS As Integer = 5
+        ''' <summary>The snapshot row's first six columns; the broadcast's fields follow them.</summary>
+        Private ReadOnly mstrSnapshotColumns As String() = {"ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName"}
+        Public ReadOnly AuctionColumns As String() = {"Exch", "AuctionNo", "Token", "Symbol", "Ser", "BuySell", "Qty", "Price", "Status", "StartTime", "EndTime"}
+        Private mobjAuctions As List(Of String())
+
+        ''' <summary>The levels of one side, best first: {price, quantity, orders}.</summary>
+        Private Function Levels(ByVal c As Contract, ByVal pblnBuy As Boolean, ByRef plngTotal As Long) As List(Of Decimal())
+            Dim ldecTick As Decimal = Market.Dec(Setting("TICK_SIZE", "0.05"))
+            Dim lobjByPrice As New SortedDictionary(Of Decimal, Decimal())
+            Dim ldecBest As Decimal = If(pblnBuy, c.Bid, c.Ask)
+            For lintI As Integer = 0 To DEPTH_LEVELS - 1
+                Dim ldecPrice As Decimal = If(pblnBuy, ldecBest - lintI * ldecTick, ldecBest + lintI * ldecTick)
+                If ldecPrice > 0 Then lobjByPrice(ldecPrice) = New Decimal() {ldecPrice, c.LotSize * 10 * (lintI + 1), lintI + 1}
+            Next
+            For Each lobjOrder As Dictionary(Of String, String) In Store.GetTable("order").Rows
+                If lobjOrder("ExchangeId") <> c.ExchangeId OrElse lobjOrder("Token") <> c.Token OrElse lobjOrder("Status") <> "OPEN" Then Continue For
+                If (lobjOrder("BuySell") = "BUY") <> pblnBuy Then Continue For
+                Dim ldecPrice As Decimal = Market.Dec(lobjOrder("Price"))
+                If ldecPrice <= 0 Then Continue For
+                Dim ldecLevel() As Decimal = Nothing
+                If Not lobjByPrice.TryGetValue(ldecPrice, ldecLevel) Then
+                    ldecLevel = New Decimal() {ldecPrice, 0, 0}
+                    lobjByPrice(ldecPrice) = ldecLevel
+                End If
+                ldecLevel(1) += Market.Dec(lobjOrder("PendingQuantity"))
+                ldecLevel(2) += 1
+            Next
+            Dim lobjLevels As New List(Of Decimal())(lobjByPrice.Values)
+            If pblnBuy Then lobjLevels.Reverse()
+            plngTotal = 0
+            For Each ldecLevel As Decimal() In lobjLevels : plngTotal += CLng(ldecLevel(1)) : Next
+            If lobjLevels.Count > DEPTH_LEVELS Then lobjLevels.RemoveRange(DEPTH_LEVELS, lobjLevels.Count - DEPTH_LEVELS)
+            Return lobjLevels
+        End Function
+
+        ''' <summary>The quantity-weighted average price of the levels, or 0.</summary>
+        Private Function Average(ByVal pobjLevels As List(Of Decimal())) As Decimal
+            Dim ldecQty As Decimal = 0, ldecValue As Decimal = 0
+            For Each ldecLevel As Decimal() In pobjLevels
+                ldecQty += ldecLevel(1) : ldecValue += ldecLevel(0) * ldecLevel(1)
+            Next
+            Return If(ldecQty = 0, 0D, ldecValue / ldecQty)
+        End Function
+
+        ''' <summary>The market-by-price message (60) of the contract, field by field.</summary>
+        Public Function DepthFields(ByVal c As Contract) As String()
+            Dim llngBuyTotal, llngSellTotal As Long
+            Dim lobjBids As List(Of Decimal()) = Levels(c, True, llngBuyTotal)
+            Dim lobjAsks As List(Of Decimal()) = Levels(c, False, llngSellTotal)
+            Dim ldecChange As Decimal = If(c.Volume > 0, c.LTP - c.Close, 0D)
+            Dim ldecValue As Decimal = 0, llngQty As Long = 0
+            For Each lobjTrade As Dictionary(Of String, String) In Store.GetTable("trade").Rows
+                If lobjTrade("ExchangeId") = c.ExchangeId AndAlso lobjTrade("Token") = c.Token Then
+                    ldecValue += Market.Dec(lobjTrade("Value")) : llngQty += CLng(lobjTrade("Quantity"))
+                End If
+            Next
+            Dim lstrTime As String = DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture)
+            Dim lobjFields As New List(Of String) From {
+                Setting("MARKET_BY_PRICE_CODE", Constants.MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_TEXT), lstrTime, c.ExchangeId, c.MarketId, c.Token, "", "",
+                CStr(c.Volume), Market.Txt(c.LTP), If(ldecChange >= 0, "+", "-"), Market.Txt(Math.Abs(ldecChange)),
+                If(c.Close = 0, "0.00", (ldecChange * 100 / c.Close).ToString("0.00", CultureInfo.InvariantCulture)),
+                CStr(c.LastQty), c.LastTime, Market.Txt(If(llngQty = 0, c.LTP, ldecValue / llngQty))}
+            For Each lobjSide As List(Of Decimal()) In {lobjBids, lobjAsks}
+                For lintI As Integer = 0 To DEPTH_LEVELS - 1
+                    If lintI < lobjSide.Count Then
+                        lobjFields.AddRange({CStr(CLng(lobjSide(lintI)(1))), Market.Txt(lobjSide(lintI)(0)), CStr(CLng(lobjSide(lintI)(2)))})
+                    Else
+                        lobjFields.AddRange({"0", "0.00", "0"})
+                    End If
+                Next
+            Next
+            Dim lstrValue As String = (ldecValue / 10000000D).ToString("0.00", CultureInfo.InvariantCulture)
+            lobjFields.AddRange({CStr(llngBuyTotal), CStr(llngSellTotal), Market.Txt(c.Close), Market.Txt(c.Open), Market.Txt(c.High), Market.Txt(c.Low),
+                Market.Txt(c.Low), Market.Txt(c.High), lstrValue, CStr(c.Trades), Market.Txt(c.Close * 1.2D), Market.Txt(c.Close * 0.8D),
+                Market.Txt(Average(lobjBids)), Market.Txt(Average(lobjAsks)), lstrTime, lstrValue,
+                Market.Txt(c.Close * 0.8D) & "-" & Market.Txt(c.Close * 1.2D), "0", "0"})
+            Return lobjFields.ToArray
+        End Function
+
+        ''' <summary>GetMarketByPrice: the depth of the contract named by segment, source (exchange id) and token, one row after the headers.</summary>
+        Public Function Snapshot(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim c As Contract = Market.FindContract(pobjParams.Find({"marketbypricesource"}), pobjParams.Find({"marketbypricetoken"}))
+                Dim lstrMarket As String = pobjParams.Find({"marketbypricesegment"})
+                If c Is Nothing OrElse (lstrMarket IsNot Nothing AndAlso lstrMarket.Trim <> c.MarketId) Then Return Reply.Fail("Contract not found")
+                Dim lstrFields() As String = DepthFields(c)
+                Dim lobjColumns As New List(Of String)(mstrSnapshotColumns)
+                Dim lobjRow As New Dictionary(Of String, String)
+                For Each lstrValue As String In {c.ExchangeId, c.MarketId, c.Token, c.Symbol, c.Series, c.Instrument}
+                    lobjRow(lobjColumns(lobjRow.Count)) = lstrValue
+                Next
+                For lintI As Integer = 0 To lstrFields.Length - 1
+                    lobjColumns.Add("F" & lintI)
+                    lobjRow("F" & lintI) = lstrFields(lintI)
+                Next
+                Return Reply.List("", lobjColumns, {lobjRow})
+            End SyncLock
+        End Function
+
+        ''' <summary>ListAuction: the auctions of data/auctions.txt of the exchange, symbol and series asked for (empty ones don't filter).</summary>
+        Public Function ListAuctions(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                If mobjAuctions Is Nothing Then
+                    mobjAuctions = New List(Of String())
+                    Dim lstrFile As String = Path.Combine(DataFolder, "auctions.txt")
+                    If File.Exists(lstrFile) Then
+                        For Each lstrLine As String In File.ReadAllLines(lstrFile)
+                            If lstrLine.Trim.Length > 0 AndAlso Not lstrLine.StartsWith("#") Then mobjAuctions.Add(lstrLine.Split("|"c))
+                        Next
+                    End If
+                End If
+            End SyncLock
+            Dim lstrFilters() As String = {pobjParams.Find({"exchange"}), Nothing, Nothing, pobjParams.Find({"symbol"}), pobjParams.Find({"series"})}
+            Dim lobjRows As New List(Of Dictionary(Of String, String))
+            For Each lstrAuction As String() In mobjAuctions
+                Dim lblnMatch As Boolean = True
+                For lintI As Integer = 0 To lstrFilters.Length - 1
+                    If Not String.IsNullOrEmpty(lstrFilters(lintI)) AndAlso Not String.Equals(lstrAuction(lintI).Trim, lstrFilters(lintI).Trim, StringComparison.OrdinalIgnoreCase) Then lblnMatch = False
+                Next
+                If Not lblnMatch Then Continue For
+                Dim lobjRow As New Dictionary(Of String, String)
+                For lintI As Integer = 0 To Math.Min(AuctionColumns.Length, lstrAuction.Length) - 1
+                    lobjRow(AuctionColumns(lintI)) = lstrAuction(lintI).Trim
+                Next
+                lobjRow("Exch") = IdName("EX_", lobjRow("Exch"))
+                lobjRows.Add(lobjRow)
+            Next
+            Return Reply.List("", AuctionColumns, lobjRows)
+        End Function
+    End Module
+
+End Namespace
