@@ -66,6 +66,8 @@ Partial Public Class frmOptionAid
             IsManualChecked = False
         End If
         Try
+            ShowFairValueChart()
+            ShowDeltaValueChart()
             IsLoaded = False
         Catch ex As Exception
             Logger.WriteLog("Error While Loading Chart : " & ex.Message)
