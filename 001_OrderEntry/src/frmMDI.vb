@@ -80,6 +80,7 @@ Public Class frmMDI
         OpenLocalDatabases()
         InitializeAdminJunior()
         GetGlobalSettings()
+        gstruserMWColorFile = Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId & "\MWColors.txt"
         GetUserSettings()
         Try
             gobjKeyMapController = New KeyMaps.KeyMapController(gobjUtilityLoginDetails.UserId, gstrMyTitle)
@@ -501,15 +502,7 @@ Public Class frmMDI
     ''' <summary>The preferences; with pblnColorSettings the market-watch colour page is selected.</summary>
     Public Sub OpenUserSettings(ByVal e As KeyEventArgs, Optional ByVal pblnColorSettings As Boolean = False)
         Using lfrmSettings As New frmUserSettings
-            If pblnColorSettings Then
-                For Each lobjControl As Control In lfrmSettings.Controls
-                    If TypeOf lobjControl Is TabControl Then
-                        For Each lobjPage As TabPage In CType(lobjControl, TabControl).TabPages
-                            If lobjPage.Text.ToUpper.Contains("COLOR") OrElse lobjPage.Text.ToUpper.Contains("COLOUR") Then CType(lobjControl, TabControl).SelectedTab = lobjPage
-                        Next
-                    End If
-                Next
-            End If
+            lfrmSettings.IS_OpenedForMWColorSettings = pblnColorSettings
             lfrmSettings.ShowDialog(Me)
         End Using
     End Sub

@@ -431,7 +431,7 @@ Partial Public Class frmUserSettings
                 SaveUserSettings()
             End If
 
-            gfrmMDIMain.ShowFloatingIndicesPnl(False)
+            gfrmMDIMain.ShowFloatingIndicesPnl(gblnFloatingIndices)
 
             ' Queued rather than called directly: SaveSettings runs from the message loop once it
             ' next pumps. That can happen while the modal success box below is open, so it is not
