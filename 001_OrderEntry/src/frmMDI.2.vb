@@ -373,12 +373,20 @@ Partial Public Class frmMDI
         ShowMarketStatistics(CInt(lstrExchange), CInt(SELRANEX_EQUITY_VALUE), lobjStatistics, Me, Me, "")
     End Sub
 
-    ''' <summary>Downloads the masters zip from the server (the program's downloader) and reconnects the masters.</summary>
-    Private Sub DownloadMasters()
+    ''' <summary>
+    ''' The masters and screens download (the Downloads part's dialog) from the server's script
+    ''' location; with pblnStartNow it starts over HTTP at once and the dialog closes when done.
+    ''' </summary>
+    Public Sub DownloadMasters(Optional ByVal pblnStartNow As Boolean = False)
         gblnMastersDownloadInprocess = True
         DisConnectSQLLiteMasters()
         Try
             Using lfrmDownload As New Downloads.frmDeltaDownload(gobjGetDataForStocks)
+                If String.IsNullOrEmpty(gstrHttpScriptFileLocation) Then
+                    gstrHttpScriptFileLocation = If(gblnSecureConnection, "https://", "http://") & gobjUtilityConnParameters.SERVER.Split(","c)(0).Trim.TrimEnd("/"c)
+                End If
+                lfrmDownload.SetDownloadParameters(gstrFtpMastersFileName, gstrFtpScreensFileName, gstrFtpServer, gstrFtpPath, gstrFtpUserName, gstrFtpPassword, gstrHttpScriptFileLocation, gobjUtilityConnParameters.PROXYPASSWORD, gobjUtilityConnParameters.PROXYUSER)
+                If pblnStartNow Then AddHandler lfrmDownload.Shown, Sub(s, e) lfrmDownload.DownloadScripts(True, True, Downloads.frmDeltaDownload.DOWNLOAD_TYPE.Http)
                 lfrmDownload.ShowDialog(Me)
             End Using
         Finally

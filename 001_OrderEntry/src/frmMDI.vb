@@ -73,10 +73,16 @@ Public Class frmMDI
         gobjMyCustomSetting.AfterLogin(Me)
         Me.Text = gstrMyTitle & " - " & gobjUtilityLoginDetails.UserLoginId
         sbpUser.Text = gobjUtilityLoginDetails.UserLoginId
-        gobjUtilityEMS = gobjBusinessLogic.EMS
+        InitializeValidEMS()
         gblnTerminalLocked = False
         mdteLastActivity = Date.Now
 
+        ' Without the masters and screens databases nothing can be shown: they are downloaded first.
+        Dim lstrMissing As String = ""
+        If Not IsSQLiteWorking(lstrMissing) Then
+            Logger.WriteLog("Local databases missing, downloading :" & lstrMissing)
+            DownloadMasters(True)
+        End If
         OpenLocalDatabases()
         InitializeAdminJunior()
         GetGlobalSettings()

@@ -202,16 +202,22 @@ Partial Module modMDI
     End Function
 
     Public Function Putfocus(ByVal hwnd As IntPtr) As IntPtr
-        If (hwnd <> IntPtr.Zero) Then
-            Putfocus_Main(hwnd)
-        Else
-            ' A zero handle falls back to the visible active MDI child, then to the main form.
-            If gfrmMDIMain.ActiveMdiChild IsNot Nothing AndAlso gfrmMDIMain.ActiveMdiChild.Visible = True AndAlso gfrmMDIMain.ActiveMdiChild.Handle <> IntPtr.Zero Then
-                Putfocus_Main(gfrmMDIMain.ActiveMdiChild.Handle)
+        Try
+            If (hwnd <> IntPtr.Zero) Then
+                Putfocus_Main(hwnd)
             Else
-                Putfocus_Main(gfrmMDIMain.Handle)
+                ' A zero handle falls back to the visible active MDI child, then to the main form.
+                If gfrmMDIMain.ActiveMdiChild IsNot Nothing AndAlso gfrmMDIMain.ActiveMdiChild.Visible = True AndAlso gfrmMDIMain.ActiveMdiChild.Handle <> IntPtr.Zero Then
+                    Putfocus_Main(gfrmMDIMain.ActiveMdiChild.Handle)
+                Else
+                    Putfocus_Main(gfrmMDIMain.Handle)
+                End If
             End If
-        End If
+        Catch ex As Exception When TypeOf ex Is DllNotFoundException OrElse TypeOf ex Is EntryPointNotFoundException
+            ' Where user32 isn't there (Mono on Linux) the window is focused through Windows Forms.
+            Dim lobjControl As Control = Control.FromHandle(If(hwnd <> IntPtr.Zero, hwnd, If(gfrmMDIMain.ActiveMdiChild, CType(gfrmMDIMain, Form)).Handle))
+            If lobjControl IsNot Nothing Then lobjControl.Focus()
+        End Try
     End Function
 
     Public Sub activateFormOnALTTAB()

@@ -1,5 +1,5 @@
 ' Part of the trading-server stand-in: the masters download. At start it writes files/<MASTERS_FILE>
-' (default Masters.zip), a zip holding masters.db, a SQLite database of the contracts in
+' (default Masters.zip), a zip holding Masters.db (the name the client opens), a SQLite database of the contracts in
 ' data/contracts.txt: equities in Securities (one row per symbol, with its NSE token and its other
 ' exchange's scrip code), derivatives in Contracts, and an empty SecureServlets table.
 Imports System.Globalization
@@ -78,7 +78,7 @@ Namespace TradingServer
             Next
             lobjConnection.Close()
             Using lobjZip As ZipArchive = ZipFile.Open(lstrZip, ZipArchiveMode.Create)
-                lobjZip.CreateEntryFromFile(lstrDb, "masters.db")
+                lobjZip.CreateEntryFromFile(lstrDb, Constants.General.DATABASE_MASTERS & ".db")
             End Using
             File.Delete(lstrDb)
         End Sub

@@ -140,7 +140,7 @@ Public Class ServerPathTests
 
     <Fact>
     Public Sub MastersDownloadBringsTheStandInsContracts()
-        Dim lstrMasters As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "masters.db")
+        Dim lstrMasters As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, Constants.General.DATABASE_MASTERS & ".db")
         Dim lstrOld As String = IO.Directory.GetCurrentDirectory()
         Dim lstrWork As String = IO.Path.Combine(IO.Path.GetTempPath(), "spmasters" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(lstrWork)

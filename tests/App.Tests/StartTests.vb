@@ -1,0 +1,211 @@
+Imports System.Diagnostics
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports Xunit
+
+''' <summary>
+''' The trading-server stand-in (built beside the tests) on free 127.0.0.1 ports, HTTP and broadcast
+''' socket, with the program's connection globals pointed at it; the program's files go to a fresh
+''' working folder.
+''' </summary>
+Public Class TradingServerFixture
+    Implements IDisposable
+
+    Public ReadOnly HttpPort As Integer
+    Public ReadOnly SocketPort As Integer
+    Private ReadOnly mobjServer As Process
+
+    Private Shared Function FreePort() As Integer
+        Dim lobjListener As New TcpListener(IPAddress.Loopback, 0)
+        lobjListener.Start()
+        Dim lintPort As Integer = CType(lobjListener.LocalEndpoint, IPEndPoint).Port
+        lobjListener.Stop()
+        Return lintPort
+    End Function
+
+    Public Sub New()
+        Infrastructure.Logger.WriteLog("App tests start")
+        HttpPort = FreePort()
+        SocketPort = FreePort()
+        Dim lstrBase As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim lobjInfo As New ProcessStartInfo("mono", """" & Path.Combine(lstrBase, "TradingServer.exe") & """ --port " & HttpPort & " --socket-port " & SocketPort)
+        lobjInfo.UseShellExecute = False
+        lobjInfo.RedirectStandardOutput = True
+        lobjInfo.WorkingDirectory = lstrBase
+        mobjServer = Process.Start(lobjInfo)
+        Dim lstrLine As String = mobjServer.StandardOutput.ReadLine()
+        If lstrLine Is Nothing OrElse Not lstrLine.Contains("listening") Then Throw New InvalidOperationException("TradingServer did not start: " & lstrLine)
+
+        For Each lstrFile As String In mstrDownloaded
+            If File.Exists(Path.Combine(Application.StartupPath, lstrFile)) Then mobjPresentBefore.Add(lstrFile)
+        Next
+        Dim lstrWork As String = Path.Combine(Path.GetTempPath(), "AppTests-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(lstrWork)
+        Environment.CurrentDirectory = lstrWork
+
+        modMDI.gobjUtilityConnParameters = Utilities.UtilitiesHelper.UtilityConnParameters.GetInstance()
+        modMDI.gobjUtilityConnParameters.SERVER = "127.0.0.1:" & HttpPort & "/stocks"
+        modMDI.gintHTTPTimeOut = 15000
+        modMDI.gstrBroadcastServerIP = "127.0.0.1:" & SocketPort
+        modMDI.gblnBroadcastOverHTTP = False
+    End Sub
+
+    ''' <summary>The files the start's masters download leaves in the program's folder (the runner's, here).</summary>
+    Private ReadOnly mstrDownloaded As String() = {"Masters.db", "MastersOld.db", "Masters.zip", "Screens.zip"}
+    Private ReadOnly mobjPresentBefore As New List(Of String)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each lstrFile As String In mstrDownloaded
+            Dim lstrPath As String = Path.Combine(Application.StartupPath, lstrFile)
+            If Not mobjPresentBefore.Contains(lstrFile) AndAlso File.Exists(lstrPath) Then File.Delete(lstrPath)
+        Next
+        Try
+            If Not mobjServer.HasExited Then mobjServer.Kill()
+            mobjServer.WaitForExit(5000)
+        Catch
+        End Try
+    End Sub
+End Class
+
+<CollectionDefinition("TradingServer")>
+Public Class TradingServerCollection
+    Implements ICollectionFixture(Of TradingServerFixture)
+End Class
+
+<Collection("TradingServer")>
+Public Class StartTests
+
+    ''' <summary>Runs pAction while a timer answers every message box that opens (its first button) and records their texts.</summary>
+    Private Shared Function RunAnsweringDialog(Of T)(ByVal pAction As Func(Of T), ByRef pstrDialogText As String) As T
+        Dim lstrText As String = ""
+        Dim lobjTimer As New Timer() With {.Interval = 100}
+        AddHandler lobjTimer.Tick, Sub()
+                                       For Each lfrmOpen As Form In Application.OpenForms
+                                           If lfrmOpen.Visible AndAlso lfrmOpen.Modal AndAlso (lfrmOpen.GetType.Name = "frmMyMessage" OrElse lfrmOpen.GetType.Name = "MessageBoxForm") Then
+                                               lstrText &= AllText(lfrmOpen) & vbLf
+                                               Dim lbtnFirst As Button = FindButton(lfrmOpen)
+                                               If lbtnFirst IsNot Nothing Then lbtnFirst.PerformClick() Else lfrmOpen.Close()
+                                               Return
+                                           End If
+                                       Next
+                                   End Sub
+        lobjTimer.Start()
+        Try
+            Return pAction()
+        Finally
+            lobjTimer.Dispose()
+            pstrDialogText = lstrText
+        End Try
+    End Function
+
+    Private Shared Function FindButton(ByVal pobjParent As Control) As Button
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is Button Then Return CType(lobjControl, Button)
+            Dim lbtnFound As Button = FindButton(lobjControl)
+            If lbtnFound IsNot Nothing Then Return lbtnFound
+        Next
+        Return Nothing
+    End Function
+
+    Private Shared Function AllText(ByVal pobjParent As Control) As String
+        Dim lstrText As String = ""
+        For Each lobjControl As Control In pobjParent.Controls
+            lstrText &= lobjControl.Text & "|" & AllText(lobjControl)
+        Next
+        Return lstrText
+    End Function
+
+    Private Shared Function WaitFor(ByVal pCondition As Func(Of Boolean), ByVal pintMilliseconds As Integer) As Boolean
+        Dim ldteEnd As Date = Date.Now.AddMilliseconds(pintMilliseconds)
+        While Date.Now < ldteEnd
+            If pCondition() Then Return True
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Return pCondition()
+    End Function
+
+    Private Shared Function LoginAs(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByRef pstrMessage As String, Optional ByVal pblnRemember As Boolean = False) As Boolean
+        Using lfrmLogin As New frmLogin
+            lfrmLogin.Show()
+            lfrmLogin.txtLoginId.Text = pstrLoginId
+            lfrmLogin.txtPassword.Text = pstrPassword
+            lfrmLogin.chkRetainLastLogin.Checked = pblnRemember
+            Return RunAnsweringDialog(Function() lfrmLogin.Login(), pstrMessage)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub LoginOpensTheMainWindowWithItsMenuAndTheBroadcast()
+        Dim lstrMessage As String = Nothing
+        Assert.True(LoginAs("admin", "admin123", lstrMessage, True), lstrMessage)
+        Assert.Equal("admin", modMDI.gobjUtilityLoginDetails.UserLoginId)
+        Assert.Equal("3", modMDI.gobjUtilityLoginDetails.UserType)
+        Assert.Equal(1L, modMDI.gobjUtilityLoginDetails.UserId)
+        Assert.NotEqual("", modMDI.gobjUtilityConnParameters.LoginKeyValue)
+        Assert.Equal(frmLogin.LOGIN_KEY_NAME, modMDI.gobjUtilityConnParameters.LoginKeyName)
+        Assert.Equal("admin", File.ReadAllLines(modMDI.LAST_LOGGED_USER_FILE)(0))
+
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            RunAnsweringDialog(Function()
+                                   lfrmMain.StartSession()
+                                   lfrmMain.Show()
+                                   Return True
+                               End Function, lstrMessage)
+            Assert.True(lfrmMain.IsMdiContainer)
+            Assert.Same(lfrmMain.mnuMain, lfrmMain.Menu)
+            Assert.NotNull(lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyOrderBook"))
+            Assert.True(lfrmMain.Menu.MenuItems.Count >= 8)
+            ' The broadcast socket is up and its time message reaches the status bar.
+            Assert.True(WaitFor(Function() lfrmMain.sbpConnection.Text = "Connected" AndAlso lfrmMain.sbpTime.Text <> "", 15000), lfrmMain.sbpConnection.Text)
+        Finally
+            RunAnsweringDialog(Function()
+                                   lfrmMain.Close()
+                                   Return True
+                               End Function, lstrMessage)
+        End Try
+        ' Closing the window ends the session's threads.
+        Assert.Null(modMDI.gobjHBThread)
+        Assert.Null(modMDI.gobjReceiveSocket)
+    End Sub
+
+    <Fact>
+    Public Sub WrongPasswordIsRefusedWithTheServersMessage()
+        Dim lstrMessage As String = Nothing
+        Assert.False(LoginAs("trader1", "wrong", lstrMessage))
+        Assert.Contains("Invalid login id or password", lstrMessage)
+        Assert.Equal("", modMDI.gobjUtilityConnParameters.LoginKeyValue)
+    End Sub
+
+    <Fact>
+    Public Sub MenuItemOpensItsScreenAsAnMdiChild()
+        Dim lstrMessage As String = Nothing
+        Assert.True(LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            RunAnsweringDialog(Function()
+                                   lfrmMain.StartSession()
+                                   lfrmMain.Show()
+                                   Return True
+                               End Function, lstrMessage)
+            RunAnsweringDialog(Function()
+                                   lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ActivityLog").PerformClick()
+                                   Return WaitFor(Function() lfrmMain.MdiChildren.Length > 0, 2000)
+                               End Function, lstrMessage)
+            Dim lfrmChild As Form = Array.Find(lfrmMain.MdiChildren, Function(f) TypeOf f Is frmListActivityLog)
+            Assert.NotNull(lfrmChild)
+            Assert.Same(lfrmMain, lfrmChild.MdiParent)
+            Assert.True(lfrmChild.Visible)
+        Finally
+            RunAnsweringDialog(Function()
+                                   lfrmMain.Close()
+                                   Return True
+                               End Function, lstrMessage)
+        End Try
+    End Sub
+
+End Class
