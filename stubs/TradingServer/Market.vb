@@ -432,6 +432,9 @@ Namespace TradingServer
                 Case "transferinstitutionalposition" : Return Books.TransferPosition(lobjParams)
                 Case "positionconversion" : Return Books.ConvertPosition(lobjParams, lobjSession)
                 Case "uploadbulkorders" : Return Books.UploadBulkOrders(lobjParams, lobjSession)
+                Case "getuserdetails" : Return UserMaster.UserDetails(lobjParams)
+                Case "adduser", "edituser" : Return UserMaster.SaveUser(lobjParams, lobjSession, lstrName = "adduser")
+                Case "addaddress", "editaddress" : Return UserMaster.SaveAddress(lobjParams, lstrName = "addaddress")
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

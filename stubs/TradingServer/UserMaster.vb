@@ -1,0 +1,109 @@
+' Part of the trading-server stand-in: the user master the admin's user screen works on. GetUserDetails
+' answers in the positional layout that screen reads (record 2 the user's column names, 3 its values,
+' 4 the address column names, 5 and 6 its two addresses); AddUser/EditUser and AddAddress/EditAddress
+' store the record the screen sends (names and values) and answer with the new id and row state in
+' records 1 and 2. Users are the rows of the store's "user" table (users.txt and those added here).
+Imports System.Text
+
+Namespace TradingServer
+
+    Public Module UserMaster
+        Private ReadOnly mstrUserColumns As String() = {"USID", "USOWNERID", "USOWNERLOGINID", "USBrokerId", "USLOGINID", "USPassword", "USMobilePassword",
+            "USTransactionPassword", "USSalutation", "USFirstName", "USMiddleName", "USLastName", "USMobileNumber", "USEmail", "USBackOfficeId", "USFIELD1",
+            "USFIELD2", "USFIELD3", "USFIELD4", "USCreatedBy", "USCreatedAt", "USLastUpdatedBy", "USLastUpdatedAt", "USROWSTATE", "USStatus", "USType", "USFlags"}
+        Private ReadOnly mstrAddressColumns As String() = {"ADID", "ADEntityId", "ADEntityType", "ADType", "ADLine1", "ADLine2", "ADLine3", "ADCity", "ADState",
+            "ADCountry", "ADPinCode", "ADPhoneNumber", "ADFaxNumber", "ADEmail", "ADFIELD1", "ADFIELD2", "ADFIELD3", "ADFIELD4", "ADCreatedBy", "ADCreatedAt",
+            "ADLastUpdateBy", "ADLastUpdatedAt", "ADROWSTATE"}
+
+        ''' <summary>The user's value of a column: what the screen saved, else the users.txt field it stands for.</summary>
+        Private Function UserValue(ByVal u As Dictionary(Of String, String), ByVal pstrColumn As String) As String
+            Dim lstrName() As String = Books.Field(u, "Name").Split(New Char() {" "c}, 2)
+            Select Case pstrColumn.ToUpper
+                Case "USID" : Return u("Id")
+                Case "USLOGINID" : Return Books.Field(u, pstrColumn, "LoginId")
+                Case "USPASSWORD" : Return Books.Field(u, pstrColumn, "Password")
+                Case "USFIRSTNAME" : Return Books.Field(u, pstrColumn, "FirstName") & If(Books.Field(u, pstrColumn, "FirstName") = "", lstrName(0), "")
+                Case "USLASTNAME" : Return Books.Field(u, pstrColumn, "LastName") & If(Books.Field(u, pstrColumn, "LastName") = "" AndAlso lstrName.Length > 1, lstrName(lstrName.Length - 1), "")
+                Case "USBACKOFFICEID" : Return Books.Field(u, pstrColumn, "BackOfficeId")
+                Case "USTYPE" : Return Books.Field(u, pstrColumn, "UserType")
+                Case "USSTATUS", "USROWSTATE", "USBROKERID" : Return If(Books.Field(u, pstrColumn) = "", "1", Books.Field(u, pstrColumn))
+                Case "USFLAGS" : Return If(Books.Field(u, pstrColumn) = "", "0", Books.Field(u, pstrColumn))
+            End Select
+            Return Books.Field(u, pstrColumn)
+        End Function
+
+        Private Function Row(ByVal pstrColumns As String(), ByVal pobjValues As Func(Of String, String)) As String
+            Return String.Join("|", Array.ConvertAll(pstrColumns, Function(c) Reply.Clean(pobjValues(c))))
+        End Function
+
+        Private Function FindUser(ByVal pstrId As String) As Dictionary(Of String, String)
+            Return Store.GetTable("user").FindById(If(pstrId, "").Trim)
+        End Function
+
+        ''' <summary>GetUserDetails: the user of the id given (USId) and its first two addresses.</summary>
+        Public Function UserDetails(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim u As Dictionary(Of String, String) = FindUser(pobjParams.Find({"usid", "id"}))
+                If u Is Nothing Then Return Reply.Fail("User not found")
+                Dim lobjAddresses As List(Of Dictionary(Of String, String)) = Store.GetTable("address").Rows.FindAll(Function(a) Books.Field(a, "ADEntityId") = u("Id"))
+                Dim lobjText As New StringBuilder("0|User details|1~1|")
+                lobjText.Append("~").Append(String.Join("|", mstrUserColumns)).Append("~").Append(Row(mstrUserColumns, Function(c) UserValue(u, c)))
+                lobjText.Append("~").Append(String.Join("|", mstrAddressColumns))
+                For lintI As Integer = 0 To 1
+                    Dim a As Dictionary(Of String, String) = If(lintI < lobjAddresses.Count, lobjAddresses(lintI), Nothing)
+                    lobjText.Append("~").Append(Row(mstrAddressColumns, Function(c) If(a Is Nothing, "", If(c = "ADID", a("Id"), Books.Field(a, c)))))
+                Next
+                Return lobjText.ToString
+            End SyncLock
+        End Function
+
+        ''' <summary>The names and values the screen sent, in one row (names without a value are kept empty).</summary>
+        Private Sub Fill(ByVal pobjRow As Dictionary(Of String, String), ByVal pobjParams As Params)
+            For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
+                If String.Equals(lobjPair.Key, "USID", StringComparison.OrdinalIgnoreCase) OrElse String.Equals(lobjPair.Key, "ADID", StringComparison.OrdinalIgnoreCase) Then Continue For
+                pobjRow(lobjPair.Key) = If(lobjPair.Value, "")
+            Next
+        End Sub
+
+        ''' <summary>AddUser / EditUser: the user record; the login id, password, name, type and back office id also under the names login and the searches read.</summary>
+        Public Function SaveUser(ByVal pobjParams As Params, ByVal pobjSession As Session, ByVal pblnAdd As Boolean) As String
+            SyncLock Store.Tables
+                Dim lobjTable As Table = Store.GetTable("user")
+                Dim lstrLoginId As String = If(pobjParams.Find({"usloginid"}), "").Trim
+                Dim u As Dictionary(Of String, String) = If(pblnAdd, New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase), FindUser(pobjParams.Find({"usid"})))
+                If u Is Nothing Then Return Reply.Fail("User not found")
+                If lstrLoginId.Length = 0 Then lstrLoginId = Books.Field(u, "LoginId")
+                If lobjTable.Rows.Exists(Function(r) r IsNot u AndAlso String.Equals(Books.Field(r, "USLoginId", "LoginId"), lstrLoginId, StringComparison.OrdinalIgnoreCase)) Then Return Reply.Fail("Login id " & lstrLoginId & " already exists")
+                Dim lstrPassword As String = If(pobjParams.Find({"uspassword"}), "")
+                Fill(u, pobjParams)
+                u("LoginId") = lstrLoginId
+                u("USLOGINID") = lstrLoginId
+                If lstrPassword.Length > 0 Then u("Password") = lstrPassword Else u("USPassword") = Books.Field(u, "Password")
+                u("Name") = (Books.Field(u, "USFirstName") & " " & Books.Field(u, "USLastName")).Trim
+                If Books.Field(u, "USType") <> "" Then u("UserType") = Books.Field(u, "USType")
+                u("BackOfficeId") = Books.Field(u, "USBackOfficeId", "BackOfficeId")
+                u("USLastUpdatedBy") = pobjSession.User("LoginId")
+                u("USROWSTATE") = CStr(CInt(Val(UserValue(u, "USROWSTATE"))) + If(pblnAdd, 0, 1))
+                If pblnAdd Then
+                    u("USCreatedBy") = pobjSession.User("LoginId")
+                    lobjTable.Insert(u)
+                End If
+                Return "0|" & If(pblnAdd, "Record Added Fine!", "Record Edited Fine!") & "|1~" & u("Id") & "~" & u("USROWSTATE")
+            End SyncLock
+        End Function
+
+        ''' <summary>AddAddress / EditAddress: one of a user's addresses (ADEntityId the user's id).</summary>
+        Public Function SaveAddress(ByVal pobjParams As Params, ByVal pblnAdd As Boolean) As String
+            SyncLock Store.Tables
+                Dim lobjTable As Table = Store.GetTable("address")
+                Dim a As Dictionary(Of String, String) = If(pblnAdd, New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase), lobjTable.FindById(If(pobjParams.Find({"adid"}), "").Trim))
+                If a Is Nothing Then Return Reply.Fail("Address not found")
+                Fill(a, pobjParams)
+                a("ADROWSTATE") = CStr(CInt(Val(Books.Field(a, "ADROWSTATE"))) + 1)
+                If pblnAdd Then lobjTable.Insert(a)
+                Return "0|" & If(pblnAdd, "Record Added Fine!", "Record Edited Fine!") & "|1~" & a("Id") & "~" & a("ADROWSTATE")
+            End SyncLock
+        End Function
+    End Module
+
+End Namespace
