@@ -2,7 +2,10 @@
 ' It listens on 127.0.0.1 (HTTP) on the port the program's own connection settings name, answers
 ' login from data/users.txt, keeps what the client adds in memory, lists from that store, matches
 ' orders against the prices in data/contracts.txt and answers the broadcast servlet's polling with
-' quotes for the opened contracts and the user's order, trade and time messages. Files under
+' quotes for the opened contracts, the depth (60) of those opened with OPENMBP (Depth.vb) and the
+' user's order, trade and time messages. Positions move and convert and uploaded order files are
+' placed (Books.vb); user, security and contract searches and security groups answer in the row
+' layouts the client reads (Admin.vb); auctions are listed from data/auctions.txt. Files under
 ' files/ are served as they are (masters and screens downloads); the masters zip is made from the
 ' contracts at start when files/ has none (Masters.vb).
 ' Usage: TradingServer.exe [--app <program folder>] [--port <n>] [--socket-port <n>] [--data <folder>]
