@@ -5,7 +5,8 @@
 ' quotes for the opened contracts, the depth (60) of those opened with OPENMBP (Depth.vb) and the
 ' user's order, trade and time messages. Positions move and convert and uploaded order files are
 ' placed (Books.vb); user, security and contract searches and security groups answer in the row
-' layouts the client reads (Admin.vb); auctions are listed from data/auctions.txt. Files under
+' layouts the client reads (Admin.vb); auctions are listed from data/auctions.txt; market watches are kept
+' with the columns of data/mwfields.txt (MarketWatch.vb). Files under
 ' files/ are served as they are (masters and screens downloads); the masters zip is made from the
 ' contracts at start when files/ has none (Masters.vb).
 ' Usage: TradingServer.exe [--app <program folder>] [--port <n>] [--socket-port <n>] [--data <folder>]
@@ -113,6 +114,7 @@ Namespace TradingServer
 
             Market.Load(DataFolder)
             Users.Load(Path.Combine(DataFolder, "users.txt"))
+            MarketWatches.Load(DataFolder)
             Masters.Build(FilesFolder)
 
             If SocketPort = 0 Then SocketPort = CInt(Setting("SOCKET_PORT", "0"))

@@ -1,0 +1,171 @@
+' Part of the trading-server stand-in: the market watches kept on the server. PreAddArbitrageMarketWatch
+' offers the columns of data/mwfields.txt; AddArbitrageMarketWatch stores a watch with its chosen columns;
+' ListArbitrageMarketWatch sends the watch, its columns, a quote (61) per contract and its rows;
+' AddArbitrageMarketWatchTokens adds a row (one contract per leg) and DeleteArbitrageMarketWatchTokens
+' removes one, in the record layout the client's MarketWatchHelper reads.
+Imports System.Globalization
+Imports System.IO
+
+Namespace TradingServer
+
+    Public Module MarketWatches
+        ''' <summary>FieldId, Name, PositionInMessage, DataType, Width, Alignment, Default.</summary>
+        Private mobjFields As List(Of String())
+        Private ReadOnly mobjWatches As New Dictionary(Of Integer, Dictionary(Of String, String))
+        ''' <summary>Each watch's columns: {FieldId, LegId, Position}.</summary>
+        Private ReadOnly mobjColumns As New Dictionary(Of Integer, List(Of String()))
+        ''' <summary>Each watch's tokens: {Id, ExchangeId, MarketId, Token, RowNo, LegId}.</summary>
+        Private ReadOnly mobjTokens As New Dictionary(Of Integer, List(Of String()))
+        Private mintWatchId As Integer = 100
+        Private mintTokenId As Integer = 1000
+
+        Public Sub Load(ByVal pstrFolder As String)
+            mobjFields = New List(Of String())
+            Dim lstrFile As String = Path.Combine(pstrFolder, "mwfields.txt")
+            If Not File.Exists(lstrFile) Then Return
+            For Each lstrLine As String In File.ReadAllLines(lstrFile)
+                If lstrLine.Trim.Length > 0 AndAlso Not lstrLine.StartsWith("#") Then mobjFields.Add(lstrLine.Split("|"c))
+            Next
+        End Sub
+
+        Private Function FieldOf(ByVal pstrFieldId As String) As String()
+            Return mobjFields.Find(Function(f) f(0) = pstrFieldId)
+        End Function
+
+        ''' <summary>The offered columns ("id||name|name|default" rows after a count), then an empty formula section.</summary>
+        Public Function PreAdd() As String
+            Dim lobjRecords As New List(Of String) From {"0|Market watch fields|" & mobjFields.Count}
+            For Each f As String() In mobjFields
+                lobjRecords.Add(String.Join("|", f(0), "", f(1), f(1), f(6)))
+            Next
+            lobjRecords.Add("0|Formulas|0")
+            Return String.Join("~", lobjRecords)
+        End Function
+
+        Public Function Add(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lobjWatch As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            For Each lstrName As String In {"MWName", "MWNoOfLegs", "MWField4", "MWType", "MWSegmentId", "MWFormat"}
+                lobjWatch(lstrName) = If(pobjParams.Pairs.Find(Function(p) String.Equals(p.Key, lstrName, StringComparison.OrdinalIgnoreCase)).Value, "")
+            Next
+            If lobjWatch("MWName").Trim.Length = 0 Then Return Reply.Fail("Market watch name is missing")
+            Dim lobjColumns As New List(Of String())
+            Dim lintCount As Integer = CInt(Market.Dec(Value(pobjParams, "NUMBEROFMARKETWATCHFIELDS")))
+            For lintI As Integer = 0 To lintCount - 1
+                Dim lstrFieldId As String = Value(pobjParams, "MWFFieldId" & lintI)
+                If FieldOf(lstrFieldId) Is Nothing Then Continue For
+                lobjColumns.Add({lstrFieldId, Value(pobjParams, "MWFLegId" & lintI), Value(pobjParams, "MWFPosition" & lintI)})
+            Next
+            SyncLock Store.Tables
+                For Each lobjOther As KeyValuePair(Of Integer, Dictionary(Of String, String)) In mobjWatches
+                    If lobjOther.Value("UserId") = pobjSession.UserId AndAlso String.Equals(lobjOther.Value("MWName"), lobjWatch("MWName"), StringComparison.OrdinalIgnoreCase) Then Return Reply.Fail("Market watch " & lobjWatch("MWName") & " already exists")
+                Next
+                mintWatchId += 1
+                lobjWatch("UserId") = pobjSession.UserId
+                mobjWatches(mintWatchId) = lobjWatch
+                mobjColumns(mintWatchId) = lobjColumns
+                mobjTokens(mintWatchId) = New List(Of String())
+                Return "0|Market watch saved|1~" & mintWatchId & "|" & pobjSession.UserId & "|" & Reply.Clean(lobjWatch("MWName"))
+            End SyncLock
+        End Function
+
+        Private Function Value(ByVal pobjParams As Params, ByVal pstrName As String) As String
+            Return If(pobjParams.Pairs.Find(Function(p) String.Equals(p.Key, pstrName, StringComparison.OrdinalIgnoreCase)).Value, "")
+        End Function
+
+        Private Function ContractOf(ByVal pstrExchange As String, ByVal pstrMarket As String, ByVal pstrToken As String) As Contract
+            Return Market.Contracts.Find(Function(c) c.ExchangeId = pstrExchange AndAlso c.MarketId = pstrMarket AndAlso c.Token = pstrToken)
+        End Function
+
+        ''' <summary>A row of the watch: id, exchange, market, token and row state for each leg.</summary>
+        Private Function RowRecord(ByVal pobjLegs As IEnumerable(Of String())) As String
+            Dim lobjFields As New List(Of String)
+            For Each t As String() In pobjLegs
+                lobjFields.AddRange({t(0), t(1), t(2), t(3), "0"})
+            Next
+            Return String.Join("|", lobjFields)
+        End Function
+
+        Private Function Quotes(ByVal pobjTokens As IEnumerable(Of String())) As List(Of String)
+            Dim lobjQuotes As New List(Of String), lobjSeen As New HashSet(Of Contract)
+            For Each t As String() In pobjTokens
+                Dim lobjContract As Contract = ContractOf(t(1), t(2), t(3))
+                If lobjContract IsNot Nothing AndAlso lobjSeen.Add(lobjContract) Then lobjQuotes.Add(Market.QuoteMessage(lobjContract))
+            Next
+            Return lobjQuotes
+        End Function
+
+        ''' <summary>Status, the watch, its columns, the quotes of its contracts and its rows (legs grouped by row number).</summary>
+        Public Function List(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lintId As Integer = CInt(Market.Dec(Value(pobjParams, "MWID")))
+            SyncLock Store.Tables
+                Dim lobjWatch As Dictionary(Of String, String) = Nothing
+                If Not mobjWatches.TryGetValue(lintId, lobjWatch) OrElse lobjWatch("UserId") <> pobjSession.UserId Then Return Reply.Fail("Market watch not found")
+                Dim lobjRecords As New List(Of String) From {"0|Market watch|1"}
+                lobjRecords.Add(String.Join("|", lintId, pobjSession.UserId, Reply.Clean(lobjWatch("MWName")), lobjWatch("MWSegmentId"), lobjWatch("MWFormat"), "", "", "", "", "", "", "",
+                                            Reply.Clean(lobjWatch("MWField4")), "0", If(lobjWatch("MWType") = "", "1", lobjWatch("MWType")), "0", If(lobjWatch("MWNoOfLegs") = "", "1", lobjWatch("MWNoOfLegs")), "0", "0"))
+                Dim lobjColumns As List(Of String()) = mobjColumns(lintId)
+                lobjRecords.Add("0|Columns|" & lobjColumns.Count)
+                For lintI As Integer = 0 To lobjColumns.Count - 1
+                    Dim f() As String = FieldOf(lobjColumns(lintI)(0))
+                    lobjRecords.Add(String.Join("|", lintI + 1, f(0), lobjColumns(lintI)(1), lintI, f(1), "", f(4), f(5), "40", f(3), f(2), "0", "0", "0"))
+                Next
+                Dim lobjTokens As List(Of String()) = mobjTokens(lintId)
+                Dim lobjQuotes As List(Of String) = Quotes(lobjTokens)
+                lobjRecords.Add("0|Quotes|" & lobjQuotes.Count)
+                lobjRecords.AddRange(lobjQuotes)
+                Dim lobjRows As New SortedDictionary(Of Integer, List(Of String()))
+                For Each t As String() In lobjTokens
+                    Dim lintRow As Integer = CInt(Market.Dec(t(4)))
+                    If Not lobjRows.ContainsKey(lintRow) Then lobjRows(lintRow) = New List(Of String())
+                    lobjRows(lintRow).Add(t)
+                Next
+                lobjRecords.Add("0|Rows|" & lobjRows.Count)
+                For Each lobjRow As List(Of String()) In lobjRows.Values
+                    lobjRow.Sort(Function(a, b) CInt(Market.Dec(a(5))).CompareTo(CInt(Market.Dec(b(5)))))
+                    lobjRecords.Add(RowRecord(lobjRow))
+                Next
+                Return String.Join("~", lobjRecords)
+            End SyncLock
+        End Function
+
+        ''' <summary>Adds a row: one contract per leg (rowcount legs). The reply holds the legs' quotes, then the row.</summary>
+        Public Function AddTokens(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lintLegs As Integer = CInt(Market.Dec(Value(pobjParams, "rowcount")))
+            Dim lobjLegs As New List(Of String())
+            SyncLock Store.Tables
+                For lintI As Integer = 0 To lintLegs - 1
+                    Dim lintWatch As Integer = CInt(Market.Dec(Value(pobjParams, "MWTMWID" & lintI)))
+                    If Not mobjTokens.ContainsKey(lintWatch) OrElse mobjWatches(lintWatch)("UserId") <> pobjSession.UserId Then Return Reply.Fail("Market watch not found")
+                    Dim lstrExchange As String = Value(pobjParams, "MWTEXID" & lintI), lstrMarket As String = Value(pobjParams, "MWTSegmentId" & lintI), lstrToken As String = Value(pobjParams, "MWTToken" & lintI)
+                    If ContractOf(lstrExchange, lstrMarket, lstrToken) Is Nothing Then Return Reply.Fail("Scrip " & Value(pobjParams, "SCSymbol" & lintI) & " is not traded")
+                    mintTokenId += 1
+                    Dim t() As String = {CStr(mintTokenId), lstrExchange, lstrMarket, lstrToken, Value(pobjParams, "MWTRowNo" & lintI), CStr(lintI)}
+                    lobjLegs.Add(t)
+                Next
+                For Each t As String() In lobjLegs
+                    mobjTokens(CInt(Market.Dec(Value(pobjParams, "MWTMWID0")))).Add(t)
+                Next
+                Dim lobjQuotes As List(Of String) = Quotes(lobjLegs)
+                Dim lobjRecords As New List(Of String) From {"0|Scrip added|" & lobjQuotes.Count}
+                lobjRecords.AddRange(lobjQuotes)
+                lobjRecords.Add("0|Rows|1")
+                lobjRecords.Add(RowRecord(lobjLegs))
+                Return String.Join("~", lobjRecords)
+            End SyncLock
+        End Function
+
+        Public Function DeleteTokens(ByVal pobjParams As Params) As String
+            Dim lintCount As Integer = CInt(Market.Dec(Value(pobjParams, "rowcount")))
+            SyncLock Store.Tables
+                For lintI As Integer = 0 To lintCount - 1
+                    Dim lstrId As String = Value(pobjParams, "MWTID" & lintI)
+                    For Each lobjTokens As List(Of String()) In mobjTokens.Values
+                        lobjTokens.RemoveAll(Function(t) t(0) = lstrId)
+                    Next
+                Next
+            End SyncLock
+            Return Reply.Ok("Scrip removed")
+        End Function
+    End Module
+
+End Namespace
