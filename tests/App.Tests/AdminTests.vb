@@ -1,0 +1,77 @@
+Imports Xunit
+
+''' <summary>The Admin menu's screens against the trading-server stand-in.</summary>
+<Collection("TradingServer")>
+Public Class AdminTests
+
+    ''' <summary>Logs in as the admin through the program's login form (its globals: the session key, the user and its type).</summary>
+    Private Shared Sub LoginAsAdmin()
+        Using lfrmLogin As New frmLogin
+            lfrmLogin.Show()
+            lfrmLogin.txtLoginId.Text = "admin"
+            lfrmLogin.txtPassword.Text = "admin123"
+            lfrmLogin.chkRetainLastLogin.Checked = False
+            Assert.True(lfrmLogin.Login())
+        End Using
+    End Sub
+
+    ''' <summary>Runs pAction while a timer closes the message boxes it opens, and returns their texts.</summary>
+    Private Shared Function AnsweringDialogs(ByVal pAction As System.Action) As String
+        Dim lstrText As String = ""
+        Dim lobjTimer As New Timer() With {.Interval = 100}
+        AddHandler lobjTimer.Tick, Sub()
+                                       For Each lfrmOpen As Form In Application.OpenForms
+                                           If lfrmOpen.Visible AndAlso lfrmOpen.Modal Then
+                                               For Each lobjControl As Control In AllControls(lfrmOpen)
+                                                   lstrText &= lobjControl.Text & "|"
+                                               Next
+                                               lfrmOpen.Close()
+                                               Return
+                                           End If
+                                       Next
+                                   End Sub
+        lobjTimer.Start()
+        Try
+            pAction()
+        Finally
+            lobjTimer.Dispose()
+        End Try
+        Return lstrText
+    End Function
+
+    Private Shared Function AllControls(ByVal pobjParent As Control) As IEnumerable(Of Control)
+        Dim lobjAll As New List(Of Control)
+        For Each lobjControl As Control In pobjParent.Controls
+            lobjAll.Add(lobjControl)
+            lobjAll.AddRange(AllControls(lobjControl))
+        Next
+        Return lobjAll
+    End Function
+
+    <Fact>
+    Public Sub UserScreenLoadsTheSelectedUserAndStoresAnEdit()
+        LoginAsAdmin()
+        Using lfrmUser As New frmUser
+            lfrmUser.Show()
+            lfrmUser.btnFind.PerformClick()
+            Dim lobjTrader As ListViewItem = lfrmUser.lstUsers.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(4).Text = "trader2")
+            lobjTrader.Selected = True
+            lfrmUser.btnGetSelectedUser.PerformClick()
+            Assert.Equal({"3", "trader2", "Second", "Trader", "CL0002"}, {lfrmUser.txtUSID.Text, lfrmUser.txtUSLOGINID.Text, lfrmUser.txtUSFirstName.Text, lfrmUser.txtUSLastName.Text, lfrmUser.txtUSBackOfficeId.Text})
+
+            lfrmUser.btnEditUser.PerformClick()
+            lfrmUser.txtUSEmail.Text = "second@example.com"
+            lfrmUser.txtUSFIELD4.Text = "ABCDE1234F"
+            lfrmUser.txtUSTransactionPassword.Text = "tpw"
+            lfrmUser.txtUSMobilePassword.Text = "mpw"
+            Dim lstrMessage As String = AnsweringDialogs(Sub() lfrmUser.btnSaveUser.PerformClick())
+            Assert.Contains("Record Edited Fine!", lstrMessage)
+
+            ' The edit is stored: the user read again carries it.
+            lfrmUser.txtUSEmail.Text = ""
+            lfrmUser.btnGetSelectedUser.PerformClick()
+            Assert.Equal("second@example.com", lfrmUser.txtUSEmail.Text)
+        End Using
+    End Sub
+
+End Class
