@@ -74,4 +74,26 @@ Public Class AdminTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RolesScreenStoresARoleWithItsAllowedActionAndLoadsItBack()
+        LoginAsAdmin()
+        Using lfrmRoles As New frmUserRoles
+            lfrmRoles.Show()
+            Assert.True(lfrmRoles.lstActions.Items.Count > 0)
+            lfrmRoles.btnAddRole.PerformClick()
+            lfrmRoles.txtRoleName.Text = "Viewer"
+            Dim lstrAction As String = lfrmRoles.lstActions.Items(0).Text
+            lfrmRoles.lstActions.Items(0).Selected = True
+            lfrmRoles.btnAddAllowAction.PerformClick()
+            Assert.Contains("Viewer added", AnsweringDialogs(Sub() lfrmRoles.btnSaveRoleActions.PerformClick()))
+
+            lfrmRoles.txtRole.Text = "View"
+            lfrmRoles.btnFindRoles.PerformClick()
+            Dim lobjRole As ListViewItem = lfrmRoles.lstRoles.Items.Cast(Of ListViewItem).Single(Function(r) r.Text = "Viewer")
+            lobjRole.Selected = True
+            lfrmRoles.btnGetRoleDetails.PerformClick()
+            Assert.Equal({lstrAction}, lfrmRoles.lstAllowedActions.Items.Cast(Of ListViewItem).Select(Function(a) a.Text).ToArray)
+        End Using
+    End Sub
+
 End Class
