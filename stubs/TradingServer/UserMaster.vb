@@ -2,7 +2,8 @@
 ' answers in the positional layout that screen reads (record 2 the user's column names, 3 its values,
 ' 4 the address column names, 5 and 6 its two addresses); AddUser/EditUser and AddAddress/EditAddress
 ' store the record the screen sends (names and values) and answer with the new id and row state in
-' records 1 and 2. Users are the rows of the store's "user" table (users.txt and those added here).
+' records 1 and 2; EditUserDeposit keeps a user's deposits. Users are the rows of the store's "user"
+' table (users.txt and those added here).
 Imports System.Text
 
 Namespace TradingServer
@@ -102,6 +103,24 @@ Namespace TradingServer
                 a("ADROWSTATE") = CStr(CInt(Val(Books.Field(a, "ADROWSTATE"))) + 1)
                 If pblnAdd Then lobjTable.Insert(a)
                 Return "0|" & If(pblnAdd, "Record Added Fine!", "Record Edited Fine!") & "|1~" & a("Id") & "~" & a("ADROWSTATE")
+            End SyncLock
+        End Function
+
+        ''' <summary>EditUserDeposit (the deposit screen sends it for a new deposit too): the user's deposit rows, stored under the user's login id, replacing what was there.</summary>
+        Public Function SaveUserDeposit(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lstrLoginId As String = If(pobjParams.Find({"usloginid"}), "").Trim
+                If lstrLoginId.Length = 0 Then Return Reply.Fail("Please select a user")
+                Dim lobjTable As Table = Store.GetTable("userdeposit")
+                Dim lobjDeposit As Dictionary(Of String, String) = lobjTable.Rows.Find(Function(d) String.Equals(Books.Field(d, "USLoginId"), lstrLoginId, StringComparison.OrdinalIgnoreCase))
+                Dim lblnAdd As Boolean = lobjDeposit Is Nothing
+                If lblnAdd Then lobjDeposit = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
+                    If Not String.Equals(lobjPair.Key, "Id", StringComparison.OrdinalIgnoreCase) Then lobjDeposit(lobjPair.Key) = If(lobjPair.Value, "")
+                Next
+                lobjDeposit("UDLastUpdatedBy") = pobjSession.User("LoginId")
+                If lblnAdd Then lobjTable.Insert(lobjDeposit)
+                Return Reply.Ok("Deposit of " & lstrLoginId & If(lblnAdd, " added", " modified"))
             End SyncLock
         End Function
     End Module
