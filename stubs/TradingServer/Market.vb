@@ -107,9 +107,9 @@ Namespace TradingServer
         End Sub
 
         Public Function AddOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            Dim lobjContract As Contract = FindContract(pobjParams.Find({"exchangeid", "exchange", "exch"}), pobjParams.Find({"token", "scripcode", "securityid", "contractid"}, {"nse", "bse", "zalvitro"})) : For Each p In pobjParams.Pairs : Console.WriteLine("DBG " & p.Key & "=" & p.Value) : Next
+            Dim lobjContract As Contract = FindContract(pobjParams.Find({"exchangeid", "exchange", "exch"}), pobjParams.Find({"token", "scripcode", "securityid", "contractid"}, {"nse", "bse", "zalvitro"}))
             ' A cash order names the security's own id as its token and the exchange's token beside it.
-            If lobjContract Is Nothing Then lobjContract = FindContract(pobjParams.Find({"exdestination"}), pobjParams.Find({If(pobjParams.Find({"exdestination"}) = "1", "exbsetoken", "exnsetoken")}))
+            If lobjContract Is Nothing Then lobjContract = FindContract(pobjParams.Find({"destination"}), pobjParams.Find({If(pobjParams.Find({"destination"}) = "1", "bsetoken", "nsetoken")}))
             If lobjContract Is Nothing Then Return Reply.Fail("Contract not found")
             Dim lstrSide As String = Side(pobjParams.Find({"buysell", "buyorsell", "side", "bs"}))
             If lstrSide Is Nothing Then Return Reply.Fail("Buy/Sell is missing")
@@ -438,6 +438,13 @@ Namespace TradingServer
                 Case "adduser", "edituser" : Return UserMaster.SaveUser(lobjParams, lobjSession, lstrName = "adduser")
                 Case "addaddress", "editaddress" : Return UserMaster.SaveAddress(lobjParams, lstrName = "addaddress")
                 Case "edituserdeposit" : Return UserMaster.SaveUserDeposit(lobjParams, lobjSession)
+                Case "listgroups" : Return Groups.ListGroups(lobjParams)
+                Case "addgroup" : Return Groups.AddGroup(lobjParams)
+                Case "listgroupusers" : Return Groups.ListGroupUsers(lobjParams)
+                Case "savegroupusers" : Return Groups.SaveGroupUsers(lobjParams)
+                Case "listemployees" : Return Groups.ListEmployees(lobjParams)
+                Case "listemployeeuser" : Return Groups.ListEmployeeUsers(lobjParams)
+                Case "editemployeeusers" : Return Groups.SaveEmployeeUsers(lobjParams)
                 Case "getactions" : Return Roles.GetActions()
                 Case "listroles" : Return Roles.ListRoles(lobjParams)
                 Case "getroledetails" : Return Roles.RoleDetails(lobjParams)
