@@ -17,7 +17,7 @@ Namespace TradingServer
             "ADLastUpdateBy", "ADLastUpdatedAt", "ADROWSTATE"}
 
         ''' <summary>The user's value of a column: what the screen saved, else the users.txt field it stands for.</summary>
-        Private Function UserValue(ByVal u As Dictionary(Of String, String), ByVal pstrColumn As String) As String
+        Public Function UserValue(ByVal u As Dictionary(Of String, String), ByVal pstrColumn As String) As String
             Dim lstrName() As String = Books.Field(u, "Name").Split(New Char() {" "c}, 2)
             Select Case pstrColumn.ToUpper
                 Case "USID" : Return u("Id")
