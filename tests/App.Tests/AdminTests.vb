@@ -96,4 +96,31 @@ Public Class AdminTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub GroupScreenCreatesAGroupAndStoresItsNewMember()
+        LoginAsAdmin()
+        Using lfrmGroups As New frmGroupUsers
+            lfrmGroups.Show()
+            lfrmGroups.radCreateGroups.Checked = True
+            lfrmGroups.txtGroup.Text = "Desk"
+            Assert.Contains("Group Successfully Added.", AnsweringDialogs(Sub() lfrmGroups.btnSaveNewGroup.PerformClick()))
+            lfrmGroups.radSearchGroups.Checked = True
+            lfrmGroups.txtGroup.Text = "Desk"
+            lfrmGroups.btnGroupFind.PerformClick()
+            lfrmGroups.lstGroups.SelectedIndex = 0
+
+            ' The users outside the group, by login id; trader2 is added to it.
+            lfrmGroups.rbUserLoginID.Checked = True
+            lfrmGroups.txtUser.Text = "trader"
+            lfrmGroups.btnUserFind.PerformClick()
+            lfrmGroups.lstUsers.SelectedItem = lfrmGroups.lstUsers.Items.Cast(Of EmployeeItem).Single(Function(u) u.LoginId = "trader2")
+            lfrmGroups.btnAdd.PerformClick()
+            Assert.Contains("Successfully Saved", AnsweringDialogs(Sub() lfrmGroups.btnSave.PerformClick()))
+
+            lfrmGroups.txtSubUser.Text = ""
+            lfrmGroups.btnSubUsersFind.PerformClick()
+            Assert.Equal({"trader2"}, lfrmGroups.lstSubUsers.Items.Cast(Of EmployeeItem).Select(Function(u) u.LoginId).ToArray)
+        End Using
+    End Sub
+
 End Class
