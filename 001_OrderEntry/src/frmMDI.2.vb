@@ -43,6 +43,12 @@ Partial Public Class frmMDI
         Return Nothing
     End Function
 
+    ''' <summary>The exchange clock: a small window of its own at the screen's top right, over this one.</summary>
+    Public Sub ShowExchangeTime()
+        If gfrmExchangeTime Is Nothing OrElse gfrmExchangeTime.IsDisposed Then gfrmExchangeTime = New frmExchangeTime With {.Owner = Me}
+        gfrmExchangeTime.Show()
+    End Sub
+
     Private Sub ShowNotAvailable(ByVal pstrText As String)
         MyMessage.Show(pstrText & " is not available in this installation.", gstrMyTitle, pstrText, CustomDialogIcons.Information)
     End Sub
@@ -179,7 +185,7 @@ Partial Public Class frmMDI
         lmnuSub = AddItem(lmnu, "WareHouseDetails", "Warehouse Details")
         AddItem(lmnuSub, "NCDEXWarehouseDetails", "NCDEX Warehouse", Sub() OpenScreen("frmExerciseNCDEX"))
         AddItem(lmnuSub, "NMCEWarehouseDetails", "NMCE Warehouse", Sub() ShowNotAvailable("NMCE Warehouse"))
-        AddItem(lmnu, "ExchangeTime", "Exchange Time", Sub() ShowKept(gfrmExchangeTime, Function() New frmExchangeTime))
+        AddItem(lmnu, "ExchangeTime", "Exchange Time", Sub() ShowExchangeTime())
         lmnuSub = AddItem(lmnu, "BackOffice", "Back Office")
         AddItem(lmnuSub, "ICDM", "ICDM", Sub() ShowNotAvailable("ICDM"))
         AddItem(lmnuSub, "SingleSingOn", "Single Sign On", Sub() ShowNotAvailable("Single Sign On"))

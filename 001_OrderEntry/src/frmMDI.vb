@@ -88,6 +88,7 @@ Public Class frmMDI
         GetGlobalSettings()
         gstruserMWColorFile = Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId & "\MWColors.txt"
         GetUserSettings()
+        If gblnAutoShowExchangeTime Then ShowExchangeTime()
         Try
             gobjKeyMapController = New KeyMaps.KeyMapController(gobjUtilityLoginDetails.UserId, gstrMyTitle)
             GUI.cmpForm.FormsHash = gobjKeyMapController.FormHash

@@ -19,8 +19,8 @@ Public Class frmRequestResponseLog
         mobjServletHash.Clear()
         Dim lobjServletNames As ArrayList = HTTPHelper.Request.GetAllKeys()
 
-        For lintLoopCounter As Int32 = 1 To lobjServletNames.Count - 1
-            Dim lobjMyRequest As MyRequest = CType(HTTPHelper.Request(lintLoopCounter), MyRequest)
+        For lintLoopCounter As Int32 = 0 To lobjServletNames.Count - 1
+            Dim lobjMyRequest As MyRequest = CType(HTTPHelper.Request(CInt(lobjServletNames(lintLoopCounter))), MyRequest)
             Dim lstrServletName As String = lobjMyRequest.ServletName
             ' Hashtable.Add throws on a duplicate key, so each servlet name is added only once.
             If Not mobjServletHash.Contains(lstrServletName) Then
