@@ -123,4 +123,23 @@ Public Class AdminTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ProfileScreenStoresAProfileAndLoadsItBack()
+        LoginAsAdmin()
+        Using lfrmProfile As New frmProfile
+            lfrmProfile.Show()
+            lfrmProfile.btnAddProfile.PerformClick()
+            lfrmProfile.txtPFName.Text = "Intraday"
+            lfrmProfile.txtPFDescription.Text = "Intraday traders"
+            Assert.Contains("Profile Intraday added", AnsweringDialogs(Sub() lfrmProfile.btnSaveProfile.PerformClick()))
+
+            lfrmProfile.txtProfileName.Text = "Intra"
+            lfrmProfile.btnFindProfiles.PerformClick()
+            lfrmProfile.lstProfiles.Items(0).Selected = True
+            lfrmProfile.txtPFDescription.Text = ""
+            lfrmProfile.btnGetProfileDetails.PerformClick()
+            Assert.Equal({"Intraday", "Intraday traders"}, {lfrmProfile.txtPFName.Text, lfrmProfile.txtPFDescription.Text})
+        End Using
+    End Sub
+
 End Class
