@@ -48,7 +48,7 @@ Public Class OrderSlicingStrategy
         mobjOrderEntry = pobjOrderEntry
         mstrToken_Key = pstrToken_Key
         ' The side is taken from the first order entry only, so an empty list throws here.
-        mintBuySellIndicator = CInt(CType(pobjOrderEntry(0), OrderEntry.OrderInfo).BuySellIndicator)
+        mintBuySellIndicator = CInt(IIf(CType(pobjOrderEntry(0), OrderEntry.OrderInfo).BuySellIndicator.ToUpper = Constants.General.BUY, Constants.General.BUY_VALUE, Constants.General.SELL_VALUE))
         ' The key must hold at least three parts split on "^": exchange, market and token, in that
         ' order. For example "X^Y^Z" gives exchange X, market Y, token Z. Fewer parts throw when
         ' the array is indexed.
@@ -60,6 +60,7 @@ Public Class OrderSlicingStrategy
         mdblPriceDifference = pdblPriceDifference
         ' Pending starts at the full round count, while ExecutedRounds starts at zero.
         PendingRounds = mlngRounds
+        PendingQty = plngQty
     End Sub
 
     Public Property StrategyStarted() As Boolean
@@ -82,10 +83,10 @@ Public Class OrderSlicingStrategy
     End Property
     Public Property StrategyDetails() As LDB.OrderSlicingDetails
         Get
-            Return _StrategyDetails
+            Return mobjStrategyDetails
         End Get
         Set(ByVal value As LDB.OrderSlicingDetails)
-            _StrategyDetails = value
+            mobjStrategyDetails = value
         End Set
     End Property
     ''' <summary>
@@ -402,8 +403,37 @@ Public Class OrderSlicingStrategy
         End If
         Return blnContinue
     End Function
+    ''' <summary>
+    ''' Sends one slice: the slice quantity of the first entry, or what is left of the quantity to
+    ''' slice when that is less, on the strategy's side, priced from the market picture unless the
+    ''' price type is manual. When nothing is left to slice the strategy stops.
+    ''' </summary>
     Private Sub CheckNPunchOrder(ByRef pstrValidation_Message As String, ByVal pblnCheckRounds As Boolean, ByRef pblnFirstTime As Boolean)
+        Dim llngSliceQty As Long = Math.Min(CLng(GetQty()), PendingQty)
+        If llngSliceQty <= 0 OrElse (pblnCheckRounds AndAlso ExecutedRounds >= mlngRounds) Then
+            mblnStop = True
+            Exit Sub
+        End If
+        Dim lstrBuySell As String = CStr(IIf(mintBuySellIndicator = CInt(Constants.General.BUY_VALUE), Constants.General.BUY, Constants.General.SELL))
+        For Each lobjOrderInfo As OrderEntry.OrderInfo In mobjOrderEntry
+            lobjOrderInfo.Volume = CStr(llngSliceQty)
+        Next
+        If mobjStrategyDetails IsNot Nothing AndAlso mobjStrategyDetails.PriceType IsNot Nothing AndAlso mobjStrategyDetails.PriceType <> "MANUAL" Then
+            mdblLTP = 0
+            UpdateLTP(lstrBuySell)
+        End If
+        SendOrder(pstrValidation_Message, lstrBuySell)
 
+        ExecutedRounds = ExecutedRounds + 1
+        PendingRounds = PendingRounds - 1
+        ExecutedQty = ExecutedQty + llngSliceQty
+        PendingQty = PendingQty - llngSliceQty
+        mobjCurrentSummary.ExecutedRounds = ExecutedRounds
+        mobjCurrentSummary.PendingRounds = PendingRounds
+        mobjCurrentSummary.ExecutedQty = ExecutedQty
+        mobjCurrentSummary.PendingQty = PendingQty
+        If gobjQuoteEntryConn IsNot Nothing Then mobjDelegate.Invoke()
+        pblnFirstTime = False
     End Sub
 
     Private Sub SendOrder(ByVal pstrValidationMessage As String, Optional ByVal pstrBuySellIndicator As String = "")
