@@ -44,9 +44,9 @@ Namespace Constant
             CellNochange = 2
             CellUp = 3
             CellDown = 4
-            CELL_NO_CHANGE = 5
-            CELL_UP = 6
-            CELL_DOWN = 7
+            CELL_NO_CHANGE = CellNochange
+            CELL_UP = CellUp
+            CELL_DOWN = CellDown
         End Enum
 
         Public Enum FillStyleBorder

@@ -72,8 +72,15 @@ Namespace TradingServer
             Return If(pobjParams.Pairs.Find(Function(p) String.Equals(p.Key, pstrName, StringComparison.OrdinalIgnoreCase)).Value, "")
         End Function
 
+        ''' <summary>The contract by the exchange's token or, as the scrip-add screen names it, by the masters' id of the security or contract.</summary>
         Private Function ContractOf(ByVal pstrExchange As String, ByVal pstrMarket As String, ByVal pstrToken As String) As Contract
-            Return Market.Contracts.Find(Function(c) c.ExchangeId = pstrExchange AndAlso c.MarketId = pstrMarket AndAlso c.Token = pstrToken)
+            Dim lobjContract As Contract = Market.Contracts.Find(Function(c) c.ExchangeId = pstrExchange AndAlso c.MarketId = pstrMarket AndAlso c.Token = pstrToken)
+            If lobjContract Is Nothing Then
+                For Each lobjPair As KeyValuePair(Of Contract, Integer) In Masters.MasterIds()
+                    If lobjPair.Key.ExchangeId = pstrExchange AndAlso lobjPair.Key.MarketId = pstrMarket AndAlso CStr(lobjPair.Value) = pstrToken Then Return lobjPair.Key
+                Next
+            End If
+            Return lobjContract
         End Function
 
         ''' <summary>A row of the watch: id, exchange, market, token and row state for each leg.</summary>
@@ -85,16 +92,23 @@ Namespace TradingServer
             Return String.Join("|", lobjFields)
         End Function
 
+        ''' <summary>A quote per contract of the rows, its token field (4) the one the row names, as the watch keys its rows by it.</summary>
         Private Function Quotes(ByVal pobjTokens As IEnumerable(Of String())) As List(Of String)
-            Dim lobjQuotes As New List(Of String), lobjSeen As New HashSet(Of Contract)
+            Dim lobjQuotes As New List(Of String), lobjSeen As New HashSet(Of String)
             For Each t As String() In pobjTokens
                 Dim lobjContract As Contract = ContractOf(t(1), t(2), t(3))
-                If lobjContract IsNot Nothing AndAlso lobjSeen.Add(lobjContract) Then lobjQuotes.Add(Market.QuoteMessage(lobjContract))
+                If lobjContract Is Nothing OrElse Not lobjSeen.Add(t(3) & "^" & t(1) & "^" & t(2)) Then Continue For
+                Dim lstrFields() As String = Market.QuoteMessage(lobjContract).Split("|"c)
+                lstrFields(4) = t(3)
+                lobjQuotes.Add(String.Join("|", lstrFields))
             Next
             Return lobjQuotes
         End Function
 
-        ''' <summary>Status, the watch, its columns, the quotes of its contracts and its rows (legs grouped by row number).</summary>
+        ''' <summary>
+        ''' Status, the watch, its columns, the quotes of its contracts and its rows (legs grouped by row number).
+        ''' The watch is sent with sort type 2 (SortAll: no column sorted on each quote) and no sort timer.
+        ''' </summary>
         Public Function List(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             Dim lintId As Integer = CInt(Market.Dec(Value(pobjParams, "MWID")))
             SyncLock Store.Tables
@@ -102,7 +116,7 @@ Namespace TradingServer
                 If Not mobjWatches.TryGetValue(lintId, lobjWatch) OrElse lobjWatch("UserId") <> pobjSession.UserId Then Return Reply.Fail("Market watch not found")
                 Dim lobjRecords As New List(Of String) From {"0|Market watch|1"}
                 lobjRecords.Add(String.Join("|", lintId, pobjSession.UserId, Reply.Clean(lobjWatch("MWName")), lobjWatch("MWSegmentId"), lobjWatch("MWFormat"), "", "", "", "", "", "", "",
-                                            Reply.Clean(lobjWatch("MWField4")), "0", If(lobjWatch("MWType") = "", "1", lobjWatch("MWType")), "0", If(lobjWatch("MWNoOfLegs") = "", "1", lobjWatch("MWNoOfLegs")), "0", "0"))
+                                            Reply.Clean(lobjWatch("MWField4")), "0", If(lobjWatch("MWType") = "", "1", lobjWatch("MWType")), "0", If(lobjWatch("MWNoOfLegs") = "", "1", lobjWatch("MWNoOfLegs")), "2", "-1"))
                 Dim lobjColumns As List(Of String()) = mobjColumns(lintId)
                 lobjRecords.Add("0|Columns|" & lobjColumns.Count)
                 For lintI As Integer = 0 To lobjColumns.Count - 1
@@ -137,7 +151,7 @@ Namespace TradingServer
                     Dim lintWatch As Integer = CInt(Market.Dec(Value(pobjParams, "MWTMWID" & lintI)))
                     If Not mobjTokens.ContainsKey(lintWatch) OrElse mobjWatches(lintWatch)("UserId") <> pobjSession.UserId Then Return Reply.Fail("Market watch not found")
                     Dim lstrExchange As String = Value(pobjParams, "MWTEXID" & lintI), lstrMarket As String = Value(pobjParams, "MWTSegmentId" & lintI), lstrToken As String = Value(pobjParams, "MWTToken" & lintI)
-                    If ContractOf(lstrExchange, lstrMarket, lstrToken) Is Nothing Then Return Reply.Fail("Scrip " & Value(pobjParams, "SCSymbol" & lintI) & " is not traded")
+                    If ContractOf(lstrExchange, lstrMarket, lstrToken) Is Nothing Then Return Reply.Fail("Scrip " & Value(pobjParams, "SCSymbol" & lintI) & " (exchange " & lstrExchange & ", market " & lstrMarket & ", token " & lstrToken & ") is not traded")
                     mintTokenId += 1
                     Dim t() As String = {CStr(mintTokenId), lstrExchange, lstrMarket, lstrToken, Value(pobjParams, "MWTRowNo" & lintI), CStr(lintI)}
                     lobjLegs.Add(t)
