@@ -224,9 +224,9 @@ Partial Public Class frmMDI
         lmnu = AddItem(m, "ATS", "&ATS")
         AddItem(lmnu, "AutoQuoteEntry", "Auto Quote Entry", Sub() ShowKept(gobjfrmQuoteStrategies, Function() New frmQuoteStrategies))
         AddItem(lmnu, "AutoOrderSlicing", "Auto Order Slicing", Sub() OpenScreen("frmOrderSlicing"))
-        AddItem(lmnu, "ArbitragePortfolio", "Arbitrage Portfolio", Sub() OpenScreen("frmMypf"))
+        AddItem(lmnu, "ArbitragePortfolio", "Arbitrage Portfolio", Sub() If Not IsFormAlreadyOpen(GetType(Portfolio.frmPortfolio), True, True, False) Then ShowKept(Nothing, Function() New Portfolio.frmPortfolio(gobjGetDataForStocks)))
         AddItem(lmnu, "Portfolio", "Portfolio", Sub() OpenScreen("frmMypf"))
-        AddItem(lmnu, "PortfolioMapping", "Portfolio Mapping", Sub() OpenScreen("frmMypf"))
+        AddItem(lmnu, "PortfolioMapping", "Portfolio Mapping", Sub() If Not IsFormAlreadyOpen(GetType(Portfolio.frmPortfolioMapping), True, True, False) Then ShowKept(Nothing, Function() New Portfolio.frmPortfolioMapping(gobjGetDataForStocks)))
 
         '--- Admin
         lmnu = AddItem(m, "Admin", "A&dmin")
