@@ -83,6 +83,8 @@ Namespace TradingServer
                         ' "market^exchange^token" (market watch) or "token^exchange^market" (market depth)
                         lobjContract = FindContract(p(1), p(2))
                         If lobjContract Is Nothing OrElse lobjContract.MarketId <> p(0).Trim Then lobjContract = If(FindContract(p(1), p(0)), lobjContract)
+                        ' "id^exchange^market" with the masters' id of the security or contract as the token (market watch rows)
+                        If lobjContract Is Nothing Then lobjContract = Masters.MasterIds().Keys.FirstOrDefault(Function(c) c.ExchangeId = p(1).Trim AndAlso c.MarketId = p(2).Trim AndAlso CStr(Masters.MasterIds()(c)) = p(0).Trim)
                     ElseIf p.Length = 2 Then
                         lobjContract = If(FindContract(p(0), p(1)), FindContract(p(1), p(0)))
                     End If
@@ -368,8 +370,15 @@ Namespace TradingServer
                 Dim ldecValue As Decimal = Dec(lstrIndex(1)), ldecClose As Decimal = Dec(lstrIndex(5))
                 lobjMessages.Add(Setting("INDEX_CODE", "72") & "||||" & String.Join("|", lstrIndex) & "|" & Txt(ldecValue - ldecClose))
             Next
+            Dim lobjMasterIds As Dictionary(Of Contract, Integer) = Masters.MasterIds()
             For Each lobjContract As Contract In pobjSession.Subscriptions
                 lobjMessages.Add(QuoteMessage(lobjContract))
+                ' The same quote under the masters' id, as the market watch keys its rows by it.
+                If lobjMasterIds.ContainsKey(lobjContract) Then
+                    Dim lstrFields() As String = QuoteMessage(lobjContract).Split("|"c)
+                    lstrFields(4) = CStr(lobjMasterIds(lobjContract))
+                    lobjMessages.Add(String.Join("|", lstrFields))
+                End If
             Next
             For Each lobjContract As Contract In pobjSession.DepthSubscriptions
                 lobjMessages.Add(String.Join("|", Depth.DepthFields(lobjContract)))
