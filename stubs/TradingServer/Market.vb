@@ -381,7 +381,12 @@ Namespace TradingServer
                 End If
             Next
             For Each lobjContract As Contract In pobjSession.DepthSubscriptions
-                lobjMessages.Add(String.Join("|", Depth.DepthFields(lobjContract)))
+                Dim lstrDepth() As String = Depth.DepthFields(lobjContract)
+                lobjMessages.Add(String.Join("|", lstrDepth))
+                If lobjMasterIds.ContainsKey(lobjContract) Then
+                    lstrDepth(4) = CStr(lobjMasterIds(lobjContract))
+                    lobjMessages.Add(String.Join("|", lstrDepth))
+                End If
             Next
             While pobjSession.Pending.Count > 0
                 lobjMessages.Add(pobjSession.Pending.Dequeue())
@@ -465,6 +470,9 @@ Namespace TradingServer
                 Case "deleterole" : Return Roles.DeleteRole(lobjParams)
                 Case "listuserroles" : Return Roles.UserRoles(lobjParams)
                 Case "edituserroles" : Return Roles.SaveUserRoles(lobjParams)
+                Case "searchroles" : Return Roles.ListRoles(lobjParams)
+                Case "searchusers" : Return Roles.SearchUsers(lobjParams)
+                Case "editroleusers" : Return Roles.SaveRoleUsers(lobjParams)
                 Case "preaddarbitragemarketwatch" : Return MarketWatches.PreAdd()
                 Case "addarbitragemarketwatch" : Return MarketWatches.Add(lobjParams, lobjSession)
                 Case "listarbitragemarketwatch" : Return MarketWatches.List(lobjParams, lobjSession)

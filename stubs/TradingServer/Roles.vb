@@ -1,7 +1,8 @@
 ' Part of the trading-server stand-in: roles and actions for the admin's roles screen. The action
 ' catalogue is data/actions.txt (id|text); roles ("role"), their granted or refused actions
 ' ("roleaction") and the users' roles (the user row's "Roles", a comma list of role ids) are kept in
-' the store. Replies are in the column-wise and row-wise layouts that screen reads.
+' the store. Replies are in the column-wise and row-wise layouts that screen and the roles' users
+' screen read.
 Imports System.IO
 Imports System.Text
 
@@ -114,9 +115,10 @@ Namespace TradingServer
                                                          String.Equals(Books.Field(u, "USLoginId", "LoginId"), lstrId, StringComparison.OrdinalIgnoreCase))
         End Function
 
-        ''' <summary>ListUserRoles: one record per role of the user (id|name).</summary>
+        ''' <summary>ListUserRoles: one record per role of the user (id|name); with ROID, one record per user of that role (association id|user id|login id|row state).</summary>
         Public Function UserRoles(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
+                If pobjParams.Find({"roid"}) IsNot Nothing Then Return RoleUsers(pobjParams)
                 Dim u As Dictionary(Of String, String) = UserOf(pobjParams)
                 If u Is Nothing Then Return Reply.Fail("User not found")
                 Dim lobjRoles As New List(Of Dictionary(Of String, String))
@@ -139,6 +141,51 @@ Namespace TradingServer
                 If u Is Nothing Then Return Reply.Fail("User not found")
                 u("Roles") = If(pobjParams.Find({"useraddroles"}), "")
                 Return Reply.Ok("Roles of " & Books.Field(u, "USLoginId", "LoginId") & " saved")
+            End SyncLock
+        End Function
+        ''' <summary>The users whose back office id, login id or first name (the pattern sent) starts with the value sent.</summary>
+        Private Function UsersLike(ByVal pobjParams As Params, ByVal pobjFilter As Predicate(Of Dictionary(Of String, String))) As List(Of Dictionary(Of String, String))
+            Dim lstrColumn As String = "USLoginId", lstrValue As String = ""
+            For Each lobjPattern As String() In {New String() {"userbackofficeid", "USBackOfficeId"}, New String() {"userloginid", "USLoginId"}, New String() {"userfirstname", "USFirstName"}}
+                If pobjParams.Pairs.Exists(Function(p) p.Key IsNot Nothing AndAlso Params.Normal(p.Key) = lobjPattern(0)) Then
+                    lstrColumn = lobjPattern(1)
+                    lstrValue = If(pobjParams.Find({lobjPattern(0)}), "").Trim
+                End If
+            Next
+            Return Store.GetTable("user").Rows.FindAll(Function(u) pobjFilter(u) AndAlso UserMaster.UserValue(u, lstrColumn).StartsWith(lstrValue, StringComparison.OrdinalIgnoreCase))
+        End Function
+
+        ''' <summary>SearchUsers: the users of the pattern sent, ids in one record and login ids in the next.</summary>
+        Public Function SearchUsers(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lobjUsers As List(Of Dictionary(Of String, String)) = UsersLike(pobjParams, Function(u) True)
+                Return "0||" & lobjUsers.Count & "~" & String.Join("|", lobjUsers.ConvertAll(Function(u) u("Id"))) & "~" & String.Join("|", lobjUsers.ConvertAll(Function(u) Reply.Clean(UserMaster.UserValue(u, "USLoginId"))))
+            End SyncLock
+        End Function
+
+        Private Function RoleUsers(ByVal pobjParams As Params) As String
+            Dim lstrRoleId As String = pobjParams.Find({"roid"}).Trim
+            Dim lobjUsers As List(Of Dictionary(Of String, String)) = UsersLike(pobjParams, Function(u) Books.Field(u, "Roles").Split(","c).Contains(lstrRoleId))
+            Dim lobjText As New StringBuilder("0||" & lobjUsers.Count)
+            For Each u As Dictionary(Of String, String) In lobjUsers
+                lobjText.Append("~").Append(lstrRoleId & "-" & u("Id")).Append("|").Append(u("Id")).Append("|").Append(Reply.Clean(UserMaster.UserValue(u, "USLoginId"))).Append("|1")
+            Next
+            Return lobjText.ToString
+        End Function
+
+        ''' <summary>EditRoleUsers: the users of roleaddusers get the role ROID, those of roledeleteusers lose it.</summary>
+        Public Function SaveRoleUsers(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lstrRoleId As String = If(pobjParams.Find({"roid"}), "").Trim
+                If Store.GetTable("role").FindById(lstrRoleId) Is Nothing Then Return Reply.Fail("Role not found")
+                Dim lobjAdd As String() = If(pobjParams.Find({"roleaddusers"}), "").Split(","c), lobjDelete As String() = If(pobjParams.Find({"roledeleteusers"}), "").Split(","c)
+                For Each u As Dictionary(Of String, String) In Store.GetTable("user").Rows
+                    Dim lobjRoles As New List(Of String)(Books.Field(u, "Roles").Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
+                    If lobjAdd.Contains(u("Id")) AndAlso Not lobjRoles.Contains(lstrRoleId) Then lobjRoles.Add(lstrRoleId)
+                    If lobjDelete.Contains(u("Id")) Then lobjRoles.Remove(lstrRoleId)
+                    u("Roles") = String.Join(",", lobjRoles)
+                Next
+                Return Reply.Ok("Users of the role saved")
             End SyncLock
         End Function
     End Module
