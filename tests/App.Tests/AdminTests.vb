@@ -142,4 +142,29 @@ Public Class AdminTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RoleUsersScreenGivesARoleToAUserAndListsIt()
+        LoginAsAdmin()
+        Assert.StartsWith("0|", modMDI.GetDataFromServer("AddRole", {"RLName", "ROWCOUNT", Nothing}, {"Auditor", "0", Nothing}))
+        Using lfrmRoleUsers As New frmRoleUsers
+            lfrmRoleUsers.Show()
+            lfrmRoleUsers.txtFindRoles.Text = "Auditor"
+            lfrmRoleUsers.btnFindRoles.PerformClick()
+            lfrmRoleUsers.lvwSelectedRoles.Items(0).Selected = True
+            AnsweringDialogs(Sub() lfrmRoleUsers.btnFindUserForRole.PerformClick())
+            Assert.Equal(0, lfrmRoleUsers.lvwAssociatedUsers.Items.Count)
+
+            lfrmRoleUsers.radUserLoginID.Checked = True
+            lfrmRoleUsers.txtSearchUsersForEdit.Text = "trader1"
+            lfrmRoleUsers.btnSearchUsersForEdit.PerformClick()
+            lfrmRoleUsers.lvwSelectedUsers.Items(0).Selected = True
+            lfrmRoleUsers.btnAdd.PerformClick()
+            AnsweringDialogs(Sub() lfrmRoleUsers.btnSave.PerformClick())
+
+            lfrmRoleUsers.lvwSelectedRoles.Items(0).Selected = True
+            lfrmRoleUsers.btnFindUserForRole.PerformClick()
+            Assert.Equal({"trader1"}, lfrmRoleUsers.lvwAssociatedUsers.Items.Cast(Of ListViewItem).Select(Function(u) u.Text).ToArray)
+        End Using
+    End Sub
+
 End Class
