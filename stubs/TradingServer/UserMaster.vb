@@ -2,8 +2,9 @@
 ' answers in the positional layout that screen reads (record 2 the user's column names, 3 its values,
 ' 4 the address column names, 5 and 6 its two addresses); AddUser/EditUser and AddAddress/EditAddress
 ' store the record the screen sends (names and values) and answer with the new id and row state in
-' records 1 and 2; EditUserDeposit keeps a user's deposits. Users are the rows of the store's "user"
-' table (users.txt and those added here).
+' records 1 and 2; EditUserDeposit keeps a user's deposits, EditBank/PreEditBank a user's account at a
+' bank of data/banks.txt (ListBank). Users are the rows of the store's "user" table (users.txt and
+' those added here).
 Imports System.Text
 
 Namespace TradingServer
@@ -121,6 +122,42 @@ Namespace TradingServer
                 lobjDeposit("UDLastUpdatedBy") = pobjSession.User("LoginId")
                 If lblnAdd Then lobjTable.Insert(lobjDeposit)
                 Return Reply.Ok("Deposit of " & lstrLoginId & If(lblnAdd, " added", " modified"))
+            End SyncLock
+        End Function
+        ''' <summary>ListBank: the banks of data/banks.txt (id|name), one record each.</summary>
+        Public Function ListBanks() As String
+            Dim lobjBanks As New List(Of String)
+            Dim lstrFile As String = IO.Path.Combine(DataFolder, "banks.txt")
+            If IO.File.Exists(lstrFile) Then lobjBanks.AddRange(Array.FindAll(IO.File.ReadAllLines(lstrFile), Function(l) l.Contains("|") AndAlso Not l.StartsWith("#")))
+            Return "0||" & lobjBanks.Count & String.Concat(lobjBanks.ConvertAll(Function(b) "~" & b.Trim))
+        End Function
+
+        Private Function BankAccountOf(ByVal pobjParams As Params) As Dictionary(Of String, String)
+            Dim lstrBank As String = If(pobjParams.Find({"ubbnkid"}), "").Trim, lstrUser As String = If(pobjParams.Find({"usbackofficeid"}), "").Trim
+            Return Store.GetTable("userbank").Rows.Find(Function(b) b("UBBnkId") = lstrBank AndAlso String.Equals(b("USBackOfficeId"), lstrUser, StringComparison.OrdinalIgnoreCase))
+        End Function
+
+        ''' <summary>PreEditBank: the user's account number at the bank, in the status record's third field.</summary>
+        Public Function BankAccount(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lobjAccount As Dictionary(Of String, String) = BankAccountOf(pobjParams)
+                If lobjAccount Is Nothing Then Return Reply.Fail("No account of this user at this bank")
+                Return "0||" & Reply.Clean(lobjAccount("UBBankAccountNumber"))
+            End SyncLock
+        End Function
+
+        ''' <summary>EditBank: the user's account number at the bank, added or changed.</summary>
+        Public Function SaveBankAccount(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lobjAccount As Dictionary(Of String, String) = BankAccountOf(pobjParams)
+                Dim lblnAdd As Boolean = lobjAccount Is Nothing
+                If lblnAdd Then
+                    If If(pobjParams.Find({"usbackofficeid"}), "").Trim.Length = 0 Then Return Reply.Fail("Please select a user")
+                    lobjAccount = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"UBBnkId", If(pobjParams.Find({"ubbnkid"}), "").Trim}, {"USBackOfficeId", pobjParams.Find({"usbackofficeid"}).Trim}}
+                    Store.GetTable("userbank").Insert(lobjAccount)
+                End If
+                lobjAccount("UBBankAccountNumber") = If(pobjParams.Find({"ubbankaccountnumber"}), "").Trim
+                Return Reply.Ok("Bank account " & If(lblnAdd, "added", "modified"))
             End SyncLock
         End Function
     End Module
