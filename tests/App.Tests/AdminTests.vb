@@ -167,4 +167,20 @@ Public Class AdminTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub BankAccountScreenStoresAUsersAccountAndFetchesItBack()
+        LoginAsAdmin()
+        Using lfrmBank As New frmBankAccount
+            lfrmBank.Show()
+            Assert.True(lfrmBank.cmbBanks.Items.Count > 0)
+            lfrmBank.txtBackOfficeId.Text = "CL0002"
+            lfrmBank.txtBankAccountNumber.Text = "004512345"
+            AnsweringDialogs(Sub() lfrmBank.btnAction.PerformClick())
+
+            lfrmBank.txtBankAccountNumber.Text = ""
+            lfrmBank.btnGetAccNo.PerformClick()
+            Assert.Equal("004512345", lfrmBank.txtBankAccountNumber.Text)
+        End Using
+    End Sub
+
 End Class
