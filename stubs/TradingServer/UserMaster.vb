@@ -3,8 +3,8 @@
 ' 4 the address column names, 5 and 6 its two addresses); AddUser/EditUser and AddAddress/EditAddress
 ' store the record the screen sends (names and values) and answer with the new id and row state in
 ' records 1 and 2; EditUserDeposit keeps a user's deposits, EditBank/PreEditBank a user's account at a
-' bank of data/banks.txt (ListBank). Users are the rows of the store's "user" table (users.txt and
-' those added here).
+' bank of data/banks.txt (ListBank), EditDp/PreEditDp one at a participant of data/dps.txt (ListDp).
+' Users are the rows of the store's "user" table (users.txt and those added here).
 Imports System.Text
 
 Namespace TradingServer
@@ -158,6 +158,43 @@ Namespace TradingServer
                 End If
                 lobjAccount("UBBankAccountNumber") = If(pobjParams.Find({"ubbankaccountnumber"}), "").Trim
                 Return Reply.Ok("Bank account " & If(lblnAdd, "added", "modified"))
+            End SyncLock
+        End Function
+        ''' <summary>ListDp: the depository participants of data/dps.txt (id|name), one record each.</summary>
+        Public Function ListDps() As String
+            Dim lobjDps As New List(Of String)
+            Dim lstrFile As String = IO.Path.Combine(DataFolder, "dps.txt")
+            If IO.File.Exists(lstrFile) Then lobjDps.AddRange(Array.FindAll(IO.File.ReadAllLines(lstrFile), Function(l) l.Contains("|") AndAlso Not l.StartsWith("#")))
+            Return "0||" & lobjDps.Count & String.Concat(lobjDps.ConvertAll(Function(d) "~" & d.Trim))
+        End Function
+
+        Private Function DpAccountOf(ByVal pobjParams As Params) As Dictionary(Of String, String)
+            Dim lstrDp As String = If(pobjParams.Find({"udpdpid"}), "").Trim, lstrUser As String = If(pobjParams.Find({"usbackofficeid"}), "").Trim
+            Return Store.GetTable("userdp").Rows.Find(Function(d) d("UDPDpId") = lstrDp AndAlso String.Equals(d("USBackOfficeId"), lstrUser, StringComparison.OrdinalIgnoreCase))
+        End Function
+
+        ''' <summary>PreEditDp: the user's account number at the participant and its DP system, in the status record's third and fourth fields.</summary>
+        Public Function DpAccount(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lobjAccount As Dictionary(Of String, String) = DpAccountOf(pobjParams)
+                If lobjAccount Is Nothing Then Return Reply.Fail("No account of this user at this DP")
+                Return "0||" & Reply.Clean(lobjAccount("UDPDPAccountNumber")) & "|" & Reply.Clean(lobjAccount("UDPDPSystem"))
+            End SyncLock
+        End Function
+
+        ''' <summary>EditDp: the user's account number and DP system at the participant, added or changed.</summary>
+        Public Function SaveDpAccount(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lobjAccount As Dictionary(Of String, String) = DpAccountOf(pobjParams)
+                Dim lblnAdd As Boolean = lobjAccount Is Nothing
+                If lblnAdd Then
+                    If If(pobjParams.Find({"usbackofficeid"}), "").Trim.Length = 0 Then Return Reply.Fail("Please select a user")
+                    lobjAccount = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"UDPDpId", If(pobjParams.Find({"udpdpid"}), "").Trim}, {"USBackOfficeId", pobjParams.Find({"usbackofficeid"}).Trim}}
+                    Store.GetTable("userdp").Insert(lobjAccount)
+                End If
+                lobjAccount("UDPDPAccountNumber") = If(pobjParams.Find({"udpdpaccountnumber"}), "").Trim
+                lobjAccount("UDPDPSystem") = If(pobjParams.Find({"udpdpsystem"}), "").Trim
+                Return Reply.Ok("DP account " & If(lblnAdd, "added", "modified"))
             End SyncLock
         End Function
     End Module
