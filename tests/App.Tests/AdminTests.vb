@@ -183,4 +183,23 @@ Public Class AdminTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DPAccountScreenStoresAUsersAccountAndFetchesItBack()
+        LoginAsAdmin()
+        Using lfrmDP As New frmDPAccount
+            lfrmDP.Show()
+            Assert.True(lfrmDP.cmbDPs.Items.Count > 0)
+            lfrmDP.txtBackOfficeId.Text = "CL0002"
+            lfrmDP.txtDPAccountNumber.Text = "1201090000012345"
+            lfrmDP.cboDPSystem.SelectedIndex = 1
+            AnsweringDialogs(Sub() lfrmDP.btnAction.PerformClick())
+
+            lfrmDP.txtDPAccountNumber.Text = ""
+            lfrmDP.cboDPSystem.SelectedIndex = 0
+            lfrmDP.btnGetAccNo.PerformClick()
+            Assert.Equal("1201090000012345", lfrmDP.txtDPAccountNumber.Text)
+            Assert.Equal(1, lfrmDP.cboDPSystem.SelectedIndex)
+        End Using
+    End Sub
+
 End Class
