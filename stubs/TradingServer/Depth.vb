@@ -95,11 +95,15 @@ Namespace TradingServer
             SyncLock Store.Tables
                 Dim c As Contract = Market.FindContract(pobjParams.Find({"marketbypricesource"}), pobjParams.Find({"marketbypricetoken"}))
                 Dim lstrMarket As String = pobjParams.Find({"marketbypricesegment"})
+                Dim lstrToken As String = If(c IsNot Nothing, c.Token, pobjParams.Find({"marketbypricetoken"}))
+                ' A market watch row names the masters' id of the security or contract as its token.
+                If c Is Nothing Then c = Masters.MasterIds().Keys.FirstOrDefault(Function(x) x.ExchangeId = If(pobjParams.Find({"marketbypricesource"}), "").Trim AndAlso (lstrMarket Is Nothing OrElse x.MarketId = lstrMarket.Trim) AndAlso CStr(Masters.MasterIds()(x)) = If(lstrToken, "").Trim)
                 If c Is Nothing OrElse (lstrMarket IsNot Nothing AndAlso lstrMarket.Trim <> c.MarketId) Then Return Reply.Fail("Contract not found")
                 Dim lstrFields() As String = DepthFields(c)
+                lstrFields(4) = lstrToken
                 Dim lobjColumns As New List(Of String)(mstrSnapshotColumns)
                 Dim lobjRow As New Dictionary(Of String, String)
-                For Each lstrValue As String In {c.ExchangeId, c.MarketId, c.Token, c.Symbol, c.Series, c.Instrument}
+                For Each lstrValue As String In {c.ExchangeId, c.MarketId, lstrToken, c.Symbol, c.Series, c.Instrument}
                     lobjRow(lobjColumns(lobjRow.Count)) = lstrValue
                 Next
                 For lintI As Integer = 0 To lstrFields.Length - 1
