@@ -479,6 +479,7 @@ Namespace TradingServer
                 Case "searchroles" : Return Roles.ListRoles(lobjParams)
                 Case "searchusers" : Return Roles.SearchUsers(lobjParams)
                 Case "editroleusers" : Return Roles.SaveRoleUsers(lobjParams)
+                Case "listindices" : Return MarketWatches.ListIndices(lobjParams)
                 Case "preaddarbitragemarketwatch" : Return MarketWatches.PreAdd()
                 Case "addarbitragemarketwatch" : Return MarketWatches.Add(lobjParams, lobjSession)
                 Case "listarbitragemarketwatch" : Return MarketWatches.List(lobjParams, lobjSession)

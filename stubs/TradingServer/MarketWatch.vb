@@ -168,6 +168,25 @@ Namespace TradingServer
             End SyncLock
         End Function
 
+        ''' <summary>
+        ''' ListIndices: the indices of an exchange (INDEXSOURCE, as the masters' Indices table gives it) in the
+        ''' layout the indices board reads: status with the last row's index, then the names, types and widths
+        ''' of the columns (the 72 message's fields from 4 on), then a row per index.
+        ''' </summary>
+        Public Function ListIndices(ByVal pobjParams As Params) As String
+            Dim lstrSource As String = If(pobjParams.Find({"indexsource"}), "")
+            Dim lobjRows As New List(Of String)
+            For Each lstrIndex As String() In Market.Indices
+                Dim lstrExchange As String = If(lstrIndex(0).ToUpper.Contains("SENSEX"), CStr(Constants.General.EX_ZALVITRO_VALUE), CStr(Constants.General.EX_NSE_VALUE))
+                If lstrSource.Trim.Length > 0 AndAlso lstrSource.Trim <> lstrExchange Then Continue For
+                lobjRows.Add(String.Join("|", lstrIndex) & "|" & Market.Txt(Market.Dec(lstrIndex(1)) - Market.Dec(lstrIndex(5))))
+            Next
+            Dim lobjRecords As New List(Of String) From {"0|" & (lobjRows.Count - 1) & "|" & lobjRows.Count,
+                "Name|Value|High|Low|Open|Close|Change", "8|3|3|3|3|3|3", "120|80|80|80|80|80|80"}
+            lobjRecords.AddRange(lobjRows)
+            Return String.Join("~", lobjRecords)
+        End Function
+
         Public Function DeleteTokens(ByVal pobjParams As Params) As String
             Dim lintCount As Integer = CInt(Market.Dec(Value(pobjParams, "rowcount")))
             SyncLock Store.Tables

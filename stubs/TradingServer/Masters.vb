@@ -1,7 +1,7 @@
 ' Part of the trading-server stand-in: the masters download. At start it writes files/<MASTERS_FILE>
 ' (default Masters.zip), a zip holding Masters.db (the name the client opens), a SQLite database of the contracts in
 ' data/contracts.txt: equities in Securities (one row per symbol, with its NSE token and its other
-' exchange's scrip code), derivatives in Contracts, and an empty SecureServlets table.
+' exchange's scrip code), derivatives in Contracts, the indices of data/indices.txt in Indices, and an empty SecureServlets table.
 Imports System.Globalization
 Imports System.IO
 Imports System.IO.Compression
@@ -75,6 +75,14 @@ Namespace TradingServer
                             If(lobjContract.OptionType = "", -1L, CLng(CDec(lobjContract.Strike) * 100)), If(lobjContract.OptionType = "", "XX", lobjContract.OptionType),
                             lobjContract.LotSize, lobjContract.Symbol, lintId)
                 End If
+            Next
+            ' The indices of data/indices.txt, for the indices strip, board and chart (the 72 message names them).
+            Execute(lobjConnection, "CREATE TABLE Indices (Id INTEGER, Name VARCHAR(40), Label VARCHAR(40), Key VARCHAR(40), Source INTEGER, Segment INTEGER)")
+            Dim lintIndexId As Integer = 0
+            For Each lstrIndex As String() In Market.Indices
+                lintIndexId += 1
+                Execute(lobjConnection, "INSERT INTO Indices VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", lintIndexId, lstrIndex(0), lstrIndex(0), lstrIndex(0),
+                        If(lstrIndex(0).ToUpper.Contains("SENSEX"), CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.EX_NSE_VALUE)), CInt(Constants.General.SELRANEX_EQUITY_VALUE))
             Next
             lobjConnection.Close()
             Using lobjZip As ZipArchive = ZipFile.Open(lstrZip, ZipArchiveMode.Create)
