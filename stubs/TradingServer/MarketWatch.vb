@@ -187,6 +187,32 @@ Namespace TradingServer
             Return String.Join("~", lobjRecords)
         End Function
 
+        ''' <summary>
+        ''' ListTopGainers / ListTopLosers / ListMostactiveByVolume / ListMostactiveByValue: the contracts of the
+        ''' exchange and market asked for (none or 0 or less: all), ordered by percent change (up or down), traded volume or traded value,
+        ''' the first "Top" of them.
+        ''' </summary>
+        Public Function Movers(ByVal pobjParams As Params, ByVal pstrOrder As String) As String
+            Dim lstrExchange As String = pobjParams.Find({"exid", "exchangeid", "exchange"}), lstrMarket As String = pobjParams.Find({"market", "marketid"})
+            Dim lintTop As Integer = CInt(Market.Dec(pobjParams.Find({"top"})))
+            If lintTop <= 0 Then lintTop = 20
+            Dim lobjContracts As List(Of Contract) = Market.Contracts.FindAll(Function(c) (Market.Dec(lstrExchange) <= 0 OrElse c.ExchangeId = lstrExchange.Trim) AndAlso (Market.Dec(lstrMarket) <= 0 OrElse c.MarketId = lstrMarket.Trim))
+            Dim lobjPercent As Func(Of Contract, Decimal) = Function(c) If(c.Close = 0, 0D, (c.LTP - c.Close) * 100 / c.Close)
+            Select Case pstrOrder
+                Case "gainers" : lobjContracts = lobjContracts.Where(Function(c) lobjPercent(c) > 0).OrderByDescending(lobjPercent).ToList
+                Case "losers" : lobjContracts = lobjContracts.Where(Function(c) lobjPercent(c) < 0).OrderBy(lobjPercent).ToList
+                Case "volume" : lobjContracts = lobjContracts.OrderByDescending(Function(c) c.Volume).ToList
+                Case Else : lobjContracts = lobjContracts.OrderByDescending(Function(c) c.Volume * c.LTP).ToList
+            End Select
+            Dim lobjRows As New List(Of Dictionary(Of String, String))
+            For Each c As Contract In lobjContracts.Take(lintTop)
+                lobjRows.Add(New Dictionary(Of String, String) From {{"Symbol", c.Symbol}, {"Series", c.Series}, {"InstrumentName", c.Instrument}, {"LTP", Market.Txt(c.LTP)},
+                    {"PrevClose", Market.Txt(c.Close)}, {"Change", Market.Txt(c.LTP - c.Close)}, {"ChangePercent", lobjPercent(c).ToString("0.00", CultureInfo.InvariantCulture)},
+                    {"Volume", CStr(c.Volume)}, {"Value", Market.Txt(c.Volume * c.LTP)}, {"Token", c.Token}, {"ExchangeId", c.ExchangeId}, {"MarketId", c.MarketId}})
+            Next
+            Return Reply.List("", {"Symbol", "Series", "InstrumentName", "LTP", "PrevClose", "Change", "ChangePercent", "Volume", "Value", "Token", "ExchangeId", "MarketId"}, lobjRows)
+        End Function
+
         Public Function DeleteTokens(ByVal pobjParams As Params) As String
             Dim lintCount As Integer = CInt(Market.Dec(Value(pobjParams, "rowcount")))
             SyncLock Store.Tables
