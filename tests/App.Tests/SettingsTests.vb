@@ -1,0 +1,75 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>The File, Tools and Help menus' jobs: key maps and the request log.</summary>
+<Collection("TradingServer")>
+Public Class SettingsTests
+
+    ''' <summary>Runs pAction while a timer closes every message box that opens.</summary>
+    Private Shared Sub RunClosingDialogs(ByVal pAction As System.Action)
+        Dim lobjTimer As New Timer() With {.Interval = 100}
+        AddHandler lobjTimer.Tick, Sub()
+                                       For Each lfrmOpen As Form In Application.OpenForms
+                                           If lfrmOpen.Visible AndAlso lfrmOpen.Modal AndAlso (lfrmOpen.GetType.Name = "frmMyMessage" OrElse lfrmOpen.GetType.Name = "MessageBoxForm") Then
+                                               lfrmOpen.Close()
+                                               Return
+                                           End If
+                                       Next
+                                   End Sub
+        lobjTimer.Start()
+        Try
+            pAction()
+        Finally
+            lobjTimer.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Key maps: the session copies the shipped Standard key map for the user, and F9 on the main
+    ''' window runs the menu command it is mapped to (Activity Log).
+    ''' </summary>
+    <Fact>
+    Public Sub SessionKeyMapRunsTheMappedMenuCommand()
+        Using lfrmLogin As New frmLogin
+            lfrmLogin.Show()
+            lfrmLogin.txtLoginId.Text = "trader1"
+            lfrmLogin.txtPassword.Text = "trade123"
+            lfrmLogin.chkRetainLastLogin.Checked = False
+            Assert.True(lfrmLogin.Login())
+        End Using
+        ' The templates ship beside the program; here the program's folder is the test runner's.
+        Dim lstrTemplate As String = Path.Combine(Application.StartupPath, "KeyMap2.db")
+        Dim lblnCopied As Boolean = Not File.Exists(lstrTemplate)
+        If lblnCopied Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "KeyMap2.db"), lstrTemplate)
+        Dim lstrUserKeyMap As String = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId), "KeyMap.db")
+        If File.Exists(lstrUserKeyMap) Then File.Delete(lstrUserKeyMap)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            RunClosingDialogs(Sub()
+                                  lfrmMain.StartSession()
+                                  lfrmMain.Show()
+                              End Sub)
+            Assert.True(File.Exists(lstrUserKeyMap))
+            Assert.True(lfrmMain.CallKeyMappedFunction(New KeyEventArgs(Keys.F9)))
+            Assert.NotNull(Array.Find(lfrmMain.MdiChildren, Function(f) TypeOf f Is frmListActivityLog))
+            Assert.False(lfrmMain.CallKeyMappedFunction(New KeyEventArgs(Keys.F11)))
+        Finally
+            RunClosingDialogs(Sub() lfrmMain.Close())
+            If lblnCopied Then File.Delete(lstrTemplate)
+        End Try
+    End Sub
+
+    ''' <summary>Request/response log: the servlet list holds every servlet asked, the latest too.</summary>
+    <Fact>
+    Public Sub RequestLogListsEveryServletAsked()
+        Dim lstrServlet As String = "RequestLogProbe" & Guid.NewGuid.ToString("N").Substring(0, 6)
+        modMDI.GetDataFromServer(lstrServlet, New String(3) {}, New String(3) {}, False, Nothing, False, "")
+        Using lfrmLog As New frmRequestResponseLog
+            lfrmLog.Show()
+            lfrmLog.optServletRequset.Checked = True
+            Assert.Contains(lstrServlet, lfrmLog.cboServlet.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+        End Using
+    End Sub
+
+End Class
