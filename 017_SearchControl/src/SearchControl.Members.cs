@@ -179,12 +179,12 @@ namespace SearchControl
 			set { cmbOptionType.Text = value; }
 		}
 
-		/// <summary>The expiry as the masters store it, "" when none is picked.</summary>
+		/// <summary>The expiry as the masters store it, "0" (as the masters' lookup gives for none) when none is picked; the books compare it as a number.</summary>
 		public string SelectedLongExpiryDate
 		{
 			get
 			{
-				if (mobjUtilityScript == null || SelectedDisplayExpiryDate.Trim().Length == 0) return "";
+				if (mobjUtilityScript == null || SelectedDisplayExpiryDate.Trim().Length == 0) return "0";
 				return mobjUtilityScript.GetLongExpiryDateForScript(Conversions.ToInteger(SelectedExchangeId), SelectedDisplayExpiryDate, SelectedMarketId);
 			}
 		}
