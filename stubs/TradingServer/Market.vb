@@ -229,7 +229,7 @@ Namespace TradingServer
 
         Public Function ListOrders(ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Return Reply.List("", OrderColumns, Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId))
+                Return Reply.List("", OrderColumns, Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId), True)
             End SyncLock
         End Function
 

@@ -19,7 +19,8 @@ Namespace TradingServer
             Return "0|" & Clean(pstrMessage) & "|0"
         End Function
 
-        Public Function List(ByVal pstrMessage As String, ByVal pobjColumns As IList(Of String), ByVal pobjRows As IEnumerable(Of Dictionary(Of String, String))) As String
+        ''' <summary>A list reply; with pblnTotalsRow the header carries a fifth field, the index of the totals row (blank: none), as the books read it.</summary>
+        Public Function List(ByVal pstrMessage As String, ByVal pobjColumns As IList(Of String), ByVal pobjRows As IEnumerable(Of Dictionary(Of String, String)), Optional ByVal pblnTotalsRow As Boolean = False) As String
             Dim lobjRows As New List(Of String)
             For Each lobjRow As Dictionary(Of String, String) In pobjRows
                 Dim lobjFields As New List(Of String)
@@ -32,6 +33,7 @@ Namespace TradingServer
             Next
             Dim lobjText As New StringBuilder
             lobjText.Append("0|").Append(Clean(pstrMessage)).Append("|").Append(lobjRows.Count).Append("|").Append(pobjColumns.Count)
+            If pblnTotalsRow Then lobjText.Append("|")
             Dim lobjNames As New List(Of String), lobjTypes As New List(Of String), lobjWidths As New List(Of String), lobjPositions As New List(Of String)
             For lintI As Integer = 0 To pobjColumns.Count - 1
                 lobjNames.Add(Clean(pobjColumns(lintI)))
