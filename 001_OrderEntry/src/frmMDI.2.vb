@@ -64,7 +64,7 @@ Partial Public Class frmMDI
     End Sub
 
     Private Sub OpenIndices()
-        ShowKept(gobjfrmIndices, Function() New frmIndices)
+        OpenIndiceFormByName("", gstrDefaultExchange)
     End Sub
 
     Private Sub SetDefaultExchange(ByVal pmnuItem As MenuItem, ByVal pstrExchange As String)

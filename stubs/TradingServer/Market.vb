@@ -367,8 +367,7 @@ Namespace TradingServer
             Dim lobjMessages As New List(Of String)
             lobjMessages.Add(Setting("TIME_CODE", "74") & "|" & DateTime.Now.ToString("HH:mm:ss.fff", CultureInfo.InvariantCulture) & "|99|1|")
             For Each lstrIndex As String() In Indices
-                Dim ldecValue As Decimal = Dec(lstrIndex(1)), ldecClose As Decimal = Dec(lstrIndex(5))
-                lobjMessages.Add(Setting("INDEX_CODE", "72") & "||||" & String.Join("|", lstrIndex) & "|" & Txt(ldecValue - ldecClose))
+                lobjMessages.Add(Setting("INDEX_CODE", "72") & "||||" & MarketWatches.IndexFields(lstrIndex))
             Next
             Dim lobjMasterIds As Dictionary(Of Contract, Integer) = Masters.MasterIds()
             For Each lobjContract As Contract In pobjSession.Subscriptions

@@ -171,7 +171,7 @@ Namespace TradingServer
         ''' <summary>
         ''' ListIndices: the indices of an exchange (INDEXSOURCE, as the masters' Indices table gives it) in the
         ''' layout the indices board reads: status with the last row's index, then the names, types and widths
-        ''' of the columns (the 72 message's fields from 4 on), then a row per index.
+        ''' of the columns (the 72 message's fields from 4 on, IndexFields), then a row per index.
         ''' </summary>
         Public Function ListIndices(ByVal pobjParams As Params) As String
             Dim lstrSource As String = If(pobjParams.Find({"indexsource"}), "")
@@ -179,10 +179,10 @@ Namespace TradingServer
             For Each lstrIndex As String() In Market.Indices
                 Dim lstrExchange As String = If(lstrIndex(0).ToUpper.Contains("SENSEX"), CStr(Constants.General.EX_ZALVITRO_VALUE), CStr(Constants.General.EX_NSE_VALUE))
                 If lstrSource.Trim.Length > 0 AndAlso lstrSource.Trim <> lstrExchange Then Continue For
-                lobjRows.Add(String.Join("|", lstrIndex) & "|" & Market.Txt(Market.Dec(lstrIndex(1)) - Market.Dec(lstrIndex(5))))
+                lobjRows.Add(IndexFields(lstrIndex))
             Next
             Dim lobjRecords As New List(Of String) From {"0|" & (lobjRows.Count - 1) & "|" & lobjRows.Count,
-                "Name|Value|High|Low|Open|Close|Change", "8|3|3|3|3|3|3", "120|80|80|80|80|80|80"}
+                "Name|Value|High|Low|Open|Close|Change|% Change|52 Week High|52 Week Low", "8|3|3|3|3|3|3|3|3|3", "120|80|80|80|80|80|80|70|90|90"}
             lobjRecords.AddRange(lobjRows)
             Return String.Join("~", lobjRecords)
         End Function
@@ -211,6 +211,12 @@ Namespace TradingServer
                     {"Volume", CStr(c.Volume)}, {"Value", Market.Txt(c.Volume * c.LTP)}, {"Token", c.Token}, {"ExchangeId", c.ExchangeId}, {"MarketId", c.MarketId}})
             Next
             Return Reply.List("", {"Symbol", "Series", "InstrumentName", "LTP", "PrevClose", "Change", "ChangePercent", "Volume", "Value", "Token", "ExchangeId", "MarketId"}, lobjRows)
+        End Function
+
+        ''' <summary>An index's fields as the index message (72) carries them from field 4 on: name, value, high, low, open, close, change, percent change, yearly high and low (the day's here).</summary>
+        Public Function IndexFields(ByVal pstrIndex As String()) As String
+            Dim ldecValue As Decimal = Market.Dec(pstrIndex(1)), ldecClose As Decimal = Market.Dec(pstrIndex(5))
+            Return String.Join("|", pstrIndex) & "|" & Market.Txt(ldecValue - ldecClose) & "|" & If(ldecClose = 0, "0.00", ((ldecValue - ldecClose) * 100 / ldecClose).ToString("0.00", CultureInfo.InvariantCulture)) & "|" & pstrIndex(2) & "|" & pstrIndex(3)
         End Function
 
         Public Function DeleteTokens(ByVal pobjParams As Params) As String
