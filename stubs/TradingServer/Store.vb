@@ -280,7 +280,7 @@ Namespace TradingServer
                 Next
                 Dim lobjColumns As New List(Of String)(lobjTable.Columns)
                 If pstrEntity = "user" Then lobjColumns.Remove("Password")
-                Return Reply.List("", lobjColumns, lobjRows)
+                Return Reply.List("", lobjColumns, lobjRows, True)
             End SyncLock
         End Function
     End Module
