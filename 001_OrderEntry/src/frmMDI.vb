@@ -389,18 +389,39 @@ Public Class frmMDI
         mblnSyncingTabs = True
         Try
             For Each lfrmChild As Form In Me.MdiChildren
-                If Not mobjTabForms.ContainsValue(lfrmChild) Then
-                    Dim lobjPage As New TabPage(lfrmChild.Text) With {.Tag = "1"}
-                    mobjTabForms.Add(lobjPage, lfrmChild)
-                    TabMenu.TabPages.Add(lobjPage)
-                    AddHandler lfrmChild.FormClosed, Sub(s, ev) RemoveWindowTab(lobjPage)
-                    AddHandler lfrmChild.TextChanged, Sub(s, ev) lobjPage.Text = lfrmChild.Text
-                End If
+                AddWindowTab(lfrmChild)
             Next
             For Each lobjPair As KeyValuePair(Of TabPage, Form) In mobjTabForms
                 If lobjPair.Value Is Me.ActiveMdiChild Then TabMenu.SelectedTab = lobjPair.Key
             Next
             TabMenu.Visible = TabMenu.TabCount > 0
+        Finally
+            mblnSyncingTabs = False
+        End Try
+    End Sub
+
+    Private Function AddWindowTab(ByVal pfrmScreen As Form) As TabPage
+        For Each lobjPair As KeyValuePair(Of TabPage, Form) In mobjTabForms
+            If lobjPair.Value Is pfrmScreen Then Return lobjPair.Key
+        Next
+        Dim lobjPage As New TabPage(pfrmScreen.Text) With {.Tag = "1"}
+        mobjTabForms.Add(lobjPage, pfrmScreen)
+        TabMenu.TabPages.Add(lobjPage)
+        AddHandler pfrmScreen.FormClosed, Sub(s, ev) RemoveWindowTab(lobjPage)
+        AddHandler pfrmScreen.TextChanged, Sub(s, ev) lobjPage.Text = pfrmScreen.Text
+        Return lobjPage
+    End Function
+
+    ''' <summary>
+    ''' GUI.cmpForm calls this by reflection for a screen opened in a tab, or linked to a market
+    ''' watch: the screen gets its tab like the MDI children, selected when pblnSelect is set.
+    ''' </summary>
+    Private Sub AddTabPage(ByVal pfrmScreen As Form, ByVal pblnSelect As Boolean)
+        mblnSyncingTabs = True
+        Try
+            Dim lobjPage As TabPage = AddWindowTab(pfrmScreen)
+            If pblnSelect Then TabMenu.SelectedTab = lobjPage
+            TabMenu.Visible = True
         Finally
             mblnSyncingTabs = False
         End Try
@@ -484,27 +505,30 @@ Public Class frmMDI
     End Function
 
     Public Sub OpenOrderList(ByVal e As KeyEventArgs)
-        OpenBook("frmListOrders")
+        Dim lfrmBook As frmListOrders = TryCast(OpenBook("frmListOrders"), frmListOrders)
+        If lfrmBook IsNot Nothing Then lfrmBook.OpenOrderList(e)
     End Sub
 
     Public Sub OpenTradeBook(ByVal e As KeyEventArgs)
-        OpenBook("frmListTrades")
+        Dim lfrmBook As frmListTrades = TryCast(OpenBook("frmListTrades"), frmListTrades)
+        If lfrmBook IsNot Nothing Then lfrmBook.OpenTradeBook("", "0", "0", "0", "", "", "", "", "", "", "", "", "", "", "", "", "")
     End Sub
 
     Public Sub OpenNetPosition(ByVal e As KeyEventArgs)
-        OpenBook("frmListNetPosition")
+        Dim lfrmBook As frmListNetPosition = TryCast(OpenBook("frmListNetPosition"), frmListNetPosition)
+        If lfrmBook IsNot Nothing Then lfrmBook.OpenNetPosition(e)
     End Sub
 
     ''' <summary>The books are kept in gfrmPopupWinColl by class name; an open one is brought forward.</summary>
-    Private Sub OpenBook(ByVal pstrFormTypeName As String)
+    Private Function OpenBook(ByVal pstrFormTypeName As String) As Form
         Dim lfrmOpen As Form = TryCast(gfrmPopupWinColl(pstrFormTypeName), Form)
         If lfrmOpen IsNot Nothing AndAlso Not lfrmOpen.IsDisposed Then
             lfrmOpen.Show()
             lfrmOpen.Activate()
-            Return
+            Return lfrmOpen
         End If
-        OpenScreen(pstrFormTypeName)
-    End Sub
+        Return OpenScreen(pstrFormTypeName)
+    End Function
 
     ''' <summary>The preferences; with pblnColorSettings the market-watch colour page is selected.</summary>
     Public Sub OpenUserSettings(ByVal e As KeyEventArgs, Optional ByVal pblnColorSettings As Boolean = False)
