@@ -49,6 +49,44 @@ Partial Public Class frmMDI
         gfrmExchangeTime.Show()
     End Sub
 
+    ''' <summary>
+    ''' Exports the active screen to Excel or Word: its lists through the export part's dialog, a
+    ''' market watch through its own Excel export.
+    ''' </summary>
+    Private Sub ExportActiveScreen()
+        If Me.ActiveMdiChild IsNot Nothing AndAlso Me.ActiveMdiChild Is gfrmActiveMarketWatch Then
+            gfrmActiveMarketWatch.mntExportAsCSVViewOnly.PerformClick()
+            Return
+        End If
+        ' The active screen, else the latest screen of its own that shows a list.
+        Dim lobjScreens As New List(Of Form)(Me.OwnedForms)
+        lobjScreens.Reverse()
+        If Me.ActiveMdiChild IsNot Nothing Then lobjScreens.Insert(0, Me.ActiveMdiChild)
+        Dim lobjLists As New List(Of Control)
+        Dim lfrmScreen As Form = lobjScreens.Find(Function(f)
+                                                      lobjLists.Clear()
+                                                      FindLists(f, lobjLists)
+                                                      Return f.Visible AndAlso lobjLists.Count > 0
+                                                  End Function)
+        If lfrmScreen Is Nothing Then
+            MyMessage.Show("Please open a screen with a list first.", gstrMyTitle, "Export To Excel", CustomDialogIcons.Information)
+            Return
+        End If
+        ExportData.frmExport.UserName = gobjUtilityLoginDetails.UserLoginId
+        ExportData.frmExport.FormName = lfrmScreen.Text
+        ExportData.frmExport.ListViewCtl1 = lobjLists(0)
+        ExportData.frmExport.ListViewCtl2 = If(lobjLists.Count > 1, lobjLists(1), Nothing)
+        Using lfrmExport As New ExportData.frmExport
+            lfrmExport.ShowDialog(Me)
+        End Using
+    End Sub
+
+    Private Sub FindLists(ByVal pobjParent As Control, ByVal pobjLists As List(Of Control))
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is InheritedList.InheritedList Then pobjLists.Add(lobjControl) Else FindLists(lobjControl, pobjLists)
+        Next
+    End Sub
+
     Private Sub ShowNotAvailable(ByVal pstrText As String)
         MyMessage.Show(pstrText & " is not available in this installation.", gstrMyTitle, pstrText, CustomDialogIcons.Information)
     End Sub
@@ -189,7 +227,7 @@ Partial Public Class frmMDI
         lmnuSub = AddItem(lmnu, "BackOffice", "Back Office")
         AddItem(lmnuSub, "ICDM", "ICDM", Sub() ShowNotAvailable("ICDM"))
         AddItem(lmnuSub, "SingleSingOn", "Single Sign On", Sub() ShowNotAvailable("Single Sign On"))
-        AddItem(lmnu, "ExportToExcel", "Export To Excel", Sub() SendKeyToMarketWatch("^e"))
+        AddItem(lmnu, "ExportToExcel", "Export To Excel", Sub() ExportActiveScreen())
 
         '--- Market Eye
         lmnu = AddItem(m, "MarketEye", "&Market Eye")
