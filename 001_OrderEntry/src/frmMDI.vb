@@ -539,7 +539,7 @@ Public Class frmMDI
     End Sub
 
     Public Sub OpenKeyMappings(ByVal e As KeyEventArgs)
-        Using lfrmKeys As New KeyMaps.frmListShortCutKeys
+        Using lfrmKeys As New KeyMaps.frmListShortCutKeys(gobjUtilityLoginDetails.UserId)
             lfrmKeys.ShowDialog(Me)
         End Using
         Try
