@@ -8,7 +8,7 @@
 ' layouts the client reads (Admin.vb); auctions are listed from data/auctions.txt; market watches are kept
 ' with the columns of data/mwfields.txt (MarketWatch.vb). Files under
 ' files/ are served as they are (masters and screens downloads); the masters zip is made from the
-' contracts at start when files/ has none (Masters.vb).
+' contracts at start when files/ has none (Masters.vb), the screens zip from data/screens.txt (Screens.vb).
 ' Usage: TradingServer.exe [--app <program folder>] [--port <n>] [--socket-port <n>] [--data <folder>]
 ' (--port alone, without --app, leaves the socket off unless --socket-port is given.)
 ' The broadcast also goes over a TCP socket (Sockets.vb) on BROADCASTSERVERIP's port or SOCKET_PORT.
@@ -116,6 +116,7 @@ Namespace TradingServer
             Users.Load(Path.Combine(DataFolder, "users.txt"))
             MarketWatches.Load(DataFolder)
             Masters.Build(FilesFolder)
+            Screens.Build(FilesFolder)
 
             If SocketPort = 0 Then SocketPort = CInt(Setting("SOCKET_PORT", "0"))
             If lintPort > 0 AndAlso lstrAppFolder Is Nothing Then SocketPort = 0
