@@ -240,7 +240,7 @@ Namespace TradingServer
 
         Public Function ListTrades(ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Return Reply.List("", TradeColumns, Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId))
+                Return Reply.List("", TradeColumns, Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId), True)
             End SyncLock
         End Function
 
@@ -478,6 +478,8 @@ Namespace TradingServer
                 Case "searchroles" : Return Roles.ListRoles(lobjParams)
                 Case "searchusers" : Return Roles.SearchUsers(lobjParams)
                 Case "editroleusers" : Return Roles.SaveRoleUsers(lobjParams)
+                Case "listuseractions" : Return Roles.UserActions(lobjParams)
+                Case "edituseractions" : Return Roles.SaveUserActions(lobjParams)
                 Case "listindices" : Return MarketWatches.ListIndices(lobjParams)
                 Case "listtopgainers" : Return MarketWatches.Movers(lobjParams, "gainers")
                 Case "listtoplosers" : Return MarketWatches.Movers(lobjParams, "losers")

@@ -1,8 +1,8 @@
 ' Part of the trading-server stand-in: roles and actions for the admin's roles screen. The action
 ' catalogue is data/actions.txt (id|text); roles ("role"), their granted or refused actions
-' ("roleaction") and the users' roles (the user row's "Roles", a comma list of role ids) are kept in
-' the store. Replies are in the column-wise and row-wise layouts that screen and the roles' users
-' screen read.
+' ("roleaction"), the users' roles (the user row's "Roles", a comma list of role ids) and the actions
+' granted or refused to a user itself ("useraction") are kept in the store. Replies are in the
+' column-wise and row-wise layouts that screen and the roles' users screen read.
 Imports System.IO
 Imports System.Text
 
@@ -186,6 +186,41 @@ Namespace TradingServer
                     u("Roles") = String.Join(",", lobjRoles)
                 Next
                 Return Reply.Ok("Users of the role saved")
+            End SyncLock
+        End Function
+        ''' <summary>ListUserActions: one record per action granted (0) or refused (1) to the user itself (id|action id|grant|row state).</summary>
+        Public Function UserActions(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim u As Dictionary(Of String, String) = UserOf(pobjParams)
+                If u Is Nothing Then Return Reply.Fail("User not found")
+                Dim lobjActions As List(Of Dictionary(Of String, String)) = Store.GetTable("useraction").Rows.FindAll(Function(a) a("UserId") = u("Id"))
+                Dim lobjText As New StringBuilder("0||" & lobjActions.Count)
+                For Each a As Dictionary(Of String, String) In lobjActions
+                    lobjText.Append("~").Append(a("Id")).Append("|").Append(a("UACCAcId")).Append("|").Append(a("UACCGrant")).Append("|").Append(a("UACRowState"))
+                Next
+                Return lobjText.ToString
+            End SyncLock
+        End Function
+
+        ''' <summary>EditUseractions: the user's ROWCOUNT actions (UACCAcId0.., UACCGrant0..) replace its own; one record per action (id|action id|row state).</summary>
+        Public Function SaveUserActions(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim u As Dictionary(Of String, String) = UserOf(pobjParams)
+                If u Is Nothing Then Return Reply.Fail("User not found")
+                Dim lobjTable As Table = Store.GetTable("useraction")
+                lobjTable.Rows.RemoveAll(Function(a) a("UserId") = u("Id"))
+                Dim lintCount As Integer = CInt(Val(pobjParams.Find({"rowcount"})))
+                Dim lobjText As New StringBuilder
+                Dim lintSaved As Integer
+                For lintI As Integer = 0 To lintCount - 1
+                    Dim lstrActionId As String = pobjParams.Find({"uaccacid" & lintI})
+                    If lstrActionId Is Nothing Then Continue For
+                    Dim a As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"UserId", u("Id")}, {"UACCAcId", lstrActionId}, {"UACCGrant", If(pobjParams.Find({"uaccgrant" & lintI}), "0")}, {"UACRowState", "1"}}
+                    lobjTable.Insert(a)
+                    lintSaved += 1
+                    lobjText.Append("~").Append(a("Id")).Append("|").Append(lstrActionId).Append("|").Append(a("UACRowState"))
+                Next
+                Return "0|Actions of " & Reply.Clean(Books.Field(u, "USLoginId", "LoginId")) & " saved|" & lintSaved & lobjText.ToString
             End SyncLock
         End Function
     End Module
