@@ -202,4 +202,26 @@ Public Class AdminTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub UserActionsTabStoresAnActionAllowedToAUser()
+        LoginAsAdmin()
+        Dim lfrmRoles As New frmUserRoles
+        Try
+            lfrmRoles.Show()
+            lfrmRoles.tabUserRolesActions.SelectedTab = lfrmRoles.tapUserActions
+            lfrmRoles.txtUserBackOfficeId.Text = "CL0002"
+            lfrmRoles.btnGetUserActionDetails.PerformClick()
+            Dim lstrAction As String = lfrmRoles.lstUserActions.Items(0).Text
+            lfrmRoles.lstUserActions.Items(0).Selected = True
+            lfrmRoles.btnAddAllowUserAction.PerformClick()
+            Assert.Contains("saved", AnsweringDialogs(Sub() lfrmRoles.btnSaveUserActions.PerformClick()))
+
+            lfrmRoles.btnGetUserActionDetails.PerformClick()
+            Assert.Equal({lstrAction}, lfrmRoles.lstAllowedUserActions.Items.Cast(Of ListViewItem).Select(Function(a) a.Text).ToArray)
+        Finally
+            ' Disposing the tab pages moves the selected tab, whose handler may report that no role is found.
+            AnsweringDialogs(Sub() lfrmRoles.Dispose())
+        End Try
+    End Sub
+
 End Class
