@@ -19,7 +19,8 @@ Namespace TradingServer
             Return "0|" & Clean(pstrMessage) & "|0"
         End Function
 
-        ''' <summary>A list reply; with pblnTotalsRow the header carries a fifth field, the index of the totals row (blank: none), as the books read it.</summary>
+        ''' <summary>A list reply; with pblnTotalsRow the header carries a fifth field, the index of the totals row (blank: none), as the books read it,
+        ''' and the reply ends with the totals record the books cut off before listing (blank: the stand-in keeps no totals).</summary>
         Public Function List(ByVal pstrMessage As String, ByVal pobjColumns As IList(Of String), ByVal pobjRows As IEnumerable(Of Dictionary(Of String, String)), Optional ByVal pblnTotalsRow As Boolean = False) As String
             Dim lobjRows As New List(Of String)
             For Each lobjRow As Dictionary(Of String, String) In pobjRows
@@ -46,6 +47,7 @@ Namespace TradingServer
             For Each lstrRow As String In lobjRows
                 lobjText.Append("~").Append(lstrRow)
             Next
+            If pblnTotalsRow Then lobjText.Append("~").Append(New String("|"c, pobjColumns.Count - 1))
             Return lobjText.ToString
         End Function
     End Module
