@@ -154,7 +154,7 @@ Namespace Constants
         Public Const SCREEN_LIST_FORMULA As Integer = 27
         Public Const SCREEN_LIST_MOSTACTIVEBYVALUE As Integer = 28
         Public Const SCREEN_LIST_MOSTACTIVEBYVOLUME As Integer = 29
-        Public Const SCREEN_LIST_NETPOSITION As Integer = 11
+        Public Const SCREEN_LIST_NETPOSITION As Integer = 86
         Public Const SCREEN_LIST_OFSORDER_BULKMODIFY As Integer = 30
         Public Const SCREEN_LIST_ORDER As Integer = 4
         Public Const SCREEN_LIST_QUOTESTRATEGIES As Integer = 31

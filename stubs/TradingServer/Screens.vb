@@ -3,7 +3,8 @@
 ' screens' column definitions in data/screens.txt: one Screens row per screen id and its fields in ScreenFields,
 ' which the client's lists read for each column's caption, data type, width and position. Beside it goes
 ' UserScreenFields.db, the empty store of the users' column choices (table UserScreenFields) that the client
-' copies into each user's folder on first use.
+' copies into each user's folder on first use, and the column list file of each book that keeps its columns in a text file
+' (netpositioncollist.txt: "name,position,width,1" per shown column, joined by "|"), from the same definitions.
 Imports System.IO
 Imports System.IO.Compression
 Imports Finisar.SQLite
@@ -11,6 +12,9 @@ Imports Finisar.SQLite
 Namespace TradingServer
 
     Public Module Screens
+
+        ''' <summary>The books whose columns the client keeps in a text file, by screen id (the client's frmScreenFields.GetBookFileNameForScreen).</summary>
+        Private ReadOnly mobjColumnListFiles As New Dictionary(Of Integer, String) From {{Constants.ScreenConstants.SCREEN_LIST_NETPOSITION, "netpositioncollist.txt"}}
 
         Public Sub Build(ByVal pstrFilesFolder As String)
             Dim lstrZip As String = Path.Combine(pstrFilesFolder, Setting("SCREENS_FILE", "Screens.zip"))
@@ -23,6 +27,7 @@ Namespace TradingServer
             Execute(lobjConnection, "CREATE TABLE " & Constants.General.TABLE_SCREENS & " (SCRId INTEGER, SCRTables VARCHAR(100), SCRWhereClause VARCHAR(200), SCRSUMMARYTYPE INTEGER, SCRRowState INTEGER)")
             Execute(lobjConnection, "CREATE TABLE " & Constants.General.TABLE_SCREEN_FIELDS & " (SFId INTEGER, SFScrId INTEGER, SFName VARCHAR(60), SFDisplayName VARCHAR(60), SFDataType INTEGER, SFType INTEGER, SFWidth INTEGER, SFPrecision INTEGER, SFPosition INTEGER, SFField1 VARCHAR(20), SFField3 VARCHAR(20), SFField4 VARCHAR(20), SFAggregateFunction VARCHAR(20), SFRowState INTEGER)")
             Dim lobjScreenIds As New List(Of Integer)
+            Dim lobjColumnLists As New Dictionary(Of Integer, List(Of String))
             Dim lintId As Integer = 0
             For Each lstrLine As String In File.ReadAllLines(lstrDefinitions)
                 If lstrLine.Trim.Length = 0 OrElse lstrLine.StartsWith("#") Then Continue For
@@ -31,6 +36,10 @@ Namespace TradingServer
                 If Not lobjScreenIds.Contains(lintScreenId) Then
                     lobjScreenIds.Add(lintScreenId)
                     Execute(lobjConnection, "INSERT INTO " & Constants.General.TABLE_SCREENS & " VALUES (@p0, '', '', 0, 1)", lintScreenId)
+                End If
+                If mobjColumnListFiles.ContainsKey(lintScreenId) Then
+                    If Not lobjColumnLists.ContainsKey(lintScreenId) Then lobjColumnLists(lintScreenId) = New List(Of String)
+                    lobjColumnLists(lintScreenId).Add(f(2).Trim & "," & lobjColumnLists(lintScreenId).Count & "," & f(4).Trim & ",1")
                 End If
                 lintId += 1
                 Execute(lobjConnection, "INSERT INTO " & Constants.General.TABLE_SCREEN_FIELDS & " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, '', '', '', '', 1)",
@@ -45,6 +54,11 @@ Namespace TradingServer
             Using lobjZip As ZipArchive = ZipFile.Open(lstrZip, ZipArchiveMode.Create)
                 lobjZip.CreateEntryFromFile(lstrDb, Constants.General.DATABASE_SCREENS & ".db")
                 lobjZip.CreateEntryFromFile(lstrUserDb, Constants.General.DATABASE_USER_SCREEN_FIELDS & ".db")
+                For Each lobjList As KeyValuePair(Of Integer, List(Of String)) In lobjColumnLists
+                    Using lobjWriter As New StreamWriter(lobjZip.CreateEntry(mobjColumnListFiles(lobjList.Key)).Open())
+                        lobjWriter.WriteLine(String.Join("|", lobjList.Value))
+                    End Using
+                Next
             End Using
             File.Delete(lstrDb)
             File.Delete(lstrUserDb)
