@@ -118,7 +118,7 @@ Public Class ScreenTests
             Find(Of Button)(lfrmUpload, "btnUpload").PerformClick()
             Assert.Contains("1 of 2 orders placed", Find(Of Label)(lfrmUpload, "lblResult").Text)
             Dim lobjOrders As RecordHelper = Send("ListOrder", {}, {})
-            Assert.Equal("35002", lobjOrders.getFieldByName(lobjOrders.numberOfRecords - 1, "Token", 1))
+            Assert.Equal("35002", lobjOrders.getFieldByName(lobjOrders.numberOfRecords - 2, "Token", 1))
         Finally
             lfrmUpload.Dispose()
             File.Delete(lstrFile)
