@@ -81,8 +81,6 @@ Namespace FasTradeListview
             mobjDataSource = New FastObjectListDataSource(Me)
             Me.View = View.Details
             Me.FullRowSelect = True
-            Me.VirtualMode = True
-            Me.VirtualListSize = 0
         End Sub
 
         Public ReadOnly Property VirtualListDataSource As FastObjectListDataSource
@@ -494,7 +492,11 @@ Namespace FasTradeListview
             End If
             ClearCache()
             FillCache()
+            ' Mono's ListView cannot size an auto-width column of an empty virtual list (it walks Items, which a
+            ' virtual list refuses), so the list is virtual only while it has rows; the size is set while it is not.
+            If mobjDisplay.Count = 0 Then VirtualMode = False
             If VirtualListSize <> mobjDisplay.Count Then VirtualListSize = mobjDisplay.Count
+            If mobjDisplay.Count > 0 Then VirtualMode = True
             Invalidate()
         End Sub
 

@@ -17,7 +17,20 @@ Public Class Masters
 
     Private ReadOnly mstrFile As String = Path.Combine(Path.GetTempPath(), "searchmasters" & Guid.NewGuid().ToString("N") & ".db")
 
+    ' The screens database and the seed of the users' column store the login downloads beside the program;
+    ' with no fields listed for the search screen, its list takes every column as text.
+    Private ReadOnly mstrScreens As String() = {Path.Combine(Application.StartupPath, "Screens.db"), Path.Combine(Application.StartupPath, "UserScreenFields.db")}
+
     Public Sub New()
+        For Each lstrFile As String In mstrScreens
+            Using lobjScreens As New SQLiteConnection("Data Source=" & lstrFile & ";New=True;Compress=True;Synchronous=False")
+                lobjScreens.Open()
+                Dim lobjCommand As SQLiteCommand = lobjScreens.CreateCommand()
+                lobjCommand.CommandText = "CREATE TABLE IF NOT EXISTS Screens (SCRId INTEGER, SCRRowState INTEGER, SCRTables TEXT, SCRWhereClause TEXT);" &
+                    "CREATE TABLE IF NOT EXISTS ScreenFields (SFScrId INTEGER, SFId INTEGER, SFName TEXT, SFDisplayName TEXT, SFDataType INTEGER, SFType INTEGER, SFWidth INTEGER, SFPrecision INTEGER, SFPosition INTEGER, SFFIELD3 TEXT, SFField4 TEXT, SFField1 TEXT, SFRowState INTEGER)"
+                lobjCommand.ExecuteNonQuery()
+            End Using
+        Next
         Dim lobjConnection As New SQLiteConnection("Data Source=" & mstrFile & ";New=True;Compress=True;Synchronous=False")
         lobjConnection.Open()
         For Each lstrSql As String In {
