@@ -264,75 +264,58 @@ Namespace UtilitiesHelper
         ''' any error.
         ''' </summary>
         Private Function GetSecurity(ByVal pstrSymbol As String, ByVal pstrSeries As String, ByVal pintExchange As Integer) As SecurityBase
-            Dim lobjSecurity As SecurityBase = Nothing
-            Dim lobjCmd As SQLiteCommand
-            Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lstrQry As New StringBuilder()
-            SyncLock mobjSharedObj
-                Try
-                    If ConnectMasters() Then
-                        lstrQry.Append("SELECT * FROM Securities WHERE ((")
-                        lstrQry.Append(SecurityBean.f_Symbol & " = @Symbol AND ")
-                        lstrQry.Append(SecurityBean.f_Series & " = @Series) OR ")
-                        ' A row also matches when its scrip code, as text, equals the symbol. So
-                        ' input such as "123456" finds the security whatever series is passed.
-                        lstrQry.Append("CAST(BSCScripCode AS TEXT) = @Symbol)")
-                        ' Rows holding -1 in the chosen exchange's code column are excluded, so
-                        ' the security must carry a code for that exchange.
-                        If (Not pintExchange = 0) Then
-                            If (pintExchange = EX_ZALVITRO_VALUE) Then
-                                lstrQry.Append(" AND " + SearchConstants.PARAMSCRIPTCODE + " <> -1 ")
-                            ElseIf (pintExchange = EX_NSE_VALUE) Then
-                                lstrQry.Append(" AND " + NSESecurityBean.f_Token + " <> -1 ")
-                            End If
-                        End If
-                        lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
-                        lobjCmd.CommandType = CommandType.Text
-                        lobjCmd.CommandText = lstrQry.ToString()
-                        ' Nothing is sent as an empty string, so the comparison has a value.
-                        AddParameter(lobjCmd, "@Symbol", If(pstrSymbol, ""))
-                        AddParameter(lobjCmd, "@Series", If(pstrSeries, ""))
-
-                        lobjRdr = lobjCmd.ExecuteReader()
-                        ' Only the first matching row is used.
-                        If lobjRdr.Read Then
-                            lobjSecurity = ReadSecurity(lobjRdr, pintExchange)
-                        End If
-                    End If
-                Catch ex As Exception
-                Finally
-                    If Not lobjRdr Is Nothing Then
-                        lobjRdr.Close()
-                        lobjRdr = Nothing
-                    End If
-                    lobjCmd = Nothing
-                End Try
-            End SyncLock
-            Return lobjSecurity
+            lstrQry.Append("SELECT * FROM Securities WHERE ((")
+            lstrQry.Append(SecurityBean.f_Symbol & " = @Symbol AND ")
+            lstrQry.Append(SecurityBean.f_Series & " = @Series) OR ")
+            ' A row also matches when its scrip code, as text, equals the symbol. So
+            ' input such as "123456" finds the security whatever series is passed.
+            lstrQry.Append("CAST(BSCScripCode AS TEXT) = @Symbol)")
+            ' Rows holding -1 in the chosen exchange's code column are excluded, so
+            ' the security must carry a code for that exchange.
+            If (Not pintExchange = 0) Then
+                If (pintExchange = EX_ZALVITRO_VALUE) Then
+                    lstrQry.Append(" AND " + SearchConstants.PARAMSCRIPTCODE + " <> -1 ")
+                ElseIf (pintExchange = EX_NSE_VALUE) Then
+                    lstrQry.Append(" AND " + NSESecurityBean.f_Token + " <> -1 ")
+                End If
+            End If
+            ' Nothing is sent as an empty string, so the comparison has a value.
+            Return ReadFirstSecurity(lstrQry.ToString(), pintExchange, "@Symbol", If(pstrSymbol, ""), "@Series", If(pstrSeries, ""))
         End Function
         ''' <summary>
         ''' Finds an equity security by its Id. Ids of zero or below return Nothing without a query.
         ''' Here the exchange comes from the scrip code only.
         ''' </summary>
         Private Function GetSecurity(ByVal plngSecurityId As Long) As SecurityBase
+            If plngSecurityId <= 0 Then
+                Return Nothing
+            End If
+            ' The id is a Long, so only digits enter the query text.
+            Return ReadFirstSecurity("SELECT * FROM Securities WHERE " + SecurityBean.f_Id + " = " + plngSecurityId.ToString(), 0)
+        End Function
+        ''' <summary>
+        ''' The security of the first row a Securities query gives (ReadSecurity with the exchange),
+        ''' the parameters given as name and value pairs. Nothing when no row matches or on any error.
+        ''' </summary>
+        Private Function ReadFirstSecurity(ByVal pstrQry As String, ByVal pintExchangeId As Integer, ByVal ParamArray pobjParameters() As Object) As SecurityBase
             Dim lobjSecurity As SecurityBase = Nothing
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
-            If plngSecurityId <= 0 Then
-                Return lobjSecurity
-            End If
             SyncLock mobjSharedObj
                 Try
                     If ConnectMasters() Then
-                        ' The id is a Long, so only digits enter the query text.
-                        Dim strSqlQuery As String = "SELECT * FROM Securities WHERE " + SecurityBean.f_Id + " = " + plngSecurityId.ToString()
                         lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
                         lobjCmd.CommandType = CommandType.Text
-                        lobjCmd.CommandText = strSqlQuery
+                        lobjCmd.CommandText = pstrQry
+                        For lintIndex As Integer = 0 To pobjParameters.Length - 2 Step 2
+                            AddParameter(lobjCmd, CStr(pobjParameters(lintIndex)), pobjParameters(lintIndex + 1))
+                        Next
 
                         lobjRdr = lobjCmd.ExecuteReader()
+                        ' Only the first matching row is used.
                         If lobjRdr.Read Then
-                            lobjSecurity = ReadSecurity(lobjRdr, 0)
+                            lobjSecurity = ReadSecurity(lobjRdr, pintExchangeId)
                         End If
                     End If
                 Catch ex As Exception
@@ -352,6 +335,17 @@ Namespace UtilitiesHelper
         ''' wrapped in a new exception.
         ''' </summary>
         Public Function GetSecuritiesDetail(ByVal plngTokenId As Long, ByVal lintFieldID As Short) As String
+            Return GetTableDetail("Securities", plngTokenId, lintFieldID)
+        End Function
+        ''' <summary>
+        ''' Same as GetSecuritiesDetail, but on the Contracts table and with the column taken from
+        ''' getDisplayName.
+        ''' </summary>
+        Public Function GetContractDetail(ByVal plngTokenId As Long, ByVal lintFieldID As Short) As String
+            Return GetTableDetail("Contracts", plngTokenId, lintFieldID)
+        End Function
+        ''' <summary>One column (the ScreenFields name for lintFieldID) of the row with that id in a table.</summary>
+        Private Function GetTableDetail(ByVal pstrTable As String, ByVal plngTokenId As Long, ByVal lintFieldID As Short) As String
             Dim lngId As Long = plngTokenId
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
@@ -363,7 +357,7 @@ Namespace UtilitiesHelper
                     ' and surfaces as the wrapped exception.
                     ConnectMasters()
 
-                    lstrQry = "SELECT " + getColumnName(lintFieldID) + " FROM Securities WHERE " + SecurityBean.f_Id + " = " + lngId.ToString()
+                    lstrQry = "SELECT " + getDisplayName(lintFieldID) + " FROM " + pstrTable + " WHERE " + SecurityBean.f_Id + " = " + lngId.ToString()
                     lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
                     lobjCmd.CommandType = CommandType.Text
                     lobjCmd.CommandText = lstrQry
@@ -372,42 +366,6 @@ Namespace UtilitiesHelper
                     If lobjRdr.Read Then
                         ' Returning inside SyncLock releases the lock, and Finally still closes
                         ' the reader first.
-                        Return CType(lobjRdr(0), String)
-                    Else
-                        Throw New System.Exception("NO " + strfieldName + " Found in Securities Table where SCID = " & lngId.ToString())
-                    End If
-                Catch ex As Exception
-                    Throw New System.Exception("Error While Finding " + strfieldName + " in Securities Table where SCID = " & lngId.ToString() & "....", ex)
-                Finally
-                    If Not lobjRdr Is Nothing Then
-                        lobjRdr.Close()
-                        lobjRdr = Nothing
-                    End If
-                    lobjCmd = Nothing
-                End Try
-            End SyncLock
-        End Function
-        ''' <summary>
-        ''' Same as GetSecuritiesDetail, but on the Contracts table and with the column taken from
-        ''' getDisplayName.
-        ''' </summary>
-        Public Function GetContractDetail(ByVal plngTokenId As Long, ByVal lintFieldID As Short) As String
-            Dim lngId As Long = plngTokenId
-            Dim lobjCmd As SQLiteCommand
-            Dim lobjRdr As SQLiteDataReader = Nothing
-            Dim lstrQry As String
-            Dim strfieldName As String = ""
-            SyncLock mobjSharedObj
-                Try
-                    ConnectMasters()
-
-                    lstrQry = "SELECT " + getDisplayName(lintFieldID) + " FROM Contracts WHERE " + SecurityBean.f_Id + " = " + lngId.ToString()
-                    lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
-                    lobjCmd.CommandType = CommandType.Text
-                    lobjCmd.CommandText = lstrQry
-
-                    lobjRdr = lobjCmd.ExecuteReader()
-                    If lobjRdr.Read Then
                         Return CType(lobjRdr(0), String)
                     Else
                         Throw New System.Exception("NO " + strfieldName + " Found in Securities Table where SCID = " & lngId.ToString())
@@ -638,45 +596,7 @@ Namespace UtilitiesHelper
                             lobjRdr = lobjCmd.ExecuteReader()
                             If lobjRdr.Read Then
                                 lobjScript = NewContract(pintExchangeId, pintMarketId)
-                                lobjScript.Id = CType(lobjRdr(lobjMyContractFieldInfoName.Id), Long)
-                                lobjScript.Token = CType(lobjRdr(lobjMyContractFieldInfoName.Token), Long)
-                                lobjScript.InstrumentName = CType(lobjRdr(lobjMyContractFieldInfoName.InstrumentName), String)
-                                lobjScript.Symbol = CType(lobjRdr(lobjMyContractFieldInfoName.Symbol), String)
-
-                                lobjScript.ExpiryDate = CType(lobjRdr(lobjMyContractFieldInfoName.ExpiryDate), Long)
-                                lobjScript.StrikePrice = CType(lobjRdr(lobjMyContractFieldInfoName.StrikePrice), Double)
-                                lobjScript.OptionType = CType(lobjRdr(lobjMyContractFieldInfoName.OptionType), String)
-                                lobjScript.DisplayExpiryDate = GetFormatedExpiryDate(CType(lobjRdr(lobjMyContractFieldInfoName.DisplayExpiryDate), String))
-                                ' The board lot goes through GetStringValue before the conversion
-                                ' to Long.
-                                lobjScript.BoardLotQuantity = CType(LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.BoardLotQuantity)), Long)
-
-                                lobjScript.TickSize = CType(lobjRdr(lobjMyContractFieldInfoName.TickSize), Long)
-
-                                ' A blank or "0" Name mapping means the table has no separate name
-                                ' column, and the symbol is used as the name.
-                                If (lobjMyContractFieldInfoName.Name.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.Name.Trim <> "0") Then
-                                    lobjScript.Name = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.Name))
-                                Else
-                                    lobjScript.Name = CType(lobjRdr(lobjMyContractFieldInfoName.Symbol), String)
-                                End If
-                                ' A blank or "0" PQFactor mapping leaves PQFactor unset.
-                                If ((lobjMyContractFieldInfoName.PQFactor.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.PQFactor <> "0")) Then
-                                    lobjScript.PQFactor = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.PQFactor))
-                                End If
-
-                                ' A "0" mapping or a DB null value gives TradingUnit "0". OrElse
-                                ' stops before the reader is indexed, so a "0" mapping never reads
-                                ' a column of that name.
-                                If (lobjMyContractFieldInfoName.TradingUnit.Trim = "0" OrElse lobjRdr(lobjMyContractFieldInfoName.TradingUnit) Is DBNull.Value) Then
-                                    lobjScript.TradingUnit = CStr(0)
-                                ElseIf ((lobjMyContractFieldInfoName.TradingUnit.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.TradingUnit <> "0")) Then
-                                    lobjScript.TradingUnit = CType(lobjRdr(lobjMyContractFieldInfoName.TradingUnit), String)
-                                End If
-
-                                lobjScript.ExchangeId = pintExchangeId
-                                lobjScript.MarketId = pintMarketId
-                                ReadContractExtras(lobjScript, lobjRdr, lobjMyContractFieldInfoName)
+                                FillContract(lobjScript, lobjRdr, lobjMyContractFieldInfoName, pintExchangeId, pintMarketId, True)
                                 ' Hashtable.Add throws on an existing key, so the key is checked
                                 ' again before adding.
                                 If Not mobjContractsColl.ContainsKey(strKey) Then
@@ -749,7 +669,6 @@ Namespace UtilitiesHelper
             Dim lobjScript As ContractBase = Nothing
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
-            Dim lstrQry As New StringBuilder()
             Dim lobjMyContractFieldInfoName As MyContractFieldName
             SyncLock mobjSharedObj
                 Try
@@ -758,76 +677,12 @@ Namespace UtilitiesHelper
                                     mobjMyContractFieldController.GetMyContractFieldNames( _
                                                     pintExchangeId, pintMarketId)
 
-                        ' A blank strike is searched as -1, so it matches rows that store -1 as
-                        ' their strike.
-                        If (pstrStrikePrice.Trim = "") Then
-                            pstrStrikePrice = CStr(-1)
-                        End If
-
-                        lstrQry.Append("SELECT * FROM " + lobjMyContractFieldInfoName.TableName + " WHERE ")
-                        lstrQry.Append(lobjMyContractFieldInfoName.InstrumentName + " = @InstrumentName AND ")
-                        lstrQry.Append(If(pblnSearchByName, lobjMyContractFieldInfoName.Name, lobjMyContractFieldInfoName.Symbol) + " = @Symbol AND ")
-                        lstrQry.Append(lobjMyContractFieldInfoName.ExpiryDate & " = @ExpiryDate AND ")
-                        lstrQry.Append(lobjMyContractFieldInfoName.StrikePrice & " = @StrikePrice AND ")
-
-                        ' "XX" or a blank option type matches rows holding either 'XX' or an empty
-                        ' value. Nothing is sent as "" through @OptionType and matches empty
-                        ' values only.
-                        If Not pstrOptionType Is Nothing Then
-                            If (pstrOptionType.Trim.ToUpper = "XX") OrElse (pstrOptionType.Trim.Length = 0) Then
-                                lstrQry.Append("( " & lobjMyContractFieldInfoName.OptionType & " = 'XX' OR " & lobjMyContractFieldInfoName.OptionType & "='')")
-                            Else
-                                lstrQry.Append(lobjMyContractFieldInfoName.OptionType & " = @OptionType ")
-                            End If
-                        Else
-                            lstrQry.Append(lobjMyContractFieldInfoName.OptionType & " = @OptionType ")
-                        End If
-
-                        lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
-                        lobjCmd.CommandType = CommandType.Text
-                        lobjCmd.CommandText = lstrQry.ToString()
-                        AddParameter(lobjCmd, "@InstrumentName", If(pstrInstrumentName, ""))
-                        AddParameter(lobjCmd, "@Symbol", If(pstrSymbol, ""))
-                        AddParameter(lobjCmd, "@ExpiryDate", If(pstrExpiryDate, ""))
-                        AddParameter(lobjCmd, "@StrikePrice", pstrStrikePrice)
-                        ' @OptionType is always added, even when the text uses the literal 'XX'
-                        ' form.
-                        AddParameter(lobjCmd, "@OptionType", If(pstrOptionType, ""))
+                        lobjCmd = ContractCommand(lobjMyContractFieldInfoName, pblnSearchByName, pstrSymbol, pstrInstrumentName, pstrExpiryDate, pstrStrikePrice, pstrOptionType)
 
                         lobjRdr = lobjCmd.ExecuteReader()
                         If lobjRdr.Read Then
                             lobjScript = NewContract(pintExchangeId, pintMarketId)
-                            lobjScript.Id = CType(lobjRdr(lobjMyContractFieldInfoName.Id), Long)
-                            lobjScript.Token = CType(lobjRdr(lobjMyContractFieldInfoName.Token), Long)
-
-                            lobjScript.InstrumentName = CType(lobjRdr(lobjMyContractFieldInfoName.InstrumentName), String)
-                            lobjScript.Symbol = CType(lobjRdr(lobjMyContractFieldInfoName.Symbol), String)
-                            lobjScript.ExpiryDate = CType(lobjRdr(lobjMyContractFieldInfoName.ExpiryDate), Long)
-                            lobjScript.StrikePrice = CType(lobjRdr(lobjMyContractFieldInfoName.StrikePrice), Double)
-                            lobjScript.OptionType = CType(lobjRdr(lobjMyContractFieldInfoName.OptionType), String)
-
-                            lobjScript.DisplayExpiryDate = GetFormatedExpiryDate(CType(lobjRdr(lobjMyContractFieldInfoName.DisplayExpiryDate), String))
-                            lobjScript.BoardLotQuantity = CType(LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.BoardLotQuantity)), Long)
-                            lobjScript.TickSize = CType(lobjRdr(lobjMyContractFieldInfoName.TickSize), Long)
-
-                            If (lobjMyContractFieldInfoName.Name.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.Name.Trim <> "0") Then
-                                lobjScript.Name = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.Name))
-                            Else
-                                lobjScript.Name = CType(lobjRdr(lobjMyContractFieldInfoName.Symbol), String)
-                            End If
-                            If ((lobjMyContractFieldInfoName.PQFactor.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.PQFactor <> "0")) Then
-                                lobjScript.PQFactor = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.PQFactor))
-                            End If
-
-                            ' Unlike the lookup by id, a DB null TradingUnit here goes through
-                            ' GetStringValue instead of becoming "0".
-                            If ((lobjMyContractFieldInfoName.TradingUnit.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.TradingUnit <> "0")) Then
-                                lobjScript.TradingUnit = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.TradingUnit))
-                            End If
-
-                            lobjScript.ExchangeId = pintExchangeId
-                            lobjScript.MarketId = pintMarketId
-                        ReadContractExtras(lobjScript, lobjRdr, lobjMyContractFieldInfoName)
+                            FillContract(lobjScript, lobjRdr, lobjMyContractFieldInfoName, pintExchangeId, pintMarketId)
                         End If
                     End If
                 Catch ex As Exception
@@ -867,17 +722,25 @@ Namespace UtilitiesHelper
         ''' the connection fails or the query errors.
         ''' </summary>
         Public Function GetDistinctSeries(Optional ByVal pblnAllowBlank As Boolean = False) As System.Array
+            Return GetDistinctSecuritiesColumn("SCSeries", pblnAllowBlank)
+        End Function
+        ''' <summary>
+        ''' Distinct non-blank ZALVITRO group names. With pblnAllowBlank, a single "" is placed first;
+        ''' blank values from the table are still skipped.
+        ''' </summary>
+        Public Function GetDistinctGroup(Optional ByVal pblnAllowBlank As Boolean = False) As System.Array
+            Return GetDistinctSecuritiesColumn("BSCGroupName", pblnAllowBlank)
+        End Function
+        ''' <summary>The distinct non-blank values of one Securities column, "" first with pblnAllowBlank.</summary>
+        Private Function GetDistinctSecuritiesColumn(ByVal pstrColumn As String, ByVal pblnAllowBlank As Boolean) As System.Array
             Dim objList As New ArrayList
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
-            Dim scripts As New ScriptCollection
-            Dim lstrQry As New StringBuilder()
             Try
                 If ConnectMasters() Then
-                    lstrQry.Append("SELECT DISTINCT SCSeries FROM Securities")
                     lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
                     lobjCmd.CommandType = CommandType.Text
-                    lobjCmd.CommandText = lstrQry.ToString()
+                    lobjCmd.CommandText = "SELECT DISTINCT " & pstrColumn & " FROM Securities"
 
                     lobjRdr = lobjCmd.ExecuteReader()
                     If pblnAllowBlank Then
@@ -895,48 +758,6 @@ Namespace UtilitiesHelper
                 If Not lobjRdr Is Nothing Then
                     ' Remaining rows are read before Close, and the list built so far is still
                     ' returned.
-                    Do While lobjRdr.Read()
-                    Loop
-                    lobjRdr.Close()
-                    lobjRdr = Nothing
-                End If
-                lobjCmd = Nothing
-            End Try
-
-            Return objList.ToArray(GetType(String))
-        End Function
-        ''' <summary>
-        ''' Distinct non-blank ZALVITRO group names. With pblnAllowBlank, a single "" is placed first;
-        ''' blank values from the table are still skipped.
-        ''' </summary>
-        Public Function GetDistinctGroup(Optional ByVal pblnAllowBlank As Boolean = False) As System.Array
-            Dim objList As New ArrayList
-            Dim lobjCmd As SQLiteCommand
-            Dim lobjRdr As SQLiteDataReader = Nothing
-            Dim scripts As New ScriptCollection
-            Dim lstrQry As New StringBuilder()
-            Try
-                If ConnectMasters() Then
-                    lstrQry.Append("SELECT DISTINCT BSCGroupName FROM Securities")
-                    lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
-                    lobjCmd.CommandType = CommandType.Text
-                    lobjCmd.CommandText = lstrQry.ToString()
-
-                    lobjRdr = lobjCmd.ExecuteReader()
-                    If pblnAllowBlank Then
-                        objList.Add("")
-                    End If
-
-                    Do While lobjRdr.Read()
-                        If Not String.IsNullOrEmpty(lobjRdr(0).ToString().Trim()) Then
-                            objList.Add(lobjRdr(0))
-                        End If
-                    Loop
-                End If
-            Catch ex As Exception
-                Trace.WriteLine("Error in GetScrips." & ex.Message)
-            Finally
-                If Not lobjRdr Is Nothing Then
                     Do While lobjRdr.Read()
                     Loop
                     lobjRdr.Close()
@@ -980,34 +801,7 @@ Namespace UtilitiesHelper
                         lobjRdr = lobjCmd.ExecuteReader()
                         Do While lobjRdr.Read
                             lobjScript = NewContract(pintExchangeId, pintMarketId)
-                            lobjScript.Id = CType(lobjRdr(lobjMyContractFieldInfoName.Id), Long)
-                            lobjScript.Token = CType(lobjRdr(lobjMyContractFieldInfoName.Token), Long)
-                            lobjScript.InstrumentName = CType(lobjRdr(lobjMyContractFieldInfoName.InstrumentName), String)
-                            lobjScript.Symbol = CType(lobjRdr(lobjMyContractFieldInfoName.Symbol), String)
-
-                            lobjScript.ExpiryDate = CType(lobjRdr(lobjMyContractFieldInfoName.ExpiryDate), Long)
-                            lobjScript.StrikePrice = CType(lobjRdr(lobjMyContractFieldInfoName.StrikePrice), Double)
-                            lobjScript.OptionType = CType(lobjRdr(lobjMyContractFieldInfoName.OptionType), String)
-                            lobjScript.DisplayExpiryDate = GetFormatedExpiryDate(CType(lobjRdr(lobjMyContractFieldInfoName.DisplayExpiryDate), String))
-                            lobjScript.BoardLotQuantity = CType(LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.BoardLotQuantity)), Long)
-                            lobjScript.TickSize = CType(lobjRdr(lobjMyContractFieldInfoName.TickSize), Long)
-
-                            If (lobjMyContractFieldInfoName.Name.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.Name.Trim <> "0") Then
-                                lobjScript.Name = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.Name))
-                            Else
-                                lobjScript.Name = CType(lobjRdr(lobjMyContractFieldInfoName.Symbol), String)
-                            End If
-                            If (lobjMyContractFieldInfoName.PQFactor.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.PQFactor <> "0") Then
-                                lobjScript.PQFactor = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.PQFactor))
-                            End If
-
-                            If (lobjMyContractFieldInfoName.TradingUnit.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.TradingUnit <> "0") Then
-                                lobjScript.TradingUnit = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.TradingUnit))
-                            End If
-
-                            lobjScript.ExchangeId = pintExchangeId
-                            lobjScript.MarketId = pintMarketId
-                            ReadContractExtras(lobjScript, lobjRdr, lobjMyContractFieldInfoName)
+                            FillContract(lobjScript, lobjRdr, lobjMyContractFieldInfoName, pintExchangeId, pintMarketId)
                             lobjScripts.Add(lobjScript)
                         Loop
                     End If
@@ -1058,7 +852,6 @@ Namespace UtilitiesHelper
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
 
-            Dim lstrQry As New StringBuilder()
             Try
                 Dim lobjMyContractFieldInfoName As MyContractFieldName
                 If ConnectMasters() Then
@@ -1066,42 +859,9 @@ Namespace UtilitiesHelper
                                 mobjMyContractFieldController.GetMyContractFieldNames( _
                                                 pintExchangeId, pintMarketId)
 
-                    If (pstrStrikePrice.Trim = "") Then
-                        pstrStrikePrice = CStr(-1)
-                    End If
-
-                    lstrQry.Append("SELECT * FROM " & lobjMyContractFieldInfoName.TableName & " WHERE ")
-                    lstrQry.Append(lobjMyContractFieldInfoName.InstrumentName & " = @InstrumentName AND ")
                     ' On ZALVITRO the symbol is matched against the mapped Name column; on other
                     ' exchanges it is matched against Symbol.
-                    If pintExchangeId = EX_ZALVITRO_VALUE Then
-                        lstrQry.Append(lobjMyContractFieldInfoName.Name & " = @Symbol AND ")
-                    Else
-                        lstrQry.Append(lobjMyContractFieldInfoName.Symbol & " = @Symbol AND ")
-                    End If
-
-
-                    lstrQry.Append(lobjMyContractFieldInfoName.ExpiryDate & " = @ExpiryDate AND ")
-                    lstrQry.Append(lobjMyContractFieldInfoName.StrikePrice & " = @StrikePrice AND ")
-
-                    If Not pstrOptionType Is Nothing Then
-                        If (pstrOptionType.Trim.ToUpper = "XX") OrElse (pstrOptionType.Trim.Length = 0) Then
-                            lstrQry.Append("( " & lobjMyContractFieldInfoName.OptionType & " = 'XX' OR " & lobjMyContractFieldInfoName.OptionType & "='')")
-                        Else
-                            lstrQry.Append(lobjMyContractFieldInfoName.OptionType & " = @OptionType ")
-                        End If
-                    Else
-                        lstrQry.Append(lobjMyContractFieldInfoName.OptionType & " = @OptionType ")
-                    End If
-
-                    lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
-                    lobjCmd.CommandType = CommandType.Text
-                    lobjCmd.CommandText = lstrQry.ToString()
-                    AddParameter(lobjCmd, "@InstrumentName", If(pstrInstrumentName, ""))
-                    AddParameter(lobjCmd, "@Symbol", If(pstrSymbol, ""))
-                    AddParameter(lobjCmd, "@ExpiryDate", If(pstrExpiryDate, ""))
-                    AddParameter(lobjCmd, "@StrikePrice", pstrStrikePrice)
-                    AddParameter(lobjCmd, "@OptionType", If(pstrOptionType, ""))
+                    lobjCmd = ContractCommand(lobjMyContractFieldInfoName, pintExchangeId = EX_ZALVITRO_VALUE, pstrSymbol, pstrInstrumentName, pstrExpiryDate, pstrStrikePrice, pstrOptionType)
 
                     lobjRdr = lobjCmd.ExecuteReader()
 
@@ -1179,34 +939,7 @@ Namespace UtilitiesHelper
                         lobjRdr = lobjCmd.ExecuteReader()
                         Do While lobjRdr.Read
                             lobjScript = NewContract(pintExchangeId, pintMarketId)
-                            lobjScript.Id = CType(lobjRdr(lobjMyContractFieldInfoName.Id), Long)
-                            lobjScript.Token = CType(lobjRdr(lobjMyContractFieldInfoName.Token), Long)
-                            lobjScript.InstrumentName = CType(lobjRdr(lobjMyContractFieldInfoName.InstrumentName), String)
-                            lobjScript.Symbol = CType(lobjRdr(lobjMyContractFieldInfoName.Symbol), String)
-
-                            lobjScript.ExpiryDate = CType(lobjRdr(lobjMyContractFieldInfoName.ExpiryDate), Long)
-                            lobjScript.StrikePrice = CType(lobjRdr(lobjMyContractFieldInfoName.StrikePrice), Double)
-                            lobjScript.OptionType = CType(lobjRdr(lobjMyContractFieldInfoName.OptionType), String)
-                            lobjScript.DisplayExpiryDate = GetFormatedExpiryDate(CType(lobjRdr(lobjMyContractFieldInfoName.DisplayExpiryDate), String))
-                            lobjScript.BoardLotQuantity = CType(LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.BoardLotQuantity)), Long)
-                            lobjScript.TickSize = CType(lobjRdr(lobjMyContractFieldInfoName.TickSize), Long)
-
-                            If (lobjMyContractFieldInfoName.Name.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.Name.Trim <> "0") Then
-                                lobjScript.Name = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.Name))
-                            Else
-                                lobjScript.Name = CType(lobjRdr(lobjMyContractFieldInfoName.Symbol), String)
-                            End If
-                            If ((lobjMyContractFieldInfoName.PQFactor.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.PQFactor <> "0")) Then
-                                lobjScript.PQFactor = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.PQFactor))
-                            End If
-
-                            If ((lobjMyContractFieldInfoName.TradingUnit.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.TradingUnit <> "0")) Then
-                                lobjScript.TradingUnit = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.TradingUnit))
-                            End If
-
-                            lobjScript.ExchangeId = pintExchangeId
-                            lobjScript.MarketId = pintMarketId
-                            ReadContractExtras(lobjScript, lobjRdr, lobjMyContractFieldInfoName)
+                            FillContract(lobjScript, lobjRdr, lobjMyContractFieldInfoName, pintExchangeId, pintMarketId)
                             lobjScripts.Add(lobjScript)
                         Loop
                     End If
@@ -1667,41 +1400,16 @@ Namespace UtilitiesHelper
         ''' Equity security for a ZALVITRO scrip code. The result always carries the ZALVITRO exchange id.
         ''' </summary>
         Public Function GetSecurityWithZalvitroScripCode(ByVal pstrZalvitroScripCode As String) As SecurityBase
-            Dim lobjSecurity As SecurityBase = Nothing
-            Dim lobjCmd As SQLiteCommand
-            Dim lobjRdr As SQLiteDataReader = Nothing
-            ' A Nothing code throws NullReferenceException here, before the Try.
+            ' A Nothing code throws NullReferenceException here.
             If pstrZalvitroScripCode.Trim.Length <= 0 Then
-                Return lobjSecurity
+                Return Nothing
             End If
             ' The code is concatenated into the query text, so only strings that IsNumeric accepts
             ' get that far.
             If Not IsNumeric(pstrZalvitroScripCode) Then
-                Return lobjSecurity
+                Return Nothing
             End If
-            SyncLock mobjSharedObj
-                Try
-                    If ConnectMasters() Then
-                        Dim strSqlQuery As String = "SELECT * FROM Securities WHERE " + SearchConstants.PARAMSCRIPTCODE + " = " + pstrZalvitroScripCode
-                        lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
-                        lobjCmd.CommandType = CommandType.Text
-                        lobjCmd.CommandText = strSqlQuery
-
-                        lobjRdr = lobjCmd.ExecuteReader()
-                        If lobjRdr.Read Then
-                            lobjSecurity = ReadSecurity(lobjRdr, EX_ZALVITRO_VALUE)
-                        End If
-                    End If
-                Catch ex As Exception
-                Finally
-                    If Not lobjRdr Is Nothing Then
-                        lobjRdr.Close()
-                        lobjRdr = Nothing
-                    End If
-                    lobjCmd = Nothing
-                End Try
-            End SyncLock
-            Return lobjSecurity
+            Return ReadFirstSecurity("SELECT * FROM Securities WHERE " + SearchConstants.PARAMSCRIPTCODE + " = " + pstrZalvitroScripCode, EX_ZALVITRO_VALUE)
         End Function
 
         ''' <summary>
@@ -1709,37 +1417,10 @@ Namespace UtilitiesHelper
         ''' code is not -1, or Nothing when there is none.
         ''' </summary>
         Public Function GetZalvitroScripCodeForSymbol(ByVal pstrSymbol As String) As SecurityBase
-            Dim lobjSecurity As SecurityBase = Nothing
-            Dim lobjCmd As SQLiteCommand
-            Dim lobjRdr As SQLiteDataReader = Nothing
             If pstrSymbol Is Nothing OrElse pstrSymbol.Trim.Length <= 0 Then
-                Return lobjSecurity
+                Return Nothing
             End If
-
-            SyncLock mobjSharedObj
-                Try
-                    If ConnectMasters() Then
-                        Dim strSqlQuery As String = "SELECT * FROM Securities WHERE BSCScripCode <>-1 and  SCSymbol   = @Symbol"
-                        lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
-                        lobjCmd.CommandType = CommandType.Text
-                        lobjCmd.CommandText = strSqlQuery
-                        AddParameter(lobjCmd, "@Symbol", pstrSymbol)
-
-                        lobjRdr = lobjCmd.ExecuteReader()
-                        If lobjRdr.Read Then
-                            lobjSecurity = ReadSecurity(lobjRdr, EX_ZALVITRO_VALUE)
-                        End If
-                    End If
-                Catch ex As Exception
-                Finally
-                    If Not lobjRdr Is Nothing Then
-                        lobjRdr.Close()
-                        lobjRdr = Nothing
-                    End If
-                    lobjCmd = Nothing
-                End Try
-            End SyncLock
-            Return lobjSecurity
+            Return ReadFirstSecurity("SELECT * FROM Securities WHERE BSCScripCode <>-1 and  SCSymbol   = @Symbol", EX_ZALVITRO_VALUE, "@Symbol", pstrSymbol)
         End Function
         ''' <summary>
         ''' All positive ZALVITRO scrip codes in ascending numeric order, converted to strings. Returns
@@ -1868,39 +1549,18 @@ Namespace UtilitiesHelper
 
 #Region " Common Functions for Script Buisness Object "
         ''' <summary>
-        ''' Formats an expiry with StockConstants.EXPIRY_DATE_FORMAT. CDate parses with the current
-        ''' culture, and text it cannot parse is returned unchanged.
+        ''' Formats an expiry with StockConstants.EXPIRY_DATE_FORMAT, as UtilityScritSql does; text
+        ''' it cannot parse is returned unchanged.
         ''' </summary>
         Public Shared Function GetFormatedExpiryDate(ByVal pstrExpiryDate As String) As String
-            Dim lstrFormatedExpDate As String
-            Dim lobjExpDate As Date
-            Try
-                lobjExpDate = CDate(pstrExpiryDate)
-                lstrFormatedExpDate = Format(lobjExpDate, StockConstants.EXPIRY_DATE_FORMAT)
-                Return lstrFormatedExpDate
-            Catch ex As Exception
-                Return pstrExpiryDate
-            End Try
-
+            Return UtilityScritSql.GetFormatedExpiryDate(pstrExpiryDate)
         End Function
         ''' <summary>
-        ''' Turns a displayed strike into the stored form: times 10000 for the currency market,
-        ''' times 100 otherwise. For example, "12.5" gives "1250", and on currency "82.25" gives
-        ''' "822500". "" and "-1" pass through unchanged, and non-numeric text makes CDbl throw.
+        ''' Turns a displayed strike into the stored form (times 10000 for the currency market,
+        ''' times 100 otherwise), as UtilityScritSql does.
         ''' </summary>
         Public Shared Function GetActualStrikePrice(ByVal pstrDisplayStrikePrice As String, ByVal pintMarket As Integer) As String
-            Dim lstrStrikePrice As String = pstrDisplayStrikePrice
-            Select Case lstrStrikePrice
-                Case Is = ""
-                Case Is = "-1"
-                Case Else
-                    If ((pintMarket = SELRANEX_CURRENCY_VALUE)) Then
-                        lstrStrikePrice = CStr(CDbl(pstrDisplayStrikePrice) * 10000)
-                    Else
-                        lstrStrikePrice = CStr(CDbl(pstrDisplayStrikePrice) * 100)
-                    End If
-            End Select
-            Return lstrStrikePrice
+            Return UtilityScritSql.GetActualStrikePrice(pstrDisplayStrikePrice, pintMarket)
         End Function
 #End Region
 
@@ -2020,33 +1680,7 @@ Namespace UtilitiesHelper
         ''' Same lookup as getDisplayName; GetSecuritiesDetail uses the result as a column name.
         ''' </summary>
         Public Function getColumnName(ByVal pintSFSCRID As Short) As String
-            SyncLock mobjSharedObj
-                Dim lobjCmd As SQLiteCommand
-                Dim lobjRdr As SQLiteDataReader = Nothing
-                Dim lstrQry As String
-                Try
-                    ConnectMasters()
-                    lstrQry = "SELECT " + ScreenFieldBean.f_Name + " FROM ScreenFields WHERE " + ScreenFieldBean.f_Id + " = " + pintSFSCRID.ToString
-                    lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
-                    lobjCmd.CommandType = CommandType.Text
-                    lobjCmd.CommandText = lstrQry
-                    lobjRdr = lobjCmd.ExecuteReader()
-                    If lobjRdr.Read Then
-                        Return lobjRdr(0).ToString
-                    Else
-                        Throw New System.Exception("NO " + ScreenFieldBean.f_Name + " Found in Securities Table where " + ScreenFieldBean.f_Id + " = " & pintSFSCRID.ToString())
-                    End If
-                Catch ex As Exception
-                    Throw New System.Exception("Error While Finding sfname in ScreenFields Table ", ex)
-                Finally
-                    If Not lobjRdr Is Nothing Then
-                        lobjRdr.Close()
-                        lobjRdr = Nothing
-                    End If
-                    lobjCmd = Nothing
-                End Try
-
-            End SyncLock
+            Return getDisplayName(pintSFSCRID)
         End Function
 #End Region
 
@@ -2056,11 +1690,27 @@ Namespace UtilitiesHelper
         ''' Returns an empty array when nothing matches and Nothing on error.
         ''' </summary>
         Public Function GetStrikePrices(ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pobjMarketId As Object = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
+            Return GetContractColumnValues(True, pintExchangeId, pstrSymbol, pstrInstrumentName, plngExpiryDate, pobjMarketId, pblnSearchByName)
+        End Function
+        ''' <summary>
+        ''' Distinct option types for a symbol and instrument, ascending. The expiry filter applies
+        ''' only when plngExpiryDate is above 0. Returns an empty array when nothing matches and
+        ''' Nothing on error.
+        ''' </summary>
+        Public Function GetOptionTypes(ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pobjMarketId As Object = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
+            Return GetContractColumnValues(False, pintExchangeId, pstrSymbol, pstrInstrumentName, plngExpiryDate, pobjMarketId, pblnSearchByName)
+        End Function
+        ''' <summary>
+        ''' The distinct strike prices (pblnStrikes) or option types of GetStrikePrices and
+        ''' GetOptionTypes, ordered by that column.
+        ''' </summary>
+        Private Function GetContractColumnValues(ByVal pblnStrikes As Boolean, ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, ByVal pstrInstrumentName As String, ByVal plngExpiryDate As Long, ByVal pobjMarketId As Object, ByVal pblnSearchByName As Boolean) As String()
             ' The market comes as a number or as its text.
             Dim pstrMarketId As String = If(pobjMarketId Is Nothing, "", CStr(pobjMarketId))
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
             Dim lstrQry As String
+            Dim lstrColumn As String
             Dim lstrResult As String() = Nothing
             Dim objArray As ArrayList
             Dim objMyContractFieldInfoName As MyContractFieldName
@@ -2076,11 +1726,12 @@ Namespace UtilitiesHelper
                         objMyContractFieldInfoName = _
                                     mobjMyContractFieldController.GetMyContractFieldNames(CInt(pintExchangeId), CInt(pstrMarketId))
 
-                        ' This division reverses GetActualStrikePrice for non-currency markets. It
-                        ' divides by 100.0, so an integer column keeps the remainder (1250 gives
-                        ' 12.5) and a future's -1 stays below zero (-0.01), which the selectors
-                        ' show as no strike.
-                        lstrQry = "SELECT DISTINCT ( " + objMyContractFieldInfoName.StrikePrice + " / 100.0 ) FROM " + objMyContractFieldInfoName.TableName
+                        ' The strikes' division reverses GetActualStrikePrice for non-currency
+                        ' markets. It divides by 100.0, so an integer column keeps the remainder
+                        ' (1250 gives 12.5) and a future's -1 stays below zero (-0.01), which the
+                        ' selectors show as no strike.
+                        lstrColumn = If(pblnStrikes, objMyContractFieldInfoName.StrikePrice, objMyContractFieldInfoName.OptionType)
+                        lstrQry = "SELECT DISTINCT ( " + lstrColumn + If(pblnStrikes, " / 100.0", "") + " ) FROM " + objMyContractFieldInfoName.TableName
                         lstrQry = lstrQry & " WHERE 1 = 1 "
                         ' A blank instrument (the option chain asks so) takes every instrument.
                         If If(pstrInstrumentName, "").Trim.Length > 0 Then
@@ -2094,73 +1745,9 @@ Namespace UtilitiesHelper
                             lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.ExpiryDate & " = " & plngExpiryDate
                         End If
 
-                        lstrQry = lstrQry & " ORDER BY " & objMyContractFieldInfoName.StrikePrice & " ASC "
+                        lstrQry = lstrQry & " ORDER BY " & lstrColumn & " ASC "
 
 
-                        If lstrQry.Trim.Length > 0 Then
-                            lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
-                            lobjCmd.CommandType = System.Data.CommandType.Text
-                            lobjCmd.CommandText = lstrQry
-                            AddParameter(lobjCmd, "@InstrumentName", If(pstrInstrumentName, ""))
-                            AddParameter(lobjCmd, "@Symbol", If(pstrSymbol, ""))
-
-                            lobjRdr = lobjCmd.ExecuteReader()
-                            objArray = New ArrayList
-                            Do While (lobjRdr.Read)
-                                objArray.Add(CType(lobjRdr(0), String))
-                            Loop
-                            lstrResult = CType(objArray.ToArray(GetType(String)), String())
-                        End If
-                    End If
-                    Return lstrResult
-                Catch ex As Exception
-                Finally
-                    If Not lobjRdr Is Nothing Then
-                        lobjRdr.Close()
-                        lobjRdr = Nothing
-                    End If
-                    lobjCmd = Nothing
-                End Try
-                Return Nothing
-            End SyncLock
-        End Function
-        ''' <summary>
-        ''' Distinct option types for a symbol and instrument, ascending. The expiry filter applies
-        ''' only when plngExpiryDate is above 0. Returns an empty array when nothing matches and
-        ''' Nothing on error.
-        ''' </summary>
-        Public Function GetOptionTypes(ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pobjMarketId As Object = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
-            ' The market comes as a number or as its text.
-            Dim pstrMarketId As String = If(pobjMarketId Is Nothing, "", CStr(pobjMarketId))
-            Dim lobjCmd As SQLiteCommand
-            Dim lobjRdr As SQLiteDataReader = Nothing
-            Dim lstrResult As String() = Nothing
-            Dim lstrQry As String
-            Dim objArray As ArrayList
-            Dim objMyContractFieldInfoName As MyContractFieldName
-            SyncLock mobjSharedObj
-                Try
-                    If (pstrMarketId Is Nothing OrElse pstrMarketId.Trim().Length = 0) Then
-                        pstrMarketId = "-1"
-                    End If
-
-                    If ConnectMasters() Then
-                        objMyContractFieldInfoName = _
-                                    mobjMyContractFieldController.GetMyContractFieldNames(CInt(pintExchangeId), CInt(pstrMarketId))
-
-                        lstrQry = "SELECT DISTINCT ( " + objMyContractFieldInfoName.OptionType + " ) FROM " + objMyContractFieldInfoName.TableName
-                        lstrQry = lstrQry & " WHERE 1 = 1 "
-                        ' A blank instrument (the option chain asks so) takes every instrument.
-                        If If(pstrInstrumentName, "").Trim.Length > 0 Then
-                            lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.InstrumentName & " = @InstrumentName "
-                        End If
-                        lstrQry = lstrQry & " AND " & If(pblnSearchByName, objMyContractFieldInfoName.Name, objMyContractFieldInfoName.Symbol) & " = @Symbol "
-
-                        If plngExpiryDate > 0 Then
-                            lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.ExpiryDate & " = " & plngExpiryDate
-                        End If
-
-                        lstrQry = lstrQry & " ORDER BY " & objMyContractFieldInfoName.OptionType & " ASC "
                         If lstrQry.Trim.Length > 0 Then
                             lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
                             lobjCmd.CommandType = System.Data.CommandType.Text
@@ -2195,6 +1782,78 @@ Namespace UtilitiesHelper
             lobjParameter.ParameterName = pstrName
             lobjParameter.Value = If(pobjValue, DBNull.Value)
             pobjCommand.Parameters.Add(lobjParameter)
+        End Sub
+
+        ''' <summary>
+        ''' The command that finds contracts by instrument, symbol (matched against the mapped Name
+        ''' column with pblnSymbolIsName), expiry, strike and option type. A blank strike is
+        ''' searched as -1, so it matches rows that store -1 as their strike. "XX" or a blank option
+        ''' type matches rows holding either 'XX' or an empty value. Nothing is sent as "" through
+        ''' @OptionType and matches empty values only; @OptionType is always added.
+        ''' </summary>
+        Private Function ContractCommand(ByVal pobjMap As MyContractFieldName, ByVal pblnSymbolIsName As Boolean, ByVal pstrSymbol As String, ByVal pstrInstrumentName As String, _
+                                         ByVal pstrExpiryDate As String, ByVal pstrStrikePrice As String, ByVal pstrOptionType As String) As SQLiteCommand
+            Dim lstrQry As New StringBuilder()
+            If (pstrStrikePrice.Trim = "") Then
+                pstrStrikePrice = CStr(-1)
+            End If
+            lstrQry.Append("SELECT * FROM " + pobjMap.TableName + " WHERE ")
+            lstrQry.Append(pobjMap.InstrumentName + " = @InstrumentName AND ")
+            lstrQry.Append(If(pblnSymbolIsName, pobjMap.Name, pobjMap.Symbol) + " = @Symbol AND ")
+            lstrQry.Append(pobjMap.ExpiryDate & " = @ExpiryDate AND ")
+            lstrQry.Append(pobjMap.StrikePrice & " = @StrikePrice AND ")
+            If Not pstrOptionType Is Nothing AndAlso ((pstrOptionType.Trim.ToUpper = "XX") OrElse (pstrOptionType.Trim.Length = 0)) Then
+                lstrQry.Append("( " & pobjMap.OptionType & " = 'XX' OR " & pobjMap.OptionType & "='')")
+            Else
+                lstrQry.Append(pobjMap.OptionType & " = @OptionType ")
+            End If
+            Dim lobjCmd As SQLiteCommand = mobjSQLLiteMastersCon.CreateCommand()
+            lobjCmd.CommandType = CommandType.Text
+            lobjCmd.CommandText = lstrQry.ToString()
+            AddParameter(lobjCmd, "@InstrumentName", If(pstrInstrumentName, ""))
+            AddParameter(lobjCmd, "@Symbol", If(pstrSymbol, ""))
+            AddParameter(lobjCmd, "@ExpiryDate", If(pstrExpiryDate, ""))
+            AddParameter(lobjCmd, "@StrikePrice", pstrStrikePrice)
+            AddParameter(lobjCmd, "@OptionType", If(pstrOptionType, ""))
+            Return lobjCmd
+        End Function
+
+        ''' <summary>
+        ''' Fills a contract from the current row of its mapped table. A blank or "0" Name mapping
+        ''' means the table has no separate name column, and the symbol is used as the name; a
+        ''' blank or "0" PQFactor or TradingUnit mapping leaves that value unset. With pblnById (the
+        ''' lookup by id) a "0" TradingUnit mapping or a DB null value gives TradingUnit "0"; OrElse
+        ''' stops before the reader is indexed, so a "0" mapping never reads a column of that name.
+        ''' </summary>
+        Private Sub FillContract(ByVal pobjScript As ContractBase, ByVal pobjRdr As SQLiteDataReader, ByVal pobjMap As MyContractFieldName, _
+                                 ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer, Optional ByVal pblnById As Boolean = False)
+            pobjScript.Id = CType(pobjRdr(pobjMap.Id), Long)
+            pobjScript.Token = CType(pobjRdr(pobjMap.Token), Long)
+            pobjScript.InstrumentName = CType(pobjRdr(pobjMap.InstrumentName), String)
+            pobjScript.Symbol = CType(pobjRdr(pobjMap.Symbol), String)
+            pobjScript.ExpiryDate = CType(pobjRdr(pobjMap.ExpiryDate), Long)
+            pobjScript.StrikePrice = CType(pobjRdr(pobjMap.StrikePrice), Double)
+            pobjScript.OptionType = CType(pobjRdr(pobjMap.OptionType), String)
+            pobjScript.DisplayExpiryDate = GetFormatedExpiryDate(CType(pobjRdr(pobjMap.DisplayExpiryDate), String))
+            ' The board lot goes through GetStringValue before the conversion to Long.
+            pobjScript.BoardLotQuantity = CType(LocalDbUtility.GetStringValue(pobjRdr(pobjMap.BoardLotQuantity)), Long)
+            pobjScript.TickSize = CType(pobjRdr(pobjMap.TickSize), Long)
+            If (pobjMap.Name.Trim.Length > 0) AndAlso (pobjMap.Name.Trim <> "0") Then
+                pobjScript.Name = LocalDbUtility.GetStringValue(pobjRdr(pobjMap.Name))
+            Else
+                pobjScript.Name = CType(pobjRdr(pobjMap.Symbol), String)
+            End If
+            If (pobjMap.PQFactor.Trim.Length > 0) AndAlso (pobjMap.PQFactor <> "0") Then
+                pobjScript.PQFactor = LocalDbUtility.GetStringValue(pobjRdr(pobjMap.PQFactor))
+            End If
+            If pblnById AndAlso (pobjMap.TradingUnit.Trim = "0" OrElse pobjRdr(pobjMap.TradingUnit) Is DBNull.Value) Then
+                pobjScript.TradingUnit = CStr(0)
+            ElseIf (pobjMap.TradingUnit.Trim.Length > 0) AndAlso (pobjMap.TradingUnit <> "0") Then
+                pobjScript.TradingUnit = If(pblnById, CType(pobjRdr(pobjMap.TradingUnit), String), LocalDbUtility.GetStringValue(pobjRdr(pobjMap.TradingUnit)))
+            End If
+            pobjScript.ExchangeId = pintExchangeId
+            pobjScript.MarketId = pintMarketId
+            ReadContractExtras(pobjScript, pobjRdr, pobjMap)
         End Sub
 
         ''' <summary>
