@@ -59,16 +59,7 @@ Partial Public Class frmListOrders
             ReDim mstrUnsentOrdersNameParameters(3)
             ReDim mstrUnsentOrdersValueParameters(3)
             ReDim mstrFilterParam(7)
-            mStrBookType = New String(,) {{"-1", "All"}, {"1", "Normal"}, {"7", "Auction"}}
-            mStrStatus = New String(,) {{"-1", "All"}, {"5", "Pending"}}
-            For lintRow As Integer = 0 To mStrBookType.GetUpperBound(0)
-                cboBookType.Items.Add(mStrBookType(lintRow, 1))
-            Next
-            cboBookType.SelectedIndex = 0
-            For lintRow As Integer = 0 To mStrStatus.GetUpperBound(0)
-                cboStatus.Items.Add(mStrStatus(lintRow, 1))
-            Next
-            cboStatus.SelectedIndex = 1
+            FillOrderBookLists(cboBookType, cboStatus, mStrBookType, mStrStatus)
 
             ctlSearchControl.LoginDetails = gobjUtilityLoginDetails
             modMDI.FillSearchControlDefaults(ctlSearchControl)
@@ -160,23 +151,7 @@ Partial Public Class frmListOrders
     End Property
 
     Public Sub showCombinedBook(ByVal pblnvalue As Boolean)
-        ShowBookPanels(pblnvalue)
-    End Sub
-
-    ''' <summary>
-    ''' True shows the trade panel under the orders with the splitter between them; False gives the
-    ''' whole window to the orders.
-    ''' </summary>
-    Private Sub ShowBookPanels(ByVal pblnValue As Boolean)
-        If pblnValue = True Then
-            pnlOrder.Dock = DockStyle.Top
-            SplitterDtls.Visible = True
-            pnlSeperator.Visible = True : pnlTrade.Visible = True
-        Else
-            SplitterDtls.Visible = False
-            pnlSeperator.Visible = False : pnlTrade.Visible = False
-            pnlOrder.Dock = DockStyle.Fill
-        End If
+        ShowOrderBookPanels(pblnvalue, pnlOrder, SplitterDtls, pnlSeperator, pnlTrade)
     End Sub
 
     Public Sub ListOrder(Optional ByVal pblnGetValuesFromControl As Boolean = True, Optional ByVal pblnSetPrefix As Boolean = True, Optional ByVal pstrOrdNum As String = "", Optional ByVal pstrUsId As String = "", Optional ByVal pstrExch As String = "", Optional ByVal pstrToken As String = "", Optional ByVal pstrTrdNum As String = "", Optional ByVal pstrOrdTrnsCd As String = "", Optional ByVal pobjRecordHelper As RecordHelper = Nothing)
@@ -210,41 +185,18 @@ Partial Public Class frmListOrders
     End Sub
 
     ''' <summary>
-    ''' Sends the request on a worker thread. "" lists orders (or trades); the replies to "CANCELALL",
-    ''' "RELEASEALL" and "CANCELUNSEND" go through AsynchronousCancellALL, which relists the orders on
-    ''' success. Anything else sends nothing and returns False.
+    ''' Sends the request on a worker thread (OrderBookListing.SendOrderBookRequest). "" lists orders
+    ''' (or trades); AsynchronousCancellALL, which takes the replies to "CANCELALL", "RELEASEALL" and
+    ''' "CANCELUNSEND", relists the orders on success. Anything else sends nothing and returns False.
     ''' </summary>
     Private Function GetDataByCallingServlet(ByVal pstrServletName As String, ByVal pstrParameterNames() As String, ByVal pstrParameterValues() As String, _
                                              ByVal pblnCalled_For_Trade As Boolean, Optional ByVal pstrCancelledFrom As String = "", Optional ByVal pstrOrderNumber As String = "") As Boolean
         Try
-            Dim lobjCallBackDelg As [Delegate] = Nothing
-            Dim lblnAutoRefresh As Boolean = False
-            Dim lblnSend As Boolean = True
             EnabledDisable(False)
-
-            Select Case pstrCancelledFrom
-                Case ""
-                    If pblnCalled_For_Trade = False Then
-                        lobjCallBackDelg = New HTTPRequestHelper.HTTPHelper.ResponseReturnedForOrder(AddressOf RefreshForm)
-                        lblnAutoRefresh = True
-                    Else
-                        lobjCallBackDelg = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshTradeBook)
-                    End If
-                Case "CANCELALL", "RELEASEALL", "CANCELUNSEND"
-                    lobjCallBackDelg = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf AsynchronousCancellALL)
-                Case Else
-                    lblnSend = False
-            End Select
-
-            If lblnSend Then
-                If pstrCancelledFrom = "CANCELALL" AndAlso gblnSendOrderOverInteractiveIP Then
-                    GetDataFromInteractiveServer(pstrServletName, pstrParameterNames, pstrParameterValues, False, lobjCallBackDelg, lblnAutoRefresh, pstrOrderNumber)
-                Else
-                    GetDataFromServer(pstrServletName, pstrParameterNames, pstrParameterValues, False, lobjCallBackDelg, lblnAutoRefresh, pstrOrderNumber)
-                End If
-            End If
+            Dim lobjCallBackDelg As [Delegate] = SendOrderBookRequest(pstrServletName, pstrParameterNames, pstrParameterValues, pblnCalled_For_Trade, pstrCancelledFrom, pstrOrderNumber, _
+                                                                      AddressOf RefreshForm, AddressOf RefreshTradeBook, AddressOf AsynchronousCancellALL)
             If lobjCallBackDelg Is Nothing Then EnabledDisable(True)
-            Return lblnSend
+            Return lobjCallBackDelg IsNot Nothing
         Catch ex As Exception
             EnabledDisable(True)
             Logger.WriteLog("frmListOrders GetDataByCallingServlet Exception " & ex.Message)
@@ -253,8 +205,8 @@ Partial Public Class frmListOrders
     End Function
 
     ''' <summary>
-    ''' Loads an order list reply. A positive status in field (0,0) shows the message in field (0,1)
-    ''' and empties the list. The text after the last "~" carries the totals.
+    ''' Loads an order list reply (OrderBookListing.ReadOrderListReply). A positive status shows the
+    ''' reply's message and empties the list.
     ''' </summary>
     Public Sub RefreshForm(ByVal pstrResult As String, ByVal pstrOrdNumber As String)
         If mblnLoadComplete = False Then Exit Sub
@@ -265,27 +217,10 @@ Partial Public Class frmListOrders
         SyncLock Me
             Dim lobjDumpVariable As RecordHelper = Nothing
             Try
-                If pstrResult.LastIndexOf("~") > 0 Then
-                    lobjDumpVariable = New RecordHelper(pstrResult.Substring(0, pstrResult.LastIndexOf("~")))
-                Else
-                    lobjDumpVariable = New RecordHelper(pstrResult)
-                End If
-                If CInt(lobjDumpVariable.getField(0, 0)) > 0 Then
+                If Not ReadOrderListReply(pstrResult, lobjDumpVariable, mlngTotalQty, mlngTotalPendingQty, mdmlTotalOrderValue) Then
                     MessageBox_Show(Me, lobjDumpVariable.getField(0, 1), gstrMyTitle, Me.Text, MessageBoxIcon.Warning)
                     ClearList(lobjDumpVariable)
                 Else
-                    lobjDumpVariable.setField(0, 4, CStr(-1))
-                    If lobjDumpVariable.records.Length > 5 Then
-                        Try
-                            Dim lobjExtraRecordHelper As New RecordHelper("~" & pstrResult.Substring(pstrResult.LastIndexOf("~"), (pstrResult.Length - pstrResult.LastIndexOf("~"))) & "~~~")
-                            lobjExtraRecordHelper.records(1) = lobjDumpVariable.getRecord(1)
-                            lobjExtraRecordHelper.records(Constants.LEVEL_5) = lobjExtraRecordHelper.records(Constants.LEVEL_2)
-                            mlngTotalQty = IIf(lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Qty", 1) = "", 0, lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Qty", 1))
-                            mlngTotalPendingQty = IIf(lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Pending Qty", 1) = "", 0, lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Pending Qty", 1))
-                            mdmlTotalOrderValue = IIf(lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Value", 1) = "", 0, lobjExtraRecordHelper.getFieldByName(Constants.LEVEL_5, "Value", 1))
-                        Catch ex As Exception
-                        End Try
-                    End If
                     ctlInheritedList.SetMessageForOrderBook(lobjDumpVariable, glstRemarksColl, "")
                     mblnFocusOnOrdList = True
                 End If
