@@ -9,7 +9,7 @@ Public Class ScreenCloseTests
         Dim lobjTimer As New Timer() With {.Interval = 100}
         AddHandler lobjTimer.Tick, Sub()
                                        For Each lfrmOpen As Form In Application.OpenForms
-                                           If lfrmOpen.Visible AndAlso lfrmOpen.Modal Then lfrmOpen.Close() : Return
+                                           If lfrmOpen.Visible AndAlso lfrmOpen.Modal AndAlso (lfrmOpen.GetType.Name = "frmMyMessage" OrElse lfrmOpen.GetType.Name = "MessageBoxForm") Then lfrmOpen.Close() : Return
                                        Next
                                    End Sub
         lobjTimer.Start()
@@ -36,8 +36,8 @@ Public Class ScreenCloseTests
             Assert.False(lfrmMain.IsDisposed)
             Assert.True(lfrmMain.Visible)
         Finally
-            lfrmMain.Close()
             lobjTimer.Dispose()
+            StartTests.CloseMainWindow(lfrmMain)
         End Try
     End Sub
 

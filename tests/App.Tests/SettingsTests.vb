@@ -55,7 +55,7 @@ Public Class SettingsTests
             Assert.NotNull(Array.Find(lfrmMain.MdiChildren, Function(f) TypeOf f Is frmListActivityLog))
             Assert.False(lfrmMain.CallKeyMappedFunction(New KeyEventArgs(Keys.F11)))
         Finally
-            RunClosingDialogs(Sub() lfrmMain.Close())
+            StartTests.CloseMainWindow(lfrmMain)
             If lblnCopied Then File.Delete(lstrTemplate)
         End Try
     End Sub

@@ -102,6 +102,20 @@ Public Class StartTests
         End Try
     End Function
 
+    ''' <summary>
+    ''' Closes the main window once no message box holds it disabled (a box that a late reply raises on another
+    ''' thread does), answering those that open while the session's threads end, and disposes it.
+    ''' </summary>
+    Friend Shared Sub CloseMainWindow(ByVal pfrmMain As frmMDI)
+        Dim lstrText As String = Nothing
+        RunAnsweringDialog(Function()
+                               WaitFor(Function() pfrmMain.Enabled, 10000)
+                               pfrmMain.Close()
+                               Return WaitFor(Function() False, 500)
+                           End Function, lstrText)
+        pfrmMain.Dispose()
+    End Sub
+
     Private Shared Function FindButton(ByVal pobjParent As Control) As Button
         For Each lobjControl As Control In pobjParent.Controls
             If TypeOf lobjControl Is Button Then Return CType(lobjControl, Button)
@@ -165,17 +179,14 @@ Public Class StartTests
             ' The broadcast socket is up and its time message reaches the status bar.
             Assert.True(WaitFor(Function() lfrmMain.sbpConnection.Text = "Connected" AndAlso lfrmMain.sbpTime.Text <> "", 15000), lfrmMain.sbpConnection.Text)
         Finally
-            RunAnsweringDialog(Function()
-                                   lfrmMain.Close()
-                                   Return True
-                               End Function, lstrMessage)
+            CloseMainWindow(lfrmMain)
         End Try
         ' Closing the window ends the session's threads.
         Assert.Null(modMDI.gobjHBThread)
         Assert.Null(modMDI.gobjReceiveSocket)
     End Sub
 
-    <Fact(Skip:="Passes alone; after an earlier session in the same process the refused login's message is not answered and the run hangs (open in issue 14)")>
+    <Fact>
     Public Sub WrongPasswordIsRefusedWithTheServersMessage()
         Dim lstrMessage As String = Nothing
         Assert.False(LoginAs("trader1", "wrong", lstrMessage))
@@ -204,10 +215,7 @@ Public Class StartTests
             Assert.Same(lfrmMain, lfrmChild.MdiParent)
             Assert.True(lfrmChild.Visible)
         Finally
-            RunAnsweringDialog(Function()
-                                   lfrmMain.Close()
-                                   Return True
-                               End Function, lstrMessage)
+            CloseMainWindow(lfrmMain)
         End Try
     End Sub
 
