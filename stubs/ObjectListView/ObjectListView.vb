@@ -283,6 +283,22 @@ Namespace FasTradeListview
             Next
         End Sub
 
+        ''' <summary>An owner-drawn list (OwnerDraw) draws its headers, rows and cells the plain way, as the library's own renderers would.</summary>
+        Protected Overrides Sub OnDrawColumnHeader(ByVal e As DrawListViewColumnHeaderEventArgs)
+            e.DrawDefault = True
+            MyBase.OnDrawColumnHeader(e)
+        End Sub
+
+        Protected Overrides Sub OnDrawItem(ByVal e As DrawListViewItemEventArgs)
+            e.DrawDefault = True
+            MyBase.OnDrawItem(e)
+        End Sub
+
+        Protected Overrides Sub OnDrawSubItem(ByVal e As DrawListViewSubItemEventArgs)
+            e.DrawDefault = True
+            MyBase.OnDrawSubItem(e)
+        End Sub
+
         Private Function CellText(ByVal index As Integer, ByVal column As Integer) As String
             Dim col = TryCast(Columns(column), OLVColumn)
             If col Is Nothing Then Return ""
