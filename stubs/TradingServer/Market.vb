@@ -229,7 +229,7 @@ Namespace TradingServer
 
         Public Function ListOrders(ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Return Reply.List("", OrderColumns, Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId), True)
+                Return Reply.List("", OrderColumns, Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId), True, Screens.HiddenColumns(Constants.ScreenConstants.SCREEN_LIST_ORDER, pobjSession.UserId))
             End SyncLock
         End Function
 
@@ -240,7 +240,7 @@ Namespace TradingServer
 
         Public Function ListTrades(ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Return Reply.List("", TradeColumns, Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId), True)
+                Return Reply.List("", TradeColumns, Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId), True, Screens.HiddenColumns(Constants.ScreenConstants.SCREEN_LIST_TRADES, pobjSession.UserId))
             End SyncLock
         End Function
 
@@ -490,6 +490,8 @@ Namespace TradingServer
                 Case "listarbitragemarketwatch" : Return MarketWatches.List(lobjParams, lobjSession)
                 Case "addarbitragemarketwatchtokens" : Return MarketWatches.AddTokens(lobjParams, lobjSession)
                 Case "deletearbitragemarketwatchtokens" : Return MarketWatches.DeleteTokens(lobjParams)
+                Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
+                Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

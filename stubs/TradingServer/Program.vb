@@ -116,6 +116,7 @@ Namespace TradingServer
             Users.Load(Path.Combine(DataFolder, "users.txt"))
             MarketWatches.Load(DataFolder)
             Masters.Build(FilesFolder)
+            Screens.Load(DataFolder)
             Screens.Build(FilesFolder)
 
             If SocketPort = 0 Then SocketPort = CInt(Setting("SOCKET_PORT", "0"))

@@ -20,8 +20,9 @@ Namespace TradingServer
         End Function
 
         ''' <summary>A list reply; with pblnTotalsRow the header carries a fifth field, the index of the totals row (blank: none), as the books read it,
-        ''' and the reply ends with the totals record the books cut off before listing (blank: the stand-in keeps no totals).</summary>
-        Public Function List(ByVal pstrMessage As String, ByVal pobjColumns As IList(Of String), ByVal pobjRows As IEnumerable(Of Dictionary(Of String, String)), Optional ByVal pblnTotalsRow As Boolean = False) As String
+        ''' and the reply ends with the totals record the books cut off before listing (blank: the stand-in keeps no totals).
+        ''' Columns named in pobjHidden (the user's column choice, Screens.HiddenColumns) go as hidden ("H") at width 0.</summary>
+        Public Function List(ByVal pstrMessage As String, ByVal pobjColumns As IList(Of String), ByVal pobjRows As IEnumerable(Of Dictionary(Of String, String)), Optional ByVal pblnTotalsRow As Boolean = False, Optional ByVal pobjHidden As ICollection(Of String) = Nothing) As String
             Dim lobjRows As New List(Of String)
             For Each lobjRow As Dictionary(Of String, String) In pobjRows
                 Dim lobjFields As New List(Of String)
@@ -38,8 +39,9 @@ Namespace TradingServer
             Dim lobjNames As New List(Of String), lobjTypes As New List(Of String), lobjWidths As New List(Of String), lobjPositions As New List(Of String)
             For lintI As Integer = 0 To pobjColumns.Count - 1
                 lobjNames.Add(Clean(pobjColumns(lintI)))
-                lobjTypes.Add("SLAO")
-                lobjWidths.Add("80")
+                Dim lblnHidden As Boolean = pobjHidden IsNot Nothing AndAlso pobjHidden.Contains(pobjColumns(lintI))
+                lobjTypes.Add(If(lblnHidden, "HLAO", "SLAO"))
+                lobjWidths.Add(If(lblnHidden, "0", "80"))
                 lobjPositions.Add(CStr(lintI + 1))
             Next
             lobjText.Append("~").Append(String.Join("|", lobjNames)).Append("~").Append(String.Join("|", lobjTypes))
