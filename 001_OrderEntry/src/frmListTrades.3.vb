@@ -537,6 +537,11 @@ Partial Public Class frmListTrades
 
         ' Responses that arrive before the form has finished loading are dropped.
         If Not mblnLoadComplete Then Exit Sub
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New ResponseReturned(AddressOf RefreshForm), pstrResult)
+            Exit Sub
+        End If
 
 
         Logger.WriteLog("Inside TradeBook RefreshForm : " & DateTime.Now.ToString("hh:mm:ss fff"))

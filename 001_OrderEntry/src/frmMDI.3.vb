@@ -300,6 +300,9 @@ Partial Public Class frmMDI
         For Each lfrmChild As Form In ChildScreens()
             If TypeOf lfrmChild Is frmListActivityLog Then CType(lfrmChild, frmListActivityLog).RunTimeUpdate(New RecordSplitter.RecordHelper(pstrMessage))
             If lstrCode = MessageIdentifiers.MESSAGE_TRADE_STREAM AndAlso TypeOf lfrmChild Is frmAdminMarginSummary Then CType(lfrmChild, frmAdminMarginSummary).AutoRefresh(New RecordSplitter.RecordHelper(pstrMessage))
+            ' The trade book adds the streamed trade (trade no 8, order no 11) as a row; the order book lists afresh.
+            If lstrCode = MessageIdentifiers.MESSAGE_TRADE_STREAM AndAlso TypeOf lfrmChild Is frmListTrades Then CType(lfrmChild, frmListTrades).FindTrade(False, False, lobjRecord.getField(0, 8), "", "", "", lobjRecord.getField(0, 11), New RecordSplitter.RecordHelper(pstrMessage))
+            If TypeOf lfrmChild Is frmListOrders Then CType(lfrmChild, frmListOrders).ListOrder(False, False, lobjRecord.getField(0, 8), "", "", "", "", "", New RecordSplitter.RecordHelper(pstrMessage))
         Next
     End Sub
 

@@ -19,6 +19,9 @@ Namespace TradingServer
         Public ReadOnly Indices As New List(Of String())
         Public ReadOnly OrderColumns As String() = {"Id", "OrderNo", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "ExpiryDate", "StrikePrice", "OptionType", "BuySell", "Quantity", "Price", "TriggerPrice", "DisclosedQuantity", "FilledQuantity", "PendingQuantity", "Status", "UserId", "LoginId", "BackOfficeId", "OrderTime"}
         Public ReadOnly TradeColumns As String() = {"Id", "TradeNo", "OrderNo", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "ExpiryDate", "StrikePrice", "OptionType", "BuySell", "Quantity", "Price", "Value", "UserId", "LoginId", "BackOfficeId", "TradeTime", "TradeToDelivery"}
+        ''' <summary>The order and trade books' columns, named as the client's books look them up (frmListOrders, frmListTrades and their name-to-place maps).</summary>
+        Public ReadOnly OrderBookColumns As String() = {"OEID", "Ex. Order No", "Exch", "Market", "Segment", "Token", "Inst Type", "Symbol", "Series", "Expiry Dt", "Strike Price", "Option Type", "Buy/Sell", "Qty", "Pending Qty", "Disc Qty", "Price", "Trigger Price", "Value", "Status", "ClientId", "User/Admin", "Time"}
+        Public ReadOnly TradeBookColumns As String() = {"TRID", "Trd No.", "Ord. No", "Exch", "Market", "Segment", "Token", "Inst Type", "Symbol", "Series", "Expiry Dt", "Strike Price", "Option Type", "Buy/Sell", "Qty", "Price", "Value", "MarketLot", "ClientId", "User/Admin", "Time", "Intra/CNC", "Unique Identifier"}
         Public ReadOnly PositionColumns As String() = {"UserId", "LoginId", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "BuyQuantity", "BuyValue", "AvgBuyPrice", "SellQuantity", "SellValue", "AvgSellPrice", "NetQuantity", "LTP", "MTM", "TradeToDelivery"}
         Private mlngOrderNo As Long = 1000000
         Private mlngTradeNo As Long = 5000000
@@ -145,8 +148,8 @@ Namespace TradingServer
             Dim lobjTable As Table = Store.GetTable("order")
             For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
                 Dim lstrName As String = Params.Normal(lobjPair.Key)
-                If lstrName.Contains("order") OrElse lstrName = "id" Then
-                    Dim lobjRow As Dictionary(Of String, String) = lobjTable.Rows.Find(Function(r) r("OrderNo") = lobjPair.Value OrElse (lstrName = "id" AndAlso r("Id") = lobjPair.Value))
+                If lstrName.Contains("order") OrElse lstrName = "id" OrElse lstrName = "oeid" Then
+                    Dim lobjRow As Dictionary(Of String, String) = lobjTable.Rows.Find(Function(r) r("OrderNo") = lobjPair.Value OrElse ((lstrName = "id" OrElse lstrName = "oeid") AndAlso r("Id") = lobjPair.Value))
                     If lobjRow IsNot Nothing AndAlso lobjRow("UserId") = pobjSession.UserId Then Return lobjRow
                 End If
             Next
@@ -227,10 +230,50 @@ Namespace TradingServer
             Users.Notify(pobjOrder("UserId"), TradeMessage(lobjTrade))
         End Sub
 
-        Public Function ListOrders(ByVal pobjSession As Session) As String
+        ''' <summary>Whether a stored order or trade is one the book's search asks for: exchange and market ids, token, symbol (its start), side
+        ''' (1 buy, 2 sell), order number and, for orders, status 5 (pending: still open); a blank, "0" or "-1" asks for all.</summary>
+        Private Function InSearch(ByVal pobjRow As Dictionary(Of String, String), ByVal pobjParams As Params) As Boolean
+            Dim a As Func(Of String, String) = Function(n) If(pobjParams.Pairs.Find(Function(p) Params.Normal(p.Key) = n).Value, "").Trim
+            Dim all As Func(Of String, Boolean) = Function(n) a(n) = "" OrElse a(n) = "0" OrElse a(n) = "-1"
+            If Not all("exchange") AndAlso pobjRow("ExchangeId") <> a("exchange") Then Return False
+            If Not all("market") AndAlso pobjRow("MarketId") <> a("market") Then Return False
+            If Not all("token") AndAlso pobjRow("Token") <> a("token") Then Return False
+            If Not pobjRow("Symbol").StartsWith(a("symbol"), StringComparison.OrdinalIgnoreCase) Then Return False
+            If Not all("buysellindicator") AndAlso pobjRow("BuySell") <> Side(a("buysellindicator")) Then Return False
+            If a("ordernumber") <> "" AndAlso pobjRow("OrderNo") <> a("ordernumber") Then Return False
+            Return a("oestatus") <> "5" OrElse pobjRow("Status") = "OPEN"
+        End Function
+
+        Public Function ListOrders(ByVal pobjSession As Session, ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Return Reply.List("", OrderColumns, Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId), True, Screens.HiddenColumns(Constants.ScreenConstants.SCREEN_LIST_ORDER, pobjSession.UserId))
+                Return Reply.List("", OrderBookColumns, Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso InSearch(r, pobjParams)).ConvertAll(AddressOf BookRow), True)
             End SyncLock
+        End Function
+
+        ''' <summary>The segment name (Constants.General SGT_*) of a contract by its instrument: futures, options, else equity.</summary>
+        Private Function SegmentName(ByVal pstrInstrument As String) As String
+            If pstrInstrument.StartsWith("FUT") Then Return Constants.General.SGT_FUTURES
+            If pstrInstrument.StartsWith("OPT") Then Return Constants.General.SGT_OPTIONS
+            Return Constants.General.SGT_EQUITY
+        End Function
+
+        ''' <summary>A stored order or trade under the books' column names (ids shown as the exchange, market and segment names the books turn back into ids).</summary>
+        Private Function BookRow(ByVal pobjRow As Dictionary(Of String, String)) As Dictionary(Of String, String)
+            Dim v As Func(Of String, String) = Function(k) If(pobjRow.ContainsKey(k), pobjRow(k), "")
+            Dim b As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            b("OEID") = v("Id") : b("TRID") = v("Id") : b("Ex. Order No") = v("OrderNo") : b("Ord. No") = v("OrderNo") : b("Trd No.") = v("TradeNo")
+            b("Exch") = IdName("EX_", v("ExchangeId")) : b("Market") = IdName("SELRANEX_", v("MarketId")) : b("Segment") = SegmentName(v("InstrumentName"))
+            b("Token") = v("Token") : b("Inst Type") = v("InstrumentName") : b("Symbol") = v("Symbol") : b("Series") = v("Series") : b("Expiry Dt") = v("ExpiryDate")
+            b("Strike Price") = v("StrikePrice") : b("Option Type") = v("OptionType") : b("Buy/Sell") = v("BuySell") : b("Qty") = v("Quantity")
+            b("Pending Qty") = v("PendingQuantity") : b("Disc Qty") = v("DisclosedQuantity") : b("Price") = v("Price") : b("Trigger Price") = v("TriggerPrice")
+            b("Value") = If(pobjRow.ContainsKey("Value"), v("Value"), Txt(Dec(v("Price")) * Dec(v("Quantity")))) : b("Status") = v("Status")
+            b("ClientId") = v("BackOfficeId") : b("User/Admin") = v("LoginId") : b("Time") = If(pobjRow.ContainsKey("TradeTime"), v("TradeTime"), v("OrderTime"))
+            Dim lobjContract As Contract = FindContract(v("ExchangeId"), v("Token"))
+            b("MarketLot") = If(lobjContract Is Nothing, "", CStr(lobjContract.LotSize))
+            b("Intra/CNC") = If(v("TradeToDelivery") = "Y", "Deli", "Intra")
+            ' As the trade book makes it from a streamed trade: trade no, token, exchange id, market, side.
+            b("Unique Identifier") = v("TradeNo") & "^" & v("Token") & "^" & v("ExchangeId") & "^" & b("Market") & "^" & v("BuySell")
+            Return b
         End Function
 
         Friend Function NextTradeNo() As String
@@ -238,9 +281,12 @@ Namespace TradingServer
             Return CStr(mlngTradeNo)
         End Function
 
-        Public Function ListTrades(ByVal pobjSession As Session) As String
+        Public Function ListTrades(ByVal pobjSession As Session, ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Return Reply.List("", TradeColumns, Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId), True, Screens.HiddenColumns(Constants.ScreenConstants.SCREEN_LIST_TRADES, pobjSession.UserId))
+                Dim lobjTrades As List(Of Dictionary(Of String, String)) = Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso InSearch(r, pobjParams))
+                ' Newest first, as the trade book lists them (a streamed trade goes in at the top).
+                lobjTrades.Reverse()
+                Return Reply.List("", TradeBookColumns, lobjTrades.ConvertAll(AddressOf BookRow), True)
             End SyncLock
         End Function
 
@@ -311,7 +357,7 @@ Namespace TradingServer
             f(8) = pobjTrade("TradeNo") : f(9) = pobjTrade("Quantity") : f(10) = pobjTrade("Price") : f(11) = pobjTrade("OrderNo")
             f(17) = pobjTrade("LoginId") : f(23) = pobjTrade("TradeTime") : f(31) = pobjTrade("UserId") : f(32) = pobjTrade("BackOfficeId")
             f(35) = pobjTrade("InstrumentName") : f(36) = pobjTrade("Symbol") : f(37) = pobjTrade("Series") : f(38) = pobjTrade("ExpiryDate")
-            f(39) = pobjTrade("StrikePrice") : f(40) = pobjTrade("OptionType") : f(41) = pobjTrade("BuySell") : f(43) = pobjTrade("Value")
+            f(39) = pobjTrade("StrikePrice") : f(40) = pobjTrade("OptionType") : f(41) = pobjTrade("BuySell") : f(42) = If(pobjTrade("TradeToDelivery") = "Y", "Deli", "Intra") : f(43) = pobjTrade("Value")
             f(44) = CStr(FindContract(pobjTrade("ExchangeId"), pobjTrade("Token")).LotSize) : f(45) = pobjTrade("TradeTime") : f(46) = pobjTrade("TradeTime")
             For lintI As Integer = 0 To f.Length - 1 : f(lintI) = Reply.Clean(f(lintI)) : Next
             Return String.Join("|", f)
@@ -490,17 +536,15 @@ Namespace TradingServer
                 Case "listarbitragemarketwatch" : Return MarketWatches.List(lobjParams, lobjSession)
                 Case "addarbitragemarketwatchtokens" : Return MarketWatches.AddTokens(lobjParams, lobjSession)
                 Case "deletearbitragemarketwatchtokens" : Return MarketWatches.DeleteTokens(lobjParams)
-                Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
-                Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
                     If Array.IndexOf(mstrAdd, lstrVerb) >= 0 Then Return Market.AddOrder(lobjParams, lobjSession)
                     If Array.IndexOf(mstrModify, lstrVerb) >= 0 Then Return Market.ModifyOrder(lobjParams, lobjSession)
                     If Array.IndexOf(mstrDelete, lstrVerb) >= 0 Then Return Market.CancelOrder(lobjParams, lobjSession)
-                    Return Market.ListOrders(lobjSession)
+                    Return Market.ListOrders(lobjSession, lobjParams)
                 Case "trade", "tradebook"
-                    If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Market.ListTrades(lobjSession)
+                    If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Market.ListTrades(lobjSession, lobjParams)
                 Case "netposition", "position"
                     If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Market.ListPositions(lobjSession)
                 Case "marketbyprice"
