@@ -48,7 +48,7 @@ Public Class frmListUserDeposit
                 ctlInheritedList.SetMessage(lobjRecordHelper)
             End If
         Catch ex As Exception
-            Logger.WriteLog("frmListUserDeposit.RefreshMe : " & ex.Message)
+            Logger.WriteLog(Me.Name & ".RefreshMe : " & ex.Message)
         End Try
         Cursor = Cursors.Default
     End Sub
@@ -72,16 +72,22 @@ Public Class frmListUserDeposit
 
     Private Sub OpenDeposit(ByVal plngId As Long)
         Try
-            Dim lobjDeposit As New frmUserDeposit
-            lobjDeposit.Id = plngId
-            lobjDeposit.BackOfficeId = mstrBackOfficeId
-            lobjDeposit.ListUserDepositForm = Me
+            Dim lobjDeposit As Form = NewDepositForm(plngId)
             If gblnMDIChild Then lobjDeposit.MdiParent = Me.MdiParent
             lobjDeposit.Show()
         Catch ex As Exception
-            Logger.WriteLog("frmListUserDeposit.OpenDeposit : " & ex.Message)
+            Logger.WriteLog(Me.Name & ".OpenDeposit : " & ex.Message)
         End Try
     End Sub
+
+    ''' <summary>The deposit form this list opens for the id, told the list and its back office id.</summary>
+    Protected Overridable Function NewDepositForm(ByVal plngId As Long) As Form
+        Dim lobjDeposit As New frmUserDeposit
+        lobjDeposit.Id = plngId
+        lobjDeposit.BackOfficeId = mstrBackOfficeId
+        lobjDeposit.ListUserDepositForm = Me
+        Return lobjDeposit
+    End Function
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()

@@ -1,90 +1,21 @@
-Imports GUI
-Imports Infrastructure
-Imports CommonDialog
-Imports Constants
-Imports Constants.UserBean
-Imports Constants.UserDepositBean
-
 ''' <summary>
-''' Lists the deposits of a back office id (servlet ListUserDeposit) and opens frmNewUserDeposit to
-''' add or edit one; frmNewUserDeposit hands the back office id back and calls RefreshMe on closing.
+''' The deposit list of the New User Deposit menu: frmListUserDeposit opening frmNewUserDeposit to add
+''' or edit a deposit; frmNewUserDeposit hands the back office id back and calls RefreshMe on closing.
 ''' </summary>
 Public Class frmNewListUserDeposit
+    Inherits frmListUserDeposit
 
-    Private mstrBackOfficeId As String = ""
-
-    Public Property BackOfficeId() As String
-        Get
-            Return mstrBackOfficeId
-        End Get
-        Set(ByVal Value As String)
-            mstrBackOfficeId = Value
-            ctlBackOfficeId.SetTxtBackOfficeId = Value
-        End Set
-    End Property
-
-    Private Sub frmNewListUserDeposit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ctlBackOfficeId.LoginDetails = gobjUtilityLoginDetails
-        If mstrBackOfficeId.Length > 0 Then ctlBackOfficeId.SetTxtBackOfficeId = mstrBackOfficeId
-        RefreshMe()
+    Public Sub New()
+        MyBase.New()
+        Me.Name = "frmNewListUserDeposit"
     End Sub
 
-    ''' <summary>
-    ''' Fetches the deposits of the back office id in the control and fills the list.
-    ''' </summary>
-    Public Sub RefreshMe()
-        Dim lstrNames(2), lstrValues(2) As String
-        Dim lobjRecordHelper As RecordSplitter.RecordHelper
-        Try
-            Cursor = Cursors.WaitCursor
-            If ctlBackOfficeId.SubUserBackOfficeId.Trim.Length > 0 Then mstrBackOfficeId = ctlBackOfficeId.SubUserBackOfficeId.Trim
-            lstrNames(0) = UserBean.f_BackOfficeId
-            lstrValues(0) = mstrBackOfficeId
-            lobjRecordHelper = New RecordSplitter.RecordHelper(GetDataFromServer(SERVLET_NAME_LIST_USER_DEPOSIT, lstrNames, lstrValues, False, Nothing, False, ""))
-            If CInt(lobjRecordHelper.getField(0, 0)) > 0 Then
-                Cursor = Cursors.Default
-                MyMessage.Show(lobjRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Error)
-            Else
-                ctlInheritedList.SetMessage(lobjRecordHelper)
-            End If
-        Catch ex As Exception
-            Logger.WriteLog("frmNewListUserDeposit.RefreshMe : " & ex.Message)
-        End Try
-        Cursor = Cursors.Default
-    End Sub
-
-    Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
-        RefreshMe()
-    End Sub
-
-    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        OpenDeposit(General.ADD_MODE)
-    End Sub
-
-    Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click, ctlInheritedList.DoubleClick
-        If ctlInheritedList.SelectedItems.Count = 0 Then
-            MyMessage.Show("Please select a Deposit to Edit.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
-            Exit Sub
-        End If
-        ' Column 0 holds the deposit id, as in the other list screens.
-        OpenDeposit(CLng(ctlInheritedList.SelectedItems(0).SubItems(0).Text))
-    End Sub
-
-    Private Sub OpenDeposit(ByVal plngId As Long)
-        Try
-            Dim lobjDeposit As New frmNewUserDeposit
-            lobjDeposit.Id = plngId
-            lobjDeposit.BackOfficeId = mstrBackOfficeId
-            lobjDeposit.ListUserDepositForm = Me
-            If gblnMDIChild Then lobjDeposit.MdiParent = Me.MdiParent
-            lobjDeposit.Show()
-        Catch ex As Exception
-            Logger.WriteLog("frmNewListUserDeposit.OpenDeposit : " & ex.Message)
-        End Try
-    End Sub
-
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
-    End Sub
+    Protected Overrides Function NewDepositForm(ByVal plngId As Long) As Form
+        Dim lobjDeposit As New frmNewUserDeposit
+        lobjDeposit.Id = plngId
+        lobjDeposit.BackOfficeId = BackOfficeId
+        lobjDeposit.ListUserDepositForm = Me
+        Return lobjDeposit
+    End Function
 
 End Class
