@@ -2,15 +2,21 @@ Imports Infrastructure
 Imports Constants
 
 ''' <summary>
-''' The exchange's technical chart page of a ZALVITRO equity scrip, shown in the embedded browser
-''' (or the system browser when OpenReportsInBrowser is set). The address is the "Technical
-''' Report" link of frmCorporateInfo.
+''' The exchange's technical chart page of a ZALVITRO equity scrip, shown like the other web reports
+''' (frmWebReport). The address is the "Technical Report" link of frmCorporateInfo.
 ''' </summary>
 Public Class frmZALVITROCharts
+    Inherits frmWebReport
 
     Private mstrSymbol As String = ""
     Private mstrScripCode As String = ""
-    Private mblnOpenReportsInBrowser As Boolean
+
+    Public Sub New()
+        MyBase.New()
+        Me.MyText = "Chart"
+        Me.Name = "frmZALVITROCharts"
+        Me.Text = "Chart"
+    End Sub
 
     Public Property Symbol() As String
         Get
@@ -31,15 +37,6 @@ Public Class frmZALVITROCharts
         End Set
     End Property
 
-    Private Sub frmZALVITROCharts_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim objAppSettings As New System.Configuration.AppSettingsReader
-        Try
-            mblnOpenReportsInBrowser = CBool(objAppSettings.GetValue("OpenReportsInBrowser", GetType(Boolean)))
-        Catch objException As Exception
-            Logger.WriteLog("There was some error fetching OpenReportsInBrowser from config file from frmZALVITROCharts" & objException.Message)
-        End Try
-    End Sub
-
     ''' <summary>
     ''' Opens the chart page of the scrip set in Symbol and ScripCode.
     ''' </summary>
@@ -53,22 +50,11 @@ Public Class frmZALVITROCharts
                 Me.Close()
                 Exit Sub
             End If
-            If mblnOpenReportsInBrowser Then
-                Diagnostics.Process.Start(lstrUrl)
-                Me.Close()
-            Else
-                Me.Cursor = Cursors.WaitCursor
-                ctlWebBrowser.Navigate(lstrUrl)
-                Me.Cursor = Cursors.Default
-            End If
+            ShowReport(lstrUrl)
         Catch ex As Exception
             Me.Cursor = Cursors.Default
             Logger.WriteLog("frmZALVITROCharts.OpenReport : " & ex.Message)
         End Try
-    End Sub
-
-    Private Sub frmZALVITROCharts_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.Escape Then Me.Close()
     End Sub
 
 End Class

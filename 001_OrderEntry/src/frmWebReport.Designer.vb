@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmReportInsurance
+Partial Class frmWebReport
     Inherits GUI.cmpForm
 
     'Required by the Windows Form Designer
@@ -29,16 +29,14 @@ Partial Class frmReportInsurance
         Me.ctlWebBrowser.Size = New System.Drawing.Size(639, 384)
         Me.ctlWebBrowser.TabIndex = 4
         '
-        'frmReportInsurance
+        'frmWebReport
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(639, 406)
         Me.Controls.Add(Me.ctlWebBrowser)
         Me.KeyPreview = True
-        Me.MyText = "Insurance"
-        Me.Name = "frmReportInsurance"
-        Me.Text = "Insurance"
+        Me.Name = "frmWebReport"
         Me.Controls.SetChildIndex(Me.ctlWebBrowser, 0)
         Me.ResumeLayout(False)
 
