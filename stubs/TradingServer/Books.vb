@@ -1,9 +1,11 @@
 ' Part of the trading-server stand-in: the position servlets and the bulk order upload. A position is
-' the sum of a user's trades (Market.ListPositions), so a transfer moves trade quantity from one client
+' the sum of a user's trades (ListNetPosition), so a transfer moves trade quantity from one client
 ' to the other, and a conversion re-marks trade quantity as delivery (TradeToDelivery Y) or intraday (N).
 ' An uploaded order file is a header line naming the order fields (the names AddOrder takes, e.g.
 ' OEExchange,OEToken,OEBuySellIndicator,OEVolume,OEPrice) and one order a line, fields separated by
 ' commas, "|" or tabs; each order is placed as AddOrder places it.
+' The net position book (ListNetPosition) lists each position under the column names the client's net
+' position screen reads, with a totals row last; square-off places a market order against a position.
 Imports System.Globalization
 
 Namespace TradingServer
@@ -123,6 +125,122 @@ Namespace TradingServer
                 TakeQuantity(lobjTrades.FindAll(Function(t) t("BuySell") = lstrSide), llngQty, lstrFlag)
                 Return Reply.Ok(llngQty & " of " & c.Symbol & " converted to " & If(lstrFlag = "Y", "delivery", "intraday"))
             End SyncLock
+        End Function
+
+        ''' <summary>The net position book's columns, named as the client's net position screen reads them (frmListNetPosition: its column map, square-off, conversion and MTM code); the first is the user id, which square-off wants above 0.</summary>
+        Public ReadOnly NetPositionColumns As String() = {"UserId", "Client", "Exchange", "Segment", "Inst Name", "Symbol", "Ser", "Expiry Date", "Strike Price", "Opt.Type",
+            "B/F Qty", "B/F Av Pr", "B/F Val", "B. Qty", "Av B. Pr", "B. Val", "S. Qty.", "Av S. Pr", "S. Val", "C/F Qty", "C/F Av Pr", "C/F Val",
+            "CMP", "M2M", "P/L", "M2M+PL", "Intra/CNC", "MarketLot", "Exch", "Seg", "Selranex", "Select", "Intra/CNC Flag", "Dealer Id", "CMP Identifier", "Unique Identifier"}
+        Private ReadOnly mstrNetPositionTotals As String() = {"B. Qty", "B. Val", "S. Qty.", "S. Val", "C/F Qty", "C/F Val", "M2M", "P/L", "M2M+PL"}
+
+        ''' <summary>The segment id (Constants.General SGT_*_VALUE) of an instrument: futures, options, else equity.</summary>
+        Private Function SegmentId(ByVal pstrInstrument As String) As String
+            If If(pstrInstrument, "").StartsWith("FUT") Then Return Constants.General.SGT_FUTURES_VALUE
+            If If(pstrInstrument, "").StartsWith("OPT") Then Return Constants.General.SGT_OPTIONS_VALUE
+            Return Constants.General.SGT_EQUITY_VALUE
+        End Function
+
+        ''' <summary>
+        ''' ListNetPosition: the positions of the user the request names (USBackOfficeId or UserId), else of
+        ''' the session's user, one row per contract and delivery flag, summed from the trades. Nothing is
+        ''' brought forward, so the carried-forward quantity is the day's net, its average price the net
+        ''' value over it, M2M the day's marked-to-market result at the LTP and P/L (earlier profit) 0.
+        ''' The last row holds the totals (blank user id); the row count includes it.
+        ''' </summary>
+        Public Function ListNetPosition(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjUser As Dictionary(Of String, String) = If(FindUser(pobjParams.Find({"usbackofficeid"})), If(FindUser(pobjParams.Find({"userid"})), pobjSession.User))
+                Dim lobjRows As New List(Of Dictionary(Of String, String))
+                Dim lobjTotals As New Dictionary(Of String, Decimal)
+                For Each lobjGroup In Store.GetTable("trade").Rows.FindAll(Function(t) t("UserId") = lobjUser("Id")).GroupBy(Function(t) t("ExchangeId") & "^" & t("Token") & "^" & t("TradeToDelivery"))
+                    Dim lobjTrade As Dictionary(Of String, String) = lobjGroup.First
+                    Dim c As Contract = Market.FindContract(lobjTrade("ExchangeId"), lobjTrade("Token"))
+                    Dim llngBuy As Long = 0, llngSell As Long = 0, ldecBuy As Decimal = 0, ldecSell As Decimal = 0
+                    For Each t As Dictionary(Of String, String) In lobjGroup
+                        If t("BuySell") = "BUY" Then
+                            llngBuy += CLng(t("Quantity")) : ldecBuy += Market.Dec(t("Value"))
+                        Else
+                            llngSell += CLng(t("Quantity")) : ldecSell += Market.Dec(t("Value"))
+                        End If
+                    Next
+                    Dim llngNet As Long = llngBuy - llngSell
+                    Dim ldecMTM As Decimal = ldecSell - ldecBuy + llngNet * c.LTP
+                    Dim r As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                    r("UserId") = lobjUser("Id") : r("Client") = Field(lobjUser, "BackOfficeId", "USBackOfficeId") : r("Dealer Id") = pobjSession.UserId
+                    r("Exchange") = Market.IdName("EX_", c.ExchangeId) : r("Segment") = Market.IdName("SGT_", SegmentId(c.Instrument)) : r("Inst Name") = c.Instrument
+                    r("Symbol") = c.Symbol : r("Ser") = c.Series : r("Expiry Date") = c.Expiry : r("Strike Price") = c.Strike : r("Opt.Type") = c.OptionType
+                    r("B/F Qty") = "0" : r("B/F Av Pr") = Market.Txt(0) : r("B/F Val") = Market.Txt(0)
+                    r("B. Qty") = CStr(llngBuy) : r("Av B. Pr") = Market.Txt(If(llngBuy = 0, 0D, ldecBuy / llngBuy)) : r("B. Val") = Market.Txt(ldecBuy)
+                    r("S. Qty.") = CStr(llngSell) : r("Av S. Pr") = Market.Txt(If(llngSell = 0, 0D, ldecSell / llngSell)) : r("S. Val") = Market.Txt(ldecSell)
+                    r("C/F Qty") = CStr(llngNet) : r("C/F Av Pr") = Market.Txt(If(llngNet = 0, 0D, Math.Round((ldecBuy - ldecSell) / llngNet, 4))) : r("C/F Val") = Market.Txt(ldecBuy - ldecSell)
+                    r("CMP") = Market.Txt(c.LTP) : r("M2M") = Market.Txt(ldecMTM) : r("P/L") = Market.Txt(0) : r("M2M+PL") = Market.Txt(ldecMTM)
+                    r("Intra/CNC Flag") = lobjTrade("TradeToDelivery") : r("Intra/CNC") = If(lobjTrade("TradeToDelivery") = "Y", "CNC", "Intra")
+                    r("MarketLot") = CStr(c.LotSize) : r("Exch") = c.ExchangeId : r("Seg") = SegmentId(c.Instrument) : r("Selranex") = c.MarketId : r("Select") = c.Token
+                    ' As the broadcast keys a quote: token, exchange id, market id.
+                    r("CMP Identifier") = c.Token & "^" & c.ExchangeId & "^" & c.MarketId
+                    r("Unique Identifier") = lobjUser("Id") & "^" & c.ExchangeId & "^" & c.Token & "^" & lobjTrade("TradeToDelivery")
+                    For Each lstrColumn As String In mstrNetPositionTotals
+                        lobjTotals(lstrColumn) = If(lobjTotals.ContainsKey(lstrColumn), lobjTotals(lstrColumn), 0D) + Market.Dec(r(lstrColumn))
+                    Next
+                    lobjRows.Add(r)
+                Next
+                Dim lobjTotalsRow As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                For Each lstrColumn As String In mstrNetPositionTotals
+                    Dim ldecTotal As Decimal = If(lobjTotals.ContainsKey(lstrColumn), lobjTotals(lstrColumn), 0D)
+                    lobjTotalsRow(lstrColumn) = If(lstrColumn.Contains("Qty"), CStr(CLng(ldecTotal)), Market.Txt(ldecTotal))
+                Next
+                lobjRows.Add(lobjTotalsRow)
+                Return Reply.List("", NetPositionColumns, lobjRows)
+            End SyncLock
+        End Function
+
+        ''' <summary>
+        ''' SquareOff and PartialSquareOff: for each position named by OEToken(n) (with OEDestination(n) its
+        ''' exchange, OEUSID(n) its user and INTRADELV(n) its delivery flag), a market order against the
+        ''' position for its whole quantity, or for OEQTY(n) (signed as the position) when given; the
+        ''' trade keeps the position's delivery flag.
+        ''' </summary>
+        Public Function SquareOff(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lobjDone As New List(Of String), lobjFailed As New List(Of String)
+            For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs.ToArray
+                If Not lobjPair.Key.StartsWith("OEToken", StringComparison.OrdinalIgnoreCase) Then Continue For
+                Dim n As String = lobjPair.Key.Substring(7)
+                SyncLock Store.Tables
+                    Dim c As Contract = Market.FindContract(pobjParams.Find({"oedestination" & n}), lobjPair.Value)
+                    Dim lobjUser As Dictionary(Of String, String) = If(FindUser(pobjParams.Find({"oeusid" & n})), pobjSession.User)
+                    Dim lstrFlag As String = If(String.Equals(pobjParams.Find({"intradelv" & n}), "Y", StringComparison.OrdinalIgnoreCase), "Y", "N")
+                    If c Is Nothing Then
+                        lobjFailed.Add("token " & lobjPair.Value & ": contract not found")
+                        Continue For
+                    End If
+                    Dim llngNet As Long = 0
+                    For Each t As Dictionary(Of String, String) In Store.GetTable("trade").Rows.FindAll(Function(x) x("UserId") = lobjUser("Id") AndAlso x("ExchangeId") = c.ExchangeId AndAlso x("Token") = c.Token AndAlso x("TradeToDelivery") = lstrFlag)
+                        llngNet += If(t("BuySell") = "BUY", 1, -1) * CLng(t("Quantity"))
+                    Next
+                    Dim llngQty As Long = Math.Abs(llngNet)
+                    If pobjParams.Find({"oeqty" & n}) IsNot Nothing Then llngQty = Math.Min(llngQty, Math.Abs(CLng(Market.Dec(pobjParams.Find({"oeqty" & n})))))
+                    If llngQty = 0 Then
+                        lobjFailed.Add(c.Symbol & ": no open position")
+                        Continue For
+                    End If
+                    Dim lobjOrder As New List(Of KeyValuePair(Of String, String)) From {
+                        New KeyValuePair(Of String, String)("ExchangeId", c.ExchangeId), New KeyValuePair(Of String, String)("Token", c.Token),
+                        New KeyValuePair(Of String, String)("BuySell", If(llngNet > 0, "SELL", "BUY")), New KeyValuePair(Of String, String)("Quantity", CStr(llngQty)),
+                        New KeyValuePair(Of String, String)("Price", "0")}
+                    Dim lstrReply As String = Market.AddOrder(New Params(lobjOrder), New Session With {.User = lobjUser})
+                    If Not lstrReply.StartsWith("0|") Then
+                        lobjFailed.Add(c.Symbol & ": " & lstrReply.Split("|"c)(1))
+                        Continue For
+                    End If
+                    Dim lobjPlaced As Dictionary(Of String, String) = Store.GetTable("order").Rows.Last(Function(o) o("UserId") = lobjUser("Id"))
+                    For Each t As Dictionary(Of String, String) In Store.GetTable("trade").Rows.FindAll(Function(x) x("OrderNo") = lobjPlaced("OrderNo"))
+                        t("TradeToDelivery") = lstrFlag
+                    Next
+                    lobjDone.Add(c.Symbol & " " & llngQty)
+                End SyncLock
+            Next
+            If lobjDone.Count = 0 Then Return Reply.Fail(If(lobjFailed.Count > 0, String.Join("; ", lobjFailed), "No position to square off"))
+            Return Reply.Ok("Squared off " & String.Join(", ", lobjDone) & If(lobjFailed.Count > 0, " (" & String.Join("; ", lobjFailed) & ")", ""))
         End Function
 
         ''' <summary>UploadBulkOrders with BULKORDERMODE UPLOAD: each order of the posted file placed as AddOrder places it.</summary>

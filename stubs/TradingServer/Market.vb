@@ -22,7 +22,6 @@ Namespace TradingServer
         ''' <summary>The order and trade books' columns, named as the client's books look them up (frmListOrders, frmListTrades and their name-to-place maps).</summary>
         Public ReadOnly OrderBookColumns As String() = {"OEID", "Ex. Order No", "Exch", "Market", "Segment", "Token", "Inst Type", "Symbol", "Series", "Expiry Dt", "Strike Price", "Option Type", "Buy/Sell", "Qty", "Pending Qty", "Disc Qty", "Price", "Trigger Price", "Value", "Status", "ClientId", "User/Admin", "Time"}
         Public ReadOnly TradeBookColumns As String() = {"TRID", "Trd No.", "Ord. No", "Exch", "Market", "Segment", "Token", "Inst Type", "Symbol", "Series", "Expiry Dt", "Strike Price", "Option Type", "Buy/Sell", "Qty", "Price", "Value", "MarketLot", "ClientId", "User/Admin", "Time", "Intra/CNC", "Unique Identifier"}
-        Public ReadOnly PositionColumns As String() = {"UserId", "LoginId", "ExchangeId", "MarketId", "Token", "Symbol", "Series", "InstrumentName", "BuyQuantity", "BuyValue", "AvgBuyPrice", "SellQuantity", "SellValue", "AvgSellPrice", "NetQuantity", "LTP", "MTM", "TradeToDelivery"}
         Private mlngOrderNo As Long = 1000000
         Private mlngTradeNo As Long = 5000000
 
@@ -290,38 +289,6 @@ Namespace TradingServer
             End SyncLock
         End Function
 
-        ''' <summary>The user's net position per contract and delivery flag (TradeToDelivery), summed from the trades and marked to the contract's LTP.</summary>
-        Public Function ListPositions(ByVal pobjSession As Session) As String
-            SyncLock Store.Tables
-                Dim lobjPositions As New Dictionary(Of String, Dictionary(Of String, String))
-                For Each lobjTrade As Dictionary(Of String, String) In Store.GetTable("trade").Rows
-                    If lobjTrade("UserId") <> pobjSession.UserId Then Continue For
-                    Dim lstrKey As String = lobjTrade("ExchangeId") & "^" & lobjTrade("Token") & "^" & lobjTrade("TradeToDelivery")
-                    Dim lobjRow As Dictionary(Of String, String) = Nothing
-                    If Not lobjPositions.TryGetValue(lstrKey, lobjRow) Then
-                        lobjRow = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-                        FillContractFields(lobjRow, FindContract(lobjTrade("ExchangeId"), lobjTrade("Token")))
-                        lobjRow("UserId") = pobjSession.UserId : lobjRow("LoginId") = pobjSession.User("LoginId") : lobjRow("TradeToDelivery") = lobjTrade("TradeToDelivery")
-                        lobjRow("BuyQuantity") = "0" : lobjRow("BuyValue") = "0" : lobjRow("SellQuantity") = "0" : lobjRow("SellValue") = "0"
-                        lobjPositions(lstrKey) = lobjRow
-                    End If
-                    Dim lstrSide As String = If(lobjTrade("BuySell") = "BUY", "Buy", "Sell")
-                    lobjRow(lstrSide & "Quantity") = CStr(CLng(lobjRow(lstrSide & "Quantity")) + CLng(lobjTrade("Quantity")))
-                    lobjRow(lstrSide & "Value") = Txt(Dec(lobjRow(lstrSide & "Value")) + Dec(lobjTrade("Value")))
-                Next
-                For Each lobjRow As Dictionary(Of String, String) In lobjPositions.Values
-                    Dim llngBuy As Long = CLng(lobjRow("BuyQuantity")), llngSell As Long = CLng(lobjRow("SellQuantity"))
-                    Dim ldecLTP As Decimal = FindContract(lobjRow("ExchangeId"), lobjRow("Token")).LTP
-                    lobjRow("AvgBuyPrice") = Txt(If(llngBuy = 0, 0D, Dec(lobjRow("BuyValue")) / llngBuy))
-                    lobjRow("AvgSellPrice") = Txt(If(llngSell = 0, 0D, Dec(lobjRow("SellValue")) / llngSell))
-                    lobjRow("NetQuantity") = CStr(llngBuy - llngSell)
-                    lobjRow("LTP") = Txt(ldecLTP)
-                    lobjRow("MTM") = Txt(Dec(lobjRow("SellValue")) - Dec(lobjRow("BuyValue")) + (llngBuy - llngSell) * ldecLTP)
-                Next
-                Return Reply.List("", PositionColumns, lobjPositions.Values)
-            End SyncLock
-        End Function
-
         ''' <summary>
         ''' The order-stream message: 72 '|' fields at the positions the client reads (its
         ''' GetDataForStocks.ORDERS enum and the order books' name-to-position maps).
@@ -492,6 +459,7 @@ Namespace TradingServer
                 Case "searchcontracts" : Return Admin.SearchContracts(lobjParams)
                 Case "transferinstitutionalposition" : Return Books.TransferPosition(lobjParams)
                 Case "positionconversion" : Return Books.ConvertPosition(lobjParams, lobjSession)
+                Case "squareoff", "partialsquareoff" : Return Books.SquareOff(lobjParams, lobjSession)
                 Case "uploadbulkorders" : Return Books.UploadBulkOrders(lobjParams, lobjSession)
                 Case "getuserdetails" : Return UserMaster.UserDetails(lobjParams)
                 Case "adduser", "edituser" : Return UserMaster.SaveUser(lobjParams, lobjSession, lstrName = "adduser")
@@ -546,7 +514,7 @@ Namespace TradingServer
                 Case "trade", "tradebook"
                     If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Market.ListTrades(lobjSession, lobjParams)
                 Case "netposition", "position"
-                    If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Market.ListPositions(lobjSession)
+                    If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Books.ListNetPosition(lobjParams, lobjSession)
                 Case "marketbyprice"
                     If Array.IndexOf(mstrList, lstrVerb) >= 0 Then Return Depth.Snapshot(lobjParams)
                 Case "auction"
