@@ -461,4 +461,21 @@ Partial Public Class frmListTrades
         ctlInheritedList.SaveToTextFile(False)
     End Sub
 
+    ''' <summary>
+    ''' Opens the trade modification screen (new client id, participant code) for the selected trade,
+    ''' by the trade id in the first column.
+    ''' </summary>
+    Private Sub btnModify_Click(sender As Object, e As EventArgs) Handles btnModify.Click
+        mblnisAutoRefresh = False
+        If ctlInheritedList.SelectedItems.Count = 0 OrElse ctlInheritedList.SelectedItems(0).SubItems(0).Text.Trim = "" Then
+            MessageBox_Show(CType(Me, Form), "Please select a trade for modification", gstrMyTitle, Me.Text, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        If mobjModifyTrade IsNot Nothing AndAlso Not mobjModifyTrade.IsDisposed Then mobjModifyTrade.Close()
+        mobjModifyTrade = New frmModifyTrade(True)
+        mobjModifyTrade.MdiParent = MdiParent
+        mobjModifyTrade.EditTrade(CLng(ctlInheritedList.SelectedItems(0).SubItems(0).Text.Trim))
+        mobjModifyTrade.Show()
+    End Sub
+
 End Class

@@ -275,6 +275,35 @@ Namespace TradingServer
             Return b
         End Function
 
+        ''' <summary>The user's trade (tradeid) as the trade modification screen reads it: TradeBean's TR* names in record 2, the values in 3.</summary>
+        Public Function PreEditTrade(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjTrade As Dictionary(Of String, String) = Store.GetTable("trade").Rows.Find(Function(r) r("Id") = pobjParams.Find({"tradeid"}) AndAlso r("UserId") = pobjSession.UserId)
+                If lobjTrade Is Nothing Then Return Reply.Fail("Trade not found")
+                Dim lobjRow As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
+                    {"TRId", lobjTrade("Id")}, {"TRSource", IdName("EX_", lobjTrade("ExchangeId"))}, {"TRSymbol", lobjTrade("Symbol")}, {"TRInstrumentType", lobjTrade("InstrumentName")},
+                    {"TRExpiryDate", lobjTrade("ExpiryDate")}, {"TRStrikePrice", lobjTrade("StrikePrice")}, {"TROptionType", lobjTrade("OptionType")}, {"TRTradeTime", lobjTrade("TradeTime")},
+                    {"TRPrice", lobjTrade("Price")}, {"TRVolume", lobjTrade("Quantity")}, {"TRNumber", lobjTrade("TradeNo")}, {"TRUSBackOfficeId", lobjTrade("BackOfficeId")},
+                    {"TRParticipantCode", Books.Field(lobjTrade, "ParticipantCode")}}
+                Return "0||1~1|~" & String.Join("|", lobjRow.Keys) & "~" & String.Join("|", lobjRow.Values.Select(AddressOf Reply.Clean))
+            End SyncLock
+        End Function
+
+        ''' <summary>Gives the user's trades (tradeid, comma separated) the client (back office id) and participant code sent, and streams each as modified.</summary>
+        Public Function EditTrade(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lstrIds() As String = If(pobjParams.Find({"tradeid"}), "").Split(","c)
+                Dim lobjTrades As List(Of Dictionary(Of String, String)) = Store.GetTable("trade").Rows.FindAll(Function(r) lstrIds.Contains(r("Id")) AndAlso r("UserId") = pobjSession.UserId)
+                If lobjTrades.Count = 0 Then Return Reply.Fail("Trade not found")
+                For Each lobjTrade As Dictionary(Of String, String) In lobjTrades
+                    lobjTrade("BackOfficeId") = pobjParams.Find({"trusbackofficeid"})
+                    lobjTrade("ParticipantCode") = If(pobjParams.Find({"trparticipantcode"}), "")
+                    Users.Notify(pobjSession.UserId, TradeMessage(lobjTrade, Setting("ACT_TRADE_MODIFY", Constants.StockConstants.TRADE_MODIFICATION_CONFIRMATION)))
+                Next
+                Return Reply.Ok(lobjTrades.Count & " trade(s) modified")
+            End SyncLock
+        End Function
+
         Friend Function NextTradeNo() As String
             mlngTradeNo += 1
             Return CStr(mlngTradeNo)
@@ -314,15 +343,15 @@ Namespace TradingServer
         End Function
 
         ''' <summary>The trade-stream message: 47 '|' fields at the positions the trade books read.</summary>
-        Public Function TradeMessage(ByVal pobjTrade As Dictionary(Of String, String)) As String
+        Public Function TradeMessage(ByVal pobjTrade As Dictionary(Of String, String), Optional ByVal pstrActivity As String = Nothing) As String
             Dim f(46) As String
             For lintI As Integer = 0 To f.Length - 1 : f(lintI) = "" : Next
-            f(0) = Setting("TRADE_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM) : f(1) = Setting("ACT_TRADE_CONFIRM", Constants.StockConstants.TRADE_CONFIRMATION) : f(2) = pobjTrade("Id")
+            f(0) = Setting("TRADE_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM) : f(1) = If(pstrActivity, Setting("ACT_TRADE_CONFIRM", Constants.StockConstants.TRADE_CONFIRMATION)) : f(2) = pobjTrade("Id")
             f(3) = IdName("EX_", pobjTrade("ExchangeId"))
             f(4) = IdName("SELRANEX_", pobjTrade("MarketId"))
             f(5) = pobjTrade("Token") : f(6) = pobjTrade("MarketId") : f(7) = If(pobjTrade("BuySell") = "BUY", "1", "2")
             f(8) = pobjTrade("TradeNo") : f(9) = pobjTrade("Quantity") : f(10) = pobjTrade("Price") : f(11) = pobjTrade("OrderNo")
-            f(17) = pobjTrade("LoginId") : f(23) = pobjTrade("TradeTime") : f(31) = pobjTrade("UserId") : f(32) = pobjTrade("BackOfficeId")
+            f(17) = pobjTrade("LoginId") : f(23) = pobjTrade("TradeTime") : f(27) = "0" & pobjTrade("OrderNo") : f(31) = pobjTrade("UserId") : f(32) = pobjTrade("BackOfficeId")
             f(35) = pobjTrade("InstrumentName") : f(36) = pobjTrade("Symbol") : f(37) = pobjTrade("Series") : f(38) = pobjTrade("ExpiryDate")
             f(39) = pobjTrade("StrikePrice") : f(40) = pobjTrade("OptionType") : f(41) = pobjTrade("BuySell") : f(42) = If(pobjTrade("TradeToDelivery") = "Y", "Deli", "Intra") : f(43) = pobjTrade("Value")
             f(44) = CStr(FindContract(pobjTrade("ExchangeId"), pobjTrade("Token")).LotSize) : f(45) = pobjTrade("TradeTime") : f(46) = pobjTrade("TradeTime")
@@ -492,6 +521,8 @@ Namespace TradingServer
                 Case "searchroles" : Return Roles.ListRoles(lobjParams)
                 Case "searchusers" : Return Roles.SearchUsers(lobjParams)
                 Case "editroleusers" : Return Roles.SaveRoleUsers(lobjParams)
+                Case "preedittrade" : Return Market.PreEditTrade(lobjParams, lobjSession)
+                Case "edittrade" : Return Market.EditTrade(lobjParams, lobjSession)
                 Case "listuseractions" : Return Roles.UserActions(lobjParams)
                 Case "edituseractions" : Return Roles.SaveUserActions(lobjParams)
                 Case "listindices" : Return MarketWatches.ListIndices(lobjParams)
