@@ -42,7 +42,7 @@ Public Class ATSTests
         Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_LIST_ORDER, New String(6) {}, New String(6) {}, False, Nothing, False, ""))
         Dim lobjQuantities As New List(Of String)
         For lintRecord As Integer = 5 To lobjReply.records.Length - 1
-            If lobjReply.getFieldByName(lintRecord, "Symbol", 1) = "ACC" Then lobjQuantities.Add(lobjReply.getFieldByName(lintRecord, "Quantity", 1))
+            If lobjReply.getFieldByName(lintRecord, "Symbol", 1) = "ACC" Then lobjQuantities.Add(lobjReply.getFieldByName(lintRecord, "Qty", 1))
         Next
         Assert.Equal({"30", "30", "30", "10"}, lobjQuantities.ToArray())
         Assert.Equal(0L, lobjStrategy.PendingQty)
