@@ -10,42 +10,15 @@ Namespace OrderEntry
         Implements IBuySellControl
 
         ''' <summary>
-        ''' Key presses closer together than this are taken as one (a held or bounced key).
-        ''' </summary>
-        Private Const MIN_MILLISECONDS_BETWEEN_ORDER_KEYS As Long = 300
-
-        ''' <summary>
-        ''' Walks the whole control tree so every nested control sends its KeyDown to ControlKeyDown.
-        ''' </summary>
-        Private Sub SetKeyDownControl(ByRef pobjControls As Control.ControlCollection)
-            For Each objControl As Control In pobjControls
-                RemoveHandler objControl.KeyDown, AddressOf Me.ControlKeyDown
-                AddHandler objControl.KeyDown, AddressOf Me.ControlKeyDown
-                If objControl.Controls.Count > 0 Then
-                    SetKeyDownControl(objControl.Controls)
-                End If
-            Next
-        End Sub
-
-        ''' <summary>
         ''' Enter (or the first custom key) saves the order; a row of an arbitrage set asks its
         ''' host to validate and save the whole set. While the order waits for confirmation, Ctrl
-        ''' (or the second custom key) sends it.
+        ''' (or the second custom key) sends it (BuySellControlBase.OrderKey).
         ''' </summary>
-        Private Sub ControlKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+        Protected Overrides Sub ControlKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
             If e.Handled Then Exit Sub
-            ' While the order waits for confirmation only the confirm key goes on, so a second
-            ' Enter cannot send it.
-            Dim lblnWaiting As Boolean = mobjOrderEntry.OrderEntryState = CashOrderEntry.ORDER_ENTRY_STATE.SendForConfirmation AndAlso lblConfirm.Visible
-            Dim lblnConfirm As Boolean = lblnWaiting AndAlso IsConfirmKey(e)
-            Dim lblnPlace As Boolean = Not lblnWaiting AndAlso (e.KeyCode = Keys.Return OrElse (gblnCustomOrderEntryKeys AndAlso gstrOrderKey1 <> "" AndAlso e.KeyCode.ToString = gstrOrderKey1))
-            If Not lblnConfirm AndAlso Not lblnPlace Then Exit Sub
-            e.Handled = True
-            SyncLock mobjLockObject
-                If mobjLastOrderTimeStamp.IsRunning AndAlso mobjLastOrderTimeStamp.ElapsedMilliseconds < MIN_MILLISECONDS_BETWEEN_ORDER_KEYS Then Exit Sub
-                mobjLastOrderTimeStamp.Restart()
-            End SyncLock
-            If Not lblnConfirm AndAlso mobjOrderEntry.Mode = MODES.Arbitrage AndAlso SaveArbitrageOrderEvent IsNot Nothing Then
+            Dim lintKey As Integer = OrderKey(e, mobjOrderEntry.OrderEntryState = CashOrderEntry.ORDER_ENTRY_STATE.SendForConfirmation AndAlso lblConfirm.Visible, mobjLockObject, mobjLastOrderTimeStamp)
+            If lintKey = 0 Then Exit Sub
+            If lintKey = 1 AndAlso mobjOrderEntry.Mode = MODES.Arbitrage AndAlso SaveArbitrageOrderEvent IsNot Nothing Then
                 RaiseEvent SaveArbitrageOrder(e.KeyCode)
             Else
                 SaveOrder()
@@ -58,13 +31,6 @@ Namespace OrderEntry
         Private Sub btnSaveOrder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSaveOrder.Click, btnSaveModifiedOrder.Click
             ControlKeyDown(sender, New KeyEventArgs(Keys.Return))
         End Sub
-
-        Private Shared Function IsConfirmKey(ByVal e As KeyEventArgs) As Boolean
-            If gblnCustomOrderEntryKeys AndAlso gstrOrderKey2 <> "" Then
-                Return e.KeyCode.ToString = gstrOrderKey2
-            End If
-            Return e.KeyCode = Keys.ControlKey
-        End Function
 
         ''' <summary>
         ''' Ties each field id that CashOrderEntry.ValidateOrder reports to the control that holds
