@@ -40,7 +40,7 @@ Namespace Constant
 
         Public Enum CellState
             NONE = 0
-            NoChange = 1
+            NoChange = NONE
             CellNochange = 2
             CellUp = 3
             CellDown = 4
