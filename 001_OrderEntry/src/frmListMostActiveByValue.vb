@@ -435,6 +435,11 @@ Public Class frmListMostActiveByValue
     End Sub
 
     Private Sub DisplayData(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayData), pstrResult)
+            Exit Sub
+        End If
         Dim lobjRecordHelper As RecordSplitter.RecordHelper
 
         ' This lets the response callback update the list without Invoke when it runs off the UI

@@ -176,6 +176,11 @@ Public Class frmListMostActiveByVolume
     End Sub
 
     Private Sub DisplayData(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayData), pstrResult)
+            Exit Sub
+        End If
         ' CheckForIllegalCrossThreadCalls is a shared switch for the whole process, so setting it
         ' here turns the cross-thread check off for every control, not only this form's.
         Control.CheckForIllegalCrossThreadCalls = False

@@ -464,6 +464,11 @@ Public Class frmListTopGainers
     ''' 1 holds the message to show.
     ''' </summary>
     Private Sub DisplayData(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayData), pstrResult)
+            Exit Sub
+        End If
         CheckForIllegalCrossThreadCalls = False
         ctlInheritedList.ClearObjects()
 

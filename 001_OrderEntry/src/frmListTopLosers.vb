@@ -496,6 +496,11 @@ Public Class frmListTopLosers
     End Sub
 
     Private Sub DisplayData(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayData), pstrResult)
+            Exit Sub
+        End If
         CheckForIllegalCrossThreadCalls = False
         Me.ctlInheritedList.ClearObjects()
 
