@@ -65,6 +65,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
             End If
             ctlInheritedList.FetchNSaveToLDB = modMDI.FetchFromLocalDatabase(gobjUtilityLoginDetails.UserId, gobjUtilityLoginDetails.UserBackOfficeId)
             ctlInheritedList.RetainListViewEvenAfterClosingForm = True
+            ' The bulk modification and release work on the ticked orders.
+            ctlInheritedList.CheckBoxes = True
             AddHandler txtOrderNumber.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
             ShowDockableMsgPnl(Me, pnlSearch, "OFS Bulk Order Book Search.", 3, pnlSearchResult, dockmanger)
             ShowOrderBookPanels(chkShowCombinedBook.Checked, pnlOrder, SplitterDtls, pnlSeperator, pnlTrade)

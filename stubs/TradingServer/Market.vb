@@ -178,6 +178,16 @@ Namespace TradingServer
         End Function
 
         Public Function CancelOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            ' The books cancel several orders at once as "OEID=3,4": each in turn, the reply the last one's (or the first refusal).
+            Dim lstrIds As String = pobjParams.Find({"oeid"})
+            If lstrIds IsNot Nothing AndAlso lstrIds.Contains(",") Then
+                Dim lstrReply As String = Nothing
+                For Each lstrId As String In lstrIds.Split(","c)
+                    lstrReply = CancelOrder(New Params({New KeyValuePair(Of String, String)("OEID", lstrId.Trim)}), pobjSession)
+                    If lstrReply.StartsWith("1|") Then Return lstrReply
+                Next
+                Return lstrReply
+            End If
             SyncLock Store.Tables
                 Dim lobjRow As Dictionary(Of String, String) = TargetOrder(pobjParams, pobjSession)
                 If lobjRow Is Nothing Then Return Reply.Fail("Order not found")
@@ -186,6 +196,16 @@ Namespace TradingServer
                 Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_CANCEL_CONFIRM", Constants.StockConstants.ORDER_CANCELLATION_CONFIRMATION)))
                 Return Reply.List("Order " & lobjRow("OrderNo") & " cancelled", OrderColumns, {lobjRow})
             End SyncLock
+        End Function
+
+        ''' <summary>EditBulkOFSOrders: each order of BULKOLDIDS (comma separated OEIDs) takes the price sent (OEPrice).</summary>
+        Public Function EditBulkOrders(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lstrReply As String = Reply.Fail("No orders to modify")
+            For Each lstrId As String In If(pobjParams.Find({"bulkoldids"}), "").Split({","c}, StringSplitOptions.RemoveEmptyEntries)
+                lstrReply = ModifyOrder(New Params({New KeyValuePair(Of String, String)("OEID", lstrId.Trim), New KeyValuePair(Of String, String)("OEPrice", pobjParams.Find({"oeprice"}))}), pobjSession)
+                If lstrReply.StartsWith("1|") Then Return lstrReply
+            Next
+            Return lstrReply
         End Function
 
         ''' <summary>A buy at or above the ask (or at price 0, a market order) fills at the ask; a sell at or below the bid fills at the bid.</summary>
@@ -522,6 +542,7 @@ Namespace TradingServer
                 Case "searchusers" : Return Roles.SearchUsers(lobjParams)
                 Case "editroleusers" : Return Roles.SaveRoleUsers(lobjParams)
                 Case "preedittrade" : Return Market.PreEditTrade(lobjParams, lobjSession)
+                Case "editbulkofsorders" : Return Market.EditBulkOrders(lobjParams, lobjSession)
                 Case "edittrade" : Return Market.EditTrade(lobjParams, lobjSession)
                 Case "listuseractions" : Return Roles.UserActions(lobjParams)
                 Case "edituseractions" : Return Roles.SaveUserActions(lobjParams)
