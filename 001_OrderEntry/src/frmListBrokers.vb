@@ -8,6 +8,14 @@ Imports Constants
 ''' calls RefreshMe and Show on this list when it closes.
 ''' </summary>
 Public Class frmListBrokers
+    Inherits frmListScreen
+
+    Public Sub New()
+        MyBase.New()
+        Me.MyText = "Brokers"
+        Me.Name = "frmListBrokers"
+        Me.Text = "Brokers"
+    End Sub
 
     Private Sub frmListBrokers_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         RefreshMe()
@@ -16,7 +24,7 @@ Public Class frmListBrokers
     ''' <summary>
     ''' Fetches the broker list from the server and fills the list.
     ''' </summary>
-    Public Sub RefreshMe()
+    Public Overrides Sub RefreshMe()
         Dim lstrNames(1), lstrValues(1) As String
         Dim lobjRecordHelper As RecordSplitter.RecordHelper
         Try
@@ -32,10 +40,6 @@ Public Class frmListBrokers
             Logger.WriteLog("frmListBrokers.RefreshMe : " & ex.Message)
         End Try
         Cursor = Cursors.Default
-    End Sub
-
-    Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
-        RefreshMe()
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
@@ -61,10 +65,6 @@ Public Class frmListBrokers
         Catch ex As Exception
             Logger.WriteLog("frmListBrokers.OpenBroker : " & ex.Message)
         End Try
-    End Sub
-
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
     End Sub
 
 End Class

@@ -21,7 +21,7 @@ Public Class frmListUserAlerts
     ''' Reads the user's live alerts and shows them in the list, in the reply layout the list
     ''' control reads (status row, then names, types, widths and positions rows, then the rows).
     ''' </summary>
-    Public Sub RefreshMe()
+    Public Overrides Sub RefreshMe()
         Dim lobjRows As New StringBuilder
         Dim lintCount As Integer = 0
         If gobjUserAlertConnection Is Nothing Then Exit Sub
@@ -86,10 +86,6 @@ Public Class frmListUserAlerts
         pobjCommand.Parameters.Add(lobjParameter)
     End Sub
 
-    Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
-        RefreshMe()
-    End Sub
-
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         OpenAlert(CStr(Constants.General.ADD_MODE))
     End Sub
@@ -122,10 +118,6 @@ Public Class frmListUserAlerts
         Catch ex As Exception
             Logger.WriteLog("frmListUserAlerts.OpenAlert : " & ex.Message)
         End Try
-    End Sub
-
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
     End Sub
 
 End Class

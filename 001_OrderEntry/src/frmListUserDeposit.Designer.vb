@@ -1,6 +1,6 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmListUserDeposit
-    Inherits GUI.cmpForm
+    Inherits frmListScreen
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -17,46 +17,24 @@ Partial Class frmListUserDeposit
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.ctlInheritedList = New InheritedList.InheritedList()
-        Me.pnlSearch = New GUI.cmpPanel(Me.components)
         Me.lblBackOfficeId = New GUI.cmpLabel(Me.components)
         Me.ctlBackOfficeId = New LoginBackOfficeIdControl.BackOffice()
-        Me.btnRefresh = New GUI.cmpButton(Me.components)
-        Me.btnAdd = New GUI.cmpButton(Me.components)
-        Me.btnEdit = New GUI.cmpButton(Me.components)
-        Me.btnClose = New GUI.cmpButton(Me.components)
         Me.pnlSearch.SuspendLayout()
         Me.SuspendLayout()
-        '
-        'ctlInheritedList
-        '
-        Me.ctlInheritedList.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.ctlInheritedList.FullRowSelect = True
-        Me.ctlInheritedList.GridLines = True
-        Me.ctlInheritedList.HideSelection = False
-        Me.ctlInheritedList.MultiSelect = False
-        Me.ctlInheritedList.Name = "ctlInheritedList"
-        Me.ctlInheritedList.TabIndex = 1
-        Me.ctlInheritedList.View = System.Windows.Forms.View.Details
         '
         'pnlSearch
         '
         Me.pnlSearch.Controls.Add(Me.lblBackOfficeId)
         Me.pnlSearch.Controls.Add(Me.ctlBackOfficeId)
-        Me.pnlSearch.Controls.Add(Me.btnRefresh)
-        Me.pnlSearch.Controls.Add(Me.btnAdd)
-        Me.pnlSearch.Controls.Add(Me.btnEdit)
-        Me.pnlSearch.Controls.Add(Me.btnClose)
-        Me.pnlSearch.Dock = System.Windows.Forms.DockStyle.Top
-        Me.pnlSearch.Name = "pnlSearch"
-        Me.pnlSearch.Size = New System.Drawing.Size(600, 40)
-        Me.pnlSearch.TabIndex = 0
+        Me.pnlSearch.Controls.SetChildIndex(Me.lblBackOfficeId, 0)
+        Me.pnlSearch.Controls.SetChildIndex(Me.ctlBackOfficeId, 1)
         '
         'lblBackOfficeId
         '
         Me.lblBackOfficeId.AutoSize = True
         Me.lblBackOfficeId.Location = New System.Drawing.Point(8, 13)
         Me.lblBackOfficeId.Name = "lblBackOfficeId"
+        Me.lblBackOfficeId.TabIndex = 0
         Me.lblBackOfficeId.Text = "BackOfficeId"
         '
         'ctlBackOfficeId
@@ -66,46 +44,15 @@ Partial Class frmListUserDeposit
         Me.ctlBackOfficeId.Size = New System.Drawing.Size(184, 24)
         Me.ctlBackOfficeId.TabIndex = 0
         '
-        'btnRefresh
+        'btnRefresh, btnAdd, btnEdit, btnClose
         '
         Me.btnRefresh.Location = New System.Drawing.Point(276, 10)
-        Me.btnRefresh.Name = "btnRefresh"
-        Me.btnRefresh.Size = New System.Drawing.Size(64, 20)
-        Me.btnRefresh.TabIndex = 1
-        Me.btnRefresh.Text = "&Refresh"
-        '
-        'btnAdd
-        '
         Me.btnAdd.Location = New System.Drawing.Point(344, 10)
-        Me.btnAdd.Name = "btnAdd"
-        Me.btnAdd.Size = New System.Drawing.Size(56, 20)
-        Me.btnAdd.TabIndex = 2
-        Me.btnAdd.Text = "&Add"
-        '
-        'btnEdit
-        '
         Me.btnEdit.Location = New System.Drawing.Point(404, 10)
-        Me.btnEdit.Name = "btnEdit"
-        Me.btnEdit.Size = New System.Drawing.Size(56, 20)
-        Me.btnEdit.TabIndex = 3
-        Me.btnEdit.Text = "&Edit"
-        '
-        'btnClose
-        '
-        Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnClose.Location = New System.Drawing.Point(464, 10)
-        Me.btnClose.Name = "btnClose"
-        Me.btnClose.Size = New System.Drawing.Size(56, 20)
-        Me.btnClose.TabIndex = 4
-        Me.btnClose.Text = "&Close"
         '
         'frmListUserDeposit
         '
-        Me.AcceptButton = Me.btnRefresh
-        Me.CancelButton = Me.btnClose
-        Me.ClientSize = New System.Drawing.Size(600, 360)
-        Me.Controls.Add(Me.ctlInheritedList)
-        Me.Controls.Add(Me.pnlSearch)
         Me.MyText = "User Deposits"
         Me.Name = "frmListUserDeposit"
         Me.Text = "User Deposits"
@@ -114,12 +61,6 @@ Partial Class frmListUserDeposit
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents ctlInheritedList As InheritedList.InheritedList
-    Friend WithEvents pnlSearch As GUI.cmpPanel
     Friend WithEvents lblBackOfficeId As GUI.cmpLabel
     Friend WithEvents ctlBackOfficeId As LoginBackOfficeIdControl.BackOffice
-    Friend WithEvents btnRefresh As GUI.cmpButton
-    Friend WithEvents btnAdd As GUI.cmpButton
-    Friend WithEvents btnEdit As GUI.cmpButton
-    Friend WithEvents btnClose As GUI.cmpButton
 End Class

@@ -32,7 +32,7 @@ Public Class frmListUserDeposit
     ''' <summary>
     ''' Fetches the deposits of the back office id in the control and fills the list.
     ''' </summary>
-    Public Sub RefreshMe()
+    Public Overrides Sub RefreshMe()
         Dim lstrNames(2), lstrValues(2) As String
         Dim lobjRecordHelper As RecordSplitter.RecordHelper
         Try
@@ -51,10 +51,6 @@ Public Class frmListUserDeposit
             Logger.WriteLog(Me.Name & ".RefreshMe : " & ex.Message)
         End Try
         Cursor = Cursors.Default
-    End Sub
-
-    Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
-        RefreshMe()
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
@@ -88,9 +84,5 @@ Public Class frmListUserDeposit
         lobjDeposit.ListUserDepositForm = Me
         Return lobjDeposit
     End Function
-
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
-        Me.Close()
-    End Sub
 
 End Class

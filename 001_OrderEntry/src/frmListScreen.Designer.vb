@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmListBrokers
+Partial Class frmListScreen
     Inherits GUI.cmpForm
 
     'Form overrides dispose to clean up the component list.
@@ -81,16 +81,14 @@ Partial Class frmListBrokers
         Me.btnClose.TabIndex = 4
         Me.btnClose.Text = "&Close"
         '
-        'frmListBrokers
+        'frmListScreen
         '
         Me.AcceptButton = Me.btnRefresh
         Me.CancelButton = Me.btnClose
         Me.ClientSize = New System.Drawing.Size(600, 360)
         Me.Controls.Add(Me.ctlInheritedList)
         Me.Controls.Add(Me.pnlSearch)
-        Me.MyText = "Brokers"
-        Me.Name = "frmListBrokers"
-        Me.Text = "Brokers"
+        Me.Name = "frmListScreen"
         Me.pnlSearch.ResumeLayout(False)
         Me.pnlSearch.PerformLayout()
         Me.ResumeLayout(False)
