@@ -419,15 +419,7 @@ Namespace UtilitiesHelper
         ''' </summary>
         Public ReadOnly Property FetchScriptLongExpiryDates(ByVal pintExchangeId As String, Optional ByVal pintMaketId As String = "") As String()
             Get
-                If (pintExchangeId Is Nothing OrElse pintExchangeId.Trim().Length = 0) Then
-                    pintExchangeId = "-1"
-                End If
-
-                If (pintMaketId Is Nothing OrElse pintMaketId.Trim().Length = 0) Then
-                    pintMaketId = "-1"
-                End If
-
-                Return mobjMyExpiryDates.GetLongExpiryDates(CInt(pintExchangeId), CInt(pintMaketId))
+                Return mobjMyExpiryDates.GetLongExpiryDates(IdOrMinusOne(pintExchangeId), IdOrMinusOne(pintMaketId))
             End Get
         End Property
 
@@ -436,16 +428,7 @@ Namespace UtilitiesHelper
         ''' </summary>
         Public ReadOnly Property FetchScriptExpiryDates(ByVal pintExchangeId As String, Optional ByVal pintMaketId As String = "") As String()
             Get
-                If (pintExchangeId Is Nothing OrElse pintExchangeId.Trim().Length = 0) Then
-                    pintExchangeId = "-1"
-                End If
-
-                If (pintMaketId Is Nothing OrElse pintMaketId.Trim().Length = 0) Then
-                    pintMaketId = "-1"
-                End If
-
-                Return mobjMyExpiryDates.GetStringExpiryDates(CInt(pintExchangeId), CInt(pintMaketId))
-
+                Return mobjMyExpiryDates.GetStringExpiryDates(IdOrMinusOne(pintExchangeId), IdOrMinusOne(pintMaketId))
             End Get
         End Property
 
@@ -1774,6 +1757,12 @@ Namespace UtilitiesHelper
                 End Try
                 Return Nothing
             End SyncLock
+        End Function
+
+        ''' <summary>A blank id as -1; a non-numeric id makes CInt throw.</summary>
+        Private Shared Function IdOrMinusOne(ByVal pstrId As String) As Integer
+            If pstrId Is Nothing OrElse pstrId.Trim().Length = 0 Then Return -1
+            Return CInt(pstrId)
         End Function
 
         ''' <summary>Adds a named parameter (@Name) with its value to a command.</summary>
