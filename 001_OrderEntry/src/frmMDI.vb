@@ -564,8 +564,10 @@ Public Class frmMDI
         OpenScreen("frmUploadBulkOrders")
     End Sub
 
+    ''' <summary>The market movement window; with a contract selected in the market watch, that contract's movement.</summary>
     Public Sub ShowMarketMovement(ByVal e As KeyEventArgs)
-        OpenScreen("frmListMarketByMovement")
+        Dim lfrmMovement As frmListMarketByMovement = TryCast(OpenScreen("frmListMarketByMovement"), frmListMarketByMovement)
+        If lfrmMovement IsNot Nothing AndAlso ((gintCurrentSegment = SELRANEX_EQUITY_VALUE AndAlso glngCMToken > 0) OrElse (gintCurrentSegment > SELRANEX_EQUITY_VALUE AndAlso glngFNOToken > 0)) Then lfrmMovement.FillControlsUsingCurrentlySelectedScript()
     End Sub
 
     ''' <summary>The market depth window (owned by this window) for the contract selected in the market watch.</summary>

@@ -65,9 +65,9 @@ Partial Public Class frmMultiLegMW
                 End If
             End If
         ElseIf InStr(strColumnName, gstrSymbolColNm, CompareMethod.Text) Then
-            frmMDI.ShowMarketByPrice(New KeyEventArgs(Keys.Escape))
+            gfrmMDIMain.ShowMarketByPrice(New KeyEventArgs(Keys.Escape))
         ElseIf InStr(strColumnName, "TOT TRD QTY", CompareMethod.Text) Then
-            frmMDI.ShowMarketMovement(Nothing)
+            gfrmMDIMain.ShowMarketMovement(Nothing)
         ElseIf InStr(strColumnName, gstrBuyQtyColNm, CompareMethod.Text) <> 0 OrElse InStr(strColumnName, gstrBuyPriceColNm, CompareMethod.Text) <> 0 Then
             If gintCurrentSegment = SELRANEX_EQUITY_VALUE Then
                 frmMDI.CMBuyOrder(New KeyEventArgs(Keys.Escape))

@@ -3,7 +3,8 @@
 ' size (ten lots more at each step) merged with the open priced orders in the store, summed by
 ' price. It goes out as the market-by-price broadcast (60, the field order of the direct-broadcast
 ' part's market-picture message) and as the GetMarketByPrice snapshot (six contract fields, then
-' the same fields). Auctions are listed from data/auctions.txt.
+' the same fields). Auctions are listed from data/auctions.txt. ListMarketMovement gives a contract's
+' movement in time slots of the interval asked for, from the trades in the store.
 Imports System.Globalization
 Imports System.IO
 
@@ -113,6 +114,48 @@ Namespace TradingServer
                 Return Reply.List("", lobjColumns, {lobjRow})
             End SyncLock
         End Function
+
+        Public ReadOnly MovementColumns As String() = {"Time Slot", "Open Price", "High Price", "Low Price", "Close Price", "Traded Volume", "Open Interest"}
+
+        ''' <summary>
+        ''' ListMarketMovement: the contract named by exchange (SQExId), market (SQMarket) and token (SQToken, the exchange's
+        ''' token or the masters' id) in slots of RoundInterval minutes, newest first: each slot's first, highest, lowest and
+        ''' last trade price and its traded quantity. A contract not yet traded has one slot, the current one, with its day's prices.
+        ''' </summary>
+        Public Function Movement(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lstrExchange As String = If(pobjParams.Find({"sqexid"}), "").Trim, lstrMarket As String = If(pobjParams.Find({"sqmarket"}), "").Trim, lstrToken As String = If(pobjParams.Find({"sqtoken"}), "").Trim
+                Dim c As Contract = Market.FindContract(lstrExchange, lstrToken)
+                If c Is Nothing Then c = Masters.MasterIds().Keys.FirstOrDefault(Function(x) x.ExchangeId = lstrExchange AndAlso x.MarketId = lstrMarket AndAlso CStr(Masters.MasterIds()(x)) = lstrToken)
+                If c Is Nothing Then Return Reply.Fail("Contract not found")
+                Dim lintInterval As Integer = Math.Max(1, CInt(Market.Dec(pobjParams.Find({"roundinterval"}))))
+                Dim lobjSlots As New SortedDictionary(Of TimeSpan, Dictionary(Of String, String))
+                For Each lobjTrade As Dictionary(Of String, String) In Store.GetTable("trade").Rows
+                    If lobjTrade("ExchangeId") <> c.ExchangeId OrElse lobjTrade("Token") <> c.Token Then Continue For
+                    Dim ldteTime As DateTime
+                    If Not DateTime.TryParseExact(lobjTrade("TradeTime"), "dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture, DateTimeStyles.None, ldteTime) Then Continue For
+                    AddToSlot(lobjSlots, ldteTime.TimeOfDay, lintInterval, Market.Dec(lobjTrade("Price")), Market.Dec(lobjTrade("Price")), Market.Dec(lobjTrade("Price")), Market.Dec(lobjTrade("Price")), CLng(Market.Dec(lobjTrade("Quantity"))))
+                Next
+                If lobjSlots.Count = 0 Then AddToSlot(lobjSlots, DateTime.Now.TimeOfDay, lintInterval, c.Open, c.High, c.Low, c.LTP, c.Volume)
+                Return Reply.List("", MovementColumns, lobjSlots.Values.Reverse())
+            End SyncLock
+        End Function
+
+        ''' <summary>Adds a price move and its quantity to the slot of pintInterval minutes that holds the time.</summary>
+        Private Sub AddToSlot(ByVal pobjSlots As SortedDictionary(Of TimeSpan, Dictionary(Of String, String)), ByVal ptsTime As TimeSpan, ByVal pintInterval As Integer,
+                              ByVal pdecOpen As Decimal, ByVal pdecHigh As Decimal, ByVal pdecLow As Decimal, ByVal pdecClose As Decimal, ByVal plngVolume As Long)
+            Dim ltsSlot As TimeSpan = TimeSpan.FromMinutes(Math.Floor(ptsTime.TotalMinutes / pintInterval) * pintInterval)
+            Dim lobjSlot As Dictionary(Of String, String) = Nothing
+            If Not pobjSlots.TryGetValue(ltsSlot, lobjSlot) Then
+                lobjSlot = New Dictionary(Of String, String) From {{"Time Slot", ltsSlot.ToString("hh\:mm\:ss")}, {"Open Price", Market.Txt(pdecOpen)}, {"High Price", Market.Txt(pdecHigh)},
+                    {"Low Price", Market.Txt(pdecLow)}, {"Traded Volume", "0"}, {"Open Interest", "0"}}
+                pobjSlots(ltsSlot) = lobjSlot
+            End If
+            lobjSlot("High Price") = Market.Txt(Math.Max(Market.Dec(lobjSlot("High Price")), pdecHigh))
+            lobjSlot("Low Price") = Market.Txt(Math.Min(Market.Dec(lobjSlot("Low Price")), pdecLow))
+            lobjSlot("Close Price") = Market.Txt(pdecClose)
+            lobjSlot("Traded Volume") = CStr(CLng(lobjSlot("Traded Volume")) + plngVolume)
+        End Sub
 
         ''' <summary>ListAuction: the auctions of data/auctions.txt of the exchange, symbol and series asked for (empty ones don't filter).</summary>
         Public Function ListAuctions(ByVal pobjParams As Params) As String

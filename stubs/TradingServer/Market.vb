@@ -547,6 +547,7 @@ Namespace TradingServer
                 Case "listuseractions" : Return Roles.UserActions(lobjParams)
                 Case "edituseractions" : Return Roles.SaveUserActions(lobjParams)
                 Case "listindices" : Return MarketWatches.ListIndices(lobjParams)
+                Case "listmarketmovement" : Return Depth.Movement(lobjParams)
                 Case "listtopgainers" : Return MarketWatches.Movers(lobjParams, "gainers")
                 Case "listtoplosers" : Return MarketWatches.Movers(lobjParams, "losers")
                 Case "listmostactivebyvolume" : Return MarketWatches.Movers(lobjParams, "volume")
