@@ -249,6 +249,8 @@ Partial Public Class frmMDI
         Select Case lstrFields(0).Trim
             Case TIME_MESSAGE_CODE
                 If lstrFields.Length > 1 Then sbpTime.Text = lstrFields(1)
+                ' The exchange clock runs on from the exchange's time (field 1), kept per exchange (field 2).
+                If lstrFields.Length > 2 AndAlso gfrmExchangeTime IsNot Nothing AndAlso Not gfrmExchangeTime.IsDisposed Then gfrmExchangeTime.CtlTime1.StartTimeDisplay(lstrFields(2), CDate(lstrFields(1)))
             Case INDEX_MESSAGE_CODE
                 UpdateIndices(pstrMessage)
             Case MessageIdentifiers.MESSAGE_MARKET_WATCH_TEXT
