@@ -84,7 +84,7 @@ Public Class ServerPathTests
         Assert.Equal("TCS", lobjTrades.getFieldByName(5, "Symbol", 1))
         Assert.Equal("3389.50", lobjTrades.getFieldByName(5, "Price", 1))
         Dim lobjPositions As New RecordHelper(lobjData.GetDataFromServer("ListNetPosition", Nothing, Nothing))
-        Assert.Equal("-3", lobjPositions.getFieldByName(5, "NetQuantity", 1))
+        Assert.Equal("-3", lobjPositions.getFieldByName(5, "C/F Qty", 1))
     End Sub
 
     <Fact>
