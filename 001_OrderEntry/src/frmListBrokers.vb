@@ -15,6 +15,7 @@ Public Class frmListBrokers
         Me.MyText = "Brokers"
         Me.Name = "frmListBrokers"
         Me.Text = "Brokers"
+        mstrItemName = "a Broker"
     End Sub
 
     Private Sub frmListBrokers_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -42,20 +43,8 @@ Public Class frmListBrokers
         Cursor = Cursors.Default
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        OpenBroker(General.ADD_MODE)
-    End Sub
-
-    Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click, ctlInheritedList.DoubleClick
-        If ctlInheritedList.SelectedItems.Count = 0 Then
-            MyMessage.Show("Please select a Broker to Edit.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
-            Exit Sub
-        End If
-        ' Column 0 holds the broker id, as in the other list screens.
-        OpenBroker(CInt(ctlInheritedList.SelectedItems(0).SubItems(0).Text))
-    End Sub
-
-    Private Sub OpenBroker(ByVal pintId As Integer)
+    Protected Overrides Sub OpenItem(ByVal pstrId As String)
+        Dim pintId As Integer = CInt(pstrId)
         Try
             Dim lobjBroker As New frmBroker
             lobjBroker.Id = pintId

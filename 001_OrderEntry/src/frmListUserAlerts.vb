@@ -10,6 +10,11 @@ Imports CommonDialog
 ''' </summary>
 Public Class frmListUserAlerts
 
+    Public Sub New()
+        InitializeComponent()
+        mstrItemName = "an Alert"
+    End Sub
+
     Private Shared ReadOnly mstrColumns() As String = {"UAID", "UASymbol", "UAIndexName", "UAEXID", "UASegmentId", "UACount", "UAValidUpto", "UAInterval", "UAREMARKS"}
     Private Shared ReadOnly mstrHeaders() As String = {"Id", "Symbol", "Index", "Exchange", "Market", "Count", "Valid Upto", "Interval", "Remarks"}
 
@@ -86,18 +91,6 @@ Public Class frmListUserAlerts
         pobjCommand.Parameters.Add(lobjParameter)
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        OpenAlert(CStr(Constants.General.ADD_MODE))
-    End Sub
-
-    Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click, ctlInheritedList.DoubleClick
-        If ctlInheritedList.SelectedItems.Count = 0 Then
-            MyMessage.Show("Please select an Alert to Edit.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
-            Exit Sub
-        End If
-        OpenAlert(ctlInheritedList.SelectedItems(0).SubItems(0).Text)
-    End Sub
-
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         If ctlInheritedList.SelectedItems.Count = 0 Then
             MyMessage.Show("Please select an Alert to Delete.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
@@ -107,7 +100,7 @@ Public Class frmListUserAlerts
         RefreshMe()
     End Sub
 
-    Private Sub OpenAlert(ByVal pstrAlertId As String)
+    Protected Overrides Sub OpenItem(ByVal pstrAlertId As String)
         Try
             Dim lobjAlert As New frmUserAlerts
             lobjAlert.UserAlertId = pstrAlertId

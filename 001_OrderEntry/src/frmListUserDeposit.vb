@@ -11,6 +11,11 @@ Imports Constants.UserDepositBean
 ''' </summary>
 Public Class frmListUserDeposit
 
+    Public Sub New()
+        InitializeComponent()
+        mstrItemName = "a Deposit"
+    End Sub
+
     Private mstrBackOfficeId As String = ""
 
     Public Property BackOfficeId() As String
@@ -53,20 +58,8 @@ Public Class frmListUserDeposit
         Cursor = Cursors.Default
     End Sub
 
-    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
-        OpenDeposit(General.ADD_MODE)
-    End Sub
-
-    Private Sub btnEdit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEdit.Click, ctlInheritedList.DoubleClick
-        If ctlInheritedList.SelectedItems.Count = 0 Then
-            MyMessage.Show("Please select a Deposit to Edit.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
-            Exit Sub
-        End If
-        ' Column 0 holds the deposit id, as in the other list screens.
-        OpenDeposit(CLng(ctlInheritedList.SelectedItems(0).SubItems(0).Text))
-    End Sub
-
-    Private Sub OpenDeposit(ByVal plngId As Long)
+    Protected Overrides Sub OpenItem(ByVal pstrId As String)
+        Dim plngId As Long = CLng(pstrId)
         Try
             Dim lobjDeposit As Form = NewDepositForm(plngId)
             If gblnMDIChild Then lobjDeposit.MdiParent = Me.MdiParent
