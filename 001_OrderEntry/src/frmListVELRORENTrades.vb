@@ -1301,6 +1301,7 @@ Partial Public Class frmListVELRORENTrades
 
                         ' Rows whose side is neither borrow nor lend are skipped. That keeps the
                         ' blank-side totals row out of the sums.
+                        If String.IsNullOrWhiteSpace(ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex)) Then Continue For
                         If ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "BUY" OrElse ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "BORROW" Then
                             If lstrCurrentSellQty IsNot Nothing AndAlso lstrCurrentSellQty.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentSellQty) Then
                                 lintTotalBuyQty = lintTotalBuyQty + CType(lstrCurrentSellQty, Long)

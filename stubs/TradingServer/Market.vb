@@ -265,8 +265,18 @@ Namespace TradingServer
 
         Public Function ListOrders(ByVal pobjSession As Session, ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Return Reply.List("", OrderBookColumns, Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso InSearch(r, pobjParams)).ConvertAll(AddressOf BookRow), True)
+                Dim lobjRows As List(Of Dictionary(Of String, String)) = Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso InSearch(r, pobjParams)).ConvertAll(AddressOf BookRow)
+                Return WithTotals(Reply.List("", OrderBookColumns, lobjRows, True), OrderBookColumns, lobjRows)
             End SyncLock
+        End Function
+
+        ''' <summary>A book reply whose totals record (the last) holds the sums of the quantity and value columns, its place (after the
+        ''' rows) in the header's totals field: the VELROREN book keeps and counts it; the order book reads its totals from it.</summary>
+        Private Function WithTotals(ByVal pstrReply As String, ByVal pobjColumns As String(), ByVal pobjRows As List(Of Dictionary(Of String, String))) As String
+            Dim lobjSums As List(Of String) = pobjColumns.Select(Function(c) If(c = "Qty" OrElse c = "Pending Qty", CStr(pobjRows.Sum(Function(r) CLng(Dec(r(c))))),
+                If(c = "Value", Txt(pobjRows.Sum(Function(r) Dec(r(c)))), ""))).ToList
+            pstrReply = pstrReply.Substring(0, pstrReply.LastIndexOf("~"c) + 1) & String.Join("|", lobjSums)
+            Return pstrReply.Insert(pstrReply.IndexOf("~"c), CStr(pobjRows.Count))
         End Function
 
         ''' <summary>The segment name (Constants.General SGT_*) of a contract by its instrument: futures, options, else equity.</summary>
@@ -334,7 +344,8 @@ Namespace TradingServer
                 Dim lobjTrades As List(Of Dictionary(Of String, String)) = Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso InSearch(r, pobjParams))
                 ' Newest first, as the trade book lists them (a streamed trade goes in at the top).
                 lobjTrades.Reverse()
-                Return Reply.List("", TradeBookColumns, lobjTrades.ConvertAll(AddressOf BookRow), True)
+                Dim lobjRows As List(Of Dictionary(Of String, String)) = lobjTrades.ConvertAll(AddressOf BookRow)
+                Return WithTotals(Reply.List("", TradeBookColumns, lobjRows, True), TradeBookColumns, lobjRows)
             End SyncLock
         End Function
 
