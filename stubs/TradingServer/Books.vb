@@ -25,7 +25,7 @@ Namespace TradingServer
         End Function
 
         ''' <summary>The stored user whose id, login id or back office id is the value.</summary>
-        Private Function FindUser(ByVal pstrValue As String) As Dictionary(Of String, String)
+        Friend Function FindUser(ByVal pstrValue As String) As Dictionary(Of String, String)
             If String.IsNullOrEmpty(pstrValue) Then Return Nothing
             For Each lstrColumn As String() In {New String() {"Id", "USId"}, New String() {"BackOfficeId", "USBackOfficeId"}, New String() {"LoginId", "USLoginId"}}
                 Dim lobjUser As Dictionary(Of String, String) = Store.GetTable("user").Rows.Find(Function(u) String.Equals(Field(u, lstrColumn), pstrValue.Trim, StringComparison.OrdinalIgnoreCase))
@@ -150,9 +150,28 @@ Namespace TradingServer
         Public Function ListNetPosition(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
                 Dim lobjUser As Dictionary(Of String, String) = If(FindUser(pobjParams.Find({"usbackofficeid"})), If(FindUser(pobjParams.Find({"userid"})), pobjSession.User))
-                Dim lobjRows As New List(Of Dictionary(Of String, String))
+                Dim lobjRows As List(Of Dictionary(Of String, String)) = NetPositionRows(lobjUser, pobjSession.UserId)
                 Dim lobjTotals As New Dictionary(Of String, Decimal)
-                For Each lobjGroup In Store.GetTable("trade").Rows.FindAll(Function(t) t("UserId") = lobjUser("Id")).GroupBy(Function(t) t("ExchangeId") & "^" & t("Token") & "^" & t("TradeToDelivery"))
+                For Each r As Dictionary(Of String, String) In lobjRows
+                    For Each lstrColumn As String In mstrNetPositionTotals
+                        lobjTotals(lstrColumn) = If(lobjTotals.ContainsKey(lstrColumn), lobjTotals(lstrColumn), 0D) + Market.Dec(r(lstrColumn))
+                    Next
+                Next
+                Dim lobjTotalsRow As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                For Each lstrColumn As String In mstrNetPositionTotals
+                    Dim ldecTotal As Decimal = If(lobjTotals.ContainsKey(lstrColumn), lobjTotals(lstrColumn), 0D)
+                    lobjTotalsRow(lstrColumn) = If(lstrColumn.Contains("Qty"), CStr(CLng(ldecTotal)), Market.Txt(ldecTotal))
+                Next
+                lobjRows.Add(lobjTotalsRow)
+                Return Reply.List("", NetPositionColumns, lobjRows)
+            End SyncLock
+        End Function
+
+        ''' <summary>The user's positions as ListNetPosition lists them (without the totals row); pstrDealerId is the user who asks.</summary>
+        Friend Function NetPositionRows(ByVal pobjUser As Dictionary(Of String, String), ByVal pstrDealerId As String) As List(Of Dictionary(Of String, String))
+            SyncLock Store.Tables
+                Dim lobjRows As New List(Of Dictionary(Of String, String))
+                For Each lobjGroup In Store.GetTable("trade").Rows.FindAll(Function(t) t("UserId") = pobjUser("Id")).GroupBy(Function(t) t("ExchangeId") & "^" & t("Token") & "^" & t("TradeToDelivery"))
                     Dim lobjTrade As Dictionary(Of String, String) = lobjGroup.First
                     Dim c As Contract = Market.FindContract(lobjTrade("ExchangeId"), lobjTrade("Token"))
                     Dim llngBuy As Long = 0, llngSell As Long = 0, ldecBuy As Decimal = 0, ldecSell As Decimal = 0
@@ -166,7 +185,7 @@ Namespace TradingServer
                     Dim llngNet As Long = llngBuy - llngSell
                     Dim ldecMTM As Decimal = ldecSell - ldecBuy + llngNet * c.LTP
                     Dim r As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-                    r("UserId") = lobjUser("Id") : r("Client") = Field(lobjUser, "BackOfficeId", "USBackOfficeId") : r("Dealer Id") = pobjSession.UserId
+                    r("UserId") = pobjUser("Id") : r("Client") = Field(pobjUser, "BackOfficeId", "USBackOfficeId") : r("Dealer Id") = pstrDealerId
                     r("Exchange") = Market.IdName("EX_", c.ExchangeId) : r("Segment") = Market.IdName("SGT_", SegmentId(c.Instrument)) : r("Inst Name") = c.Instrument
                     r("Symbol") = c.Symbol : r("Ser") = c.Series : r("Expiry Date") = c.Expiry : r("Strike Price") = c.Strike : r("Opt.Type") = c.OptionType
                     r("B/F Qty") = "0" : r("B/F Av Pr") = Market.Txt(0) : r("B/F Val") = Market.Txt(0)
@@ -178,19 +197,10 @@ Namespace TradingServer
                     r("MarketLot") = CStr(c.LotSize) : r("Exch") = c.ExchangeId : r("Seg") = SegmentId(c.Instrument) : r("Selranex") = c.MarketId : r("Select") = c.Token
                     ' As the broadcast keys a quote: token, exchange id, market id.
                     r("CMP Identifier") = c.Token & "^" & c.ExchangeId & "^" & c.MarketId
-                    r("Unique Identifier") = lobjUser("Id") & "^" & c.ExchangeId & "^" & c.Token & "^" & lobjTrade("TradeToDelivery")
-                    For Each lstrColumn As String In mstrNetPositionTotals
-                        lobjTotals(lstrColumn) = If(lobjTotals.ContainsKey(lstrColumn), lobjTotals(lstrColumn), 0D) + Market.Dec(r(lstrColumn))
-                    Next
+                    r("Unique Identifier") = pobjUser("Id") & "^" & c.ExchangeId & "^" & c.Token & "^" & lobjTrade("TradeToDelivery")
                     lobjRows.Add(r)
                 Next
-                Dim lobjTotalsRow As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-                For Each lstrColumn As String In mstrNetPositionTotals
-                    Dim ldecTotal As Decimal = If(lobjTotals.ContainsKey(lstrColumn), lobjTotals(lstrColumn), 0D)
-                    lobjTotalsRow(lstrColumn) = If(lstrColumn.Contains("Qty"), CStr(CLng(ldecTotal)), Market.Txt(ldecTotal))
-                Next
-                lobjRows.Add(lobjTotalsRow)
-                Return Reply.List("", NetPositionColumns, lobjRows)
+                Return lobjRows
             End SyncLock
         End Function
 
