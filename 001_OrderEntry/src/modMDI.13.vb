@@ -67,6 +67,8 @@ Partial Module modMDI
                 objMarketStatistics.Close()
                 objMarketStatistics = Nothing
             End If
+            ' The statistics form reads the exchanges, markets and scrips through the shared business logic.
+            Search.frmMarketStatistics.BusinessLogic = gobjBusinessLogic
             objMarketStatistics = New Search.frmMarketStatistics
 
             If pobjMdiParent IsNot Nothing Then

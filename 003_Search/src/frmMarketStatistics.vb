@@ -348,6 +348,11 @@ Public Class frmMarketStatistics
     End Sub
 
     Private Sub DisplayMarketStatistics(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPHelper.ResponseReturned(AddressOf DisplayMarketStatistics), pstrResult)
+            Exit Sub
+        End If
         ' This is a shared Control setting, so it turns off the cross-thread check for every
         ' control in the process, not only this list.
         CheckForIllegalCrossThreadCalls = False

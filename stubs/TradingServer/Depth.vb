@@ -4,7 +4,8 @@
 ' price. It goes out as the market-by-price broadcast (60, the field order of the direct-broadcast
 ' part's market-picture message) and as the GetMarketByPrice snapshot (six contract fields, then
 ' the same fields). Auctions are listed from data/auctions.txt. ListMarketMovement gives a contract's
-' movement in time slots of the interval asked for, from the trades in the store.
+' movement in time slots of the interval asked for, from the trades in the store; ListNEW_MarketStatistics
+' lists the contracts of a market whose change and traded volume reach the limits asked for.
 Imports System.Globalization
 Imports System.IO
 
@@ -156,6 +157,38 @@ Namespace TradingServer
             lobjSlot("Close Price") = Market.Txt(pdecClose)
             lobjSlot("Traded Volume") = CStr(CLng(lobjSlot("Traded Volume")) + plngVolume)
         End Sub
+
+        Public ReadOnly StatisticsColumns As String() = {"Token", "Symbol", "Series", "InstrumentName", "ExpiryDate", "StrikePrice", "OptionType", "LTP", "PrevClose", "Change", "ChangePercent", "Volume", "Value", "OpenInterest"}
+
+        ''' <summary>
+        ''' ListNEW_MarketStatistics: the contracts of the exchange and market asked for (Symbol, InstrumentName and ExpiryDate
+        ''' narrow them when given) whose percent change reaches PerChange either way, whose traded volume reaches TradedVolume
+        ''' and whose open interest (none kept here) reaches OpenIntrest; the masters' id first, as the screen takes a row's
+        ''' first column for the scrip's id.
+        ''' </summary>
+        Public Function Statistics(ByVal pobjParams As Params) As String
+            Dim lstrExchange As String = If(pobjParams.Find({"exchange"}), "").Trim, lstrMarket As String = If(pobjParams.Find({"market"}), "").Trim
+            Dim lstrSymbol As String = If(pobjParams.Find({"symbol"}), "").Trim, lstrInstrument As String = If(pobjParams.Find({"instrumentname"}), "").Trim
+            Dim lstrExpiry As String = If(pobjParams.Find({"expirydate"}), "").Trim
+            Dim ldecChange As Decimal = Market.Dec(pobjParams.Find({"perchange"})), ldecVolume As Decimal = Market.Dec(pobjParams.Find({"tradedvolume"})), ldecInterest As Decimal = Market.Dec(pobjParams.Find({"openintrest"}))
+            Dim lobjRows As New List(Of Dictionary(Of String, String))
+            SyncLock Store.Tables
+                Dim lobjMasterIds As Dictionary(Of Contract, Integer) = Masters.MasterIds()
+                For Each c As Contract In Market.Contracts
+                    If c.ExchangeId <> lstrExchange OrElse c.MarketId <> lstrMarket Then Continue For
+                    If lstrSymbol.Length > 0 AndAlso Not String.Equals(c.Symbol, lstrSymbol, StringComparison.OrdinalIgnoreCase) Then Continue For
+                    If lstrInstrument.Length > 0 AndAlso Not String.Equals(c.Instrument, lstrInstrument, StringComparison.OrdinalIgnoreCase) Then Continue For
+                    If lstrExpiry.Length > 0 AndAlso lstrExpiry <> "0" AndAlso c.Expiry <> lstrExpiry Then Continue For
+                    Dim ldecPercent As Decimal = If(c.Close = 0, 0D, (c.LTP - c.Close) * 100 / c.Close)
+                    If Math.Abs(ldecPercent) < ldecChange OrElse c.Volume < ldecVolume OrElse 0D < ldecInterest Then Continue For
+                    lobjRows.Add(New Dictionary(Of String, String) From {{"Token", If(lobjMasterIds.ContainsKey(c), CStr(lobjMasterIds(c)), c.Token)}, {"Symbol", c.Symbol}, {"Series", c.Series},
+                        {"InstrumentName", c.Instrument}, {"ExpiryDate", c.Expiry}, {"StrikePrice", c.Strike}, {"OptionType", c.OptionType}, {"LTP", Market.Txt(c.LTP)}, {"PrevClose", Market.Txt(c.Close)},
+                        {"Change", Market.Txt(c.LTP - c.Close)}, {"ChangePercent", ldecPercent.ToString("0.00", CultureInfo.InvariantCulture)}, {"Volume", CStr(c.Volume)},
+                        {"Value", Market.Txt(c.Volume * c.LTP)}, {"OpenInterest", "0"}})
+                Next
+            End SyncLock
+            Return Reply.List("", StatisticsColumns, lobjRows)
+        End Function
 
         ''' <summary>ListAuction: the auctions of data/auctions.txt of the exchange, symbol and series asked for (empty ones don't filter).</summary>
         Public Function ListAuctions(ByVal pobjParams As Params) As String
