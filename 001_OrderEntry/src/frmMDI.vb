@@ -129,10 +129,25 @@ Public Class frmMDI
         Catch ex As Exception
             Logger.WriteLog("Transaction database not opened : " & ex.Message)
         End Try
-        gobjMarketWatchColl = LDB.LocalMarketWatch.MarketWatch.GetMarketWatches(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId)
+        If gblnMarketWatchLocal Then
+            gobjMarketWatchColl = LDB.LocalMarketWatch.MarketWatch.GetMarketWatches(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId)
+        Else
+            gobjMarketWatchColl = GetServerMarketWatches()
+        End If
         If gobjMarketWatchColl Is Nothing Then gobjMarketWatchColl = New LDB.LocalMarketWatch.MarketWatchCollection
         gintNumberOfMarketWatch = gobjMarketWatchColl.Count
     End Sub
+
+    ''' <summary>The user's market watches kept on the server (ListArbitrageMarketWatch without a watch id): a record each, id, name and type at 0, 2 and 14 as in a watch's own record.</summary>
+    Private Function GetServerMarketWatches() As LDB.LocalMarketWatch.MarketWatchCollection
+        Dim lobjWatches As New LDB.LocalMarketWatch.MarketWatchCollection
+        Dim lobjReply As New RecordSplitter.RecordHelper(GetDataFromServer(Constants.MarketwatchConstants.URL_LIST_ARBITRAGE_MARKET_WATCH, {"marketwatchusid", "", ""}, {gobjUtilityLoginDetails.UserLoginId, "", ""}))
+        If lobjReply.getField(0, 0) <> Constants.General.SUCCESS_FLAG Then Return lobjWatches
+        For lintRow As Integer = 1 To lobjReply.numberOfRecords - 1
+            lobjWatches.Add(New LDB.LocalMarketWatch.MarketWatch With {.Id = CInt(lobjReply.getField(lintRow, 0)), .Name = lobjReply.getField(lintRow, 2), .Type = lobjReply.getField(lintRow, 14)})
+        Next
+        Return lobjWatches
+    End Function
 
     ''' <summary>Ends the session: threads, sockets and helper processes stop, settings are saved, databases close.</summary>
     Public Sub EndSession()

@@ -1,6 +1,6 @@
 ' Part of the trading-server stand-in: the market watches kept on the server. PreAddArbitrageMarketWatch
 ' offers the columns of data/mwfields.txt; AddArbitrageMarketWatch stores a watch with its chosen columns;
-' ListArbitrageMarketWatch sends the watch, its columns, a quote (61) per contract and its rows;
+' ListArbitrageMarketWatch sends the watch, its columns, a quote (61) per contract and its rows (without a watch id, the user's watches);
 ' AddArbitrageMarketWatchTokens adds a row (one contract per leg) and DeleteArbitrageMarketWatchTokens
 ' removes one, in the record layout the client's MarketWatchHelper reads.
 Imports System.Globalization
@@ -112,11 +112,11 @@ Namespace TradingServer
         Public Function List(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             Dim lintId As Integer = CInt(Market.Dec(Value(pobjParams, "MWID")))
             SyncLock Store.Tables
+                If lintId <= 0 Then Return Watches(pobjSession)
                 Dim lobjWatch As Dictionary(Of String, String) = Nothing
                 If Not mobjWatches.TryGetValue(lintId, lobjWatch) OrElse lobjWatch("UserId") <> pobjSession.UserId Then Return Reply.Fail("Market watch not found")
                 Dim lobjRecords As New List(Of String) From {"0|Market watch|1"}
-                lobjRecords.Add(String.Join("|", lintId, pobjSession.UserId, Reply.Clean(lobjWatch("MWName")), lobjWatch("MWSegmentId"), lobjWatch("MWFormat"), "", "", "", "", "", "", "",
-                                            Reply.Clean(lobjWatch("MWField4")), "0", If(lobjWatch("MWType") = "", "1", lobjWatch("MWType")), "0", If(lobjWatch("MWNoOfLegs") = "", "1", lobjWatch("MWNoOfLegs")), "2", "-1"))
+                lobjRecords.Add(WatchRecord(lintId, lobjWatch))
                 Dim lobjColumns As List(Of String()) = mobjColumns(lintId)
                 lobjRecords.Add("0|Columns|" & lobjColumns.Count)
                 For lintI As Integer = 0 To lobjColumns.Count - 1
@@ -140,6 +140,22 @@ Namespace TradingServer
                 Next
                 Return String.Join("~", lobjRecords)
             End SyncLock
+        End Function
+
+        ''' <summary>The watch's own record: id, user, name, segment, format, ..., field 4 (12), type (14), legs (16), sort type and timer.</summary>
+        Private Function WatchRecord(ByVal pintId As Integer, ByVal pobjWatch As Dictionary(Of String, String)) As String
+            Return String.Join("|", pintId, pobjWatch("UserId"), Reply.Clean(pobjWatch("MWName")), pobjWatch("MWSegmentId"), pobjWatch("MWFormat"), "", "", "", "", "", "", "",
+                               Reply.Clean(pobjWatch("MWField4")), "0", If(pobjWatch("MWType") = "", "1", pobjWatch("MWType")), "0", If(pobjWatch("MWNoOfLegs") = "", "1", pobjWatch("MWNoOfLegs")), "2", "-1")
+        End Function
+
+        ''' <summary>ListArbitrageMarketWatch without a watch id: the user's watches, a watch's own record each, as the program lists them at login.</summary>
+        Private Function Watches(ByVal pobjSession As Session) As String
+            Dim lobjRecords As New List(Of String)
+            For Each lobjWatch As KeyValuePair(Of Integer, Dictionary(Of String, String)) In mobjWatches
+                If lobjWatch.Value("UserId") = pobjSession.UserId Then lobjRecords.Add(WatchRecord(lobjWatch.Key, lobjWatch.Value))
+            Next
+            lobjRecords.Insert(0, "0|Market watches|" & lobjRecords.Count)
+            Return String.Join("~", lobjRecords)
         End Function
 
         ''' <summary>Adds a row: one contract per leg (rowcount legs). The reply holds the legs' quotes, then the row.</summary>
