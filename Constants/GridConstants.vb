@@ -4,18 +4,18 @@ Namespace Constant
 
     Public Class GridConstants
 
-        ' Keys under which the grid's colour and font settings are stored and read back.
-        Public Const BGColor As String = "BGColor"
-        Public Const FGColor As String = "FGColor"
-        Public Const UpFontColor As String = "UpFontColor"
-        Public Const DownFontColor As String = "DownFontColor"
-        Public Const NoChangeFontColor As String = "NoChangeFontColor"
-        Public Const UpFillBGColor As String = "UpFillBGColor"
-        Public Const UpFillFGColor As String = "UpFillFGColor"
-        Public Const DownFillBGColor As String = "DownFillBGColor"
-        Public Const DownFillFGColor As String = "DownFillFGColor"
-        Public Const NochangeFillBGColor As String = "NochangeFillBGColor"
-        Public Const NochangeFillFGColor As String = "NochangeFillFGColor"
+        ' Keys under which the grid's colour and font settings are stored and read back (the names of the user settings' DEFAULT_COLORS).
+        Public Const BGColor As String = "GridBGColor"
+        Public Const FGColor As String = "GridFGColor"
+        Public Const UpFontColor As String = "CellUpFontColor"
+        Public Const DownFontColor As String = "CellDownFontColor"
+        Public Const NoChangeFontColor As String = "CellNoChangeFontColor"
+        Public Const UpFillBGColor As String = "CellUpFillBGColor"
+        Public Const UpFillFGColor As String = "CellUpFillFGColor"
+        Public Const DownFillBGColor As String = "CellDownFillBGColor"
+        Public Const DownFillFGColor As String = "CellDownFillFGColor"
+        Public Const NochangeFillBGColor As String = "CellNochangeFillBGColor"
+        Public Const NochangeFillFGColor As String = "CellNochangeFillFGColor"
         Public Const RowSelectBGColor As String = "RowSelectBGColor"
         Public Const CellSelectBGColor As String = "CellSelectBGColor"
         Public Const ScripAlertBGColor As String = "ScripAlertBGColor"
