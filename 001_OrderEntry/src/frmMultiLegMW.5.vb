@@ -262,6 +262,8 @@ Partial Public Class frmMultiLegMW
         gstrActivePopupWin = ""
         gfrmActiveMarketWatch = Me
         ctlMarketWatchControl.IsActive = True
+        ' The grid draws no cells while inactive, so what was uncovered meanwhile is drawn now.
+        ctlMarketWatchControl.Invalidate()
         ctlMarketWatchControl.Focus()
 
         ' Activating any window restarts the shared timers, and deactivating any window stops

@@ -443,6 +443,8 @@ Partial Public Class frmMultiLegMW
         End Try
     End Sub
     Private Sub ctlMarketWatchControl_MouseDown(sender As Object, e As MouseEventArgs) Handles ctlMarketWatchControl.MouseDown
+        ' A click on an inactive market watch activates it (Mono raises no Activated for it once another MDI child has closed).
+        If Not ctlMarketWatchControl.IsActive Then OnActivated(EventArgs.Empty)
         ' A left click clears the item-clicked flag.
         If e.Button = Windows.Forms.MouseButtons.Left Then
             mblnItemClicked = False
