@@ -63,6 +63,26 @@ Public Class KeyMapTests
     End Sub
 
     <Fact>
+    Public Sub ShippedTemplateMapsTheBooksTotalsToTheirColumns()
+        ' A user without a key map gets the Standard template shipped beside the program (the build puts it beside this test).
+        Dim llngUserId As Long = mlngUserId + 1
+        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(KeyMapTests).Assembly.Location), "KeyMap2.db"), Path.Combine(Application.StartupPath, "KeyMap2.db"), True)
+        Try
+            Dim lobjController As New KeyMaps.KeyMapController(llngUserId, "Test")
+            Dim lobjTrades As Hashtable = CType(lobjController.FormColumnHash("FRMLISTTRADES"), Hashtable)
+            Assert.Equal("Value", CType(lobjTrades(KeyMaps.KeyMapConstants.TOTALVALUE), KeyMaps.FormColumnMap).ActualColumnName)
+            Assert.Equal("Qty", CType(lobjTrades(KeyMaps.KeyMapConstants.TOTALQTY), KeyMaps.FormColumnMap).ActualColumnName)
+            Assert.Equal("Pending Qty", CType(CType(lobjController.FormColumnHash("FRMLISTORDERS"), Hashtable)(KeyMaps.KeyMapConstants.TOTALPENDINGQTY), KeyMaps.FormColumnMap).ActualColumnName)
+            lobjController.CloseAllDatabases()
+        Finally
+            Try
+                Directory.Delete(Path.Combine(Application.StartupPath, CStr(llngUserId)), True)
+            Catch
+            End Try
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MappingOfNoFormIsNotSaved()
         Dim lobjController As New KeyMaps.KeyMapController(mlngUserId, "Test")
         Dim lobjMapping As New KeyMaps.FormKeyMapping
