@@ -5,7 +5,8 @@
 ' part's market-picture message) and as the GetMarketByPrice snapshot (six contract fields, then
 ' the same fields). Auctions are listed from data/auctions.txt. ListMarketMovement gives a contract's
 ' movement in time slots of the interval asked for, from the trades in the store; ListNEW_MarketStatistics
-' lists the contracts of a market whose change and traded volume reach the limits asked for.
+' lists the contracts of a market whose change and traded volume reach the limits asked for;
+' ListCorporateInfoAnalysis lists the corporate actions of data/corporateactions.txt.
 Imports System.Globalization
 Imports System.IO
 
@@ -188,6 +189,32 @@ Namespace TradingServer
                 Next
             End SyncLock
             Return Reply.List("", StatisticsColumns, lobjRows)
+        End Function
+
+        Public ReadOnly CorporateActionColumns As String() = {"Symbol", "Series", "Action", "Purpose", "Ex Date", "Record Date", "Book Closure Start", "Book Closure End"}
+
+        ''' <summary>ListCorporateInfoAnalysis: the corporate actions of data/corporateactions.txt of the action and symbol asked for (empty ones don't filter); with UnExpiredOnly Y, those whose ex date is today or later.</summary>
+        Public Function CorporateActions(ByVal pobjParams As Params) As String
+            Dim lstrAction As String = If(pobjParams.Find({"action"}), "").Trim, lstrSymbol As String = If(pobjParams.Find({"symbol"}), "").Trim
+            Dim lblnUnexpired As Boolean = String.Equals(If(pobjParams.Find({"unexpiredonly"}), "").Trim, "Y", StringComparison.OrdinalIgnoreCase)
+            Dim lobjRows As New List(Of Dictionary(Of String, String))
+            Dim lstrFile As String = Path.Combine(DataFolder, "corporateactions.txt")
+            If File.Exists(lstrFile) Then
+                For Each lstrLine As String In File.ReadAllLines(lstrFile)
+                    If lstrLine.Trim.Length = 0 OrElse lstrLine.StartsWith("#") Then Continue For
+                    Dim f() As String = Array.ConvertAll(lstrLine.Split("|"c), Function(x) x.Trim)
+                    If lstrSymbol.Length > 0 AndAlso Not String.Equals(f(0), lstrSymbol, StringComparison.OrdinalIgnoreCase) Then Continue For
+                    If lstrAction.Length > 0 AndAlso Not String.Equals(f(2), lstrAction, StringComparison.OrdinalIgnoreCase) Then Continue For
+                    Dim ldteExDate As DateTime
+                    If lblnUnexpired AndAlso DateTime.TryParseExact(f(4), "dd-MMM-yyyy", CultureInfo.InvariantCulture, DateTimeStyles.None, ldteExDate) AndAlso ldteExDate < DateTime.Today Then Continue For
+                    Dim lobjRow As New Dictionary(Of String, String)
+                    For lintI As Integer = 0 To Math.Min(CorporateActionColumns.Length, f.Length) - 1
+                        lobjRow(CorporateActionColumns(lintI)) = f(lintI)
+                    Next
+                    lobjRows.Add(lobjRow)
+                Next
+            End If
+            Return Reply.List("", CorporateActionColumns, lobjRows)
         End Function
 
         ''' <summary>ListAuction: the auctions of data/auctions.txt of the exchange, symbol and series asked for (empty ones don't filter).</summary>

@@ -565,6 +565,7 @@ Namespace TradingServer
                 Case "listindices" : Return MarketWatches.ListIndices(lobjParams)
                 Case "listmarketmovement" : Return Depth.Movement(lobjParams)
                 Case "listnewmarketstatistics" : Return Depth.Statistics(lobjParams)
+                Case "listcorporateinfoanalysis" : Return Depth.CorporateActions(lobjParams)
                 Case "listtopgainers" : Return MarketWatches.Movers(lobjParams, "gainers")
                 Case "listtoplosers" : Return MarketWatches.Movers(lobjParams, "losers")
                 Case "listmostactivebyvolume" : Return MarketWatches.Movers(lobjParams, "volume")
