@@ -418,13 +418,15 @@ Namespace TradingServer
             Return "0|" & DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture) & "|" & lobjMessages.Count & "~" & String.Join("~", lobjMessages)
         End Function
 
-        ''' <summary>A message that starts with OPEN subscribes the contracts its keys name; one with CLOSE or REMOVE unsubscribes them (OPENMBP/CLOSEMBP: market depth).</summary>
+        ''' <summary>A message that starts with OPEN subscribes the contracts its keys name; one with CLOSE or REMOVE unsubscribes them (OPENMBP/CLOSEMBP: market depth; OPENBSEAUCTION/CLOSEBSEAUCTION: auction depth).</summary>
         Public Sub Apply(ByVal pstrMessage As String, ByVal pobjSession As Session)
             If pstrMessage Is Nothing Then Return
             Dim lobjKeys As New List(Of String)(pstrMessage.Split("|"c))
             Dim lstrVerb As String = lobjKeys(0).Trim.ToUpper
             lobjKeys.RemoveAt(0)
-            If lstrVerb = "OPENMBP" Then
+            If lstrVerb = "OPENBSEAUCTION" OrElse lstrVerb = "CLOSEBSEAUCTION" Then
+                Auctions.Subscribe(lobjKeys, lstrVerb = "OPENBSEAUCTION", pobjSession)
+            ElseIf lstrVerb = "OPENMBP" Then
                 For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.DepthSubscriptions.Add(lobjContract) : Next
             ElseIf lstrVerb = "CLOSEMBP" Then
                 For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.DepthSubscriptions.Remove(lobjContract) : Next
@@ -435,7 +437,7 @@ Namespace TradingServer
             End If
         End Sub
 
-        ''' <summary>The time (74), the indices (72), a quote (61) per subscribed contract, the depth (60) per contract opened with OPENMBP, then the user's queued order and trade messages.</summary>
+        ''' <summary>The time (74), the indices (72), a quote (61) per subscribed contract, the depth (60) per contract opened with OPENMBP, the auction picture (4141) per contract opened with OPENBSEAUCTION, then the user's queued order and trade messages.</summary>
         Public Function Collect(ByVal pobjSession As Session) As List(Of String)
             Dim lobjMessages As New List(Of String)
             lobjMessages.Add(Setting("TIME_CODE", "74") & "|" & DateTime.Now.ToString("HH:mm:ss.fff", CultureInfo.InvariantCulture) & "|99|1|")
@@ -459,6 +461,9 @@ Namespace TradingServer
                     lstrDepth(4) = CStr(lobjMasterIds(lobjContract))
                     lobjMessages.Add(String.Join("|", lstrDepth))
                 End If
+            Next
+            For Each lobjAuction As KeyValuePair(Of String, Contract) In pobjSession.AuctionSubscriptions
+                lobjMessages.Add(Auctions.Picture(lobjAuction.Value, lobjAuction.Key))
             Next
             While pobjSession.Pending.Count > 0
                 lobjMessages.Add(pobjSession.Pending.Dequeue())
@@ -533,6 +538,8 @@ Namespace TradingServer
                 Case "listbank" : Return UserMaster.ListBanks()
                 Case "preeditbank" : Return UserMaster.BankAccount(lobjParams)
                 Case "editbank" : Return UserMaster.SaveBankAccount(lobjParams)
+                Case "adduserbankdetail" : Return UserMaster.AddUserBankDetail(lobjParams)
+                Case "getzalvitroauction" : Return Auctions.Snapshot(lobjParams)
                 Case "listdp" : Return UserMaster.ListDps()
                 Case "preeditdp" : Return UserMaster.DpAccount(lobjParams)
                 Case "editdp" : Return UserMaster.SaveDpAccount(lobjParams)

@@ -5,7 +5,8 @@
 ' quotes for the opened contracts, the depth (60) of those opened with OPENMBP (Depth.vb) and the
 ' user's order, trade and time messages. Positions move and convert and uploaded order files are
 ' placed (Books.vb); user, security and contract searches and security groups answer in the row
-' layouts the client reads (Admin.vb); auctions are listed from data/auctions.txt; market watches are kept
+' layouts the client reads (Admin.vb); auctions are listed from data/auctions.txt, their depth answered and
+' broadcast to the auction depth screen (Auctions.vb); market watches are kept
 ' with the columns of data/mwfields.txt (MarketWatch.vb). Files under
 ' files/ are served as they are (masters and screens downloads); the masters zip is made from the
 ' contracts at start when files/ has none (Masters.vb), the screens zip from data/screens.txt (Screens.vb).

@@ -102,6 +102,8 @@ Namespace TradingServer
         Public ReadOnly Subscriptions As New HashSet(Of Contract)
         ''' <summary>The contracts opened with OPENMBP: a market-by-price message (60) each poll.</summary>
         Public ReadOnly DepthSubscriptions As New HashSet(Of Contract)
+        ''' <summary>The contracts opened with OPENBSEAUCTION, by the token the auction screen keys them with: an auction picture (4141) each poll.</summary>
+        Public ReadOnly AuctionSubscriptions As New Dictionary(Of String, Contract)
         Public ReadOnly Pending As New Queue(Of String)
         Public ReadOnly Property UserId As String
             Get

@@ -3,7 +3,8 @@
 ' 4 the address column names, 5 and 6 its two addresses); AddUser/EditUser and AddAddress/EditAddress
 ' store the record the screen sends (names and values) and answer with the new id and row state in
 ' records 1 and 2; EditUserDeposit keeps a user's deposits, EditBank/PreEditBank a user's account at a
-' bank of data/banks.txt (ListBank), EditDp/PreEditDp one at a participant of data/dps.txt (ListDp).
+' bank of data/banks.txt (ListBank; AddUserBankDetail adds one by the bank's name), EditDp/PreEditDp one at a
+' participant of data/dps.txt (ListDp).
 ' Users are the rows of the store's "user" table (users.txt and those added here).
 Imports System.Text
 
@@ -160,6 +161,35 @@ Namespace TradingServer
                 Return Reply.Ok("Bank account " & If(lblnAdd, "added", "modified"))
             End SyncLock
         End Function
+        ''' <summary>
+        ''' AddUserBankDetail: the account number (UBField1) of the user (USERBACKOFFICEID) at the bank named UBBankName,
+        ''' kept as EditBank keeps an account (PreEditBank shows it back). The add screen takes a status above zero, the
+        ''' number of accounts stored, for success.
+        ''' </summary>
+        Public Function AddUserBankDetail(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lstrUser As String = If(pobjParams.Find({"userbackofficeid", "ubfield2"}), "").Trim
+                Dim lstrBankName As String = If(pobjParams.Find({"ubbankname"}), "").Trim
+                Dim lstrBank As String = Nothing
+                Dim lstrFile As String = IO.Path.Combine(DataFolder, "banks.txt")
+                If IO.File.Exists(lstrFile) Then
+                    For Each lstrLine As String In IO.File.ReadAllLines(lstrFile)
+                        Dim lstrFields() As String = lstrLine.Split("|"c)
+                        If lstrFields.Length > 1 AndAlso Not lstrLine.StartsWith("#") AndAlso String.Equals(lstrFields(1).Trim, lstrBankName, StringComparison.OrdinalIgnoreCase) Then lstrBank = lstrFields(0).Trim
+                    Next
+                End If
+                If lstrBank Is Nothing Then Return "0|No bank named " & Reply.Clean(lstrBankName) & "|0"
+                If lstrUser.Length = 0 Then Return "0|Please enter the user's back office id|0"
+                Dim lobjAccount As Dictionary(Of String, String) = Store.GetTable("userbank").Rows.Find(Function(b) b("UBBnkId") = lstrBank AndAlso String.Equals(b("USBackOfficeId"), lstrUser, StringComparison.OrdinalIgnoreCase))
+                If lobjAccount Is Nothing Then
+                    lobjAccount = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"UBBnkId", lstrBank}, {"USBackOfficeId", lstrUser}}
+                    Store.GetTable("userbank").Insert(lobjAccount)
+                End If
+                lobjAccount("UBBankAccountNumber") = If(pobjParams.Find({"ubfield1"}), "").Trim
+                Return "1|Bank details of " & Reply.Clean(lstrUser) & " at " & Reply.Clean(lstrBankName) & " saved|0"
+            End SyncLock
+        End Function
+
         ''' <summary>ListDp: the depository participants of data/dps.txt (id|name), one record each.</summary>
         Public Function ListDps() As String
             Dim lobjDps As New List(Of String)
