@@ -12,6 +12,7 @@ Partial Public Class frmMDI
 
     Private Const TIME_MESSAGE_CODE As String = "74"
     Private Const INDEX_MESSAGE_CODE As String = "72"
+    Private Const AUCTION_MESSAGE_CODE As String = "4141"
     Private Const HEARTBEAT_INTERVAL As Integer = 5000
     Private Const HTTP_POLL_INTERVAL As Integer = 1000
 
@@ -217,6 +218,8 @@ Partial Public Class frmMDI
                 Dim lstrMessage As String = CStr(mobjBroadcastQueue.Dequeue())
                 Try
                     If gobjUserAlertController IsNot Nothing Then gobjUserAlertController.AddBroadcast(lstrMessage)
+                    ' The auction depth (4141) is handed on from this thread: its UpdateMBP waits for the window to apply it.
+                    If lstrMessage.StartsWith(AUCTION_MESSAGE_CODE & "|") AndAlso gfrmAuctionMBP IsNot Nothing AndAlso Not gfrmAuctionMBP.IsDisposed Then gfrmAuctionMBP.UpdateMBP(lstrMessage)
                     If Not Me.IsDisposed Then Me.BeginInvoke(New System.Action(Of String)(AddressOf DispatchBroadcast), lstrMessage)
                 Catch ex As Exception
                     Logger.WriteLog("Error in broadcast pump : " & ex.Message)

@@ -601,8 +601,10 @@ Public Class frmMDI
         If lstrTokenString.Length > 0 Then gfrmMarketByPrice.UpdateMBPUsingTokenString(lstrTokenString, False, False, True)
     End Sub
 
+    ''' <summary>The auction depth window; with a security picked in the auction list (a ZALVITRO one), that security's auction depth.</summary>
     Public Sub ShowAuctionMarketByPrice(ByVal e As KeyEventArgs)
         ShowKept(gfrmAuctionMBP, Function() New frmAuctionMBP)
+        If glngCMToken > 0 AndAlso gstrCMSymbol <> "" Then gfrmAuctionMBP.UpdateMBPUsingTokenString(SELRANEX_EQUITY_VALUE & "||" & glngCMToken & "||" & EX_ZALVITRO, True)
     End Sub
 
 #End Region
