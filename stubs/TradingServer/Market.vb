@@ -266,7 +266,7 @@ Namespace TradingServer
         Public Function ListOrders(ByVal pobjSession As Session, ByVal pobjParams As Params) As String
             SyncLock Store.Tables
                 Dim lobjRows As List(Of Dictionary(Of String, String)) = Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso InSearch(r, pobjParams)).ConvertAll(AddressOf BookRow)
-                Return WithTotals(Reply.List("", OrderBookColumns, lobjRows, True), OrderBookColumns, lobjRows)
+                Return WithTotals(Reply.List("", OrderBookColumns, lobjRows, True, Screens.HiddenColumns(Constants.ScreenConstants.SCREEN_LIST_ORDER, pobjSession.UserId)), OrderBookColumns, lobjRows)
             End SyncLock
         End Function
 
@@ -345,7 +345,7 @@ Namespace TradingServer
                 ' Newest first, as the trade book lists them (a streamed trade goes in at the top).
                 lobjTrades.Reverse()
                 Dim lobjRows As List(Of Dictionary(Of String, String)) = lobjTrades.ConvertAll(AddressOf BookRow)
-                Return WithTotals(Reply.List("", TradeBookColumns, lobjRows, True), TradeBookColumns, lobjRows)
+                Return WithTotals(Reply.List("", TradeBookColumns, lobjRows, True, Screens.HiddenColumns(Constants.ScreenConstants.SCREEN_LIST_TRADES, pobjSession.UserId)), TradeBookColumns, lobjRows)
             End SyncLock
         End Function
 
@@ -582,6 +582,8 @@ Namespace TradingServer
                 Case "listarbitragemarketwatch" : Return MarketWatches.List(lobjParams, lobjSession)
                 Case "addarbitragemarketwatchtokens" : Return MarketWatches.AddTokens(lobjParams, lobjSession)
                 Case "deletearbitragemarketwatchtokens" : Return MarketWatches.DeleteTokens(lobjParams)
+                Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
+                Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
