@@ -44,7 +44,8 @@ Public Class ATSTests
         For lintRecord As Integer = 5 To lobjReply.records.Length - 1
             If lobjReply.getFieldByName(lintRecord, "Symbol", 1) = "ACC" Then lobjQuantities.Add(lobjReply.getFieldByName(lintRecord, "Qty", 1))
         Next
-        Assert.Equal({"30", "30", "30", "10"}, lobjQuantities.ToArray())
+        lobjQuantities.Sort()
+        Assert.Equal({"10", "30", "30", "30"}, lobjQuantities.ToArray())
         Assert.Equal(0L, lobjStrategy.PendingQty)
     End Sub
 

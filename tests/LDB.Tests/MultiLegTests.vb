@@ -75,10 +75,23 @@ Public Class MultiLegTests
         Assert.Equal(-1, lobjColumn.PositionInMessage)
         Assert.Equal(Constant.GridConstants.DataType.tFLOAT, lobjColumn.Type)
         Assert.Equal(Constant.GridConstants.TextAlignment.Right, lobjColumn.Alignment)
-        Dim lobjColors As New clsReadColors("0||~0|~BGColor|UpFontColor|GridFont~" & Color.Navy.ToArgb & "|" & Color.Lime.ToArgb & "|Arial,10,-1,0")
+        Dim lobjColors As New clsReadColors("0||~0|~GridBGColor|CellUpFontColor|GridFont~" & Color.Navy.ToArgb & "|" & Color.Lime.ToArgb & "|Arial,10,-1,0")
         Assert.Equal(Color.Navy.ToArgb, lobjColors.GridBGColor.ToArgb)
         Assert.Equal(Color.Lime.ToArgb, lobjColors.CellUpFontColor.ToArgb)
         Assert.True(lobjColors.GridFont.Bold)
         Assert.Throws(Of FormatException)(Function() New clsReadColors("0||"))
+    End Sub
+
+    ''' <summary>A cell as the indices board loads it (a new MWData, not yet ticked) is painted in the grid's own colours.</summary>
+    <Fact>
+    Public Sub NewCellGetsTheGridColours()
+        Using lfrmBoard As New System.Windows.Forms.Form
+            Dim lctlGrid As New MultiLegMW.MultiLegMW
+            lfrmBoard.Controls.Add(lctlGrid)
+            lfrmBoard.Show()
+            lctlGrid.MWData_2D_Array = New MWData()() {New MWData() {New MWData("NIFTY 50", Constant.GridConstants.DataType.Initialized)}}
+            Assert.NotNull(lctlGrid.GetCellBGFillColor(0, 0))
+            Assert.NotNull(lctlGrid.GetCellFGFillColor(0, 0))
+        End Using
     End Sub
 End Class
