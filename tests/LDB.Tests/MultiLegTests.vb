@@ -86,9 +86,10 @@ Public Class MultiLegTests
     <Fact>
     Public Sub NewCellGetsTheGridColours()
         Using lfrmBoard As New System.Windows.Forms.Form
-            Dim lctlGrid As New MultiLegMW.MultiLegMW
+            Dim lctlGrid As New MultiLegMW.MultiLegMW With {.GridFont = New Font("Arial", 12)}
             lfrmBoard.Controls.Add(lctlGrid)
             lfrmBoard.Show()
+            System.Windows.Forms.Application.DoEvents()
             lctlGrid.MWData_2D_Array = New MWData()() {New MWData() {New MWData("NIFTY 50", Constant.GridConstants.DataType.Initialized)}}
             Assert.NotNull(lctlGrid.GetCellBGFillColor(0, 0))
             Assert.NotNull(lctlGrid.GetCellFGFillColor(0, 0))
