@@ -101,6 +101,29 @@ Partial Public Class frmMDI
         SendKeys.Send(pstrKeys)
     End Sub
 
+    ''' <summary>
+    ''' A security or contract screen of the Search part, kept in gfrmDetailsSecurityContract as the market
+    ''' watch keeps its detail windows: the open one when it is of the type, else a new one (the security
+    ''' screen owned by this window, a contract screen as a child).
+    ''' </summary>
+    Private Sub ShowDetailsScreen(ByVal pobjType As Type)
+        If gfrmDetailsSecurityContract IsNot Nothing AndAlso Not gfrmDetailsSecurityContract.IsDisposed Then
+            If gfrmDetailsSecurityContract.GetType Is pobjType Then
+                gfrmDetailsSecurityContract.Show()
+                gfrmDetailsSecurityContract.Activate()
+                Return
+            End If
+            gfrmDetailsSecurityContract.Close()
+        End If
+        gfrmDetailsSecurityContract = CType(Activator.CreateInstance(pobjType), GUI.cmpForm)
+        If pobjType IsNot GetType(Search.frmSecurity) Then
+            gfrmDetailsSecurityContract.MdiParent = Me
+        ElseIf gblnMDIChild Then
+            gfrmDetailsSecurityContract.Owner = Me
+        End If
+        gfrmDetailsSecurityContract.Show()
+    End Sub
+
     Private Sub OpenIndices()
         OpenIndiceFormByName("", gstrDefaultExchange)
     End Sub
@@ -218,8 +241,8 @@ Partial Public Class frmMDI
         AddItem(lmnu, "ZALVITROCharts", "ZALVITRO Charts", Sub() OpenScreen("frmZALVITROCharts"))
         AddItem(lmnu, "IndicesBoard", "Indices Board", Sub() OpenIndices())
         lmnuSub = AddItem(lmnu, "SecurityContract", "Security / Contract Details")
-        AddItem(lmnuSub, "SecurityDetails", "Security Details", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "DetailsSecurityContract", "Contract Details", Sub() SendKeyToMarketWatch("{F4}"))
+        AddItem(lmnuSub, "SecurityDetails", "Security Details", Sub() ShowDetailsScreen(GetType(Search.frmSecurity)))
+        AddItem(lmnuSub, "DetailsSecurityContract", "Contract Details", Sub() ShowDetailsScreen(GetType(Search.frmContract)))
         lmnuSub = AddItem(lmnu, "WareHouseDetails", "Warehouse Details")
         AddItem(lmnuSub, "NCDEXWarehouseDetails", "NCDEX Warehouse", Sub() OpenScreen("frmExerciseNCDEX"))
         AddItem(lmnuSub, "NMCEWarehouseDetails", "NMCE Warehouse", Sub() ShowNotAvailable("NMCE Warehouse"))
@@ -319,16 +342,16 @@ Partial Public Class frmMDI
         AddItem(lmnu, "ErrorRectification", "Error Rectification", Sub() OpenScreen("frmErrorRectification"))
         AddItem(lmnu, "CheckedforClicked", "Institutional Trade Approval", Sub() OpenScreen("frmInstitutionalClients"))
         lmnuSub = AddItem(lmnu, "Masters", "Masters")
-        AddItem(lmnuSub, "Securities", "Securities", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "SecurityGroupDetails", "Security Group Details", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "Contracts", "Contracts", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "ZALVITROContracts", "ZALVITRO Contracts", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "ZALVITROCurrencyContracts", "ZALVITRO Currency Contracts", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "NseCurrencyContracts", "NSE Currency Contracts", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "NCDEXContracts", "NCDEX Contracts", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "NMCEContracts", "NMCE Contracts", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "MCXContracts", "MCX Contracts", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "GBOTContracts", "GBOT Contracts", Sub() SendKeyToMarketWatch("{F4}"))
+        AddItem(lmnuSub, "Securities", "Securities", Sub() ShowDetailsScreen(GetType(Search.frmSecurity)))
+        AddItem(lmnuSub, "SecurityGroupDetails", "Security Group Details", Sub() If Not IsFormAlreadyOpen(GetType(Search.frmSecurityGroupDetails), True, True, False) Then ShowKept(Nothing, Function() New Search.frmSecurityGroupDetails))
+        AddItem(lmnuSub, "Contracts", "Contracts", Sub() ShowDetailsScreen(GetType(Search.frmContract)))
+        AddItem(lmnuSub, "ZALVITROContracts", "ZALVITRO Contracts", Sub() ShowDetailsScreen(GetType(Search.frmContractZALVITRO)))
+        AddItem(lmnuSub, "ZALVITROCurrencyContracts", "ZALVITRO Currency Contracts", Sub() ShowDetailsScreen(GetType(Search.frmContractZALVITROCurrency)))
+        AddItem(lmnuSub, "NseCurrencyContracts", "NSE Currency Contracts", Sub() ShowDetailsScreen(GetType(Search.frmContractNseCurrency)))
+        AddItem(lmnuSub, "NCDEXContracts", "NCDEX Contracts", Sub() ShowDetailsScreen(GetType(Search.frmContractNCDEX)))
+        AddItem(lmnuSub, "NMCEContracts", "NMCE Contracts", Sub() ShowDetailsScreen(GetType(Search.frmContractNMCE)))
+        AddItem(lmnuSub, "MCXContracts", "MCX Contracts", Sub() ShowDetailsScreen(GetType(Search.frmContractMCX)))
+        AddItem(lmnuSub, "GBOTContracts", "GBOT Contracts", Sub() ShowDetailsScreen(GetType(Search.frmContractDGCX)))
 
         '--- Employee
         lmnu = AddItem(m, "Employee", "&Employee")
