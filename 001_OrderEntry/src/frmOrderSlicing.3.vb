@@ -3,8 +3,8 @@ Imports Utilities
 
 ''' <summary>
 ''' The slicing job of the window: Place sends the whole quantity as one order, Refresh works out
-''' the slices, Slice sends them one by one through an OrderSlicingStrategy on its own thread at
-''' the slice interval, Stop ends that strategy.
+''' the slices and lists them, Slice sends them one by one through an OrderSlicingStrategy on its
+''' own thread at the slice interval (the list marking those sent), Stop ends that strategy.
 ''' </summary>
 Partial Public Class frmOrderSlicing
 
@@ -158,6 +158,7 @@ Partial Public Class frmOrderSlicing
         If ValidateControls(lstrMessage) Then
             txtQtyPerSlice.Text = GetSliceQuantity().ToString
             txtRounds.Text = mintNoOfRounds.ToString
+            ShowSlices(0)
         Else
             CommonDialog.MyMessage.Show(lstrMessage, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
         End If
@@ -203,6 +204,7 @@ Partial Public Class frmOrderSlicing
         Dim llngSliceQty As Long = GetSliceQuantity()
         txtQtyPerSlice.Text = llngSliceQty.ToString
         txtRounds.Text = mintNoOfRounds.ToString
+        ShowSlices(0)
         Dim llngRounds As Long = 0
         Dim ldblDuration As Double = 0
         Dim llngInterval As Long = mlngSliceIntervalInSeconds
@@ -254,6 +256,22 @@ Partial Public Class frmOrderSlicing
     Private Sub ShowSlicingProgress(ByVal plngExecutedRounds As Long)
         mintOrderPuncedCount = CInt(plngExecutedRounds)
         lblSlicingIndicator.Text = "Slicing In Process... " & plngExecutedRounds & " / " & mintNoOfRounds
+        ShowSlices(mintOrderPuncedCount)
+    End Sub
+
+    ''' <summary>
+    ''' Lists the slices worked out (each the slice quantity, the last what is left of the quantity
+    ''' to slice) with their side and price, the first pintSent of them as sent.
+    ''' </summary>
+    Private Sub ShowSlices(ByVal pintSent As Integer)
+        Dim llngSliceQty As Long = CLng(mdblQuantityinSlice)
+        If llngSliceQty <= 0 Then Exit Sub
+        Dim lintSlices As Integer = CInt(Math.Ceiling(mlngQuantityToSlice / llngSliceQty))
+        Dim lobjText As New System.Text.StringBuilder("0||" & lintSlices & "|5~Slice|Buy/Sell|Qty|Price|Status~SLAO|SLAO|SLAO|SLAO|SLAO~60|70|80|80|80~1|2|3|4|5")
+        For lintSlice As Integer = 1 To lintSlices
+            lobjText.Append("~" & lintSlice & "|" & mstrBuySellString & "|" & Math.Min(llngSliceQty, mlngQuantityToSlice - (lintSlice - 1) * llngSliceQty) & "|" & If(mstrPriceType = "MANUAL", mdecPrice.ToString, mstrPriceType) & "|" & If(lintSlice <= pintSent, "Sent", "Pending"))
+        Next
+        ctlInheritedList.SetMessage(lobjText.ToString)
     End Sub
 
     Private Sub SlicingEnded(ByVal pstrMessage As String)
