@@ -25,7 +25,8 @@ Module Program
         lfrmSplash.Show()
         Application.DoEvents()
 
-        gfrmMDIMain = New frmMDI
+        ' The form's default instance: screens that name the main window by its class (frmMultiLegMW's order keys) reach this one.
+        gfrmMDIMain = frmMDI
         gobjMyCustomSetting.OnLoading(gfrmMDIMain)
         lfrmSplash.Close()
 
