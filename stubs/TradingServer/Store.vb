@@ -49,7 +49,7 @@ Namespace TradingServer
             For Each lstrRow As String In lobjRows
                 lobjText.Append("~").Append(lstrRow)
             Next
-            If pblnTotalsRow Then lobjText.Append("~").Append(New String("|"c, pobjColumns.Count - 1))
+            If pblnTotalsRow Then lobjText.Append("~").Append(New String("|"c, Math.Max(0, pobjColumns.Count - 1)))
             Return lobjText.ToString
         End Function
     End Module
