@@ -392,7 +392,7 @@ Partial Public Class frmMDI
             mobjDefaultExchangeItems.Add(lmnuExch)
         Next
         AddItem(lmnu, "Chat", "Chat", Sub() ShowKept(gfrmClientMessages, Function() New frmClientMessages))
-        AddItem(lmnu, "RollBack", "Roll Back", Sub() OpenScreen("frmEarlyRecallReturn"))
+        AddItem(lmnu, "RollBack", "Roll Back Version", Sub() ShowNotAvailable("Roll Back Version"))
         lmnuSub = AddItem(lmnu, "OtherServices", "Other Services")
         AddItem(lmnuSub, "MyHistory", "My History", Sub() OpenScreen("frmReportBankTransaction"))
         AddItem(lmnuSub, "MyPortFolio", "My Portfolio", Sub() OpenScreen("frmReportPortFolio"))
