@@ -80,7 +80,7 @@ End Class
 Public Class StartTests
 
     ''' <summary>Runs pAction while a timer answers every message box that opens (its first button) and records their texts.</summary>
-    Private Shared Function RunAnsweringDialog(Of T)(ByVal pAction As Func(Of T), ByRef pstrDialogText As String) As T
+    Friend Shared Function RunAnsweringDialog(Of T)(ByVal pAction As Func(Of T), ByRef pstrDialogText As String) As T
         Dim lstrText As String = ""
         Dim lobjTimer As New Timer() With {.Interval = 100}
         AddHandler lobjTimer.Tick, Sub()
@@ -133,7 +133,7 @@ Public Class StartTests
         Return lstrText
     End Function
 
-    Private Shared Function WaitFor(ByVal pCondition As Func(Of Boolean), ByVal pintMilliseconds As Integer) As Boolean
+    Friend Shared Function WaitFor(ByVal pCondition As Func(Of Boolean), ByVal pintMilliseconds As Integer) As Boolean
         Dim ldteEnd As Date = Date.Now.AddMilliseconds(pintMilliseconds)
         While Date.Now < ldteEnd
             If pCondition() Then Return True
@@ -143,7 +143,7 @@ Public Class StartTests
         Return pCondition()
     End Function
 
-    Private Shared Function LoginAs(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByRef pstrMessage As String, Optional ByVal pblnRemember As Boolean = False) As Boolean
+    Friend Shared Function LoginAs(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByRef pstrMessage As String, Optional ByVal pblnRemember As Boolean = False) As Boolean
         Using lfrmLogin As New frmLogin
             lfrmLogin.Show()
             lfrmLogin.txtLoginId.Text = pstrLoginId

@@ -1,0 +1,69 @@
+Imports Xunit
+
+''' <summary>The books opened from the main window's menu list what the session traded.</summary>
+<Collection("TradingServer")>
+Public Class BooksTests
+
+    ''' <summary>The texts of a screen's list rows, once its reply has filled them.</summary>
+    Private Shared Function ListedRows(ByVal pstrFormType As String) As List(Of String)
+        Dim lobjRows As New List(Of String)
+        StartTests.WaitFor(Function()
+                               lobjRows.Clear()
+                               For Each lfrmOpen As Form In Application.OpenForms
+                                   If lfrmOpen.GetType.Name <> pstrFormType Then Continue For
+                                   For Each lobjList As ListView In AllLists(lfrmOpen)
+                                       For lintRow As Integer = 0 To lobjList.Items.Count - 1
+                                           lobjRows.Add(String.Join("|", lobjList.Items(lintRow).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text)))
+                                       Next
+                                   Next
+                               Next
+                               Return lobjRows.Exists(Function(r) r.Contains("TCS"))
+                           End Function, 15000)
+        Return lobjRows
+    End Function
+
+    Private Shared Function AllLists(ByVal pobjParent As Control) As List(Of ListView)
+        Dim lobjLists As New List(Of ListView)
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is ListView Then lobjLists.Add(CType(lobjControl, ListView))
+            lobjLists.AddRange(AllLists(lobjControl))
+        Next
+        Return lobjLists
+    End Function
+
+    ''' <summary>
+    ''' A sell at the bid of TCS trades; the trade book and the net position, opened from the menu,
+    ''' list it, the position short by the quantity sold.
+    ''' </summary>
+    <Fact>
+    Public Sub TradeBookAndNetPositionListTheTradeOfACrossingOrder()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.StartSession()
+                                              lfrmMain.Show()
+                                              Return True
+                                          End Function, lstrMessage)
+            Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+            Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "11536", "2", "3", "3300", Nothing, Nothing}, False, Nothing, False, ""))
+            Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
+
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyTradeBook").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.Contains(ListedRows("frmListTrades"), Function(r) r.Contains("|TCS|") AndAlso r.Contains("|SELL|3|3389.5|"))
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyNetPosition").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.Contains(ListedRows("frmListNetPosition"), Function(r) r.Contains("TCS") AndAlso r.Contains("|-3|"))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+End Class
