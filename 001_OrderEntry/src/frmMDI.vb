@@ -521,6 +521,7 @@ Public Class frmMDI
 
     Public Sub OpenOrderList(ByVal e As KeyEventArgs)
         Dim lfrmBook As frmListOrders = TryCast(OpenBook("frmListOrders"), frmListOrders)
+        If lfrmBook IsNot Nothing Then RemoveHandler lfrmBook.EditOrderEvent, AddressOf EditOrderFromBook : AddHandler lfrmBook.EditOrderEvent, AddressOf EditOrderFromBook
         If lfrmBook IsNot Nothing Then lfrmBook.OpenOrderList(e)
     End Sub
 

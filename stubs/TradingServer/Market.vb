@@ -198,6 +198,24 @@ Namespace TradingServer
             End SyncLock
         End Function
 
+        ''' <summary>PreEditOrder: the user's order (OEId) as the order entry edits it: OrderBean's OE* names in record 2, the values in 3
+        ''' (the exchange id as OESource; the token is the masters' id of the security or contract, as the order entry looks it up).</summary>
+        Public Function PreEditOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim o As Dictionary(Of String, String) = Store.GetTable("order").Rows.Find(Function(r) r("Id") = pobjParams.Find({"oeid"}) AndAlso r("UserId") = pobjSession.UserId)
+                If o Is Nothing Then Return Reply.Fail("Order not found")
+                Dim lobjContract As Contract = FindContract(o("ExchangeId"), o("Token"))
+                Dim lstrToken As String = o("Token")
+                If lobjContract IsNot Nothing AndAlso Masters.MasterIds().ContainsKey(lobjContract) Then lstrToken = CStr(Masters.MasterIds()(lobjContract))
+                Dim lobjRow As New Dictionary(Of String, String) From {
+                    {"OEId", o("Id")}, {"OESource", o("ExchangeId")}, {"OEMarket", o("MarketId")}, {"OEToken", lstrToken}, {"OESymbol", o("Symbol")}, {"OESeries", o("Series")},
+                    {"OEInstrumentType", o("InstrumentName")}, {"OEExpiryDate", o("ExpiryDate")}, {"OEStrikePrice", o("StrikePrice")}, {"OEOptionType", o("OptionType")},
+                    {"OEBuySellIndicator", If(o("BuySell") = "BUY", "1", "2")}, {"OEVolume", o("Quantity")}, {"OEPrice", o("Price")}, {"OETriggerPrice", o("TriggerPrice")},
+                    {"OEDisclosedVolume", o("DisclosedQuantity")}, {"OEUSBackOfficeId", o("BackOfficeId")}, {"OEOrderNumber", o("OrderNo")}, {"OERowState", "1"}}
+                Return "0||1~1|~" & String.Join("|", lobjRow.Keys) & "~" & String.Join("|", lobjRow.Values.Select(AddressOf Reply.Clean))
+            End SyncLock
+        End Function
+
         ''' <summary>EditBulkOFSOrders: each order of BULKOLDIDS (comma separated OEIDs) takes the price sent (OEPrice).</summary>
         Public Function EditBulkOrders(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             Dim lstrReply As String = Reply.Fail("No orders to modify")
@@ -566,6 +584,7 @@ Namespace TradingServer
                 Case "editroleusers" : Return Roles.SaveRoleUsers(lobjParams)
                 Case "preedittrade" : Return Market.PreEditTrade(lobjParams, lobjSession)
                 Case "editbulkofsorders" : Return Market.EditBulkOrders(lobjParams, lobjSession)
+                Case "preeditorder" : Return Market.PreEditOrder(lobjParams, lobjSession)
                 Case "edittrade" : Return Market.EditTrade(lobjParams, lobjSession)
                 Case "listuseractions" : Return Roles.UserActions(lobjParams)
                 Case "edituseractions" : Return Roles.SaveUserActions(lobjParams)
