@@ -4,8 +4,8 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class BooksTests
 
-    ''' <summary>The texts of a screen's list rows, once its reply has filled them.</summary>
-    Private Shared Function ListedRows(ByVal pstrFormType As String) As List(Of String)
+    ''' <summary>The texts of a screen's list rows, once its reply has filled them with a row holding pstrText.</summary>
+    Friend Shared Function ListedRows(ByVal pstrFormType As String, Optional ByVal pstrText As String = "TCS") As List(Of String)
         Dim lobjRows As New List(Of String)
         StartTests.WaitFor(Function()
                                lobjRows.Clear()
@@ -17,7 +17,7 @@ Public Class BooksTests
                                        Next
                                    Next
                                Next
-                               Return lobjRows.Exists(Function(r) r.Contains("TCS"))
+                               Return lobjRows.Exists(Function(r) r.Contains(pstrText))
                            End Function, 15000)
         Return lobjRows
     End Function

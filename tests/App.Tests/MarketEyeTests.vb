@@ -22,3 +22,31 @@ Public Class MarketEyeTests
     End Sub
 
 End Class
+
+''' <summary>The Market Eye boards opened from the main window's menu against the trading-server stand-in.</summary>
+<Collection("TradingServer")>
+Public Class MarketEyeBoardTests
+
+    ''' <summary>Top Gainers lists the contracts whose last price is above their close (ACC and RELIANCE in the stand-in's prices), not TCS, which fell.</summary>
+    <Fact>
+    Public Sub TopGainersListTheContractsAboveTheirClose()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.StartSession()
+                                              lfrmMain.Show()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "TopGainers").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListTopGainers", "RELIANCE")
+            Assert.Contains(lobjRows, Function(r) r.Contains("|ACC|") OrElse r.StartsWith("ACC|"))
+            Assert.DoesNotContain(lobjRows, Function(r) r.Contains("TCS"))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+End Class
