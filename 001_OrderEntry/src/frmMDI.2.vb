@@ -192,7 +192,12 @@ Partial Public Class frmMDI
         AddItem(lmnu, "InsuranceReport", "Insurance", Sub() OpenScreen("frmReportInsurance"))
         AddItem(lmnu, "OFS", "OFS", Sub() ShowKept(gfrmOFS, Function() New frmOFS))
         AddItem(lmnu, "LatestReports", "Latest Reports", Sub() OpenScreen("frmReportsClient"))
-        AddItem(lmnu, "NewAlert", "New Alert", Sub() OpenScreen("frmUserAlerts"))
+        ' A new alert is the alert screen in add mode, as the market watch and the indices open it.
+        AddItem(lmnu, "NewAlert", "New Alert", Sub()
+                                                   Dim lfrmAlert As New frmUserAlerts With {.UserAlertId = CStr(ADD_MODE)}
+                                                   If gblnMDIChild Then lfrmAlert.Owner = Me
+                                                   lfrmAlert.Show()
+                                               End Sub)
         AddItem(lmnu, "Close", "Close", Sub() If Me.ActiveMdiChild IsNot Nothing Then Me.ActiveMdiChild.Close())
         AddItem(lmnu, "Separator1", "-")
         AddItem(lmnu, "LockTerminal", "Lock", Sub() LockTerminal())
