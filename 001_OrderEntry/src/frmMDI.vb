@@ -70,6 +70,8 @@ Public Class frmMDI
 
     ''' <summary>Everything that follows a good login: menu rights, local databases, settings, key map, strips and threads.</summary>
     Public Sub StartSession()
+        ' The session's threads report to this window through Invoke, which needs its handle before it is shown.
+        If Not IsHandleCreated Then CreateHandle()
         gobjMyCustomSetting.AfterLogin(Me)
         Me.Text = gstrMyTitle & " - " & gobjUtilityLoginDetails.UserLoginId
         sbpUser.Text = gobjUtilityLoginDetails.UserLoginId
