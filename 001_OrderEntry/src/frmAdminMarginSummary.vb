@@ -589,13 +589,16 @@ Public Class frmAdminMarginSummary
 
 
     ''' <summary>
-    ''' UserDepFlag is true only during OpenUserDetail and is reset whatever the answer.
+    ''' UserDepFlag is true only during OpenUserDetail and is reset whatever the answer; answered No,
+    ''' the row's details are listed (DisplaySummary).
     ''' </summary>
     Private Sub ctlInheritedList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctlInheritedList.DoubleClick
 
         If MessageBox.Show("Do you want to Change Deposit for the User?", Me.Text, MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             UserDepFlag = True
             OpenUserDetail()
+        Else
+            DisplaySummary()
         End If
         UserDepFlag = False
     End Sub

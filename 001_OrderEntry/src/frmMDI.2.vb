@@ -219,7 +219,10 @@ Partial Public Class frmMDI
         AddItem(lmnu, "MyInstitutionalTrades", "Institutional Trades", Sub() OpenScreen("frmInstitutionalClients"))
         AddItem(lmnu, "MyNetPosition", "Net Position", Sub() OpenNetPosition(Nothing))
         AddItem(lmnu, "MyTradeNetPosition", "Trade Net Position", Sub() OpenScreen("frmListNetPosition_TradeWise"))
-        AddItem(lmnu, "MyMargins", "Margins", Sub() OpenScreen("frmUserMarginDetail"))
+        AddItem(lmnu, "MyMargins", "Margins", Sub()
+                                                   Dim lfrmMargins As frmUserMarginDetail = CType(OpenScreen("frmUserMarginDetail"), frmUserMarginDetail)
+                                                   lfrmMargins.OpenMargin(lfrmMargins.ctlBackOffice.SubUserBackOfficeId, lfrmMargins.ctlBackOffice.SubUserLoginId)
+                                               End Sub)
         AddItem(lmnu, "ActivityLog", "Activity Log", Sub() OpenScreen("frmListActivityLog"))
         lmnuSub = AddItem(lmnu, "Messagelog", "Message Log")
         AddItem(lmnuSub, "AllOrdersandTradeMessages", "Order / Trade Messages", Sub() CType(OpenScreen("frmUserAlertMessages"), frmUserAlertMessages).setFormForInteractiveMessages())
@@ -368,7 +371,7 @@ Partial Public Class frmMDI
 
         '--- Tools
         lmnu = AddItem(m, "Tools", "&Tools")
-        AddItem(lmnu, "TransferFunds", "Transfer Funds", Sub() OpenScreen("frmTransferDeposit"))
+        AddItem(lmnu, "TransferFunds", "Transfer Funds", Sub() ShowKept(Nothing, Function() New frmTransferDeposit With {.TransactionType = UserConstants.TRANSACTION_TYPE_TRANSFER}))
         AddItem(lmnu, "DPTransfer", "DP Transfer", Sub() OpenScreen("frmDPTransfer"))
         AddItem(lmnu, "UserSettings", "User Settings", Sub() OpenUserSettings(Nothing))
         AddItem(lmnu, "FontColorSetting", "Font / Color Settings", Sub() OpenUserSettings(Nothing, True))

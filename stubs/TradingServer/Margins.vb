@@ -1,11 +1,14 @@
 ' Part of the trading-server stand-in: the margin screens. A user's margin is derived from the user's
-' deposit (EditUserDeposit, UDDeposit) and the open positions (Books.NetPositionRows): each open
+' deposit (EditUserDeposit: its user level, UDDeposit0, over AMOUNT_FACTOR) and the open positions (Books.NetPositionRows): each open
 ' position blocks MARGIN_PERCENT (server.txt, default 100) of its value at the LTP, and the available
 ' margin is the deposit less the margin used plus the M2M. ListMarginSummary gives one row per user (the
 ' admin's margin summary), ListMarginDetails the positions of one summary row (its Key), and
 ' ListMarginPositionNew a user's deposit rows followed by the margin rows they cover (My Margins).
 ' AdminSquareOffOrder and AdminDeleteOrder square off the positions and cancel the open orders of the
 ' users named (UserId: ids, login ids or back office ids, comma separated).
+' PreTransferUserDeposit gives a deposit's free balance (its available margin) and the level accounts
+' the deposit screen stored with it; TransferUserDeposit moves an amount of the free balance to one of
+' them (TRANSFER) or pays it out (PAYOUT), in the deposit's stored amounts.
 Imports System.Globalization
 
 Namespace TradingServer
@@ -23,6 +26,12 @@ Namespace TradingServer
         ''' <summary>The user's deposit row (EditUserDeposit), or Nothing.</summary>
         Private Function DepositOf(ByVal pobjUser As Dictionary(Of String, String)) As Dictionary(Of String, String)
             Return Store.GetTable("userdeposit").Rows.Find(Function(d) String.Equals(Books.Field(d, "USLoginId"), pobjUser("LoginId"), StringComparison.OrdinalIgnoreCase))
+        End Function
+
+        ''' <summary>The amount of a deposit's account (0: the user level; 1 on: the levels), as the deposit screen sends it (UDDeposit and the account's number, times AMOUNT_FACTOR).</summary>
+        Private Function DepositAmount(ByVal pobjDeposit As Dictionary(Of String, String), Optional ByVal pintAccount As Integer = 0) As Decimal
+            If pobjDeposit Is Nothing Then Return 0D
+            Return Market.Dec(Books.Field(pobjDeposit, "UDDeposit" & pintAccount)) / Constants.General.AMOUNT_FACTOR
         End Function
 
         ''' <summary>A position as a margin row: its open quantity valued at the LTP, the margin it blocks and its M2M; the key is the back office id, exchange, market and segment.</summary>
@@ -61,7 +70,7 @@ Namespace TradingServer
                 Dim lobjRows As New List(Of Dictionary(Of String, String))
                 For Each lobjUser As Dictionary(Of String, String) In UsersOf(If(pobjParams.Find({"usbackofficeid"}), pobjParams.Find({"usloginid"})))
                     Dim lobjDeposit As Dictionary(Of String, String) = DepositOf(lobjUser)
-                    Dim ldecDeposit As Decimal = If(lobjDeposit Is Nothing, 0D, Market.Dec(Books.Field(lobjDeposit, "UDDeposit")))
+                    Dim ldecDeposit As Decimal = DepositAmount(lobjDeposit)
                     Dim ldecBuy As Decimal = 0, ldecSell As Decimal = 0, ldecMargin As Decimal = 0, ldecMTM As Decimal = 0
                     For Each lobjPosition As Dictionary(Of String, String) In Books.NetPositionRows(lobjUser, pobjSession.UserId)
                         ldecBuy += Market.Dec(lobjPosition("B. Val")) : ldecSell += Market.Dec(lobjPosition("S. Val"))
@@ -99,7 +108,7 @@ Namespace TradingServer
                 Dim lobjUser As Dictionary(Of String, String) = If(Books.FindUser(pobjParams.Find({"usbackofficeid"})), If(Books.FindUser(pobjParams.Find({"usloginid"})), pobjSession.User))
                 Dim lobjMargins As List(Of Dictionary(Of String, String)) = Books.NetPositionRows(lobjUser, pobjSession.UserId).ConvertAll(AddressOf MarginRow)
                 Dim lobjDeposit As Dictionary(Of String, String) = DepositOf(lobjUser)
-                Dim ldecDeposit As Decimal = If(lobjDeposit Is Nothing, 0D, Market.Dec(Books.Field(lobjDeposit, "UDDeposit")))
+                Dim ldecDeposit As Decimal = DepositAmount(lobjDeposit)
                 Dim ldecMargin As Decimal = 0, ldecMTM As Decimal = 0
                 For Each m As Dictionary(Of String, String) In lobjMargins
                     ldecMargin += Market.Dec(m("Margin")) : ldecMTM += Market.Dec(m("M2M"))
@@ -110,6 +119,75 @@ Namespace TradingServer
                 r("ID") = If(lobjDeposit Is Nothing, "", lobjDeposit("Id")) : r("Deposit") = Market.Txt(ldecDeposit) : r("Margin Used") = Market.Txt(ldecMargin)
                 r("Available Margin") = Market.Txt(ldecDeposit - ldecMargin + ldecMTM) : r("M2M") = Market.Txt(ldecMTM)
                 Return Reply.List("", DepositColumns, {r}) & "~" & Reply.List("", DetailColumns, lobjMargins)
+            End SyncLock
+        End Function
+
+        ''' <summary>The deposit a transfer names (UDId, its stored id), else the session user's.</summary>
+        Private Function TransferSource(ByVal pobjParams As Params, ByVal pobjSession As Session) As Dictionary(Of String, String)
+            Dim lstrId As String = pobjParams.Find({"udid"})
+            If lstrId IsNot Nothing Then Return Store.GetTable("userdeposit").FindById(lstrId.Trim)
+            Return DepositOf(pobjSession.User)
+        End Function
+
+        ''' <summary>The free balance of a deposit: its user-level amount less the margin its user's open positions block plus their M2M (the summary's available margin).</summary>
+        Private Function FreeBalance(ByVal pobjDeposit As Dictionary(Of String, String), ByVal pobjSession As Session) As Decimal
+            Dim ldecFree As Decimal = DepositAmount(pobjDeposit)
+            Dim lobjUser As Dictionary(Of String, String) = Books.FindUser(Books.Field(pobjDeposit, "USLoginId"))
+            If lobjUser Is Nothing Then Return ldecFree
+            For Each lobjPosition As Dictionary(Of String, String) In Books.NetPositionRows(lobjUser, pobjSession.UserId)
+                ldecFree += Market.Dec(lobjPosition("M2M")) - Market.Dec(MarginRow(lobjPosition)("Margin"))
+            Next
+            Return ldecFree
+        End Function
+
+        ''' <summary>A level account's category, exchange, market and segment, as the deposit screen stored them.</summary>
+        Private Function AccountKey(ByVal pobjDeposit As Dictionary(Of String, String), ByVal pintAccount As Integer) As String()
+            Return Array.ConvertAll({"UDCategory", "UDExchange", "UDMarket", "UDSegment"}, Function(c) Books.Field(pobjDeposit, c & pintAccount).Trim)
+        End Function
+
+        ''' <summary>PreTransferUserDeposit: the status, the free balance, then one record per level account (category|exchange|market|segment|name).</summary>
+        Public Function PreTransfer(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjDeposit As Dictionary(Of String, String) = TransferSource(pobjParams, pobjSession)
+                If lobjDeposit Is Nothing Then Return Reply.Fail("No deposit to transfer from")
+                Dim lobjRecords As New List(Of String) From {Market.Txt(FreeBalance(lobjDeposit, pobjSession))}
+                Dim lintAccount As Integer = 1
+                While lobjDeposit.ContainsKey("UDDepositLevel" & lintAccount)
+                    Dim lstrKey() As String = AccountKey(lobjDeposit, lintAccount)
+                    Dim lstrName As String = String.Join(" ", {Market.IdName("CTGRY_", lstrKey(0)), Market.IdName("EX_", lstrKey(1)), Market.IdName("SELRANEX_", lstrKey(2)), lstrKey(3)}).Trim
+                    lobjRecords.Add(String.Join("|", Array.ConvertAll(lstrKey, AddressOf Reply.Clean)) & "|" & Reply.Clean(lstrName))
+                    lintAccount += 1
+                End While
+                Return "0||" & (lobjRecords.Count - 1) & "~" & String.Join("~", lobjRecords)
+            End SyncLock
+        End Function
+
+        ''' <summary>
+        ''' TransferUserDeposit: USERDEPOSITTRANSFERAMOUNT (at most the free balance) leaves the deposit's user
+        ''' level; with TRANSACTIONTYPE TRANSFER it goes to the level account the USERDEPOSITTO* fields name.
+        ''' </summary>
+        Public Function Transfer(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjDeposit As Dictionary(Of String, String) = TransferSource(pobjParams, pobjSession)
+                If lobjDeposit Is Nothing Then Return Reply.Fail("No deposit to transfer from")
+                Dim ldecAmount As Decimal = Market.Dec(pobjParams.Find({"userdeposittransferamount"}))
+                If ldecAmount <= 0 Then Return Reply.Fail("Amount missing")
+                If ldecAmount > FreeBalance(lobjDeposit, pobjSession) Then Return Reply.Fail("Amount cannot be greater than the free balance")
+                Dim lblnTransfer As Boolean = String.Equals(pobjParams.Find({"transactiontype"}), Constants.UserConstants.TRANSACTION_TYPE_TRANSFER, StringComparison.OrdinalIgnoreCase)
+                Dim lintTarget As Integer = 0
+                If lblnTransfer Then
+                    Dim lstrTo() As String = Array.ConvertAll({"userdeposittocategory", "userdeposittoexchange", "userdeposittomarket", "userdeposittosegment"}, Function(n) If(pobjParams.Find({n}), "").Trim)
+                    lintTarget = 1
+                    While lobjDeposit.ContainsKey("UDDepositLevel" & lintTarget) AndAlso Not AccountKey(lobjDeposit, lintTarget).SequenceEqual(lstrTo, StringComparer.OrdinalIgnoreCase)
+                        lintTarget += 1
+                    End While
+                    If Not lobjDeposit.ContainsKey("UDDepositLevel" & lintTarget) Then Return Reply.Fail("Transfer to missing")
+                End If
+                Dim ldecFactor As Decimal = Constants.General.AMOUNT_FACTOR
+                lobjDeposit("UDDeposit0") = CStr((DepositAmount(lobjDeposit) - ldecAmount) * ldecFactor)
+                If lblnTransfer Then lobjDeposit("UDDeposit" & lintTarget) = CStr((DepositAmount(lobjDeposit, lintTarget) + ldecAmount) * ldecFactor)
+                lobjDeposit("UDLastUpdatedBy") = pobjSession.User("LoginId")
+                Return Reply.Ok(Market.Txt(ldecAmount) & If(lblnTransfer, " transferred", " paid out"))
             End SyncLock
         End Function
 

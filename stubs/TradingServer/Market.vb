@@ -548,6 +548,8 @@ Namespace TradingServer
                 Case "listmarginpositionnew" : Return Margins.ListPositions(lobjParams, lobjSession)
                 Case "adminsquareofforder" : Return Margins.SquareOffUsers(lobjParams, lobjSession)
                 Case "admindeleteorder" : Return Margins.CancelUsersOrders(lobjParams)
+                Case "pretransferuserdeposit" : Return Margins.PreTransfer(lobjParams, lobjSession)
+                Case "transferuserdeposit" : Return Margins.Transfer(lobjParams, lobjSession)
                 Case "uploadbulkorders" : Return Books.UploadBulkOrders(lobjParams, lobjSession)
                 Case "getuserdetails" : Return UserMaster.UserDetails(lobjParams)
                 Case "adduser", "edituser" : Return UserMaster.SaveUser(lobjParams, lobjSession, lstrName = "adduser")
