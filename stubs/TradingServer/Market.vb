@@ -298,7 +298,7 @@ Namespace TradingServer
         End Function
 
         ''' <summary>The segment name (Constants.General SGT_*) of a contract by its instrument: futures, options, else equity.</summary>
-        Private Function SegmentName(ByVal pstrInstrument As String) As String
+        Friend Function SegmentName(ByVal pstrInstrument As String) As String
             If pstrInstrument.StartsWith("FUT") Then Return Constants.General.SGT_FUTURES
             If pstrInstrument.StartsWith("OPT") Then Return Constants.General.SGT_OPTIONS
             Return Constants.General.SGT_EQUITY

@@ -221,12 +221,15 @@ Namespace TradingServer
                 Case Else : lobjContracts = lobjContracts.OrderByDescending(Function(c) c.Volume * c.LTP).ToList
             End Select
             Dim lobjRows As New List(Of Dictionary(Of String, String))
+            ' The create-watch code reads the exchange, market and segment names (turned back into ids) and the token as the masters' id.
+            Dim lobjMasterIds As Dictionary(Of Contract, Integer) = Masters.MasterIds()
             For Each c As Contract In lobjContracts.Take(lintTop)
                 lobjRows.Add(New Dictionary(Of String, String) From {{"Symbol", c.Symbol}, {"Series", c.Series}, {"InstrumentName", c.Instrument}, {"LTP", Market.Txt(c.LTP)},
                     {"PrevClose", Market.Txt(c.Close)}, {"Change", Market.Txt(c.LTP - c.Close)}, {"ChangePercent", lobjPercent(c).ToString("0.00", CultureInfo.InvariantCulture)},
-                    {"Volume", CStr(c.Volume)}, {"Value", Market.Txt(c.Volume * c.LTP)}, {"Token", c.Token}, {"ExchangeId", c.ExchangeId}, {"MarketId", c.MarketId}})
+                    {"Volume", CStr(c.Volume)}, {"Value", Market.Txt(c.Volume * c.LTP)}, {"Token", If(lobjMasterIds.ContainsKey(c), CStr(lobjMasterIds(c)), c.Token)},
+                    {"Exch", Market.IdName("EX_", c.ExchangeId)}, {"Market", Market.IdName("SELRANEX_", c.MarketId)}, {"Segment", Market.SegmentName(c.Instrument)}})
             Next
-            Return Reply.List("", {"Symbol", "Series", "InstrumentName", "LTP", "PrevClose", "Change", "ChangePercent", "Volume", "Value", "Token", "ExchangeId", "MarketId"}, lobjRows)
+            Return Reply.List("", {"Symbol", "Series", "InstrumentName", "LTP", "PrevClose", "Change", "ChangePercent", "Volume", "Value", "Token", "Exch", "Market", "Segment"}, lobjRows)
         End Function
 
         ''' <summary>An index's fields as the index message (72) carries them from field 4 on: name, value, high, low, open, close, change, percent change, yearly high and low (the day's here).</summary>
