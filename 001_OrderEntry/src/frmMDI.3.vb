@@ -260,14 +260,15 @@ Partial Public Class frmMDI
                 For Each lfrmMW As frmMultiLegMW In gfrmMarketWatch.ToArray
                     If lfrmMW IsNot Nothing AndAlso Not lfrmMW.IsDisposed Then lfrmMW.MessageArrived(pstrMessage)
                 Next
-                If gfrmOnlineMTMPL IsNot Nothing AndAlso Not gfrmOnlineMTMPL.IsDisposed Then gfrmOnlineMTMPL.UpdateOnlineMTM(pstrMessage)
                 If gobjfrmQuoteStrategies IsNot Nothing AndAlso Not gobjfrmQuoteStrategies.IsDisposed Then gobjfrmQuoteStrategies.UpdateLTP(pstrMessage)
-                For Each lfrmChild As Form In ChildScreens()
-                    If TypeOf lfrmChild Is frmListNetPosition Then CType(lfrmChild, frmListNetPosition).UpdateMTM(pstrMessage)
-                Next
             Case MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_TEXT
                 If gfrmMarketByPrice IsNot Nothing AndAlso Not gfrmMarketByPrice.IsDisposed Then gfrmMarketByPrice.UpdateMBP(pstrMessage)
                 If gobjfrmQuoteStrategies IsNot Nothing AndAlso Not gobjfrmQuoteStrategies.IsDisposed Then gobjfrmQuoteStrategies.ReceiveMBP_Message(pstrMessage)
+                ' The net position and the online MTM open their contracts with OpenMBP and read the depth message (lot in field 64/70).
+                If gfrmOnlineMTMPL IsNot Nothing AndAlso Not gfrmOnlineMTMPL.IsDisposed Then gfrmOnlineMTMPL.UpdateOnlineMTM(pstrMessage)
+                For Each lfrmChild As Form In ChildScreens()
+                    If TypeOf lfrmChild Is frmListNetPosition Then CType(lfrmChild, frmListNetPosition).UpdateMTM(pstrMessage)
+                Next
         End Select
     End Sub
 
