@@ -164,6 +164,13 @@ Public Class frmAuctionMBP
                 End If
             End If
         End If
+        ' Mono paints no line of a label's text that the label's height can't hold whole, so each depth
+        ' and caption label is made as tall as its font's text.
+        For Each ctlGroup As Control In New Control() {CmpGroupBox1, grpZALVITRO}
+            For Each lbl As Label In ctlGroup.Controls.OfType(Of Label)()
+                lbl.Height = Math.Max(lbl.Height, TextRenderer.MeasureText("0", lbl.Font).Height + lbl.Height - lbl.ClientSize.Height)
+            Next
+        Next
         Me.Invalidate()
         ' Set last, so RefreshForm and UpdateMBP ignore all data until the load has finished.
         mblnLoadCompleted = True

@@ -72,8 +72,11 @@ Public Class frmListAuction
     End Function
 
     Private Sub RefreshForm(ByVal pstrResult As String)
-        ' This runs as the reply callback for the server request, so cross-thread checks are
-        ' switched off to let it update controls on whatever thread delivers the reply.
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshForm), pstrResult)
+            Exit Sub
+        End If
         Control.CheckForIllegalCrossThreadCalls = False
         SyncLock (Me)
             Try
