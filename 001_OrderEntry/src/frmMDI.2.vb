@@ -128,6 +128,17 @@ Partial Public Class frmMDI
         OpenIndiceFormByName("", gstrDefaultExchange)
     End Sub
 
+    ''' <summary>Indices By Quarter charts the index selected on the indices board (its first row when none is), else the first of the masters' indices, as the board's double-click hands it on.</summary>
+    Private Sub ShowIndicesByQuarter()
+        Dim lobjIndice As Utilities.UtilitiesHelper.Indices = Nothing
+        If gobjfrmIndices IsNot Nothing AndAlso Not gobjfrmIndices.IsDisposed Then
+            Dim lstrName As String = gobjfrmIndices.ctlIndices.GetCellData(Math.Max(gobjfrmIndices.ctlIndices.CurRow, 0), gobjfrmIndices.ctlIndices.GetColumnIndexFromName("Name"))
+            If lstrName IsNot Nothing Then lobjIndice = TryCast(gobjUtilityScript.gobjIndicesByName(lstrName.Trim.ToUpper), Utilities.UtilitiesHelper.Indices)
+        End If
+        If lobjIndice Is Nothing Then lobjIndice = gobjUtilityScript.gobjIndicesById.Values.OfType(Of Utilities.UtilitiesHelper.Indices).OrderBy(Function(i) Val(i.Id)).FirstOrDefault
+        ShowKept(gobjfrmIndicesChart, Function() New frmIndicesChart).Indice = lobjIndice
+    End Sub
+
     Private Sub SetDefaultExchange(ByVal pmnuItem As MenuItem, ByVal pstrExchange As String)
         gstrDefaultExchange = pstrExchange
         For Each lmnuItem As MenuItem In mobjDefaultExchangeItems
@@ -268,7 +279,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "TopGainers", "Top Gainers", Sub() OpenScreen("frmListTopGainers"))
         AddItem(lmnu, "TopLosers", "Top Losers", Sub() OpenScreen("frmListTopLosers"))
         AddItem(lmnu, "MarketMovement", "Market Movement", Sub() ShowMarketMovement(Nothing))
-        AddItem(lmnu, "IndicesByQuarter", "Indices By Quarter", Sub() ShowKept(gobjfrmIndicesChart, Function() New frmIndicesChart))
+        AddItem(lmnu, "IndicesByQuarter", "Indices By Quarter", Sub() ShowIndicesByQuarter())
         AddItem(lmnu, "New52WeekHighLow", "New 52 Week High / Low", Sub() OpenMarketStatistics())
         AddItem(lmnu, "ActionWatch", "Action Watch", Sub() OpenScreen("frmActionwatch"))
         AddItem(lmnu, "CorporateInfoAnalysis", "Corporate Info Analysis", Sub() OpenScreen("frmCorporateAnalysis"))

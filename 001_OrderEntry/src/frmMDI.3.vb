@@ -261,6 +261,10 @@ Partial Public Class frmMDI
                     If lfrmMW IsNot Nothing AndAlso Not lfrmMW.IsDisposed Then lfrmMW.MessageArrived(pstrMessage)
                 Next
                 If gobjfrmQuoteStrategies IsNot Nothing AndAlso Not gobjfrmQuoteStrategies.IsDisposed Then gobjfrmQuoteStrategies.UpdateLTP(pstrMessage)
+                ' The action watch compares each quote's LTP with the high and low it keeps for its contracts.
+                For Each lfrmChild As Form In ChildScreens()
+                    If TypeOf lfrmChild Is frmActionwatch Then CType(lfrmChild, frmActionwatch).CalculateNewHighLow(pstrMessage)
+                Next
             Case MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_TEXT
                 If gfrmMarketByPrice IsNot Nothing AndAlso Not gfrmMarketByPrice.IsDisposed Then gfrmMarketByPrice.UpdateMBP(pstrMessage)
                 If gobjfrmQuoteStrategies IsNot Nothing AndAlso Not gobjfrmQuoteStrategies.IsDisposed Then gobjfrmQuoteStrategies.ReceiveMBP_Message(pstrMessage)

@@ -591,6 +591,7 @@ Namespace TradingServer
                 Case "listuseractions" : Return Roles.UserActions(lobjParams)
                 Case "edituseractions" : Return Roles.SaveUserActions(lobjParams)
                 Case "listindices" : Return MarketWatches.ListIndices(lobjParams)
+                Case "listactionwatchdetails" : Return MarketWatches.ActionWatchDetails(lobjParams)
                 Case "listmarketmovement" : Return Depth.Movement(lobjParams)
                 Case "listnewmarketstatistics" : Return Depth.Statistics(lobjParams)
                 Case "listcorporateinfoanalysis" : Return Depth.CorporateActions(lobjParams)

@@ -232,6 +232,25 @@ Namespace TradingServer
             Return Reply.List("", {"Symbol", "Series", "InstrumentName", "LTP", "PrevClose", "Change", "ChangePercent", "Volume", "Value", "Token", "Exch", "Market", "Segment"}, lobjRows)
         End Function
 
+        ''' <summary>
+        ''' ListActionWatchDetails: for each "token^exchange^market" key of Keys ("~"-separated, as the market watch gives them)
+        ''' the key, the LTP, the day's high and low and the previous close of its contract, in ten-thousandths as the action watch reads them.
+        ''' </summary>
+        Public Function ActionWatchDetails(ByVal pobjParams As Params) As String
+            Dim lobjRows As New List(Of String)
+            Dim lobjScaled As Func(Of Decimal, String) = Function(d) CStr(Decimal.Round(d * 10000D))
+            SyncLock Store.Tables
+                For Each lstrKey As String In If(pobjParams.Find({"keys"}), "").Split("~"c)
+                    Dim lstrParts() As String = lstrKey.Split("^"c)
+                    If lstrParts.Length <> 3 Then Continue For
+                    Dim c As Contract = ContractOf(lstrParts(1), lstrParts(2), lstrParts(0))
+                    If c IsNot Nothing Then lobjRows.Add(String.Join("|", {lstrKey, lobjScaled(c.LTP), lobjScaled(c.High), lobjScaled(c.Low), lobjScaled(c.Close)}))
+                Next
+            End SyncLock
+            lobjRows.Insert(0, "0||" & lobjRows.Count)
+            Return String.Join("~", lobjRows)
+        End Function
+
         ''' <summary>An index's fields as the index message (72) carries them from field 4 on: name, value, high, low, open, close, change, percent change, yearly high and low (the day's here).</summary>
         Public Function IndexFields(ByVal pstrIndex As String()) As String
             Dim ldecValue As Decimal = Market.Dec(pstrIndex(1)), ldecClose As Decimal = Market.Dec(pstrIndex(5))
