@@ -273,6 +273,8 @@ Partial Public Class frmListOrders
             End If
 
 
+            ' A blank status takes the one selected in the status list.
+            If pstrStatus = "" Then pstrStatus = mStrStatus(cboStatus.SelectedIndex, 0)
             ' This overload has no time range, so empty from and to times are passed.
             If pstrMarketId = Constants.General.SELRANEX_REPO_VALUE Then
                 SetOrderBookValues(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, ctlSearchControl.SelectedSecurityType, ctlSearchControl.SelectedRepoType, _

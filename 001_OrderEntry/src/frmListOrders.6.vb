@@ -258,6 +258,7 @@ Partial Public Class frmListOrders
     Private Sub DiscardAllPendingActiveOrderMessages()
         ctlInheritedList.ClearObjects()
         ClearOrderStatusStrip()
+        frmListOrders_CloseMe()
     End Sub
 
 End Class

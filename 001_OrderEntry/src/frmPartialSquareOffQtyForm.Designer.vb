@@ -78,7 +78,7 @@ Partial Class frmPartialSquareOffQtyForm
         Me.Controls.Add(Me.txtQty)
         Me.Controls.Add(Me.btnOk)
         Me.Controls.Add(Me.btnCancel)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.MyText = "Partial Square Off"

@@ -115,7 +115,7 @@ Partial Class frmPositionConversion
         Me.Controls.Add(Me.txtQuantity)
         Me.Controls.Add(Me.btnConvert)
         Me.Controls.Add(Me.btnCancel)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.MyText = "Position Conversion"

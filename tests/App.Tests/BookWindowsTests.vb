@@ -1,0 +1,47 @@
+Imports Xunit
+
+''' <summary>The order book opened from the main window's menu: what it lists first and how it closes.</summary>
+<Collection("TradingServer")>
+Public Class BookWindowsTests
+
+    Private Shared Function PlaceOrder(ByVal pstrToken As String, ByVal pstrBuySell As String, ByVal pstrQty As String, ByVal pstrPrice As String) As RecordSplitter.RecordHelper
+        Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+        Return New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", pstrToken, pstrBuySell, pstrQty, pstrPrice, Nothing, Nothing}, False, Nothing, False, ""))
+    End Function
+
+    ''' <summary>
+    ''' The order book opens with "Pending" selected and lists only the open orders (not the traded
+    ''' one); closing it (the title-bar X) hides it.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderBookListsThePendingOrdersAndHidesOnClose()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.StartSession()
+                                              lfrmMain.Show()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.Equal("0", PlaceOrder("22", "2", "7", "1790").getField(0, 0))
+            Assert.Equal("0", PlaceOrder("22", "1", "5", "1600").getField(0, 0))
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyOrderBook").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListOrders", "|OPEN|")
+            Assert.Contains(lobjRows, Function(r) r.Contains("|ACC|") AndAlso r.Contains("|1600"))
+            Assert.DoesNotContain(lobjRows, Function(r) r.Contains("|TRADED|"))
+
+            Dim lfrmBook As frmListOrders = Application.OpenForms.OfType(Of frmListOrders)().First()
+            lfrmBook.Close()
+            StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000)
+            Assert.False(lfrmBook.Visible)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+End Class
