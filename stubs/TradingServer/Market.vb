@@ -397,7 +397,7 @@ Namespace TradingServer
             For lintI As Integer = 0 To f.Length - 1 : f(lintI) = "" : Next
             f(0) = Setting("TRADE_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM) : f(1) = If(pstrActivity, Setting("ACT_TRADE_CONFIRM", Constants.StockConstants.TRADE_CONFIRMATION)) : f(2) = pobjTrade("Id")
             f(3) = IdName("EX_", pobjTrade("ExchangeId"))
-            f(4) = IdName("SELRANEX_", pobjTrade("MarketId"))
+            f(4) = pobjTrade("MarketId")
             f(5) = pobjTrade("Token") : f(6) = pobjTrade("MarketId") : f(7) = If(pobjTrade("BuySell") = "BUY", "1", "2")
             f(8) = pobjTrade("TradeNo") : f(9) = pobjTrade("Quantity") : f(10) = pobjTrade("Price") : f(11) = pobjTrade("OrderNo")
             f(17) = pobjTrade("LoginId") : f(23) = pobjTrade("TradeTime") : f(27) = "0" & pobjTrade("OrderNo") : f(31) = pobjTrade("UserId") : f(32) = pobjTrade("BackOfficeId")
