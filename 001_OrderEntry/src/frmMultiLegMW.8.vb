@@ -281,7 +281,7 @@ Partial Public Class frmMultiLegMW
                     If pobjMWField.FormulaID Then
                         sb.Append(GetColumnInfo(pobjMarketWatchController, pobjMWField, pobjMarketWatchController.FormulaScreenFieldsHash(CLng("2283")), inti))
                     Else
-                        sb.Append(GetColumnInfo(pobjMarketWatchController, pobjMWField, pobjMarketWatchController.ScreenFieldsHash(pobjMWField.FieldId), inti))
+                        sb.Append(GetColumnInfo(pobjMarketWatchController, pobjMWField, pobjMarketWatchController.ScreenFieldsHash(CLng(pobjMWField.FieldId)), inti))
                     End If
                     sb.Append("~")
                     ' inti counts only written columns, so positions stay contiguous from 0.

@@ -9,6 +9,10 @@
 ' list) and the FormMaster rows of UserScreenFields.db (the screens the colour settings list), beside an empty
 ' ColorInfo table for the users' colour rules. PreEditUserScreenField and EditUserScreenFields list and keep
 ' each user's column choice of a screen (HiddenColumns gives the books the columns the user took off).
+' The market-watch columns of data/mwfields.txt become the fields of the arbitrage market watch screen (20) in
+' Screens.db, numbered after the screens' fields, and UserScreenFields.db carries the local market watch tables
+' (MarketWatch, MarketWatchFields, MarketWatchTokens) with the 'Default' template watch of one leg whose fields are
+' the default (checked) columns, which the program copies when it creates a market watch (TemporaryMW).
 Imports System.IO
 Imports System.IO.Compression
 Imports Finisar.SQLite
@@ -24,6 +28,8 @@ Namespace TradingServer
         Public ReadOnly Headers As New List(Of String())
         ''' <summary>The screens' fields: {SFId (numbered from 1 in the file's order), ScreenId, Name, Caption, DataType, Width, Position, Type}.</summary>
         Public ReadOnly Fields As New List(Of String())
+        ''' <summary>The market-watch columns of data/mwfields.txt: {FieldId, Name, PositionInMessage, DataType, Width, Alignment, Default}.</summary>
+        Public ReadOnly MarketWatchFields As New List(Of String())
 
         Public Sub Load(ByVal pstrFolder As String)
             Dim lstrDefinitions As String = Path.Combine(pstrFolder, "screens.txt")
@@ -36,6 +42,11 @@ Namespace TradingServer
                 Else
                     Fields.Add({CStr(Fields.Count + 1), f(0), f(1), f(2), f(3), f(4), f(5), f(6)})
                 End If
+            Next
+            Dim lstrMarketWatchFields As String = Path.Combine(pstrFolder, "mwfields.txt")
+            If Not File.Exists(lstrMarketWatchFields) Then Return
+            For Each lstrLine As String In File.ReadAllLines(lstrMarketWatchFields)
+                If lstrLine.Trim.Length > 0 AndAlso Not lstrLine.StartsWith("#") Then MarketWatchFields.Add(Array.ConvertAll(lstrLine.Split("|"c), Function(s) s.Trim))
             Next
         End Sub
 
@@ -63,6 +74,12 @@ Namespace TradingServer
                 Execute(lobjConnection, "INSERT INTO " & Constants.General.TABLE_SCREEN_FIELDS & " VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, '', '', '', '', 1)",
                         CInt(f(0)), lintScreenId, f(2), f(3), CInt(f(4)), CInt(f(7)), CInt(f(5)), If(CInt(f(4)) = 3, 2, 0), CInt(f(6)))
             Next
+            ' The market-watch columns, screen 20: SFPosition is the column's field in the quote (61), SFType its alignment and default flags.
+            For Each m As String() In MarketWatchFields
+                Execute(lobjConnection, "INSERT INTO " & Constants.General.TABLE_SCREEN_FIELDS & " VALUES (@p0, @p1, @p2, @p2, @p3, @p4, @p5, 0, @p6, '', '', '', '', 1)",
+                        Fields.Count + CInt(m(0)), Constants.ScreenConstants.SCREEN_ARBITRAGE_MARKET_WATCH, m(1), CInt(m(3)), CInt("0" & If(m(5) = "2", "1", "0") & "01" & m(6)), CInt(m(4)), CInt(m(2)))
+            Next
+            If MarketWatchFields.Count > 0 AndAlso Not lobjScreenIds.Contains(Constants.ScreenConstants.SCREEN_ARBITRAGE_MARKET_WATCH) Then lobjScreenIds.Add(Constants.ScreenConstants.SCREEN_ARBITRAGE_MARKET_WATCH)
             For Each lintScreenId As Integer In lobjScreenIds
                 Execute(lobjConnection, "INSERT INTO " & Constants.General.TABLE_SCREENS & " VALUES (@p0, '', '', 0, 1)", lintScreenId)
             Next
@@ -75,6 +92,16 @@ Namespace TradingServer
             Execute(lobjConnection, "CREATE TABLE FormMaster (Id INTEGER, Name VARCHAR(60), Description VARCHAR(100))")
             For Each h As String() In Headers
                 Execute(lobjConnection, "INSERT INTO FormMaster VALUES (@p0, @p1, @p2)", CInt(h(0)), h(1), h(2))
+            Next
+            ' The local market watches (005 LocalMarketWatch) and the 'Default' template that TemporaryMW copies.
+            Execute(lobjConnection, "CREATE TABLE MarketWatch (MWId INTEGER, MWUsId INTEGER, MWName VARCHAR(60), MWSegmentId INTEGER, MWFormat INTEGER, MWNoOfLegs INTEGER, MWSortType INTEGER, MWSortFrequency INTEGER, MWCreatedBy INTEGER, MWCreatedAt VARCHAR(30), MWLastUpdatedBy INTEGER, MWLastUpdatedAt VARCHAR(30), MWField1 INTEGER, MWField2 VARCHAR(30), MWField3 VARCHAR(20), MWField4 VARCHAR(20), MWRowState INTEGER, MWType VARCHAR(20), MWAdmin VARCHAR(20))")
+            Execute(lobjConnection, "CREATE TABLE MarketWatchFields (MWFId INTEGER, MWFMwId INTEGER, MWFFieldId INTEGER, MWFLegId INTEGER, MWFFMId INTEGER, MWFSortSequence INTEGER, MWFSortOrder INTEGER, MWFPosition INTEGER, MWFCreatedBy INTEGER, MWFCreatedAt VARCHAR(30), MWFLastUpdatedBy INTEGER, MWFLastUpdatedAt VARCHAR(30), MWFField1 INTEGER, MWFField2 VARCHAR(30), MWFField3 VARCHAR(20), MWFField4 VARCHAR(20), MWFRowState INTEGER)")
+            Execute(lobjConnection, "CREATE TABLE MarketWatchTokens (MWTId INTEGER, MWTMwId INTEGER, MWTRowNo INTEGER, MWTLegId INTEGER, MWTExId INTEGER, MWTSegmentId INTEGER, MWTToken INTEGER, MWTMwNseToken INTEGER, MWTMwBSEToken INTEGER, MWTCreatedBy INTEGER, MWTCreatedAt VARCHAR(30), MWTLastUpdatedBy INTEGER, MWTLastUpdatedAt VARCHAR(30), MWTField1 INTEGER, MWTField2 VARCHAR(30), MWTField3 VARCHAR(20), MWTField4 VARCHAR(20), MWTRowState INTEGER)")
+            Dim lstrNow As String = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
+            Execute(lobjConnection, "INSERT INTO MarketWatch VALUES (1, 0, 'Default', 0, 0, 1, 2, -1, 0, @p0, 0, @p0, 0, NULL, '', '^0^0', 1, '1', '')", lstrNow)
+            For Each m As String() In MarketWatchFields.FindAll(Function(x) x(6) = "1")
+                Execute(lobjConnection, "INSERT INTO MarketWatchFields VALUES (@p0, 1, @p1, 0, 0, 0, 0, @p0, 0, @p2, 0, @p2, 0, NULL, @p3, '', 1)",
+                        MarketWatchFields.FindAll(Function(x) x(6) = "1").IndexOf(m) + 1, Fields.Count + CInt(m(0)), lstrNow, m(4))
             Next
             Execute(lobjConnection, "CREATE TABLE ColorInfo (Id INTEGER, FormId VARCHAR(20), Description VARCHAR(100), ColumnIdentifier VARCHAR(60), CompareValue VARCHAR(60), CompareCondition VARCHAR(20), BackColor VARCHAR(20), ForeColor VARCHAR(20), Font VARCHAR(100), ControlName VARCHAR(60), Priority INTEGER, ColumnId VARCHAR(10), ShowInfo VARCHAR(10), IsListView VARCHAR(10))")
             lobjConnection.Close()
