@@ -397,6 +397,8 @@ Public Class OrderSlicingStrategy
                 mobjThread.Resume()
             Else
                 Thread.Sleep(mintPoolFrequency)
+                ' A Stop during the wait ends the loop before the next slice.
+                blnContinue = Not mblnStop
             End If
         Else
             blnContinue = False

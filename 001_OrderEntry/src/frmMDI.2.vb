@@ -187,7 +187,7 @@ Partial Public Class frmMDI
         AddItem(lmnuSub, "MultiLegOrder", "Multi Leg Order", Sub() ShowKept(gobjfrmmultilegorderEntry, Function() New frmMultilegOrderEntryPanel))
         AddItem(lmnuSub, "OddLots", "Odd Lots", Sub() OpenScreen("FrmOddLot"))
         AddItem(lmnuSub, "Add6A7A", "6A/7A", Sub() OpenScreen("frm6A_7A"))
-        AddItem(lmnuSub, "ManualQuoteEntry", "Manual Quote Entry", Sub() OpenScreen("frmQuoteOrderEntry"))
+        AddItem(lmnuSub, "ManualQuoteEntry", "Manual Quote Entry", Sub() OpenManualQuoteEntry())
         Dim lmnuBatch As MenuItem = AddItem(lmnuSub, "Batch", "Batch")
         AddItem(lmnuBatch, "Exercise", "Exercise", Sub() OpenScreen("frmExercise"))
         AddItem(lmnuBatch, "ExerciseDeliveryNCDEX", "Exercise Delivery NCDEX", Sub() OpenScreen("frmExerciseNCDEX"))

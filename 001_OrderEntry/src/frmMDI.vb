@@ -489,7 +489,11 @@ Public Class frmMDI
     ''' new MDI child / owned window) and shows it.
     ''' </summary>
     Public Function OpenScreen(ByVal pstrFormTypeName As String) As Form
-        Dim lfrmScreen As Form = TryCast(GetFormFromString(pstrFormTypeName), Form)
+        Return ShowScreen(TryCast(GetFormFromString(pstrFormTypeName), Form), pstrFormTypeName)
+    End Function
+
+    ''' <summary>Shows a screen that GetFormFromString gave (OpenScreen's showing, for a caller that sets the screen up first).</summary>
+    Private Function ShowScreen(ByVal lfrmScreen As Form, ByVal pstrFormTypeName As String) As Form
         If lfrmScreen Is Nothing Then Return Nothing
         If Not gblnMDIChild AndAlso lfrmScreen.MdiParent Is Nothing AndAlso lfrmScreen.Owner Is Nothing Then lfrmScreen.Owner = Me
         If TypeOf lfrmScreen Is GUI.cmpForm Then
@@ -504,6 +508,13 @@ Public Class frmMDI
         lfrmScreen.Activate()
         Return lfrmScreen
     End Function
+
+    ''' <summary>Manual quote entry: the quote entry window, set to its manual layout before it first shows.</summary>
+    Public Sub OpenManualQuoteEntry()
+        Dim lfrmEntry As frmQuoteOrderEntry = TryCast(GetFormFromString("frmQuoteOrderEntry"), frmQuoteOrderEntry)
+        If lfrmEntry IsNot Nothing AndAlso Not lfrmEntry.IsHandleCreated Then lfrmEntry.IsManulaEntry = True
+        ShowScreen(lfrmEntry, "frmQuoteOrderEntry")
+    End Sub
 
     ''' <summary>Shows a screen kept in a global: the existing one when it is still open, else the new one made by pNew.</summary>
     Private Function ShowKept(Of T As Form)(ByRef pfrmKept As T, ByVal pNew As Func(Of T)) As T

@@ -509,8 +509,8 @@ Partial Public Class frmQuoteOrderEntry
     End Function
 
     ''' <summary>
-    ''' Checks what Save and Start need: a strategy name outside manual entry, a client, a scrip
-    ''' found in the masters, a quantity, both prices and the count of the chosen frequency. The
+    ''' Checks what Save and Start need: a client, a scrip found in the masters, a quantity, both
+    ''' prices and, outside manual entry, a strategy name and the count of the chosen frequency. The
     ''' first failure is returned in pstrMessage.
     ''' </summary>
     Private Function ValidateControls(ByRef pstrMessage As String) As Boolean
@@ -531,10 +531,10 @@ Partial Public Class frmQuoteOrderEntry
         ElseIf Not IsNumeric(txtSellPrice.Text) Then
             pstrMessage = "Please enter a valid Sell Price."
             txtSellPrice.Focus()
-        ElseIf GetFrequecyId(cboFrequency.Text) = OrderEntryFrequencies.LimitedOrders AndAlso (Not IsNumeric(txtRounds.Text) OrElse CDbl(txtRounds.Text) <= 0) Then
+        ElseIf Not mblnIsManualEntry AndAlso GetFrequecyId(cboFrequency.Text) = OrderEntryFrequencies.LimitedOrders AndAlso (Not IsNumeric(txtRounds.Text) OrElse CDbl(txtRounds.Text) <= 0) Then
             pstrMessage = "Please enter the No. Of Rounds."
             txtRounds.Focus()
-        ElseIf GetFrequecyId(cboFrequency.Text) = OrderEntryFrequencies.LimitedTime AndAlso (Not IsNumeric(txtDuration.Text) OrElse CDbl(txtDuration.Text) <= 0) Then
+        ElseIf Not mblnIsManualEntry AndAlso GetFrequecyId(cboFrequency.Text) = OrderEntryFrequencies.LimitedTime AndAlso (Not IsNumeric(txtDuration.Text) OrElse CDbl(txtDuration.Text) <= 0) Then
             pstrMessage = "Please enter the Duration In Mins."
             txtDuration.Focus()
         Else
