@@ -61,6 +61,11 @@ Public Class frmModifyAuction
 
     Private Sub InitializeCustomComponent()
         ctlBackOfficeId.LoginDetails = gobjUtilityLoginDetails
+        ' Mono sizes a bordered auto-size label for its border only with compatible text rendering, and
+        ' paints no line of text that the label can't hold whole.
+        For Each lblValue As Label In New Label() {lblExchvalue, lblSymbolDisplay, lblSeriesDisplay, lblAuctionNoDisplay}
+            lblValue.UseCompatibleTextRendering = True
+        Next
     End Sub
     Public Sub Clear_TextFields()
         lblExchvalue.Text = ""

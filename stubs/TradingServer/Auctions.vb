@@ -2,7 +2,7 @@
 ' GetZALVITROAuction answers with the auction picture of a contract, made from the auctions of
 ' data/auctions.txt on that contract; OPENBSEAUCTION/CLOSEBSEAUCTION (the screen's subscription,
 ' "token^exchange^market" keys) add or drop a contract whose picture then goes out as the auction
-' broadcast (4141) on each poll.
+' broadcast (4141) on each poll. PreAddAuctionOrder gives the auction an order sells into.
 Imports System.Globalization
 Imports System.IO
 
@@ -12,17 +12,34 @@ Namespace TradingServer
         Public Const AUCTION_CODE As String = "4141"
         Private mintSequence As Integer
 
-        ''' <summary>The lines of data/auctions.txt (ExchangeId|AuctionNo|Token|Symbol|Series|BuySell|Quantity|Price|...) on the contract.</summary>
-        Private Function AuctionsOf(ByVal c As Contract) As List(Of String())
+        ''' <summary>The lines of data/auctions.txt (ExchangeId|AuctionNo|Token|Symbol|Series|BuySell|Quantity|Price|...) that pMatch takes.</summary>
+        Private Function AuctionLines(ByVal pMatch As Func(Of String(), Boolean)) As List(Of String())
             Dim lobjAuctions As New List(Of String())
             Dim lstrFile As String = Path.Combine(DataFolder, "auctions.txt")
             If Not File.Exists(lstrFile) Then Return lobjAuctions
             For Each lstrLine As String In File.ReadAllLines(lstrFile)
                 If lstrLine.Trim.Length = 0 OrElse lstrLine.StartsWith("#") Then Continue For
                 Dim f() As String = lstrLine.Split("|"c)
-                If f.Length >= 8 AndAlso f(0).Trim = c.ExchangeId AndAlso f(2).Trim = c.Token Then lobjAuctions.Add(f)
+                If f.Length >= 8 AndAlso pMatch(f) Then lobjAuctions.Add(f)
             Next
             Return lobjAuctions
+        End Function
+
+        Private Function AuctionsOf(ByVal c As Contract) As List(Of String())
+            Return AuctionLines(Function(f) f(0).Trim = c.ExchangeId AndAlso f(2).Trim = c.Token)
+        End Function
+
+        ''' <summary>The auction of the number (the AUId the auction book and its order screen send), or Nothing.</summary>
+        Public Function Find(ByVal pstrAuctionNo As String) As String()
+            If String.IsNullOrEmpty(pstrAuctionNo) Then Return Nothing
+            Return AuctionLines(Function(f) f(1).Trim = pstrAuctionNo.Trim).FirstOrDefault
+        End Function
+
+        ''' <summary>PreAddAuctionOrder: the auction (AUId) as the auction order screen reads it: its id, exchange id, symbol, series and number.</summary>
+        Public Function PreAddOrder(ByVal pobjParams As Params) As String
+            Dim f() As String = Find(pobjParams.Find({"auid"}))
+            If f Is Nothing Then Return Reply.Fail("Auction not found")
+            Return "0||1~" & String.Join("|", {f(1), f(0), f(3), f(4), f(1)}.Select(Function(v) Reply.Clean(v.Trim)))
         End Function
 
         ''' <summary>

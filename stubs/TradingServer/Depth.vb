@@ -245,7 +245,8 @@ Namespace TradingServer
                 lobjRow("Exch") = IdName("EX_", lobjRow("Exch"))
                 lobjRows.Add(lobjRow)
             Next
-            Return Reply.List("", AuctionColumns, lobjRows)
+            ' The auction number first: the auction book takes the auction to sell into from its first column.
+            Return Reply.List("", {"AuctionNo"}.Concat(AuctionColumns.Where(Function(c) c <> "AuctionNo")).ToList, lobjRows)
         End Function
     End Module
 

@@ -114,8 +114,11 @@ Namespace TradingServer
             Dim lobjContract As Contract = FindContract(pobjParams.Find({"exchangeid", "exchange", "exch"}), pobjParams.Find({"token", "scripcode", "securityid", "contractid"}, {"nse", "bse", "zalvitro"}))
             ' A cash order names the security's own id as its token and the exchange's token beside it.
             If lobjContract Is Nothing Then lobjContract = FindContract(pobjParams.Find({"destination"}), pobjParams.Find({If(pobjParams.Find({"destination"}) = "1", "bsetoken", "nsetoken")}))
+            ' An order into an auction (AUId, the auction number) sells on the auction's contract.
+            Dim lobjAuction() As String = Auctions.Find(pobjParams.Find({"auid"}))
+            If lobjContract Is Nothing AndAlso lobjAuction IsNot Nothing Then lobjContract = FindContract(lobjAuction(0).Trim, lobjAuction(2).Trim)
             If lobjContract Is Nothing Then Return Reply.Fail("Contract not found")
-            Dim lstrSide As String = Side(pobjParams.Find({"buysell", "buyorsell", "side", "bs"}))
+            Dim lstrSide As String = If(lobjAuction IsNot Nothing, "SELL", Side(pobjParams.Find({"buysell", "buyorsell", "side", "bs"})))
             If lstrSide Is Nothing Then Return Reply.Fail("Buy/Sell is missing")
             Dim llngQty As Long = CLng(Dec(pobjParams.Find({"quantity", "qty", "volume", "totalquantity"}, {"disclosed", "min", "filled", "pending", "remaining"})))
             If llngQty <= 0 Then Return Reply.Fail("Quantity must be greater than zero")
@@ -606,6 +609,7 @@ Namespace TradingServer
                 Case "deletearbitragemarketwatchtokens" : Return MarketWatches.DeleteTokens(lobjParams)
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
+                Case "preaddauctionorder" : Return Auctions.PreAddOrder(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

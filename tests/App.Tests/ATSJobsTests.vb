@@ -39,6 +39,13 @@ Public Class ATSJobsTests
         Return lfrmFound
     End Function
 
+    ''' <summary>The session user's orders of the symbol in the stand-in's order book, as "side|quantity|price|exchange".</summary>
+    Friend Shared Function ListedOrders(ByVal pstrSymbol As String) As List(Of String)
+        Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_LIST_ORDER, New String(6) {}, New String(6) {}, False, Nothing, False, ""))
+        Return Enumerable.Range(5, Math.Max(0, lobjReply.records.Length - 6)).Where(Function(r) lobjReply.getFieldByName(r, "Symbol", 1) = pstrSymbol).
+            Select(Function(r) String.Join("|", {"Buy/Sell", "Qty", "Price", "Exch"}.Select(Function(c) lobjReply.getFieldByName(r, c, 1)))).ToList
+    End Function
+
     ''' <summary>Manual Quote Entry from the File menu opens the quote entry in its manual layout: no strategy name to type, no scheme, summary or Save.</summary>
     <Fact>
     Public Sub ManualQuoteEntryOpensInTheManualLayout()
@@ -73,10 +80,7 @@ Public Class ATSJobsTests
             lobjStrategy.StrategyThread = lobjThread
             Dim lstrMessage As String = ""
             lobjStrategy.StartThread(lstrMessage)
-            Dim lintSent As Func(Of Integer) = Function()
-                                                   Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_LIST_ORDER, New String(6) {}, New String(6) {}, False, Nothing, False, ""))
-                                                   Return Enumerable.Range(5, Math.Max(0, lobjReply.records.Length - 5)).Count(Function(r) lobjReply.getFieldByName(r, "Symbol", 1) = "RELIANCE")
-                                               End Function
+            Dim lintSent As Func(Of Integer) = Function() ListedOrders("RELIANCE").Count
             Assert.True(StartTests.WaitFor(Function() lintSent() = 1, 2500), "the first slice was not sent")
             lobjStrategy.StopThread()
             Assert.True(lobjThread.Join(6000))
