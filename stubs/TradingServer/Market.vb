@@ -610,6 +610,17 @@ Namespace TradingServer
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
                 Case "preaddauctionorder" : Return Auctions.PreAddOrder(lobjParams)
+                Case "addarbitrageportfolio" : Return Portfolios.AddPortfolio(lobjParams, lobjSession)
+                Case "listarbitrageportfolio" : Return Portfolios.ListPortfolios(lobjParams, lobjSession)
+                Case "deletearbitrageportfolio" : Return Portfolios.DeletePortfolio(lobjParams, lobjSession)
+                Case "addarbitrageportfoliodetail", "editarbitrageportfoliodetail" : Return Portfolios.SaveDetail(lobjParams, lobjSession, lstrName = "addarbitrageportfoliodetail")
+                Case "listarbitrageportfoliodetail" : Return Portfolios.ListDetails(lobjParams, lobjSession)
+                Case "preeditarbitrageportfoliodetail" : Return Portfolios.PreEditDetail(lobjParams)
+                Case "deletearbitrageportfoliodetail" : Return Portfolios.DeleteDetail(lobjParams)
+                Case "listarbitragetransaction" : Return Portfolios.ListTransaction(lobjParams)
+                Case "listcashandfutureprice" : Return Portfolios.CashAndFuturePrices(lobjParams)
+                Case "addportfolioscript" : Return Portfolios.AddHolding(lobjParams, lobjSession)
+                Case "listportfolio" : Return Portfolios.ListHoldings(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

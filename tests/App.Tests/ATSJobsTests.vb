@@ -8,6 +8,8 @@ Public Class ATSJobsTests
     Friend Shared Function OpenMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String) As frmMDI
         Dim lstrMessage As String = Nothing
         Assert.True(StartTests.LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
+        ' The server path of the parts' screens, which the program's start makes from its connection settings.
+        modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
         modMDI.gfrmMDIMain = New frmMDI
         Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
         StartTests.RunAnsweringDialog(Function()
@@ -56,6 +58,77 @@ Public Class ATSJobsTests
             Assert.Equal("Manual Entry", lfrmEntry.txtStrategyName.Text)
             Assert.False(lfrmEntry.pnlScheme.Visible)
             Assert.False(lfrmEntry.btnSave.Visible)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>The control of the name on the form (a part's screens keep their controls to themselves).</summary>
+    Friend Shared Function ControlNamed(Of T As Control)(ByVal pobjParent As Control, ByVal pstrName As String) As T
+        Return CType(pobjParent.Controls.Find(pstrName, True).First(), T)
+    End Function
+
+    ''' <summary>
+    ''' ATS > Arbitrage Portfolio lists a portfolio it added (not the reply's widths) and its detail; ATS > Portfolio Mapping then opens
+    ''' on no error and offers the portfolio, whose weightages make 100%, to map.
+    ''' </summary>
+    <Fact>
+    Public Sub ArbitragePortfolioListsWhatItAddsAndTheMappingOffersIt()
+        Dim lfrmMain As frmMDI = OpenMainWindow("trader1", "trade123")
+        Try
+            ClickMenu(lfrmMain, "ArbitragePortfolio")
+            Dim lfrmPortfolio As Form = OpenForm(Of Portfolio.frmPortfolio)()
+            ControlNamed(Of Button)(lfrmPortfolio, "btnAddPortfolio").PerformClick()
+            ControlNamed(Of TextBox)(lfrmPortfolio, "txtName").Text = "ARBTEST"
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function() Click(ControlNamed(Of Button)(lfrmPortfolio, "btnSavePortfolio")), lstrMessage)
+            Dim lcboPortfolios As ComboBox = ControlNamed(Of ComboBox)(lfrmPortfolio, "cboPortfolios")
+            Assert.Contains("ARBTEST", lcboPortfolios.Items.Cast(Of Portfolio.ArbitragePortfolio).Select(Function(p) p.Name))
+            lcboPortfolios.SelectedItem = lcboPortfolios.Items.Cast(Of Portfolio.ArbitragePortfolio).First(Function(p) p.Name = "ARBTEST")
+            ControlNamed(Of RadioButton)(lfrmPortfolio, "optSymbol").Checked = True
+            ControlNamed(Of TextBox)(lfrmPortfolio, "txtSymbolIndex").Text = "ACC"
+            ControlNamed(Of TextBox)(lfrmPortfolio, "txtWeightage").Text = "100"
+            StartTests.RunAnsweringDialog(Function() Click(ControlNamed(Of Button)(lfrmPortfolio, "btnAddRecord")), lstrMessage)
+            Assert.Contains(ControlNamed(Of ListView)(lfrmPortfolio, "lstPortfolioDetails").Items.Cast(Of ListViewItem), Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(c) c.Text = "ACC"))
+
+            lstrMessage = ClickMenu(lfrmMain, "PortfolioMapping")
+            Dim lfrmMapping As Form = OpenForm(Of Portfolio.frmPortfolioMapping)()
+            Assert.Equal("", lstrMessage)
+            Assert.Contains("ARBTEST", ControlNamed(Of ComboBox)(lfrmMapping, "cboPortfolios1").Items.Cast(Of Portfolio.ArbitragePortfolio).Select(Function(p) p.Name))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>Clicks the button, for a RunAnsweringDialog.</summary>
+    Friend Shared Function Click(ByVal pbtnButton As Button) As Boolean
+        pbtnButton.PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>ATS > Portfolio: a bought lot added for the client is listed among the current holdings of its sauda date, with the total.</summary>
+    <Fact>
+    Public Sub PortfolioListsTheLotItAdds()
+        Dim lfrmMain As frmMDI = OpenMainWindow("trader1", "trade123")
+        Try
+            ClickMenu(lfrmMain, "Portfolio")
+            Dim lfrmHoldings As frmMypf = OpenForm(Of frmMypf)()
+            lfrmHoldings.cmbExchange.SelectedIndex = 1
+            lfrmHoldings.btnAdd.PerformClick()
+            lfrmHoldings.txtSymbol.Text = "ACC"
+            lfrmHoldings.txtQty.Text = "12"
+            lfrmHoldings.txtPrice.Text = "1700"
+            ' A day above 12, which no picker's short date can take for a month.
+            Dim ldteSauda As New Date(Date.Today.Year - 1, 3, 20)
+            lfrmHoldings.txtSaudaDate.Value = ldteSauda
+            lfrmHoldings.frmdate.Value = ldteSauda
+            lfrmHoldings.todate.Value = ldteSauda
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function() Click(lfrmHoldings.btnScriptadd), lstrMessage)
+            Assert.Contains("Record added successfully", lstrMessage)
+            Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmMypf", "ACC")
+            Assert.Contains(lobjRows, Function(r) r.Contains("|ACC|12|BUY|1700.00|"))
+            Assert.Contains(lobjRows, Function(r) r.Contains("|Total|12|"))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
