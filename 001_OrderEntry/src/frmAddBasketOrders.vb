@@ -330,6 +330,11 @@ Public Class frmAddBasketOrders
     End Sub
 
     Public Sub FillBasketOrderDetail(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPHelper.ResponseReturned(AddressOf FillBasketOrderDetail), pstrResult)
+            Exit Sub
+        End If
         Try
             Dim lobjRecordHelper = New RecordSplitter.RecordHelper(pstrResult)
             If lobjRecordHelper.getField(0, 0) = "0" Then
@@ -398,6 +403,10 @@ Public Class frmAddBasketOrders
     End Sub
 
     Private Sub OrderResponseArrived(ByVal pstrResponse As String)
+        If InvokeRequired Then
+            BeginInvoke(New HTTPHelper.ResponseReturned(AddressOf OrderResponseArrived), pstrResponse)
+            Exit Sub
+        End If
         Dim lobjRecordHelper = New RecordSplitter.RecordHelper(pstrResponse)
         If lobjRecordHelper.getField(0, 0) <> SUCCESS_FLAG Then
             MessageBox_Show(Me, lobjRecordHelper.getField(0, 1), gstrMyTitle, Text, MessageBoxIcon.Information)
@@ -660,6 +669,11 @@ Public Class frmAddBasketOrders
     End Sub
 
     Public Sub FillBasketTrade(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPHelper.ResponseReturned(AddressOf FillBasketTrade), pstrResult)
+            Exit Sub
+        End If
         Try
             Dim lobjRecordHelper = New RecordSplitter.RecordHelper(pstrResult)
             If lobjRecordHelper.getField(0, 0) = "0" Then

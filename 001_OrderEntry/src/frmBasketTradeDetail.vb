@@ -165,6 +165,11 @@ Public Class frmBasketTradeDetail
 #Region " Methods "
 
     Public Sub FillBasketTradeDetail(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New ResponseReturned(AddressOf FillBasketTradeDetail), pstrResult)
+            Exit Sub
+        End If
         Try
             Dim objRecordSplitter As New RecordHelper(pstrResult)
             ' A first field of "0" means the trades were returned. Otherwise field 1 holds the
@@ -481,6 +486,10 @@ Public Class frmBasketTradeDetail
     End Function
 
     Private Sub OrderResponseArrived(ByVal pstrResponse As String)
+        If InvokeRequired Then
+            BeginInvoke(New ResponseReturned(AddressOf OrderResponseArrived), pstrResponse)
+            Exit Sub
+        End If
         Dim lobjRecordSplitter As New RecordHelper(pstrResponse)
         ' On failure the form stays open so the user can try again. Only a successful send closes
         ' it.

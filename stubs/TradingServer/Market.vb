@@ -621,6 +621,13 @@ Namespace TradingServer
                 Case "listcashandfutureprice" : Return Portfolios.CashAndFuturePrices(lobjParams)
                 Case "addportfolioscript" : Return Portfolios.AddHolding(lobjParams, lobjSession)
                 Case "listportfolio" : Return Portfolios.ListHoldings(lobjParams, lobjSession)
+                Case "listbasket" : Return Baskets.ListBaskets(lobjSession)
+                Case "listbasketdetails" : Return Baskets.ListBasketScrips(lobjParams, lobjSession)
+                Case "addeditbasketdetails" : Return Baskets.SaveBasket(lobjParams, lobjSession)
+                Case "deletebasket" : Return Baskets.DeleteBasket(lobjParams, lobjSession)
+                Case "listbasketorderdetail" : Return Baskets.ListOrderDetail(lobjParams, lobjSession)
+                Case "addbasketorder" : Return Baskets.AddOrder(lobjParams, lobjSession)
+                Case "listbaskettrades" : Return Baskets.ListTrades(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -39,11 +39,16 @@ Public Class ATSTests
         lobjStrategy.StartThread(lstrMessage)
         Assert.True(lobjThread.Join(20000), "the strategy did not stop once the quantity was sent")
 
-        Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_LIST_ORDER, New String(6) {}, New String(6) {}, False, Nothing, False, ""))
+        ' The slices go out on the order entry's own request threads, so the last may reach the server after the strategy ends.
         Dim lobjQuantities As New List(Of String)
-        For lintRecord As Integer = 5 To lobjReply.records.Length - 1
-            If lobjReply.getFieldByName(lintRecord, "Symbol", 1) = "ACC" Then lobjQuantities.Add(lobjReply.getFieldByName(lintRecord, "Qty", 1))
-        Next
+        StartTests.WaitFor(Function()
+                               Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_LIST_ORDER, New String(6) {}, New String(6) {}, False, Nothing, False, ""))
+                               lobjQuantities.Clear()
+                               For lintRecord As Integer = 5 To lobjReply.records.Length - 1
+                                   If lobjReply.getFieldByName(lintRecord, "Symbol", 1) = "ACC" Then lobjQuantities.Add(lobjReply.getFieldByName(lintRecord, "Qty", 1))
+                               Next
+                               Return lobjQuantities.Count >= 4
+                           End Function, 5000)
         lobjQuantities.Sort()
         Assert.Equal({"10", "30", "30", "30"}, lobjQuantities.ToArray())
         Assert.Equal(0L, lobjStrategy.PendingQty)
