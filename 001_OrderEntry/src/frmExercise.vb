@@ -188,8 +188,9 @@ Public Class frmExercise
                 btnSubmit.Enabled = False
             End If
         Else
-            CommonDialog.MyMessage.Show("Please select a valid Options Contract to Exercise Option.", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.MsgStopSign)
-            btnSubmit.Enabled = False
+            ' No contract given (no option selected in the market watch): the selector offers the NSE options to choose from.
+            ctlContractSelector.SetExchangeMarket(EX_NSE_VALUE, SELRANEX_DERIVATIVE_VALUE)
+            btnSubmit.Enabled = True
         End If
 
     End Sub

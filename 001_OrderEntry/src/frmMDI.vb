@@ -516,6 +516,18 @@ Public Class frmMDI
         ShowScreen(lfrmEntry, "frmQuoteOrderEntry")
     End Sub
 
+    ''' <summary>
+    ''' Exercise (NSE options) or Exercise Delivery NCDEX for the derivative of that exchange selected in the market watch, as the
+    ''' screens take their contract from the token they are given (none: the screen's own prompt or choice).
+    ''' </summary>
+    Public Sub OpenExercise(ByVal pstrFormTypeName As String, ByVal pstrExchange As String)
+        Dim lfrmScreen As Form = TryCast(GetFormFromString(pstrFormTypeName), Form)
+        Dim llngToken As Long = If(gintCurrentSegment > SELRANEX_EQUITY_VALUE AndAlso gstrFNOExchange = pstrExchange, glngFNOToken, 0)
+        If TypeOf lfrmScreen Is frmExercise Then CType(lfrmScreen, frmExercise).Token = llngToken
+        If TypeOf lfrmScreen Is frmExerciseNCDEX Then CType(lfrmScreen, frmExerciseNCDEX).Token = llngToken
+        ShowScreen(lfrmScreen, pstrFormTypeName)
+    End Sub
+
     ''' <summary>Shows a screen kept in a global: the existing one when it is still open, else the new one made by pNew.</summary>
     Private Function ShowKept(Of T As Form)(ByRef pfrmKept As T, ByVal pNew As Func(Of T)) As T
         If pfrmKept Is Nothing OrElse pfrmKept.IsDisposed Then

@@ -101,4 +101,33 @@ Public Class OrderJobsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' File > Order > Batch > Exercise with no option selected in the market watch: the contract selector offers the NSE options, and
+    ''' Submit sends the exercise of the one chosen, which the server then lists.
+    ''' </summary>
+    <Fact>
+    Public Sub ExerciseOffersTheOptionsToChooseAndSendsTheChosenOne()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader2", "trade456")
+        Try
+            modMDI.gintCurrentSegment = 0
+            Dim lstrMessage As String = ATSJobsTests.ClickMenu(lfrmMain, "Exercise")
+            Dim lfrmExercise As frmExercise = ATSJobsTests.OpenForm(Of frmExercise)()
+            Assert.Equal("", lstrMessage)
+            Dim lctlContract As ContractSelector.ContractSelector = lfrmExercise.ctlContractSelector
+            lctlContract.InstrumentName = "OPTIDX"
+            Assert.Equal("OPTIDX", lctlContract.InstrumentName)
+            lctlContract.Symbol = "NIFTY"
+            lctlContract.ExpiryDate = lctlContract.ExpiryDates(0)
+            lctlContract.DisplayStrikePrice = "20000"
+            lctlContract.OptionType = "CE"
+            lfrmExercise.txtEXQuantity.Text = "100"
+            StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmExercise.btnSubmit), lstrMessage)
+            Assert.True(lfrmExercise.IsDisposed, lstrMessage)
+            Dim lobjList As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer("ListExercise", New String(1) {}, New String(1) {}, False, Nothing, False, ""))
+            Assert.Contains(Enumerable.Range(5, lobjList.numberOfRecords - 5), Function(r) lobjList.getFieldByName(r, Constants.ExerciseBean.f_Symbol, 1) = "NIFTY" AndAlso lobjList.getFieldByName(r, Constants.ExerciseBean.f_Quantity, 1) = "100")
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
