@@ -14,8 +14,7 @@ Public Class frmMutualFundPlatform
     End Sub
 
     ''' <summary>
-    ''' Reads the display mode before building the address. Nothing navigates until OpenReport is
-    ''' called.
+    ''' Reads the display mode, builds the address and opens the platform's page.
     ''' </summary>
     Private Sub frmMutualFundPlatform_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -31,6 +30,7 @@ Public Class frmMutualFundPlatform
         End Try
 
         GenerateUrl()
+        If mstrReportUrl IsNot Nothing Then OpenReport()
     End Sub
 
     ''' <summary>
@@ -66,7 +66,7 @@ Public Class frmMutualFundPlatform
             End If
 
             If WEB_MF_PLATFORM_REPORT_PARAM3.Trim <> "" Then
-                mstrReportUrl = mstrReportUrl & WEB_HISTORY_REPORT_PARAM3
+                mstrReportUrl = mstrReportUrl & WEB_MF_PLATFORM_REPORT_PARAM3
             End If
         Else
             ' With no base address, mstrReportUrl stays unset.
