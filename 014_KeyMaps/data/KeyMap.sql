@@ -72,7 +72,8 @@ INSERT INTO FORMCOLUMNMAP VALUES (6, 'M2M', 'M2M');
 INSERT INTO FORMCOLUMNMAP VALUES (6, 'P/L', 'P/L');
 INSERT INTO FORMCOLUMNMAP VALUES (6, 'LT REPO RATE', 'LT Repo Rate');
 -- The mover lists (Top Gainers, Top Losers, Most Active by value and volume): their Create Market Watch reads the exchange
--- name, the segment name (MARKET, turned into the market through the segment) and the token (the masters' id).
+-- name, the segment name (MARKET, turned into the market through the segment) and the token (the masters' id); the market
+-- watch list's predefined watches also read the instrument type (INSTRUMENT), which tells a lending contract's market.
 INSERT INTO FORMMASTER VALUES (7, 'frmListTopGainers', 'Top Gainers');
 INSERT INTO FORMMASTER VALUES (8, 'frmListTopLosers', 'Top Losers');
 INSERT INTO FORMMASTER VALUES (9, 'frmListMostActiveByValue', 'Most Active by Value');
@@ -81,15 +82,19 @@ INSERT INTO FORMCOLUMNMAP VALUES (7, 'EXCHANGE', 'Exch');
 INSERT INTO FORMCOLUMNMAP VALUES (7, 'MARKET', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (7, 'SEGMENT', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (7, 'TOKEN', 'Token');
+INSERT INTO FORMCOLUMNMAP VALUES (7, 'INSTRUMENT', 'InstrumentName');
 INSERT INTO FORMCOLUMNMAP VALUES (8, 'EXCHANGE', 'Exch');
 INSERT INTO FORMCOLUMNMAP VALUES (8, 'MARKET', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (8, 'SEGMENT', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (8, 'TOKEN', 'Token');
+INSERT INTO FORMCOLUMNMAP VALUES (8, 'INSTRUMENT', 'InstrumentName');
 INSERT INTO FORMCOLUMNMAP VALUES (9, 'EXCHANGE', 'Exch');
 INSERT INTO FORMCOLUMNMAP VALUES (9, 'MARKET', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (9, 'SEGMENT', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (9, 'TOKEN', 'Token');
+INSERT INTO FORMCOLUMNMAP VALUES (9, 'INSTRUMENT', 'InstrumentName');
 INSERT INTO FORMCOLUMNMAP VALUES (10, 'EXCHANGE', 'Exch');
 INSERT INTO FORMCOLUMNMAP VALUES (10, 'MARKET', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (10, 'SEGMENT', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (10, 'TOKEN', 'Token');
+INSERT INTO FORMCOLUMNMAP VALUES (10, 'INSTRUMENT', 'InstrumentName');

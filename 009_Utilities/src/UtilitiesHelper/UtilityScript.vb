@@ -284,15 +284,15 @@ Namespace UtilitiesHelper
             Return ReadFirstSecurity(lstrQry.ToString(), pintExchange, "@Symbol", If(pstrSymbol, ""), "@Series", If(pstrSeries, ""))
         End Function
         ''' <summary>
-        ''' Finds an equity security by its Id. Ids of zero or below return Nothing without a query.
-        ''' Here the exchange comes from the scrip code only.
+        ''' Finds an equity security by its Id, as the security of the exchange given (with exchange 0,
+        ''' the one its scrip code names). Ids of zero or below return Nothing without a query.
         ''' </summary>
-        Private Function GetSecurity(ByVal plngSecurityId As Long) As SecurityBase
+        Private Function GetSecurity(ByVal plngSecurityId As Long, ByVal pintExchangeId As Integer) As SecurityBase
             If plngSecurityId <= 0 Then
                 Return Nothing
             End If
             ' The id is a Long, so only digits enter the query text.
-            Return ReadFirstSecurity("SELECT * FROM Securities WHERE " + SecurityBean.f_Id + " = " + plngSecurityId.ToString(), 0)
+            Return ReadFirstSecurity("SELECT * FROM Securities WHERE " + SecurityBean.f_Id + " = " + plngSecurityId.ToString(), pintExchangeId)
         End Function
         ''' <summary>
         ''' The security of the first row a Securities query gives (ReadSecurity with the exchange),
@@ -531,7 +531,7 @@ Namespace UtilitiesHelper
                 If (pintExchangeId = EX_ZALVITRO_VALUE OrElse _
                    pintExchangeId = EX_NSE_VALUE OrElse _
                    (pintExchangeId = 0)) Then
-                    Dim lobjSecurity As IScript = GetSecurity(plngScriptId)
+                    Dim lobjSecurity As IScript = GetSecurity(plngScriptId, pintExchangeId)
                     Return lobjSecurity
                 End If
             End If

@@ -1,0 +1,76 @@
+Imports Xunit
+
+''' <summary>The market data and Market Eye jobs of the main window's menu, against the trading-server stand-in.</summary>
+<Collection("TradingServer")>
+Public Class MarketDataTests
+
+    Private Const NON_PUBLIC As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    Private Shared mblnKeyMapCopied As Boolean
+
+    ''' <summary>
+    ''' Logs trader1 in (the key-map template beside the runner, as beside App.exe), opens the main window and
+    ''' clicks the named menu items in turn; returns the window.
+    ''' </summary>
+    Friend Shared Function OpenFromMenu(ByRef pstrMessage As String, ByVal ParamArray pstrItems() As String) As frmMDI
+        Dim lstrTemplate As String = IO.Path.Combine(Application.StartupPath, "KeyMap2.db")
+        mblnKeyMapCopied = Not IO.File.Exists(lstrTemplate)
+        If mblnKeyMapCopied Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "KeyMap2.db"), lstrTemplate)
+        Assert.True(StartTests.LoginAs("trader1", "trade123", pstrMessage), pstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        StartTests.RunAnsweringDialog(Function()
+                                          lfrmMain.StartSession()
+                                          lfrmMain.Show()
+                                          For Each lstrItem As String In pstrItems
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lstrItem).PerformClick()
+                                          Next
+                                          Return True
+                                      End Function, pstrMessage)
+        Return lfrmMain
+    End Function
+
+    ''' <summary>Closes the main window OpenFromMenu opened and takes away the template it copied.</summary>
+    Friend Shared Sub CloseMain(ByVal pfrmMain As frmMDI)
+        StartTests.CloseMainWindow(pfrmMain)
+        If mblnKeyMapCopied Then IO.File.Delete(IO.Path.Combine(Application.StartupPath, "KeyMap2.db"))
+    End Sub
+
+    ''' <summary>Most Active By Value lists the contracts by traded value.</summary>
+    <Fact>
+    Public Sub MostActiveByValueListsTheContracts()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "MostActiveByValue")
+        Try
+            Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListMostActiveByValue", "RELIANCE")
+            Assert.True(lobjRows.Exists(Function(r) r.Contains("RELIANCE")), lstrMessage & String.Join(vbLf, lobjRows))
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' File > Market Watch, PreDefined, Top Gainers: a market watch opens with the gainers, RELIANCE as the NSE
+    ''' scrip the list names (not the same security on ZALVITRO).
+    ''' </summary>
+    <Fact>
+    Public Sub PreDefinedTopGainersOpensAWatchOfTheListsScrips()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "MyMarketWatch")
+        Try
+            Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
+            CType(GetType(frmListMarketWatch).GetProperty("tbMarketwatch", NON_PUBLIC).GetValue(lfrmList), TabControl).SelectedIndex = 1
+            StartTests.RunAnsweringDialog(Function()
+                                              CType(GetType(frmListMarketWatch).GetProperty("btnTopGainers", NON_PUBLIC).GetValue(lfrmList), Button).PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Dim lfrmWatch As frmMultiLegMW = Application.OpenForms.OfType(Of frmMultiLegMW).FirstOrDefault
+            Assert.True(lfrmWatch IsNot Nothing, lstrMessage)
+            ' Masters' id ^ exchange ^ market: RELIANCE (2) and ACC (1) on NSE (2), the NIFTY future (4).
+            Assert.Equal("2^2^1~1^2^1~4^2^2", lfrmWatch.GetAllSecurities)
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
+End Class
