@@ -270,7 +270,8 @@ Namespace TradingServer
             End SyncLock
         End Function
 
-        ''' <summary>The rows whose columns equal every non-empty parameter named like a column (values "ALL", "-1" and "0" don't filter).</summary>
+        ''' <summary>The rows whose columns equal every non-empty parameter named like a column (values "ALL", "-1" and "0" don't filter).
+        ''' The list ends with its last row; only an empty list ends with the (empty) totals record the books cut off, which leaves its header whole.</summary>
         Public Function List(ByVal pstrEntity As String, ByVal pobjParams As Params) As String
             SyncLock Tables
                 Dim lobjTable As Table = GetTable(pstrEntity)
@@ -286,7 +287,7 @@ Namespace TradingServer
                 Next
                 Dim lobjColumns As New List(Of String)(lobjTable.Columns)
                 If pstrEntity = "user" Then lobjColumns.Remove("Password")
-                Return Reply.List("", lobjColumns, lobjRows, True)
+                Return Reply.List("", lobjColumns, lobjRows, lobjRows.Count = 0)
             End SyncLock
         End Function
     End Module
