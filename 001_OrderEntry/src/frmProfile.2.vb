@@ -348,6 +348,9 @@ Partial Public Class frmProfile
             ' The parsed reply is needed only to fill the panel, so it is dropped right after.
             mobjRecordHelper = Nothing
 
+            ' The loaded profile is edited in place: its name and description take changes.
+            txtPFName.Enabled = True
+            txtPFDescription.Enabled = True
             btnSaveProfile.Enabled = True
             btnDeleteProfile.Enabled = True
             btnCancelProfile.Enabled = True
