@@ -6,7 +6,8 @@ Imports Utilities
 
 Public Class frmBroker
     Inherits cmpForm
-    Private mlngId As Integer
+    ' A broker opened without an id is a new one.
+    Private mlngId As Integer = General.ADD_MODE
     Private mobjRecordHelper As RecordHelper
 
     Private mobjFrmListBroker As frmListBrokers
