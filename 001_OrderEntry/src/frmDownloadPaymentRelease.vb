@@ -158,7 +158,7 @@ Public Class frmDownloadPaymentRelease
 
         Try
 
-            strError = GetDataFromServer(Constants.UserDPBean.URL_LIST_DP, arrstrParams, arrstrValues, False, Nothing, False, "")
+            strError = GetDataFromServer(Constants.UserBankBean.URL_LIST_BANK, arrstrParams, arrstrValues, False, Nothing, False, "")
             objRecord = New RecordSplitter.RecordHelper(strError)
             If objRecord.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then
                 ' The loop count comes from header field 2, not from numberOfRecords. A duplicate

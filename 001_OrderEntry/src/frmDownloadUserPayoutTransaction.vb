@@ -80,7 +80,7 @@ Public Class frmDownloadUserPayoutTransaction
             strBackOfficeId = Me.ctlBackOffice.SubUserBackOfficeId
             If strBackOfficeId = "" Then
                 ' An empty selection is sent to the server as "ALL", but the file name below still
-                ' uses the empty id, giving "BankTransaction__".
+                ' uses the empty id, giving "UserPayout__".
                 strBackOfficeId = "ALL"
             End If
             If System.IO.Directory.Exists(strFilePath) = False Then
@@ -107,7 +107,7 @@ Public Class frmDownloadUserPayoutTransaction
             ' The name uses the ddMMyyyy date only, and an unchecked picker contributes today's
             ' date. The same selection made twice on one day therefore overwrites the earlier
             ' file.
-            strFileName = Application.StartupPath + "\Downloads" + "\BankTransaction_" + Me.ctlBackOffice.SubUserBackOfficeId + "_"
+            strFileName = Application.StartupPath + "\Downloads" + "\UserPayout_" + Me.ctlBackOffice.SubUserBackOfficeId + "_"
             If Me.dtpStartDateTime.Checked = True Then
                 strFileName = strFileName + Format(Me.dtpStartDateTime.Value.ToString("ddMMyyyy"), "") + "_"
             Else
