@@ -82,6 +82,10 @@ Public Class frmExchangeAdminReportUSE
     End Sub
 
 
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+
     Private Sub frmReportsClient_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If (e.KeyCode = Windows.Forms.Keys.Escape) Then Me.Close()
     End Sub
