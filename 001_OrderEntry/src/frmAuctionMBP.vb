@@ -97,7 +97,6 @@ Public Class frmAuctionMBP
     ' Not Accessed outside this form. But can be enhanced in future
     Private mblnGridHide As Boolean = False
 
-    Private Declare Function Putfocus Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
 #End Region
 

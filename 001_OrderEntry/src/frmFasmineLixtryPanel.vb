@@ -93,12 +93,5 @@ Partial Public Class frmFasmineLixtryPanel
     Public mobjContractBase As ContractBase
     Private mobjMessageArrivedDelegate As HTTPRequestHelper.HTTPHelper.ResponseReturned
 
-    ''' <summary>
-    ''' Win32 SetFocus imported under the name Putfocus. It returns the handle of the window that
-    ''' had focus before, or zero if the call fails. It only takes effect for a window owned by the
-    ''' calling thread's message queue, so call it from the UI thread. Ansi has no effect here
-    ''' because no string is passed.
-    ''' </summary>
-    Private Declare Ansi Function Putfocus Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
 End Class

@@ -1614,12 +1614,6 @@ L1:  'P.I.N. No. : 4013,6,7,9 'P.I.N. No. : 10763
             MarketID = 0
         End If
     End Sub
-    ''' <summary>
-    ''' This is user32 SetFocus.
-    ''' </summary>
-    <DllImport("user32", EntryPoint:="SetFocus", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)> _
-    Private Shared Function Putfocus(ByVal hwnd As IntPtr) As IntPtr
-    End Function
 #End Region
 
 #Region "MarketById"

@@ -103,13 +103,6 @@ Partial Public Class frmOptionAid
     ''' </summary>
     Private mblnIsBtnClicked As Boolean = False
 
-    ''' <summary>
-    ''' Win32 SetFocus from user32, called here as Putfocus. It takes a window handle and returns
-    ''' the handle that had focus before, or a zero handle if it fails. It acts only on windows of
-    ''' the calling thread's message queue, so call it from the UI thread. The Ansi modifier has no
-    ''' effect because no string is passed.
-    ''' </summary>
-    Private Declare Ansi Function Putfocus Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
     ''' <summary>
     ''' Every WithEvents control field is Nothing until InitializeComponent returns. Code that reads

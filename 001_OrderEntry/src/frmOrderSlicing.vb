@@ -150,11 +150,6 @@ Partial Public Class frmOrderSlicing
 
 #Region "Win API Functions."
 
-    ''' <summary>
-    ''' SetFocus only acts on windows owned by the calling thread's message queue, so call this from
-    ''' the UI thread. It returns the handle that previously had focus, or IntPtr.Zero on failure.
-    ''' </summary>
-    Private Declare Function Putfocus Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
 #End Region
 

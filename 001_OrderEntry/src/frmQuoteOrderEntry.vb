@@ -135,14 +135,6 @@ Partial Public Class frmQuoteOrderEntry
     Friend WithEvents lblExecutedRounds As System.Windows.Forms.Label
     Friend WithEvents lblPendingRounds As System.Windows.Forms.Label
 
-    ''' <summary>
-    ''' SetFocus moves keyboard focus only to a window on this thread's message queue and returns
-    ''' the previously focused handle, or zero on failure. With SetLastError set,
-    ''' Marshal.GetLastWin32Error gives the reason right after the call.
-    ''' </summary>
-    <DllImport("user32.dll", EntryPoint:="SetFocus", CharSet:=CharSet.Ansi, SetLastError:=True, ExactSpelling:=True)>
-    Private Shared Function Putfocus(ByVal hwnd As IntPtr) As IntPtr
-    End Function
 
 #End Region
 

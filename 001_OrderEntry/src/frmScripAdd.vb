@@ -18,8 +18,6 @@ Public Class frmScripAdd
 #Region "Declarations"
 
 #Region "API"
-    'Declares the API function SetFocus under the name Putfocus
-    Private Declare Function Putfocus Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 #End Region
 
 #Region "Event Declarations"

@@ -214,7 +214,7 @@ Partial Module modMDI
 
         objStringbuilder.AppendLine("Message : " & CType(e.ExceptionObject, Exception).Message)
 
-        objStringbuilder.AppendLine("TargetSite.Name : " & CType(e.ExceptionObject, Exception).TargetSite.Name)
+        objStringbuilder.AppendLine("TargetSite.Name : " & CType(e.ExceptionObject, Exception).TargetSite?.Name)
 
         objStringbuilder.AppendLine("StackTrace : " & CType(e.ExceptionObject, Exception).StackTrace)
 
@@ -243,7 +243,7 @@ Partial Module modMDI
 
         objStringbuilder.AppendLine("Message : " & e.Exception.Message)
 
-        objStringbuilder.AppendLine("TargetSite.Name : " & e.Exception.TargetSite.Name)
+        objStringbuilder.AppendLine("TargetSite.Name : " & e.Exception.TargetSite?.Name)
 
         objStringbuilder.AppendLine("StackTrace : " & e.Exception.StackTrace)
 
@@ -252,6 +252,7 @@ Partial Module modMDI
         objStringbuilder.AppendLine("")
 
         Logger.WriteLog(objStringbuilder.ToString, True)
+        ExceptionHandler(e.Exception.Source, e.Exception.TargetSite?.Name, e.Exception)
     End Sub
 
 #Region "List and its user control handler"

@@ -192,11 +192,6 @@ Partial Public Class BuySellCashControl
 #End Region
 
 #Region " Function to Set Focus"
-    ''' <summary>
-    ''' The alias lets Win32 SetFocus be called as Putfocus. It returns the previously focused
-    ''' handle, or zero on failure.
-    ''' </summary>
-    Private Declare Function Putfocus Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 #End Region
 
 #Region "BackOfficeIdChangedEvent"

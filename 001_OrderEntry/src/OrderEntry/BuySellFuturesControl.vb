@@ -84,11 +84,6 @@ Partial Public Class BuySellFuturesControl
     Private mblnBackOfficeIDChanged As Boolean
     Public Event QuantityChanged As IBuySellControl.QuantityChangedEventHandler Implements IBuySellControl.QuantityChanged
 
-    ''' <summary>
-    ''' Win32 SetFocus only takes effect for a window on the calling thread's message queue and
-    ''' returns the previously focused handle, or zero on failure.
-    ''' </summary>
-    Private Declare Function Putfocus Lib "user32" Alias "SetFocus" (ByVal hwnd As IntPtr) As IntPtr
 
     Public Sub New()
         InitializeComponent()

@@ -1,0 +1,81 @@
+Imports Xunit
+
+''' <summary>The jobs that stopped on a Windows-only call under Mono: order confirmation, the watch panes, the menu's scrip keys and the exports.</summary>
+<Collection("TradingServer")>
+Public Class MonoCallsTests
+
+    ''' <summary>Logs in as trader1 and opens the main window, as the start does.</summary>
+    Private Shared Function OpenMainWindow() As frmMDI
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        StartTests.RunAnsweringDialog(Function()
+                                          lfrmMain.StartSession()
+                                          lfrmMain.Show()
+                                          Return True
+                                      End Function, lstrMessage)
+        Return lfrmMain
+    End Function
+
+    ''' <summary>The first control of type T under pobjParent.</summary>
+    Private Shared Function Find(Of T As Control)(ByVal pobjParent As Control) As T
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is T Then Return CType(lobjControl, T)
+            Dim lobjFound As T = Find(Of T)(lobjControl)
+            If lobjFound IsNot Nothing Then Return lobjFound
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A key pressed in pobjControl (its KeyDown), the message boxes it raises answered.</summary>
+    Private Shared Sub PressKey(ByVal pobjControl As Control, ByVal penmKey As Keys, ByRef pstrMessage As String)
+        StartTests.RunAnsweringDialog(Function()
+                                          GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pobjControl, {New KeyEventArgs(penmKey)})
+                                          Return True
+                                      End Function, pstrMessage)
+    End Sub
+
+    ''' <summary>
+    ''' File > Order > Buy > Buy Order FNO for the NIFTY future picked in a watch: Enter places the
+    ''' order, Ctrl confirms it, and the row hands the focus back (Putfocus) without ending the program.
+    ''' </summary>
+    <Fact>
+    Public Sub DerivativesOrderIsSentAndConfirmed()
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Dim lstrMessage As String = Nothing
+        Try
+            ' The transaction password, as the session's first order asks it.
+            modMDI.gstrTransactionPwd = "trade123"
+            ' The watch publishes the masters' id of the row's contract.
+            modMDI.glngFNOToken = CType(modMDI.gobjBusinessLogic.ScriptDetails.GetScriptByToken(2, 35001, 2), Utilities.ContractBase).Id
+            modMDI.gstrFNOExchange = Constants.General.EX_NSE
+            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "BuyOrderFNO").PerformClick()
+            Dim lctlRow As OrderEntry.BuySellFuturesControl = Find(Of OrderEntry.BuySellFuturesControl)(modMDI.gfrmFloatingOrder)
+            StartTests.WaitFor(Function() False, 500)
+            lctlRow.txtVolume.Text = "50"
+            lctlRow.txtPrice.Text = "19873"
+            PressKey(lctlRow.txtPrice, Keys.Return, lstrMessage)
+            Assert.True(lctlRow.lblConfirm.Visible, lstrMessage)
+            Threading.Thread.Sleep(400)
+            PressKey(lctlRow.lblConfirm, Keys.ControlKey, lstrMessage)
+            Assert.False(lctlRow.lblConfirm.Visible, lstrMessage)
+            Dim lobjOrders As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_LIST_ORDER, {"", ""}, {"", ""}))
+            Assert.Contains("35001", Enumerable.Range(1, Math.Max(0, lobjOrders.numberOfRecords - 1)).SelectMany(Function(r) Enumerable.Range(0, 40).Select(Function(c) lobjOrders.getField(r, c))))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>A fault that reaches the window thread's handler without a TargetSite (as a P/Invoke's does under Mono) is shown, not rethrown.</summary>
+    <Fact>
+    Public Sub UnhandledFaultWithoutTargetSiteIsShown()
+        Dim lstrMessage As String = Nothing
+        StartTests.RunAnsweringDialog(Function()
+                                          modMDI.UnHandledException(Nothing, New Threading.ThreadExceptionEventArgs(New EntryPointNotFoundException("SetFocus")))
+                                          Return True
+                                      End Function, lstrMessage)
+        Assert.Contains("SetFocus", lstrMessage)
+    End Sub
+
+End Class
