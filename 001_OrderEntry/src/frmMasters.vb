@@ -73,6 +73,8 @@ Public Class frmMasters
             Dim lobjParent As Control = Control.FromHandle(nWndPArent)
             If lobjChild Is Nothing OrElse lobjParent Is Nothing Then Return 0
             If TypeOf lobjChild Is Form Then DirectCast(lobjChild, Form).TopLevel = False
+            ' It fills the panel, as a maximized child window does (Mono maximizes only top-level forms).
+            lobjChild.Dock = DockStyle.Fill
             lobjParent.Controls.Add(lobjChild)
             Return 1
         End Try

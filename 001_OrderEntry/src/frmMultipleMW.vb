@@ -408,15 +408,11 @@ Public Class frmMultipleMW
             For i = 0 To gfrmMarketWatch.Count - 1
                 If gfrmMarketWatch.Item(i) IsNot Nothing Then
                     If gfrmMarketWatch.Item(i).MarketWatchId = pintMWId Then
-                        gfrmMarketWatch.Item(i).CloseMW()
-
-                        If gfrmMarketWatch.Item(i) IsNot Nothing Then
-                            gfrmMarketWatch.Item(i) = Nothing
-                        End If
-
-                        ' The loop leaves immediately after RemoveAt because the following indices
-                        ' shift and the loop bound is fixed.
-                        gfrmMarketWatch.RemoveAt(i)
+                        ' A loaded watch takes itself off the list as it closes; Remove takes off one
+                        ' that did not, and the loop leaves at once.
+                        Dim lfrmOpen As frmMultiLegMW = gfrmMarketWatch.Item(i)
+                        lfrmOpen.CloseMW()
+                        gfrmMarketWatch.Remove(lfrmOpen)
                         pintMWId = 0
                         BlnMWClosed = True
                         Exit For
@@ -447,11 +443,9 @@ Public Class frmMultipleMW
                         ' An existing form for the requested id is closed first, wherever it is
                         ' open, so the same watch is never open twice.
                         If gfrmMarketWatch.Item(i).MarketWatchId = pintNewMarketwatchId Then
-                            gfrmMarketWatch.Item(i).CloseMW()
-                            If gfrmMarketWatch.Item(i) IsNot Nothing Then
-                                gfrmMarketWatch.Item(i) = Nothing
-                            End If
-                            gfrmMarketWatch.RemoveAt(i)
+                            Dim lfrmOpen As frmMultiLegMW = gfrmMarketWatch.Item(i)
+                            lfrmOpen.CloseMW()
+                            gfrmMarketWatch.Remove(lfrmOpen)
                             blnNewMarketWatchFound = True
                             Exit For
                         End If
@@ -480,7 +474,7 @@ Public Class frmMultipleMW
                 ' Reading Handle creates the window. Re-parenting happens before the form is
                 ' positioned and maximized, so Location (0,0) and the maximized size refer to the
                 ' panel.
-                SetParent(pobjname.Handle, pobjPnl.Handle)
+                frmMasters.SetParent(pobjname.Handle, pobjPnl.Handle)
                 ' Key presses in the hosted watch reach frmMultipleMW_KeyDown with the watch form
                 ' as sender.
                 AddHandler pobjname.KeyDown, AddressOf frmMultipleMW_KeyDown

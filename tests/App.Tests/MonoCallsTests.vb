@@ -18,6 +18,15 @@ Public Class MonoCallsTests
         Return lfrmMain
     End Function
 
+    ''' <summary>Saves a one-column market watch on the server, as New Market Watch does, and returns its id.</summary>
+    Private Shared Function SaveWatch(ByVal pstrName As String) As Integer
+        Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
+            {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Type, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, "MWFFieldId0", "MWFLegId0", "MWFPosition0"},
+            {pstrName, "1", "1", "1", "1", "1", "1"}))
+        Assert.True(lobjReply.getField(0, 0) = "0", lobjReply.getField(0, 1))
+        Return CInt(lobjReply.getField(1, 0))
+    End Function
+
     ''' <summary>The first control of type T under pobjParent.</summary>
     Private Shared Function Find(Of T As Control)(ByVal pobjParent As Control) As T
         For Each lobjControl As Control In pobjParent.Controls
@@ -76,6 +85,36 @@ Public Class MonoCallsTests
                                           Return True
                                       End Function, lstrMessage)
         Assert.Contains("SetFocus", lstrMessage)
+    End Sub
+
+    ''' <summary>
+    ''' File > Multiple Market Watch: a saved watch picked in one pane, then in another, closes in
+    ''' the first and shows inside the second pane.
+    ''' </summary>
+    <Fact>
+    Public Sub MultipleMarketWatchShowsASavedWatchInItsPane()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        Dim lintWatch As Integer = SaveWatch("Panes " & Guid.NewGuid.ToString("N").Substring(0, 6))
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MultipleMarketWatch").PerformClick()
+                                              Dim lfrmPanes As frmMultipleMW = Application.OpenForms.OfType(Of frmMultipleMW).First
+                                              For Each lcboPane As ComboBox In {lfrmPanes.cmbMW1, lfrmPanes.cmbMW2}
+                                                  lcboPane.SelectedIndex = lcboPane.Items.Cast(Of Object).ToList.FindIndex(Function(i) TypeOf i Is ComboBoxItem AndAlso CInt(CType(i, ComboBoxItem).MarketWatchId) = lintWatch)
+                                              Next
+                                              Return True
+                                          End Function, lstrMessage)
+            Dim lfrmMultiple As frmMultipleMW = Application.OpenForms.OfType(Of frmMultipleMW).First
+            Dim lfrmWatch As frmMultiLegMW = modMDI.gfrmMarketWatch.Single(Function(f) f.MarketWatchId = lintWatch)
+            Assert.Same(lfrmMultiple.pnlMW2, lfrmWatch.Parent)
+            Assert.True(lfrmWatch.Visible, lstrMessage)
+            Assert.Equal(Point.Empty, lfrmWatch.Location)
+            Assert.Equal(0, lfrmMultiple.pnlMW1.Controls.OfType(Of frmMultiLegMW).Count(Function(f) Not f.IsDisposed))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
     End Sub
 
 End Class
