@@ -37,6 +37,24 @@ Partial Public Class BuySellCashControl
         cboBookType.SelectedIndex = 0
     End Sub
 
+    ''' <summary>
+    ''' A change of exchange sets the row up for it as PopulateControls does: the exchange's symbol
+    ''' box (ZALVITRO symbols are read from txtSymbol, the others from txtSymbolNse), its book
+    ''' types, retention, client types and trigger label, and the token of the symbol shown. The
+    ''' reset of ClearControls is left alone.
+    ''' </summary>
+    Private Sub cboExchange_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
+        If Not mblnLoadingComplete Then Exit Sub
+        Dim lblnZALVITRO As Boolean = gobjUtilityEMS.GetExchangeId(cboExchange.Text) = Constants.General.EX_ZALVITRO_VALUE
+        txtSymbol.Visible = lblnZALVITRO
+        txtSymbolNse.Visible = Not lblnZALVITRO
+        FillBookType()
+        FillEOD(cboOrderRetentionStatus)
+        SetInstitutionalOrderList()
+        HandlePriceChangeForProtectionPrice(Nothing, Nothing)
+        PopulateCurrentToken()
+    End Sub
+
     Private Sub cboBookType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboBookType.SelectedIndexChanged
         Dim st As New StackTrace()
         ' The handler tells whether FillBookType is on the call stack by searching the stack trace

@@ -1,0 +1,52 @@
+Imports Xunit
+
+''' <summary>The order screens' own events, each screen opened as the main window opens it.</summary>
+<Collection("TradingServer")>
+Public Class OrderScreenEventsTests
+
+    ''' <summary>Logs trader1 in, starts the main window and runs pAction on it, closing it after.</summary>
+    Private Shared Sub WithMainWindow(ByVal pAction As Action(Of frmMDI))
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.StartSession()
+                                              lfrmMain.Show()
+                                              Return True
+                                          End Function, lstrMessage)
+            pAction(lfrmMain)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    Private Shared Function FindControl(Of T As Control)(ByVal pobjParent As Control) As T
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is T Then Return CType(lobjControl, T)
+            Dim lobjFound As T = FindControl(Of T)(lobjControl)
+            If lobjFound IsNot Nothing Then Return lobjFound
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The cash row of the scrip picked in the watch (ACC on NSE, security 1): changing its exchange to
+    ''' ZALVITRO shows the ZALVITRO symbol box and offers the OCO book type, which only ZALVITRO has.
+    ''' </summary>
+    <Fact>
+    Public Sub CashRowExchangeChangeSetsTheRowUpForTheExchange()
+        WithMainWindow(Sub(lfrmMain)
+                           modMDI.glngCMToken = 1 : modMDI.gstrCMExchange = Constants.General.EX_NSE
+                           lfrmMain.CMBuyOrder(Nothing)
+                           Dim lctlRow As OrderEntry.BuySellCashControl = FindControl(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
+                           Assert.DoesNotContain(Constants.General.ORDER_TYPE_OCO, lctlRow.cboBookType.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                           lctlRow.cboExchange.Text = Constants.General.EX_ZALVITRO
+                           Assert.Contains(Constants.General.ORDER_TYPE_OCO, lctlRow.cboBookType.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                           Assert.True(lctlRow.txtSymbol.Visible)
+                           Assert.False(lctlRow.txtSymbolNse.Visible)
+                       End Sub)
+    End Sub
+
+End Class
