@@ -49,4 +49,21 @@ Public Class OrderScreenEventsTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The derivatives row of the contract picked in the watch (NIFTY FUTIDX, contract 4): on an
+    ''' exchange that offers Good Till Date, choosing it shows the date picker the save reads.
+    ''' </summary>
+    <Fact>
+    Public Sub FuturesRowGoodTillDateShowsTheDate()
+        WithMainWindow(Sub(lfrmMain)
+                           modMDI.glngFNOToken = 4 : modMDI.gstrFNOExchange = Constants.General.EX_NSE
+                           lfrmMain.FNOBuyOrder(Nothing)
+                           Dim lctlRow As OrderEntry.BuySellFuturesControl = FindControl(Of OrderEntry.BuySellFuturesControl)(modMDI.gfrmFloatingOrder)
+                           lctlRow.cboExchange.Text = Constants.General.EX_MCX
+                           lctlRow.cboGoodTillCancel.Text = Constants.General.GOOD_TILL_DATE
+                           Assert.True(lctlRow.dtpGoodTillDate.Visible)
+                           Assert.False(lctlRow.txtGTD.Visible)
+                       End Sub)
+    End Sub
+
 End Class

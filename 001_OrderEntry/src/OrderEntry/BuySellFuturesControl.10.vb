@@ -473,9 +473,21 @@ Namespace OrderEntry
 
         End Sub
 
+        ''' <summary>
+        ''' Good Till Date shows the date picker and Good Till Days the days box, which the save
+        ''' reads; any other validity hides both (and so the good-till panel).
+        ''' </summary>
+        Private Sub cboGoodTillCancel_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboGoodTillCancel.SelectedValueChanged
+            Dim lstrValidity As String = cboGoodTillCancel.Text.Trim.ToUpper
+            dtpGoodTillDate.Visible = (lstrValidity = GOOD_TILL_DATE.ToUpper)
+            txtGTD.Visible = (lstrValidity = GOOD_TILL_DAYS.ToUpper)
+            ' The panel comes last: hiding the other box has just hidden it (VisibleChanged below).
+            If lstrValidity = GOOD_TILL_DATE.ToUpper OrElse lstrValidity = GOOD_TILL_DAYS.ToUpper Then pnlGoogTill.Visible = True
+        End Sub
+
         Private Sub dtpGoodTillDate_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpGoodTillDate.VisibleChanged, txtGTD.VisibleChanged
-            ' Hides the good-till panel when neither date control can be used. Nothing here shows
-            ' it again.
+            ' Hides the good-till panel when neither date control can be used. The validity's
+            ' handler above shows it again.
             If (txtGTD.Visible = True AndAlso txtGTD.Enabled = False AndAlso dtpGoodTillDate.Visible = False) Then
                 pnlGoogTill.Visible = False
             ElseIf (txtGTD.Visible = False AndAlso dtpGoodTillDate.Visible = False) Then
