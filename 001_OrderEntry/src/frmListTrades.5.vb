@@ -302,6 +302,26 @@ Partial Public Class frmListTrades
         End If
     End Sub
 
+    ''' <summary>
+    ''' The book becomes the active popup window (the one Ctrl+Tab and a sent order return to);
+    ''' with the blank back-office id setting its account filter is cleared; the list takes the focus.
+    ''' </summary>
+    Private Sub frmListTrades_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        gstrActivePopupWin = "frmListTrades"
+        If gblnSetBlankBankOfficeId Then
+            ctlSearchControl.SelectedAccount = ""
+        End If
+        frmListTrades_GotFocus(sender, e)
+    End Sub
+
+    ''' <summary>The focus goes on to the list, its first row selected when none is.</summary>
+    Private Sub frmListTrades_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.GotFocus
+        ctlInheritedList.Focus()
+        If ctlInheritedList.GetItemCount > 0 AndAlso ctlInheritedList.SelectedItems.Count = 0 Then
+            ctlInheritedList.SetFocusNSelection(0, True)
+        End If
+    End Sub
+
     ''' <summary>Runs after the close was cancelled: the book is hidden, its instance kept.</summary>
     Private Overloads Sub OnClosing()
         Me.Hide()

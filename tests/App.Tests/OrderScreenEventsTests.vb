@@ -66,4 +66,24 @@ Public Class OrderScreenEventsTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The trade book, opened from the menu on a session with a trade: coming back to it (its
+    ''' Activated) makes it the active popup window and selects its first row.
+    ''' </summary>
+    <Fact>
+    Public Sub TradeBookActivatedSelectsItsFirstRow()
+        WithMainWindow(Sub(lfrmMain)
+                           Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+                           modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "11536", "2", "2", "3300", Nothing, Nothing}, False, Nothing, False, "")
+                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyTradeBook").PerformClick()
+                           BooksTests.ListedRows("frmListTrades")
+                           Dim lfrmBook As frmListTrades = Application.OpenForms.OfType(Of frmListTrades)().First()
+                           modMDI.gstrActivePopupWin = ""
+                           ' Coming back to the book, as a window manager reports it (Xvfb has none to).
+                           GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lfrmBook, {EventArgs.Empty})
+                           Assert.Equal("frmListTrades", modMDI.gstrActivePopupWin)
+                           Assert.Equal(1, lfrmBook.ctlInheritedList.SelectedItems.Count)
+                       End Sub)
+    End Sub
+
 End Class
