@@ -297,4 +297,59 @@ Partial Public Class frmOrderSlicing
         End If
     End Sub
 
+#Region "Entry fields"
+
+    ''' <summary>
+    ''' The window's keys, from its entry boxes or itself, as its accept and cancel buttons take
+    ''' them: Enter starts the slicing (Slice), Escape stops it (Stop).
+    ''' </summary>
+    Private Sub ControlKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown, numIntervalHour.KeyDown, numIntervalMinutes.KeyDown, numIntervalSeconds.KeyDown, _
+        txtMaxSliceQuantity.KeyDown, txtPrice.KeyDown, txtPriceTick.KeyDown, txtQuantity.KeyDown, txtTriggerPrice.KeyDown
+        If e.Handled Then Exit Sub
+        If e.KeyCode = Keys.Return Then
+            btnSlice.PerformClick()
+            e.Handled = True
+        ElseIf e.KeyCode = Keys.Escape Then
+            btnStop.PerformClick()
+            e.Handled = True
+        End If
+    End Sub
+
+    ''' <summary>The box's text is selected on entry, so that typing replaces it.</summary>
+    Private Sub EntryBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.GotFocus, txtQuantity.GotFocus, txtTriggerPrice.GotFocus
+        CType(sender, TextBox).SelectAll()
+    End Sub
+
+    ''' <summary>A stop-loss slice takes a trigger price; a limit one has none.</summary>
+    Private Sub cboOrderType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboOrderType.SelectedIndexChanged
+        If cboOrderType.Text = "LIMIT" Then
+            txtTriggerPrice.Text = ""
+            txtTriggerPrice.Enabled = False
+        Else
+            txtTriggerPrice.Enabled = True
+        End If
+    End Sub
+
+    ''' <summary>The price is typed only for the manual price type; the others take it from the market picture.</summary>
+    Private Sub cboPriceType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboPriceType.SelectedIndexChanged
+        txtPrice.Enabled = (cboPriceType.Text = "MANUAL")
+    End Sub
+
+    ''' <summary>
+    ''' Limited rounds takes the number of slices, limited time the end time, unlimited neither.
+    ''' </summary>
+    Private Sub cboSliceType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSliceType.SelectedIndexChanged
+        txtRounds.Enabled = (cboSliceType.Text = "Limited Rounds")
+        dtpEndTime.Enabled = (cboSliceType.Text = "Limited Time")
+    End Sub
+
+    Private mstrTempBackOfficeId As String = ""
+
+    ''' <summary>A pro order goes out under the broker's id, locked (SetProClient).</summary>
+    Private Sub chkProClient_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkProClient.CheckedChanged
+        SetProClient(chkProClient, chkRetainClient, ctlLoginBackOfficeID, mstrTempBackOfficeId)
+    End Sub
+
+#End Region
+
 End Class

@@ -86,4 +86,23 @@ Public Class OrderScreenEventsTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Order slicing from the ATS menu: limited time takes the end time instead of the number of
+    ''' slices, and a stop-loss slice takes a trigger price.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderSlicingFieldsFollowSliceTypeAndOrderType()
+        WithMainWindow(Sub(lfrmMain)
+                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "AutoOrderSlicing").PerformClick()
+                           Dim lfrmSlicing As frmOrderSlicing = Application.OpenForms.OfType(Of frmOrderSlicing)().First()
+                           Assert.True(lfrmSlicing.txtRounds.Enabled)
+                           Assert.False(lfrmSlicing.dtpEndTime.Enabled)
+                           lfrmSlicing.cboSliceType.Text = "Limited Time"
+                           Assert.False(lfrmSlicing.txtRounds.Enabled)
+                           Assert.True(lfrmSlicing.dtpEndTime.Enabled)
+                           lfrmSlicing.cboOrderType.Text = "Stop Loss"
+                           Assert.True(lfrmSlicing.txtTriggerPrice.Enabled)
+                       End Sub)
+    End Sub
+
 End Class
