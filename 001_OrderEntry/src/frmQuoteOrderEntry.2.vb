@@ -1036,6 +1036,7 @@ Partial Public Class frmQuoteOrderEntry
         Me.Controls.Add(Me.pnlStaticControls)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
         Me.IS_MWLinked = True
+        Me.KeyPreview = True
         Me.MyText = "Quote Order Entry"
         Me.Name = "frmQuoteOrderEntry"
         Me.Text = "Quote Order Entry"

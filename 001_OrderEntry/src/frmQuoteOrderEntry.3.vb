@@ -184,6 +184,25 @@ Partial Public Class frmQuoteOrderEntry
         End If
     End Sub
 
+    ''' <summary>The sell price follows the buy price plus the sell price difference, while both are numbers.</summary>
+    Private Sub txtBuyPrice_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBuyPrice.TextChanged, txtSellPriceDiff.TextChanged
+        If IsNumeric(txtBuyPrice.Text) AndAlso IsNumeric(txtSellPriceDiff.Text) Then
+            txtSellPrice.Text = CStr(CDec(txtBuyPrice.Text) + CDec(txtSellPriceDiff.Text))
+        End If
+    End Sub
+
+    ''' <summary>The box's text is selected on entry, so that typing replaces it.</summary>
+    Private Sub EntryBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtBuyPrice.GotFocus, txtQuantity.GotFocus, txtSellPrice.GotFocus
+        CType(sender, TextBox).SelectAll()
+    End Sub
+
+    Private mstrTempBackOfficeId As String = ""
+
+    ''' <summary>A pro quote goes out under the broker's id, locked (SetProClient).</summary>
+    Private Sub chkProClient_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkProClient.CheckedChanged
+        SetProClient(chkProClient, chkRetainClient, ctlUserControl, mstrTempBackOfficeId)
+    End Sub
+
     Private Sub cboExchange_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboExchange.SelectedIndexChanged
         gobjUtilityEMS.OnExchangesChanged(cboExchange, cboMarket, Nothing, False, Nothing, False)
         mintExchangeId = gobjUtilityEMS.GetExchangeId(cboExchange)

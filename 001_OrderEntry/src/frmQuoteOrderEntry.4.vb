@@ -476,11 +476,12 @@ Partial Public Class frmQuoteOrderEntry
     End Sub
 
     ''' <summary>
-    ''' Manual entry keys: Enter (or the first custom key) builds and saves the buy and sell
-    ''' orders; while they wait for confirmation, Ctrl (or the second custom key) sends them and
-    ''' Escape drops them. Escape otherwise hides the window.
+    ''' The window's keys (the form sees them first, KeyPreview; manual entry joins its controls
+    ''' too): Enter (or the first custom key) starts, in manual entry building and saving the buy
+    ''' and sell orders; while they wait for confirmation, Ctrl (or the second custom key) sends
+    ''' them and Escape drops them. Escape otherwise hides the window.
     ''' </summary>
-    Private Sub ControlKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub ControlKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
         If e.Handled Then Exit Sub
         If lblConfirm.Visible AndAlso mobjOrderEntry IsNot Nothing Then
             If IsConfirmKey(e) Then

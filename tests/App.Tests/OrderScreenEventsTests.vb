@@ -105,4 +105,25 @@ Public Class OrderScreenEventsTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Quote entry from the menu: the sell price follows the buy price plus the difference, and pro
+    ''' client puts the broker's id in the locked account, unchecking it giving the account back.
+    ''' </summary>
+    <Fact>
+    Public Sub QuoteEntrySellPriceFollowsBuyPriceAndProClientLocksTheAccount()
+        WithMainWindow(Sub(lfrmMain)
+                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ManualQuoteEntry").PerformClick()
+                           Dim lfrmQuote As frmQuoteOrderEntry = Application.OpenForms.OfType(Of frmQuoteOrderEntry)().First()
+                           lfrmQuote.txtBuyPrice.Text = "100.05"
+                           lfrmQuote.txtSellPriceDiff.Text = "2.5"
+                           Assert.Equal(102.55D, CDec(lfrmQuote.txtSellPrice.Text))
+                           Dim lstrAccount As String = lfrmQuote.ctlUserControl.SubUserBackOfficeId
+                           lfrmQuote.chkProClient.Checked = True
+                           Assert.Equal(modMDI.BROKER_ID, lfrmQuote.ctlUserControl.SubUserBackOfficeId)
+                           Assert.False(lfrmQuote.ctlUserControl.Enabled)
+                           lfrmQuote.chkProClient.Checked = False
+                           Assert.Equal(lstrAccount, lfrmQuote.ctlUserControl.SubUserBackOfficeId)
+                       End Sub)
+    End Sub
+
 End Class
