@@ -158,9 +158,11 @@ Public Class frmFloatingOrder
             Me.Size = New Size(intMaxScreenWidth, intnewheight)
             ctlBuySellControl.Height = intnewheight
         Else
-            Me.MaximumSize = New Size(intMaxScreenWidth, 100)
+            ' One row: the window is 115 high, as when editing (Mono doesn't clamp a size to the
+            ' minimum, so a height of 100 cut the row's second line).
+            Me.MaximumSize = New Size(intMaxScreenWidth, 115)
             Me.MinimumSize = New Size(intMaxScreenWidth, 115)
-            Me.Size = New Size(intMaxScreenWidth, 100)
+            Me.Size = New Size(intMaxScreenWidth, 115)
             ctlBuySellControl.Height = 100
         End If
         ctlBuySellControl.Width = intMaxScreenWidth

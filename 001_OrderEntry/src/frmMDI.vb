@@ -614,12 +614,16 @@ Public Class frmMDI
 
 #Region "Order entry from the selected contract"
 
+    ''' <summary>
+    ''' Buy Order CM (F1, and the market watch's Buy): the order of the row selected in the market
+    ''' watch in that row's segment (the watch's Buy serves every row), else an empty cash order.
+    ''' </summary>
     Public Sub CMBuyOrder(ByVal e As KeyEventArgs)
-        OpenOrderEntry(SELRANEX_EQUITY_VALUE, BUY_VALUE)
+        OpenOrderEntry(Math.Max(gintCurrentSegment, CInt(SELRANEX_EQUITY_VALUE)), BUY_VALUE)
     End Sub
 
     Public Sub CMSellOrder(ByVal e As KeyEventArgs)
-        OpenOrderEntry(SELRANEX_EQUITY_VALUE, SELL_VALUE)
+        OpenOrderEntry(Math.Max(gintCurrentSegment, CInt(SELRANEX_EQUITY_VALUE)), SELL_VALUE)
     End Sub
 
     Public Sub FNOBuyOrder(ByVal e As KeyEventArgs)
@@ -665,12 +669,15 @@ Public Class frmMDI
             gfrmFloatingOrder.SetMaxScreenBounds = gfrmFloatingOrder.ctlBuySellControl.Width
             gfrmFloatingOrder.Show()
         End If
-        If lobjOrders.Count > 0 Then
-            gfrmFloatingOrder.Addorder(lobjOrders)
-        Else
-            gfrmFloatingOrder.Show()
-            gfrmFloatingOrder.Activate()
+        If lobjOrders.Count = 0 Then
+            ' No contract picked: an empty row of the segment on the default exchange (Tools > Default Exchange).
+            Dim lobjEmpty As OrderEntry.OrderInfo = If(pintSegment = SELRANEX_EQUITY_VALUE, New OrderEntry.CashOrderInfo, CType(New OrderEntry.DerivativesOrderInfo, OrderEntry.OrderInfo))
+            lobjEmpty.Exchange = gstrDefaultExchange
+            lobjEmpty.Market = CStr(pintSegment)
+            lobjEmpty.BuySellIndicator = pstrBuySell
+            lobjOrders.Add(lobjEmpty)
         End If
+        gfrmFloatingOrder.Addorder(lobjOrders)
     End Sub
 
     ''' <summary>

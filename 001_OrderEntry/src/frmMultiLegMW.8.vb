@@ -70,23 +70,23 @@ Partial Public Class frmMultiLegMW
             gfrmMDIMain.ShowMarketMovement(Nothing)
         ElseIf InStr(strColumnName, gstrBuyQtyColNm, CompareMethod.Text) <> 0 OrElse InStr(strColumnName, gstrBuyPriceColNm, CompareMethod.Text) <> 0 Then
             If gintCurrentSegment = SELRANEX_EQUITY_VALUE Then
-                frmMDI.CMBuyOrder(New KeyEventArgs(Keys.Escape))
+                gfrmMDIMain.CMBuyOrder(New KeyEventArgs(Keys.Escape))
             ElseIf gintCurrentSegment = SELRANEX_DERIVATIVE_VALUE Then
-                frmMDI.FNOBuyOrder(New KeyEventArgs(Keys.Escape))
+                gfrmMDIMain.FNOBuyOrder(New KeyEventArgs(Keys.Escape))
             ElseIf gintCurrentSegment = SELRANEX_COMMODITIES_VALUE Then
-                frmMDI.CommoditiesBuyOrder(New KeyEventArgs(Keys.Escape))
+                gfrmMDIMain.CommoditiesBuyOrder(New KeyEventArgs(Keys.Escape))
             ElseIf gintCurrentSegment = SELRANEX_CURRENCY_VALUE Then
-                frmMDI.CurrencyBuyOrder(New KeyEventArgs(Keys.Escape))
+                gfrmMDIMain.CurrencyBuyOrder(New KeyEventArgs(Keys.Escape))
             End If
         ElseIf InStr(strColumnName, gstrSellQtyColNm, CompareMethod.Text) <> 0 OrElse InStr(strColumnName, gstrSellPriceColNm, CompareMethod.Text) <> 0 Then
             If gintCurrentSegment = SELRANEX_EQUITY_VALUE Then
-                frmMDI.CMSellOrder(New KeyEventArgs(Keys.Escape))
+                gfrmMDIMain.CMSellOrder(New KeyEventArgs(Keys.Escape))
             ElseIf gintCurrentSegment = SELRANEX_DERIVATIVE_VALUE Then
-                frmMDI.FNOSellOrder(New KeyEventArgs(Keys.Escape))
+                gfrmMDIMain.FNOSellOrder(New KeyEventArgs(Keys.Escape))
             ElseIf gintCurrentSegment = SELRANEX_COMMODITIES_VALUE Then
-                frmMDI.CommoditiesSellOrder(New KeyEventArgs(Keys.Escape))
+                gfrmMDIMain.CommoditiesSellOrder(New KeyEventArgs(Keys.Escape))
             ElseIf gintCurrentSegment = SELRANEX_CURRENCY_VALUE Then
-                frmMDI.CurrencySellOrder(New KeyEventArgs(Keys.Escape))
+                gfrmMDIMain.CurrencySellOrder(New KeyEventArgs(Keys.Escape))
             End If
         End If
 

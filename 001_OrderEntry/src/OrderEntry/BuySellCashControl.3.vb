@@ -223,15 +223,17 @@ Partial Public Class BuySellCashControl
             If Not IS_DMA Then
                 cboInstitutionalClient.Text = CLIENT_TYPE_OF_PREVIOUS_ORDER
             End If
+            ' The symbol is selected through the text: the designer's blank items hold no symbol,
+            ' and Mono clears the text when SelectedItem is set to an item the list doesn't hold.
             If (mobjOrderEntry.Exchange = Constants.General.EX_ZALVITRO) Then
-                txtSymbol.SelectedItem = mobjOrderEntry.Symbol
+                txtSymbol.Text = mobjOrderEntry.Symbol
             Else
-                txtSymbolNse.SelectedItem = mobjOrderEntry.Symbol
+                txtSymbolNse.Text = mobjOrderEntry.Symbol
             End If
-            ' SecurityInfo must be set on this new and arbitrage path. When IsDefaultOrdSettings
-            ' is False, the global defaults apply. Otherwise each per-security default applies
+            ' An empty order (no security yet) takes the global defaults, as does a security
+            ' whose IsDefaultOrdSettings is False. Otherwise each per-security default applies
             ' only if it is numeric and non-zero.
-            If mobjOrderEntry.SecurityInfo.IsDefaultOrdSettings = False Then
+            If mobjOrderEntry.SecurityInfo Is Nothing OrElse mobjOrderEntry.SecurityInfo.IsDefaultOrdSettings = False Then
                 If gblnUseDefaultDQ Then
                     txtDisclosedVolume.Text = glngDefaultDisclosedQuantity
                 End If

@@ -685,10 +685,11 @@ Partial Public Class BuySellControl
             lctrControl.Parent = Me
         Next
 
-        ' The panel and its parent take the summed row heights; rows of 80 and 88 give 168. The
-        ' panel needs a parent before the first row is added, or this line fails.
+        ' The panel and its parent's client area take the summed row heights; rows of 80 and 88
+        ' give 168 (the parent adds its frame). The panel needs a parent before the first row is
+        ' added, or this line fails.
         Me.Height = lintControlHeight
-        Me.Parent.Height = lintControlHeight
+        Me.Parent.Height = lintControlHeight + Me.Parent.Height - Me.Parent.ClientSize.Height
 
         MyBase.OnControlAdded(e)
 
@@ -727,7 +728,7 @@ Partial Public Class BuySellControl
         Next
 
         Me.Height = lintControlHeight
-        Me.Parent.Height = lintControlHeight
+        Me.Parent.Height = lintControlHeight + Me.Parent.Height - Me.Parent.ClientSize.Height
         MyBase.OnControlRemoved(e)
     End Sub
 

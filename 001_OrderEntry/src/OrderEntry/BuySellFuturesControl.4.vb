@@ -56,6 +56,11 @@ Namespace OrderEntry
                     pnlClientType.Visible = False
                 End If
 
+                ' Script details are loaded first: the contract fields shown below (instrument,
+                ' symbol, expiry) come from the contract of the order's token, and ContractInfo
+                ' supplies the unit text for the weight and price labels.
+                mobjOrderEntry.SetScriptInfoDetails()
+
                 ' MCX in any market, and NSE or ZALVITRO in commodities, get the lot-and-weight layout.
                 ' Every other exchange and market gets the plain quantity layout.
                 If mobjOrderEntry.Exchange.Trim.ToUpper = Constants.General.EX_MCX Then
@@ -69,10 +74,6 @@ Namespace OrderEntry
                 End If
 
 DefineControlCollection:
-                ' Script details are loaded first so ContractInfo can supply the unit text for the
-                ' weight and price labels below.
-                mobjOrderEntry.SetScriptInfoDetails()
-
                 lblQuantity.Text = "Lot"
                 pnlQtyMCX.Visible = True
                 lblQtyMCX.Text = "Wt."
@@ -229,8 +230,9 @@ EndOfControlCollection:                           'Label to determine start of c
                     ctlBackOfficeId.Enabled = False
                 End If
             End If
-            ' The contract can be changed only for bulk orders, whichever path ran above.
-            If mobjOrderEntry.UsedForBulkOrders Then
+            ' The contract can be changed only for bulk orders, whichever path ran above, and
+            ' picked on an order that came without one (an empty row opened from the menu).
+            If mobjOrderEntry.UsedForBulkOrders OrElse mobjOrderEntry.ContractInfo Is Nothing Then
                 ctlContractSelector.Enabled = True
             Else
                 ctlContractSelector.Enabled = False

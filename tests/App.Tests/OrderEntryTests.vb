@@ -1,0 +1,134 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>The order entry window opened from the main window's menu and keys, for the contract picked in the market watch or for none.</summary>
+<Collection("TradingServer")>
+Public Class OrderEntryTests
+
+    ''' <summary>Logs trader1 in and opens the main window, as the login does.</summary>
+    Friend Shared Function OpenMainWindow() As frmMDI
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        StartTests.RunAnsweringDialog(Function()
+                                          modMDI.gfrmMDIMain.StartSession()
+                                          modMDI.gfrmMDIMain.Show()
+                                          Return True
+                                      End Function, lstrMessage)
+        Return modMDI.gfrmMDIMain
+    End Function
+
+    ''' <summary>Clicks the main window's menu item and returns the texts of the message boxes it raised.</summary>
+    Friend Shared Function ClickMenu(ByVal pfrmMain As frmMDI, ByVal pstrItem As String, Optional ByVal pstrParent As String = Nothing) As String
+        Dim lstrMessage As String = Nothing
+        Dim lobjItems As Menu.MenuItemCollection = If(pstrParent Is Nothing, pfrmMain.Menu.MenuItems, pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrParent).MenuItems)
+        StartTests.RunAnsweringDialog(Function()
+                                          pfrmMain.FindMenuItem(lobjItems, pstrItem).PerformClick()
+                                          Return StartTests.WaitFor(Function() False, 300)
+                                      End Function, lstrMessage)
+        Return lstrMessage
+    End Function
+
+    ''' <summary>The masters' id of the first contract of the exchange and market that pCondition picks (the market watch's token).</summary>
+    Friend Shared Function MastersId(ByVal pintExchange As Integer, ByVal pintMarket As Integer, ByVal pCondition As Func(Of Object, Boolean)) As Long
+        Return Enumerable.Range(1, 50).First(Function(i)
+                                                 Dim lobjScript As Object = modMDI.gobjBusinessLogic.ScriptDetails.GetScript(pintExchange, CLng(i), pintMarket)
+                                                 Return lobjScript IsNot Nothing AndAlso pCondition(lobjScript)
+                                             End Function)
+    End Function
+
+    ''' <summary>The floating order window's single row of type T.</summary>
+    Private Shared Function OrderRow(Of T As Control)() As T
+        Return modMDI.gfrmFloatingOrder.ctlBuySellControl.Controls.OfType(Of T).Single
+    End Function
+
+    ''' <summary>Whether the control lies whole inside the order window's client area.</summary>
+    Private Shared Function ShownWhole(ByVal pobjControl As Control) As Boolean
+        Dim lobjBounds As Rectangle = modMDI.gfrmFloatingOrder.RectangleToClient(pobjControl.RectangleToScreen(pobjControl.ClientRectangle))
+        Return modMDI.gfrmFloatingOrder.ClientRectangle.Contains(lobjBounds)
+    End Function
+
+    ''' <summary>
+    ''' Presses the row's confirm key (Ctrl) on an order waiting for confirmation. The row's own user32 SetFocus,
+    ''' which it calls once the order is sent, isn't there under Mono (issue 17 replaces it).
+    ''' </summary>
+    Private Shared Sub Confirm(ByVal pobjRow As OrderEntry.BuySellControlBase)
+        StartTests.WaitFor(Function() False, 400)
+        Try
+            GetType(OrderEntry.BuySellControlBase).GetMethod("ControlKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pobjRow, {pobjRow, New KeyEventArgs(Keys.ControlKey)})
+        Catch ex As TargetInvocationException When TypeOf ex.InnerException Is EntryPointNotFoundException
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' File > Order > Buy with no contract picked: an empty row of the segment on the default exchange chosen under
+    ''' Tools > Default Exchange; a derivatives contract picked in it (instrument, symbol, expiry) is placed and
+    ''' reaches the order book.
+    ''' </summary>
+    <Fact>
+    Public Sub MenuOrderWithNoContractOpensAnEmptyRowOnTheDefaultExchangeAndPlacesIt()
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Try
+            modMDI.gintCurrentSegment = 0 : modMDI.glngCMToken = 0 : modMDI.glngFNOToken = 0
+            ClickMenu(lfrmMain, "ZALVITRO", "DefaultExchange")
+            ClickMenu(lfrmMain, "BuyOrderCM")
+            Dim lobjCash As OrderEntry.BuySellCashControl = OrderRow(Of OrderEntry.BuySellCashControl)()
+            Assert.Equal({"ZALVITRO", "", "&Buy"}, {lobjCash.cboExchange.Text, lobjCash.txtSymbol.Text, lobjCash.btnSaveOrder.Text})
+
+            ClickMenu(lfrmMain, "NSE", "DefaultExchange")
+            ClickMenu(lfrmMain, "BuyOrderFNO")
+            Dim lobjRow As OrderEntry.BuySellFuturesControl = OrderRow(Of OrderEntry.BuySellFuturesControl)()
+            Assert.Equal("NSE", lobjRow.cboExchange.Text)
+            Assert.True(lobjRow.ctlContractSelector.Enabled)
+            lobjRow.ctlContractSelector.InstrumentName = "FUTIDX"
+            lobjRow.ctlContractSelector.Symbol = "NIFTY"
+            lobjRow.ctlContractSelector.ExpiryDate = lobjRow.ctlContractSelector.ExpiryDates(0)
+            lobjRow.txtVolume.Text = "50"
+            lobjRow.txtPrice.Text = "19860"
+            modMDI.gstrTransactionPwd = "tpw"
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function()
+                                              lobjRow.btnSaveOrder.PerformClick()
+                                              If lobjRow.lblConfirm.Visible Then Confirm(lobjRow)
+                                              Return StartTests.WaitFor(Function() False, 500)
+                                          End Function, lstrMessage)
+            ClickMenu(lfrmMain, "MyOrderBook")
+            Assert.Contains(BooksTests.ListedRows("frmListOrders", "NIFTY"), Function(r) r.Contains("NIFTY") AndAlso r.Contains("|50|"))
+        Finally
+            If modMDI.gfrmFloatingOrder IsNot Nothing Then modMDI.gfrmFloatingOrder.Dispose()
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' F1 / the watch's Buy (Buy Order CM) on a market watch row opens the row's order in its segment: the cash row
+    ''' shows the symbol, the derivatives row its instrument, symbol and expiry; the window shows the row's Buy button whole.
+    ''' </summary>
+    <Fact>
+    Public Sub WatchRowOrderShowsItsContractAndItsBuyButton()
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Try
+            ' The globals a market watch row's selection sets (frmMultiLegMW).
+            modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_EQUITY_VALUE)
+            modMDI.glngCMToken = MastersId(2, 1, Function(s) CType(s, Utilities.SecurityBase).Symbol = "ACC")
+            modMDI.gstrCMExchange = "NSE"
+            ClickMenu(lfrmMain, "BuyOrderCM")
+            Dim lobjCash As OrderEntry.BuySellCashControl = OrderRow(Of OrderEntry.BuySellCashControl)()
+            Assert.Equal({"NSE", "ACC", "EQ"}, {lobjCash.cboExchange.Text, lobjCash.txtSymbolNse.Text, lobjCash.txtSeries.Text})
+            Assert.True(ShownWhole(lobjCash.btnSaveOrder))
+
+            modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_DERIVATIVE_VALUE)
+            modMDI.glngFNOToken = MastersId(2, 2, Function(c) CType(c, Utilities.ContractBase).InstrumentName = "FUTIDX")
+            modMDI.gstrFNOExchange = "NSE"
+            ClickMenu(lfrmMain, "BuyOrderCM")
+            Dim lobjRow As OrderEntry.BuySellFuturesControl = OrderRow(Of OrderEntry.BuySellFuturesControl)()
+            Assert.Equal({"FUTIDX", "NIFTY", CType(modMDI.gobjBusinessLogic.ScriptDetails.GetScript(2, modMDI.glngFNOToken, 2), Utilities.ContractBase).DisplayExpiryDate},
+                         {lobjRow.ctlContractSelector.InstrumentName, lobjRow.ctlContractSelector.Symbol, lobjRow.ctlContractSelector.ExpiryDate})
+            Assert.True(ShownWhole(lobjRow.btnSaveOrder))
+        Finally
+            If modMDI.gfrmFloatingOrder IsNot Nothing Then modMDI.gfrmFloatingOrder.Dispose()
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+End Class
