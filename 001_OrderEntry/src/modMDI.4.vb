@@ -594,6 +594,8 @@ Partial Module modMDI
             OrderEntry.BuySellCashControl.SymbolEquityZalvitro = gobjZALVITRO_EQ_Symbols
             OrderEntry.BuySellCashControl.SymbolEquityNse = gobjNSE_EQ_Symbols
 
+            ' The contract search (Add Leg, Detail Search) reads the exchanges, markets and scrips through the shared business logic.
+            Search.frmSearchContracts.BusinessLogic = gobjBusinessLogic
             Search.frmSearchContracts.ZALVITRO_EQ_Symbols = gobjZALVITRO_EQ_Symbols
             Search.frmSearchContracts.NSE_EQ_Symbols = gobjNSE_EQ_Symbols
             Search.frmSearchContracts.ZALVITRO_EQ_CompanyNames = gobjZALVITRO_EQ_CompanyNames

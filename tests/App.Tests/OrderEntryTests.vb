@@ -131,4 +131,52 @@ Public Class OrderEntryTests
         End Try
     End Sub
 
+    ''' <summary>The first control named pstrName on the form.</summary>
+    Friend Shared Function Named(Of T As Control)(ByVal pobjParent As Control, ByVal pstrName As String) As T
+        For Each lobjControl As Control In pobjParent.Controls
+            If lobjControl.Name = pstrName AndAlso TypeOf lobjControl Is T Then Return CType(lobjControl, T)
+            Dim lobjFound As T = Named(Of T)(lobjControl, pstrName)
+            If lobjFound IsNot Nothing Then Return lobjFound
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' File > Order > Spread Order: Add Leg opens the contract search on the order's exchange with its lists filled;
+    ''' two scrips picked there become two legs, and Submit places the multi-leg order, each leg reaching the trade book.
+    ''' </summary>
+    <Fact>
+    Public Sub SpreadOrderPlacesTheTwoLegsPickedInTheContractSearch()
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Try
+            ClickMenu(lfrmMain, "SpreadOrder")
+            Dim lfrmOrder As frmMultilegOrderEntryPanel = modMDI.gobjfrmmultilegorderEntry
+            lfrmOrder.btnAddLeg.PerformClick()
+            Dim lfrmSearch As Search.frmSearchContracts = Application.OpenForms.OfType(Of Search.frmSearchContracts).Single
+            Assert.True(Named(Of ComboBox)(lfrmSearch, "cboExchange").Items.Count > 0, "exchanges")
+            lfrmSearch.MarketId = CInt(Constants.General.SELRANEX_EQUITY_VALUE)
+            Named(Of ComboBox)(lfrmSearch, "txtSymbol").Text = ""
+            Named(Of ComboBox)(lfrmSearch, "txtCompany").Text = ""
+            Named(Of Button)(lfrmSearch, "btnRefresh").PerformClick()
+            Dim lobjList As ListView = Named(Of ListView)(lfrmSearch, "lvwSearchedContracts")
+            Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count >= 2, 5000), "listed " & lobjList.Items.Count)
+            lobjList.Items(0).Selected = True
+            lobjList.Items(1).Selected = True
+            Named(Of Button)(lfrmSearch, "btnAdd").PerformClick()
+            Assert.Equal(3, lfrmOrder.pnlBase.Controls.Count)
+
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmOrder.btnSubmit.PerformClick()
+                                              Return StartTests.WaitFor(Function() False, 1000)
+                                          End Function, lstrMessage)
+            ClickMenu(lfrmMain, "MyTradeBook")
+            Dim lobjTrades As List(Of String) = BooksTests.ListedRows("frmListTrades", "TCS")
+            Assert.Contains(lobjTrades, Function(r) r.Contains("|ZALVITRO|") AndAlso r.Contains("|RELIANCE|") AndAlso r.Contains("|BUY|"))
+            Assert.Contains(lobjTrades, Function(r) r.Contains("|ZALVITRO|") AndAlso r.Contains("|TCS|") AndAlso r.Contains("|SELL|"))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class

@@ -1,0 +1,38 @@
+' Part of the trading-server stand-in: the order-entry servlets beside the single order. A multi-leg order
+' (AddMultiLegOrder) names its legs' fields with the leg number after the second leg (OEToken, OEToken2...)
+' and places each leg as AddOrder places an order, all or none.
+
+Namespace TradingServer
+
+    Public Module OrderEntries
+
+        ''' <summary>
+        ''' AddMultiLegOrder: TotalMultiLegOrders legs on the exchange OEDestination; a leg's contract is its
+        ''' exchange token (OENSEToken), else the masters' id (OEToken). Every leg is checked before any is placed.
+        ''' </summary>
+        Public Function AddMultiLegOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lstrExchange As String = pobjParams.Find({"oedestination"})
+            Dim lintLegs As Integer = CInt(Val(pobjParams.Find({"totalmultilegorders"})))
+            If lintLegs < 2 Then Return Reply.Fail("A multi leg order needs two legs")
+            Dim lobjLegs As New List(Of Params)
+            For lintLeg As Integer = 1 To lintLegs
+                Dim lstrSuffix As String = If(lintLeg = 1, "", CStr(lintLeg))
+                Dim lstrLegValue = Function(pstrName As String) pobjParams.Find({pstrName & lstrSuffix})
+                Dim lobjContract As Contract = Market.FindContract(lstrExchange, lstrLegValue("oensetoken"))
+                If lobjContract Is Nothing Then lobjContract = Masters.MasterIds().Keys.FirstOrDefault(Function(c) c.ExchangeId = lstrExchange AndAlso c.MarketId = lstrLegValue("oemarket") AndAlso CStr(Masters.MasterIds()(c)) = lstrLegValue("oetoken"))
+                If lobjContract Is Nothing Then Return Reply.Fail("Contract not found in leg " & lintLeg)
+                lobjLegs.Add(New Params({New KeyValuePair(Of String, String)("ExchangeId", lobjContract.ExchangeId), New KeyValuePair(Of String, String)("Token", lobjContract.Token),
+                                         New KeyValuePair(Of String, String)("BuySell", lstrLegValue("oebuysellindicator")), New KeyValuePair(Of String, String)("Quantity", lstrLegValue("oevolume")),
+                                         New KeyValuePair(Of String, String)("Price", lstrLegValue("oeprice"))}))
+                If Market.Side(lobjLegs.Last.Find({"buysell"})) Is Nothing OrElse Val(lobjLegs.Last.Find({"quantity"})) <= 0 Then Return Reply.Fail("Buy/Sell and a quantity are needed in leg " & lintLeg)
+            Next
+            Dim lobjOrderNos As New List(Of String)
+            For Each lobjLeg As Params In lobjLegs
+                lobjOrderNos.Add(Market.AddOrder(lobjLeg, pobjSession).Split("|"c)(1))
+            Next
+            Return Reply.Ok("Multi leg order placed: " & String.Join(", ", lobjOrderNos))
+        End Function
+
+    End Module
+
+End Namespace
