@@ -610,6 +610,7 @@ Namespace TradingServer
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
                 Case "preaddauctionorder" : Return Auctions.PreAddOrder(lobjParams)
+                Case "addmultilegorder" : Return OrderEntries.AddMultiLegOrder(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
