@@ -606,6 +606,9 @@ Namespace TradingServer
                 Case "deletearbitragemarketwatchtokens" : Return MarketWatches.DeleteTokens(lobjParams)
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
+                Case "forgotpassword" : Return Tools.ForgotPassword(lobjParams)
+                Case "downloadorderfile" : Return Tools.DownloadOrders(lobjParams, lobjSession)
+                Case "downloadtradefilenew" : Return Tools.DownloadTrades(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -39,7 +39,7 @@ Public Class AdminTests
         Return lstrText
     End Function
 
-    Private Shared Function AllControls(ByVal pobjParent As Control) As IEnumerable(Of Control)
+    Friend Shared Function AllControls(ByVal pobjParent As Control) As IEnumerable(Of Control)
         Dim lobjAll As New List(Of Control)
         For Each lobjControl As Control In pobjParent.Controls
             lobjAll.Add(lobjControl)

@@ -1,0 +1,121 @@
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>The login's Forgot Password and the Tools menu's jobs against the trading-server stand-in.</summary>
+<Collection("TradingServer")>
+Public Class ToolsTests
+
+    ''' <summary>Starts a session of the user with the main window shown; the caller closes it with StartTests.CloseMainWindow.</summary>
+    Friend Shared Function StartMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String) As frmMDI
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        StartTests.RunAnsweringDialog(Function()
+                                          modMDI.gfrmMDIMain.StartSession()
+                                          modMDI.gfrmMDIMain.Show()
+                                          Return True
+                                      End Function, lstrMessage)
+        Return modMDI.gfrmMDIMain
+    End Function
+
+    ''' <summary>Runs pAction while a timer presses Save in the file dialogs it opens and answers its message boxes; returns their texts.</summary>
+    Private Shared Function RunSavingFiles(ByVal pAction As System.Action) As String
+        Dim lstrText As String = Nothing
+        Dim lobjTimer As New Timer() With {.Interval = 150}
+        AddHandler lobjTimer.Tick, Sub()
+                                       For Each lfrmOpen As Form In Application.OpenForms
+                                           If Not lfrmOpen.Visible OrElse lfrmOpen.GetType.Assembly IsNot GetType(Form).Assembly Then Continue For
+                                           Dim lbtnSave As Button = AdminTests.AllControls(lfrmOpen).OfType(Of Button).FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
+                                           If lbtnSave IsNot Nothing Then lbtnSave.PerformClick() : Return
+                                       Next
+                                   End Sub
+        lobjTimer.Start()
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              pAction()
+                                              Return True
+                                          End Function, lstrText)
+        Finally
+            lobjTimer.Dispose()
+        End Try
+        Return lstrText
+    End Function
+
+    ''' <summary>
+    ''' The login's Forgot Password? link with the id typed: submits the recovery form and returns the
+    ''' message shown and whether the form closed itself (it stays open for another try after a refusal).
+    ''' </summary>
+    Private Shared Function ForgotPassword(ByVal pstrLoginId As String, ByRef pblnClosed As Boolean) As String
+        Dim lstrMessage As String = Nothing
+        Dim lblnClosed As Boolean
+        Using lfrmLogin As New frmLogin
+            lfrmLogin.Show()
+            lfrmLogin.txtLoginId.Text = pstrLoginId
+            Dim lblnSubmitted As Boolean
+            Dim lobjTimer As New Timer() With {.Interval = 150}
+            AddHandler lobjTimer.Tick, Sub()
+                                           Dim lfrmRecover As frmRecoverpwd = Application.OpenForms.OfType(Of frmRecoverpwd).FirstOrDefault(Function(f) f.Visible)
+                                           If lfrmRecover Is Nothing OrElse lblnSubmitted Then Return
+                                           lblnSubmitted = True
+                                           lfrmRecover.btnSubmit.PerformClick()
+                                           lblnClosed = Not lfrmRecover.Visible
+                                           If Not lblnClosed Then lfrmRecover.Close()
+                                       End Sub
+            lobjTimer.Start()
+            Try
+                StartTests.RunAnsweringDialog(Function()
+                                                  Dim lobjLink As LinkLabel = lfrmLogin.lnkForgotPassword
+                                                  GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lobjLink, {New LinkLabelLinkClickedEventArgs(lobjLink.Links(0))})
+                                                  Return True
+                                              End Function, lstrMessage)
+            Finally
+                lobjTimer.Dispose()
+            End Try
+        End Using
+        pblnClosed = lblnClosed
+        Return lstrMessage
+    End Function
+
+    ''' <summary>Forgot Password? tells a known login id where its password went and closes; an unknown id is refused and the form stays.</summary>
+    <Fact>
+    Public Sub ForgotPasswordAnswersAKnownIdAndRefusesAnUnknownOne()
+        Dim lblnClosed As Boolean
+        Dim lstrMessage As String = ForgotPassword("trader1", lblnClosed)
+        Assert.Contains("password of trader1 has been sent", lstrMessage)
+        Assert.True(lblnClosed)
+        lstrMessage = ForgotPassword("nosuchuser", lblnClosed)
+        Assert.Contains("Login id nosuchuser does not exist", lstrMessage)
+        Assert.False(lblnClosed)
+    End Sub
+
+    ''' <summary>
+    ''' Tools > Download > Orders and Trades write the files of the user's orders and trades of the
+    ''' exchange and market chosen into the Downloads folder the save dialog opens on.
+    ''' </summary>
+    <Fact>
+    Public Sub DownloadOrdersAndTradesWriteTheUsersFiles()
+        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
+        Dim lstrFolder As String = Path.Combine(Application.StartupPath, "Downloads")
+        Try
+            Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+            Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "22", "1", "7", "1800", Nothing, Nothing}, False, Nothing, False, ""))
+            Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
+            Dim lstrOrderNo As String = lobjPlaced.getField(0, 1).Split(" "c).Last
+
+            For Each lstrItem As String In {"DownloadOrders", "DownloadTrades"}
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lstrItem).PerformClick()
+                Dim lfrmDownload As Form = Application.OpenForms.Cast(Of Form).Last(Function(f) f.Visible AndAlso f.Name = If(lstrItem = "DownloadOrders", "frmDownloadOrders", "frmDownloadTrades"))
+                Dim lstrMessage As String = RunSavingFiles(Sub() AdminTests.AllControls(lfrmDownload).OfType(Of Button).First(Function(b) b.Name = "btnDownload").PerformClick())
+                Dim lstrFile As String = Path.Combine(lstrFolder, If(lstrItem = "DownloadOrders", "Orders", "Trades") & "_CL0001_" & Date.Now.ToString("yyyyMMdd") & ".csv")
+                Assert.True(File.Exists(lstrFile), lstrMessage)
+                Assert.Contains(File.ReadAllLines(lstrFile), Function(l) l.Contains(lstrOrderNo) AndAlso l.Contains("ACC") AndAlso l.Contains(",7,"))
+                File.Delete(lstrFile)
+                lfrmDownload.Close()
+            Next
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+End Class
