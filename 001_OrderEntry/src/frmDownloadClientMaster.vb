@@ -10,9 +10,8 @@ Public Class frmDownloadClientMaster
     Private lobjMsgDelegate As [Delegate]
     Dim mintCount As Integer = 0
     ''' <summary>
-    ''' Builds the Schema.ini text for Users.txt. It must run before a fetch, because mobjSchema
-    ''' stays Nothing until then and the write below would fail. Col1 to Col13 follow the header
-    ''' order written in DoWork.
+    ''' Builds the Schema.ini text for Users.txt; the form's Load runs it before a fetch. Col1 to
+    ''' Col13 follow the header order written in DoWork.
     ''' </summary>
     Public Shared Sub InitializeSchema()
 
@@ -66,6 +65,7 @@ Public Class frmDownloadClientMaster
     End Sub
 
     Private Sub frmDownloadClientMaster_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        InitializeSchema()
         btnFetch.Focus()
         gobjScriptMasterBW = New System.ComponentModel.BackgroundWorker
         AddHandler gobjScriptMasterBW.DoWork, AddressOf gobjScriptMasterBW_dowork

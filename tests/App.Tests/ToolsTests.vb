@@ -118,4 +118,26 @@ Public Class ToolsTests
         End Try
     End Sub
 
+    ''' <summary>Tools > Download > Client Master writes the users the server lists into the user's Users.txt (with its Schema.ini), which the back office id pickers read.</summary>
+    <Fact>
+    Public Sub ClientMasterDownloadWritesTheUsersFile()
+        Dim lfrmMain As frmMDI = StartMainWindow("admin", "admin123")
+        Try
+            Dim lstrFolder As String = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId))
+            If File.Exists(Path.Combine(lstrFolder, "Users.txt")) Then File.Delete(Path.Combine(lstrFolder, "Users.txt"))
+            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "DownloadClientMasters").PerformClick()
+            Dim lfrmDownload As frmDownloadClientMaster = Application.OpenForms.OfType(Of frmDownloadClientMaster).Single()
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmDownload.btnFetch.PerformClick()
+                                              Return StartTests.WaitFor(Function() lfrmDownload.IsDisposed, 15000)
+                                          End Function, lstrMessage)
+            Assert.Matches("[1-9][0-9]* Users Successfully Downloaded", lstrMessage)
+            Assert.Contains("2,FIRST,TRADER,TRADER1,CL0001,1,1", File.ReadAllText(Path.Combine(lstrFolder, "Users.txt")))
+            Assert.Contains("Col4=USLOGINID", File.ReadAllText(Path.Combine(lstrFolder, "Schema.ini")))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
