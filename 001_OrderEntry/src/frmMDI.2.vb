@@ -139,10 +139,11 @@ Partial Public Class frmMDI
         ShowKept(gobjfrmIndicesChart, Function() New frmIndicesChart).Indice = lobjIndice
     End Sub
 
-    Private Sub SetDefaultExchange(ByVal pmnuItem As MenuItem, ByVal pstrExchange As String)
+    ''' <summary>Makes the exchange the default and ticks its item under Tools > Default Exchange (the saved default at the session's start).</summary>
+    Private Sub SetDefaultExchange(ByVal pstrExchange As String)
         gstrDefaultExchange = pstrExchange
         For Each lmnuItem As MenuItem In mobjDefaultExchangeItems
-            lmnuItem.Checked = lmnuItem Is pmnuItem
+            lmnuItem.Checked = String.Equals(lmnuItem.Text, pstrExchange, StringComparison.OrdinalIgnoreCase)
         Next
     End Sub
 
@@ -405,8 +406,7 @@ Partial Public Class frmMDI
         Dim lmnuExchange As MenuItem = AddItem(lmnu, "DefaultExchange", "Default Exchange")
         For Each lstrExchange As String In New String() {"NSE", "ZALVITRO", "NCDEX", "NMCE", "MCX", "GBOT"}
             Dim lstrName As String = lstrExchange
-            Dim lmnuExch As MenuItem = Nothing
-            lmnuExch = AddItem(lmnuExchange, lstrName, lstrName, Sub() SetDefaultExchange(lmnuExch, lstrName))
+            Dim lmnuExch As MenuItem = AddItem(lmnuExchange, lstrName, lstrName, Sub() SetDefaultExchange(lstrName))
             lmnuExch.RadioCheck = True
             mobjDefaultExchangeItems.Add(lmnuExch)
         Next

@@ -90,6 +90,7 @@ Public Class frmMDI
         GetGlobalSettings()
         gstruserMWColorFile = Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId & "\MWColors.txt"
         GetUserSettings()
+        SetDefaultExchange(gstrDefaultExchange)
         If gblnAutoShowExchangeTime Then ShowExchangeTime()
         Try
             gobjKeyMapController = New KeyMaps.KeyMapController(gobjUtilityLoginDetails.UserId, gstrMyTitle)
@@ -554,6 +555,7 @@ Public Class frmMDI
             lfrmSettings.IS_OpenedForMWColorSettings = pblnColorSettings
             lfrmSettings.ShowDialog(Me)
         End Using
+        SetDefaultExchange(gstrDefaultExchange)
     End Sub
 
     Public Sub OpenKeyMappings(ByVal e As KeyEventArgs)

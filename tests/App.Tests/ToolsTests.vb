@@ -140,4 +140,22 @@ Public Class ToolsTests
         End Try
     End Sub
 
+    ''' <summary>The default exchange chosen under Tools > Default Exchange is saved with the session and ticked when the next one starts.</summary>
+    <Fact>
+    Public Sub SavedDefaultExchangeIsTickedAtStart()
+        ' The first session makes the user's settings store (a fresh program folder has none until then) and leaves NSE.
+        Dim lobjTicked As New List(Of String)
+        For Each lstrExchange As String In {Constants.General.EX_NSE, Constants.General.EX_ZALVITRO, Constants.General.EX_NSE}
+            Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
+            Try
+                Dim lobjItems As List(Of MenuItem) = lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "DefaultExchange").MenuItems.Cast(Of MenuItem).ToList
+                lobjTicked.Add(lobjItems.Single(Function(m) m.Checked).Text)
+                lobjItems.Single(Function(m) m.Text = lstrExchange).PerformClick()
+            Finally
+                StartTests.CloseMainWindow(lfrmMain)
+            End Try
+        Next
+        Assert.Equal({Constants.General.EX_NSE, Constants.General.EX_ZALVITRO}, lobjTicked.Skip(1))
+    End Sub
+
 End Class
