@@ -622,6 +622,9 @@ Namespace TradingServer
                 Case "listcashandfutureprice" : Return Portfolios.CashAndFuturePrices(lobjParams)
                 Case "addportfolioscript" : Return Portfolios.AddHolding(lobjParams, lobjSession)
                 Case "listportfolio" : Return Portfolios.ListHoldings(lobjParams, lobjSession)
+                Case "forgotpassword" : Return Tools.ForgotPassword(lobjParams)
+                Case "downloadorderfile" : Return Tools.DownloadOrders(lobjParams, lobjSession)
+                Case "downloadtradefilenew" : Return Tools.DownloadTrades(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
