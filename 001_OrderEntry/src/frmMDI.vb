@@ -574,8 +574,11 @@ Public Class frmMDI
 
     ''' <summary>The rights and limits of a user (pstrUserName is the login id to show).</summary>
     Public Sub OpenRightLimits(ByVal e As KeyEventArgs, Optional ByVal pstrUserName As String = "")
-        Dim lfrmLimits As Form = OpenScreen("frmListRightLimits")
-        If lfrmLimits IsNot Nothing AndAlso pstrUserName.Length > 0 Then lfrmLimits.Text = lfrmLimits.Text & " - " & pstrUserName
+        Dim lfrmLimits As frmListRightLimits = TryCast(OpenScreen("frmListRightLimits"), frmListRightLimits)
+        If lfrmLimits IsNot Nothing AndAlso pstrUserName.Length > 0 Then
+            lfrmLimits.Text = lfrmLimits.MyText & " - " & pstrUserName
+            lfrmLimits.ctlListRightLimits.LoginId = pstrUserName
+        End If
     End Sub
 
     Public Sub OpenUploadBulkOrders(ByVal e As KeyEventArgs)

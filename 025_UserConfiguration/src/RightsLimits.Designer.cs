@@ -149,6 +149,8 @@ namespace UserConfiguration
             cboRLExchange.SelectedIndexChanged += cboRLExchange_SelectedIndexChanged;
             cboRLMarket.SelectedIndexChanged += cboRLMarket_SelectedIndexChanged;
             cboRLCommInstType.SelectedIndexChanged += cboRLCommInstType_SelectedIndexChanged;
+            btnFindUser.Click += btnFindUser_Click;
+            btnProfileSearch.Click += btnProfileSearch_Click;
             btnSubmit.Click += btnSubmit_Click;
             cmdCancel.Click += cmdCancel_Click;
             btnClearContract.Click += btnClearContract_Click;

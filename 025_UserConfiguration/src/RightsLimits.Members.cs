@@ -49,6 +49,8 @@ namespace UserConfiguration
             Constants.General.INSTRUMENT_TYPE_COMM_OPT_BLN, Constants.General.INSTRUMENT_TYPE_COMM_OPT_ENR, Constants.General.INSTRUMENT_TYPE_COMM_OPT_MET };
 
         private string mstrProfileName = "";
+        private Search.frmUserSearch mobjUserSearch;
+        private Search.frmProfileSearch mobjProfileSearch;
 
         public RightsLimits()
         {
@@ -270,6 +272,52 @@ namespace UserConfiguration
         private void cmdCancel_Click(object sender, EventArgs e)
         {
             CloseForm();
+        }
+
+        /// <summary>Shows a search form (MultiSelect off, emptied) beside the form holding this control.</summary>
+        private void ShowSearch(Form pobjSearch)
+        {
+            if (ParentForm != null && ParentForm.MdiParent != null) pobjSearch.MdiParent = ParentForm.MdiParent;
+            pobjSearch.Show();
+            pobjSearch.Activate();
+        }
+
+        /// <summary>"..." beside the user boxes: the user picked in the user search fills the login and back office ids.</summary>
+        private void btnFindUser_Click(object sender, EventArgs e)
+        {
+            if (mobjUserSearch == null || mobjUserSearch.IsDisposed)
+            {
+                mobjUserSearch = new Search.frmUserSearch();
+                mobjUserSearch.SelectionFinished += (s, a) =>
+                {
+                    mobjUserSearch.Hide();
+                    if (a.Users.Count == 0) return;
+                    Search.SearchedUser lobjUser = (Search.SearchedUser)a.Users[1];
+                    txtUSLOGINID.Text = lobjUser.LoginId;
+                    txtUSBackOfficeId.Text = lobjUser.BackOfficeId;
+                };
+            }
+            mobjUserSearch.MultiSelect = false;
+            ShowSearch(mobjUserSearch);
+        }
+
+        /// <summary>"..." beside the profile box: the profile picked in the profile search fills it.</summary>
+        private void btnProfileSearch_Click(object sender, EventArgs e)
+        {
+            if (mobjProfileSearch == null || mobjProfileSearch.IsDisposed)
+            {
+                mobjProfileSearch = new Search.frmProfileSearch();
+                mobjProfileSearch.SelectionFinished += (s, a) =>
+                {
+                    mobjProfileSearch.Hide();
+                    if (a.Profiles.Count == 0) return;
+                    Search.SearchedProfile lobjProfile = (Search.SearchedProfile)a.Profiles[1];
+                    txtUSProfileId.Text = lobjProfile.ProfileId;
+                    ProfileName = lobjProfile.ProfileName;
+                };
+            }
+            mobjProfileSearch.MultiSelect = false;
+            ShowSearch(mobjProfileSearch);
         }
 
         private void btnClearContract_Click(object sender, EventArgs e)
