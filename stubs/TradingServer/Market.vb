@@ -606,6 +606,16 @@ Namespace TradingServer
                 Case "deletearbitragemarketwatchtokens" : Return MarketWatches.DeleteTokens(lobjParams)
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
+                Case "listipaddress" : Return AdminLists.ListIPAddresses(lobjParams)
+                Case "preeditipaddress" : Return AdminLists.PreEditIPAddress(lobjParams)
+                Case "listexchangeidentifier" : Return AdminLists.ListExchangeIdentifiers(lobjParams)
+                Case "preeditexchangeidentifier" : Return AdminLists.PreEditExchangeIdentifier(lobjParams)
+                Case "liststatus" : Return AdminLists.ListStatus()
+                Case "editstatus" : Return AdminLists.EditStatus(lobjParams)
+                Case "getdmatdetails" : Return AdminLists.DmatDetails(lobjParams)
+                Case "listlimitssummary" : Return AdminLists.ListLimitsSummary(lobjParams, lobjSession)
+                Case "downloaduserdeposittransactions" : Return AdminLists.DepositTransactions(lobjParams)
+                Case "downloaddprelease" : Return AdminLists.DpRelease(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
