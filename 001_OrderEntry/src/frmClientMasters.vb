@@ -13,6 +13,18 @@ Partial Public Class frmClientMasters
 
     Private Sub frmClientMasters_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
+            ' The controller reads the users file the client master download left in the user's
+            ' folder (it says so when there is none); the boxes offer that file's values.
+            Dim lobjController As New ClientMastersController(gobjUtilityLoginDetails.UserId)
+            If ClientMastersController.mobjClientMastersCollection IsNot Nothing Then
+                txtLoginID.Choices = ClientMastersController.GetColumnDetailsInArray(UserBean.f_LoginId)
+                txtBackOfficeID.Choices = ClientMastersController.GetColumnDetailsInArray(UserBean.f_BackOfficeId)
+                txtFirstName.Choices = ClientMastersController.GetColumnDetailsInArray(UserBean.f_FirstName)
+                txtLastName.Choices = ClientMastersController.GetColumnDetailsInArray(UserBean.f_LastName)
+                txtUSstatus.Choices = ClientMastersController.GetColumnDetailsInArray(UserBean.f_Status)
+                txtUSType.Choices = ClientMastersController.GetColumnDetailsInArray(UserBean.f_Type)
+                txtUSCreatedAt.Choices = ClientMastersController.GetColumnDetailsInArray(UserBean.f_CreatedAt)
+            End If
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("Error in frmClientMasters_Load,frmClientMasters:" & ex.Message)
         End Try
