@@ -147,6 +147,12 @@ Public Class frmLimitsSummary
         mstrSummaryParameterNames(LimitsSummary.ShowSegment) = "MPSHOWSEGMENT"
         ctlBackOfficeId.LoginDetails = gobjUtilityLoginDetails
         ctlLimitsSummary.ScreenId = Constants.ScreenConstants.SCREEN_LIMIT_SUMMARY
+        ' Mono sizes these bordered value labels lower than their text and then paints no text at
+        ' all, so each is given a size that holds a value.
+        For Each lblValue As Label In Panel2.Controls.OfType(Of Label)().Where(Function(l) l.Name.EndsWith("Display"))
+            lblValue.AutoSize = False
+            lblValue.Size = New Size(TextRenderer.MeasureText("000000000.00", lblValue.Font).Width, TextRenderer.MeasureText("0", lblValue.Font).Height + lblValue.Height - lblValue.ClientSize.Height)
+        Next
     End Sub
 
     Private Sub btnDetails_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDetails.Click
