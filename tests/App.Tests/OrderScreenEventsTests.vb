@@ -32,13 +32,14 @@ Public Class OrderScreenEventsTests
     End Function
 
     ''' <summary>
-    ''' The cash row of the scrip picked in the watch (ACC on NSE, security 1): changing its exchange to
-    ''' ZALVITRO shows the ZALVITRO symbol box and offers the OCO book type, which only ZALVITRO has.
+    ''' The cash row of the scrip picked in the watch (ACC on NSE, security 1, set as the watch's
+    ''' row selection sets it): changing its exchange to ZALVITRO shows the ZALVITRO symbol box and
+    ''' offers the OCO book type, which only ZALVITRO has.
     ''' </summary>
     <Fact>
     Public Sub CashRowExchangeChangeSetsTheRowUpForTheExchange()
         WithMainWindow(Sub(lfrmMain)
-                           modMDI.glngCMToken = 1 : modMDI.gstrCMExchange = Constants.General.EX_NSE
+                           modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_EQUITY_VALUE) : modMDI.glngCMToken = 1 : modMDI.gstrCMExchange = Constants.General.EX_NSE
                            lfrmMain.CMBuyOrder(Nothing)
                            Dim lctlRow As OrderEntry.BuySellCashControl = FindControl(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
                            Assert.DoesNotContain(Constants.General.ORDER_TYPE_OCO, lctlRow.cboBookType.Items.Cast(Of Object).Select(Function(o) CStr(o)))
@@ -56,7 +57,7 @@ Public Class OrderScreenEventsTests
     <Fact>
     Public Sub FuturesRowGoodTillDateShowsTheDate()
         WithMainWindow(Sub(lfrmMain)
-                           modMDI.glngFNOToken = 4 : modMDI.gstrFNOExchange = Constants.General.EX_NSE
+                           modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_DERIVATIVE_VALUE) : modMDI.glngFNOToken = 4 : modMDI.gstrFNOExchange = Constants.General.EX_NSE
                            lfrmMain.FNOBuyOrder(Nothing)
                            Dim lctlRow As OrderEntry.BuySellFuturesControl = FindControl(Of OrderEntry.BuySellFuturesControl)(modMDI.gfrmFloatingOrder)
                            lctlRow.cboExchange.Text = Constants.General.EX_MCX
