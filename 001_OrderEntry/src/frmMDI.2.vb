@@ -91,14 +91,14 @@ Partial Public Class frmMDI
         MyMessage.Show(pstrText & " is not available in this installation.", gstrMyTitle, pstrText, CustomDialogIcons.Information)
     End Sub
 
-    ''' <summary>Sends a key to the active market watch (its own handler adds or deletes scrips).</summary>
-    Private Sub SendKeyToMarketWatch(ByVal pstrKeys As String)
+    ''' <summary>Hands a key to the active market watch: F4 to its key handler (the add bar), Delete to its DeleteScrip.</summary>
+    Private Sub SendKeyToMarketWatch(ByVal penmKey As Keys)
         If gfrmActiveMarketWatch Is Nothing OrElse gfrmActiveMarketWatch.IsDisposed Then
             MyMessage.Show("Please open a Market Watch first.", gstrMyTitle, "Market Watch", CustomDialogIcons.Information)
             Return
         End If
         gfrmActiveMarketWatch.Activate()
-        SendKeys.Send(pstrKeys)
+        If penmKey = Keys.Delete Then gfrmActiveMarketWatch.DeleteScrip() Else gfrmActiveMarketWatch.frmMultiLegMW_KeyDown(gfrmActiveMarketWatch, New KeyEventArgs(penmKey))
     End Sub
 
     ''' <summary>
@@ -159,15 +159,15 @@ Partial Public Class frmMDI
         AddItem(lmnu, "ListFormula", "Market Watch Formula", Sub() OpenScreen("frmListFormula"))
         AddItem(lmnu, "DownloadTouchLineScripts", "Download TouchLine Scripts", Sub() OpenScreen("frmDownloadTouchLineScripts"))
         lmnuSub = AddItem(lmnu, "AddScripContract", "Add Scrip / Contract")
-        AddItem(lmnuSub, "AddScript", "Scrip", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddContract", "Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddZALVITROCurrencyContract", "ZALVITRO Currency Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddNSECurrencyContract", "NSE Currency Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddNCDEXContract", "NCDEX Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddNMCEContract", "NMCE Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddMCXContract", "MCX Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddGBOTContracts", "GBOT Contracts", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnu, "DeleteScrip", "Delete Scrip", Sub() SendKeyToMarketWatch("{DELETE}"))
+        AddItem(lmnuSub, "AddScript", "Scrip", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddContract", "Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddZALVITROCurrencyContract", "ZALVITRO Currency Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddNSECurrencyContract", "NSE Currency Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddNCDEXContract", "NCDEX Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddNMCEContract", "NMCE Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddMCXContract", "MCX Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddGBOTContracts", "GBOT Contracts", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnu, "DeleteScrip", "Delete Scrip", Sub() SendKeyToMarketWatch(Keys.Delete))
         lmnuSub = AddItem(lmnu, "Order", "Order")
         Dim lmnuBuy As MenuItem = AddItem(lmnuSub, "Buy", "Buy")
         AddItem(lmnuBuy, "BuyOrderCM", "Buy Order CM", Sub() CMBuyOrder(Nothing))

@@ -16,7 +16,7 @@ Partial Public Class frmMultiLegMW
 #End Region
 
 #Region "Event Handlers"
-    Private Sub frmMultiLegMW_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Friend Sub frmMultiLegMW_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Delete Then
             ' If Delete is pressed while another control has focus, it is left to that control so
             ' no row is deleted.

@@ -4,10 +4,23 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class MonoCallsTests
 
-    ''' <summary>Logs in as trader1 and opens the main window, as the start does.</summary>
-    Private Shared Function OpenMainWindow() As frmMDI
+    ''' <summary>The id of the watch OpenMainWindow saved.</summary>
+    Private Shared mintWatch As Integer
+
+    ''' <summary>
+    ''' Logs in as trader1 and opens the main window, as the start does; with pblnWithWatch a one-column
+    ''' market watch is saved on the server first (its id in mintWatch), as New Market Watch saves it.
+    ''' </summary>
+    Private Shared Function OpenMainWindow(Optional ByVal pblnWithWatch As Boolean = False) As frmMDI
         Dim lstrMessage As String = Nothing
         Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        If pblnWithWatch Then
+            Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
+                {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Type, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, "MWFFieldId0", "MWFLegId0", "MWFPosition0"},
+                {"Watch " & Guid.NewGuid.ToString("N").Substring(0, 6), "1", "1", "1", "1", "1", "1"}))
+            Assert.True(lobjReply.getField(0, 0) = "0", lobjReply.getField(0, 1))
+            mintWatch = CInt(lobjReply.getField(1, 0))
+        End If
         modMDI.gfrmMDIMain = New frmMDI
         Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
         StartTests.RunAnsweringDialog(Function()
@@ -16,15 +29,6 @@ Public Class MonoCallsTests
                                           Return True
                                       End Function, lstrMessage)
         Return lfrmMain
-    End Function
-
-    ''' <summary>Saves a one-column market watch on the server, as New Market Watch does, and returns its id.</summary>
-    Private Shared Function SaveWatch(ByVal pstrName As String) As Integer
-        Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
-            {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Type, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, "MWFFieldId0", "MWFLegId0", "MWFPosition0"},
-            {pstrName, "1", "1", "1", "1", "1", "1"}))
-        Assert.True(lobjReply.getField(0, 0) = "0", lobjReply.getField(0, 1))
-        Return CInt(lobjReply.getField(1, 0))
     End Function
 
     ''' <summary>The first control of type T under pobjParent.</summary>
@@ -88,15 +92,46 @@ Public Class MonoCallsTests
     End Sub
 
     ''' <summary>
+    ''' File > Add Scrip / Contract > Scrip opens the active watch's add bar (its F4), and the bar
+    ''' closes (Escape) handing the focus back to the watch.
+    ''' </summary>
+    <Fact>
+    Public Sub MenuAddScripOpensTheWatchsAddBar()
+        Dim lfrmMain As frmMDI = OpenMainWindow(True)
+        Dim lintWatch As Integer = mintWatch
+        Dim lstrMessage As String = Nothing
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyMarketWatch").PerformClick()
+                                              Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
+                                              lfrmList.cmbMarketWatch.SelectedIndex = lfrmList.cmbMarketWatch.Items.Cast(Of ComboBoxItem).ToList.FindIndex(Function(i) CInt(i.MarketWatchId) = lintWatch)
+                                              lfrmList.cmdOpen.PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Dim lfrmWatch As frmMultiLegMW = modMDI.gfrmMarketWatch.Single(Function(f) f.MarketWatchId = lintWatch)
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "AddScript").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.NotNull(modMDI.gfrmScripAdd)
+            Assert.True(modMDI.gfrmScripAdd.Visible, lstrMessage)
+            Assert.Same(lfrmWatch, modMDI.gfrmScripAdd.setActiveMW)
+            modMDI.gfrmScripAdd.Close()
+            Assert.False(modMDI.gfrmScripAdd.Visible)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' File > Multiple Market Watch: a saved watch picked in one pane, then in another, closes in
     ''' the first and shows inside the second pane.
     ''' </summary>
     <Fact>
     Public Sub MultipleMarketWatchShowsASavedWatchInItsPane()
+        Dim lfrmMain As frmMDI = OpenMainWindow(True)
+        Dim lintWatch As Integer = mintWatch
         Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        Dim lintWatch As Integer = SaveWatch("Panes " & Guid.NewGuid.ToString("N").Substring(0, 6))
-        Dim lfrmMain As frmMDI = OpenMainWindow()
         Try
             StartTests.RunAnsweringDialog(Function()
                                               lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MultipleMarketWatch").PerformClick()
