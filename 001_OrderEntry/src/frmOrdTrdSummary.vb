@@ -562,23 +562,15 @@ Public Class frmOrdTrdSummary
                         SetMessage = System.Delegate.CreateDelegate(GetType(SetDelegatedMessage), Me, "ClearList")
                         If SetMessage IsNot Nothing Then
                             Dim delMethod As SetDelegatedMessage = DirectCast(SetMessage, SetDelegatedMessage)
-                            Dim objAsyncResult As IAsyncResult = Me.BeginInvoke(delMethod, New Object() {lobjRecordHelper})
-                            Do While (Not objAsyncResult.IsCompleted)
-                                Thread.Sleep(5)
-                            Loop
-                            Me.EndInvoke(objAsyncResult)
+                            ' This branch runs on the form's thread, so the delegate runs here.
+                            delMethod(lobjRecordHelper)
 
                         End If
                     Else
                         SetMessage = System.Delegate.CreateDelegate(GetType(SetDelegatedMessage), ctlInheritedList, "SetMessage")
                         If SetMessage IsNot Nothing Then
                             Dim delMethod As SetDelegatedMessage = DirectCast(SetMessage, SetDelegatedMessage)
-                            Dim objAsyncResult As IAsyncResult = ctlInheritedList.BeginInvoke(delMethod, New Object() {lobjRecordHelper})
-
-                            Do While (Not objAsyncResult.IsCompleted)
-                                Thread.Sleep(5)
-                            Loop
-                            ctlInheritedList.EndInvoke(objAsyncResult)
+                            delMethod(lobjRecordHelper)
 
                         End If
                     End If
@@ -600,6 +592,11 @@ Public Class frmOrdTrdSummary
             End SyncLock
         End If
 
+    End Sub
+
+    ''' <summary>An error reply empties the list (bound by name in RefreshForm).</summary>
+    Private Sub ClearList(ByVal pobjDumpVariable As RecordHelper)
+        ctlInheritedList.Items.Clear()
     End Sub
 
     Private Sub GetLablelNSetFocus()

@@ -269,7 +269,7 @@ Namespace TradingServer
 
         ''' <summary>Whether a stored order or trade is one the book's search asks for: exchange and market ids, token, symbol (its start), side
         ''' (1 buy, 2 sell), order number and, for orders, status 5 (pending: still open); a blank, "0" or "-1" asks for all.</summary>
-        Private Function InSearch(ByVal pobjRow As Dictionary(Of String, String), ByVal pobjParams As Params) As Boolean
+        Friend Function InSearch(ByVal pobjRow As Dictionary(Of String, String), ByVal pobjParams As Params) As Boolean
             Dim a As Func(Of String, String) = Function(n) If(pobjParams.Pairs.Find(Function(p) Params.Normal(p.Key) = n).Value, "").Trim
             Dim all As Func(Of String, Boolean) = Function(n) a(n) = "" OrElse a(n) = "0" OrElse a(n) = "-1"
             If Not all("exchange") AndAlso pobjRow("ExchangeId") <> a("exchange") Then Return False
@@ -290,7 +290,7 @@ Namespace TradingServer
 
         ''' <summary>A book reply whose totals record (the last) holds the sums of the quantity and value columns, its place (after the
         ''' rows) in the header's totals field: the VELROREN book keeps and counts it; the order book reads its totals from it.</summary>
-        Private Function WithTotals(ByVal pstrReply As String, ByVal pobjColumns As String(), ByVal pobjRows As List(Of Dictionary(Of String, String))) As String
+        Friend Function WithTotals(ByVal pstrReply As String, ByVal pobjColumns As String(), ByVal pobjRows As List(Of Dictionary(Of String, String))) As String
             Dim lobjSums As List(Of String) = pobjColumns.Select(Function(c) If(c = "Qty" OrElse c = "Pending Qty", CStr(pobjRows.Sum(Function(r) CLng(Dec(r(c))))),
                 If(c = "Value", Txt(pobjRows.Sum(Function(r) Dec(r(c)))), ""))).ToList
             pstrReply = pstrReply.Substring(0, pstrReply.LastIndexOf("~"c) + 1) & String.Join("|", lobjSums)
@@ -305,7 +305,7 @@ Namespace TradingServer
         End Function
 
         ''' <summary>A stored order or trade under the books' column names (ids shown as the exchange, market and segment names the books turn back into ids).</summary>
-        Private Function BookRow(ByVal pobjRow As Dictionary(Of String, String)) As Dictionary(Of String, String)
+        Friend Function BookRow(ByVal pobjRow As Dictionary(Of String, String)) As Dictionary(Of String, String)
             Dim v As Func(Of String, String) = Function(k) If(pobjRow.ContainsKey(k), pobjRow(k), "")
             Dim b As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
             b("OEID") = v("Id") : b("TRID") = v("Id") : b("Ex. Order No") = v("OrderNo") : b("Ord. No") = v("OrderNo") : b("Trd No.") = v("TradeNo")
@@ -606,6 +606,7 @@ Namespace TradingServer
                 Case "deletearbitragemarketwatchtokens" : Return MarketWatches.DeleteTokens(lobjParams)
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
+                Case "listordertradesummary" : Return Reports.OrderTradeSummary(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -1,0 +1,84 @@
+Imports Xunit
+
+''' <summary>The report screens of the books, positions and funds, opened from the main window's menu against the stand-in.</summary>
+<Collection("TradingServer")>
+Public Class ReportsTests
+
+    ''' <summary>Logs in, starts the main window's session and runs pBody with it; the window is closed after.</summary>
+    Private Shared Sub WithMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pBody As System.Action(Of frmMDI))
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.StartSession()
+                                              lfrmMain.Show()
+                                              Return True
+                                          End Function, lstrMessage)
+            pBody(lfrmMain)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>Clicks the menu item (answering the message boxes it raises) and returns the open form of the type.</summary>
+    Friend Shared Function OpenFromMenu(Of T As Form)(ByVal pfrmMain As frmMDI, ByVal pstrItem As String) As T
+        Dim lstrMessage As String = Nothing
+        Return StartTests.RunAnsweringDialog(Function()
+                                                 pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrItem).PerformClick()
+                                                 Return Application.OpenForms.OfType(Of T).First()
+                                             End Function, lstrMessage)
+    End Function
+
+    ''' <summary>Places an order through the order servlet as the order entry sends it (exchange id, token, 1 buy / 2 sell).</summary>
+    Friend Shared Sub PlaceOrder(ByVal pstrExchange As String, ByVal pstrToken As String, ByVal pstrSide As String, ByVal pstrQty As String, ByVal pstrPrice As String)
+        Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+        Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {pstrExchange, pstrToken, pstrSide, pstrQty, pstrPrice, Nothing, Nothing}, False, Nothing, False, ""))
+        Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
+    End Sub
+
+    ''' <summary>
+    ''' Runs pBody on a thread of its own; when it hasn't ended within the seconds given, the thread is aborted (its Finally
+    ''' closes the main window) and the test fails by timing out.
+    ''' </summary>
+    Private Shared Sub WithinSeconds(ByVal pintSeconds As Integer, ByVal pBody As System.Action)
+        Dim lobjError As Exception = Nothing
+        Dim lobjThread As New Threading.Thread(Sub()
+                                                   Try
+                                                       pBody()
+                                                   Catch ex As Exception
+                                                       lobjError = ex
+                                                   End Try
+                                               End Sub) With {.IsBackground = True}
+        lobjThread.Start()
+        If Not lobjThread.Join(pintSeconds * 1000) Then
+            lobjThread.Abort()
+            lobjThread.Join(30000)
+            Throw New TimeoutException("Timed out after " & pintSeconds & " s")
+        End If
+        If lobjError IsNot Nothing Then Throw New Exception(lobjError.Message, lobjError)
+    End Sub
+
+    ''' <summary>
+    ''' Order Trade Summary: Refresh lists the user's orders, a traded one with its quantity executed and a resting one
+    ''' pending. The screen once waited on its own thread for the list to fill, and hung the program.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderTradeSummaryListsExecutedAndPendingQuantities()
+        WithinSeconds(60, Sub()
+                              WithMainWindow("trader1", "trade123",
+                                  Sub(lfrmMain)
+                                      PlaceOrder("2", "11536", "2", "4", "3300")
+                                      PlaceOrder("2", "11536", "1", "6", "3000")
+                                      Dim lfrmSummary As frmOrdTrdSummary = OpenFromMenu(Of frmOrdTrdSummary)(lfrmMain, "OrderTradeSummary")
+                                      lfrmSummary.cmdFind.PerformClick()
+                                      Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmOrdTrdSummary", "|SELL|4|")
+                                      ' Qty, Price, Executed Qty, Pending Qty
+                                      Assert.Contains(lobjRows, Function(r) r.Contains("|TCS|") AndAlso r.Contains("|SELL|4|3300.00|4|0|"))
+                                      Assert.Contains(lobjRows, Function(r) r.Contains("|TCS|") AndAlso r.Contains("|BUY|6|3000.00|0|6|"))
+                                  End Sub)
+                          End Sub)
+    End Sub
+
+End Class
