@@ -607,6 +607,7 @@ Namespace TradingServer
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
                 Case "listordertradesummary" : Return Reports.OrderTradeSummary(lobjParams, lobjSession)
+                Case "listtradenetposition" : Return Reports.TradeNetPosition(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

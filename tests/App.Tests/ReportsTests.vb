@@ -81,4 +81,18 @@ Public Class ReportsTests
                           End Sub)
     End Sub
 
+    ''' <summary>Trade Net Position: Find lists the user's position in a traded contract under the screen's columns, with its totals row.</summary>
+    <Fact>
+    Public Sub TradeNetPositionListsTheTradedPosition()
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                PlaceOrder("2", "2885", "1", "7", "2470")
+                Dim lfrmPosition As frmListNetPosition_TradeWise = OpenFromMenu(Of frmListNetPosition_TradeWise)(lfrmMain, "MyTradeNetPosition")
+                lfrmPosition.btnFind.PerformClick()
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListNetPosition_TradeWise", "RELIANCE")
+                ' B. Qty 7 at the ask, the day's net 7 carried forward, keyed token^exchange^market
+                Assert.Contains(lobjRows, Function(r) r.Contains("|RELIANCE|2885|1|Intra|0|0.00|0.00|7|2461.50|17230.50|0|") AndAlso r.Contains("|2885^2^1|"))
+            End Sub)
+    End Sub
+
 End Class
