@@ -6,7 +6,8 @@ Imports CommonDialog
 Imports LDB.LocalMarketWatch
 
 ''' <summary>
-''' Fetches the touchline scrip list for the chosen market watch and writes it to a fixed text file.
+''' Fetches the touchline scrip list for the chosen market watch and writes it to TouchLineScripts.txt in the
+''' Downloads folder beside the program.
 ''' </summary>
 Public Class frmDownloadTouchLineScripts
     Dim mstrListTradeParameters(3) As String
@@ -16,12 +17,16 @@ Public Class frmDownloadTouchLineScripts
         Dim objFile As System.IO.StreamWriter = Nothing
         Dim objRecordHelper As RecordSplitter.RecordHelper
         Dim strScripts_Reply As String
+        Dim strDownloadFolder As String = Application.StartupPath & "\Downloads"
+        Dim strFileName As String = strDownloadFolder & "\TouchLineScripts.txt"
 
         Try
 
-            ' The file is opened, and any existing content cleared, before the request is sent. If
-            ' the folder is missing, the constructor throws and the Catch reports it.
-            objFile = New System.IO.StreamWriter("C:\Downloads\TouchLineScripts.txt")
+            ' The file is opened, and any existing content cleared, before the request is sent.
+            If Directory.Exists(strDownloadFolder) = False Then
+                Directory.CreateDirectory(strDownloadFolder)
+            End If
+            objFile = New System.IO.StreamWriter(strFileName)
 
 
 
@@ -54,7 +59,7 @@ Public Class frmDownloadTouchLineScripts
                 ' whole reply is written.
                 Dim strTouchLineScrips As String = strScripts_Reply.Substring(strScripts_Reply.IndexOf("|") + 1)
                 objFile.WriteLine(strTouchLineScrips)
-                MyMessage.Show("Download Complete", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show("Download Complete : " & strFileName, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             End If
 
 

@@ -606,6 +606,7 @@ Namespace TradingServer
                 Case "deletearbitragemarketwatchtokens" : Return MarketWatches.DeleteTokens(lobjParams)
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
+                Case "downloadtouchline" : Return MarketWatches.TouchLine(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -16,8 +16,8 @@ Public Class MonoCallsTests
         Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
         If pblnWithWatch Then
             Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
-                {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Type, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, "MWFFieldId0", "MWFLegId0", "MWFPosition0"},
-                {"Watch " & Guid.NewGuid.ToString("N").Substring(0, 6), "1", "1", "1", "1", "1", "1"}))
+                {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Type, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, Constants.MarketWatchFieldBean.f_FieldId & "0", Nothing, Nothing},
+                {"Watch " & Guid.NewGuid.ToString("N").Substring(0, 6), "1", "1", "1", "1", Nothing, Nothing}))
             Assert.True(lobjReply.getField(0, 0) = "0", lobjReply.getField(0, 1))
             mintWatch = CInt(lobjReply.getField(1, 0))
         End If
@@ -120,6 +120,31 @@ Public Class MonoCallsTests
             Assert.False(modMDI.gfrmScripAdd.Visible)
         Finally
             StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>File > Download TouchLine Scripts writes the chosen watch's scrips to Downloads beside the program and says where.</summary>
+    <Fact>
+    Public Sub TouchLineScripsAreWrittenBesideTheProgram()
+        Dim lfrmMain As frmMDI = OpenMainWindow(True)
+        Dim lstrMessage As String = Nothing
+        Dim lstrFile As String = IO.Path.Combine(Application.StartupPath, "Downloads", "TouchLineScripts.txt")
+        Try
+            ' RELIANCE in the watch, as its add bar puts it there.
+            modMDI.GetDataFromServer("/AddArbitrageMarketWatchTokens", {"rowcount", "MWTMWID0", "MWTEXID0", "MWTSegmentId0", "MWTToken0", "MWTRowNo0", Nothing, Nothing}, {"1", CStr(mintWatch), "2", "1", "2885", "1", Nothing, Nothing})
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "DownloadTouchLineScripts").PerformClick()
+                                              Dim lfrmDownload As frmDownloadTouchLineScripts = Application.OpenForms.OfType(Of frmDownloadTouchLineScripts).First
+                                              lfrmDownload.cmbMarketWatch.Text = modMDI.gobjMarketWatchColl.Cast(Of LDB.LocalMarketWatch.MarketWatch).First(Function(w) w.Id = mintWatch).Name
+                                              lfrmDownload.btnDownloadTouchLine.PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.Contains("Download Complete", lstrMessage)
+            Assert.Contains("TouchLineScripts.txt", lstrMessage)
+            Assert.Contains(",2885,RELIANCE,", IO.File.ReadAllText(lstrFile))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+            IO.File.Delete(lstrFile)
         End Try
     End Sub
 
