@@ -637,6 +637,7 @@ Namespace TradingServer
                 Case "downloaddprelease" : Return AdminLists.DpRelease(lobjParams)
                 Case "listordertradesummary" : Return Reports.OrderTradeSummary(lobjParams, lobjSession)
                 Case "listtradenetposition" : Return Reports.TradeNetPosition(lobjParams, lobjSession)
+                Case "downloadtouchline" : Return MarketWatches.TouchLine(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
