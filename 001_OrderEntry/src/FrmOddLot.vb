@@ -130,7 +130,8 @@ Public Class FrmOddLot
 
 #Region " Form Events "
     Private Sub FrmOddLot_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-
+        ' A screen that no caller initialised (File > Order > Odd Lots) opens for a new odd lot order.
+        If Mode = OrderEntry.BuySellCashControl.MODES.None Then InitializeData()
     End Sub
     Private Sub txtSymbol_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtSymbol.SelectedIndexChanged
         Dim objScrip As Utilities.IScript = gobjUtilityScript.GetScript(General.EX_ZALVITRO_VALUE, General.SELRANEX_EQUITY_VALUE, txtSymbol.Text, Nothing)
@@ -1104,6 +1105,11 @@ last1:
         End If
     End Sub
     Private Sub ViewResponse(ByVal pstrResponse As String)
+        ' The reply comes on the request's thread; the lists are filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPHelper.ResponseReturned(AddressOf ViewResponse), pstrResponse)
+            Exit Sub
+        End If
         ' Serialises view replies so that two replies never add rows to the lists at the same
         ' time.
         SyncLock lobjdisplaylock

@@ -607,6 +607,8 @@ Namespace TradingServer
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
                 Case "addmultilegorder" : Return OrderEntries.AddMultiLegOrder(lobjParams, lobjSession)
+                Case "getoddlotquery" : Return OrderEntries.OddLotQuery(lobjParams)
+                Case "viewoddlotquery" : Return OrderEntries.ViewOddLot(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

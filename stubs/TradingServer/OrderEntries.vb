@@ -1,6 +1,7 @@
 ' Part of the trading-server stand-in: the order-entry servlets beside the single order. A multi-leg order
 ' (AddMultiLegOrder) names its legs' fields with the leg number after the second leg (OEToken, OEToken2...)
-' and places each leg as AddOrder places an order, all or none.
+' and places each leg as AddOrder places an order, all or none. The odd lot window (GetOddLotQuery,
+' ViewOddLotQuery) asks for a ZALVITRO security's odd lot book: the resting orders on it, bids and offers.
 
 Namespace TradingServer
 
@@ -31,6 +32,37 @@ Namespace TradingServer
                 lobjOrderNos.Add(Market.AddOrder(lobjLeg, pobjSession).Split("|"c)(1))
             Next
             Return Reply.Ok("Multi leg order placed: " & String.Join(", ", lobjOrderNos))
+        End Function
+
+        ''' <summary>The security an odd lot request names: its exchange token (OEBSEToken) on OEDestination.</summary>
+        Private Function OddLotContract(ByVal pobjParams As Params) As Contract
+            Return Market.FindContract(pobjParams.Find({"oedestination"}), pobjParams.Find({"oebsetoken"}))
+        End Function
+
+        ''' <summary>The security's resting orders as the odd lot lists read them: order number, rate, quantity, side (1 buy, 2 sell).</summary>
+        Private Function OddLotBook(ByVal pobjContract As Contract) As List(Of Dictionary(Of String, String))
+            SyncLock Store.Tables
+                Return Store.GetTable("order").Rows.FindAll(Function(r) r("ExchangeId") = pobjContract.ExchangeId AndAlso r("Token") = pobjContract.Token AndAlso r("Status") = "OPEN").ConvertAll(
+                    Function(r) New Dictionary(Of String, String) From {{"Order No", r("OrderNo")}, {"Rate", r("Price")}, {"Qty", r("PendingQuantity")}, {"Buy/Sell", If(r("BuySell") = "BUY", "1", "2")}})
+            End SyncLock
+        End Function
+
+        ''' <summary>GetOddLotQuery: how many orders the security's odd lot book holds.</summary>
+        Public Function OddLotQuery(ByVal pobjParams As Params) As String
+            Dim lobjContract As Contract = OddLotContract(pobjParams)
+            If lobjContract Is Nothing Then Return Reply.Fail("Scrip not found")
+            Return Reply.Ok("Odd lot book of " & lobjContract.Symbol & ": " & OddLotBook(lobjContract).Count & " orders")
+        End Function
+
+        ''' <summary>
+        ''' ViewOddLotQuery: the security's odd lot book. The lists take their columns from the header alone (its count of
+        ''' rows 0) and add each row after it themselves.
+        ''' </summary>
+        Public Function ViewOddLot(ByVal pobjParams As Params) As String
+            Dim lobjContract As Contract = OddLotContract(pobjParams)
+            If lobjContract Is Nothing Then Return Reply.Fail("Scrip not found")
+            Dim lstrColumns As String() = {"Order No", "Rate", "Qty", "Buy/Sell"}
+            Return Reply.List("", lstrColumns, {}) & String.Concat(OddLotBook(lobjContract).Select(Function(r) "~" & String.Join("|", lstrColumns.Select(Function(c) r(c)))))
         End Function
 
     End Module

@@ -179,4 +179,36 @@ Public Class OrderEntryTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' File > Order > Odd Lots opens for a new odd lot order (its sides and scrips listed); an odd lot bid placed there on a
+    ''' ZALVITRO scrip rests, and the screen's query lists it among the scrip's odd lot bids.
+    ''' </summary>
+    <Fact>
+    Public Sub OddLotsPlacesAnOddLotBidThatItsQueryLists()
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Try
+            ClickMenu(lfrmMain, "OddLots")
+            Dim lfrmOddLot As FrmOddLot = Application.OpenForms.OfType(Of FrmOddLot).Single
+            Assert.Equal({Constants.General.BUY, Constants.General.SELL}, lfrmOddLot.cboBuySell.Items.Cast(Of String).ToArray)
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmOddLot.cboScripCode.SelectedItem = "500325"
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.Equal("RELIANCE", lfrmOddLot.txtSymbol.Text)
+            lfrmOddLot.cboBuySell.SelectedItem = Constants.General.BUY
+            lfrmOddLot.txtoddLotQty.Text = "3"
+            lfrmOddLot.txtOddlotPrice.Text = "2400"
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmOddLot.btnPlaceOddLotOrder.PerformClick()
+                                              Return StartTests.WaitFor(Function() lfrmOddLot.ctlinheritedlistBuyDepth.Items.Count > 0, 10000)
+                                          End Function, lstrMessage)
+            Dim lobjBid As ListViewItem = lfrmOddLot.ctlinheritedlistBuyDepth.Items.Cast(Of ListViewItem).Last
+            Assert.Equal({"2400.00", "3", Constants.General.BUY_VALUE}, {lobjBid.SubItems(1).Text, lobjBid.SubItems(2).Text, lobjBid.SubItems(3).Text})
+            Assert.Equal(0, lfrmOddLot.ctlinheritedlistSellDepth.Items.Count)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
