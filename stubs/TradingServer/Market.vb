@@ -638,6 +638,8 @@ Namespace TradingServer
                 Case "listordertradesummary" : Return Reports.OrderTradeSummary(lobjParams, lobjSession)
                 Case "listtradenetposition" : Return Reports.TradeNetPosition(lobjParams, lobjSession)
                 Case "downloadtouchline" : Return MarketWatches.TouchLine(lobjParams, lobjSession)
+                Case "getoddlotquery" : Return OrderEntries.OddLotQuery(lobjParams)
+                Case "viewoddlotquery" : Return OrderEntries.ViewOddLot(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
