@@ -608,6 +608,7 @@ Namespace TradingServer
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
                 Case "listordertradesummary" : Return Reports.OrderTradeSummary(lobjParams, lobjSession)
                 Case "listtradenetposition" : Return Reports.TradeNetPosition(lobjParams, lobjSession)
+                Case "listactivitylog" : Return Reports.ActivityLog(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

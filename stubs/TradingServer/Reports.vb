@@ -2,6 +2,8 @@
 ' answered from what the stand-in holds (orders, trades, deposits) under the column names its screen reads.
 ' ListOrderTradeSummary: the orders (a client's own; an administrator's or employee's all, or the Account's)
 ' with their executed and pending quantities and average trade price, a totals row last.
+' ListActivitylog: the order and trade messages streamed to the users (Users.Notify records them), newest first, each with
+' its activity and the fields the activity log reads from a streamed message.
 ' ListTradeNetPosition: the positions (Books.NetPositionRows) under the trade-wise net position's names and keys, a totals row last.
 Imports System.Globalization
 
@@ -59,7 +61,9 @@ Namespace TradingServer
             "CMP", "Day M2M", "M2M", "Dealer Id", "CMP Identifier", "Unique Identifier"}
 
         ''' <summary>
-        ''' ListTradeNetPosition: the positions of the users the request names (BackOfficeId), filtered by exchange, market,
+        ''' ListActivitylog: the order and trade messages streamed to the users (Users.Notify records them), newest first, each with
+' its activity and the fields the activity log reads from a streamed message.
+' ListTradeNetPosition: the positions of the users the request names (BackOfficeId), filtered by exchange, market,
         ''' token and symbol; as nothing is brought forward the day's net is the carried-forward position. Segment shows the
         ''' market and the identifiers are keyed as the screen keys a streamed trade (token^exchange^market, then segment,
         ''' user, delivery flag and dealer).
@@ -84,6 +88,62 @@ Namespace TradingServer
                     Next
                 Next
                 Return WithTotalsRow(TradeNetPositionColumns, lobjRows, "B. Qty", "Buy Value", "S. Qty.", "Sell Value", "Day Net Qty", "Day Net Value", "C/F Qty", "C/F Val", "Day M2M", "M2M")
+            End SyncLock
+        End Function
+
+        ''' <summary>The order and trade messages streamed, each with its user's id (the activity log).</summary>
+        Private ReadOnly mobjActivity As New List(Of KeyValuePair(Of String, String()))
+
+        ''' <summary>Keeps a message queued for a user when it is an order or trade message.</summary>
+        Public Sub Record(ByVal pstrUserId As String, ByVal pstrMessage As String)
+            Dim f() As String = pstrMessage.Split("|"c)
+            If f(0) = Setting("ORDER_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_ORDER_STREAM) OrElse f(0) = Setting("TRADE_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM) Then
+                mobjActivity.Add(New KeyValuePair(Of String, String())(pstrUserId, f))
+            End If
+        End Sub
+
+        ''' <summary>The activity log's columns, with the place each has in an order message and in a trade message (as the log maps a streamed one).</summary>
+        Private ReadOnly mobjActivityColumns As New List(Of Tuple(Of String, Integer, Integer)) From {
+            Tuple.Create("Exchange", 3, 3), Tuple.Create("Segment", 4, 4), Tuple.Create("Token", 5, 5), Tuple.Create("Instrument Name", 54, 35),
+            Tuple.Create("Symbol", 55, 36), Tuple.Create("Series", 56, 37), Tuple.Create("Expiry Date", 57, 38), Tuple.Create("Strike Price", 58, 39),
+            Tuple.Create("Option Type", 59, 40), Tuple.Create("Order No", 8, 11), Tuple.Create("B/S", 60, 41), Tuple.Create("Volume", 10, 9),
+            Tuple.Create("Price", 15, 10), Tuple.Create("Trig Price", 16, -1), Tuple.Create("Remaining Volume", 11, -1), Tuple.Create("Volume Filled Today", 14, -1),
+            Tuple.Create("Intra/CNC", 70, 42), Tuple.Create("User", 53, 32), Tuple.Create("Account", 53, 32), Tuple.Create("Admin", 30, 17),
+            Tuple.Create("Error", 31, 29), Tuple.Create("Time", 67, 45), Tuple.Create("Last Update Time", 69, 23)}
+
+        ''' <summary>The activity log's name of a message's activity code.</summary>
+        Private Function ActivityName(ByVal pstrCode As String) As String
+            Select Case pstrCode
+                Case Constants.StockConstants.ORDER_ENTRY_CONFIRMATION : Return "Ord.Conf."
+                Case Constants.StockConstants.ORDER_MODIFICATION_CONFIRMATION : Return "Ord.Mod. Conf."
+                Case Constants.StockConstants.ORDER_CANCELLATION_CONFIRMATION : Return "Ord.Canc. Conf."
+                Case Constants.StockConstants.TRADE_CONFIRMATION : Return "Trd.Conf."
+                Case Constants.StockConstants.TRADE_MODIFICATION_CONFIRMATION : Return "Trd.Mod.Conf."
+            End Select
+            Return pstrCode
+        End Function
+
+        ''' <summary>ListActivitylog: the recorded messages of the users the request names (Account), filtered by exchange, symbol and side, newest first.</summary>
+        Public Function ActivityLog(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim a As Func(Of String, String) = Function(n) If(pobjParams.Pairs.Find(Function(p) Params.Normal(p.Key) = n).Value, "").Trim
+                Dim lobjIds As List(Of String) = UsersFor(a("account"), pobjSession).ConvertAll(Function(u) u("Id"))
+                Dim lobjRows As New List(Of Dictionary(Of String, String))
+                For lintI As Integer = mobjActivity.Count - 1 To 0 Step -1
+                    If Not lobjIds.Contains(mobjActivity(lintI).Key) Then Continue For
+                    Dim f() As String = mobjActivity(lintI).Value
+                    Dim lblnOrder As Boolean = f(0) = Setting("ORDER_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_ORDER_STREAM)
+                    Dim r As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"Activity", ActivityName(f(1))}}
+                    For Each c As Tuple(Of String, Integer, Integer) In mobjActivityColumns
+                        Dim lintField As Integer = If(lblnOrder, c.Item2, c.Item3)
+                        r(c.Item1) = If(lintField >= 0 AndAlso lintField < f.Length, f(lintField), "")
+                    Next
+                    If a("exchange") <> "" AndAlso a("exchange") <> "0" AndAlso r("Exchange") <> Market.IdName("EX_", a("exchange")) Then Continue For
+                    If Not r("Symbol").StartsWith(a("symbol"), StringComparison.OrdinalIgnoreCase) Then Continue For
+                    If Market.Side(a("buysellindicator")) IsNot Nothing AndAlso r("B/S") <> Market.Side(a("buysellindicator")) Then Continue For
+                    lobjRows.Add(r)
+                Next
+                Return Reply.List("", {"Activity"}.Concat(mobjActivityColumns.Select(Function(c) c.Item1)).ToList, lobjRows)
             End SyncLock
         End Function
 

@@ -167,6 +167,7 @@ Namespace TradingServer
         ''' <summary>Queues a broadcast message for every session of the user.</summary>
         Public Sub Notify(ByVal pstrUserId As String, ByVal pstrMessage As String)
             SyncLock Store.Tables
+                Reports.Record(pstrUserId, pstrMessage)
                 For Each lobjSession As Session In Sessions.Values
                     If lobjSession.UserId = pstrUserId Then lobjSession.Pending.Enqueue(pstrMessage)
                 Next

@@ -31,12 +31,13 @@ Public Class ReportsTests
                                              End Function, lstrMessage)
     End Function
 
-    ''' <summary>Places an order through the order servlet as the order entry sends it (exchange id, token, 1 buy / 2 sell).</summary>
-    Friend Shared Sub PlaceOrder(ByVal pstrExchange As String, ByVal pstrToken As String, ByVal pstrSide As String, ByVal pstrQty As String, ByVal pstrPrice As String)
+    ''' <summary>Places an order through the order servlet as the order entry sends it (exchange id, token, 1 buy / 2 sell); its order number.</summary>
+    Friend Shared Function PlaceOrder(ByVal pstrExchange As String, ByVal pstrToken As String, ByVal pstrSide As String, ByVal pstrQty As String, ByVal pstrPrice As String) As String
         Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
         Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {pstrExchange, pstrToken, pstrSide, pstrQty, pstrPrice, Nothing, Nothing}, False, Nothing, False, ""))
         Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
-    End Sub
+        Return lobjPlaced.getFieldByName(5, "OrderNo", 1)
+    End Function
 
     ''' <summary>
     ''' Runs pBody on a thread of its own; when it hasn't ended within the seconds given, the thread is aborted (its Finally
@@ -92,6 +93,19 @@ Public Class ReportsTests
                 Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListNetPosition_TradeWise", "RELIANCE")
                 ' B. Qty 7 at the ask, the day's net 7 carried forward, keyed token^exchange^market
                 Assert.Contains(lobjRows, Function(r) r.Contains("|RELIANCE|2885|1|Intra|0|0.00|0.00|7|2461.50|17230.50|0|") AndAlso r.Contains("|2885^2^1|"))
+            End Sub)
+    End Sub
+
+    ''' <summary>Activity Log, opened from the menu, lists the user's order events: the entry and the trade of a crossing order.</summary>
+    <Fact>
+    Public Sub ActivityLogListsTheOrderEvents()
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                Dim lstrOrderNo As String = PlaceOrder("2", "22", "2", "9", "1790")
+                OpenFromMenu(Of frmListActivityLog)(lfrmMain, "ActivityLog")
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListActivityLog", "|" & lstrOrderNo & "|")
+                Assert.Contains(lobjRows, Function(r) r.StartsWith("Trd.Conf.|NSE|") AndAlso r.Contains("|ACC|EQ|") AndAlso r.Contains("|" & lstrOrderNo & "|SELL|9|1794.80|"))
+                Assert.Contains(lobjRows, Function(r) r.StartsWith("Ord.Conf.|NSE|") AndAlso r.Contains("|" & lstrOrderNo & "|SELL|9|1790.00|"))
             End Sub)
     End Sub
 
