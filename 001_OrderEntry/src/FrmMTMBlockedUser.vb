@@ -73,6 +73,11 @@ Public Class FrmMTMBlockedUser
     End Function
 
     Public Sub RefreshForm(ByVal lstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's own.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshForm), lstrResult)
+            Exit Sub
+        End If
 
         Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
         Try
@@ -81,7 +86,7 @@ Public Class FrmMTMBlockedUser
 
             Dim RowCount As Integer
             ' Empty values in columns 5 to 7 are shown as "ALL" before the list is filled.
-            For RowCount = Constants.General.ROW_DATA_START + 2 To rec.records.Length
+            For RowCount = Constants.General.ROW_DATA_START + 2 To rec.records.Length - 1
                 If rec.getField(RowCount, 5) = "" Then
                     rec.setField(RowCount, 5, "ALL")
                 End If

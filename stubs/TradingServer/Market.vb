@@ -609,6 +609,8 @@ Namespace TradingServer
                 Case "listordertradesummary" : Return Reports.OrderTradeSummary(lobjParams, lobjSession)
                 Case "listtradenetposition" : Return Reports.TradeNetPosition(lobjParams, lobjSession)
                 Case "listactivitylog" : Return Reports.ActivityLog(lobjParams, lobjSession)
+                Case "listmtmblockusers" : Return Reports.MtmBlockedUsers(lobjParams, lobjSession)
+                Case "deletemtmtradingright" : Return Reports.Unblock(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -4,6 +4,9 @@
 ' with their executed and pending quantities and average trade price, a totals row last.
 ' ListActivitylog: the order and trade messages streamed to the users (Users.Notify records them), newest first, each with
 ' its activity and the fields the activity log reads from a streamed message.
+' ListMtmBlockUsers: the users blocked for their mark-to-market loss: a user whose positions' M2M loss has reached the limit of
+' a Mark To Market record of the user (AddMarkToMarket/EditMarkToMarket, kept by the store) is blocked when the list is asked
+' for; DeleteMtmTradingRight (TRRId, comma separated) unblocks, and the block is not made again for that record.
 ' ListTradeNetPosition: the positions (Books.NetPositionRows) under the trade-wise net position's names and keys, a totals row last.
 Imports System.Globalization
 
@@ -63,6 +66,9 @@ Namespace TradingServer
         ''' <summary>
         ''' ListActivitylog: the order and trade messages streamed to the users (Users.Notify records them), newest first, each with
 ' its activity and the fields the activity log reads from a streamed message.
+' ListMtmBlockUsers: the users blocked for their mark-to-market loss: a user whose positions' M2M loss has reached the limit of
+' a Mark To Market record of the user (AddMarkToMarket/EditMarkToMarket, kept by the store) is blocked when the list is asked
+' for; DeleteMtmTradingRight (TRRId, comma separated) unblocks, and the block is not made again for that record.
 ' ListTradeNetPosition: the positions of the users the request names (BackOfficeId), filtered by exchange, market,
         ''' token and symbol; as nothing is brought forward the day's net is the carried-forward position. Segment shows the
         ''' market and the identifiers are keyed as the screen keys a streamed trade (token^exchange^market, then segment,
@@ -144,6 +150,38 @@ Namespace TradingServer
                     lobjRows.Add(r)
                 Next
                 Return Reply.List("", {"Activity"}.Concat(mobjActivityColumns.Select(Function(c) c.Item1)).ToList, lobjRows)
+            End SyncLock
+        End Function
+
+        Public ReadOnly MtmBlockColumns As String() = {"Client", "Id", "Login Id", "Name", "MTM Limit", "Segment", "Exchange", "Market", "User Id", "M2M", "Blocked At"}
+
+        ''' <summary>ListMtmBlockUsers: blocks the users whose M2M loss reached their MTM limit (once a record), then lists the blocks not lifted.</summary>
+        Public Function MtmBlockedUsers(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjBlocks As Table = Store.GetTable("mtmblock")
+                For Each m As Dictionary(Of String, String) In Store.GetTable("marktomarket").Rows
+                    Dim lobjUser As Dictionary(Of String, String) = If(Books.FindUser(Books.Field(m, "BackofficeId")), Books.FindUser(Books.Field(m, "LoginId")))
+                    Dim ldecLimit As Decimal = Market.Dec(Books.Field(m, "MTMLimit"))
+                    If lobjUser Is Nothing OrElse ldecLimit <= 0 OrElse lobjBlocks.Rows.Exists(Function(b) b("MTMId") = m("Id")) Then Continue For
+                    Dim ldecM2M As Decimal = Books.NetPositionRows(lobjUser, lobjUser("Id")).Sum(Function(p) Market.Dec(p("M2M")))
+                    If -ldecM2M < ldecLimit Then Continue For
+                    lobjBlocks.Insert(New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
+                        {"MTMId", m("Id")}, {"Client", Books.Field(lobjUser, "BackOfficeId", "USBackOfficeId")}, {"Login Id", lobjUser("LoginId")}, {"Name", Books.Field(lobjUser, "Name")},
+                        {"MTM Limit", Market.Txt(ldecLimit)}, {"Exchange", Books.Field(m, "MTMExchange")}, {"Market", Books.Field(m, "MTMMarket")}, {"User Id", lobjUser("Id")},
+                        {"M2M", Market.Txt(ldecM2M)}, {"Blocked At", DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)}, {"Unblocked", "N"}})
+                Next
+                Return Reply.List("", MtmBlockColumns, lobjBlocks.Rows.FindAll(Function(b) b("Unblocked") = "N"))
+            End SyncLock
+        End Function
+
+        ''' <summary>DeleteMtmTradingRight: lifts the blocks whose ids TRRId gives (comma separated).</summary>
+        Public Function Unblock(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lobjIds() As String = If(pobjParams.Find({"trrid"}), "").Split(","c).Select(Function(i) i.Trim).ToArray
+                Dim lobjBlocks As List(Of Dictionary(Of String, String)) = Store.GetTable("mtmblock").Rows.FindAll(Function(b) lobjIds.Contains(b("Id")) AndAlso b("Unblocked") = "N")
+                If lobjBlocks.Count = 0 Then Return Reply.Fail("No blocked user selected")
+                lobjBlocks.ForEach(Sub(b) b("Unblocked") = "Y")
+                Return Reply.Ok(lobjBlocks.Count & " user(s) unblocked")
             End SyncLock
         End Function
 

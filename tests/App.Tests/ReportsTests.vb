@@ -109,4 +109,19 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>MTM User: a user whose M2M loss has reached the limit of the Mark To Market record the admin gave is listed as blocked.</summary>
+    <Fact>
+    Public Sub MtmUserListsTheUserBlockedForTheLoss()
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                ' As the Mark To Market editor sends a record of trader2; a buy at the ask and a sell at the bid lose the spread.
+                Assert.StartsWith("0|", modMDI.GetDataFromServer("AddMarkToMarket", {"LoginId", "BackofficeId", "ProfileId", "MTMLimit", Nothing, Nothing}, {"trader2", "CL0002", "", "25", Nothing, Nothing}, False, Nothing, False, ""))
+                PlaceOrder("2", "2885", "1", "100", "2470")
+                PlaceOrder("2", "2885", "2", "1", "2400")
+                OpenFromMenu(Of FrmMTMBlockedUser)(lfrmMain, "MTMUser")
+                ' Client, Id, Login Id, Name, MTM Limit, and a blank segment, exchange and market shown as ALL
+                Assert.Contains(BooksTests.ListedRows("FrmMTMBlockedUser", "trader2"), Function(r) r.StartsWith("CL0002|") AndAlso r.Contains("|trader2|Second Trader|25.00|ALL|ALL|ALL|3|-"))
+            End Sub)
+    End Sub
+
 End Class
