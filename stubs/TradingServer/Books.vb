@@ -63,7 +63,7 @@ Namespace TradingServer
         ''' <summary>
         ''' TransferInstitutionalPosition: the quantity of the client's (old back office id) bought or sold
         ''' position in the contract (exchange, market, symbol, series) leaves that client's trades and
-        ''' becomes a trade of the institutional client (back office id) at the price given.
+        ''' becomes a trade of the institutional client (back office id) at the price given, an institutional trade pending approval (Permission P).
         ''' </summary>
         Public Function TransferPosition(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
@@ -96,6 +96,7 @@ Namespace TradingServer
                 lobjTrade2("BackOfficeId") = Field(lobjTo, "BackOfficeId", "USBackOfficeId")
                 lobjTrade2("TradeTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                 lobjTrade2("TradeToDelivery") = "N"
+                lobjTrade2("Permission") = "P"
                 Store.GetTable("trade").Insert(lobjTrade2)
                 Users.Notify(lobjTo("Id"), Market.TradeMessage(lobjTrade2))
                 Return Reply.List("Position transferred", Market.TradeColumns, {lobjTrade2})

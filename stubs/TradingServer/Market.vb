@@ -611,6 +611,8 @@ Namespace TradingServer
                 Case "listactivitylog" : Return Reports.ActivityLog(lobjParams, lobjSession)
                 Case "listmtmblockusers" : Return Reports.MtmBlockedUsers(lobjParams, lobjSession)
                 Case "deletemtmtradingright" : Return Reports.Unblock(lobjParams)
+                Case "listinstitutionaltrade" : Return Reports.InstitutionalTrades(lobjParams, lobjSession)
+                Case "insttradesapprej" : Return Reports.ApproveInstitutionalTrades(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -7,6 +7,9 @@
 ' ListMtmBlockUsers: the users blocked for their mark-to-market loss: a user whose positions' M2M loss has reached the limit of
 ' a Mark To Market record of the user (AddMarkToMarket/EditMarkToMarket, kept by the store) is blocked when the list is asked
 ' for; DeleteMtmTradingRight (TRRId, comma separated) unblocks, and the block is not made again for that record.
+' ListInstitutionalTrade: the institutional trades (those TransferInstitutionalPosition made, with their Permission: P pending
+' approval, A approved, R rejected) under the trade book's columns, a totals row last; InstTrades_AppRej approves (ActionType A)
+' or rejects (R, with its RejectionId) the pending ones TRId names (comma separated).
 ' ListTradeNetPosition: the positions (Books.NetPositionRows) under the trade-wise net position's names and keys, a totals row last.
 Imports System.Globalization
 
@@ -69,6 +72,9 @@ Namespace TradingServer
 ' ListMtmBlockUsers: the users blocked for their mark-to-market loss: a user whose positions' M2M loss has reached the limit of
 ' a Mark To Market record of the user (AddMarkToMarket/EditMarkToMarket, kept by the store) is blocked when the list is asked
 ' for; DeleteMtmTradingRight (TRRId, comma separated) unblocks, and the block is not made again for that record.
+' ListInstitutionalTrade: the institutional trades (those TransferInstitutionalPosition made, with their Permission: P pending
+' approval, A approved, R rejected) under the trade book's columns, a totals row last; InstTrades_AppRej approves (ActionType A)
+' or rejects (R, with its RejectionId) the pending ones TRId names (comma separated).
 ' ListTradeNetPosition: the positions of the users the request names (BackOfficeId), filtered by exchange, market,
         ''' token and symbol; as nothing is brought forward the day's net is the carried-forward position. Segment shows the
         ''' market and the identifiers are keyed as the screen keys a streamed trade (token^exchange^market, then segment,
@@ -182,6 +188,33 @@ Namespace TradingServer
                 If lobjBlocks.Count = 0 Then Return Reply.Fail("No blocked user selected")
                 lobjBlocks.ForEach(Sub(b) b("Unblocked") = "Y")
                 Return Reply.Ok(lobjBlocks.Count & " user(s) unblocked")
+            End SyncLock
+        End Function
+
+        ''' <summary>ListInstitutionalTrade: the institutional trades of the users the request names (Account), with the PERMISSION asked for (blank: all), newest first.</summary>
+        Public Function InstitutionalTrades(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lstrPermission As String = If(pobjParams.Find({"permission"}), "").Trim
+                Dim lobjTrades As List(Of Dictionary(Of String, String)) = OfAccount(Store.GetTable("trade").Rows.FindAll(Function(t) t.ContainsKey("Permission") AndAlso
+                    (lstrPermission = "" OrElse t("Permission") = lstrPermission) AndAlso Market.InSearch(t, pobjParams)), pobjParams.Find({"account"}), pobjSession)
+                lobjTrades.Reverse()
+                Return WithTotalsRow(Market.TradeBookColumns, lobjTrades.ConvertAll(AddressOf Market.BookRow), "Qty", "Value")
+            End SyncLock
+        End Function
+
+        ''' <summary>InstTrades_AppRej: the pending institutional trades TRId names take the ActionType's permission (A approved, R rejected with the reason's RejectionId).</summary>
+        Public Function ApproveInstitutionalTrades(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lstrAction As String = If(pobjParams.Find({"actiontype"}), "").Trim.ToUpper
+                If lstrAction <> "A" AndAlso lstrAction <> "R" Then Return Reply.Fail("Unknown action " & lstrAction)
+                Dim lobjIds() As String = If(pobjParams.Find({"trid"}), "").Split(","c).Select(Function(i) i.Trim).ToArray
+                Dim lobjTrades As List(Of Dictionary(Of String, String)) = Store.GetTable("trade").Rows.FindAll(Function(t) lobjIds.Contains(t("Id")) AndAlso Books.Field(t, "Permission") = "P")
+                If lobjTrades.Count = 0 Then Return Reply.Fail("No pending institutional trade selected")
+                For Each t As Dictionary(Of String, String) In lobjTrades
+                    t("Permission") = lstrAction
+                    If lstrAction = "R" Then t("RejectionId") = If(pobjParams.Find({"rejectionid"}), "")
+                Next
+                Return Reply.Ok(lobjTrades.Count & " trade(s) " & If(lstrAction = "A", "approved", "rejected"))
             End SyncLock
         End Function
 

@@ -124,4 +124,31 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Institutional Trade Approval: a client's bought position transferred to an institutional client is listed, pending
+    ''' approval, under the institutional client; approved, it is listed as approved.
+    ''' </summary>
+    <Fact>
+    Public Sub InstitutionalTradeApprovalListsTheTransferredTrade()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        PlaceOrder("2", "22", "1", "2", "1800")
+        ' As the transfer screen sends it: trader1's (CL0001) bought ACC to CL0002 at 1801.
+        Assert.StartsWith("0|", modMDI.GetDataFromServer("TransferInstitutionalPosition", {"TROldUSBackOfficeId", "TRUSBackOfficeId", "TRBuySellIndicator", "TRExchange", "TRMarket", "TRSymbol", "TRSeries", "TRVolume", "TRPrice", Nothing, Nothing},
+                                                         {"CL0001", "CL0002", "1", "2", "1", "ACC", "EQ", "2", "1801", Nothing, Nothing}, False, Nothing, False, ""))
+        WithMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                Dim lfrmTrades As frmInstitutionalClients = OpenFromMenu(Of frmInstitutionalClients)(lfrmMain, "CheckedforClicked")
+                lfrmTrades.cmdFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|ACC|EQ|") AndAlso r.Contains("|BUY|2|1801.00|3602.00|") AndAlso r.Contains("|CL0002|trader2|"))
+                ' Approved, it leaves the pending list for the approved one.
+                lfrmTrades.ctlInheritedList.Items(0).Checked = True
+                lfrmTrades.btnAllowTrade.PerformClick()
+                lfrmTrades.cboPermission.SelectedItem = "Approved"
+                lfrmTrades.ctlInheritedList.Items.Clear()
+                lfrmTrades.cmdFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|BUY|2|1801.00|3602.00|"))
+            End Sub)
+    End Sub
+
 End Class
