@@ -640,6 +640,11 @@ Namespace TradingServer
                 Case "downloadtouchline" : Return MarketWatches.TouchLine(lobjParams, lobjSession)
                 Case "getoddlotquery" : Return OrderEntries.OddLotQuery(lobjParams)
                 Case "viewoddlotquery" : Return OrderEntries.ViewOddLot(lobjParams)
+                Case "listactivitylog" : Return Reports.ActivityLog(lobjParams, lobjSession)
+                Case "listmtmblockusers" : Return Reports.MtmBlockedUsers(lobjParams, lobjSession)
+                Case "deletemtmtradingright" : Return Reports.Unblock(lobjParams)
+                Case "listinstitutionaltrade" : Return Reports.InstitutionalTrades(lobjParams, lobjSession)
+                Case "insttradesapprej" : Return Reports.ApproveInstitutionalTrades(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -31,12 +31,13 @@ Public Class ReportsTests
                                              End Function, lstrMessage)
     End Function
 
-    ''' <summary>Places an order through the order servlet as the order entry sends it (exchange id, token, 1 buy / 2 sell).</summary>
-    Friend Shared Sub PlaceOrder(ByVal pstrExchange As String, ByVal pstrToken As String, ByVal pstrSide As String, ByVal pstrQty As String, ByVal pstrPrice As String)
+    ''' <summary>Places an order through the order servlet as the order entry sends it (exchange id, token, 1 buy / 2 sell); its order number.</summary>
+    Friend Shared Function PlaceOrder(ByVal pstrExchange As String, ByVal pstrToken As String, ByVal pstrSide As String, ByVal pstrQty As String, ByVal pstrPrice As String) As String
         Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
         Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {pstrExchange, pstrToken, pstrSide, pstrQty, pstrPrice, Nothing, Nothing}, False, Nothing, False, ""))
         Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
-    End Sub
+        Return lobjPlaced.getFieldByName(5, "OrderNo", 1)
+    End Function
 
     ''' <summary>
     ''' Runs pBody on a thread of its own; when it hasn't ended within the seconds given, the thread is aborted (its Finally
@@ -92,6 +93,61 @@ Public Class ReportsTests
                 Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListNetPosition_TradeWise", "RELIANCE")
                 ' B. Qty 7 at the ask, the day's net 7 carried forward, keyed token^exchange^market
                 Assert.Contains(lobjRows, Function(r) r.Contains("|RELIANCE|2885|1|Intra|0|0.00|0.00|7|2461.50|17230.50|0|") AndAlso r.Contains("|2885^2^1|"))
+            End Sub)
+    End Sub
+
+    ''' <summary>Activity Log, opened from the menu, lists the user's order events: the entry and the trade of a crossing order.</summary>
+    <Fact>
+    Public Sub ActivityLogListsTheOrderEvents()
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                Dim lstrOrderNo As String = PlaceOrder("2", "22", "2", "9", "1790")
+                OpenFromMenu(Of frmListActivityLog)(lfrmMain, "ActivityLog")
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListActivityLog", "|" & lstrOrderNo & "|")
+                Assert.Contains(lobjRows, Function(r) r.StartsWith("Trd.Conf.|NSE|") AndAlso r.Contains("|ACC|EQ|") AndAlso r.Contains("|" & lstrOrderNo & "|SELL|9|1794.80|"))
+                Assert.Contains(lobjRows, Function(r) r.StartsWith("Ord.Conf.|NSE|") AndAlso r.Contains("|" & lstrOrderNo & "|SELL|9|1790.00|"))
+            End Sub)
+    End Sub
+
+    ''' <summary>MTM User: a user whose M2M loss has reached the limit of the Mark To Market record the admin gave is listed as blocked.</summary>
+    <Fact>
+    Public Sub MtmUserListsTheUserBlockedForTheLoss()
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                ' As the Mark To Market editor sends a record of trader2; a buy at the ask and a sell at the bid lose the spread.
+                Assert.StartsWith("0|", modMDI.GetDataFromServer("AddMarkToMarket", {"LoginId", "BackofficeId", "ProfileId", "MTMLimit", Nothing, Nothing}, {"trader2", "CL0002", "", "25", Nothing, Nothing}, False, Nothing, False, ""))
+                PlaceOrder("2", "2885", "1", "100", "2470")
+                PlaceOrder("2", "2885", "2", "1", "2400")
+                OpenFromMenu(Of FrmMTMBlockedUser)(lfrmMain, "MTMUser")
+                ' Client, Id, Login Id, Name, MTM Limit, and a blank segment, exchange and market shown as ALL
+                Assert.Contains(BooksTests.ListedRows("FrmMTMBlockedUser", "trader2"), Function(r) r.StartsWith("CL0002|") AndAlso r.Contains("|trader2|Second Trader|25.00|ALL|ALL|ALL|3|-"))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Institutional Trade Approval: a client's bought position transferred to an institutional client is listed, pending
+    ''' approval, under the institutional client; approved, it is listed as approved.
+    ''' </summary>
+    <Fact>
+    Public Sub InstitutionalTradeApprovalListsTheTransferredTrade()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        PlaceOrder("2", "22", "1", "2", "1800")
+        ' As the transfer screen sends it: trader1's (CL0001) bought ACC to CL0002 at 1801.
+        Assert.StartsWith("0|", modMDI.GetDataFromServer("TransferInstitutionalPosition", {"TROldUSBackOfficeId", "TRUSBackOfficeId", "TRBuySellIndicator", "TRExchange", "TRMarket", "TRSymbol", "TRSeries", "TRVolume", "TRPrice", Nothing, Nothing},
+                                                         {"CL0001", "CL0002", "1", "2", "1", "ACC", "EQ", "2", "1801", Nothing, Nothing}, False, Nothing, False, ""))
+        WithMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                Dim lfrmTrades As frmInstitutionalClients = OpenFromMenu(Of frmInstitutionalClients)(lfrmMain, "CheckedforClicked")
+                lfrmTrades.cmdFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|ACC|EQ|") AndAlso r.Contains("|BUY|2|1801.00|3602.00|") AndAlso r.Contains("|CL0002|trader2|"))
+                ' Approved, it leaves the pending list for the approved one.
+                lfrmTrades.ctlInheritedList.Items(0).Checked = True
+                lfrmTrades.btnAllowTrade.PerformClick()
+                lfrmTrades.cboPermission.SelectedItem = "Approved"
+                lfrmTrades.ctlInheritedList.Items.Clear()
+                lfrmTrades.cmdFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|BUY|2|1801.00|3602.00|"))
             End Sub)
     End Sub
 
