@@ -523,6 +523,8 @@ Public Class clsFTP
                         Read = ZipStream.Read(Buffer, 0, Buffer.Length)
                         fsOut.Write(Buffer, 0, Read)
                     Loop Until Read <= 0
+                    ' Each entry's file is closed when written, so a database just unzipped can be opened and copied at once.
+                    fsOut.Close()
                     objZipEntry = ZipStream.GetNextEntry()
                 Catch ex As Exception
                     RaiseEvent DownloadRunning(False, True)

@@ -484,6 +484,8 @@ Public Class frmDeltaDownload
                             Exit Do
                         End If
                     Loop
+                    ' Each entry's file is closed when written, so a database just unzipped can be opened and copied at once.
+                    lobjWriteFileStream.Close()
                     lstrEntry = lobjZipInputStream.GetNextEntry
                 Catch ex As Exception
                     Infrastructure.Logger.WriteLog("Error while Unzipping the file " & lstrEntry.Name)
