@@ -255,11 +255,10 @@ Public Class frmListFormula
                 mobjFrmFormulaEvaluator.FormulaCollection = larrFormulaColl
             End If
             mobjFrmFormulaEvaluator.dctFormulaColl = dctFormula
+            ' A new formula is the listed back-office id's.
+            mobjFrmFormulaEvaluator.BackOfficeId = ctlBackOfficeId.SubUserBackOfficeId
 
-            mobjFrmFormulaEvaluator.ShowDialog()
-
-            AddHandler mobjFrmFormulaEvaluator.SaveLocal, AddressOf SaveTolocal
-            AddHandler mobjFrmFormulaEvaluator.Cancel, AddressOf Cancel
+            ShowFormulaBuilder()
         Catch ex As Exception
             MyMessage.Show(ex.Message, gstrMyTitle, Text, CustomDialogIcons.ERROR_ICON)
         End Try
@@ -286,9 +285,7 @@ Public Class frmListFormula
                 End If
                 mobjFrmFormulaEvaluator.dctFormulaColl = dctFormula
 
-                mobjFrmFormulaEvaluator.ShowDialog()
-                AddHandler mobjFrmFormulaEvaluator.SaveLocal, AddressOf SaveTolocal
-                AddHandler mobjFrmFormulaEvaluator.Cancel, AddressOf Cancel
+                ShowFormulaBuilder()
             Else
                 MyMessage.Show("Please select a Row to Edit", gstrMyTitle, Text, CustomDialogIcons.INFORMATION_ICON)
             End If
@@ -297,11 +294,26 @@ Public Class frmListFormula
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The builder, its save and cancel handled while it is open: a local save stores the formula, a save on
+    ''' the server or a cancel lists afresh.
+    ''' </summary>
+    Private Sub ShowFormulaBuilder()
+        AddHandler mobjFrmFormulaEvaluator.SaveLocal, AddressOf SaveTolocal
+        AddHandler mobjFrmFormulaEvaluator.Save, AddressOf Saved
+        AddHandler mobjFrmFormulaEvaluator.Cancel, AddressOf Cancel
+        mobjFrmFormulaEvaluator.ShowDialog()
+    End Sub
+
+    Private Sub Saved(ByVal pobjFormulaData As FormulaData)
+        RefreshList()
+    End Sub
+
     Public Sub RefreshList()
         ' The form may have been hidden by the Closing handler, so it is made visible before
-        ' reloading.
+        ' reloading. The list is asked for directly, as the button's click does nothing while the builder is open.
         Me.Visible = True
-        cmdFind.PerformClick()
+        cmdFind_Click(cmdFind, EventArgs.Empty)
     End Sub
 
 

@@ -606,6 +606,9 @@ Namespace TradingServer
                 Case "deletearbitragemarketwatchtokens" : Return MarketWatches.DeleteTokens(lobjParams)
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
+                Case "addformula" : Return Formulas.Add(lobjParams)
+                Case "listformula" : Return Formulas.List(lobjParams)
+                Case "deleteformula" : Return Formulas.Delete(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -17,6 +17,8 @@ Public Class MarketDataTests
         mblnKeyMapCopied = Not IO.File.Exists(lstrTemplate)
         If mblnKeyMapCopied Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "KeyMap2.db"), lstrTemplate)
         Assert.True(StartTests.LoginAs("trader1", "trade123", pstrMessage), pstrMessage)
+        ' The program's start hands the connection to the shared server path (ReadSettingsInGlobalVars), which the builder's save takes.
+        modMDI.GetNewDataForStocksObject()
         modMDI.gfrmMDIMain = New frmMDI
         Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
         StartTests.RunAnsweringDialog(Function()
@@ -60,14 +62,47 @@ Public Class MarketDataTests
         Try
             Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
             CType(GetType(frmListMarketWatch).GetProperty("tbMarketwatch", NON_PUBLIC).GetValue(lfrmList), TabControl).SelectedIndex = 1
+            Dim lbtnTopGainers As Button = CType(GetType(frmListMarketWatch).GetProperty("btnTopGainers", NON_PUBLIC).GetValue(lfrmList), Button)
+            Assert.True(StartTests.WaitFor(Function() lbtnTopGainers.CanSelect, 5000))
             StartTests.RunAnsweringDialog(Function()
-                                              CType(GetType(frmListMarketWatch).GetProperty("btnTopGainers", NON_PUBLIC).GetValue(lfrmList), Button).PerformClick()
+                                              lbtnTopGainers.PerformClick()
                                               Return True
                                           End Function, lstrMessage)
             Dim lfrmWatch As frmMultiLegMW = Application.OpenForms.OfType(Of frmMultiLegMW).FirstOrDefault
             Assert.True(lfrmWatch IsNot Nothing, lstrMessage)
             ' Masters' id ^ exchange ^ market: RELIANCE (2) and ACC (1) on NSE (2), the NIFTY future (4).
             Assert.Equal("2^2^1~1^2^1~4^2^2", lfrmWatch.GetAllSecurities)
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' File > Market Watch Formula, Add: the builder, given the list's back-office id, saves the formula, and the
+    ''' list shows it under that id.
+    ''' </summary>
+    <Fact>
+    Public Sub AddedFormulaIsListed()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "ListFormula")
+        Try
+            Dim lfrmList As frmListFormula = Application.OpenForms.OfType(Of frmListFormula).First
+            Dim lobjTimer As New Timer With {.Interval = 100}
+            AddHandler lobjTimer.Tick, Sub()
+                                           Dim lfrmBuilder As MultiLegMW.frmFormulaBuilder = Application.OpenForms.OfType(Of MultiLegMW.frmFormulaBuilder).FirstOrDefault
+                                           If lfrmBuilder Is Nothing OrElse Not lfrmBuilder.Visible OrElse lfrmBuilder.FormulaName <> "" Then Return
+                                           lfrmBuilder.FormulaName = "DOUBLE"
+                                           lfrmBuilder.Formula = "0.LastTradePrice * 2"
+                                           CType(GetType(MultiLegMW.frmFormulaBuilder).GetProperty("btnSave", NON_PUBLIC).GetValue(lfrmBuilder), Button).PerformClick()
+                                       End Sub
+            lobjTimer.Start()
+            StartTests.RunAnsweringDialog(Function()
+                                              CType(GetType(frmListFormula).GetProperty("cmdAdd", NON_PUBLIC).GetValue(lfrmList), Button).PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            lobjTimer.Dispose()
+            Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListFormula", "DOUBLE")
+            Assert.True(lobjRows.Exists(Function(r) r.Contains("|DOUBLE|0.LastTradePrice * 2|") AndAlso r.EndsWith("|CL0001")), lstrMessage & String.Join(vbLf, lobjRows))
         Finally
             CloseMain(lfrmMain)
         End Try
