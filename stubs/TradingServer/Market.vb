@@ -645,6 +645,9 @@ Namespace TradingServer
                 Case "deletemtmtradingright" : Return Reports.Unblock(lobjParams)
                 Case "listinstitutionaltrade" : Return Reports.InstitutionalTrades(lobjParams, lobjSession)
                 Case "insttradesapprej" : Return Reports.ApproveInstitutionalTrades(lobjParams)
+                Case "addformula" : Return Formulas.Add(lobjParams)
+                Case "listformula" : Return Formulas.List(lobjParams)
+                Case "deleteformula" : Return Formulas.Delete(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
