@@ -35,7 +35,7 @@ Public Class frmOFS
                 Exit Sub
             End If
             lintExchangeId = CInt(gobjUtilityEMS.GetExchangeId(cboExchange.Text))
-            lobjSecurity = TryCast(gobjUtilityScript.GetScript(lintExchangeId, CInt(General.SELRANEX_EQUITY_VALUE), txtSymbol.Text.Trim.ToUpper, txtSeries.Text.Trim.ToUpper), Utilities.SecurityBase)
+            lobjSecurity = TryCast(gobjUtilityScript.GetScript(lintExchangeId, CInt(General.SELRANEX_OFS_VALUE), txtSymbol.Text.Trim.ToUpper, txtSeries.Text.Trim.ToUpper), Utilities.SecurityBase)
             If lobjSecurity Is Nothing Then
                 MyMessage.Show("Not a valid Security.", gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
                 Exit Sub

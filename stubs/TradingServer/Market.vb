@@ -115,6 +115,9 @@ Namespace TradingServer
             ' A cash order names the security's own id as its token and the exchange's token beside it.
             If lobjContract Is Nothing Then lobjContract = FindContract(pobjParams.Find({"destination"}), pobjParams.Find({If(pobjParams.Find({"destination"}) = "1", "bsetoken", "nsetoken")}))
             If lobjContract Is Nothing Then Return Reply.Fail("Contract not found")
+            ' A bid in another market of the security (OEMarket 7: its offer for sale) goes to that market's contract of the symbol.
+            Dim lstrMarket As String = pobjParams.Find({"oemarket"})
+            If lstrMarket IsNot Nothing AndAlso lstrMarket <> lobjContract.MarketId Then lobjContract = If(Contracts.Find(Function(c) c.ExchangeId = lobjContract.ExchangeId AndAlso c.Symbol = lobjContract.Symbol AndAlso c.MarketId = lstrMarket), lobjContract)
             Dim lstrSide As String = Side(pobjParams.Find({"buysell", "buyorsell", "side", "bs"}))
             If lstrSide Is Nothing Then Return Reply.Fail("Buy/Sell is missing")
             Dim llngQty As Long = CLng(Dec(pobjParams.Find({"quantity", "qty", "volume", "totalquantity"}, {"disclosed", "min", "filled", "pending", "remaining"})))

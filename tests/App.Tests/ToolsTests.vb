@@ -158,4 +158,33 @@ Public Class ToolsTests
         Assert.Equal({Constants.General.EX_NSE, Constants.General.EX_ZALVITRO}, lobjTicked.Skip(1))
     End Sub
 
+    ''' <summary>File > OFS places a bid on an equity in its exchange's offer for sale; a symbol the masters don't hold is refused.</summary>
+    <Fact>
+    Public Sub OfsBidIsPlacedInTheOfferForSaleMarket()
+        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
+        Try
+            modMDI.gstrTransactionPwd = "trade123"
+            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "OFS").PerformClick()
+            Dim lfrmOFS As frmOFS = Application.OpenForms.OfType(Of frmOFS).Single()
+            lfrmOFS.cboExchange.Text = Constants.General.EX_NSE
+            lfrmOFS.txtQuantity.Text = "10"
+            lfrmOFS.txtPrice.Text = "1795"
+            Dim lstrMessage As String = Nothing
+            For Each lstrSymbol As String In {"ACX", "ACC"}
+                lfrmOFS.txtSymbol.Text = lstrSymbol
+                StartTests.RunAnsweringDialog(Function()
+                                                  lfrmOFS.btnPlaceBid.PerformClick()
+                                                  Return True
+                                              End Function, lstrMessage)
+                If lstrSymbol = "ACX" Then Assert.Contains("Not a valid Security.", lstrMessage)
+            Next
+            Assert.DoesNotContain("Symbol not found", lstrMessage)
+            Dim lstrNames() As String = {Constants.SearchConstants.PARAMUSERID, Constants.OrderConstants.PARAMORDERSOURCE, Constants.OrderConstants.PARAMORDERMARKET, Nothing, Nothing}
+            Assert.True(StartTests.WaitFor(Function() modMDI.GetDataFromServer("DownloadOrderFile", lstrNames, {"", Constants.General.EX_NSE_VALUE, Constants.General.SELRANEX_OFS_VALUE, Nothing, Nothing}, False, Nothing, False, "").Contains(",NSE,OFS,9022,ACC,EQ,,,0,,BUY,10,1795.00,"), 10000), lstrMessage)
+            lfrmOFS.Close()
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class

@@ -619,9 +619,9 @@ Namespace UtilitiesHelper
                     ByVal pstrSeries As String) _
                     As IScript
 
-            ' Only equity on ZALVITRO, NSE or exchange 0 is served; any other combination returns
-            ' Nothing.
-            If (pintMarketId = SELRANEX_EQUITY_VALUE) Then
+            ' Only equity (and the offer for sale of an equity, OFS) on ZALVITRO, NSE or exchange 0
+            ' is served; any other combination returns Nothing.
+            If (pintMarketId = SELRANEX_EQUITY_VALUE OrElse pintMarketId = SELRANEX_OFS_VALUE) Then
                 If (pintExchangeId = EX_ZALVITRO_VALUE OrElse _
                         pintExchangeId = EX_NSE_VALUE OrElse _
                         (pintExchangeId = 0)) Then
