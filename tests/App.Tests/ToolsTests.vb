@@ -187,4 +187,24 @@ Public Class ToolsTests
         End Try
     End Sub
 
+    ''' <summary>Help > Socket Messages lists the messages the broadcast socket brought under their codes' names and columns (the shipped code and column files).</summary>
+    <Fact>
+    Public Sub SocketMessagesListUnderTheirCodesNames()
+        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
+        Try
+            Assert.True(StartTests.WaitFor(Function() SocketConnection.SocketMessagesCollection.ReadArrivedMessages().ContainsKey(74) AndAlso CInt(SocketConnection.SocketMessagesCollection.ReadArrivedMessages()(74)) > 1, 15000))
+            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "SocketMessages").PerformClick()
+            Dim lfrmMessages As frmSocketMessages = Application.OpenForms.OfType(Of frmSocketMessages).Single()
+            lfrmMessages.btnGetKeys.PerformClick()
+            Dim lobjTime As TabPage = AdminTests.AllControls(lfrmMessages.pnlTabs).OfType(Of TabPage).Single(Function(p) p.Name = "tpg74")
+            Assert.Equal("Time", lobjTime.Text)
+            Dim lobjList As ListView = lobjTime.Controls.OfType(Of ListView).Single()
+            Assert.Equal({"Message Code", "Time", "Source", "Market"}, lobjList.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text))
+            Assert.NotEmpty(lobjList.Items)
+            lfrmMessages.Close()
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
