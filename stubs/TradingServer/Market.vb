@@ -118,6 +118,9 @@ Namespace TradingServer
             Dim lobjAuction() As String = Auctions.Find(pobjParams.Find({"auid"}))
             If lobjContract Is Nothing AndAlso lobjAuction IsNot Nothing Then lobjContract = FindContract(lobjAuction(0).Trim, lobjAuction(2).Trim)
             If lobjContract Is Nothing Then Return Reply.Fail("Contract not found")
+            ' A bid in another market of the security (OEMarket 7: its offer for sale) goes to that market's contract of the symbol.
+            Dim lstrMarket As String = pobjParams.Find({"oemarket"})
+            If lstrMarket IsNot Nothing AndAlso lstrMarket <> lobjContract.MarketId Then lobjContract = If(Contracts.Find(Function(c) c.ExchangeId = lobjContract.ExchangeId AndAlso c.Symbol = lobjContract.Symbol AndAlso c.MarketId = lstrMarket), lobjContract)
             Dim lstrSide As String = If(lobjAuction IsNot Nothing, "SELL", Side(pobjParams.Find({"buysell", "buyorsell", "side", "bs"})))
             If lstrSide Is Nothing Then Return Reply.Fail("Buy/Sell is missing")
             Dim llngQty As Long = CLng(Dec(pobjParams.Find({"quantity", "qty", "volume", "totalquantity"}, {"disclosed", "min", "filled", "pending", "remaining"})))
