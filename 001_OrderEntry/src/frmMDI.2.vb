@@ -50,24 +50,26 @@ Partial Public Class frmMDI
     End Sub
 
     ''' <summary>
-    ''' Exports the active screen to Excel or Word: its lists through the export part's dialog, a
-    ''' market watch through its own Excel export.
+    ''' Exports the screen in front to Excel or Word: its lists through the export part's dialog, a
+    ''' market watch through its own Excel export. The pop-up screens (the books) float over the
+    ''' main window's screens, so the one last activated (gstrActivePopupWin), else the latest one
+    ''' showing a list, comes before the active screen. Lists the screen hides are left out.
     ''' </summary>
     Private Sub ExportActiveScreen()
-        If Me.ActiveMdiChild IsNot Nothing AndAlso Me.ActiveMdiChild Is gfrmActiveMarketWatch Then
-            gfrmActiveMarketWatch.mntExportAsCSVViewOnly.PerformClick()
-            Return
-        End If
-        ' The active screen, else the latest screen of its own that shows a list.
         Dim lobjScreens As New List(Of Form)(Me.OwnedForms)
         lobjScreens.Reverse()
-        If Me.ActiveMdiChild IsNot Nothing Then lobjScreens.Insert(0, Me.ActiveMdiChild)
+        If gstrActivePopupWin <> "" AndAlso TypeOf gfrmPopupWinColl(gstrActivePopupWin) Is Form Then lobjScreens.Insert(0, CType(gfrmPopupWinColl(gstrActivePopupWin), Form))
+        If Me.ActiveMdiChild IsNot Nothing Then lobjScreens.Add(Me.ActiveMdiChild)
         Dim lobjLists As New List(Of Control)
         Dim lfrmScreen As Form = lobjScreens.Find(Function(f)
                                                       lobjLists.Clear()
                                                       FindLists(f, lobjLists)
                                                       Return f.Visible AndAlso lobjLists.Count > 0
                                                   End Function)
+        If lfrmScreen Is Nothing AndAlso Me.ActiveMdiChild IsNot Nothing AndAlso Me.ActiveMdiChild Is gfrmActiveMarketWatch Then
+            gfrmActiveMarketWatch.mntExportAsCSVViewOnly.PerformClick()
+            Return
+        End If
         If lfrmScreen Is Nothing Then
             MyMessage.Show("Please open a screen with a list first.", gstrMyTitle, "Export To Excel", CustomDialogIcons.Information)
             Return
@@ -83,7 +85,11 @@ Partial Public Class frmMDI
 
     Private Sub FindLists(ByVal pobjParent As Control, ByVal pobjLists As List(Of Control))
         For Each lobjControl As Control In pobjParent.Controls
-            If TypeOf lobjControl Is InheritedList.InheritedList Then pobjLists.Add(lobjControl) Else FindLists(lobjControl, pobjLists)
+            If TypeOf lobjControl Is InheritedList.InheritedList OrElse TypeOf lobjControl Is InheritedList.InheritedVirtualListfast Then
+                If lobjControl.Visible Then pobjLists.Add(lobjControl)
+            Else
+                FindLists(lobjControl, pobjLists)
+            End If
         Next
     End Sub
 

@@ -210,7 +210,7 @@ Public Class frmExport
         '   Date Created   : 01-Dec-06
         ' ###############################################################################
         Try
-            Dim lvoLvwObj As InheritedList.InheritedList = CType(pobjLvwCtl, InheritedList.InheritedList)
+            Dim lvoLvwObj As ListView = CType(pobjLvwCtl, ListView)
             ' These counts are Int16. A list with more than 32767 items overflows here, and the
             ' export is reported as failed.
             Dim RowCount, ColumnCount, i As Int16
@@ -254,7 +254,7 @@ Public Class frmExport
         '   Date Created   : 01-Dec-06
         ' ###############################################################################
         Try
-            Dim lvoLvwObj As InheritedList.InheritedList = CType(pobjLvwCtl, InheritedList.InheritedList)
+            Dim lvoLvwObj As ListView = CType(pobjLvwCtl, ListView)
             Dim RowCount, ColumnCount, RowIndex As Int16, ColVal As String
             Dim i, j As Int16
             RowCount = lvoLvwObj.Items.Count
@@ -407,7 +407,7 @@ Public Class frmExport
         '   Date Created   : 01-Dec-06
         ' ###############################################################################
         Try
-            Dim lvoLvwObj As InheritedList.InheritedList = CType(pobjLvwCtl, InheritedList.InheritedList)
+            Dim lvoLvwObj As ListView = CType(pobjLvwCtl, ListView)
             Dim ColumnsCount As Int32 = 0
             ColumnsCount = lvoLvwObj.Columns.Count
             Dim RowsCount As Int32 = 0
@@ -508,7 +508,7 @@ ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
             ' The list whose ControlIndex is 1 is exported first. Otherwise ListViewCtl2 goes
             ' first, which is also the case when ListViewCtl1 is Nothing. A Nothing second list
             ' gives a single-list export.
-            If Not ListViewCtl1 Is Nothing AndAlso CType(ListViewCtl1, InheritedList.InheritedList).ControlIndex = 1 Then
+            If Not ListViewCtl1 Is Nothing AndAlso CObj(ListViewCtl1).ControlIndex = 1 Then
                 mlobjLvw1 = ListViewCtl1
                 mlobjLvw2 = ListViewCtl2
             Else
@@ -516,13 +516,13 @@ ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
                 mlobjLvw2 = ListViewCtl1
             End If
             If mlobjLvw1 IsNot Nothing Then
-                mstrLvw1Title = CType(mlobjLvw1, InheritedList.InheritedList).Title
+                mstrLvw1Title = CObj(mlobjLvw1).Title
                 ' A blank list title falls back to FormName.
                 If mstrLvw1Title.Trim = "" Then mstrLvw1Title = FormName
             End If
 
             If mlobjLvw2 IsNot Nothing Then
-                mstrLvw2Title = CType(mlobjLvw2, InheritedList.InheritedList).Title
+                mstrLvw2Title = CObj(mlobjLvw2).Title
                 If mstrLvw2Title.Trim = "" Then mstrLvw2Title = FormName
             End If
         Catch ex As Exception
