@@ -221,6 +221,11 @@ Public Class MonoCallsTests
                                Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
                                modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "22", "1", "7", "1700", Nothing, Nothing})
                                OpenWatch(lfrmMain, lstrMessage)
+                               ' The books an earlier test's main window kept (one process holds one main window) are let go.
+                               For Each lfrmOld As Form In modMDI.gfrmPopupWinColl.Values.OfType(Of Form).ToList
+                                   lfrmOld.Dispose()
+                               Next
+                               modMDI.gfrmPopupWinColl.Clear()
                                ClickMenu(lfrmMain, "MyOrderBook", lstrMessage)
                                Assert.NotEmpty(BooksTests.ListedRows("frmListOrders", "ACC"))
                                Dim lobjExporter As New Timer With {.Interval = 100}
