@@ -65,8 +65,10 @@ Public Class frm6A_7A
         End Try
     End Sub
 
+    ''' <summary>Lists the deals added, as the server's List6A7AOrder (beside Add6A7AOrder) gives them.</summary>
     Private Sub btnRefresh_Click(sender As Object, e As System.EventArgs) Handles btnRefresh.Click
-
+        Dim lstrNames(1) As String, lstrValues(1) As String
+        ctlInheritedList.SetMessage(GetDataFromServer("List6A7AOrder", lstrNames, lstrValues, False, Nothing, False, ""))
     End Sub
 
     Private Sub btnADD_Click(sender As Object, e As System.EventArgs) Handles btnADD.Click
@@ -81,12 +83,8 @@ Public Class frm6A_7A
         If objScrip IsNot Nothing Then
             objRecordBuilder = New RecordSplitter.RecordHelper(GetDataFromServer("Add6A7AOrder", GetNames(), GetValues(objScrip.Token), False, Nothing, False, ""))
 
-            ' Field 0 of row 0 is the status. On failure, field 1 carries the server's message.
-            If objRecordBuilder.getField(0, 0) = SUCCESS_FLAG Then
-                MyMessage.Show(objRecordBuilder.GetActualData(), Me.Text, "", CustomDialogIcons.Information)
-            Else
-                MyMessage.Show(objRecordBuilder.getField(0, 1), Me.Text, "", CustomDialogIcons.Information)
-            End If
+            ' Field 0 of row 0 is the status and field 1 the server's message.
+            MyMessage.Show(objRecordBuilder.getField(0, 1), Me.Text, "", CustomDialogIcons.Information)
         Else
             MyMessage.Show("Scrip Not Found.", Me.Text, "", CustomDialogIcons.Information)
         End If

@@ -205,7 +205,8 @@ Namespace FasTradeListview
                 If col IsNot Nothing Then text = col.GetStringValue(modelObject)
                 If i = 0 Then item.Text = text Else item.SubItems.Add(text)
             Next
-            If Not IsSkipOverrideForeColor AndAlso ForeColor.ToArgb() = BackColor.ToArgb() Then item.ForeColor = SystemColors.WindowText
+            ' Text that doesn't stand out from the background (white on white smoke) takes the window text colour.
+            If Not IsSkipOverrideForeColor AndAlso Math.Abs(ForeColor.GetBrightness() - BackColor.GetBrightness()) < 0.1 Then item.ForeColor = SystemColors.WindowText
             item.Checked = mobjChecked.Contains(modelObject)
             Return item
         End Function

@@ -609,6 +609,7 @@ Namespace TradingServer
                 Case "addmultilegorder" : Return OrderEntries.AddMultiLegOrder(lobjParams, lobjSession)
                 Case "getoddlotquery" : Return OrderEntries.OddLotQuery(lobjParams)
                 Case "viewoddlotquery" : Return OrderEntries.ViewOddLot(lobjParams)
+                Case "list6a7aorder" : Return OrderEntries.List6A7A(lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -2,6 +2,7 @@
 ' (AddMultiLegOrder) names its legs' fields with the leg number after the second leg (OEToken, OEToken2...)
 ' and places each leg as AddOrder places an order, all or none. The odd lot window (GetOddLotQuery,
 ' ViewOddLotQuery) asks for a ZALVITRO security's odd lot book: the resting orders on it, bids and offers.
+' The 6A/7A deals (Add6A7AOrder) are kept by the generic store; List6A7AOrder lists the user's own.
 
 Namespace TradingServer
 
@@ -63,6 +64,14 @@ Namespace TradingServer
             If lobjContract Is Nothing Then Return Reply.Fail("Scrip not found")
             Dim lstrColumns As String() = {"Order No", "Rate", "Qty", "Buy/Sell"}
             Return Reply.List("", lstrColumns, {}) & String.Concat(OddLotBook(lobjContract).Select(Function(r) "~" & String.Join("|", lstrColumns.Select(Function(c) r(c)))))
+        End Function
+
+        ''' <summary>List6A7AOrder: the 6A/7A deals the user added, under the names the deal screen sent.</summary>
+        Public Function List6A7A(ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjTable As Table = Store.GetTable("6a7aorder")
+                Return Reply.List("", lobjTable.Columns, lobjTable.Rows.FindAll(Function(r) r("CreatedBy") = pobjSession.User("LoginId")))
+            End SyncLock
         End Function
 
     End Module

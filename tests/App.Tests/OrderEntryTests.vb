@@ -211,4 +211,39 @@ Public Class OrderEntryTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' File > Order > 6A/7A: ADD reports the server's message, not its whole reply, and Refresh lists the deal added,
+    ''' readable on the list's background.
+    ''' </summary>
+    <Fact>
+    Public Sub SixASevenAAddsADealThatRefreshLists()
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Try
+            ClickMenu(lfrmMain, "Add6A7A")
+            Dim lfrmDeal As frm6A_7A = Application.OpenForms.OfType(Of frm6A_7A).Single
+            lfrmDeal.ctlSymbols.Text = "RELIANCE"
+            lfrmDeal.txtCustodian.Text = "CUST01"
+            lfrmDeal.txtVolume.Text = "10"
+            lfrmDeal.txtContractNumber.Text = "C101"
+            lfrmDeal.txtContractValue.Text = "24500"
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmDeal.btnADD.PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.Contains("Record added successfully", lstrMessage)
+            Assert.DoesNotContain("~", lstrMessage)
+
+            lfrmDeal.btnRefresh.PerformClick()
+            Dim lobjList As ListView = lfrmDeal.ctlInheritedList
+            Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count > 0, 5000))
+            Dim lobjDeal As ListViewItem = lobjList.Items(lobjList.Items.Count - 1)
+            Dim lstrFields As String = String.Join("|", lobjDeal.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(f) f.Text))
+            Assert.Contains("|C101|CUST01|10|24500|", lstrFields)
+            Assert.True(Math.Abs(lobjDeal.ForeColor.GetBrightness - lobjList.BackColor.GetBrightness) >= 0.1, lobjDeal.ForeColor.ToString)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
