@@ -140,6 +140,12 @@ Partial Public Class frmModifyTrade
                 Me.lblTradeNoDisplay.Text = lblTradeNo
                 Me.lblBackOfficeIdValue.Text = lblBackOfficeIdValue
                 Me.lblparticipantvalue.Text = lblCurrentParticipantCode
+                ' Mono sizes a bordered label to its text alone and then draws no line the label can't
+                ' hold whole, so each value label is made as large as its text and its border.
+                For Each lobjLabel As Label In Panel1.Controls.OfType(Of Label)().Where(Function(l) l.BorderStyle <> BorderStyle.None)
+                    lobjLabel.AutoSize = False
+                    lobjLabel.Size = TextRenderer.MeasureText(lobjLabel.Text, lobjLabel.Font) + New Size(4, 4)
+                Next
 
                 ' The boxes start with the current values, so saving without edits resends the
                 ' same codes.

@@ -10,23 +10,27 @@ Public Class OrderEntryTests
         Dim lstrMessage As String = Nothing
         Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
         modMDI.gfrmMDIMain = New frmMDI
-        StartTests.RunAnsweringDialog(Function()
-                                          modMDI.gfrmMDIMain.StartSession()
-                                          modMDI.gfrmMDIMain.Show()
-                                          Return True
-                                      End Function, lstrMessage)
+        Answered(Sub()
+                     modMDI.gfrmMDIMain.StartSession()
+                     modMDI.gfrmMDIMain.Show()
+                 End Sub, 0)
         Return modMDI.gfrmMDIMain
+    End Function
+
+    ''' <summary>Runs pAction answering the message boxes it raises until pDone holds (at most pintWait ms), and returns their texts.</summary>
+    Friend Shared Function Answered(ByVal pAction As System.Action, Optional ByVal pintWait As Integer = 300, Optional ByVal pDone As Func(Of Boolean) = Nothing) As String
+        Dim lstrMessage As String = Nothing
+        StartTests.RunAnsweringDialog(Function()
+                                          pAction()
+                                          Return StartTests.WaitFor(If(pDone, Function() False), pintWait)
+                                      End Function, lstrMessage)
+        Return lstrMessage
     End Function
 
     ''' <summary>Clicks the main window's menu item and returns the texts of the message boxes it raised.</summary>
     Friend Shared Function ClickMenu(ByVal pfrmMain As frmMDI, ByVal pstrItem As String, Optional ByVal pstrParent As String = Nothing) As String
-        Dim lstrMessage As String = Nothing
         Dim lobjItems As Menu.MenuItemCollection = If(pstrParent Is Nothing, pfrmMain.Menu.MenuItems, pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrParent).MenuItems)
-        StartTests.RunAnsweringDialog(Function()
-                                          pfrmMain.FindMenuItem(lobjItems, pstrItem).PerformClick()
-                                          Return StartTests.WaitFor(Function() False, 300)
-                                      End Function, lstrMessage)
-        Return lstrMessage
+        Return Answered(Sub() pfrmMain.FindMenuItem(lobjItems, pstrItem).PerformClick())
     End Function
 
     ''' <summary>The masters' id of the first contract of the exchange and market that pCondition picks (the market watch's token).</summary>
@@ -86,12 +90,10 @@ Public Class OrderEntryTests
             lobjRow.txtVolume.Text = "50"
             lobjRow.txtPrice.Text = "19860"
             modMDI.gstrTransactionPwd = "tpw"
-            Dim lstrMessage As String = Nothing
-            StartTests.RunAnsweringDialog(Function()
-                                              lobjRow.btnSaveOrder.PerformClick()
-                                              If lobjRow.lblConfirm.Visible Then Confirm(lobjRow)
-                                              Return StartTests.WaitFor(Function() False, 500)
-                                          End Function, lstrMessage)
+            Answered(Sub()
+                         lobjRow.btnSaveOrder.PerformClick()
+                         If lobjRow.lblConfirm.Visible Then Confirm(lobjRow)
+                     End Sub, 500)
             ClickMenu(lfrmMain, "MyOrderBook")
             Assert.Contains(BooksTests.ListedRows("frmListOrders", "NIFTY"), Function(r) r.Contains("NIFTY") AndAlso r.Contains("|50|"))
         Finally
@@ -165,11 +167,7 @@ Public Class OrderEntryTests
             Named(Of Button)(lfrmSearch, "btnAdd").PerformClick()
             Assert.Equal(3, lfrmOrder.pnlBase.Controls.Count)
 
-            Dim lstrMessage As String = Nothing
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmOrder.btnSubmit.PerformClick()
-                                              Return StartTests.WaitFor(Function() False, 1000)
-                                          End Function, lstrMessage)
+            Answered(Sub() lfrmOrder.btnSubmit.PerformClick(), 1000)
             ClickMenu(lfrmMain, "MyTradeBook")
             Dim lobjTrades As List(Of String) = BooksTests.ListedRows("frmListTrades", "TCS")
             Assert.Contains(lobjTrades, Function(r) r.Contains("|ZALVITRO|") AndAlso r.Contains("|RELIANCE|") AndAlso r.Contains("|BUY|"))
@@ -190,19 +188,12 @@ Public Class OrderEntryTests
             ClickMenu(lfrmMain, "OddLots")
             Dim lfrmOddLot As FrmOddLot = Application.OpenForms.OfType(Of FrmOddLot).Single
             Assert.Equal({Constants.General.BUY, Constants.General.SELL}, lfrmOddLot.cboBuySell.Items.Cast(Of String).ToArray)
-            Dim lstrMessage As String = Nothing
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmOddLot.cboScripCode.SelectedItem = "500325"
-                                              Return True
-                                          End Function, lstrMessage)
+            Answered(Sub() lfrmOddLot.cboScripCode.SelectedItem = "500325", 0)
             Assert.Equal("RELIANCE", lfrmOddLot.txtSymbol.Text)
             lfrmOddLot.cboBuySell.SelectedItem = Constants.General.BUY
             lfrmOddLot.txtoddLotQty.Text = "3"
             lfrmOddLot.txtOddlotPrice.Text = "2400"
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmOddLot.btnPlaceOddLotOrder.PerformClick()
-                                              Return StartTests.WaitFor(Function() lfrmOddLot.ctlinheritedlistBuyDepth.Items.Count > 0, 10000)
-                                          End Function, lstrMessage)
+            Answered(Sub() lfrmOddLot.btnPlaceOddLotOrder.PerformClick(), 10000, Function() lfrmOddLot.ctlinheritedlistBuyDepth.Items.Count > 0)
             Dim lobjBid As ListViewItem = lfrmOddLot.ctlinheritedlistBuyDepth.Items.Cast(Of ListViewItem).Last
             Assert.Equal({"2400.00", "3", Constants.General.BUY_VALUE}, {lobjBid.SubItems(1).Text, lobjBid.SubItems(2).Text, lobjBid.SubItems(3).Text})
             Assert.Equal(0, lfrmOddLot.ctlinheritedlistSellDepth.Items.Count)
@@ -226,11 +217,7 @@ Public Class OrderEntryTests
             lfrmDeal.txtVolume.Text = "10"
             lfrmDeal.txtContractNumber.Text = "C101"
             lfrmDeal.txtContractValue.Text = "24500"
-            Dim lstrMessage As String = Nothing
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmDeal.btnADD.PerformClick()
-                                              Return True
-                                          End Function, lstrMessage)
+            Dim lstrMessage As String = Answered(Sub() lfrmDeal.btnADD.PerformClick(), 0)
             Assert.Contains("Record added successfully", lstrMessage)
             Assert.DoesNotContain("~", lstrMessage)
 
@@ -241,6 +228,33 @@ Public Class OrderEntryTests
             Dim lstrFields As String = String.Join("|", lobjDeal.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(f) f.Text))
             Assert.Contains("|C101|CUST01|10|24500|", lstrFields)
             Assert.True(Math.Abs(lobjDeal.ForeColor.GetBrightness - lobjList.BackColor.GetBrightness) >= 0.1, lobjDeal.ForeColor.ToString)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Trade Book > Modify on a trade: Modify Trade shows the trade's exchange, symbol, price, volume and number, each value
+    ''' label holding its text whole (Mono draws no line a label can't hold).
+    ''' </summary>
+    <Fact>
+    Public Sub TradeBookModifyShowsTheTradesValuesReadably()
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Try
+            Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+            modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "2885", "1", "7", "2470", Nothing, Nothing}, False, Nothing, False, "")
+            ClickMenu(lfrmMain, "MyTradeBook")
+            BooksTests.ListedRows("frmListTrades", "|BUY|7|")
+            Dim lfrmTrades As frmListTrades = Application.OpenForms.OfType(Of frmListTrades).Last(Function(f) f.Visible)
+            Dim lobjTrades As ListView = Named(Of ListView)(lfrmTrades, "ctlInheritedList")
+            Dim lstrRow = Function(i As Integer) String.Join("|", lobjTrades.Items(i).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(f) f.Text))
+            lobjTrades.Items(Enumerable.Range(0, lobjTrades.Items.Count).First(Function(i) lstrRow(i).Contains("|RELIANCE|") AndAlso lstrRow(i).Contains("|BUY|7|"))).Selected = True
+            Answered(Sub() Named(Of Button)(lfrmTrades, "btnModify").PerformClick(), 500)
+            Dim lfrmModify As frmModifyTrade = Application.OpenForms.OfType(Of frmModifyTrade).Single
+            Dim lobjValues As Label() = {lfrmModify.lblExchvalue, lfrmModify.lblSymbolDisplay, lfrmModify.lblPriceDisplay, lfrmModify.lblQtyDisplay}
+            Assert.Equal({"NSE", "RELIANCE", "2461.50", "7"}, lobjValues.Select(Function(l) l.Text).ToArray)
+            Assert.NotEqual("", lfrmModify.lblTradeNoDisplay.Text)
+            Assert.All(lobjValues, Sub(l) Assert.True(l.ClientSize.Height >= TextRenderer.MeasureText(l.Text, l.Font).Height, l.Name))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
