@@ -651,6 +651,7 @@ Namespace TradingServer
                 Case "addformula" : Return Formulas.Add(lobjParams)
                 Case "listformula" : Return Formulas.List(lobjParams)
                 Case "deleteformula" : Return Formulas.Delete(lobjParams)
+                Case "list6a7aorder" : Return OrderEntries.List6A7A(lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
