@@ -652,6 +652,13 @@ Namespace TradingServer
                 Case "listformula" : Return Formulas.List(lobjParams)
                 Case "deleteformula" : Return Formulas.Delete(lobjParams)
                 Case "list6a7aorder" : Return OrderEntries.List6A7A(lobjSession)
+                Case "listbasket" : Return Baskets.ListBaskets(lobjSession)
+                Case "listbasketdetails" : Return Baskets.ListBasketScrips(lobjParams, lobjSession)
+                Case "addeditbasketdetails" : Return Baskets.SaveBasket(lobjParams, lobjSession)
+                Case "deletebasket" : Return Baskets.DeleteBasket(lobjParams, lobjSession)
+                Case "listbasketorderdetail" : Return Baskets.ListOrderDetail(lobjParams, lobjSession)
+                Case "addbasketorder" : Return Baskets.AddOrder(lobjParams, lobjSession)
+                Case "listbaskettrades" : Return Baskets.ListTrades(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
