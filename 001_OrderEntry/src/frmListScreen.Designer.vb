@@ -29,6 +29,7 @@ Partial Class frmListScreen
         'ctlInheritedList
         '
         Me.ctlInheritedList.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlInheritedList.ForeColor = System.Drawing.Color.Black
         Me.ctlInheritedList.FullRowSelect = True
         Me.ctlInheritedList.GridLines = True
         Me.ctlInheritedList.HideSelection = False

@@ -42,7 +42,7 @@ Public Class frmListUserDeposit
         Dim lobjRecordHelper As RecordSplitter.RecordHelper
         Try
             Cursor = Cursors.WaitCursor
-            If ctlBackOfficeId.SubUserBackOfficeId.Trim.Length > 0 Then mstrBackOfficeId = ctlBackOfficeId.SubUserBackOfficeId.Trim
+            mstrBackOfficeId = ctlBackOfficeId.SubUserBackOfficeId.Trim
             lstrNames(0) = UserBean.f_BackOfficeId
             lstrValues(0) = mstrBackOfficeId
             lobjRecordHelper = New RecordSplitter.RecordHelper(GetDataFromServer(SERVLET_NAME_LIST_USER_DEPOSIT, lstrNames, lstrValues, False, Nothing, False, ""))

@@ -613,6 +613,9 @@ Namespace TradingServer
                 Case "deletemtmtradingright" : Return Reports.Unblock(lobjParams)
                 Case "listinstitutionaltrade" : Return Reports.InstitutionalTrades(lobjParams, lobjSession)
                 Case "insttradesapprej" : Return Reports.ApproveInstitutionalTrades(lobjParams)
+                Case "listuserdeposit" : Return Deposits.List(lobjParams)
+                Case "preedituserdeposit" : Return Deposits.PreEdit(lobjParams)
+                Case "adduserdeposit" : Return UserMaster.SaveUserDeposit(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

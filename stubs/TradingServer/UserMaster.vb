@@ -108,18 +108,22 @@ Namespace TradingServer
             End SyncLock
         End Function
 
-        ''' <summary>EditUserDeposit (the deposit screen sends it for a new deposit too): the user's deposit rows, stored under the user's login id, replacing what was there.</summary>
+        ''' <summary>EditUserDeposit and AddUserDeposit (the deposit screens): the user's deposit rows, stored under the user's login and back office ids (the screens may send the back office id for both), replacing what was there.</summary>
         Public Function SaveUserDeposit(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Dim lstrLoginId As String = If(pobjParams.Find({"usloginid"}), "").Trim
-                If lstrLoginId.Length = 0 Then Return Reply.Fail("Please select a user")
+                Dim lobjUser As Dictionary(Of String, String) = If(Books.FindUser(pobjParams.Find({"usloginid"})), Books.FindUser(pobjParams.Find({"usbackofficeid"})))
+                If lobjUser Is Nothing Then Return Reply.Fail("Please select a user")
+                Dim lstrLoginId As String = lobjUser("LoginId")
                 Dim lobjTable As Table = Store.GetTable("userdeposit")
                 Dim lobjDeposit As Dictionary(Of String, String) = lobjTable.Rows.Find(Function(d) String.Equals(Books.Field(d, "USLoginId"), lstrLoginId, StringComparison.OrdinalIgnoreCase))
                 Dim lblnAdd As Boolean = lobjDeposit Is Nothing
                 If lblnAdd Then lobjDeposit = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+                For Each lstrKey As String In lobjDeposit.Keys.Where(Function(k) k <> "Id").ToList : lobjDeposit.Remove(lstrKey) : Next
                 For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
                     If Not String.Equals(lobjPair.Key, "Id", StringComparison.OrdinalIgnoreCase) Then lobjDeposit(lobjPair.Key) = If(lobjPair.Value, "")
                 Next
+                lobjDeposit("USLoginId") = lstrLoginId
+                lobjDeposit("USBackOfficeId") = Books.Field(lobjUser, "BackOfficeId", "USBackOfficeId")
                 lobjDeposit("UDLastUpdatedBy") = pobjSession.User("LoginId")
                 If lblnAdd Then lobjTable.Insert(lobjDeposit)
                 Return Reply.Ok("Deposit of " & lstrLoginId & If(lblnAdd, " added", " modified"))

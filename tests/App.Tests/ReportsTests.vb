@@ -87,12 +87,12 @@ Public Class ReportsTests
     Public Sub TradeNetPositionListsTheTradedPosition()
         WithMainWindow("trader2", "trade456",
             Sub(lfrmMain)
-                PlaceOrder("2", "2885", "1", "7", "2470")
+                PlaceOrder("1", "500325", "1", "7", "2470")
                 Dim lfrmPosition As frmListNetPosition_TradeWise = OpenFromMenu(Of frmListNetPosition_TradeWise)(lfrmMain, "MyTradeNetPosition")
                 lfrmPosition.btnFind.PerformClick()
                 Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListNetPosition_TradeWise", "RELIANCE")
                 ' B. Qty 7 at the ask, the day's net 7 carried forward, keyed token^exchange^market
-                Assert.Contains(lobjRows, Function(r) r.Contains("|RELIANCE|2885|1|Intra|0|0.00|0.00|7|2461.50|17230.50|0|") AndAlso r.Contains("|2885^2^1|"))
+                Assert.Contains(lobjRows, Function(r) r.Contains("|RELIANCE|500325|1|Intra|0|0.00|0.00|7|2461.05|17227.35|0|") AndAlso r.Contains("|500325^1^1|"))
             End Sub)
     End Sub
 
@@ -148,6 +148,32 @@ Public Class ReportsTests
                 lfrmTrades.ctlInheritedList.Items.Clear()
                 lfrmTrades.cmdFind.PerformClick()
                 Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|BUY|2|1801.00|3602.00|"))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' New User Deposit: a deposit added as the new deposit screen adds it (AddUserDeposit, level accounts after the first row)
+    ''' to a user's deposit is listed under the user, and the user's Transfer Funds offers its level accounts.
+    ''' </summary>
+    <Fact>
+    Public Sub NewUserDepositIsListedAndItsAccountsOfferedForTransfer()
+        WithMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                ' The user's deposit as the deposit screen saves it, then the new screen's: two exchange accounts (NSE, ZALVITRO).
+                Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, {"UDDepositLevel0", "UDDeposit0", "ROWCOUNT", "USLoginId", "USBackOfficeId", Nothing, Nothing},
+                                                                 {"0", "30000000", "1", "emp1", "EMP001", Nothing, Nothing}, False, Nothing, False, ""))
+                Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, {"UDDepositLevel0", "UDCategory0", "UDExchange0", "UDDeposit0", "UDDepositLevel1", "UDCategory1", "UDExchange1", "UDDeposit1", "ROWCOUNT", "USLoginId", "USBackOfficeId", Nothing, Nothing},
+                                                                 {"21", "1", "2", "40000000", "21", "1", "1", "0", "2", "EMP001", "EMP001", Nothing, Nothing}, False, Nothing, False, ""))
+                Dim lfrmList As frmNewListUserDeposit = OpenFromMenu(Of frmNewListUserDeposit)(lfrmMain, "NewUserDeposit")
+                lfrmList.ctlBackOfficeId.SetTxtBackOfficeId = "EMP001"
+                lfrmList.btnRefresh.PerformClick()
+                ' Login id, back office id, level, the first row's amount, two accounts
+                Assert.Contains(BooksTests.ListedRows("frmNewListUserDeposit", "EMP001"), Function(r) r.Contains("|emp1|EMP001|21|400000.00|2|admin"))
+            End Sub)
+        WithMainWindow("emp1", "emp123",
+            Sub(lfrmMain)
+                Dim lfrmTransfer As frmTransferDeposit = OpenFromMenu(Of frmTransferDeposit)(lfrmMain, "TransferFunds")
+                Assert.Equal(1, lfrmTransfer.cboTransferTo.Items.Count)
             End Sub)
     End Sub
 
