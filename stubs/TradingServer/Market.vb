@@ -659,6 +659,9 @@ Namespace TradingServer
                 Case "listbasketorderdetail" : Return Baskets.ListOrderDetail(lobjParams, lobjSession)
                 Case "addbasketorder" : Return Baskets.AddOrder(lobjParams, lobjSession)
                 Case "listbaskettrades" : Return Baskets.ListTrades(lobjParams, lobjSession)
+                Case "listuserdeposit" : Return Deposits.List(lobjParams)
+                Case "preedituserdeposit" : Return Deposits.PreEdit(lobjParams)
+                Case "adduserdeposit" : Return UserMaster.SaveUserDeposit(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
