@@ -261,6 +261,8 @@ Partial Public Class frmMDI
                     If lfrmMW IsNot Nothing AndAlso Not lfrmMW.IsDisposed Then lfrmMW.MessageArrived(pstrMessage)
                 Next
                 If gobjfrmQuoteStrategies IsNot Nothing AndAlso Not gobjfrmQuoteStrategies.IsDisposed Then gobjfrmQuoteStrategies.UpdateLTP(pstrMessage)
+                ' The option aid prices its option, future and cash from their quotes (in real time).
+                If gfrmOptionAid IsNot Nothing AndAlso Not gfrmOptionAid.IsDisposed Then gfrmOptionAid.MessageArrived(pstrMessage)
                 ' The action watch compares each quote's LTP with the high and low it keeps for its contracts.
                 For Each lfrmChild As Form In ChildScreens()
                     If TypeOf lfrmChild Is frmActionwatch Then CType(lfrmChild, frmActionwatch).CalculateNewHighLow(pstrMessage)

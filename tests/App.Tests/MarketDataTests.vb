@@ -18,7 +18,7 @@ Public Class MarketDataTests
         If mblnKeyMapCopied Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "KeyMap2.db"), lstrTemplate)
         Assert.True(StartTests.LoginAs("trader1", "trade123", pstrMessage), pstrMessage)
         ' The program's start hands the connection to the shared server path (ReadSettingsInGlobalVars), which the builder's save takes.
-        modMDI.GetNewDataForStocksObject()
+        modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
         modMDI.gfrmMDIMain = New frmMDI
         Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
         StartTests.RunAnsweringDialog(Function()
@@ -103,6 +103,21 @@ Public Class MarketDataTests
             lobjTimer.Dispose()
             Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListFormula", "DOUBLE")
             Assert.True(lobjRows.Exists(Function(r) r.Contains("|DOUBLE|0.LastTradePrice * 2|") AndAlso r.EndsWith("|CL0001")), lstrMessage & String.Join(vbLf, lobjRows))
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>View > Options Aid in real time, given the NIFTY option: the future's quote (19872.40) reaches the aid's future price.</summary>
+    <Fact>
+    Public Sub OptionsAidTakesTheQuotesInRealTime()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "OptionsCalculator")
+        Try
+            ' The NIFTY option is the masters' contract 5 on NSE's derivatives market.
+            Dim lobjOption As Utilities.ContractBase = CType(modMDI.gobjUtilityScript.GetScript(2, 5, 2), Utilities.ContractBase)
+            modMDI.gfrmOptionAid.setExchangeMarket(lobjOption.Id & "^" & lobjOption.ExchangeId & "^" & lobjOption.MarketId, lobjOption)
+            Assert.True(StartTests.WaitFor(Function() modMDI.gfrmOptionAid.lblDispFuturePrice.Text = "19872.40", 15000), modMDI.gfrmOptionAid.lblDispFuturePrice.Text)
         Finally
             CloseMain(lfrmMain)
         End Try
