@@ -11,6 +11,8 @@ Public Class CBalloonToolTip
         mobjData = pobjData
         mobjToolTip = New ToolTip()
         mobjToolTip.IsBalloon = (pobjData.Style = ToolTipData.ttStyleEnum.TTBalloon)
+        ' A field's tip shows on hover whether or not its window is the active one.
+        mobjToolTip.ShowAlways = True
         mobjToolTip.ToolTipTitle = pobjData.Title
         Select Case pobjData.IconType
             Case ToolTipData.ttIconType.TTIconInfo : mobjToolTip.ToolTipIcon = ToolTipIcon.Info

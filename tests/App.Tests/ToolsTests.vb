@@ -207,4 +207,30 @@ Public Class ToolsTests
         End Try
     End Sub
 
+    ''' <summary>The tool tip the control's hover shows (the ToolTip among its MouseEnter handlers), or Nothing.</summary>
+    Private Shared Function TipOf(ByVal pobjControl As Control) As ToolTip
+        Dim lobjEvents As ComponentModel.EventHandlerList = CType(GetType(ComponentModel.Component).GetProperty("Events", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(pobjControl), ComponentModel.EventHandlerList)
+        For Each lobjKey As FieldInfo In GetType(Control).GetFields(BindingFlags.Static Or BindingFlags.NonPublic).Where(Function(f) f.Name.Contains("MouseEnter"))
+            Dim lobjHandler As [Delegate] = lobjEvents(lobjKey.GetValue(Nothing))
+            If lobjHandler IsNot Nothing Then Return lobjHandler.GetInvocationList.Select(Function(d) d.Target).OfType(Of ToolTip).FirstOrDefault
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Balloon tool tips: the login screen's fields show the tips the shipped database holds for them, also while their window isn't the active one.</summary>
+    <Fact>
+    Public Sub LoginFieldsShowTheShippedToolTips()
+        ' The database beside the program (the runner's folder here), read as cmpForm reads it.
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BalloonToolTipDatabase.db"), Path.Combine(Application.StartupPath, "BalloonToolTipDatabase.db"), True)
+        GUI.cmpForm.gobjToolTipController = New MyToolTip.MyToolTipController("BalloonToolTipDatabase", "BalloonToolTip")
+        Using lfrmLogin As New frmLogin
+            lfrmLogin.Show()
+            Dim lobjTip As ToolTip = TipOf(lfrmLogin.txtLoginId)
+            Assert.Equal("The login id your broker gave you", lobjTip.GetToolTip(lfrmLogin.txtLoginId))
+            Assert.Equal("Login Id", lobjTip.ToolTipTitle)
+            Assert.True(lobjTip.ShowAlways)
+            Assert.Null(TipOf(lfrmLogin.txt2FAFile))
+        End Using
+    End Sub
+
 End Class
