@@ -85,7 +85,7 @@ Public Class frmAdminMessages
             Else
                 ' Only one trailing comma is dropped, such as the one left by
                 ' ReceiveSelectedUsers: "u1,u2," becomes "u1,u2".
-                mstrMessagesValues(MessageParameters.UserName) = IIf(txtClientId.Text.EndsWith(","), _
+                mstrMessagesValues(MessageParameters.UserName) = If(txtClientId.Text.EndsWith(","), _
                                                                     txtClientId.Text.Remove(txtClientId.Text.Length - 1), txtClientId.Text)
 
             End If
@@ -98,7 +98,8 @@ Public Class frmAdminMessages
             mstrMessagesValues(MessageParameters.Message) = lstrFinalMessage
 
             mstrMessagesParameters(MessageParameters.MessageType) = UserAlertMessageBean.f_MessageType
-            mstrMessagesValues(MessageParameters.MessageType) = "1"
+            ' 3: an admin message, listed under Open Admin Messages (frmUserAlertMessages.MessageType).
+            mstrMessagesValues(MessageParameters.MessageType) = "3"
 
             mstrMessagesParameters(MessageParameters.Groups) = "TOGROUP"
 

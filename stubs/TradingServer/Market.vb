@@ -612,6 +612,7 @@ Namespace TradingServer
                 Case "forgotpassword" : Return Tools.ForgotPassword(lobjParams)
                 Case "downloadorderfile" : Return Tools.DownloadOrders(lobjParams, lobjSession)
                 Case "downloadtradefilenew" : Return Tools.DownloadTrades(lobjParams, lobjSession)
+                Case "adduseralertmessage" : Return Tools.AddMessage(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

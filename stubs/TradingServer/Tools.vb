@@ -2,7 +2,8 @@
 ' where its password went, an unknown one is refused) and the order and trade file downloads
 ' (DownloadOrderFile, DownloadTradeFileNew) of Tools > Download, Admin > Download Reports and
 ' VELROREN's SLB New Trade Download: one comma-separated file of the user's stored orders or trades
-' of the exchange and market asked for, sent as "0|message|1~file name|file text".
+' of the exchange and market asked for, sent as "0|message|1~file name|file text"; and the messages sent
+' to users (AddUserAlertMessage), stored for the message lists when they name users it holds.
 Imports System.Globalization
 
 Namespace TradingServer
@@ -83,6 +84,22 @@ Namespace TradingServer
             Dim lstrColumns As String() = {"TradeNo", "OrderNo", "Symbol", "Series", "BuySell", "Quantity", "Price", "TradeTime", "BackOfficeId"}
             If pobjParams.Find({"dwdnewtradefileformat"}) = "1" Then lstrColumns = Market.TradeColumns.Where(Function(c) c <> "Id" AndAlso c <> "UserId").ToArray
             Return DownloadFile("trade", "Trades", pobjParams.Find({"tradeuserid"}), pobjParams.Find({"tradesource"}), pobjParams.Find({"trademarket"}), lstrColumns, pobjSession)
+        End Function
+
+        ''' <summary>
+        ''' AddUserAlertMessage (Send Messages, Chat): the message to the users BMUserName names (login or back office ids,
+        ''' comma separated; -1 every user; group names with TOGROUP=Y), kept in the store the message lists read; refused
+        ''' when it names no one or a user the server doesn't hold.
+        ''' </summary>
+        Public Function AddMessage(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lstrTo As String = If(pobjParams.Find({"bmusername"}), "").Trim
+            If lstrTo = "" Then Return Reply.Fail("Please select the user to send the message to")
+            If lstrTo <> "-1" AndAlso pobjParams.Find({"togroup"}) <> "Y" Then
+                For Each lstrId As String In lstrTo.Split(","c)
+                    If FindUser(lstrId.Trim) Is Nothing Then Return Reply.Fail("No user with id " & lstrId.Trim)
+                Next
+            End If
+            Return Store.Add("useralertmessage", pobjParams, pobjSession)
         End Function
 
     End Module

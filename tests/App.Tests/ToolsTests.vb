@@ -233,4 +233,44 @@ Public Class ToolsTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Admin > Send Messages: with no user code the send is refused (it threw); sent to a user, the message is an admin
+    ''' message, which the user finds under Open Admin Messages and not under Order / Trade Messages.
+    ''' </summary>
+    <Fact>
+    Public Sub AdminMessageReachesTheUsersAdminMessages()
+        Dim lstrText As String = "Margin call " & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim lfrmMain As frmMDI = StartMainWindow("admin", "admin123")
+        Try
+            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "SendMessages").PerformClick()
+            Dim lfrmSend As frmAdminMessages = Application.OpenForms.OfType(Of frmAdminMessages).Single()
+            lfrmSend.cmbSelect.Text = "User"
+            lfrmSend.txtMessage.Text = lstrText
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmSend.btnSend.PerformClick()
+                                              Return StartTests.WaitFor(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "frmMyMessage"), 10000) AndAlso StartTests.WaitFor(Function() False, 500)
+                                          End Function, lstrMessage)
+            Assert.Contains("Please select the user", lstrMessage)
+            lfrmSend.txtClientId.Text = "trader1"
+            lfrmSend.btnSend.PerformClick()
+            Assert.True(StartTests.WaitFor(Function() lfrmSend.lstMessages.Text.Contains(lstrText), 10000))
+            lfrmSend.Close()
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+        lfrmMain = StartMainWindow("trader1", "trade123")
+        Try
+            For Each lstrItem As String In {"AllOrdersandTradeMessages", "OpenAdminMessages"}
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lstrItem).PerformClick()
+                Dim lfrmList As frmUserAlertMessages = Application.OpenForms.OfType(Of frmUserAlertMessages).Last()
+                lfrmList.btnGetMessages.PerformClick()
+                Assert.Equal(lstrItem = "OpenAdminMessages", BooksTests.ListedRows("frmUserAlertMessages", lstrText).Exists(Function(r) r.Contains(lstrText)))
+                lfrmList.Close()
+            Next
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
