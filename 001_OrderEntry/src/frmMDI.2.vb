@@ -401,7 +401,10 @@ Partial Public Class frmMDI
         AddItem(lmnuSub, "DownloadClientMasters", "Client Master", Sub() OpenScreen("frmDownloadClientMaster"))
         AddItem(lmnuSub, "DownloadUpdates", "Updates", Sub() ShowNotAvailable("Download Updates"))
         AddItem(lmnuSub, "ContractMarginFile", "Contract Margin File", Sub() OpenScreen("frmListContractMargin"))
-        AddItem(lmnu, "LDBSummary", "LDB Summary", Sub() ShowKept(gobjFrmLDBSummary, Function() New LDB.frmLDBSummary))
+        AddItem(lmnu, "LDBSummary", "LDB Summary", Sub()
+                                                       ShowKept(gobjFrmLDBSummary, Function() New LDB.frmLDBSummary)
+                                                       SetLDBStatus()
+                                                   End Sub)
         AddItem(lmnu, "SetParameters", "Connection Settings", Sub() ShowConnectionSettings(Me))
         Dim lmnuExchange As MenuItem = AddItem(lmnu, "DefaultExchange", "Default Exchange")
         For Each lstrExchange As String In New String() {"NSE", "ZALVITRO", "NCDEX", "NMCE", "MCX", "GBOT"}
@@ -478,6 +481,7 @@ Partial Public Class frmMDI
         Finally
             gblnMastersDownloadInprocess = False
             ConnectToSQLLiteMasters()
+            SetLDBStatus(DATABASE_MASTERS, "Downloaded")
             RefreshIndicesCollection()
         End Try
     End Sub

@@ -139,6 +139,49 @@ Public Class frmMDI
         End If
         If gobjMarketWatchColl Is Nothing Then gobjMarketWatchColl = New LDB.LocalMarketWatch.MarketWatchCollection
         gintNumberOfMarketWatch = gobjMarketWatchColl.Count
+        For Each lstrStore As String In {DATABASE_MASTERS, DATABASE_SCREENS, DATABASE_USER_SCREEN_FIELDS, DATABASE_TRANSACTION}
+            If Not mobjLDBSteps.ContainsKey(lstrStore) Then SetLDBStatus(lstrStore, "Opened")
+        Next
+    End Sub
+
+    ''' <summary>The last step run on each local database (opened at the session's start, downloaded by Download Masters).</summary>
+    Private ReadOnly mobjLDBSteps As New Dictionary(Of String, String)
+
+    ''' <summary>
+    ''' Records a step run on the local database pstrStore (none: only the summary is refreshed) and, while
+    ''' Tools > LDB Summary is open, lists each table of the open local databases with its rows and its store's step.
+    ''' </summary>
+    Private Sub SetLDBStatus(Optional ByVal pstrStore As String = Nothing, Optional ByVal pstrStep As String = Nothing)
+        If pstrStore IsNot Nothing Then mobjLDBSteps(pstrStore) = pstrStep & " " & Date.Now.ToString("HH:mm:ss")
+        If gobjFrmLDBSummary Is Nothing OrElse gobjFrmLDBSummary.IsDisposed Then Return
+        For Each lobjStore As KeyValuePair(Of String, Finisar.SQLite.SQLiteConnection) In New Dictionary(Of String, Finisar.SQLite.SQLiteConnection) From {
+                {DATABASE_MASTERS, Utilities.UtilitiesHelper.UtilityScript.MastersConnection}, {DATABASE_SCREENS, gobjSQLLiteScreensCon},
+                {DATABASE_USER_SCREEN_FIELDS, gobjSQLLiteUserScreenFieldsCon}, {DATABASE_TRANSACTION, gobjUserTransConn}}
+            Dim lstrStep As String = Nothing
+            If Not mobjLDBSteps.TryGetValue(lobjStore.Key, lstrStep) Then Continue For
+            If lobjStore.Value Is Nothing Then
+                gobjFrmLDBSummary.SetStatus(lobjStore.Key, 0, "Not opened")
+                Continue For
+            End If
+            Try
+                If lobjStore.Value.State <> ConnectionState.Open Then lobjStore.Value.Open()
+                Dim lobjTables As New List(Of String)
+                Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjStore.Value.CreateCommand()
+                    lobjCommand.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table' ORDER BY name"
+                    Using lobjReader As Finisar.SQLite.SQLiteDataReader = lobjCommand.ExecuteReader()
+                        While lobjReader.Read
+                            lobjTables.Add(CStr(lobjReader(0)))
+                        End While
+                    End Using
+                    For Each lstrTable As String In lobjTables
+                        lobjCommand.CommandText = "SELECT COUNT(*) FROM """ & lstrTable.Replace("""", """""") & """"
+                        gobjFrmLDBSummary.SetStatus(lobjStore.Key & "." & lstrTable, CLng(lobjCommand.ExecuteScalar()), lstrStep)
+                    Next
+                End Using
+            Catch ex As Exception
+                Logger.WriteLog("LDB summary of " & lobjStore.Key & " : " & ex.Message)
+            End Try
+        Next
     End Sub
 
     ''' <summary>The user's market watches kept on the server (ListArbitrageMarketWatch without a watch id): a record each, id, name and type at 0, 2 and 14 as in a watch's own record.</summary>
@@ -179,6 +222,7 @@ Public Class frmMDI
         gfrmMarketWatch.Clear()
         pnlIndicesContainer.Controls.Clear()
         SetGlobalValuesToDefault()
+        mobjLDBSteps.Clear()
         sbpUser.Text = ""
     End Sub
 

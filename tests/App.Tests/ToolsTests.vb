@@ -273,4 +273,18 @@ Public Class ToolsTests
         End Try
     End Sub
 
+    ''' <summary>Tools > LDB Summary lists each table of the session's local databases with its rows and the step that last ran on its database.</summary>
+    <Fact>
+    Public Sub LDBSummaryListsTheLocalTables()
+        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
+        Try
+            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "LDBSummary").PerformClick()
+            Dim lobjRows As List(Of String) = AdminTests.AllControls(modMDI.gobjFrmLDBSummary).OfType(Of ListView).Single().Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToList
+            Assert.Contains(lobjRows, Function(r) r.StartsWith("Masters.Securities|") AndAlso Not r.StartsWith("Masters.Securities|0|") AndAlso (r.Contains("|Opened ") OrElse r.Contains("|Downloaded ")))
+            modMDI.gobjFrmLDBSummary.Close()
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
