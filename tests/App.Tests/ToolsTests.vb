@@ -207,4 +207,84 @@ Public Class ToolsTests
         End Try
     End Sub
 
+    ''' <summary>The tool tip the control's hover shows (the ToolTip among its MouseEnter handlers), or Nothing.</summary>
+    Private Shared Function TipOf(ByVal pobjControl As Control) As ToolTip
+        Dim lobjEvents As ComponentModel.EventHandlerList = CType(GetType(ComponentModel.Component).GetProperty("Events", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(pobjControl), ComponentModel.EventHandlerList)
+        For Each lobjKey As FieldInfo In GetType(Control).GetFields(BindingFlags.Static Or BindingFlags.NonPublic).Where(Function(f) f.Name.Contains("MouseEnter"))
+            Dim lobjHandler As [Delegate] = lobjEvents(lobjKey.GetValue(Nothing))
+            If lobjHandler IsNot Nothing Then Return lobjHandler.GetInvocationList.Select(Function(d) d.Target).OfType(Of ToolTip).FirstOrDefault
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Balloon tool tips: the login screen's fields show the tips the shipped database holds for them, also while their window isn't the active one.</summary>
+    <Fact>
+    Public Sub LoginFieldsShowTheShippedToolTips()
+        ' The database beside the program (the runner's folder here), read as cmpForm reads it.
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "BalloonToolTipDatabase.db"), Path.Combine(Application.StartupPath, "BalloonToolTipDatabase.db"), True)
+        GUI.cmpForm.gobjToolTipController = New MyToolTip.MyToolTipController("BalloonToolTipDatabase", "BalloonToolTip")
+        Using lfrmLogin As New frmLogin
+            lfrmLogin.Show()
+            Dim lobjTip As ToolTip = TipOf(lfrmLogin.txtLoginId)
+            Assert.Equal("The login id your broker gave you", lobjTip.GetToolTip(lfrmLogin.txtLoginId))
+            Assert.Equal("Login Id", lobjTip.ToolTipTitle)
+            Assert.True(lobjTip.ShowAlways)
+            Assert.Null(TipOf(lfrmLogin.txt2FAFile))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Admin > Send Messages: with no user code the send is refused (it threw); sent to a user, the message is an admin
+    ''' message, which the user finds under Open Admin Messages and not under Order / Trade Messages.
+    ''' </summary>
+    <Fact>
+    Public Sub AdminMessageReachesTheUsersAdminMessages()
+        Dim lstrText As String = "Margin call " & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim lfrmMain As frmMDI = StartMainWindow("admin", "admin123")
+        Try
+            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "SendMessages").PerformClick()
+            Dim lfrmSend As frmAdminMessages = Application.OpenForms.OfType(Of frmAdminMessages).Single()
+            lfrmSend.cmbSelect.Text = "User"
+            lfrmSend.txtMessage.Text = lstrText
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmSend.btnSend.PerformClick()
+                                              Return StartTests.WaitFor(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "frmMyMessage"), 10000) AndAlso StartTests.WaitFor(Function() False, 500)
+                                          End Function, lstrMessage)
+            Assert.Contains("Please select the user", lstrMessage)
+            lfrmSend.txtClientId.Text = "trader1"
+            lfrmSend.btnSend.PerformClick()
+            Assert.True(StartTests.WaitFor(Function() lfrmSend.lstMessages.Text.Contains(lstrText), 10000))
+            lfrmSend.Close()
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+        lfrmMain = StartMainWindow("trader1", "trade123")
+        Try
+            For Each lstrItem As String In {"AllOrdersandTradeMessages", "OpenAdminMessages"}
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lstrItem).PerformClick()
+                Dim lfrmList As frmUserAlertMessages = Application.OpenForms.OfType(Of frmUserAlertMessages).Last()
+                lfrmList.btnGetMessages.PerformClick()
+                Assert.Equal(lstrItem = "OpenAdminMessages", BooksTests.ListedRows("frmUserAlertMessages", lstrText).Exists(Function(r) r.Contains(lstrText)))
+                lfrmList.Close()
+            Next
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>Tools > LDB Summary lists each table of the session's local databases with its rows and the step that last ran on its database.</summary>
+    <Fact>
+    Public Sub LDBSummaryListsTheLocalTables()
+        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
+        Try
+            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "LDBSummary").PerformClick()
+            Dim lobjRows As List(Of String) = AdminTests.AllControls(modMDI.gobjFrmLDBSummary).OfType(Of ListView).Single().Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToList
+            Assert.Contains(lobjRows, Function(r) r.StartsWith("Masters.Securities|") AndAlso Not r.StartsWith("Masters.Securities|0|") AndAlso (r.Contains("|Opened ") OrElse r.Contains("|Downloaded ")))
+            modMDI.gobjFrmLDBSummary.Close()
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
