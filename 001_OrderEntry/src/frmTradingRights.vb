@@ -19,7 +19,7 @@ Public Class frmTradingRights
         Me.ctlTradingRights.IsMdiChild = True
         ' Nothing here if the ListTradingRights setter was not called before the form loaded.
         Me.ctlTradingRights.ListTradingRights = mobjListTradingRights
-        Me.ctlTradingRights.ListTradingRights.ProfileVisible = gblnProfiles
+        Me.ctlTradingRights.ProfileVisible = gblnProfiles
     End Sub
     Public ReadOnly Property TradingRightsControl() As TradingRights
         Get
