@@ -39,7 +39,7 @@ namespace UserConfiguration
             return new RecordHelper(pstrReply ?? "").getField(0, 1);
         }
 
-        /// <summary>The rows of a list reply, by column name (case ignored); none for an error reply.</summary>
+        /// <summary>The rows of a list reply (as many as its status record counts), by column name (case ignored); none for an error reply.</summary>
         public static List<Dictionary<string, string>> ReadRows(string pstrReply)
         {
             List<Dictionary<string, string>> lobjRows = new List<Dictionary<string, string>>();
@@ -47,7 +47,10 @@ namespace UserConfiguration
             if (lobjReply.getField(0, 0) != Constants.General.SUCCESS_FLAG || lobjReply.numberOfRecords() <= ROW_DATA)
                 return lobjRows;
             string[] larrNames = lobjReply.getRecord(ROW_NAMES);
-            for (int lintRecord = ROW_DATA; lintRecord < lobjReply.numberOfRecords(); lintRecord++)
+            // The status record's count says how many records are rows; a record after them (an empty list's totals) is none.
+            int lintCount, lintEnd = lobjReply.numberOfRecords();
+            if (int.TryParse(lobjReply.getField(0, 2), out lintCount)) lintEnd = Math.Min(lintEnd, ROW_DATA + lintCount);
+            for (int lintRecord = ROW_DATA; lintRecord < lintEnd; lintRecord++)
             {
                 string[] larrFields = lobjReply.getRecord(lintRecord);
                 Dictionary<string, string> lobjRow = new Dictionary<string, string>(StringComparer.OrdinalIgnoreCase);
