@@ -304,6 +304,28 @@ Public Class AdminMenuTests
         End Try
     End Sub
 
+    ''' <summary>DP Release writes the delivery sales of the users with an account at the participant picked.</summary>
+    <Fact>
+    Public Sub DpReleaseWritesTheDeliverySalesAtTheParticipant()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("emp1", "emp123", lstrMessage), lstrMessage)
+        Assert.StartsWith("0|", Send(Constants.OrderConstants.URL_ADD_ORDER, {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price}, {"2", "2885", "2", "5", "2400"}))
+        Assert.StartsWith("0|", Send("PositionConversion", {"TRExchange", "TRToken", Constants.TradeBean.TRADETODELIVERY, "TRVolume"}, {"2", "2885", "Y", "5"}))
+        Dim lfrmMain As frmMDI = OpenMain()
+        Try
+            Send(Constants.UserDPBean.URL_EDIT_DP, {"UDPDpId", "USBackOfficeId", "UDPDPAccountNumber", "UDPDPSystem"}, {"1", "EMP001", "1208160000077777", "1"})
+            Dim lfrmRelease As frmDownloadDPRelease = Menu(Of frmDownloadDPRelease)(lfrmMain, "DownloadDPRelease")
+            lfrmRelease.cboDP.SelectedIndex = 0
+            lfrmRelease.cboBank.SelectedItem = lfrmRelease.cboBank.Items.Cast(Of Object).Single(Function(b) b.ToString = "Central DP")
+            lfrmRelease.dtpDateTime.Checked = True
+            Assert.Contains("Download Complete", Answering(Sub() lfrmRelease.btnDownload.PerformClick()))
+            Dim lstrFile As String = Path.Combine(Application.StartupPath, "Downloads", "DPRelease_1_" & Date.Today.ToString("yyyyMMdd") & ".csv")
+            Assert.Contains(File.ReadAllLines(lstrFile), Function(l) l.StartsWith("EMP001,1208160000077777,RELIANCE,5,"))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>View Client Masters lists the users the client master download (Tools > Download > Client Master) wrote.</summary>
     <Fact>
     Public Sub ClientMastersListsTheDownloadedUsers()
