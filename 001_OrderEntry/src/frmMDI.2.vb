@@ -388,7 +388,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "UserSettings", "User Settings", Sub() OpenUserSettings(Nothing))
         AddItem(lmnu, "FontColorSetting", "Font / Color Settings", Sub() OpenUserSettings(Nothing, True))
         lmnuSub = AddItem(lmnu, "KeyMapping", "Key Mapping")
-        AddItem(lmnuSub, "OpenKeyMap", "Add Mapping", Sub() OpenKeyMappings(Nothing))
+        AddItem(lmnuSub, "OpenKeyMap", "Add Mapping", Sub() OpenKeyMappings(Nothing, True))
         AddItem(lmnuSub, "ListMapping", "List Mapping", Sub() OpenKeyMappings(Nothing))
         lmnuSub = AddItem(lmnu, "ChangePasswords", "Change Password")
         AddItem(lmnuSub, "ChangePassword", "Login Password", Sub() OpenScreen("frmUser"))

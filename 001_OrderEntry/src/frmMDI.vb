@@ -602,8 +602,13 @@ Public Class frmMDI
         SetDefaultExchange(gstrDefaultExchange)
     End Sub
 
-    Public Sub OpenKeyMappings(ByVal e As KeyEventArgs)
+    ''' <summary>The user's key map; with pblnAddMapping (Add Mapping) editable through the session's key map controller, the new keys working once it closes.</summary>
+    Public Sub OpenKeyMappings(ByVal e As KeyEventArgs, Optional ByVal pblnAddMapping As Boolean = False)
         Using lfrmKeys As New KeyMaps.frmListShortCutKeys(gobjUtilityLoginDetails.UserId)
+            If pblnAddMapping Then
+                lfrmKeys.KeyMapController = gobjKeyMapController
+                lfrmKeys.Text = "Add Mapping"
+            End If
             lfrmKeys.ShowDialog(Me)
         End Using
         Try

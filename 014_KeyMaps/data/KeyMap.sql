@@ -16,6 +16,10 @@ INSERT INTO ACTIONMASTER VALUES (6, 'Trade Book');
 INSERT INTO ACTIONMASTER VALUES (7, 'Activity Log');
 INSERT INTO ACTIONMASTER VALUES (8, 'Lock');
 INSERT INTO ACTIONMASTER VALUES (9, 'User Settings');
+-- Actions no key set maps, which Tools > Key Mapping > Add Mapping can give a key.
+INSERT INTO ACTIONMASTER VALUES (10, 'Market Watch');
+INSERT INTO ACTIONMASTER VALUES (11, 'Indices Board');
+INSERT INTO ACTIONMASTER VALUES (12, 'Exchange Time');
 -- The books' column map (FORMCOLUMNMAP): the common names the books ask for (KeyMaps.KeyMapConstants) and the
 -- list columns holding them; the market is found from the segment column and the instrument type.
 INSERT INTO FORMMASTER VALUES (2, 'frmListOrders', 'Order Book');

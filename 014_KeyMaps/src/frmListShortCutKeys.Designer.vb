@@ -79,6 +79,7 @@ Partial Class frmListShortCutKeys
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(743, 318)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.SizableToolWindow
         Me.Controls.Add(Me.txtTip)
         Me.Controls.Add(Me.ctlInheritedList)
         Me.MyText = "List Mapping"

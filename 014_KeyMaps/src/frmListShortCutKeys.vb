@@ -24,6 +24,13 @@ Public Class frmListShortCutKeys
     ''' </summary>
     Public Property IsCompare() As Boolean = False
 
+    ''' <summary>
+    ''' Set (Tools > Key Mapping > Add Mapping) before the form loads, it makes the list editable: every action
+    ''' of a mapped form is listed, and a function key or a Ctrl/Alt key pressed on an action's row maps it
+    ''' through the controller.
+    ''' </summary>
+    Public Property KeyMapController() As KeyMapController
+
     Public Sub New()
         InitializeComponent()
     End Sub
@@ -41,6 +48,7 @@ Public Class frmListShortCutKeys
         txtTip.Text = Tip
         ' Matching the form's colour lets the borderless box read as a label.
         txtTip.BackColor = Me.BackColor
+        Me.KeyPreview = True
         If IsCompare Then
             ComparedisplayShortCutKeys()
         Else
@@ -74,6 +82,12 @@ Public Class frmListShortCutKeys
                 lCommand = mobjConnection.CreateCommand
                 lSQLSelect = "SELECT FORMMASTER.DESCRIPTION,ACTIONMASTER.NAME,KEYCODE FROM  FORMKEYMAPPINGS,ACTIONMASTER,FORMMASTER"
                 lSQLSelect += " WHERE ACTIONCODE = ACTIONID AND FORMID=ID ORDER BY 1"
+                If KeyMapController IsNot Nothing Then
+                    ' Every action of each form that has mappings, with its key where it has one.
+                    lSQLSelect = "SELECT FORMMASTER.DESCRIPTION, ACTIONMASTER.NAME, KEYCODE, KeyData, FORMMASTER.ID AS MAPFORMID, ACTIONID FROM FORMMASTER CROSS JOIN ACTIONMASTER"
+                    lSQLSelect += " LEFT JOIN FORMKEYMAPPINGS ON FORMKEYMAPPINGS.FORMID = FORMMASTER.ID AND ACTIONCODE = ACTIONID"
+                    lSQLSelect += " WHERE FORMMASTER.ID IN (SELECT FORMID FROM FORMKEYMAPPINGS) ORDER BY 1, ACTIONID"
+                End If
 
                 lCommand.CommandText = lSQLSelect
 
@@ -93,12 +107,15 @@ Public Class frmListShortCutKeys
                         End If
                         lName = CStr(Reader("name"))
                         lName = lName.Trim
-                        lkeyCode = CStr(Reader("keycode"))
+                        lkeyCode = If(IsDBNull(Reader("keycode")), "", CStr(Reader("keycode")))
                         ' Stored key codes separate keys with commas; "Ctrl,F1" is shown as
                         ' "Ctrl+F1".
-                        lkeyCode = lkeyCode.Replace(",", "+")
                         ctlInheritedList.Items.Add(lDescription)
-                        ctlInheritedList.Items(ctlInheritedList.Items.Count() - 1).SubItems.AddRange(New String() {lName, lkeyCode})
+                        ctlInheritedList.Items(ctlInheritedList.Items.Count() - 1).SubItems.AddRange(New String() {lName, lkeyCode.Replace(",", "+")})
+                        If KeyMapController IsNot Nothing Then
+                            ctlInheritedList.Items(ctlInheritedList.Items.Count() - 1).Tag = New FormKeyMapping With {.FormID = CInt(Reader("MAPFORMID")), .ActionCode = CInt(Reader("ACTIONID")),
+                                .KeyCode = lkeyCode, .KeyData = If(IsDBNull(Reader("KeyData")), 0, CInt(Reader("KeyData")))}
+                        End If
                     Loop
                 End If
 
@@ -115,6 +132,37 @@ Public Class frmListShortCutKeys
             End Try
         End If
     End Sub
+    ''' <summary>
+    ''' Escape closes the list. In an editable list a function key, or a key with Ctrl or Alt, pressed on an
+    ''' action's row becomes that action's key (refused when another action of the form has it).
+    ''' </summary>
+    Private Sub frmListShortCutKeys_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            Me.Close()
+            Return
+        End If
+        If KeyMapController Is Nothing OrElse ctlInheritedList.SelectedItems.Count = 0 Then Return
+        Dim lobjMapping As FormKeyMapping = TryCast(ctlInheritedList.SelectedItems(0).Tag, FormKeyMapping)
+        Dim lblnModifierOnly As Boolean = e.KeyCode = Keys.ControlKey OrElse e.KeyCode = Keys.ShiftKey OrElse e.KeyCode = Keys.Menu
+        If lobjMapping Is Nothing OrElse lblnModifierOnly OrElse Not ((e.KeyCode >= Keys.F1 AndAlso e.KeyCode <= Keys.F24) OrElse e.Control OrElse e.Alt) Then Return
+        e.Handled = True
+        Dim lstrKeyCode As String = String.Join(",", New String() {If(e.Control, "Ctrl", Nothing), If(e.Shift, "Shift", Nothing), If(e.Alt, "Alt", Nothing), e.KeyCode.ToString}.Where(Function(s) s IsNot Nothing))
+        For Each lobjItem As ListViewItem In ctlInheritedList.Items
+            Dim lobjOther As FormKeyMapping = TryCast(lobjItem.Tag, FormKeyMapping)
+            If lobjOther IsNot Nothing AndAlso lobjOther IsNot lobjMapping AndAlso lobjOther.FormID = lobjMapping.FormID AndAlso lobjOther.KeyData = CInt(e.KeyData) Then
+                MyMessage.Show(lstrKeyCode.Replace(",", "+") & " is already mapped to " & lobjItem.SubItems(1).Text, "", Me.Text, CustomDialogIcons.Information)
+                ' Back to the list for another key.
+                Me.Activate()
+                ctlInheritedList.Focus()
+                Return
+            End If
+        Next
+        lobjMapping.KeyCode = lstrKeyCode
+        lobjMapping.KeyData = CInt(e.KeyData)
+        KeyMapController.SaveFormKeyMapping(lobjMapping)
+        ctlInheritedList.SelectedItems(0).SubItems(2).Text = lstrKeyCode.Replace(",", "+")
+    End Sub
+
     Private Sub ComparedisplayShortCutKeys()
         Dim _keyMapSet As KeyMaaping()
         ' Each built-in set becomes one column in enum order, and its numeric value names its

@@ -287,4 +287,50 @@ Public Class ToolsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Tools > Key Mapping > Add Mapping lists every action of the main window; a key pressed on an action's row maps
+    ''' it (a key another action has is refused), and once the list closes the new key opens the action's screen.
+    ''' </summary>
+    <Fact>
+    Public Sub AddMappingGivesAnActionANewKey()
+        ' The Standard template beside the program (the runner's folder here); trader1 (user 2) starts from its keys.
+        Dim lstrTemplate As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "KeyMap2.db")
+        File.Copy(lstrTemplate, Path.Combine(Application.StartupPath, "KeyMap2.db"), True)
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "2"))
+        File.Copy(lstrTemplate, Path.Combine(Application.StartupPath, "2", "KeyMap.db"), True)
+        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
+        Try
+            Dim lstrMessage As String = Nothing
+            Dim lstrRow As String = Nothing
+            Dim lobjKeyDown As MethodInfo = GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim lobjTimer As New Timer() With {.Interval = 200}
+            AddHandler lobjTimer.Tick, Sub()
+                                           Dim lfrmKeys As KeyMaps.frmListShortCutKeys = Application.OpenForms.OfType(Of KeyMaps.frmListShortCutKeys).FirstOrDefault(Function(f) f.Visible)
+                                           If lfrmKeys Is Nothing OrElse lstrRow IsNot Nothing Then Return
+                                           Dim lobjRow As ListViewItem = AdminTests.AllControls(lfrmKeys).OfType(Of ListView).Single().Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems.Count > 1 AndAlso i.SubItems(1).Text = "Market Watch")
+                                           lobjRow.Selected = True
+                                           lstrRow = ""
+                                           For Each lenmKey As Keys In {Keys.F3, Keys.F4, Keys.Escape}
+                                               lstrRow = String.Join("|", lobjRow.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+                                               lobjKeyDown.Invoke(lfrmKeys, {New KeyEventArgs(lenmKey)})
+                                           Next
+                                       End Sub
+            lobjTimer.Start()
+            Try
+                StartTests.RunAnsweringDialog(Function()
+                                                  lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "OpenKeyMap").PerformClick()
+                                                  Return True
+                                              End Function, lstrMessage)
+            Finally
+                lobjTimer.Dispose()
+            End Try
+            Assert.Contains("F3 is already mapped to Order Book", lstrMessage)
+            Assert.Equal("Main Window|Market Watch|F4", lstrRow)
+            Assert.True(lfrmMain.CallKeyMappedFunction(New KeyEventArgs(Keys.F4)))
+            Assert.NotNull(Array.Find(lfrmMain.MdiChildren, Function(f) TypeOf f Is frmListMarketWatch))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
