@@ -50,24 +50,26 @@ Partial Public Class frmMDI
     End Sub
 
     ''' <summary>
-    ''' Exports the active screen to Excel or Word: its lists through the export part's dialog, a
-    ''' market watch through its own Excel export.
+    ''' Exports the screen in front to Excel or Word: its lists through the export part's dialog, a
+    ''' market watch through its own Excel export. The pop-up screens (the books) float over the
+    ''' main window's screens, so the one last activated (gstrActivePopupWin), else the latest one
+    ''' showing a list, comes before the active screen. Lists the screen hides are left out.
     ''' </summary>
     Private Sub ExportActiveScreen()
-        If Me.ActiveMdiChild IsNot Nothing AndAlso Me.ActiveMdiChild Is gfrmActiveMarketWatch Then
-            gfrmActiveMarketWatch.mntExportAsCSVViewOnly.PerformClick()
-            Return
-        End If
-        ' The active screen, else the latest screen of its own that shows a list.
         Dim lobjScreens As New List(Of Form)(Me.OwnedForms)
         lobjScreens.Reverse()
-        If Me.ActiveMdiChild IsNot Nothing Then lobjScreens.Insert(0, Me.ActiveMdiChild)
+        If gstrActivePopupWin <> "" AndAlso TypeOf gfrmPopupWinColl(gstrActivePopupWin) Is Form Then lobjScreens.Insert(0, CType(gfrmPopupWinColl(gstrActivePopupWin), Form))
+        If Me.ActiveMdiChild IsNot Nothing Then lobjScreens.Add(Me.ActiveMdiChild)
         Dim lobjLists As New List(Of Control)
         Dim lfrmScreen As Form = lobjScreens.Find(Function(f)
                                                       lobjLists.Clear()
                                                       FindLists(f, lobjLists)
                                                       Return f.Visible AndAlso lobjLists.Count > 0
                                                   End Function)
+        If lfrmScreen Is Nothing AndAlso Me.ActiveMdiChild IsNot Nothing AndAlso Me.ActiveMdiChild Is gfrmActiveMarketWatch Then
+            gfrmActiveMarketWatch.mntExportAsCSVViewOnly.PerformClick()
+            Return
+        End If
         If lfrmScreen Is Nothing Then
             MyMessage.Show("Please open a screen with a list first.", gstrMyTitle, "Export To Excel", CustomDialogIcons.Information)
             Return
@@ -83,7 +85,11 @@ Partial Public Class frmMDI
 
     Private Sub FindLists(ByVal pobjParent As Control, ByVal pobjLists As List(Of Control))
         For Each lobjControl As Control In pobjParent.Controls
-            If TypeOf lobjControl Is InheritedList.InheritedList Then pobjLists.Add(lobjControl) Else FindLists(lobjControl, pobjLists)
+            If TypeOf lobjControl Is InheritedList.InheritedList OrElse TypeOf lobjControl Is InheritedList.InheritedVirtualListfast Then
+                If lobjControl.Visible Then pobjLists.Add(lobjControl)
+            Else
+                FindLists(lobjControl, pobjLists)
+            End If
         Next
     End Sub
 
@@ -91,14 +97,14 @@ Partial Public Class frmMDI
         MyMessage.Show(pstrText & " is not available in this installation.", gstrMyTitle, pstrText, CustomDialogIcons.Information)
     End Sub
 
-    ''' <summary>Sends a key to the active market watch (its own handler adds or deletes scrips).</summary>
-    Private Sub SendKeyToMarketWatch(ByVal pstrKeys As String)
+    ''' <summary>Hands a key to the active market watch: F4 to its key handler (the add bar), Delete to its DeleteScrip.</summary>
+    Private Sub SendKeyToMarketWatch(ByVal penmKey As Keys)
         If gfrmActiveMarketWatch Is Nothing OrElse gfrmActiveMarketWatch.IsDisposed Then
             MyMessage.Show("Please open a Market Watch first.", gstrMyTitle, "Market Watch", CustomDialogIcons.Information)
             Return
         End If
         gfrmActiveMarketWatch.Activate()
-        SendKeys.Send(pstrKeys)
+        If penmKey = Keys.Delete Then gfrmActiveMarketWatch.DeleteScrip() Else gfrmActiveMarketWatch.frmMultiLegMW_KeyDown(gfrmActiveMarketWatch, New KeyEventArgs(penmKey))
     End Sub
 
     ''' <summary>
@@ -139,10 +145,11 @@ Partial Public Class frmMDI
         ShowKept(gobjfrmIndicesChart, Function() New frmIndicesChart).Indice = lobjIndice
     End Sub
 
-    Private Sub SetDefaultExchange(ByVal pmnuItem As MenuItem, ByVal pstrExchange As String)
+    ''' <summary>Makes the exchange the default and ticks its item under Tools > Default Exchange (the saved default at the session's start).</summary>
+    Private Sub SetDefaultExchange(ByVal pstrExchange As String)
         gstrDefaultExchange = pstrExchange
         For Each lmnuItem As MenuItem In mobjDefaultExchangeItems
-            lmnuItem.Checked = lmnuItem Is pmnuItem
+            lmnuItem.Checked = String.Equals(lmnuItem.Text, pstrExchange, StringComparison.OrdinalIgnoreCase)
         Next
     End Sub
 
@@ -159,15 +166,15 @@ Partial Public Class frmMDI
         AddItem(lmnu, "ListFormula", "Market Watch Formula", Sub() OpenScreen("frmListFormula"))
         AddItem(lmnu, "DownloadTouchLineScripts", "Download TouchLine Scripts", Sub() OpenScreen("frmDownloadTouchLineScripts"))
         lmnuSub = AddItem(lmnu, "AddScripContract", "Add Scrip / Contract")
-        AddItem(lmnuSub, "AddScript", "Scrip", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddContract", "Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddZALVITROCurrencyContract", "ZALVITRO Currency Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddNSECurrencyContract", "NSE Currency Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddNCDEXContract", "NCDEX Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddNMCEContract", "NMCE Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddMCXContract", "MCX Contract", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnuSub, "AddGBOTContracts", "GBOT Contracts", Sub() SendKeyToMarketWatch("{F4}"))
-        AddItem(lmnu, "DeleteScrip", "Delete Scrip", Sub() SendKeyToMarketWatch("{DELETE}"))
+        AddItem(lmnuSub, "AddScript", "Scrip", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddContract", "Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddZALVITROCurrencyContract", "ZALVITRO Currency Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddNSECurrencyContract", "NSE Currency Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddNCDEXContract", "NCDEX Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddNMCEContract", "NMCE Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddMCXContract", "MCX Contract", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnuSub, "AddGBOTContracts", "GBOT Contracts", Sub() SendKeyToMarketWatch(Keys.F4))
+        AddItem(lmnu, "DeleteScrip", "Delete Scrip", Sub() SendKeyToMarketWatch(Keys.Delete))
         lmnuSub = AddItem(lmnu, "Order", "Order")
         Dim lmnuBuy As MenuItem = AddItem(lmnuSub, "Buy", "Buy")
         AddItem(lmnuBuy, "BuyOrderCM", "Buy Order CM", Sub() CMBuyOrder(Nothing))
@@ -313,21 +320,21 @@ Partial Public Class frmMDI
         AddItem(lmnu, "Users", "Users", Sub() OpenScreen("frmUser"))
         AddItem(lmnu, "ZALVITROSurveillance", "ZALVITRO Exchange Surveillance", Sub() OpenScreen("frmExchangeAdminReportUSE"))
         AddItem(lmnu, "IPAddress", "IP Address", Sub() OpenScreen("frmListIPAddress"))
-        AddItem(lmnu, "TradingRights", "Trading Rights", Sub() OpenScreen("frmTradingRights"))
+        AddItem(lmnu, "TradingRights", "Trading Rights", Sub() OpenForUser("frmTradingRights"))
         AddItem(lmnu, "UserDeposit", "User Deposit", Sub() OpenScreen("frmListUserDeposit"))
         AddItem(lmnu, "NewUserDeposit", "New User Deposit", Sub() OpenScreen("frmNewListUserDeposit"))
-        AddItem(lmnu, "Margins", "User Margins", Sub() OpenScreen("frmListContractMargin"))
-        AddItem(lmnu, "Limits", "User Limits", Sub() OpenRightLimits(Nothing))
-        AddItem(lmnu, "AddLimits", "Add Limits", Sub() OpenScreen("frmRightsLimits"))
+        AddItem(lmnu, "Margins", "User Margins", Sub() OpenForUser("frmListContractMargin"))
+        AddItem(lmnu, "Limits", "User Limits", Sub() OpenForUser("frmListRightLimits"))
+        AddItem(lmnu, "AddLimits", "Add Limits", Sub() OpenRightsLimitsEditor())
         AddItem(lmnu, "UserExchangeIdentifier", "NNF Location ID", Sub() OpenScreen("frmUserExchangeIdentifier"))
-        AddItem(lmnu, "MarkToMarket", "Mark To Market", Sub() OpenScreen("frmListMTM"))
-        AddItem(lmnu, "UserRiskPreferences", "User Risk Preferences", Sub() OpenScreen("frmListRiskPreferences"))
+        AddItem(lmnu, "MarkToMarket", "Mark To Market", Sub() OpenForUser("frmListMTM"))
+        AddItem(lmnu, "UserRiskPreferences", "User Risk Preferences", Sub() OpenForUser("frmListRiskPreferences"))
         AddItem(lmnu, "Profiles", "Profiles", Sub() OpenScreen("frmProfile"))
-        AddItem(lmnu, "UserConfigurations", "User Configurations", Sub() OpenScreen("frmRiskPreferences"))
+        AddItem(lmnu, "UserConfigurations", "User Configurations", Sub() OpenForUser("frmRiskPreferences"))
         AddItem(lmnu, "MarginSummary", "Margin Summary", Sub() OpenScreen("frmAdminMarginSummary"))
         AddItem(lmnu, "TurnOverSummary", "TurnOver Summary", Sub() OpenScreen("frmOrdTrdSummary"))
         AddItem(lmnu, "LimitsSummary", "Limits Summary", Sub() OpenScreen("frmLimitsSummary"))
-        AddItem(lmnu, "AdminReport", "Admin Report", Sub() OpenScreen("frmReportsAdmin"))
+        AddItem(lmnu, "AdminReport", "Admin Report", Sub() CType(OpenScreen("frmReportsAdmin"), frmReportsAdmin).OpenReport())
         AddItem(lmnu, "ListLoginInfo", "List Login Info", Sub() OpenScreen("frmStatus"))
         AddItem(lmnu, "Messages", "Messages", Sub() ShowKept(gfrmClientMessages, Function() New frmClientMessages))
         AddItem(lmnu, "UserGroupLevel", "Group Users", Sub() OpenScreen("frmGroupUsers"))
@@ -346,16 +353,16 @@ Partial Public Class frmMDI
         AddItem(lmnuSub, "Logins", "Logins", Sub() OpenScreen("frmStatus"))
         AddItem(lmnuSub, "Branch", "Branch", Sub() OpenScreen("frmBroker"))
         AddItem(lmnuSub, "UserLevel", "User Level", Sub() OpenScreen("frmUser"))
-        AddItem(lmnuSub, "SecurityLevel", "Security Level", Sub() OpenScreen("frmRightsLimits"))
+        AddItem(lmnuSub, "SecurityLevel", "Security Level", Sub() OpenRightsLimitsEditor())
         AddItem(lmnu, "AddDMATAccountNumber", "Add DMAT Account Number", Sub() OpenScreen("frmAddDMatAccountNumber"))
         AddItem(lmnu, "AddUserBankDetails", "Add User Bank Details", Sub() OpenScreen("frmAddUserBankDetails"))
         AddItem(lmnu, "MaintainBankAccount", "Maintain Bank Account", Sub() OpenScreen("frmBankAccount"))
         AddItem(lmnu, "MaintainDPAccount", "Maintain DP Account", Sub() OpenScreen("frmDPAccount"))
         AddItem(lmnu, "ViewClientMasters", "View Client Masters", Sub() OpenScreen("frmClientMasters"))
         AddItem(lmnu, "Status", "Status", Sub() OpenScreen("frmStatus"))
-        AddItem(lmnu, "ExchangeReport", "Exchange Reports", Sub() OpenScreen(If(gblnIS_USE, "frmExchangeAdminReportUSE", "frmExchangeAdminReport")))
+        AddItem(lmnu, "ExchangeReport", "Exchange Reports", Sub() CObj(OpenScreen(If(gblnIS_USE, "frmExchangeAdminReportUSE", "frmExchangeAdminReport"))).OpenReport())
         AddItem(lmnu, "ExchangeLimit", "Exchange Limit", Sub() OpenScreen("frmCMExchangeLimit"))
-        AddItem(lmnu, "WelcomeLetter", "Welcome Letter", Sub() OpenScreen("frmReportsAdmin"))
+        AddItem(lmnu, "WelcomeLetter", "Welcome Letter", Sub() CType(OpenScreen("frmReportsAdmin"), frmReportsAdmin).OpenReport())
         AddItem(lmnu, "MarketWatchTest", "Market Watch Test", Sub() OpenScreen("frmListMarketWatch"))
         AddItem(lmnu, "CancelUnsentOrders", "Cancel Unsent Orders", Sub() OpenScreen("frmCancelUnsentOrders"))
         AddItem(lmnu, "ErrorRectification", "Error Rectification", Sub() OpenScreen("frmErrorRectification"))
@@ -387,7 +394,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "UserSettings", "User Settings", Sub() OpenUserSettings(Nothing))
         AddItem(lmnu, "FontColorSetting", "Font / Color Settings", Sub() OpenUserSettings(Nothing, True))
         lmnuSub = AddItem(lmnu, "KeyMapping", "Key Mapping")
-        AddItem(lmnuSub, "OpenKeyMap", "Add Mapping", Sub() OpenKeyMappings(Nothing))
+        AddItem(lmnuSub, "OpenKeyMap", "Add Mapping", Sub() OpenKeyMappings(Nothing, True))
         AddItem(lmnuSub, "ListMapping", "List Mapping", Sub() OpenKeyMappings(Nothing))
         lmnuSub = AddItem(lmnu, "ChangePasswords", "Change Password")
         AddItem(lmnuSub, "ChangePassword", "Login Password", Sub() OpenScreen("frmUser"))
@@ -400,13 +407,15 @@ Partial Public Class frmMDI
         AddItem(lmnuSub, "DownloadClientMasters", "Client Master", Sub() OpenScreen("frmDownloadClientMaster"))
         AddItem(lmnuSub, "DownloadUpdates", "Updates", Sub() ShowNotAvailable("Download Updates"))
         AddItem(lmnuSub, "ContractMarginFile", "Contract Margin File", Sub() OpenScreen("frmListContractMargin"))
-        AddItem(lmnu, "LDBSummary", "LDB Summary", Sub() ShowKept(gobjFrmLDBSummary, Function() New LDB.frmLDBSummary))
+        AddItem(lmnu, "LDBSummary", "LDB Summary", Sub()
+                                                       ShowKept(gobjFrmLDBSummary, Function() New LDB.frmLDBSummary)
+                                                       SetLDBStatus()
+                                                   End Sub)
         AddItem(lmnu, "SetParameters", "Connection Settings", Sub() ShowConnectionSettings(Me))
         Dim lmnuExchange As MenuItem = AddItem(lmnu, "DefaultExchange", "Default Exchange")
         For Each lstrExchange As String In New String() {"NSE", "ZALVITRO", "NCDEX", "NMCE", "MCX", "GBOT"}
             Dim lstrName As String = lstrExchange
-            Dim lmnuExch As MenuItem = Nothing
-            lmnuExch = AddItem(lmnuExchange, lstrName, lstrName, Sub() SetDefaultExchange(lmnuExch, lstrName))
+            Dim lmnuExch As MenuItem = AddItem(lmnuExchange, lstrName, lstrName, Sub() SetDefaultExchange(lstrName))
             lmnuExch.RadioCheck = True
             mobjDefaultExchangeItems.Add(lmnuExch)
         Next
@@ -478,6 +487,7 @@ Partial Public Class frmMDI
         Finally
             gblnMastersDownloadInprocess = False
             ConnectToSQLLiteMasters()
+            SetLDBStatus(DATABASE_MASTERS, "Downloaded")
             RefreshIndicesCollection()
         End Try
     End Sub

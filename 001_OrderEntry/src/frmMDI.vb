@@ -90,6 +90,7 @@ Public Class frmMDI
         GetGlobalSettings()
         gstruserMWColorFile = Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId & "\MWColors.txt"
         GetUserSettings()
+        SetDefaultExchange(gstrDefaultExchange)
         If gblnAutoShowExchangeTime Then ShowExchangeTime()
         Try
             gobjKeyMapController = New KeyMaps.KeyMapController(gobjUtilityLoginDetails.UserId, gstrMyTitle)
@@ -138,6 +139,49 @@ Public Class frmMDI
         End If
         If gobjMarketWatchColl Is Nothing Then gobjMarketWatchColl = New LDB.LocalMarketWatch.MarketWatchCollection
         gintNumberOfMarketWatch = gobjMarketWatchColl.Count
+        For Each lstrStore As String In {DATABASE_MASTERS, DATABASE_SCREENS, DATABASE_USER_SCREEN_FIELDS, DATABASE_TRANSACTION}
+            If Not mobjLDBSteps.ContainsKey(lstrStore) Then SetLDBStatus(lstrStore, "Opened")
+        Next
+    End Sub
+
+    ''' <summary>The last step run on each local database (opened at the session's start, downloaded by Download Masters).</summary>
+    Private ReadOnly mobjLDBSteps As New Dictionary(Of String, String)
+
+    ''' <summary>
+    ''' Records a step run on the local database pstrStore (none: only the summary is refreshed) and, while
+    ''' Tools > LDB Summary is open, lists each table of the open local databases with its rows and its store's step.
+    ''' </summary>
+    Private Sub SetLDBStatus(Optional ByVal pstrStore As String = Nothing, Optional ByVal pstrStep As String = Nothing)
+        If pstrStore IsNot Nothing Then mobjLDBSteps(pstrStore) = pstrStep & " " & Date.Now.ToString("HH:mm:ss")
+        If gobjFrmLDBSummary Is Nothing OrElse gobjFrmLDBSummary.IsDisposed Then Return
+        For Each lobjStore As KeyValuePair(Of String, Finisar.SQLite.SQLiteConnection) In New Dictionary(Of String, Finisar.SQLite.SQLiteConnection) From {
+                {DATABASE_MASTERS, Utilities.UtilitiesHelper.UtilityScript.MastersConnection}, {DATABASE_SCREENS, gobjSQLLiteScreensCon},
+                {DATABASE_USER_SCREEN_FIELDS, gobjSQLLiteUserScreenFieldsCon}, {DATABASE_TRANSACTION, gobjUserTransConn}}
+            Dim lstrStep As String = Nothing
+            If Not mobjLDBSteps.TryGetValue(lobjStore.Key, lstrStep) Then Continue For
+            If lobjStore.Value Is Nothing Then
+                gobjFrmLDBSummary.SetStatus(lobjStore.Key, 0, "Not opened")
+                Continue For
+            End If
+            Try
+                If lobjStore.Value.State <> ConnectionState.Open Then lobjStore.Value.Open()
+                Dim lobjTables As New List(Of String)
+                Using lobjCommand As Finisar.SQLite.SQLiteCommand = lobjStore.Value.CreateCommand()
+                    lobjCommand.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table' ORDER BY name"
+                    Using lobjReader As Finisar.SQLite.SQLiteDataReader = lobjCommand.ExecuteReader()
+                        While lobjReader.Read
+                            lobjTables.Add(CStr(lobjReader(0)))
+                        End While
+                    End Using
+                    For Each lstrTable As String In lobjTables
+                        lobjCommand.CommandText = "SELECT COUNT(*) FROM """ & lstrTable.Replace("""", """""") & """"
+                        gobjFrmLDBSummary.SetStatus(lobjStore.Key & "." & lstrTable, CLng(lobjCommand.ExecuteScalar()), lstrStep)
+                    Next
+                End Using
+            Catch ex As Exception
+                Logger.WriteLog("LDB summary of " & lobjStore.Key & " : " & ex.Message)
+            End Try
+        Next
     End Sub
 
     ''' <summary>The user's market watches kept on the server (ListArbitrageMarketWatch without a watch id): a record each, id, name and type at 0, 2 and 14 as in a watch's own record.</summary>
@@ -178,6 +222,7 @@ Public Class frmMDI
         gfrmMarketWatch.Clear()
         pnlIndicesContainer.Controls.Clear()
         SetGlobalValuesToDefault()
+        mobjLDBSteps.Clear()
         sbpUser.Text = ""
     End Sub
 
@@ -577,10 +622,16 @@ Public Class frmMDI
             lfrmSettings.IS_OpenedForMWColorSettings = pblnColorSettings
             lfrmSettings.ShowDialog(Me)
         End Using
+        SetDefaultExchange(gstrDefaultExchange)
     End Sub
 
-    Public Sub OpenKeyMappings(ByVal e As KeyEventArgs)
+    ''' <summary>The user's key map; with pblnAddMapping (Add Mapping) editable through the session's key map controller, the new keys working once it closes.</summary>
+    Public Sub OpenKeyMappings(ByVal e As KeyEventArgs, Optional ByVal pblnAddMapping As Boolean = False)
         Using lfrmKeys As New KeyMaps.frmListShortCutKeys(gobjUtilityLoginDetails.UserId)
+            If pblnAddMapping Then
+                lfrmKeys.KeyMapController = gobjKeyMapController
+                lfrmKeys.Text = "Add Mapping"
+            End If
             lfrmKeys.ShowDialog(Me)
         End Using
         Try
@@ -597,8 +648,11 @@ Public Class frmMDI
 
     ''' <summary>The rights and limits of a user (pstrUserName is the login id to show).</summary>
     Public Sub OpenRightLimits(ByVal e As KeyEventArgs, Optional ByVal pstrUserName As String = "")
-        Dim lfrmLimits As Form = OpenScreen("frmListRightLimits")
-        If lfrmLimits IsNot Nothing AndAlso pstrUserName.Length > 0 Then lfrmLimits.Text = lfrmLimits.Text & " - " & pstrUserName
+        Dim lfrmLimits As frmListRightLimits = TryCast(OpenScreen("frmListRightLimits"), frmListRightLimits)
+        If lfrmLimits IsNot Nothing AndAlso pstrUserName.Length > 0 Then
+            lfrmLimits.Text = lfrmLimits.MyText & " - " & pstrUserName
+            lfrmLimits.ctlListRightLimits.LoginId = pstrUserName
+        End If
     End Sub
 
     Public Sub OpenUploadBulkOrders(ByVal e As KeyEventArgs)
@@ -637,12 +691,16 @@ Public Class frmMDI
 
 #Region "Order entry from the selected contract"
 
+    ''' <summary>
+    ''' Buy Order CM (F1, and the market watch's Buy): the order of the row selected in the market
+    ''' watch in that row's segment (the watch's Buy serves every row), else an empty cash order.
+    ''' </summary>
     Public Sub CMBuyOrder(ByVal e As KeyEventArgs)
-        OpenOrderEntry(SELRANEX_EQUITY_VALUE, BUY_VALUE)
+        OpenOrderEntry(Math.Max(gintCurrentSegment, CInt(SELRANEX_EQUITY_VALUE)), BUY_VALUE)
     End Sub
 
     Public Sub CMSellOrder(ByVal e As KeyEventArgs)
-        OpenOrderEntry(SELRANEX_EQUITY_VALUE, SELL_VALUE)
+        OpenOrderEntry(Math.Max(gintCurrentSegment, CInt(SELRANEX_EQUITY_VALUE)), SELL_VALUE)
     End Sub
 
     Public Sub FNOBuyOrder(ByVal e As KeyEventArgs)
@@ -688,12 +746,15 @@ Public Class frmMDI
             gfrmFloatingOrder.SetMaxScreenBounds = gfrmFloatingOrder.ctlBuySellControl.Width
             gfrmFloatingOrder.Show()
         End If
-        If lobjOrders.Count > 0 Then
-            gfrmFloatingOrder.Addorder(lobjOrders)
-        Else
-            gfrmFloatingOrder.Show()
-            gfrmFloatingOrder.Activate()
+        If lobjOrders.Count = 0 Then
+            ' No contract picked: an empty row of the segment on the default exchange (Tools > Default Exchange).
+            Dim lobjEmpty As OrderEntry.OrderInfo = If(pintSegment = SELRANEX_EQUITY_VALUE, New OrderEntry.CashOrderInfo, CType(New OrderEntry.DerivativesOrderInfo, OrderEntry.OrderInfo))
+            lobjEmpty.Exchange = gstrDefaultExchange
+            lobjEmpty.Market = CStr(pintSegment)
+            lobjEmpty.BuySellIndicator = pstrBuySell
+            lobjOrders.Add(lobjEmpty)
         End If
+        gfrmFloatingOrder.Addorder(lobjOrders)
     End Sub
 
     ''' <summary>

@@ -16,6 +16,10 @@ INSERT INTO ACTIONMASTER VALUES (6, 'Trade Book');
 INSERT INTO ACTIONMASTER VALUES (7, 'Activity Log');
 INSERT INTO ACTIONMASTER VALUES (8, 'Lock');
 INSERT INTO ACTIONMASTER VALUES (9, 'User Settings');
+-- Actions no key set maps, which Tools > Key Mapping > Add Mapping can give a key.
+INSERT INTO ACTIONMASTER VALUES (10, 'Market Watch');
+INSERT INTO ACTIONMASTER VALUES (11, 'Indices Board');
+INSERT INTO ACTIONMASTER VALUES (12, 'Exchange Time');
 -- The books' column map (FORMCOLUMNMAP): the common names the books ask for (KeyMaps.KeyMapConstants) and the
 -- list columns holding them; the market is found from the segment column and the instrument type.
 INSERT INTO FORMMASTER VALUES (2, 'frmListOrders', 'Order Book');
@@ -72,7 +76,8 @@ INSERT INTO FORMCOLUMNMAP VALUES (6, 'M2M', 'M2M');
 INSERT INTO FORMCOLUMNMAP VALUES (6, 'P/L', 'P/L');
 INSERT INTO FORMCOLUMNMAP VALUES (6, 'LT REPO RATE', 'LT Repo Rate');
 -- The mover lists (Top Gainers, Top Losers, Most Active by value and volume): their Create Market Watch reads the exchange
--- name, the segment name (MARKET, turned into the market through the segment) and the token (the masters' id).
+-- name, the segment name (MARKET, turned into the market through the segment) and the token (the masters' id); the market
+-- watch list's predefined watches also read the instrument type (INSTRUMENT), which tells a lending contract's market.
 INSERT INTO FORMMASTER VALUES (7, 'frmListTopGainers', 'Top Gainers');
 INSERT INTO FORMMASTER VALUES (8, 'frmListTopLosers', 'Top Losers');
 INSERT INTO FORMMASTER VALUES (9, 'frmListMostActiveByValue', 'Most Active by Value');
@@ -81,15 +86,19 @@ INSERT INTO FORMCOLUMNMAP VALUES (7, 'EXCHANGE', 'Exch');
 INSERT INTO FORMCOLUMNMAP VALUES (7, 'MARKET', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (7, 'SEGMENT', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (7, 'TOKEN', 'Token');
+INSERT INTO FORMCOLUMNMAP VALUES (7, 'INSTRUMENT', 'InstrumentName');
 INSERT INTO FORMCOLUMNMAP VALUES (8, 'EXCHANGE', 'Exch');
 INSERT INTO FORMCOLUMNMAP VALUES (8, 'MARKET', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (8, 'SEGMENT', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (8, 'TOKEN', 'Token');
+INSERT INTO FORMCOLUMNMAP VALUES (8, 'INSTRUMENT', 'InstrumentName');
 INSERT INTO FORMCOLUMNMAP VALUES (9, 'EXCHANGE', 'Exch');
 INSERT INTO FORMCOLUMNMAP VALUES (9, 'MARKET', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (9, 'SEGMENT', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (9, 'TOKEN', 'Token');
+INSERT INTO FORMCOLUMNMAP VALUES (9, 'INSTRUMENT', 'InstrumentName');
 INSERT INTO FORMCOLUMNMAP VALUES (10, 'EXCHANGE', 'Exch');
 INSERT INTO FORMCOLUMNMAP VALUES (10, 'MARKET', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (10, 'SEGMENT', 'Segment');
 INSERT INTO FORMCOLUMNMAP VALUES (10, 'TOKEN', 'Token');
+INSERT INTO FORMCOLUMNMAP VALUES (10, 'INSTRUMENT', 'InstrumentName');

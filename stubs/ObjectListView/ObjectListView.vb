@@ -205,8 +205,8 @@ Namespace FasTradeListview
                 If col IsNot Nothing Then text = col.GetStringValue(modelObject)
                 If i = 0 Then item.Text = text Else item.SubItems.Add(text)
             Next
-            ' A fore colour too close to the back colour to be read (the designers' white on white smoke) gives the window's text colour.
-            If Not IsSkipOverrideForeColor AndAlso Math.Abs(ForeColor.GetBrightness() - BackColor.GetBrightness()) < 0.1F Then item.ForeColor = SystemColors.WindowText
+            ' Text that doesn't stand out from the background (white on white smoke) takes the window text colour.
+            If Not IsSkipOverrideForeColor AndAlso Math.Abs(ForeColor.GetBrightness() - BackColor.GetBrightness()) < 0.1 Then item.ForeColor = SystemColors.WindowText
             item.Checked = mobjChecked.Contains(modelObject)
             Return item
         End Function

@@ -118,6 +118,9 @@ Namespace TradingServer
             Dim lobjAuction() As String = Auctions.Find(pobjParams.Find({"auid"}))
             If lobjContract Is Nothing AndAlso lobjAuction IsNot Nothing Then lobjContract = FindContract(lobjAuction(0).Trim, lobjAuction(2).Trim)
             If lobjContract Is Nothing Then Return Reply.Fail("Contract not found")
+            ' A bid in another market of the security (OEMarket 7: its offer for sale) goes to that market's contract of the symbol.
+            Dim lstrMarket As String = pobjParams.Find({"oemarket"})
+            If lstrMarket IsNot Nothing AndAlso lstrMarket <> lobjContract.MarketId Then lobjContract = If(Contracts.Find(Function(c) c.ExchangeId = lobjContract.ExchangeId AndAlso c.Symbol = lobjContract.Symbol AndAlso c.MarketId = lstrMarket), lobjContract)
             Dim lstrSide As String = If(lobjAuction IsNot Nothing, "SELL", Side(pobjParams.Find({"buysell", "buyorsell", "side", "bs"})))
             If lstrSide Is Nothing Then Return Reply.Fail("Buy/Sell is missing")
             Dim llngQty As Long = CLng(Dec(pobjParams.Find({"quantity", "qty", "volume", "totalquantity"}, {"disclosed", "min", "filled", "pending", "remaining"})))
@@ -272,7 +275,7 @@ Namespace TradingServer
 
         ''' <summary>Whether a stored order or trade is one the book's search asks for: exchange and market ids, token, symbol (its start), side
         ''' (1 buy, 2 sell), order number and, for orders, status 5 (pending: still open); a blank, "0" or "-1" asks for all.</summary>
-        Private Function InSearch(ByVal pobjRow As Dictionary(Of String, String), ByVal pobjParams As Params) As Boolean
+        Friend Function InSearch(ByVal pobjRow As Dictionary(Of String, String), ByVal pobjParams As Params) As Boolean
             Dim a As Func(Of String, String) = Function(n) If(pobjParams.Pairs.Find(Function(p) Params.Normal(p.Key) = n).Value, "").Trim
             Dim all As Func(Of String, Boolean) = Function(n) a(n) = "" OrElse a(n) = "0" OrElse a(n) = "-1"
             If Not all("exchange") AndAlso pobjRow("ExchangeId") <> a("exchange") Then Return False
@@ -293,7 +296,7 @@ Namespace TradingServer
 
         ''' <summary>A book reply whose totals record (the last) holds the sums of the quantity and value columns, its place (after the
         ''' rows) in the header's totals field: the VELROREN book keeps and counts it; the order book reads its totals from it.</summary>
-        Private Function WithTotals(ByVal pstrReply As String, ByVal pobjColumns As String(), ByVal pobjRows As List(Of Dictionary(Of String, String))) As String
+        Friend Function WithTotals(ByVal pstrReply As String, ByVal pobjColumns As String(), ByVal pobjRows As List(Of Dictionary(Of String, String))) As String
             Dim lobjSums As List(Of String) = pobjColumns.Select(Function(c) If(c = "Qty" OrElse c = "Pending Qty", CStr(pobjRows.Sum(Function(r) CLng(Dec(r(c))))),
                 If(c = "Value", Txt(pobjRows.Sum(Function(r) Dec(r(c)))), ""))).ToList
             pstrReply = pstrReply.Substring(0, pstrReply.LastIndexOf("~"c) + 1) & String.Join("|", lobjSums)
@@ -308,7 +311,7 @@ Namespace TradingServer
         End Function
 
         ''' <summary>A stored order or trade under the books' column names (ids shown as the exchange, market and segment names the books turn back into ids).</summary>
-        Private Function BookRow(ByVal pobjRow As Dictionary(Of String, String)) As Dictionary(Of String, String)
+        Friend Function BookRow(ByVal pobjRow As Dictionary(Of String, String)) As Dictionary(Of String, String)
             Dim v As Func(Of String, String) = Function(k) If(pobjRow.ContainsKey(k), pobjRow(k), "")
             Dim b As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
             b("OEID") = v("Id") : b("TRID") = v("Id") : b("Ex. Order No") = v("OrderNo") : b("Ord. No") = v("OrderNo") : b("Trd No.") = v("TradeNo")
@@ -610,6 +613,7 @@ Namespace TradingServer
                 Case "preedituserscreenfield" : Return Screens.PreEdit(lobjParams, lobjSession)
                 Case "edituserscreenfields" : Return Screens.Edit(lobjParams, lobjSession)
                 Case "preaddauctionorder" : Return Auctions.PreAddOrder(lobjParams)
+                Case "addmultilegorder" : Return OrderEntries.AddMultiLegOrder(lobjParams, lobjSession)
                 Case "addarbitrageportfolio" : Return Portfolios.AddPortfolio(lobjParams, lobjSession)
                 Case "listarbitrageportfolio" : Return Portfolios.ListPortfolios(lobjParams, lobjSession)
                 Case "deletearbitrageportfolio" : Return Portfolios.DeletePortfolio(lobjParams, lobjSession)
@@ -621,6 +625,33 @@ Namespace TradingServer
                 Case "listcashandfutureprice" : Return Portfolios.CashAndFuturePrices(lobjParams)
                 Case "addportfolioscript" : Return Portfolios.AddHolding(lobjParams, lobjSession)
                 Case "listportfolio" : Return Portfolios.ListHoldings(lobjParams, lobjSession)
+                Case "forgotpassword" : Return Tools.ForgotPassword(lobjParams)
+                Case "downloadorderfile" : Return Tools.DownloadOrders(lobjParams, lobjSession)
+                Case "downloadtradefilenew" : Return Tools.DownloadTrades(lobjParams, lobjSession)
+                Case "listipaddress" : Return AdminLists.ListIPAddresses(lobjParams)
+                Case "preeditipaddress" : Return AdminLists.PreEditIPAddress(lobjParams)
+                Case "listexchangeidentifier" : Return AdminLists.ListExchangeIdentifiers(lobjParams)
+                Case "preeditexchangeidentifier" : Return AdminLists.PreEditExchangeIdentifier(lobjParams)
+                Case "liststatus" : Return AdminLists.ListStatus()
+                Case "editstatus" : Return AdminLists.EditStatus(lobjParams)
+                Case "getdmatdetails" : Return AdminLists.DmatDetails(lobjParams)
+                Case "listlimitssummary" : Return AdminLists.ListLimitsSummary(lobjParams, lobjSession)
+                Case "downloaduserdeposittransactions" : Return AdminLists.DepositTransactions(lobjParams)
+                Case "downloaddprelease" : Return AdminLists.DpRelease(lobjParams)
+                Case "listordertradesummary" : Return Reports.OrderTradeSummary(lobjParams, lobjSession)
+                Case "listtradenetposition" : Return Reports.TradeNetPosition(lobjParams, lobjSession)
+                Case "downloadtouchline" : Return MarketWatches.TouchLine(lobjParams, lobjSession)
+                Case "getoddlotquery" : Return OrderEntries.OddLotQuery(lobjParams)
+                Case "viewoddlotquery" : Return OrderEntries.ViewOddLot(lobjParams)
+                Case "listactivitylog" : Return Reports.ActivityLog(lobjParams, lobjSession)
+                Case "listmtmblockusers" : Return Reports.MtmBlockedUsers(lobjParams, lobjSession)
+                Case "deletemtmtradingright" : Return Reports.Unblock(lobjParams)
+                Case "listinstitutionaltrade" : Return Reports.InstitutionalTrades(lobjParams, lobjSession)
+                Case "insttradesapprej" : Return Reports.ApproveInstitutionalTrades(lobjParams)
+                Case "addformula" : Return Formulas.Add(lobjParams)
+                Case "listformula" : Return Formulas.List(lobjParams)
+                Case "deleteformula" : Return Formulas.Delete(lobjParams)
+                Case "list6a7aorder" : Return OrderEntries.List6A7A(lobjSession)
                 Case "listbasket" : Return Baskets.ListBaskets(lobjSession)
                 Case "listbasketdetails" : Return Baskets.ListBasketScrips(lobjParams, lobjSession)
                 Case "addeditbasketdetails" : Return Baskets.SaveBasket(lobjParams, lobjSession)
@@ -628,6 +659,10 @@ Namespace TradingServer
                 Case "listbasketorderdetail" : Return Baskets.ListOrderDetail(lobjParams, lobjSession)
                 Case "addbasketorder" : Return Baskets.AddOrder(lobjParams, lobjSession)
                 Case "listbaskettrades" : Return Baskets.ListTrades(lobjParams, lobjSession)
+                Case "listuserdeposit" : Return Deposits.List(lobjParams)
+                Case "preedituserdeposit" : Return Deposits.PreEdit(lobjParams)
+                Case "adduserdeposit" : Return UserMaster.SaveUserDeposit(lobjParams, lobjSession)
+                Case "adduseralertmessage" : Return Tools.AddMessage(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

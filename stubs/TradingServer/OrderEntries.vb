@@ -1,0 +1,79 @@
+' Part of the trading-server stand-in: the order-entry servlets beside the single order. A multi-leg order
+' (AddMultiLegOrder) names its legs' fields with the leg number after the second leg (OEToken, OEToken2...)
+' and places each leg as AddOrder places an order, all or none. The odd lot window (GetOddLotQuery,
+' ViewOddLotQuery) asks for a ZALVITRO security's odd lot book: the resting orders on it, bids and offers.
+' The 6A/7A deals (Add6A7AOrder) are kept by the generic store; List6A7AOrder lists the user's own.
+
+Namespace TradingServer
+
+    Public Module OrderEntries
+
+        ''' <summary>
+        ''' AddMultiLegOrder: TotalMultiLegOrders legs on the exchange OEDestination; a leg's contract is its
+        ''' exchange token (OENSEToken), else the masters' id (OEToken). Every leg is checked before any is placed.
+        ''' </summary>
+        Public Function AddMultiLegOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lstrExchange As String = pobjParams.Find({"oedestination"})
+            Dim lintLegs As Integer = CInt(Val(pobjParams.Find({"totalmultilegorders"})))
+            If lintLegs < 2 Then Return Reply.Fail("A multi leg order needs two legs")
+            Dim lobjLegs As New List(Of Params)
+            For lintLeg As Integer = 1 To lintLegs
+                Dim lstrSuffix As String = If(lintLeg = 1, "", CStr(lintLeg))
+                Dim lstrLegValue = Function(pstrName As String) pobjParams.Find({pstrName & lstrSuffix})
+                Dim lobjContract As Contract = Market.FindContract(lstrExchange, lstrLegValue("oensetoken"))
+                If lobjContract Is Nothing Then lobjContract = Masters.MasterIds().Keys.FirstOrDefault(Function(c) c.ExchangeId = lstrExchange AndAlso c.MarketId = lstrLegValue("oemarket") AndAlso CStr(Masters.MasterIds()(c)) = lstrLegValue("oetoken"))
+                If lobjContract Is Nothing Then Return Reply.Fail("Contract not found in leg " & lintLeg)
+                lobjLegs.Add(New Params({New KeyValuePair(Of String, String)("ExchangeId", lobjContract.ExchangeId), New KeyValuePair(Of String, String)("Token", lobjContract.Token),
+                                         New KeyValuePair(Of String, String)("BuySell", lstrLegValue("oebuysellindicator")), New KeyValuePair(Of String, String)("Quantity", lstrLegValue("oevolume")),
+                                         New KeyValuePair(Of String, String)("Price", lstrLegValue("oeprice"))}))
+                If Market.Side(lobjLegs.Last.Find({"buysell"})) Is Nothing OrElse Val(lobjLegs.Last.Find({"quantity"})) <= 0 Then Return Reply.Fail("Buy/Sell and a quantity are needed in leg " & lintLeg)
+            Next
+            Dim lobjOrderNos As New List(Of String)
+            For Each lobjLeg As Params In lobjLegs
+                lobjOrderNos.Add(Market.AddOrder(lobjLeg, pobjSession).Split("|"c)(1))
+            Next
+            Return Reply.Ok("Multi leg order placed: " & String.Join(", ", lobjOrderNos))
+        End Function
+
+        ''' <summary>The security an odd lot request names: its exchange token (OEBSEToken) on OEDestination.</summary>
+        Private Function OddLotContract(ByVal pobjParams As Params) As Contract
+            Return Market.FindContract(pobjParams.Find({"oedestination"}), pobjParams.Find({"oebsetoken"}))
+        End Function
+
+        ''' <summary>The security's resting orders as the odd lot lists read them: order number, rate, quantity, side (1 buy, 2 sell).</summary>
+        Private Function OddLotBook(ByVal pobjContract As Contract) As List(Of Dictionary(Of String, String))
+            SyncLock Store.Tables
+                Return Store.GetTable("order").Rows.FindAll(Function(r) r("ExchangeId") = pobjContract.ExchangeId AndAlso r("Token") = pobjContract.Token AndAlso r("Status") = "OPEN").ConvertAll(
+                    Function(r) New Dictionary(Of String, String) From {{"Order No", r("OrderNo")}, {"Rate", r("Price")}, {"Qty", r("PendingQuantity")}, {"Buy/Sell", If(r("BuySell") = "BUY", "1", "2")}})
+            End SyncLock
+        End Function
+
+        ''' <summary>GetOddLotQuery: how many orders the security's odd lot book holds.</summary>
+        Public Function OddLotQuery(ByVal pobjParams As Params) As String
+            Dim lobjContract As Contract = OddLotContract(pobjParams)
+            If lobjContract Is Nothing Then Return Reply.Fail("Scrip not found")
+            Return Reply.Ok("Odd lot book of " & lobjContract.Symbol & ": " & OddLotBook(lobjContract).Count & " orders")
+        End Function
+
+        ''' <summary>
+        ''' ViewOddLotQuery: the security's odd lot book. The lists take their columns from the header alone (its count of
+        ''' rows 0) and add each row after it themselves.
+        ''' </summary>
+        Public Function ViewOddLot(ByVal pobjParams As Params) As String
+            Dim lobjContract As Contract = OddLotContract(pobjParams)
+            If lobjContract Is Nothing Then Return Reply.Fail("Scrip not found")
+            Dim lstrColumns As String() = {"Order No", "Rate", "Qty", "Buy/Sell"}
+            Return Reply.List("", lstrColumns, {}) & String.Concat(OddLotBook(lobjContract).Select(Function(r) "~" & String.Join("|", lstrColumns.Select(Function(c) r(c)))))
+        End Function
+
+        ''' <summary>List6A7AOrder: the 6A/7A deals the user added, under the names the deal screen sent.</summary>
+        Public Function List6A7A(ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjTable As Table = Store.GetTable("6a7aorder")
+                Return Reply.List("", lobjTable.Columns, lobjTable.Rows.FindAll(Function(r) r("CreatedBy") = pobjSession.User("LoginId")))
+            End SyncLock
+        End Function
+
+    End Module
+
+End Namespace

@@ -1,0 +1,180 @@
+Imports Xunit
+
+''' <summary>The report screens of the books, positions and funds, opened from the main window's menu against the stand-in.</summary>
+<Collection("TradingServer")>
+Public Class ReportsTests
+
+    ''' <summary>Logs in, starts the main window's session and runs pBody with it; the window is closed after.</summary>
+    Private Shared Sub WithMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pBody As System.Action(Of frmMDI))
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.StartSession()
+                                              lfrmMain.Show()
+                                              Return True
+                                          End Function, lstrMessage)
+            pBody(lfrmMain)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>Clicks the menu item (answering the message boxes it raises) and returns the open form of the type.</summary>
+    Friend Shared Function OpenFromMenu(Of T As Form)(ByVal pfrmMain As frmMDI, ByVal pstrItem As String) As T
+        Dim lstrMessage As String = Nothing
+        Return StartTests.RunAnsweringDialog(Function()
+                                                 pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrItem).PerformClick()
+                                                 Return Application.OpenForms.OfType(Of T).First()
+                                             End Function, lstrMessage)
+    End Function
+
+    ''' <summary>Places an order through the order servlet as the order entry sends it (exchange id, token, 1 buy / 2 sell); its order number.</summary>
+    Friend Shared Function PlaceOrder(ByVal pstrExchange As String, ByVal pstrToken As String, ByVal pstrSide As String, ByVal pstrQty As String, ByVal pstrPrice As String) As String
+        Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+        Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {pstrExchange, pstrToken, pstrSide, pstrQty, pstrPrice, Nothing, Nothing}, False, Nothing, False, ""))
+        Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
+        Return lobjPlaced.getFieldByName(5, "OrderNo", 1)
+    End Function
+
+    ''' <summary>
+    ''' Runs pBody on a thread of its own; when it hasn't ended within the seconds given, the thread is aborted (its Finally
+    ''' closes the main window) and the test fails by timing out.
+    ''' </summary>
+    Private Shared Sub WithinSeconds(ByVal pintSeconds As Integer, ByVal pBody As System.Action)
+        Dim lobjError As Exception = Nothing
+        Dim lobjThread As New Threading.Thread(Sub()
+                                                   Try
+                                                       pBody()
+                                                   Catch ex As Exception
+                                                       lobjError = ex
+                                                   End Try
+                                               End Sub) With {.IsBackground = True}
+        lobjThread.Start()
+        If Not lobjThread.Join(pintSeconds * 1000) Then
+            lobjThread.Abort()
+            lobjThread.Join(30000)
+            Throw New TimeoutException("Timed out after " & pintSeconds & " s")
+        End If
+        If lobjError IsNot Nothing Then Throw New Exception(lobjError.Message, lobjError)
+    End Sub
+
+    ''' <summary>
+    ''' Order Trade Summary: Refresh lists the user's orders, a traded one with its quantity executed and a resting one
+    ''' pending. The screen once waited on its own thread for the list to fill, and hung the program.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderTradeSummaryListsExecutedAndPendingQuantities()
+        WithinSeconds(60, Sub()
+                              WithMainWindow("trader1", "trade123",
+                                  Sub(lfrmMain)
+                                      PlaceOrder("2", "11536", "2", "4", "3300")
+                                      PlaceOrder("2", "11536", "1", "6", "3000")
+                                      Dim lfrmSummary As frmOrdTrdSummary = OpenFromMenu(Of frmOrdTrdSummary)(lfrmMain, "OrderTradeSummary")
+                                      lfrmSummary.cmdFind.PerformClick()
+                                      Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmOrdTrdSummary", "|SELL|4|")
+                                      ' Qty, Price, Executed Qty, Pending Qty
+                                      Assert.Contains(lobjRows, Function(r) r.Contains("|TCS|") AndAlso r.Contains("|SELL|4|3300.00|4|0|"))
+                                      Assert.Contains(lobjRows, Function(r) r.Contains("|TCS|") AndAlso r.Contains("|BUY|6|3000.00|0|6|"))
+                                  End Sub)
+                          End Sub)
+    End Sub
+
+    ''' <summary>Trade Net Position: Find lists the user's position in a traded contract under the screen's columns, with its totals row.</summary>
+    <Fact>
+    Public Sub TradeNetPositionListsTheTradedPosition()
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                PlaceOrder("1", "500325", "1", "7", "2470")
+                Dim lfrmPosition As frmListNetPosition_TradeWise = OpenFromMenu(Of frmListNetPosition_TradeWise)(lfrmMain, "MyTradeNetPosition")
+                lfrmPosition.btnFind.PerformClick()
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListNetPosition_TradeWise", "RELIANCE")
+                ' B. Qty 7 at the ask, the day's net 7 carried forward, keyed token^exchange^market
+                Assert.Contains(lobjRows, Function(r) r.Contains("|RELIANCE|500325|1|Intra|0|0.00|0.00|7|2461.05|17227.35|0|") AndAlso r.Contains("|500325^1^1|"))
+            End Sub)
+    End Sub
+
+    ''' <summary>Activity Log, opened from the menu, lists the user's order events: the entry and the trade of a crossing order.</summary>
+    <Fact>
+    Public Sub ActivityLogListsTheOrderEvents()
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                Dim lstrOrderNo As String = PlaceOrder("2", "22", "2", "9", "1790")
+                OpenFromMenu(Of frmListActivityLog)(lfrmMain, "ActivityLog")
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListActivityLog", "|" & lstrOrderNo & "|")
+                Assert.Contains(lobjRows, Function(r) r.StartsWith("Trd.Conf.|NSE|") AndAlso r.Contains("|ACC|EQ|") AndAlso r.Contains("|" & lstrOrderNo & "|SELL|9|1794.80|"))
+                Assert.Contains(lobjRows, Function(r) r.StartsWith("Ord.Conf.|NSE|") AndAlso r.Contains("|" & lstrOrderNo & "|SELL|9|1790.00|"))
+            End Sub)
+    End Sub
+
+    ''' <summary>MTM User: a user whose M2M loss has reached the limit of the Mark To Market record the admin gave is listed as blocked.</summary>
+    <Fact>
+    Public Sub MtmUserListsTheUserBlockedForTheLoss()
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                ' As the Mark To Market editor sends a record of trader2; a buy at the ask and a sell at the bid lose the spread.
+                Assert.StartsWith("0|", modMDI.GetDataFromServer("AddMarkToMarket", {"LoginId", "BackofficeId", "ProfileId", "MTMLimit", Nothing, Nothing}, {"trader2", "CL0002", "", "25", Nothing, Nothing}, False, Nothing, False, ""))
+                PlaceOrder("2", "2885", "1", "100", "2470")
+                PlaceOrder("2", "2885", "2", "1", "2400")
+                OpenFromMenu(Of FrmMTMBlockedUser)(lfrmMain, "MTMUser")
+                ' Client, Id, Login Id, Name, MTM Limit, and a blank segment, exchange and market shown as ALL
+                Assert.Contains(BooksTests.ListedRows("FrmMTMBlockedUser", "trader2"), Function(r) r.StartsWith("CL0002|") AndAlso r.Contains("|trader2|Second Trader|25.00|ALL|ALL|ALL|3|-"))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Institutional Trade Approval: a client's bought position transferred to an institutional client is listed, pending
+    ''' approval, under the institutional client; approved, it is listed as approved.
+    ''' </summary>
+    <Fact>
+    Public Sub InstitutionalTradeApprovalListsTheTransferredTrade()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        PlaceOrder("2", "22", "1", "2", "1800")
+        ' As the transfer screen sends it: trader1's (CL0001) bought ACC to CL0002 at 1801.
+        Assert.StartsWith("0|", modMDI.GetDataFromServer("TransferInstitutionalPosition", {"TROldUSBackOfficeId", "TRUSBackOfficeId", "TRBuySellIndicator", "TRExchange", "TRMarket", "TRSymbol", "TRSeries", "TRVolume", "TRPrice", Nothing, Nothing},
+                                                         {"CL0001", "CL0002", "1", "2", "1", "ACC", "EQ", "2", "1801", Nothing, Nothing}, False, Nothing, False, ""))
+        WithMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                Dim lfrmTrades As frmInstitutionalClients = OpenFromMenu(Of frmInstitutionalClients)(lfrmMain, "CheckedforClicked")
+                lfrmTrades.cmdFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|ACC|EQ|") AndAlso r.Contains("|BUY|2|1801.00|3602.00|") AndAlso r.Contains("|CL0002|trader2|"))
+                ' Approved, it leaves the pending list for the approved one.
+                lfrmTrades.ctlInheritedList.Items(0).Checked = True
+                lfrmTrades.btnAllowTrade.PerformClick()
+                lfrmTrades.cboPermission.SelectedItem = "Approved"
+                lfrmTrades.ctlInheritedList.Items.Clear()
+                lfrmTrades.cmdFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|BUY|2|1801.00|3602.00|"))
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' New User Deposit: a deposit added as the new deposit screen adds it (AddUserDeposit, level accounts after the first row)
+    ''' to a user's deposit is listed under the user, and the user's Transfer Funds offers its level accounts.
+    ''' </summary>
+    <Fact>
+    Public Sub NewUserDepositIsListedAndItsAccountsOfferedForTransfer()
+        WithMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                ' The user's deposit as the deposit screen saves it, then the new screen's: two exchange accounts (NSE, ZALVITRO).
+                Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, {"UDDepositLevel0", "UDDeposit0", "ROWCOUNT", "USLoginId", "USBackOfficeId", Nothing, Nothing},
+                                                                 {"0", "30000000", "1", "emp1", "EMP001", Nothing, Nothing}, False, Nothing, False, ""))
+                Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_ADD, {"UDDepositLevel0", "UDCategory0", "UDExchange0", "UDDeposit0", "UDDepositLevel1", "UDCategory1", "UDExchange1", "UDDeposit1", "ROWCOUNT", "USLoginId", "USBackOfficeId", Nothing, Nothing},
+                                                                 {"21", "1", "2", "40000000", "21", "1", "1", "0", "2", "EMP001", "EMP001", Nothing, Nothing}, False, Nothing, False, ""))
+                Dim lfrmList As frmNewListUserDeposit = OpenFromMenu(Of frmNewListUserDeposit)(lfrmMain, "NewUserDeposit")
+                lfrmList.ctlBackOfficeId.SetTxtBackOfficeId = "EMP001"
+                lfrmList.btnRefresh.PerformClick()
+                ' Login id, back office id, level, the first row's amount, two accounts
+                Assert.Contains(BooksTests.ListedRows("frmNewListUserDeposit", "EMP001"), Function(r) r.Contains("|emp1|EMP001|21|400000.00|2|admin"))
+            End Sub)
+        WithMainWindow("emp1", "emp123",
+            Sub(lfrmMain)
+                Dim lfrmTransfer As frmTransferDeposit = OpenFromMenu(Of frmTransferDeposit)(lfrmMain, "TransferFunds")
+                Assert.Equal(1, lfrmTransfer.cboTransferTo.Items.Count)
+            End Sub)
+    End Sub
+
+End Class
