@@ -388,8 +388,13 @@ Public Class frmCancelUnsentOrders
     ''' <map>$Order List.html</map>
     ''' <remarks>Calls List of Orders maps to the frmListOrder.xsl</remarks>
     Private Sub RefreshForm(ByVal pstrResult As String)
-        ' This is the callback handed to GetDataFromServer. The lock keeps two results from
+        ' This is the callback handed to GetDataFromServer: the reply comes on the request's
+        ' thread, and the list is filled on the form's own. The lock keeps two results from
         ' filling the list at once.
+        If InvokeRequired Then
+            BeginInvoke(New HTTPHelper.ResponseReturned(AddressOf RefreshForm), pstrResult)
+            Exit Sub
+        End If
         SyncLock Me
             Try
                 Dim objRecord As RecordHelper = New RecordHelper(pstrResult)

@@ -610,6 +610,8 @@ Namespace TradingServer
                 Case "getoddlotquery" : Return OrderEntries.OddLotQuery(lobjParams)
                 Case "viewoddlotquery" : Return OrderEntries.ViewOddLot(lobjParams)
                 Case "list6a7aorder" : Return OrderEntries.List6A7A(lobjSession)
+                Case "listunsentorders" : Return OrderEntries.ListUnsentOrders(lobjParams, lobjSession)
+                Case "deleteunsentorder" : Return Market.CancelOrder(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

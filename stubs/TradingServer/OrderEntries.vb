@@ -3,6 +3,8 @@
 ' and places each leg as AddOrder places an order, all or none. The odd lot window (GetOddLotQuery,
 ' ViewOddLotQuery) asks for a ZALVITRO security's odd lot book: the resting orders on it, bids and offers.
 ' The 6A/7A deals (Add6A7AOrder) are kept by the generic store; List6A7AOrder lists the user's own.
+' Unsent orders (ListUnsentOrders) are those whose last confirmation is an entry or a modification with
+' volume still to go, as the Cancel Unsent Orders screen reads its local orders: the user's open orders.
 
 Namespace TradingServer
 
@@ -72,6 +74,19 @@ Namespace TradingServer
                 Dim lobjTable As Table = Store.GetTable("6a7aorder")
                 Return Reply.List("", lobjTable.Columns, lobjTable.Rows.FindAll(Function(r) r("CreatedBy") = pobjSession.User("LoginId")))
             End SyncLock
+        End Function
+
+        ''' <summary>
+        ''' ListUnsentOrders: the user's open orders under the order book's columns, filtered as the book filters, without the
+        ''' book's totals record (the screen's list would count it among the rows and drop the first order).
+        ''' </summary>
+        Public Function ListUnsentOrders(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lobjRecords As List(Of String) = Market.ListOrders(pobjSession, New Params(pobjParams.Pairs.Concat({New KeyValuePair(Of String, String)("OEStatus", "5")}))).Split("~"c).ToList
+            lobjRecords.RemoveAt(lobjRecords.Count - 1)
+            Dim lstrHeader() As String = lobjRecords(0).Split("|"c)
+            lstrHeader(4) = ""
+            lobjRecords(0) = String.Join("|", lstrHeader)
+            Return String.Join("~", lobjRecords)
         End Function
 
     End Module

@@ -133,6 +133,22 @@ Public Class OrderEntryTests
         End Try
     End Sub
 
+    ''' <summary>The controls of type T on the form, at any depth.</summary>
+    Private Shared Function AllOf(Of T As Control)(ByVal pobjParent As Control) As List(Of T)
+        Dim lobjFound As New List(Of T)
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is T Then lobjFound.Add(CType(lobjControl, T))
+            lobjFound.AddRange(AllOf(Of T)(lobjControl))
+        Next
+        Return lobjFound
+    End Function
+
+    ''' <summary>Places a buy order on the NSE contract of the token, as the order rows send it.</summary>
+    Private Shared Sub PlaceNseOrder(ByVal pstrToken As String, ByVal pstrQty As String, ByVal pstrPrice As String)
+        Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+        Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", pstrToken, "1", pstrQty, pstrPrice, Nothing, Nothing}, False, Nothing, False, ""))
+    End Sub
+
     ''' <summary>The first control named pstrName on the form.</summary>
     Friend Shared Function Named(Of T As Control)(ByVal pobjParent As Control, ByVal pstrName As String) As T
         For Each lobjControl As Control In pobjParent.Controls
@@ -241,8 +257,7 @@ Public Class OrderEntryTests
     Public Sub TradeBookModifyShowsTheTradesValuesReadably()
         Dim lfrmMain As frmMDI = OpenMainWindow()
         Try
-            Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
-            modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "2885", "1", "7", "2470", Nothing, Nothing}, False, Nothing, False, "")
+            PlaceNseOrder("2885", "7", "2470")
             ClickMenu(lfrmMain, "MyTradeBook")
             BooksTests.ListedRows("frmListTrades", "|BUY|7|")
             Dim lfrmTrades As frmListTrades = Application.OpenForms.OfType(Of frmListTrades).Last(Function(f) f.Visible)
@@ -255,6 +270,57 @@ Public Class OrderEntryTests
             Assert.Equal({"NSE", "RELIANCE", "2461.50", "7"}, lobjValues.Select(Function(l) l.Text).ToArray)
             Assert.NotEqual("", lfrmModify.lblTradeNoDisplay.Text)
             Assert.All(lobjValues, Sub(l) Assert.True(l.ClientSize.Height >= TextRenderer.MeasureText(l.Text, l.Font).Height, l.Name))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>Runs pAction answering its message boxes with their Yes button, else their first, and returns their texts.</summary>
+    Private Shared Function AnsweredYes(ByVal pAction As System.Action) As String
+        Dim lstrText As String = ""
+        Dim lobjTimer As New Timer() With {.Interval = 100}
+        AddHandler lobjTimer.Tick, Sub()
+                                       Dim lfrmBox As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                                       If lfrmBox Is Nothing Then Return
+                                       Dim lobjButtons As List(Of Button) = AllOf(Of Button)(lfrmBox)
+                                       lstrText &= String.Join("|", AllOf(Of Control)(lfrmBox).Select(Function(c) c.Text)) & vbLf
+                                       Dim lbtnAnswer As Button = If(lobjButtons.Find(Function(b) b.Text = "Yes"), lobjButtons.FirstOrDefault)
+                                       If lbtnAnswer IsNot Nothing Then lbtnAnswer.PerformClick()
+                                   End Sub
+        lobjTimer.Start()
+        Try
+            pAction()
+        Finally
+            lobjTimer.Dispose()
+        End Try
+        Return lstrText
+    End Function
+
+    ''' <summary>
+    ''' Admin > Cancel Unsent Orders lists the user's orders still to go (entered, not traded or cancelled); Cancel cancels
+    ''' the checked one and Cancel All the rest, so that the list is empty when refreshed.
+    ''' </summary>
+    <Fact>
+    Public Sub CancelUnsentOrdersListsTheOpenOrdersAndCancelsThem()
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Try
+            PlaceNseOrder("11536", "2", "3300")
+            PlaceNseOrder("11536", "2", "3310")
+            ClickMenu(lfrmMain, "CancelUnsentOrders")
+            Dim lfrmUnsent As frmCancelUnsentOrders = Application.OpenForms.OfType(Of frmCancelUnsentOrders).Single
+            Dim lobjList As ListView = lfrmUnsent.ctlInheritedList
+            Dim lintListed As Integer = 0
+            lfrmUnsent.cmdFind.PerformClick()
+            Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count >= 2, 5000))
+            lintListed = lobjList.Items.Count
+            Assert.True(lobjList.Items.Cast(Of ListViewItem).All(Function(i) i.SubItems(0).Text <> ""))
+            lobjList.Items(0).Checked = True
+            AnsweredYes(Sub() lfrmUnsent.btnDelete.PerformClick())
+            Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = lintListed - 1, 5000))
+
+            AnsweredYes(Sub() lfrmUnsent.btnDeleteAll.PerformClick())
+            lfrmUnsent.cmdFind.PerformClick()
+            Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = 0, 5000))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
