@@ -663,6 +663,8 @@ Namespace TradingServer
                 Case "preedituserdeposit" : Return Deposits.PreEdit(lobjParams)
                 Case "adduserdeposit" : Return UserMaster.SaveUserDeposit(lobjParams, lobjSession)
                 Case "adduseralertmessage" : Return Tools.AddMessage(lobjParams, lobjSession)
+                Case "listunsentorders" : Return OrderEntries.ListUnsentOrders(lobjParams, lobjSession)
+                Case "deleteunsentorder" : Return Market.CancelOrder(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
