@@ -374,6 +374,7 @@ Partial Class frmUserStocks
         Me.AcceptButton = Me.btnFind
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
         Me.ClientSize = New System.Drawing.Size(1246, 408)
+        Me.ContextMenuStrip = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.Controls.Add(Me.SplitContainer1)
         Me.Controls.Add(Me.pnlSearch)
         Me.KeyPreview = True

@@ -616,6 +616,7 @@ Namespace TradingServer
                 Case "listuserdeposit" : Return Deposits.List(lobjParams)
                 Case "preedituserdeposit" : Return Deposits.PreEdit(lobjParams)
                 Case "adduserdeposit" : Return UserMaster.SaveUserDeposit(lobjParams, lobjSession)
+                Case "listuserstocks" : Return Reports.UserStocks(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -10,6 +10,8 @@
 ' ListInstitutionalTrade: the institutional trades (those TransferInstitutionalPosition made, with their Permission: P pending
 ' approval, A approved, R rejected) under the trade book's columns, a totals row last; InstTrades_AppRej approves (ActionType A)
 ' or rejects (R, with its RejectionId) the pending ones TRId names (comma separated).
+' ListUserStocks: a user's holdings, the delivery (CNC) quantities of the equities bought less those sold, a security a row
+' (its masters' id as Token), valued at the last price, a totals row, then the date they are as on ("0|": no such client).
 ' ListTradeNetPosition: the positions (Books.NetPositionRows) under the trade-wise net position's names and keys, a totals row last.
 Imports System.Globalization
 
@@ -20,12 +22,12 @@ Namespace TradingServer
         Public ReadOnly SummaryColumns As String() = {"OEID", "Ord. No", "Exch", "Market", "Segment", "Inst Type", "Symbol", "Series", "Expiry Dt", "Strike Price", "Option Type",
             "Buy/Sell", "Qty", "Price", "Executed Qty", "Pending Qty", "Avg. Trade Price", "Status", "ClientId", "User/Admin", "Time"}
 
-        ''' <summary>A list reply whose last row holds the sums of the columns named (quantities whole), its index in the header's totals field.</summary>
+        ''' <summary>A list reply whose last row holds the sums of the columns named (whole where the rows' values are), its index in the header's totals field.</summary>
         Friend Function WithTotalsRow(ByVal pobjColumns As String(), ByVal pobjRows As List(Of Dictionary(Of String, String)), ParamArray pstrSummed() As String) As String
             Dim lobjTotals As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
             For Each lstrColumn As String In pstrSummed
                 Dim ldecSum As Decimal = pobjRows.Sum(Function(r) Market.Dec(Books.Field(r, lstrColumn)))
-                lobjTotals(lstrColumn) = If(lstrColumn.Contains("Qty"), CStr(CLng(ldecSum)), Market.Txt(ldecSum))
+                lobjTotals(lstrColumn) = If(pobjRows.Exists(Function(r) Books.Field(r, lstrColumn).Contains(".")), Market.Txt(ldecSum), CStr(CLng(ldecSum)))
             Next
             Dim lintTotals As Integer = pobjRows.Count
             Dim lstrReply As String = Reply.List("", pobjColumns, pobjRows.Concat({lobjTotals}))
@@ -75,6 +77,8 @@ Namespace TradingServer
 ' ListInstitutionalTrade: the institutional trades (those TransferInstitutionalPosition made, with their Permission: P pending
 ' approval, A approved, R rejected) under the trade book's columns, a totals row last; InstTrades_AppRej approves (ActionType A)
 ' or rejects (R, with its RejectionId) the pending ones TRId names (comma separated).
+' ListUserStocks: a user's holdings, the delivery (CNC) quantities of the equities bought less those sold, a security a row
+' (its masters' id as Token), valued at the last price, a totals row, then the date they are as on ("0|": no such client).
 ' ListTradeNetPosition: the positions of the users the request names (BackOfficeId), filtered by exchange, market,
         ''' token and symbol; as nothing is brought forward the day's net is the carried-forward position. Segment shows the
         ''' market and the identifiers are keyed as the screen keys a streamed trade (token^exchange^market, then segment,
@@ -215,6 +219,31 @@ Namespace TradingServer
                     If lstrAction = "R" Then t("RejectionId") = If(pobjParams.Find({"rejectionid"}), "")
                 Next
                 Return Reply.Ok(lobjTrades.Count & " trade(s) " & If(lstrAction = "A", "approved", "rejected"))
+            End SyncLock
+        End Function
+
+        Public ReadOnly UserStockColumns As String() = {"Token", "Stock Name", "Qty", "Net Available", "CMP", "CURR. VALUE", "User", "UserId", "Delv/Intra Day"}
+
+        ''' <summary>ListUserStocks: the holdings of the user USBackOfficeId or USLoginId names (blank: the session user's, an administrator's: all users').</summary>
+        Public Function UserStocks(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lstrUser As String = If(pobjParams.Find({"usbackofficeid"}), If(pobjParams.Find({"usloginid"}), "")).Trim
+                If lstrUser <> "" AndAlso Books.FindUser(lstrUser) Is Nothing Then Return Reply.List("", UserStockColumns, {}) & "~0|"
+                Dim lobjIds As Dictionary(Of Contract, Integer) = Masters.MasterIds()
+                Dim lobjRows As New List(Of Dictionary(Of String, String))
+                For Each lobjUser As Dictionary(Of String, String) In UsersFor(lstrUser, pobjSession)
+                    Dim lobjTrades = Store.GetTable("trade").Rows.FindAll(Function(t) t("UserId") = lobjUser("Id") AndAlso t("TradeToDelivery") = "Y" AndAlso t("MarketId") = Constants.General.SELRANEX_EQUITY_VALUE)
+                    For Each lobjHolding In lobjTrades.GroupBy(Function(t) t("Symbol"))
+                        Dim lobjContract As Contract = Market.FindContract(lobjHolding.First()("ExchangeId"), lobjHolding.First()("Token"))
+                        Dim llngBought As Long = lobjHolding.Where(Function(t) t("BuySell") = "BUY").Sum(Function(t) CLng(t("Quantity")))
+                        Dim llngNet As Long = llngBought - lobjHolding.Where(Function(t) t("BuySell") = "SELL").Sum(Function(t) CLng(t("Quantity")))
+                        If llngNet <= 0 Then Continue For
+                        lobjRows.Add(New Dictionary(Of String, String) From {{"Token", CStr(lobjIds(lobjContract))}, {"Stock Name", lobjContract.Symbol}, {"Qty", CStr(llngBought)},
+                            {"Net Available", CStr(llngNet)}, {"CMP", Market.Txt(lobjContract.LTP)}, {"CURR. VALUE", Market.Txt(llngNet * lobjContract.LTP)},
+                            {"User", Books.Field(lobjUser, "BackOfficeId", "USBackOfficeId")}, {"UserId", lobjUser("Id")}, {"Delv/Intra Day", "Y"}})
+                    Next
+                Next
+                Return WithTotalsRow(UserStockColumns, lobjRows, "Qty", "Net Available", "CURR. VALUE") & "~" & DateTime.Now.ToString("dd-MMM-yyyy", CultureInfo.InvariantCulture)
             End SyncLock
         End Function
 

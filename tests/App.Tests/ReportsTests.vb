@@ -25,10 +25,12 @@ Public Class ReportsTests
     ''' <summary>Clicks the menu item (answering the message boxes it raises) and returns the open form of the type.</summary>
     Friend Shared Function OpenFromMenu(Of T As Form)(ByVal pfrmMain As frmMDI, ByVal pstrItem As String) As T
         Dim lstrMessage As String = Nothing
-        Return StartTests.RunAnsweringDialog(Function()
-                                                 pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrItem).PerformClick()
-                                                 Return Application.OpenForms.OfType(Of T).First()
-                                             End Function, lstrMessage)
+        Dim lfrmOpened As T = StartTests.RunAnsweringDialog(Function()
+                                                                pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrItem).PerformClick()
+                                                                Return Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                                            End Function, lstrMessage)
+        Assert.True(lfrmOpened IsNot Nothing, pstrItem & " opened no " & GetType(T).Name & ": " & lstrMessage)
+        Return lfrmOpened
     End Function
 
     ''' <summary>Places an order through the order servlet as the order entry sends it (exchange id, token, 1 buy / 2 sell); its order number.</summary>
@@ -174,6 +176,28 @@ Public Class ReportsTests
             Sub(lfrmMain)
                 Dim lfrmTransfer As frmTransferDeposit = OpenFromMenu(Of frmTransferDeposit)(lfrmMain, "TransferFunds")
                 Assert.Equal(1, lfrmTransfer.cboTransferTo.Items.Count)
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' User Stock lists the delivery quantity bought (an intraday buy converted to delivery) at the last price; its square
+    ''' off of the checked stock opens the floating order entry.
+    ''' </summary>
+    <Fact>
+    Public Sub UserStockListsTheDeliveryHoldingAndSquaresItOffInTheFloatingOrder()
+        WithMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                PlaceOrder("2", "2885", "1", "5", "2470")
+                ' As the net position's conversion sends it.
+                Assert.StartsWith("0|", modMDI.GetDataFromServer("PositionConversion", {"TRExchange", "TRToken", "TRTradeToDelivery", "TRVolume", Nothing, Nothing}, {"2", "2885", "Y", "5", Nothing, Nothing}, False, Nothing, False, ""))
+                Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
+                lfrmStocks.btnFind.PerformClick()
+                ' Stock Name, Qty, Net Available, CMP, then the client
+                Assert.Contains(BooksTests.ListedRows("frmUserStocks", "RELIANCE"), Function(r) r.Contains("|RELIANCE|5|5|") AndAlso r.Contains("|CL0001|2|Y|"))
+                lfrmStocks.ctlInheritedList.CheckBoxes = True
+                lfrmStocks.ctlInheritedList.CheckObject(lfrmStocks.ctlInheritedList.GetModelObject(0))
+                lfrmStocks.btnSquareOff.PerformClick()
+                Assert.True(modMDI.gfrmFloatingOrder IsNot Nothing AndAlso modMDI.gfrmFloatingOrder.Visible)
             End Sub)
     End Sub
 
