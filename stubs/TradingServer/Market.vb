@@ -665,6 +665,7 @@ Namespace TradingServer
                 Case "adduseralertmessage" : Return Tools.AddMessage(lobjParams, lobjSession)
                 Case "listunsentorders" : Return OrderEntries.ListUnsentOrders(lobjParams, lobjSession)
                 Case "deleteunsentorder" : Return Market.CancelOrder(lobjParams, lobjSession)
+                Case "listuserstocks" : Return Reports.UserStocks(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
