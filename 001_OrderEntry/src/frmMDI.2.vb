@@ -139,6 +139,21 @@ Partial Public Class frmMDI
         ShowKept(gobjfrmIndicesChart, Function() New frmIndicesChart).Indice = lobjIndice
     End Sub
 
+    ''' <summary>
+    ''' ZALVITRO Charts: the chart of the ZALVITRO scrip selected in the market watch, opened as the watch's own
+    ''' chart item opens it (frmZALVITROCharts with the scrip's symbol and code, then its report).
+    ''' </summary>
+    Private Sub ShowZALVITROCharts()
+        If gintCurrentSegment <> SELRANEX_EQUITY_VALUE OrElse glngCMToken <= 0 OrElse gstrCMExchange <> EX_ZALVITRO Then
+            MyMessage.Show("Please select a ZALVITRO scrip in the Market Watch first.", gstrMyTitle, "ZALVITRO Charts", CustomDialogIcons.Information)
+            Return
+        End If
+        Dim lobjSecurity As Utilities.SecurityBase = gobjUtilityScript.GetScript(EX_ZALVITRO_VALUE, glngCMToken, SELRANEX_EQUITY_VALUE)
+        Dim lfrmCharts As New frmZALVITROCharts With {.MdiParent = Me, .Symbol = lobjSecurity.Symbol, .ScripCode = CStr(lobjSecurity.Token)}
+        lfrmCharts.Show()
+        lfrmCharts.OpenReport()
+    End Sub
+
     Private Sub SetDefaultExchange(ByVal pmnuItem As MenuItem, ByVal pstrExchange As String)
         gstrDefaultExchange = pstrExchange
         For Each lmnuItem As MenuItem In mobjDefaultExchangeItems
@@ -257,7 +272,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "SpotPrice", "Spot Price", Sub() ShowNotAvailable("Spot Price"))
         AddItem(lmnu, "Charts", "Charts", Sub() OpenChartWindow())
         AddItem(lmnu, "NewsPlus", "News Plus", Sub() OpenNewsWindow())
-        AddItem(lmnu, "ZALVITROCharts", "ZALVITRO Charts", Sub() OpenScreen("frmZALVITROCharts"))
+        AddItem(lmnu, "ZALVITROCharts", "ZALVITRO Charts", Sub() ShowZALVITROCharts())
         AddItem(lmnu, "IndicesBoard", "Indices Board", Sub() OpenIndices())
         lmnuSub = AddItem(lmnu, "SecurityContract", "Security / Contract Details")
         AddItem(lmnuSub, "SecurityDetails", "Security Details", Sub() ShowDetailsScreen(GetType(Search.frmSecurity)))

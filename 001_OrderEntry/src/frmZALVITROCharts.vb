@@ -43,8 +43,9 @@ Public Class frmZALVITROCharts
     Public Sub OpenReport()
         Dim lstrUrl As String
         Try
-            ' The link is built from the key "scrip^exchange^market" of a ZALVITRO equity scrip.
-            lstrUrl = frmCorporateInfo.GetCorporateActionLink("Technical Report", CInt(General.EX_ZALVITRO_VALUE), mstrSymbol, mstrScripCode & "^" & General.EX_ZALVITRO_VALUE & "^" & General.SELRANEX_EQUITY_VALUE)
+            ' The link is built from the key "id^exchange^market" of the ZALVITRO equity scrip, whose masters' id is found by its scrip code.
+            Dim lobjSecurity As Utilities.IScript = gobjUtilityScript.GetScript(CInt(General.EX_ZALVITRO_VALUE), CInt(General.SELRANEX_EQUITY_VALUE), mstrScripCode, "")
+            lstrUrl = If(lobjSecurity Is Nothing, "", frmCorporateInfo.GetCorporateActionLink("Technical Report", CInt(General.EX_ZALVITRO_VALUE), mstrSymbol, lobjSecurity.Id & "^" & General.EX_ZALVITRO_VALUE & "^" & General.SELRANEX_EQUITY_VALUE))
             If lstrUrl.Length = 0 Then
                 CommonDialog.MyMessage.Show("No chart is available for " & mstrSymbol & ".", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Information)
                 Me.Close()

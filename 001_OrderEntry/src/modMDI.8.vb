@@ -97,18 +97,17 @@ Partial Module modMDI
             End If
 
             ' The chart runs from the startup folder, the same folder BusinessLogic.data is
-            ' written to.
-            objChartDetails.StartInfo.FileName = "Chart.exe"
+            ' written to (named with its folder, as Mono finds a program in the current folder only).
+            objChartDetails.StartInfo.FileName = IO.Path.Combine(Application.StartupPath, "Chart.exe")
             objChartDetails.StartInfo.WorkingDirectory = Application.StartupPath
             ' The key goes to the chart as its command line. The empty default starts it with no
             ' arguments.
             objChartDetails.StartInfo.Arguments = pstrkey
             objChartDetails.Start()
 
-            ' The id is stored whenever any process named "Chart" exists, not only when it is the
-            ' instance just started.
-            Dim processes As Process() = Process.GetProcessesByName("Chart")
-            If processes.Length > 0 Then
+            ' The id of the chart just started is kept while it runs, for the next start and the log-out
+            ' to end it (under Mono its process is named after the runtime, so no process is named "Chart").
+            If Not objChartDetails.HasExited Then
                 mintChartExeProcId = objChartDetails.Id
             End If
         Catch ex As Exception

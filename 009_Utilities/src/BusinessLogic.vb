@@ -2,8 +2,10 @@ Imports Utilities.UtilitiesHelper
 
 ''' <summary>
 ''' One handle on the program's shared helpers: the exchange and market lists (EMS), the masters
-''' lookups (ScriptDetails) and the signed-in user's session (LoginDetails).
+''' lookups (ScriptDetails) and the signed-in user's session (LoginDetails). The program writes it to
+''' BusinessLogic.data for the chart program it starts (modMDI.SerializeBO).
 ''' </summary>
+<Serializable()>
 Public Class BusinessLogic
     Private Shared mobjInstance As BusinessLogic
 

@@ -123,4 +123,54 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' View > Charts starts the chart program beside the program, with BusinessLogic.data written for it; a second
+    ''' start ends the first, and the log-out ends the second.
+    ''' </summary>
+    <Fact>
+    Public Sub ChartsStartsTheChartProgramOnce()
+        Dim lstrChart As String = IO.Path.Combine(Application.StartupPath, "Chart.exe")
+        Dim lblnCopied As Boolean = Not IO.File.Exists(lstrChart)
+        If lblnCopied Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Chart.exe"), lstrChart)
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "Charts")
+        Dim lobjField As Reflection.FieldInfo = GetType(modMDI).GetField("mintChartExeProcId", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Dim lobjFirst As Process = Nothing, lobjSecond As Process = Nothing
+        Try
+            lobjFirst = Process.GetProcessById(CInt(lobjField.GetValue(Nothing)))
+            Assert.True(IO.File.Exists(IO.Path.Combine(Application.StartupPath, "BusinessLogic.data")))
+            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "Charts").PerformClick()
+            lobjSecond = Process.GetProcessById(CInt(lobjField.GetValue(Nothing)))
+            Assert.NotEqual(lobjFirst.Id, lobjSecond.Id)
+            Assert.True(lobjFirst.WaitForExit(5000))
+        Finally
+            CloseMain(lfrmMain)
+            If lblnCopied Then IO.File.Delete(lstrChart)
+        End Try
+        Assert.True(lobjSecond.WaitForExit(5000))
+    End Sub
+
+    ''' <summary>View > ZALVITRO Charts, with the watch's ZALVITRO RELIANCE selected, opens its chart page (its scrip code 500325).</summary>
+    <Fact>
+    Public Sub ZALVITROChartsOpensTheSelectedScripsChart()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage)
+        Try
+            ' The contract a market watch row's click publishes: RELIANCE (masters' id 2) on ZALVITRO's equity market.
+            modMDI.gintCurrentSegment = 1
+            modMDI.glngCMToken = 2
+            modMDI.gstrCMExchange = "ZALVITRO"
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ZALVITROCharts").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Dim lfrmChart As frmZALVITROCharts = Application.OpenForms.OfType(Of frmZALVITROCharts).FirstOrDefault
+            Assert.True(lfrmChart IsNot Nothing, lstrMessage)
+            Assert.Equal("Chart - RELIANCE", lfrmChart.Text)
+            Assert.Equal("500325", lfrmChart.ScripCode)
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
 End Class
