@@ -609,6 +609,8 @@ Namespace TradingServer
                 Case "addformula" : Return Formulas.Add(lobjParams)
                 Case "listformula" : Return Formulas.List(lobjParams)
                 Case "deleteformula" : Return Formulas.Delete(lobjParams)
+                Case "getsecuritydetail" : Return Details.SecurityDetail(lobjParams)
+                Case "listnsecontract" : Return Details.NseContract(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -173,4 +173,54 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>A control of a screen by the name its designer gives it.</summary>
+    Private Shared Function Part(Of T)(ByVal pobjScreen As Form, ByVal pstrName As String) As T
+        Return CType(pobjScreen.GetType.GetProperty(pstrName, NON_PUBLIC Or Reflection.BindingFlags.Public).GetValue(pobjScreen), T)
+    End Function
+
+    ''' <summary>View > Security Details: RELIANCE found and its details got fill the security, its NSE token and its ZALVITRO scrip code.</summary>
+    <Fact>
+    Public Sub SecurityDetailsFillTheFoundSecurity()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "SecurityDetails")
+        Try
+            Dim lfrmSecurity As Search.frmSecurity = Application.OpenForms.OfType(Of Search.frmSecurity).First
+            Part(Of Control)(lfrmSecurity, "txtSymbol").Text = "RELIANCE"
+            Part(Of Button)(lfrmSecurity, "btnFind").PerformClick()
+            Dim lctlList As ListView = Part(Of ListView)(lfrmSecurity, "lvwSecurity")
+            Assert.True(StartTests.WaitFor(Function() lctlList.Items.Count > 0, 5000))
+            lctlList.Items(0).Selected = True
+            Part(Of Button)(lfrmSecurity, "btnGetSelectedSecurity").PerformClick()
+            Assert.True(StartTests.WaitFor(Function() Part(Of Control)(lfrmSecurity, "txtBSCScripCode").Text <> "", 5000), lstrMessage)
+            Assert.Equal("RELIANCE", Part(Of Control)(lfrmSecurity, "txtSCSymbol").Text)
+            Assert.Equal("2885", Part(Of Control)(lfrmSecurity, "txtNSCToken").Text)
+            Assert.Equal("500325", Part(Of Control)(lfrmSecurity, "txtBSCScripCode").Text)
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>View > Contract Details: the NIFTY option found and got fills its token and expiry.</summary>
+    <Fact>
+    Public Sub ContractDetailsFillTheSelectedContract()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "DetailsSecurityContract")
+        Try
+            Dim lfrmContract As Search.frmContract = Application.OpenForms.OfType(Of Search.frmContract).First
+            Part(Of Control)(lfrmContract, "txtSymbol").Text = "NIFTY"
+            StartTests.RunAnsweringDialog(Function()
+                                              Part(Of Button)(lfrmContract, "btnFind").PerformClick()
+                                              Dim lctlList As ListView = Part(Of ListView)(lfrmContract, "lstContract")
+                                              Dim lobjOption As ListViewItem = lctlList.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text = "OPTIDX"))
+                                              lobjOption.Selected = True
+                                              Part(Of Button)(lfrmContract, "btnGetSelectedContract").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.Equal("35002", Part(Of Control)(lfrmContract, "txtNCNToken").Text)
+            Assert.Equal("31 Dec 2022", Part(Of Control)(lfrmContract, "txtNCNExpiryDate").Text)
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
 End Class
