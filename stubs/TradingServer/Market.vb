@@ -666,6 +666,8 @@ Namespace TradingServer
                 Case "listunsentorders" : Return OrderEntries.ListUnsentOrders(lobjParams, lobjSession)
                 Case "deleteunsentorder" : Return Market.CancelOrder(lobjParams, lobjSession)
                 Case "listuserstocks" : Return Reports.UserStocks(lobjParams, lobjSession)
+                Case "getsecuritydetail" : Return Details.SecurityDetail(lobjParams)
+                Case "listnsecontract" : Return Details.NseContract(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
