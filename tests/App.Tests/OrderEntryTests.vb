@@ -178,8 +178,10 @@ Public Class OrderEntryTests
             Named(Of Button)(lfrmSearch, "btnRefresh").PerformClick()
             Dim lobjList As ListView = Named(Of ListView)(lfrmSearch, "lvwSearchedContracts")
             Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count >= 2, 5000), "listed " & lobjList.Items.Count)
-            lobjList.Items(0).Selected = True
-            lobjList.Items(1).Selected = True
+            For lintRow As Integer = 0 To lobjList.Items.Count - 1
+                Dim lobjItem As ListViewItem = lobjList.Items(lintRow)
+                lobjItem.Selected = Array.Exists({"RELIANCE", "TCS"}, Function(s) lobjItem.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(c) c.Text = s))
+            Next
             Named(Of Button)(lfrmSearch, "btnAdd").PerformClick()
             Assert.Equal(3, lfrmOrder.pnlBase.Controls.Count)
 

@@ -84,17 +84,31 @@ Public Class ReportsTests
                           End Sub)
     End Sub
 
-    ''' <summary>Trade Net Position: Find lists the user's position in a traded contract under the screen's columns, with its totals row.</summary>
+    ''' <summary>
+    ''' Trade Net Position: Find lists the user's position in a traded contract under the screen's columns, keyed
+    ''' token^exchange^market; a buy of 7 at the ask adds 7 to its bought quantity and 7 x 2461.50 to its bought value.
+    ''' </summary>
     <Fact>
     Public Sub TradeNetPositionListsTheTradedPosition()
         WithMainWindow("trader2", "trade456",
             Sub(lfrmMain)
-                PlaceOrder("1", "500325", "1", "7", "2470")
                 Dim lfrmPosition As frmListNetPosition_TradeWise = OpenFromMenu(Of frmListNetPosition_TradeWise)(lfrmMain, "MyTradeNetPosition")
+                ' The row's fields: exchange (2), market (3), symbol (4), token (5), ..., bought quantity (11), average (12), value (13).
+                Dim lfnRow As Func(Of String()) = Function() BooksTests.ListedRows("frmListNetPosition_TradeWise", "|RELIANCE|2885|").Where(Function(r) r.Contains("|RELIANCE|2885|")).Select(Function(r) r.Split("|"c)).FirstOrDefault
                 lfrmPosition.btnFind.PerformClick()
-                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListNetPosition_TradeWise", "RELIANCE")
-                ' B. Qty 7 at the ask, the day's net 7 carried forward, keyed token^exchange^market
-                Assert.Contains(lobjRows, Function(r) r.Contains("|RELIANCE|500325|1|Intra|0|0.00|0.00|7|2461.05|17227.35|0|") AndAlso r.Contains("|500325^1^1|"))
+                Dim lstrBefore() As String = lfnRow()
+                Dim lintQty As Integer = If(lstrBefore Is Nothing, 0, CInt(lstrBefore(11)))
+                Dim ldecValue As Decimal = If(lstrBefore Is Nothing, 0D, CDec(lstrBefore(13)))
+                PlaceOrder("2", "2885", "1", "7", "2470")
+                lfrmPosition.btnFind.PerformClick()
+                Dim lstrRow() As String = Nothing
+                StartTests.WaitFor(Function()
+                                       lstrRow = lfnRow()
+                                       Return lstrRow IsNot Nothing AndAlso CInt(lstrRow(11)) <> lintQty
+                                   End Function, 15000)
+                Assert.NotNull(lstrRow)
+                Assert.Equal({"NSE", "Equity", CStr(lintQty + 7), (ldecValue + 17230.5D).ToString("0.00")}, {lstrRow(2), lstrRow(3), lstrRow(11), lstrRow(13)})
+                Assert.Contains("2885^2^1", lstrRow)
             End Sub)
     End Sub
 
