@@ -14,6 +14,8 @@ Public Class frmErrorRectification
     Dim mdblTickSize As Double
     Dim mdblBoardLotQuantity As Double
     Dim mstrSeriesCode As String
+    ''' <summary>The contract selected in the market watch when the form opened (Nothing when none).</summary>
+    Dim mobjContract As Utilities.ContractBase
 
     Public Sub New()
         MyBase.New()
@@ -48,8 +50,8 @@ Public Class frmErrorRectification
     End Sub
 
     ''' <summary>
-    ''' The contract is looked up only for the NMCE exchange. In every other case tick and lot stay
-    ''' 0, so arrow keys do nothing.
+    ''' The contract is the one selected in the market watch, on its exchange and in its segment.
+    ''' Without one, tick and lot stay 0, so arrow keys do nothing.
     ''' </summary>
     Private Sub frmErrorRectification_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -60,11 +62,10 @@ Public Class frmErrorRectification
         mdblBoardLotQuantity = 0
         mstrSeriesCode = ""
 
-        If Not gstrFNOExchange Is Nothing Then
-            If gobjUtilityEMS.GetExchangeId(gstrFNOExchange) = General.EX_NMCE_VALUE Then
-                objTick = gobjBusinessLogic.ScriptDetails.GetScript(Integer.Parse(gobjBusinessLogic.EMS.GetExchangeId(gstrFNOExchange)), glngFNOToken, Integer.Parse(General.SELRANEX_COMMODITIES_VALUE))
-            End If
+        If Not gstrFNOExchange Is Nothing AndAlso gintCurrentSegment > CInt(General.SELRANEX_EQUITY_VALUE) Then
+            objTick = TryCast(gobjBusinessLogic.ScriptDetails.GetScript(Integer.Parse(gobjBusinessLogic.EMS.GetExchangeId(gstrFNOExchange)), glngFNOToken, gintCurrentSegment), Utilities.ContractBase)
         End If
+        mobjContract = objTick
 
         If Not objTick Is Nothing Then
             txtSeriesCode.Text = objTick.Symbol
@@ -93,16 +94,22 @@ Public Class frmErrorRectification
             End If
 
             ' Slots 0 to 6 carry series, price, quantity, buy type, buy id, sell type and sell id
-            ' in that order. strPairs is passed unfilled.
-            strValues(0) = txtSeriesCode.Text.Trim
-            strValues(1) = txtPrice.Text.Trim
-            strValues(2) = txtQuantity.Text.Trim
-            strValues(3) = cboBuyClientType.Text.Trim
-            strValues(4) = ctlBuyClientBackOffice.SubUserBackOfficeId
-            strValues(5) = cboSellClientType.Text.Trim
-            strValues(6) = ctlSellClientBackOffice.SubUserBackOfficeId
+            ' in that order, under the order requests' names (the sell side's with a 2 after them,
+            ' as a second leg's); 7 and 8 the exchange and the token of the contract the form
+            ' opened on while the series code is still its symbol.
+            strPairs(0) = OrderBean.f_Symbol : strValues(0) = txtSeriesCode.Text.Trim
+            strPairs(1) = OrderBean.f_Price : strValues(1) = txtPrice.Text.Trim
+            strPairs(2) = OrderBean.f_Volume : strValues(2) = txtQuantity.Text.Trim
+            strPairs(3) = OrderBean.f_IntuitionalClient : strValues(3) = cboBuyClientType.Text.Trim
+            strPairs(4) = UserBean.f_BackOfficeId : strValues(4) = ctlBuyClientBackOffice.SubUserBackOfficeId
+            strPairs(5) = OrderBean.f_IntuitionalClient & "2" : strValues(5) = cboSellClientType.Text.Trim
+            strPairs(6) = UserBean.f_BackOfficeId & "2" : strValues(6) = ctlSellClientBackOffice.SubUserBackOfficeId
+            If mobjContract IsNot Nothing AndAlso mstrSeriesCode.ToUpper = txtSeriesCode.Text.Trim.ToUpper Then
+                strPairs(7) = OrderBean.f_Destination : strValues(7) = CStr(mobjContract.ExchangeId)
+                strPairs(8) = OrderBean.f_Token : strValues(8) = CStr(mobjContract.Token)
+            End If
 
-            strData = modMDI.GetDataFromServer("", strPairs, strValues, False, Nothing, False, "")
+            strData = modMDI.GetDataFromServer("AddErrorRectification", strPairs, strValues, False, Nothing, False, "")
 
         Catch ex As Exception
 

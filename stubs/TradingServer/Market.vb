@@ -612,6 +612,7 @@ Namespace TradingServer
                 Case "list6a7aorder" : Return OrderEntries.List6A7A(lobjSession)
                 Case "listunsentorders" : Return OrderEntries.ListUnsentOrders(lobjParams, lobjSession)
                 Case "deleteunsentorder" : Return Market.CancelOrder(lobjParams, lobjSession)
+                Case "adderrorrectification" : Return OrderEntries.AddErrorRectification(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

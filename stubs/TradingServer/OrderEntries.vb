@@ -3,6 +3,8 @@
 ' and places each leg as AddOrder places an order, all or none. The odd lot window (GetOddLotQuery,
 ' ViewOddLotQuery) asks for a ZALVITRO security's odd lot book: the resting orders on it, bids and offers.
 ' The 6A/7A deals (Add6A7AOrder) are kept by the generic store; List6A7AOrder lists the user's own.
+' An error rectification (AddErrorRectification) moves a quantity of a contract at a price from the sell
+' client to the buy client; the stand-in keeps it once the contract, quantity, price and both clients are given.
 ' Unsent orders (ListUnsentOrders) are those whose last confirmation is an entry or a modification with
 ' volume still to go, as the Cancel Unsent Orders screen reads its local orders: the user's open orders.
 
@@ -87,6 +89,26 @@ Namespace TradingServer
             lstrHeader(4) = ""
             lobjRecords(0) = String.Join("|", lstrHeader)
             Return String.Join("~", lobjRecords)
+        End Function
+
+        ''' <summary>
+        ''' AddErrorRectification: the contract by its exchange and token (OEDestination, OEToken), else the first by its symbol
+        ''' (OESymbol); the quantity, price and both clients (USBackOfficeId, USBackOfficeId2) must be given.
+        ''' </summary>
+        Public Function AddErrorRectification(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lstrSymbol As String = If(pobjParams.Find({"oesymbol"}), "")
+            Dim lobjContract As Contract = Market.FindContract(pobjParams.Find({"oedestination"}), pobjParams.Find({"oetoken"}))
+            If lobjContract Is Nothing Then lobjContract = Market.Contracts.Find(Function(c) String.Equals(c.Symbol, lstrSymbol, StringComparison.OrdinalIgnoreCase))
+            If lobjContract Is Nothing Then Return Reply.Fail("Contract " & lstrSymbol & " not found")
+            Dim lstrQty As String = pobjParams.Find({"oevolume"}), lstrPrice As String = pobjParams.Find({"oeprice"})
+            If Val(lstrQty) <= 0 OrElse Val(lstrPrice) <= 0 Then Return Reply.Fail("Quantity and price must be greater than zero")
+            Dim lstrBuyer As String = pobjParams.Find({"usbackofficeid"}), lstrSeller As String = pobjParams.Find({"usbackofficeid2"})
+            If String.IsNullOrEmpty(lstrBuyer) OrElse String.IsNullOrEmpty(lstrSeller) Then Return Reply.Fail("Buy and sell client ids are needed")
+            SyncLock Store.Tables
+                Store.GetTable("errorrectification").Insert(New Dictionary(Of String, String) From {{"ExchangeId", lobjContract.ExchangeId}, {"Token", lobjContract.Token}, {"Symbol", lobjContract.Symbol},
+                    {"Quantity", lstrQty}, {"Price", lstrPrice}, {"BuyClient", lstrBuyer}, {"SellClient", lstrSeller}, {"CreatedBy", pobjSession.User("LoginId")}})
+            End SyncLock
+            Return Reply.Ok("Error rectification of " & lstrQty & " " & lobjContract.Symbol & " @ " & lstrPrice & " from " & lstrSeller & " to " & lstrBuyer & " recorded")
         End Function
 
     End Module

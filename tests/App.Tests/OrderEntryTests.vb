@@ -275,6 +275,29 @@ Public Class OrderEntryTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Admin > Error Rectification opens on the derivative selected in the market watch (on its own exchange, not only NMCE),
+    ''' and Submit sends the correction under the order requests' names, the stand-in's answer shown.
+    ''' </summary>
+    <Fact>
+    Public Sub ErrorRectificationSubmitsTheCorrectionOfTheSelectedContract()
+        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Try
+            modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_DERIVATIVE_VALUE)
+            modMDI.glngFNOToken = MastersId(2, 2, Function(c) CType(c, Utilities.ContractBase).InstrumentName = "FUTIDX")
+            modMDI.gstrFNOExchange = "NSE"
+            modMDI.gstrFNOSymbol = "NIFTY"
+            Assert.DoesNotContain("Contract not Found", ClickMenu(lfrmMain, "ErrorRectification"))
+            Dim lfrmRectify As frmErrorRectification = Application.OpenForms.OfType(Of frmErrorRectification).Single
+            Assert.Equal("NIFTY", lfrmRectify.txtSeriesCode.Text)
+            lfrmRectify.txtQuantity.Text = "50"
+            lfrmRectify.txtPrice.Text = "19870"
+            Assert.Contains("Error rectification of 50 NIFTY @ 19870", Answered(Sub() lfrmRectify.btnSubmit.PerformClick(), 0))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>Runs pAction answering its message boxes with their Yes button, else their first, and returns their texts.</summary>
     Private Shared Function AnsweredYes(ByVal pAction As System.Action) As String
         Dim lstrText As String = ""
