@@ -668,6 +668,7 @@ Namespace TradingServer
                 Case "listuserstocks" : Return Reports.UserStocks(lobjParams, lobjSession)
                 Case "getsecuritydetail" : Return Details.SecurityDetail(lobjParams)
                 Case "listnsecontract" : Return Details.NseContract(lobjParams)
+                Case "adderrorrectification" : Return OrderEntries.AddErrorRectification(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
