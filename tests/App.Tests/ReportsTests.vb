@@ -201,4 +201,40 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>The text the screen's browser control shows (under Mono, the address it was sent to).</summary>
+    Private Shared Function BrowserText(ByVal pobjParent As Control) As String
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is AxSHDocVw.AxWebBrowser Then Return lobjControl.Controls(0).Text
+            Dim lstrText As String = BrowserText(lobjControl)
+            If lstrText IsNot Nothing Then Return lstrText
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Each web report screen opened from the menu shows the address it builds from the user's login.</summary>
+    <Fact>
+    Public Sub WebReportScreensShowTheAddressTheyBuild()
+        WithMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lstrKey As String = modMDI.gobjUtilityLoginDetails.LoginKeyValue
+                For Each lobjItem As KeyValuePair(Of String, String) In {
+                        New KeyValuePair(Of String, String)("ClientReport", "/ClientReport?LoginKey=" & lstrKey & "&UserId=2"),
+                        New KeyValuePair(Of String, String)("LatestReports", "/ClientReport?LoginKey=" & lstrKey & "&UserId=2"),
+                        New KeyValuePair(Of String, String)("DPTransfer", "/DPTransfer?BackOfficeId=CL0001&LoginKey=" & lstrKey & "&UserType=1"),
+                        New KeyValuePair(Of String, String)("MyHistory", "/BankTransactionReport?BackOfficeId=CL0001&LoginKey=" & lstrKey & "&UserType=1"),
+                        New KeyValuePair(Of String, String)("MyPortFolio", "/PortfolioReport?Report=Portfolio&LoginKey=" & lstrKey & "&UserId=2&BackOfficeId=CL0001"),
+                        New KeyValuePair(Of String, String)("MyPayOut", "/PayOutReport?LoginKey=" & lstrKey & "&UserId=2&BackOfficeId=CL0001"),
+                        New KeyValuePair(Of String, String)("ELRANIXFunds", "Funds?LoginKey=" & lstrKey),
+                        New KeyValuePair(Of String, String)("ELRANIXStocks", "Stocks?LoginKey=" & lstrKey)}
+                    Dim lstrMessage As String = Nothing
+                    Dim lfrmReport As Form = StartTests.RunAnsweringDialog(Function()
+                                                                               lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lobjItem.Key).PerformClick()
+                                                                               Return lfrmMain.ActiveMdiChild
+                                                                           End Function, lstrMessage)
+                    Assert.EndsWith(lobjItem.Value, BrowserText(lfrmReport))
+                    lfrmReport.Close()
+                Next
+            End Sub)
+    End Sub
+
 End Class
