@@ -617,6 +617,7 @@ Namespace TradingServer
                 Case "preedituserdeposit" : Return Deposits.PreEdit(lobjParams)
                 Case "adduserdeposit" : Return UserMaster.SaveUserDeposit(lobjParams, lobjSession)
                 Case "listuserstocks" : Return Reports.UserStocks(lobjParams, lobjSession)
+                Case "listcontractmargin" : Return Reports.ContractMargins(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -12,6 +12,8 @@
 ' or rejects (R, with its RejectionId) the pending ones TRId names (comma separated).
 ' ListUserStocks: a user's holdings, the delivery (CNC) quantities of the equities bought less those sold, a security a row
 ' (its masters' id as Token), valued at the last price, a totals row, then the date they are as on ("0|": no such client).
+' ListContractMargin: the contract margins of the user or profile named (those AddContractMargin stored); with none named, those
+' stored for no one and the margin the stand-in charges on each contract (MARGIN_PERCENT of a lot at the last price).
 ' ListTradeNetPosition: the positions (Books.NetPositionRows) under the trade-wise net position's names and keys, a totals row last.
 Imports System.Globalization
 
@@ -79,6 +81,8 @@ Namespace TradingServer
 ' or rejects (R, with its RejectionId) the pending ones TRId names (comma separated).
 ' ListUserStocks: a user's holdings, the delivery (CNC) quantities of the equities bought less those sold, a security a row
 ' (its masters' id as Token), valued at the last price, a totals row, then the date they are as on ("0|": no such client).
+' ListContractMargin: the contract margins of the user or profile named (those AddContractMargin stored); with none named, those
+' stored for no one and the margin the stand-in charges on each contract (MARGIN_PERCENT of a lot at the last price).
 ' ListTradeNetPosition: the positions of the users the request names (BackOfficeId), filtered by exchange, market,
         ''' token and symbol; as nothing is brought forward the day's net is the carried-forward position. Segment shows the
         ''' market and the identifiers are keyed as the screen keys a streamed trade (token^exchange^market, then segment,
@@ -244,6 +248,25 @@ Namespace TradingServer
                     Next
                 Next
                 Return WithTotalsRow(UserStockColumns, lobjRows, "Qty", "Net Available", "CURR. VALUE") & "~" & DateTime.Now.ToString("dd-MMM-yyyy", CultureInfo.InvariantCulture)
+            End SyncLock
+        End Function
+
+        Public ReadOnly ContractMarginColumns As String() = {"Id", "CMExchange", "CMMarket", "CMInstrumentType", "CMSymbol", "CMExpiryDate", "CMMarginType", "CMMarginPercent", "CMMarginAmount", "LoginId", "BackofficeId", "ProfileId"}
+
+        ''' <summary>ListContractMargin: the stored margins of the owner (LoginId, BackofficeId or ProfileId); with none, the unowned ones and each contract's.</summary>
+        Public Function ContractMargins(ByVal pobjParams As Params) As String
+            SyncLock Store.Tables
+                Dim lobjOwner() As String = Array.ConvertAll({"LoginId", "BackofficeId", "ProfileId"}, Function(n) If(pobjParams.Find({n.ToLower}), "").Trim)
+                Dim lobjRows As List(Of Dictionary(Of String, String)) = Store.GetTable("contractmargin").Rows.FindAll(Function(m) {"LoginId", "BackofficeId", "ProfileId"}.Select(Function(n) Books.Field(m, n)).SequenceEqual(lobjOwner, StringComparer.OrdinalIgnoreCase))
+                If lobjOwner.All(Function(o) o = "") Then
+                    Dim ldecPercent As Decimal = Market.Dec(Setting("MARGIN_PERCENT", "100"))
+                    For Each c As Contract In Market.Contracts
+                        lobjRows.Add(New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"CMExchange", Market.IdName("EX_", c.ExchangeId)}, {"CMMarket", Market.IdName("SELRANEX_", c.MarketId)},
+                            {"CMInstrumentType", c.Instrument}, {"CMSymbol", c.Symbol}, {"CMExpiryDate", If(c.Expiry = "", "", New DateTime(1980, 1, 1).AddSeconds(CLng(c.Expiry)).ToString("dd MMM yyyy", CultureInfo.InvariantCulture))},
+                            {"CMMarginType", "%"}, {"CMMarginPercent", Market.Txt(ldecPercent)}, {"CMMarginAmount", Market.Txt(c.LotSize * c.LTP * ldecPercent / 100D)}})
+                    Next
+                End If
+                Return Reply.List("", ContractMarginColumns, lobjRows)
             End SyncLock
         End Function
 

@@ -237,4 +237,26 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    Private Shared Function ButtonOf(ByVal pobjParent As Control, ByVal pstrText As String) As Button
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is Button AndAlso lobjControl.Text = pstrText Then Return CType(lobjControl, Button)
+            Dim lbtnFound As Button = ButtonOf(lobjControl, pstrText)
+            If lbtnFound IsNot Nothing Then Return lbtnFound
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Span Margin, opened from the menu, lists on Find the margin the stand-in charges on each contract (MARGIN_PERCENT of a lot).</summary>
+    <Fact>
+    Public Sub SpanMarginListsTheContractMargins()
+        ' The program's start hands the connection to the shared server path the configuration screens use.
+        modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
+        WithMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lfrmMargins As frmListContractMargin = OpenFromMenu(Of frmListContractMargin)(lfrmMain, "SpanMargin")
+                ButtonOf(lfrmMargins, "&Find").PerformClick()
+                Assert.Contains(lfrmMargins.ctlListContractMargin.Records, Function(r) r("CMSymbol") = "NIFTY" AndAlso r("CMInstrumentType") = "FUTIDX" AndAlso r("CMMarginPercent") = "100.00")
+            End Sub)
+    End Sub
+
 End Class
