@@ -292,7 +292,8 @@ Partial Public Class frmListTrades
                 lobjStrBuilder.Append("")
             ElseIf lintColumnSequence = 4 AndAlso lstrListViewHeaders(llngcolumns).Trim.ToUpper() <> "SEGMENT" Then 'MARKET COLUMN
                 Try
-                    lobjStrBuilder.Append(gobjUtilityEMS.GetMarketString(New RecordHelper(pobjRecordHelper.GetActualData).getField(0, lintColumnSequence)))
+                    ' Field 4 is the segment; the market follows from it and the instrument (field 35), as the net position derives it.
+                    lobjStrBuilder.Append(gobjUtilityEMS.GetMarketString(CStr(gobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(gobjUtilityEMS.GetSegmentId(pobjRecordHelper.getField(0, 4)), pobjRecordHelper.getField(0, 35)))))
                 Catch lobjException As Exception
                 End Try
             ElseIf lstrListViewHeaders(llngcolumns).Trim.ToUpper() = "Unique Identifier".ToUpper Then

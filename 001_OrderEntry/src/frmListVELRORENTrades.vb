@@ -403,7 +403,8 @@ Partial Public Class frmListVELRORENTrades
                 lobjListViewRecord.Append("")
             ElseIf lintKey = 4 AndAlso lstrColumnHeaders(lintCounter).Trim().ToUpper() <> "SEGMENT" Then
                 Try
-                    lobjListViewRecord.Append(gobjUtilityEMS.GetMarketString(New RecordSplitter.RecordHelper(pobjRecordHelper.GetActualData()).getField(0, lintKey)))
+                    ' Field 4 is the segment; the market follows from it and the instrument (field 35), as the net position derives it.
+                    lobjListViewRecord.Append(gobjUtilityEMS.GetMarketString(CStr(gobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(gobjUtilityEMS.GetSegmentId(pobjRecordHelper.getField(0, 4)), pobjRecordHelper.getField(0, 35)))))
                 Catch lobjException As Exception
 
                 End Try

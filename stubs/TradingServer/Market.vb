@@ -318,8 +318,8 @@ Namespace TradingServer
             Dim lobjContract As Contract = FindContract(v("ExchangeId"), v("Token"))
             b("MarketLot") = If(lobjContract Is Nothing, "", CStr(lobjContract.LotSize))
             b("Intra/CNC") = If(v("TradeToDelivery") = "Y", "Deli", "Intra")
-            ' As the trade book makes it from a streamed trade: trade no, token, exchange id, market, side.
-            b("Unique Identifier") = v("TradeNo") & "^" & v("Token") & "^" & v("ExchangeId") & "^" & b("Market") & "^" & v("BuySell")
+            ' As the trade book makes it from a streamed trade: trade no, token, exchange id, segment, side.
+            b("Unique Identifier") = v("TradeNo") & "^" & v("Token") & "^" & v("ExchangeId") & "^" & b("Segment") & "^" & v("BuySell")
             Return b
         End Function
 
@@ -397,7 +397,8 @@ Namespace TradingServer
             For lintI As Integer = 0 To f.Length - 1 : f(lintI) = "" : Next
             f(0) = Setting("TRADE_STREAM_CODE", Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM) : f(1) = If(pstrActivity, Setting("ACT_TRADE_CONFIRM", Constants.StockConstants.TRADE_CONFIRMATION)) : f(2) = pobjTrade("Id")
             f(3) = IdName("EX_", pobjTrade("ExchangeId"))
-            f(4) = pobjTrade("MarketId")
+            ' The segment's name, as the books read it (their market follows from it and the instrument).
+            f(4) = SegmentName(pobjTrade("InstrumentName"))
             f(5) = pobjTrade("Token") : f(6) = pobjTrade("MarketId") : f(7) = If(pobjTrade("BuySell") = "BUY", "1", "2")
             f(8) = pobjTrade("TradeNo") : f(9) = pobjTrade("Quantity") : f(10) = pobjTrade("Price") : f(11) = pobjTrade("OrderNo")
             f(17) = pobjTrade("LoginId") : f(23) = pobjTrade("TradeTime") : f(27) = "0" & pobjTrade("OrderNo") : f(31) = pobjTrade("UserId") : f(32) = pobjTrade("BackOfficeId")

@@ -259,4 +259,28 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The trade book's row for a streamed trade (the stand-in's trade message of a NIFTY future) shows its market and
+    ''' segment as the listed trades do, and the unique identifier they carry.
+    ''' </summary>
+    <Fact>
+    Public Sub TradeBookStreamedTradeShowsItsMarketAndSegment()
+        If TradingServer.Market.Contracts.Count = 0 Then TradingServer.Market.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
+        Dim lstrMessage As String = TradingServer.Market.TradeMessage(New Dictionary(Of String, String) From {
+            {"Id", "9"}, {"TradeNo", "5000099"}, {"OrderNo", "1000099"}, {"ExchangeId", "2"}, {"MarketId", "2"}, {"Token", "35001"}, {"Symbol", "NIFTY"}, {"Series", ""},
+            {"InstrumentName", "FUTIDX"}, {"ExpiryDate", "1356912000"}, {"StrikePrice", "0"}, {"OptionType", ""}, {"BuySell", "BUY"}, {"Quantity", "1"}, {"Price", "19873.00"},
+            {"Value", "19873.00"}, {"UserId", "3"}, {"LoginId", "trader2"}, {"BackOfficeId", "CL0002"}, {"TradeTime", "14-Dec-2026 10:00:00"}, {"TradeToDelivery", "N"}})
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                PlaceOrder("2", "35002", "1", "1", "120")
+                Dim lfrmBook As frmListTrades = OpenFromMenu(Of frmListTrades)(lfrmMain, "MyTradeBook")
+                Assert.True(StartTests.WaitFor(Function() lfrmBook.ctlInheritedList.Columns.Count > 0, 15000))
+                ' The row the book makes of the streamed trade (its name-to-place map is built when it takes a stream).
+                Const NON_PUBLIC As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static
+                GetType(frmListTrades).GetMethod("PopulateTradeNameLocationMapColl", NON_PUBLIC).Invoke(Nothing, Nothing)
+                Dim lobjRow As New RecordSplitter.RecordHelper(CStr(GetType(frmListTrades).GetMethod("GetListViewRecordFromBroadcastMessage", NON_PUBLIC).Invoke(lfrmBook, {New RecordSplitter.RecordHelper(lstrMessage)})))
+                Assert.Equal({"NSE", "Derivative", "Futures", "35001", "5000099^35001^2^Futures^BUY"}, {"Exch", "Market", "Segment", "Token", "Unique Identifier"}.Select(Function(c) lobjRow.getFieldByName(5, c, 1)).ToArray)
+            End Sub)
+    End Sub
+
 End Class
