@@ -36,12 +36,12 @@ Namespace TradingServer
             Return lstrReply.Insert(lstrReply.IndexOf("~"c), "|" & lintTotals)
         End Function
 
-        ''' <summary>The users a report lists for the session: the one the account names, else the session user (a client) or all.</summary>
+        ''' <summary>The users a report lists for the session: a client's own self; else the one the account names (none for an unknown one), or all.</summary>
         Private Function UsersFor(ByVal pstrAccount As String, ByVal pobjSession As Session) As List(Of Dictionary(Of String, String))
-            Dim lobjUser As Dictionary(Of String, String) = Books.FindUser(pstrAccount)
-            If lobjUser IsNot Nothing Then Return New List(Of Dictionary(Of String, String)) From {lobjUser}
             If Books.Field(pobjSession.User, "UserType", "USType") = "1" Then Return New List(Of Dictionary(Of String, String)) From {pobjSession.User}
-            Return Store.GetTable("user").Rows
+            If String.IsNullOrWhiteSpace(pstrAccount) Then Return Store.GetTable("user").Rows
+            Dim lobjUser As Dictionary(Of String, String) = Books.FindUser(pstrAccount)
+            Return If(lobjUser Is Nothing, New List(Of Dictionary(Of String, String)), New List(Of Dictionary(Of String, String)) From {lobjUser})
         End Function
 
         ''' <summary>The rows (orders, trades) of the users a report lists.</summary>
