@@ -215,4 +215,86 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>The text the screen's browser control shows (under Mono, the address it was sent to).</summary>
+    Private Shared Function BrowserText(ByVal pobjParent As Control) As String
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is AxSHDocVw.AxWebBrowser Then Return lobjControl.Controls(0).Text
+            Dim lstrText As String = BrowserText(lobjControl)
+            If lstrText IsNot Nothing Then Return lstrText
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Each web report screen opened from the menu shows the address it builds from the user's login.</summary>
+    <Fact>
+    Public Sub WebReportScreensShowTheAddressTheyBuild()
+        WithMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lstrKey As String = modMDI.gobjUtilityLoginDetails.LoginKeyValue
+                For Each lobjItem As KeyValuePair(Of String, String) In {
+                        New KeyValuePair(Of String, String)("ClientReport", "/ClientReport?LoginKey=" & lstrKey & "&UserId=2"),
+                        New KeyValuePair(Of String, String)("LatestReports", "/ClientReport?LoginKey=" & lstrKey & "&UserId=2"),
+                        New KeyValuePair(Of String, String)("DPTransfer", "/DPTransfer?BackOfficeId=CL0001&LoginKey=" & lstrKey & "&UserType=1"),
+                        New KeyValuePair(Of String, String)("MyHistory", "/BankTransactionReport?BackOfficeId=CL0001&LoginKey=" & lstrKey & "&UserType=1"),
+                        New KeyValuePair(Of String, String)("MyPortFolio", "/PortfolioReport?Report=Portfolio&LoginKey=" & lstrKey & "&UserId=2&BackOfficeId=CL0001"),
+                        New KeyValuePair(Of String, String)("MyPayOut", "/PayOutReport?LoginKey=" & lstrKey & "&UserId=2&BackOfficeId=CL0001"),
+                        New KeyValuePair(Of String, String)("ELRANIXFunds", "Funds?LoginKey=" & lstrKey),
+                        New KeyValuePair(Of String, String)("ELRANIXStocks", "Stocks?LoginKey=" & lstrKey)}
+                    Dim lstrMessage As String = Nothing
+                    Dim lfrmReport As Form = StartTests.RunAnsweringDialog(Function()
+                                                                               lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lobjItem.Key).PerformClick()
+                                                                               Return lfrmMain.ActiveMdiChild
+                                                                           End Function, lstrMessage)
+                    Assert.EndsWith(lobjItem.Value, BrowserText(lfrmReport))
+                    lfrmReport.Close()
+                Next
+            End Sub)
+    End Sub
+
+    Private Shared Function ButtonOf(ByVal pobjParent As Control, ByVal pstrText As String) As Button
+        For Each lobjControl As Control In pobjParent.Controls
+            If TypeOf lobjControl Is Button AndAlso lobjControl.Text = pstrText Then Return CType(lobjControl, Button)
+            Dim lbtnFound As Button = ButtonOf(lobjControl, pstrText)
+            If lbtnFound IsNot Nothing Then Return lbtnFound
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>Span Margin, opened from the menu, lists on Find the margin the stand-in charges on each contract (MARGIN_PERCENT of a lot).</summary>
+    <Fact>
+    Public Sub SpanMarginListsTheContractMargins()
+        ' The program's start hands the connection to the shared server path the configuration screens use.
+        modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
+        WithMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lfrmMargins As frmListContractMargin = OpenFromMenu(Of frmListContractMargin)(lfrmMain, "SpanMargin")
+                ButtonOf(lfrmMargins, "&Find").PerformClick()
+                Assert.Contains(lfrmMargins.ctlListContractMargin.Records, Function(r) r("CMSymbol") = "NIFTY" AndAlso r("CMInstrumentType") = "FUTIDX" AndAlso r("CMMarginPercent") = "100.00")
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' The trade book's row for a streamed trade (the stand-in's trade message of a NIFTY future) shows its market and
+    ''' segment as the listed trades do, and the unique identifier they carry.
+    ''' </summary>
+    <Fact>
+    Public Sub TradeBookStreamedTradeShowsItsMarketAndSegment()
+        If TradingServer.Market.Contracts.Count = 0 Then TradingServer.Market.Load(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data"))
+        Dim lstrMessage As String = TradingServer.Market.TradeMessage(New Dictionary(Of String, String) From {
+            {"Id", "9"}, {"TradeNo", "5000099"}, {"OrderNo", "1000099"}, {"ExchangeId", "2"}, {"MarketId", "2"}, {"Token", "35001"}, {"Symbol", "NIFTY"}, {"Series", ""},
+            {"InstrumentName", "FUTIDX"}, {"ExpiryDate", "1356912000"}, {"StrikePrice", "0"}, {"OptionType", ""}, {"BuySell", "BUY"}, {"Quantity", "1"}, {"Price", "19873.00"},
+            {"Value", "19873.00"}, {"UserId", "3"}, {"LoginId", "trader2"}, {"BackOfficeId", "CL0002"}, {"TradeTime", "14-Dec-2026 10:00:00"}, {"TradeToDelivery", "N"}})
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                PlaceOrder("2", "35002", "1", "1", "120")
+                Dim lfrmBook As frmListTrades = OpenFromMenu(Of frmListTrades)(lfrmMain, "MyTradeBook")
+                Assert.True(StartTests.WaitFor(Function() lfrmBook.ctlInheritedList.Columns.Count > 0, 15000))
+                ' The row the book makes of the streamed trade (its name-to-place map is built when it takes a stream).
+                Const NON_PUBLIC As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Static
+                GetType(frmListTrades).GetMethod("PopulateTradeNameLocationMapColl", NON_PUBLIC).Invoke(Nothing, Nothing)
+                Dim lobjRow As New RecordSplitter.RecordHelper(CStr(GetType(frmListTrades).GetMethod("GetListViewRecordFromBroadcastMessage", NON_PUBLIC).Invoke(lfrmBook, {New RecordSplitter.RecordHelper(lstrMessage)})))
+                Assert.Equal({"NSE", "Derivative", "Futures", "35001", "5000099^35001^2^Futures^BUY"}, {"Exch", "Market", "Segment", "Token", "Unique Identifier"}.Select(Function(c) lobjRow.getFieldByName(5, c, 1)).ToArray)
+            End Sub)
+    End Sub
+
 End Class
