@@ -16,7 +16,11 @@ Public Class ChartWindow
         Text = "Chart"
         ClientSize = New Size(420, 120)
         Dim lblDetails As New Label With {.Dock = DockStyle.Fill, .Padding = New Padding(8)}
-        lblDetails.Text = "Key: " & pstrKey & vbCrLf & Describe(pstrKey)
+        Try
+            lblDetails.Text = "Key: " & pstrKey & vbCrLf & Describe(pstrKey)
+        Catch ex As Exception
+            lblDetails.Text = "Key: " & pstrKey & vbCrLf & "BusinessLogic.data not read: " & ex.Message
+        End Try
         Controls.Add(lblDetails)
     End Sub
 
