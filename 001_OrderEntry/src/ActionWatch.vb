@@ -152,9 +152,9 @@ Public Class frmActionwatch
             End If
         Next
         ' An empty string sets up the column layout, so the list shows its headers before any
-        ' broadcast arrives.
+        ' broadcast arrives. It is set up on the form's thread, as Mono paints a list only there.
         If lvwAction.GetItemCount = 0 Then
-            AddRecordToListView(String.Empty)
+            Me.BeginInvoke(New Action(Of String)(AddressOf AddRecordToListView), String.Empty)
         End If
     End Sub
 
@@ -205,22 +205,13 @@ Public Class frmActionwatch
         If mScriptcollectionHash.ContainsKey(strKey) Then 'If scrip in AW
             objAction = mScriptcollectionHash(strKey)
             If Not objAction Is Nothing Then
-                ' The broadcast high and low overwrite the Current values before the comparison
-                ' below. A row is therefore added only when the LTP goes past the high or low that
-                ' the same broadcast reports. These values are used as sent, without dividing by
-                ' mintDivisionFactor.
-                If astrValues(23).Trim.Length > 0 Then 'Current high from  Broadcast
-                    objAction.CurrentHigh = CDec(astrValues(23))
-                End If
-                If astrValues(24).Trim.Length > 0 Then ' Current Low from  Broadcast
-                    objAction.CurrentLow = CDec(astrValues(24))
-                End If
+                ' The LTP is compared with the high and low kept for the contract (the day's, then each
+                ' new one seen); the broadcast's own high and low already take in this LTP.
                 If dblLTP = 0 AndAlso astrValues(8).Trim.Length > 0 Then 'LTP from broadcast
                     dblLTP = CDec(astrValues(8))
                 End If
 
-                ' A blank or zero LTP leaves without adding a row, but the high and low set above
-                ' stay updated.
+                ' A blank or zero LTP leaves without adding a row.
                 If dblLTP = 0 Then
 
                     Exit Sub ' NO LTP then do not update it

@@ -28,7 +28,9 @@ Partial Class frmListScreen
         '
         'ctlInheritedList
         '
+        Me.ctlInheritedList.BackColor = System.Drawing.Color.FromArgb(CType(CType(247, Byte), Integer), CType(CType(247, Byte), Integer), CType(CType(247, Byte), Integer))
         Me.ctlInheritedList.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.ctlInheritedList.ForeColor = System.Drawing.Color.Black
         Me.ctlInheritedList.FullRowSelect = True
         Me.ctlInheritedList.GridLines = True
         Me.ctlInheritedList.HideSelection = False

@@ -49,6 +49,7 @@ Namespace FasTradeListview
         Public Property UseTranslucentHotItem As Boolean
         Public Property IsCollapsed As Boolean
         Public Property IsSkipOverrideBackColor As Boolean
+        ''' <summary>Unless set, the list's text takes its parent's fore colour, as the GUI part's controls take theirs.</summary>
         Public Property IsSkipOverrideForeColor As Boolean
         Public Property IsSkipOverrideFont As Boolean
         Public Property OverriddeFont As Font
@@ -193,6 +194,21 @@ Namespace FasTradeListview
         End Sub
 
 #End Region
+
+        Public Overrides Property ForeColor As Color
+            Get
+                Return MyBase.ForeColor
+            End Get
+            Set(ByVal value As Color)
+                MyBase.ForeColor = If(IsSkipOverrideForeColor OrElse Parent Is Nothing, value, Parent.ForeColor)
+            End Set
+        End Property
+
+        ''' <summary>Once the list is shown in its parent, its text takes the parent's fore colour (unless IsSkipOverrideForeColor).</summary>
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            If Not IsSkipOverrideForeColor AndAlso Parent IsNot Nothing Then MyBase.ForeColor = Parent.ForeColor
+        End Sub
 
 #Region "Rows"
 

@@ -223,4 +223,45 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Market Eye > Action Watch over the watch of the predefined Top Gainers: a buy of the NIFTY future above its
+    ''' ask trades above the day's high, and the action watch lists the contract's new high.
+    ''' </summary>
+    <Fact>
+    Public Sub ActionWatchListsANewHigh()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "MyMarketWatch")
+        Try
+            Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
+            Part(Of TabControl)(lfrmList, "tbMarketwatch").SelectedIndex = 1
+            Dim lbtnTopGainers As Button = Part(Of Button)(lfrmList, "btnTopGainers")
+            Assert.True(StartTests.WaitFor(Function() lbtnTopGainers.CanSelect, 5000))
+            StartTests.RunAnsweringDialog(Function()
+                                              lbtnTopGainers.PerformClick()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ActionWatch").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+            Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "35001", "1", "50", "19900", Nothing, Nothing}, False, Nothing, False, ""))
+            Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
+            Assert.Contains(BooksTests.ListedRows("frmActionwatch", "New High"), Function(r) r.Contains("NIFTY") AndAlso r.Contains("|New High|"))
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>Alert Details and Corporate Info Analysis, opened from the menu, draw their rows' text dark on their light lists.</summary>
+    <Fact>
+    Public Sub AlertDetailsAndCorporateInfoAnalysisAreReadable()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "UserAlertDetails", "CorporateInfoAnalysis")
+        Try
+            For Each lctlList As ListView In {Part(Of ListView)(Application.OpenForms.OfType(Of frmListUserAlerts).First, "ctlInheritedList"), Part(Of ListView)(Application.OpenForms.OfType(Of frmCorporateAnalysis).First, "ctlInheritedList")}
+                Assert.True(lctlList.BackColor.GetBrightness - lctlList.ForeColor.GetBrightness > 0.5, lctlList.ForeColor.ToString & " on " & lctlList.BackColor.ToString)
+            Next
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
 End Class
