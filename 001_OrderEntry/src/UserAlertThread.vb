@@ -12,10 +12,10 @@ Public Class UserAlertThread
     Dim mobjUserAlert As UserAlert
     Dim mblnIS_MBP_Message As Boolean
     ''' <summary>
-    ''' Prices and thresholds are compared as whole numbers scaled by this factor. For example,
-    ''' 123.45 becomes 1234500, so stored alert Values must already be in this scaled form.
+    ''' Prices and thresholds are compared as whole numbers scaled by this factor, the one the alert
+    ''' screen stores its values with (AMOUNT_FACTOR): 123.45 becomes 12345.
     ''' </summary>
-    Dim mintMultiplyingFactor As Integer = 10000
+    Dim mintMultiplyingFactor As Integer = Constants.General.AMOUNT_FACTOR
 
     ''' <summary>
     ''' Constructor
@@ -220,7 +220,7 @@ Public Class UserAlertThread
                     ' the new hit number and time.
                     pobjUserAlertDetails.NoOfTimesHit += 1
                     pobjUserAlertDetails.LastHitAt = Date.Now
-                    ' The threshold is passed back unscaled, for example 1234500 as 123.45, while
+                    ' The threshold is passed back unscaled, for example 12345 as 123.45, while
                     ' the observed value is passed still scaled. All arguments reach the event as
                     ' strings.
                     RaiseEvent AlertHit(pobjUserAlertDetails.AlertID, pobjUserAlertDetails.PriceType, pobjUserAlertDetails.Type, pobjUserAlertDetails.ValueType, CDbl(pobjUserAlertDetails.Value / mintMultiplyingFactor), llngValueCount, mobjUserAlert.Count, pobjUserAlertDetails.NoOfTimesHit, pobjUserAlertDetails.LastHitAt, mobjUserAlert.Remarks, mobjUserAlert.ToString, mobjUserAlert.Symbol)

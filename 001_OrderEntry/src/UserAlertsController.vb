@@ -260,9 +260,8 @@ Public Class UserAlertsController
     End Sub
 
     ''' <summary>
-    ''' Handles one message per 100 ms tick, so the queue drains at most about 10 messages a second.
-    ''' A backlog of 50 messages waits at least 5 seconds. Only this thread dequeues, so Count &gt;
-    ''' 0 guarantees Dequeue finds an item.
+    ''' Handles the queued messages one after another and rests 100 ms when none is waiting. Only
+    ''' this thread dequeues, so Count &gt; 0 guarantees Dequeue finds an item.
     ''' </summary>
     Private Sub BroadCastPump()
         While True
@@ -276,11 +275,13 @@ Public Class UserAlertsController
                         BroadCastMsgArrived(mstrBroadcastStream)
                         mstrBroadcastStream = ""
                     End If
+                Else
+                    ' The pump waits only while the queue is empty, so messages are checked as fast as they come.
+                    Thread.Sleep(100)
                 End If
             Catch ex As Exception
                 Logger.WriteLog("Excelption In BroadCastPump " & ex.Message)
             End Try
-            Thread.Sleep(100)
         End While
     End Sub
 

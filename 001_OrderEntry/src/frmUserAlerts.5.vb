@@ -120,6 +120,11 @@ Partial Public Class frmUserAlerts
                 txtUANSEToken.Text = "-1"
                 txtUABSEToken.Text = "-1"
 
+                ' A symbol and series that name no security (a symbol picked without its series) can't be saved.
+                If lobjSelectedSecurity Is Nothing Then
+                    MyMessage.Show("Please select a valid Security", gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
+                    Return
+                End If
                 If lobjSelectedSecurity IsNot Nothing Then
 
                     txtUAToken.Text = lobjSelectedSecurity.Id

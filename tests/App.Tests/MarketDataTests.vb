@@ -6,16 +6,19 @@ Public Class MarketDataTests
 
     Private Const NON_PUBLIC As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
-    Private Shared mblnKeyMapCopied As Boolean
+    Private Shared ReadOnly mobjCopied As New List(Of String)
 
     ''' <summary>
-    ''' Logs trader1 in (the key-map template beside the runner, as beside App.exe), opens the main window and
-    ''' clicks the named menu items in turn; returns the window.
+    ''' Logs trader1 in (the key-map and alerts templates beside the runner, as beside App.exe), opens the main
+    ''' window and clicks the named menu items in turn; returns the window.
     ''' </summary>
     Friend Shared Function OpenFromMenu(ByRef pstrMessage As String, ByVal ParamArray pstrItems() As String) As frmMDI
-        Dim lstrTemplate As String = IO.Path.Combine(Application.StartupPath, "KeyMap2.db")
-        mblnKeyMapCopied = Not IO.File.Exists(lstrTemplate)
-        If mblnKeyMapCopied Then IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "KeyMap2.db"), lstrTemplate)
+        For Each lstrFile As String In {"KeyMap2.db", "UserAlerts.db"}
+            Dim lstrTemplate As String = IO.Path.Combine(Application.StartupPath, lstrFile)
+            If IO.File.Exists(lstrTemplate) Then Continue For
+            IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, lstrFile), lstrTemplate)
+            mobjCopied.Add(lstrTemplate)
+        Next
         Assert.True(StartTests.LoginAs("trader1", "trade123", pstrMessage), pstrMessage)
         ' The program's start hands the connection to the shared server path (ReadSettingsInGlobalVars), which the builder's save takes.
         modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
@@ -32,10 +35,11 @@ Public Class MarketDataTests
         Return lfrmMain
     End Function
 
-    ''' <summary>Closes the main window OpenFromMenu opened and takes away the template it copied.</summary>
+    ''' <summary>Closes the main window OpenFromMenu opened and takes away the templates it copied.</summary>
     Friend Shared Sub CloseMain(ByVal pfrmMain As frmMDI)
         StartTests.CloseMainWindow(pfrmMain)
-        If mblnKeyMapCopied Then IO.File.Delete(IO.Path.Combine(Application.StartupPath, "KeyMap2.db"))
+        mobjCopied.ForEach(AddressOf IO.File.Delete)
+        mobjCopied.Clear()
     End Sub
 
     ''' <summary>Most Active By Value lists the contracts by traded value.</summary>
@@ -259,6 +263,52 @@ Public Class MarketDataTests
             For Each lctlList As ListView In {Part(Of ListView)(Application.OpenForms.OfType(Of frmListUserAlerts).First, "ctlInheritedList"), Part(Of ListView)(Application.OpenForms.OfType(Of frmCorporateAnalysis).First, "ctlInheritedList")}
                 Assert.True(lctlList.BackColor.GetBrightness - lctlList.ForeColor.GetBrightness > 0.5, lctlList.ForeColor.ToString & " on " & lctlList.BackColor.ToString)
             Next
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' File > New Alert for NSE RELIANCE, LTP at most 5000 (it trades at 2461.35): the symbol without its series is
+    ''' refused; with the series it is saved, and the alert path records its hit within seconds (the hit is counted
+    ''' in the alert's detail; the alert window itself is WPF and doesn't show under Mono).
+    ''' </summary>
+    <Fact>
+    Public Sub NewAlertIsSavedAndHit()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "NewAlert")
+        Try
+            Dim lfrmAlert As frmUserAlerts = Application.OpenForms.OfType(Of frmUserAlerts).First
+            Part(Of ComboBox)(lfrmAlert, "cboUAEXID").Text = "NSE"
+            Part(Of ComboBox)(lfrmAlert, "cboUASegmentId").Text = "Equity"
+            Part(Of Control)(lfrmAlert, "txtUASymbol").Text = "RELIANCE"
+            Part(Of CheckBox)(lfrmAlert, "chkLTP").Checked = True
+            Part(Of ComboBox)(lfrmAlert, "cboLTP").Text = "<="
+            Part(Of Control)(lfrmAlert, "txtLTP").Text = "5000"
+            Part(Of Control)(lfrmAlert, "txtUACount").Text = "1"
+            Dim lbtnSave As Button = Part(Of Button)(lfrmAlert, "btnSave")
+            StartTests.RunAnsweringDialog(Function()
+                                              lbtnSave.PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.Contains("Please select a valid Security", lstrMessage)
+            Assert.False(lfrmAlert.IsDisposed)
+            Part(Of Control)(lfrmAlert, "txtUASeries").Text = "EQ"
+            StartTests.RunAnsweringDialog(Function()
+                                              lbtnSave.PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.True(lfrmAlert.IsDisposed, lstrMessage)
+            Dim lstrCount As String = ""
+            Assert.True(StartTests.WaitFor(Function()
+                                               SyncLock modMDI.gobjUserAlertConnection
+                                                   Using lobjCommand As Finisar.SQLite.SQLiteCommand = modMDI.gobjUserAlertConnection.CreateCommand()
+                                                       lobjCommand.CommandText = "SELECT UADCOUNT FROM UserAlertDetail d JOIN UserAlerts a ON a.UAID = d.UADUAID WHERE a.UASymbol = 'RELIANCE' AND a.UAROWSTATE > 0"
+                                                       lstrCount = Convert.ToString(lobjCommand.ExecuteScalar())
+                                                   End Using
+                                               End SyncLock
+                                               Return Val(lstrCount) >= 1
+                                           End Function, 15000), "hits " & lstrCount & " " & lstrMessage)
         Finally
             CloseMain(lfrmMain)
         End Try
