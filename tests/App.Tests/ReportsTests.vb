@@ -55,7 +55,12 @@ Public Class ReportsTests
                                                    End Try
                                                End Sub) With {.IsBackground = True}
         lobjThread.Start()
-        If Not lobjThread.Join(pintSeconds * 1000) Then
+        ' This thread keeps handling its windows' messages meanwhile (windows an earlier test made here may be called on).
+        Dim ldtmEnd As Date = Now.AddSeconds(pintSeconds)
+        While Not lobjThread.Join(50) AndAlso Now < ldtmEnd
+            Application.DoEvents()
+        End While
+        If lobjThread.IsAlive Then
             lobjThread.Abort()
             lobjThread.Join(30000)
             Throw New TimeoutException("Timed out after " & pintSeconds & " s")
