@@ -83,6 +83,9 @@ Public Class TradeTickerController
                     'Sets the Panel Properties
                     mobjPanel.AutoSize = True
                     mobjPanel.BorderStyle = Border3DStyle.Sunken
+                    ' The panel shows the trade's text in its side's colour.
+                    mobjPanel.Text = CType(objTradeTickerDataEnum.Current, TradeTickerData).TradeTickerMsg
+                    If Not String.IsNullOrEmpty(CType(objTradeTickerDataEnum.Current, TradeTickerData).MsgColor) Then mobjPanel.ForeColor = Color.FromArgb(CInt(CType(objTradeTickerDataEnum.Current, TradeTickerData).MsgColor))
 
                     mobjSbar.Items.Add(mobjPanel)
                 End While

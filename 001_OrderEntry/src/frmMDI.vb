@@ -327,11 +327,14 @@ Public Class frmMDI
         gobjSortedIndicesByName.Sort()
     End Sub
 
-    ''' <summary>One tile for each index of the user's default indices (comma separated).</summary>
+    ''' <summary>
+    ''' One tile for each index of the user's default indices (comma separated); a user who has
+    ''' saved none gets one for each of the masters' indices.
+    ''' </summary>
     Private Sub LoadIndicesStrip()
         pnlIndicesContainer.Controls.Clear()
-        If String.IsNullOrEmpty(gstrDefaultIndices) Then Return
-        For Each lstrIndex As String In gstrDefaultIndices.Split(","c)
+        Dim lobjIndices As IEnumerable(Of String) = If(String.IsNullOrEmpty(gstrDefaultIndices), gobjSortedIndicesByName.Cast(Of String)(), gstrDefaultIndices.Split(","c))
+        For Each lstrIndex As String In lobjIndices
             If lstrIndex.Trim.Length = 0 Then Continue For
             Dim lobjTile As New IndexInfoControl
             lobjTile.IndiceNameTag = lstrIndex.Trim.ToUpper

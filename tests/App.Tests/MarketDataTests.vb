@@ -314,4 +314,18 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>A user with no saved default indices gets a tile for each of the masters' indices under the menu, and the broadcast's NIFTY 50 value reaches its tile.</summary>
+    <Fact>
+    Public Sub IndicesStripShowsTheIndices()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage)
+        Try
+            Dim lobjTiles As List(Of IndexInfoControl) = lfrmMain.pnlIndicesContainer.Controls.OfType(Of IndexInfoControl).ToList
+            Assert.Equal({"NIFTY 50", "SENSEX"}, lobjTiles.Select(Function(t) t.IndiceNameTag).ToArray)
+            Assert.True(StartTests.WaitFor(Function() lobjTiles(0).IndiceNameValue.StartsWith("19872.40"), 15000), lobjTiles(0).IndiceNameValue)
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
 End Class
