@@ -245,6 +245,9 @@ Public Class MarketDataTests
                                               lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ActionWatch").PerformClick()
                                               Return True
                                           End Function, lstrMessage)
+            ' The action watch has read the day's highs and lows of the watch's contracts once its list has its columns.
+            Dim lctlAction As ListView = Part(Of ListView)(Application.OpenForms.OfType(Of frmActionwatch).First, "lvwAction")
+            Assert.True(StartTests.WaitFor(Function() lctlAction.Columns.Count > 0, 10000))
             Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
             Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "35001", "1", "50", "19900", Nothing, Nothing}, False, Nothing, False, ""))
             Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
