@@ -809,7 +809,7 @@ Public Class frmMypf
         Dim objRecordset As RecordSplitter.RecordHelper
 
         ' The filter is reset to today and Current Holdings before the request is built.
-        todate.Text = Date.Today
+        todate.Value = Date.Today
         cmbPFType.SelectedIndex = 0
         nameParameters(0) = "exchange"
         nameParameters(1) = "Market"
@@ -978,7 +978,7 @@ Public Class frmMypf
         Dim valuesParameters(8) As String
         Dim objRecordset As RecordSplitter.RecordHelper
 
-        todate.Text = Date.Today
+        todate.Value = Date.Today
         cmbPFType.SelectedIndex = 0
         nameParameters(0) = "exchange"
         nameParameters(1) = "Market"
@@ -1295,7 +1295,7 @@ Public Class frmMypf
         ' Three slots: only 0 is filled, and 1 and 2 go to GetDataFromServer.
         Dim nameParameters(2) As String
         Dim valuesParameters(2) As String
-        todate.Text = Date.Today
+        todate.Value = Date.Today
         cmbPFType.SelectedIndex = 0
         nameParameters(0) = Constants.UserConstants.PARAMCPFID2
         Me.Cursor = Cursors.WaitCursor
@@ -1347,7 +1347,7 @@ Public Class frmMypf
         Dim str As String
         Dim account As String
         Dim spl() As String
-        todate.Text = Date.Today
+        todate.Value = Date.Today
         cmbPFType.SelectedIndex = 0
         nameParameters(0) = "exchange"
         nameParameters(1) = "Market"

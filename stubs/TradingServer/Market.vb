@@ -663,6 +663,7 @@ Namespace TradingServer
                 Case "preedituserdeposit" : Return Deposits.PreEdit(lobjParams)
                 Case "adduserdeposit" : Return UserMaster.SaveUserDeposit(lobjParams, lobjSession)
                 Case "adduseralertmessage" : Return Tools.AddMessage(lobjParams, lobjSession)
+                Case "listportfolioscript" : Return Portfolios.ListScripts(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -1,7 +1,7 @@
 ' Part of the trading-server stand-in: the ATS portfolios. The arbitrage portfolios of 024_Portfolio
 ' (a name and a future leg, and details of symbols or indices with weightages, in hundredths) and the
 ' prices of their cash and future legs for the portfolio mapping; and the user's holdings of the
-' ATS > Portfolio screen (lots of a client's scrips). Each is kept in the store and answered in the
+' ATS > Portfolio screen (lots of a client's scrips, and those of one scrip for its Modify). Each is kept in the store and answered in the
 ' column order that its screen reads by position.
 Imports System.Globalization
 
@@ -15,6 +15,7 @@ Namespace TradingServer
         Private ReadOnly mstrTransactionColumns As String() = {"Id", "Symbol", "Lot Size", "Weightage", "Cash Price", "Future Price", "Buy Price", "Sell Price", "Actual Lots",
             "Calculated Amount", "Calculated Quantity", "Index/Stock", "Calculated Lots", "Actual Amount", "SecurityKey"}
         Private ReadOnly mstrHoldingColumns As String() = {"Id", "Symbol", "Qty", "Buy/Sell", "Price", "Value", "Sauda Date", "Series", "Exchange"}
+        Private ReadOnly mstrScriptColumns As String() = {"Id", "Symbol", "Series", "Exchange", "Qty", "Price", "Value", "Token", "Sauda Date", "Buy/Sell"}
 
         ''' <summary>A reply whose one row is record 3, as the portfolio screens read a saved or pre-edited row.</summary>
         Private Function RowReply(ByVal pstrMessage As String, ByVal pobjColumns As String(), ByVal pobjRow As Dictionary(Of String, String)) As String
@@ -212,29 +213,53 @@ Namespace TradingServer
             End SyncLock
         End Function
 
+        ''' <summary>The client's (USBackOfficeId) lots on the exchange (3: all) dated between FROMDATE1 and TODATE1 (day/month/year, or month-day-year as Modify sends them).</summary>
+        Private Function LotsOf(ByVal pobjParams As Params, ByVal pobjSession As Session) As List(Of Dictionary(Of String, String))
+            Dim lstrExchange As String = If(pobjParams.Find({"exchange"}), "3")
+            Dim ldteFrom As Date = DateOf(pobjParams.Find({"fromdate1"}), "dd/MM/yyyy", "MM-dd-yyyy"), ldteTo As Date = DateOf(pobjParams.Find({"todate1"}), "dd/MM/yyyy", "MM-dd-yyyy")
+            Return Store.GetTable("portfolioscript").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso
+                String.Equals(r("Client"), If(pobjParams.Find({"usbackofficeid"}), "").Trim, StringComparison.OrdinalIgnoreCase) AndAlso (lstrExchange = "3" OrElse r("Exchange") = lstrExchange) AndAlso
+                (ldteFrom = Date.MinValue OrElse DateOf(r("SaudaDate"), "dd/MM/yyyy") >= ldteFrom) AndAlso (ldteTo = Date.MinValue OrElse DateOf(r("SaudaDate"), "dd/MM/yyyy") <= ldteTo))
+        End Function
+
+        ''' <summary>The holding of the lots: bought less sold.</summary>
+        Private Function HoldingOf(ByVal pobjLots As IEnumerable(Of Dictionary(Of String, String))) As Long
+            Return pobjLots.Sum(Function(l) If(l("BuySell") = "BUY", 1L, -1L) * CLng(l("Qty")))
+        End Function
+
         ''' <summary>
-        ''' ListPortfolio: the client's (USBackOfficeId) lots on the exchange (3: all) dated between FROMDATE1 and TODATE1, of the symbols whose
-        ''' holding (bought less sold) is current (PORTFOLIOTYPE1 1: above zero), zero (2) or negative (3), and a Total row; for one exchange
-        ''' the series and then the token of each row follow, as the screen takes them off the list.
+        ''' ListPortfolio: the client's lots (LotsOf) of the symbols whose holding is current (PORTFOLIOTYPE1 1: above zero), zero (2) or
+        ''' negative (3), and a Total row; for one exchange the series and then the token of each row follow, as the screen takes them off the list.
         ''' </summary>
         Public Function ListHoldings(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Dim lstrExchange As String = If(pobjParams.Find({"exchange"}), "3")
-                Dim ldteFrom As Date = DateOf(pobjParams.Find({"fromdate1"}), "dd/MM/yyyy"), ldteTo As Date = DateOf(pobjParams.Find({"todate1"}), "dd/MM/yyyy")
-                Dim lobjLots As List(Of Dictionary(Of String, String)) = Store.GetTable("portfolioscript").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso
-                    String.Equals(r("Client"), If(pobjParams.Find({"usbackofficeid"}), "").Trim, StringComparison.OrdinalIgnoreCase) AndAlso (lstrExchange = "3" OrElse r("Exchange") = lstrExchange) AndAlso
-                    (ldteFrom = Date.MinValue OrElse DateOf(r("SaudaDate"), "dd/MM/yyyy") >= ldteFrom) AndAlso (ldteTo = Date.MinValue OrElse DateOf(r("SaudaDate"), "dd/MM/yyyy") <= ldteTo))
-                Dim lobjHolding As Func(Of Dictionary(Of String, String), Long) = Function(r) lobjLots.Where(Function(l) l("Symbol") = r("Symbol") AndAlso l("Exchange") = r("Exchange")).Sum(Function(l) If(l("BuySell") = "BUY", 1L, -1L) * CLng(l("Qty")))
+                Dim lobjLots As List(Of Dictionary(Of String, String)) = LotsOf(pobjParams, pobjSession)
+                Dim lobjHolding As Func(Of Dictionary(Of String, String), Long) = Function(r) HoldingOf(lobjLots.Where(Function(l) l("Symbol") = r("Symbol") AndAlso l("Exchange") = r("Exchange")))
                 Dim lstrType As String = If(pobjParams.Find({"portfoliotype1"}), "1")
                 lobjLots = lobjLots.FindAll(Function(r) Math.Sign(lobjHolding(r)) = If(lstrType = "2", 0, If(lstrType = "3", -1, 1)))
                 Dim lobjRows As List(Of Dictionary(Of String, String)) = lobjLots.ConvertAll(Function(r) New Dictionary(Of String, String) From {
                     {"Id", r("Id")}, {"Symbol", r("Symbol")}, {"Qty", r("Qty")}, {"Buy/Sell", r("BuySell")}, {"Price", r("Price")}, {"Value", Market.Txt(Market.Dec(r("Price")) * CLng(r("Qty")))},
                     {"Sauda Date", r("SaudaDate")}, {"Series", r("Series")}, {"Exchange", Market.IdName("EX_", r("Exchange"))}})
-                If lobjRows.Count > 0 Then lobjRows.Add(New Dictionary(Of String, String) From {{"Symbol", "Total"}, {"Qty", CStr(lobjLots.Sum(Function(r) If(r("BuySell") = "BUY", 1L, -1L) * CLng(r("Qty"))))},
+                If lobjRows.Count > 0 Then lobjRows.Add(New Dictionary(Of String, String) From {{"Symbol", "Total"}, {"Qty", CStr(HoldingOf(lobjLots))},
                     {"Value", Market.Txt(lobjRows.Sum(Function(r) Market.Dec(r("Value"))))}})
                 Dim lstrReply As String = Reply.List("", mstrHoldingColumns, lobjRows)
-                If lstrExchange = "3" Then Return lstrReply
+                If If(pobjParams.Find({"exchange"}), "3") = "3" Then Return lstrReply
                 Return lstrReply & "~" & String.Join("|", lobjLots.Select(Function(r) r("Series"))) & "~" & String.Join("|", lobjLots.Select(Function(r) r("Token")))
+            End SyncLock
+        End Function
+
+        ''' <summary>
+        ''' ListPortfolioScript (Portfolio > Modify): the client's lots (LotsOf) of NEWSYMBOL in the order the screen reads a lot by position (id,
+        ''' symbol, series, exchange, quantity, price, value, token, sauda date, buy/sell 1 or 2), then the quantity that can be edited (their
+        ''' holding), which the screen takes off the list.
+        ''' </summary>
+        Public Function ListScripts(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjLots As List(Of Dictionary(Of String, String)) = LotsOf(pobjParams, pobjSession).FindAll(Function(r) String.Equals(r("Symbol"), If(pobjParams.Find({"newsymbol"}), "").Trim, StringComparison.OrdinalIgnoreCase))
+                Dim lobjRows As List(Of Dictionary(Of String, String)) = lobjLots.ConvertAll(Function(r) New Dictionary(Of String, String) From {
+                    {"Id", r("Id")}, {"Symbol", r("Symbol")}, {"Series", r("Series")}, {"Exchange", Market.IdName("EX_", r("Exchange"))}, {"Qty", r("Qty")}, {"Price", r("Price")},
+                    {"Value", Market.Txt(Market.Dec(r("Price")) * CLng(r("Qty")))}, {"Token", r("Token")}, {"Sauda Date", r("SaudaDate")}, {"Buy/Sell", If(r("BuySell") = "BUY", "1", "2")}})
+                Return Reply.List("", mstrScriptColumns, lobjRows) & "~" & CStr(HoldingOf(lobjLots))
             End SyncLock
         End Function
     End Module

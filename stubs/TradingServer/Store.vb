@@ -272,7 +272,8 @@ Namespace TradingServer
         End Function
 
         ''' <summary>The rows whose columns equal every non-empty parameter named like a column (values "ALL", "-1" and "0" don't filter).
-        ''' The list ends with its last row; only an empty list ends with the (empty) totals record the books cut off, which leaves its header whole.</summary>
+        ''' The store keeps no totals: its header names no totals row and the list ends with its last row (or its header), as the list controls read
+        ''' a list without totals (the last N records, every record after the header, or the first N).</summary>
         Public Function List(ByVal pstrEntity As String, ByVal pobjParams As Params) As String
             SyncLock Tables
                 Dim lobjTable As Table = GetTable(pstrEntity)
@@ -288,7 +289,7 @@ Namespace TradingServer
                 Next
                 Dim lobjColumns As New List(Of String)(lobjTable.Columns)
                 If pstrEntity = "user" Then lobjColumns.Remove("Password")
-                Return Reply.List("", lobjColumns, lobjRows, lobjRows.Count = 0)
+                Return Reply.List("", lobjColumns, lobjRows)
             End SyncLock
         End Function
     End Module

@@ -265,7 +265,10 @@ Public Class ToolsTests
                 lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lstrItem).PerformClick()
                 Dim lfrmList As frmUserAlertMessages = Application.OpenForms.OfType(Of frmUserAlertMessages).Last()
                 lfrmList.btnGetMessages.PerformClick()
-                Assert.Equal(lstrItem = "OpenAdminMessages", BooksTests.ListedRows("frmUserAlertMessages", lstrText).Exists(Function(r) r.Contains(lstrText)))
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmUserAlertMessages", lstrText)
+                Assert.Equal(lstrItem = "OpenAdminMessages", lobjRows.Exists(Function(r) r.Contains(lstrText)))
+                ' The generic store's list ends with its last row: no blank record shows as a row (Order / Trade Messages lists none).
+                Assert.DoesNotContain(lobjRows, Function(r) r.Replace("|", "").Trim = "")
                 lfrmList.Close()
             Next
         Finally

@@ -1,0 +1,51 @@
+Imports Xunit
+
+''' <summary>
+''' Portfolio > Modify's list of lots, run from the main window's menu.
+''' </summary>
+<Collection("TradingServer")>
+Public Class ListsAndWindowsTests
+
+    ''' <summary>
+    ''' ATS > Portfolio > Modify on a scrip with two lots lists both lots, the last one too, and tells their holding as the
+    ''' quantity that can be edited (the record the screen takes off the end of the list).
+    ''' </summary>
+    <Fact>
+    Public Sub PortfolioModifyListsEveryLotOfTheScrip()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            ATSJobsTests.ClickMenu(lfrmMain, "Portfolio")
+            Dim lfrmHoldings As frmMypf = ATSJobsTests.OpenForm(Of frmMypf)()
+            lfrmHoldings.cmbExchange.SelectedIndex = 1
+            ' A day above 12, which no picker's short date can take for a month.
+            Dim ldteSauda As New Date(Date.Today.Year - 1, 3, 21)
+            lfrmHoldings.frmdate.Value = ldteSauda
+            lfrmHoldings.todate.Value = ldteSauda
+            Dim lstrMessage As String = Nothing
+            For Each lstrLot As String() In {New String() {"5", "3300"}, New String() {"7", "3350"}}
+                lfrmHoldings.btnAdd.PerformClick()
+                lfrmHoldings.txtSymbol.Text = "TCS"
+                lfrmHoldings.txtQty.Text = lstrLot(0)
+                lfrmHoldings.txtPrice.Text = lstrLot(1)
+                lfrmHoldings.txtSaudaDate.Value = ldteSauda
+                StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmHoldings.btnScriptadd), lstrMessage)
+                Assert.Contains("Record added successfully", lstrMessage)
+            Next
+            Dim lobjRow As ListViewItem = Nothing
+            Assert.True(StartTests.WaitFor(Function()
+                                               lobjRow = lfrmHoldings.ctlInheritedList.Items.Cast(Of ListViewItem).LastOrDefault(Function(i) i.SubItems(1).Text = "TCS")
+                                               Return lobjRow IsNot Nothing
+                                           End Function, 10000))
+            lobjRow.Checked = True
+            StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmHoldings.btnModify), lstrMessage)
+            Assert.Contains("For TCS,Quantity 12 can be editable", lstrMessage)
+            Dim lobjLots As List(Of String) = BooksTests.ListedRows("frmMypf", "|TCS|")
+            Assert.Equal(2, lobjLots.Count)
+            Assert.Contains(lobjLots, Function(r) r.Contains("|5|3300.00|"))
+            Assert.Contains(lobjLots, Function(r) r.Contains("|7|3350.00|"))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+End Class
