@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' Portfolio > Modify's list of lots, run from the main window's menu.
+''' Portfolio > Modify's list of lots and the order book's Close button, each run from the main window's menu.
 ''' </summary>
 <Collection("TradingServer")>
 Public Class ListsAndWindowsTests
@@ -43,6 +43,24 @@ Public Class ListsAndWindowsTests
             Assert.Equal(2, lobjLots.Count)
             Assert.Contains(lobjLots, Function(r) r.Contains("|5|3300.00|"))
             Assert.Contains(lobjLots, Function(r) r.Contains("|7|3350.00|"))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' View > Order Book: its Close button hides the book, as its close box does, also while the key books are frozen (the
+    ''' user settings' default, which keeps Escape from closing them).
+    ''' </summary>
+    <Fact>
+    Public Sub OrderBookCloseButtonHidesTheBook()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            modMDI.gblnFeezeKeyBooks = True
+            ATSJobsTests.ClickMenu(lfrmMain, "MyOrderBook")
+            Dim lfrmBook As frmListOrders = ATSJobsTests.OpenForm(Of frmListOrders)()
+            lfrmBook.btnCancel.PerformClick()
+            Assert.True(StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
