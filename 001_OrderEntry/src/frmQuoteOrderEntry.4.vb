@@ -497,6 +497,9 @@ Partial Public Class frmQuoteOrderEntry
             Start()
             e.Handled = True
         ElseIf e.KeyCode = Keys.Escape Then
+            ' As the Hide button: its Cancel result ends a modal window (ShowDialog), which under Mono
+            ' gives back the windows the dialog disabled (a Hide alone leaves them disabled).
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
             e.Handled = True
         End If

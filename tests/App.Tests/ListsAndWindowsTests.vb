@@ -1,7 +1,8 @@
 Imports Xunit
 
 ''' <summary>
-''' Portfolio > Modify's list of lots and the order book's Close button, each run from the main window's menu.
+''' Portfolio > Modify's list of lots, the order book's Close button and the quote entry's Escape, each run from the main
+''' window's menu.
 ''' </summary>
 <Collection("TradingServer")>
 Public Class ListsAndWindowsTests
@@ -61,6 +62,42 @@ Public Class ListsAndWindowsTests
             Dim lfrmBook As frmListOrders = ATSJobsTests.OpenForm(Of frmListOrders)()
             lfrmBook.btnCancel.PerformClick()
             Assert.True(StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' ATS > Auto Quote Entry > Add: Save with nothing filled asks for the strategy name; Escape then hides the window and the
+    ''' main window is enabled again (the modal window gave back the windows it disabled).
+    ''' </summary>
+    <Fact>
+    Public Sub QuoteEntryEscapeGivesTheMainWindowBack()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            ATSJobsTests.ClickMenu(lfrmMain, "AutoQuoteEntry")
+            Dim lfrmStrategies As frmQuoteStrategies = ATSJobsTests.OpenForm(Of frmQuoteStrategies)()
+            Dim lfrmEntry As frmQuoteOrderEntry = Nothing
+            Dim lobjTimer As New Timer() With {.Interval = 200}
+            AddHandler lobjTimer.Tick, Sub()
+                                           lfrmEntry = Application.OpenForms.OfType(Of frmQuoteOrderEntry).FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
+                                           If lfrmEntry Is Nothing Then Return
+                                           lobjTimer.Stop()
+                                           lfrmEntry.btnSave.PerformClick()
+                                           GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lfrmEntry, {New KeyEventArgs(Keys.Escape)})
+                                       End Sub
+            Dim lstrMessage As String = Nothing
+            Using lobjTimer
+                StartTests.RunAnsweringDialog(Function()
+                                                  lobjTimer.Start()
+                                                  lfrmStrategies.btnNew.PerformClick()
+                                                  Return True
+                                              End Function, lstrMessage)
+            End Using
+            Assert.Contains("Please enter the Strategy Name.", lstrMessage)
+            Assert.False(lfrmEntry.Visible)
+            Assert.True(lfrmMain.Enabled)
+            Assert.True(lfrmStrategies.Enabled)
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
