@@ -671,6 +671,7 @@ Namespace TradingServer
                 Case "listnsecontract" : Return Details.NseContract(lobjParams)
                 Case "adderrorrectification" : Return OrderEntries.AddErrorRectification(lobjParams, lobjSession)
                 Case "listcontractmargin" : Return Reports.ContractMargins(lobjParams)
+                Case "listportfolioscript" : Return Portfolios.ListScripts(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
