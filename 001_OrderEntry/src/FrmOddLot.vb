@@ -83,7 +83,7 @@ Public Class FrmOddLot
             ' lookup finds nothing, SecurityInfo stays Nothing and ValidateControls later stops
             ' the order.
             If mobjCashOrderInfo.SecurityInfo Is Nothing Then
-                Dim value As IScript = gobjUtilityScript.GetScript(General.EX_ZALVITRO_VALUE, General.SELRANEX_EQUITY_VALUE, mobjCashOrderInfo.Symbol, Nothing)
+                Dim value As IScript = gobjUtilityScript.GetZalvitroScripCodeForSymbol(mobjCashOrderInfo.Symbol)
                 If Not value Is Nothing Then
                     If value.Token.ToString.Length > 0 Then
                         txtSymbol.Text = mobjCashOrderInfo.Symbol
@@ -134,7 +134,7 @@ Public Class FrmOddLot
         If Mode = OrderEntry.BuySellCashControl.MODES.None Then InitializeData()
     End Sub
     Private Sub txtSymbol_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtSymbol.SelectedIndexChanged
-        Dim objScrip As Utilities.IScript = gobjUtilityScript.GetScript(General.EX_ZALVITRO_VALUE, General.SELRANEX_EQUITY_VALUE, txtSymbol.Text, Nothing)
+        Dim objScrip As Utilities.IScript = gobjUtilityScript.GetZalvitroScripCodeForSymbol(txtSymbol.Text)
         If Not objScrip Is Nothing Then
             If objScrip.Token.ToString.Length > 0 Then
                 cboScripCode.Text = objScrip.Token
