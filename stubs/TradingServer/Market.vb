@@ -126,6 +126,13 @@ Namespace TradingServer
             Dim llngQty As Long = CLng(Dec(pobjParams.Find({"quantity", "qty", "volume", "totalquantity"}, {"disclosed", "min", "filled", "pending", "remaining"})))
             If llngQty <= 0 Then Return Reply.Fail("Quantity must be greater than zero")
             SyncLock Store.Tables
+                ' An odd lot grab (OEBookType 12) takes up the resting odd lot order it names, or is refused.
+                Dim lstrBookType As String = If(pobjParams.Find({"oebooktype"}), "")
+                Dim lobjGrabbed As Dictionary(Of String, String) = Nothing
+                If lstrBookType = Constants.General.ORDER_TYPE_ODDLOTGrab_VALUE Then
+                    Dim lstrRefusal As String = OrderEntries.GrabRefusal(pobjParams.Find({"oeordernumber"}), lobjContract, lstrSide, llngQty, lobjGrabbed)
+                    If lstrRefusal IsNot Nothing Then Return Reply.Fail(lstrRefusal)
+                End If
                 Dim lobjRow As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
                 mlngOrderNo += 1
                 lobjRow("OrderNo") = CStr(mlngOrderNo)
@@ -142,9 +149,16 @@ Namespace TradingServer
                 lobjRow("LoginId") = pobjSession.User("LoginId")
                 lobjRow("BackOfficeId") = pobjSession.User("BackOfficeId")
                 lobjRow("OrderTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+                lobjRow("BookType") = lstrBookType
                 Store.GetTable("order").Insert(lobjRow)
                 Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_ENTRY_CONFIRM", Constants.StockConstants.ORDER_ENTRY_CONFIRMATION)))
-                Match(lobjRow, lobjContract)
+                If lobjGrabbed IsNot Nothing Then
+                    Fill(lobjGrabbed, lobjContract, Dec(lobjGrabbed("Price")), llngQty)
+                    Fill(lobjRow, lobjContract, Dec(lobjGrabbed("Price")), llngQty)
+                    Traded(lobjContract, Dec(lobjGrabbed("Price")), llngQty)
+                Else
+                    Match(lobjRow, lobjContract)
+                End If
                 Return Reply.List("Order placed successfully. Order No " & lobjRow("OrderNo"), OrderColumns, {lobjRow})
             End SyncLock
         End Function
@@ -232,9 +246,12 @@ Namespace TradingServer
             Return lstrReply
         End Function
 
-        ''' <summary>A buy at or above the ask (or at price 0, a market order) fills at the ask; a sell at or below the bid fills at the bid.</summary>
+        ''' <summary>
+        ''' A buy at or above the ask (or at price 0, a market order) fills at the ask; a sell at or below the bid fills at the bid.
+        ''' An odd lot order rests in the odd lot book until it is grabbed.
+        ''' </summary>
         Private Sub Match(ByVal pobjOrder As Dictionary(Of String, String), ByVal pobjContract As Contract)
-            If pobjContract Is Nothing OrElse pobjOrder("Status") <> "OPEN" Then Return
+            If pobjContract Is Nothing OrElse pobjOrder("Status") <> "OPEN" OrElse OrderEntries.IsOddLot(pobjOrder) Then Return
             Dim ldecPrice As Decimal = Dec(pobjOrder("Price"))
             Dim ldecFill As Decimal
             If pobjOrder("BuySell") = "BUY" Then
@@ -245,25 +262,35 @@ Namespace TradingServer
                 ldecFill = pobjContract.Bid
             End If
             Dim llngQty As Long = CLng(pobjOrder("PendingQuantity"))
-            pobjOrder("FilledQuantity") = CStr(CLng(pobjOrder("FilledQuantity")) + llngQty)
-            pobjOrder("PendingQuantity") = "0"
-            pobjOrder("Status") = "TRADED"
-            pobjContract.LTP = ldecFill
-            pobjContract.Volume += llngQty
-            pobjContract.LastQty = llngQty
+            Fill(pobjOrder, pobjContract, ldecFill, llngQty)
+            Traded(pobjContract, ldecFill, llngQty)
+        End Sub
+
+        ''' <summary>The contract's last trade: plngQty at pdecFill.</summary>
+        Private Sub Traded(ByVal pobjContract As Contract, ByVal pdecFill As Decimal, ByVal plngQty As Long)
+            pobjContract.LTP = pdecFill
+            pobjContract.Volume += plngQty
+            pobjContract.LastQty = plngQty
             pobjContract.Trades += 1
-            pobjContract.High = Math.Max(pobjContract.High, ldecFill)
-            pobjContract.Low = Math.Min(pobjContract.Low, ldecFill)
+            pobjContract.High = Math.Max(pobjContract.High, pdecFill)
+            pobjContract.Low = Math.Min(pobjContract.Low, pdecFill)
             pobjContract.LastTime = DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture)
+        End Sub
+
+        ''' <summary>Fills plngQty of the order at pdecFill (TRADED once nothing is pending), as a trade of the order's user.</summary>
+        Private Sub Fill(ByVal pobjOrder As Dictionary(Of String, String), ByVal pobjContract As Contract, ByVal pdecFill As Decimal, ByVal plngQty As Long)
+            pobjOrder("FilledQuantity") = CStr(CLng(pobjOrder("FilledQuantity")) + plngQty)
+            pobjOrder("PendingQuantity") = CStr(CLng(pobjOrder("PendingQuantity")) - plngQty)
+            If pobjOrder("PendingQuantity") = "0" Then pobjOrder("Status") = "TRADED"
             Dim lobjTrade As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
             mlngTradeNo += 1
             lobjTrade("TradeNo") = CStr(mlngTradeNo)
             lobjTrade("OrderNo") = pobjOrder("OrderNo")
             FillContractFields(lobjTrade, pobjContract)
             lobjTrade("BuySell") = pobjOrder("BuySell")
-            lobjTrade("Quantity") = CStr(llngQty)
-            lobjTrade("Price") = Txt(ldecFill)
-            lobjTrade("Value") = Txt(ldecFill * llngQty)
+            lobjTrade("Quantity") = CStr(plngQty)
+            lobjTrade("Price") = Txt(pdecFill)
+            lobjTrade("Value") = Txt(pdecFill * plngQty)
             lobjTrade("UserId") = pobjOrder("UserId")
             lobjTrade("LoginId") = pobjOrder("LoginId")
             lobjTrade("BackOfficeId") = pobjOrder("BackOfficeId")

@@ -1,7 +1,9 @@
 ' Part of the trading-server stand-in: the order-entry servlets beside the single order. A multi-leg order
 ' (AddMultiLegOrder) names its legs' fields with the leg number after the second leg (OEToken, OEToken2...)
 ' and places each leg as AddOrder places an order, all or none. The odd lot window (GetOddLotQuery,
-' ViewOddLotQuery) asks for a ZALVITRO security's odd lot book: the resting orders on it, bids and offers.
+' ViewOddLotQuery) asks for a ZALVITRO security's odd lot book: its resting odd lot orders (OEBookType 11,
+' which AddOrder leaves out of the regular matching), bids and offers. A grab order (OEBookType 12) names the
+' odd lot order it takes up (OEOrderNumber): both trade its quantity at the odd lot order's rate.
 ' The 6A/7A deals (Add6A7AOrder) are kept by the generic store; List6A7AOrder lists the user's own.
 ' An error rectification (AddErrorRectification) moves a quantity of a contract at a price from the sell
 ' client to the buy client; the stand-in keeps it once the contract, quantity, price and both clients are given.
@@ -44,10 +46,27 @@ Namespace TradingServer
             Return Market.FindContract(pobjParams.Find({"oedestination"}), pobjParams.Find({"oebsetoken"}))
         End Function
 
-        ''' <summary>The security's resting orders as the odd lot lists read them: order number, rate, quantity, side (1 buy, 2 sell).</summary>
+        ''' <summary>Whether a stored order is an odd lot order (OEBookType 11).</summary>
+        Friend Function IsOddLot(ByVal pobjOrder As Dictionary(Of String, String)) As Boolean
+            Return pobjOrder.ContainsKey("BookType") AndAlso pobjOrder("BookType") = Constants.General.ORDER_TYPE_ODDLOT_VALUE
+        End Function
+
+        ''' <summary>
+        ''' Why a grab of plngQty on the side pstrSide can't take up the odd lot order pstrOrderNo of the contract, or Nothing
+        ''' with that order in pobjGrabbed: it must still be open on the other side with that quantity pending.
+        ''' </summary>
+        Friend Function GrabRefusal(ByVal pstrOrderNo As String, ByVal pobjContract As Contract, ByVal pstrSide As String, ByVal plngQty As Long, ByRef pobjGrabbed As Dictionary(Of String, String)) As String
+            pobjGrabbed = Store.GetTable("order").Rows.Find(Function(r) r("OrderNo") = pstrOrderNo AndAlso IsOddLot(r) AndAlso r("ExchangeId") = pobjContract.ExchangeId AndAlso r("Token") = pobjContract.Token)
+            If pobjGrabbed Is Nothing Then Return "Odd lot order " & pstrOrderNo & " not found"
+            If pobjGrabbed("Status") <> "OPEN" OrElse pobjGrabbed("BuySell") = pstrSide Then Return "Odd lot order " & pstrOrderNo & " can't be grabbed: it is " & pobjGrabbed("Status") & " " & pobjGrabbed("BuySell")
+            If CLng(pobjGrabbed("PendingQuantity")) < plngQty Then Return "Odd lot order " & pstrOrderNo & " has only " & pobjGrabbed("PendingQuantity") & " pending"
+            Return Nothing
+        End Function
+
+        ''' <summary>The security's resting odd lot orders as the odd lot lists read them: order number, rate, quantity, side (1 buy, 2 sell).</summary>
         Private Function OddLotBook(ByVal pobjContract As Contract) As List(Of Dictionary(Of String, String))
             SyncLock Store.Tables
-                Return Store.GetTable("order").Rows.FindAll(Function(r) r("ExchangeId") = pobjContract.ExchangeId AndAlso r("Token") = pobjContract.Token AndAlso r("Status") = "OPEN").ConvertAll(
+                Return Store.GetTable("order").Rows.FindAll(Function(r) r("ExchangeId") = pobjContract.ExchangeId AndAlso r("Token") = pobjContract.Token AndAlso r("Status") = "OPEN" AndAlso IsOddLot(r)).ConvertAll(
                     Function(r) New Dictionary(Of String, String) From {{"Order No", r("OrderNo")}, {"Rate", r("Price")}, {"Qty", r("PendingQuantity")}, {"Buy/Sell", If(r("BuySell") = "BUY", "1", "2")}})
             End SyncLock
         End Function

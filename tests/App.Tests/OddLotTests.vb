@@ -4,10 +4,13 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class OddLotTests
 
-    ''' <summary>Opens Odd Lots from the main window's menu and picks the scrip by its symbol; returns the message boxes' texts.</summary>
+    ''' <summary>
+    ''' Opens Odd Lots from the main window's menu and picks the scrip by its symbol; returns the message boxes' texts. The
+    ''' test disposes the window it opened (it outlives the main window's close).
+    ''' </summary>
     Private Shared Function OpenOnSymbol(ByVal pfrmMain As frmMDI, ByVal pstrSymbol As String, ByRef pfrmOddLot As FrmOddLot) As String
         OrderEntryTests.ClickMenu(pfrmMain, "OddLots")
-        pfrmOddLot = Application.OpenForms.OfType(Of FrmOddLot).Single
+        pfrmOddLot = Application.OpenForms.OfType(Of FrmOddLot).Last(Function(f) f.Visible)
         Dim lfrmOddLot As FrmOddLot = pfrmOddLot
         Return OrderEntryTests.Answered(Sub() lfrmOddLot.txtSymbol.SelectedItem = pstrSymbol, 0)
     End Function
@@ -16,11 +19,44 @@ Public Class OddLotTests
     <Fact>
     Public Sub PickingAScripBySymbolFillsItsScripCode()
         Dim lfrmMain As frmMDI = OrderEntryTests.OpenMainWindow()
+        Dim lfrmOddLot As FrmOddLot = Nothing
         Try
-            Dim lfrmOddLot As FrmOddLot = Nothing
             Assert.Equal("", OpenOnSymbol(lfrmMain, "TCS", lfrmOddLot))
             Assert.Equal("532540", lfrmOddLot.cboScripCode.Text)
         Finally
+            If lfrmOddLot IsNot Nothing Then lfrmOddLot.Dispose()
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' An odd lot offer placed on the screen rests in the odd lot book (below the bid, where a regular order would trade), and
+    ''' a grab of it (Grab on the offers, then Buy Sell) takes it up: it leaves the offers, and both sides trade its quantity
+    ''' at its rate.
+    ''' </summary>
+    <Fact>
+    Public Sub AGrabTakesUpTheOddLotOfferItNames()
+        Dim lfrmMain As frmMDI = OrderEntryTests.OpenMainWindow()
+        Dim lfrmOddLot As FrmOddLot = Nothing
+        Try
+            OpenOnSymbol(lfrmMain, "RELIANCE", lfrmOddLot)
+            lfrmOddLot.cboBuySell.SelectedItem = Constants.General.SELL
+            lfrmOddLot.txtoddLotQty.Text = "4"
+            lfrmOddLot.txtOddlotPrice.Text = "2455"
+            Dim lobjOffers As ListView = lfrmOddLot.ctlinheritedlistSellDepth
+            Dim lfnOffer = Function() lobjOffers.Items.Cast(Of ListViewItem).FirstOrDefault(Function(r) r.SubItems(1).Text = "2455.00" AndAlso r.SubItems(2).Text = "4")
+            OrderEntryTests.Answered(Sub() lfrmOddLot.btnPlaceOddLotOrder.PerformClick(), 10000, Function() lfnOffer() IsNot Nothing)
+            lfnOffer().Checked = True
+            lfrmOddLot.btnGrabAsk.PerformClick()
+            Assert.Equal({"1", "4"}, {lfrmOddLot.txtNoOfSelectedorder.Text, lfrmOddLot.txtTotalQtyForGrab.Text})
+            OrderEntryTests.Answered(Sub() lfrmOddLot.btnPlaceGrabOrder.PerformClick(), 10000, Function() lfnOffer() Is Nothing)
+            Assert.Null(lfnOffer())
+            OrderEntryTests.ClickMenu(lfrmMain, "MyTradeBook")
+            Dim lobjTrades As List(Of String) = BooksTests.ListedRows("frmListTrades", "|SELL|4|2455")
+            Assert.Contains(lobjTrades, Function(r) r.Contains("|RELIANCE|") AndAlso r.Contains("|BUY|4|2455"))
+            Assert.Contains(lobjTrades, Function(r) r.Contains("|RELIANCE|") AndAlso r.Contains("|SELL|4|2455"))
+        Finally
+            If lfrmOddLot IsNot Nothing Then lfrmOddLot.Dispose()
             StartTests.CloseMainWindow(lfrmMain)
         End Try
     End Sub
