@@ -1244,6 +1244,11 @@ last1:
         Try
             gfrmMarketByPrice.SetFormDetails()
             gfrmMarketByPrice.Show()
+            ' Beside the depth, the grab analysis works out what a quantity would fill at from its five levels
+            ' (the depth window hands them on).
+            If gfrmGabAnalysis Is Nothing OrElse gfrmGabAnalysis.IsDisposed Then gfrmGabAnalysis = New frmGrabAnalysis With {.Location = New Point(gfrmMarketByPrice.Right, gfrmMarketByPrice.Top)}
+            If gfrmGabAnalysis.Owner Is Nothing Then gfrmGabAnalysis.Owner = gfrmMDIMain
+            gfrmGabAnalysis.Show()
         Catch ex As Exception
         End Try
 

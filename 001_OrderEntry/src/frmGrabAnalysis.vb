@@ -95,7 +95,11 @@ Public Class frmGrabAnalysis
 
     Private Sub frmGrabAnalysis_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtQty.Focus()
+        ' The window is as wide as its controls (Mono draws them wider than the designer did, but keeps its size limits).
+        Me.MaximumSize = New Size(Me.Width - Me.ClientSize.Width + btnSell.Right + 2, Me.MaximumSize.Height)
         Me.Width = Me.MaximumSize.Width
+        ' The buy side's quantity header is as high as the headers beside it (Mono draws no text in a label lower than its font).
+        lblAvlQty.Height = lblBuyAvgPrc.Height
         ' Closing only hides the form, so Load runs once and this handler is attached only once.
         AddHandler txtQty.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
         btnBuy.Visible = False

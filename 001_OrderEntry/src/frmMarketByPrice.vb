@@ -257,6 +257,8 @@ Public Class frmMarketByPrice
     Private Sub ShowValues(ByVal pstrFields() As String, ByVal pintOffset As Integer)
         Try
             Dim lfnField As Func(Of Integer, String) = Function(pintField As Integer) If(pintField + pintOffset < pstrFields.Length, pstrFields(pintField + pintOffset).Trim, "")
+            ' Each level's quantity and price, for the grab analysis.
+            Dim ldblBids(LEVELS - 1, 1), ldblAsks(LEVELS - 1, 1) As Double
             For lintLevel As Integer = 0 To LEVELS - 1
                 Dim lintBid As Integer = MBPField.FIRSTLEVEL + lintLevel * 3
                 Dim lintAsk As Integer = MBPField.FIRSTLEVEL + (LEVELS + lintLevel) * 3
@@ -267,7 +269,12 @@ Public Class frmMarketByPrice
                 lobjItem.SubItems(3).Text = lfnField(lintAsk + 1)
                 lobjItem.SubItems(4).Text = lfnField(lintAsk)
                 lobjItem.SubItems(5).Text = lfnField(lintAsk + 2)
+                ldblBids(lintLevel, 0) = Val(lfnField(lintBid)) : ldblBids(lintLevel, 1) = Val(lfnField(lintBid + 1))
+                ldblAsks(lintLevel, 0) = Val(lfnField(lintAsk)) : ldblAsks(lintLevel, 1) = Val(lfnField(lintAsk + 1))
             Next
+            If gfrmGabAnalysis IsNot Nothing AndAlso Not gfrmGabAnalysis.IsDisposed AndAlso gfrmGabAnalysis.Visible Then
+                gfrmGabAnalysis.UpdateData(ldblBids, ldblAsks, GetScript(mstrTokenString.Split("|"c)))
+            End If
             lvwDepth.Items(LEVELS).SubItems(1).Text = lfnField(MBPField.TOTALBUYQTY)
             lvwDepth.Items(LEVELS).SubItems(4).Text = lfnField(MBPField.TOTALSELLQTY)
             lblLTPValue.Text = lfnField(MBPField.LASTTRADEPRICE)
@@ -301,9 +308,14 @@ Public Class frmMarketByPrice
         Next
     End Sub
 
+    ''' <summary>The contract of the parts of a "market||token||exchange" string.</summary>
+    Private Function GetScript(ByVal pstrParts() As String) As Utilities.IScript
+        Return gobjUtilityScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(pstrParts(4))), CLng(pstrParts(2)), CInt(pstrParts(0)))
+    End Function
+
     Private Function GetTitle(ByVal pstrParts() As String) As String
         Try
-            Dim lobjScript As Utilities.IScript = gobjUtilityScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(pstrParts(4))), CLng(pstrParts(2)), CInt(pstrParts(0)))
+            Dim lobjScript As Utilities.IScript = GetScript(pstrParts)
             If lobjScript IsNot Nothing Then Return pstrParts(4) & " " & lobjScript.Symbol
         Catch ex As Exception
             Logger.WriteLog("frmMarketByPrice.GetTitle : " & ex.Message)

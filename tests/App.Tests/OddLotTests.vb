@@ -61,4 +61,34 @@ Public Class OddLotTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The odd lot screen's MBP opens the scrip's market depth and, beside it, the grab analysis, which the depth hands its
+    ''' five levels: a quantity typed there one more than the best offer holds fills at the average of the best two offers,
+    ''' the second one's price its limit.
+    ''' </summary>
+    <Fact>
+    Public Sub MBPOpensTheGrabAnalysisOnTheScripsDepth()
+        Dim lfrmMain As frmMDI = OrderEntryTests.OpenMainWindow()
+        Dim lfrmOddLot As FrmOddLot = Nothing
+        Try
+            OpenOnSymbol(lfrmMain, "RELIANCE", lfrmOddLot)
+            lfrmOddLot.btnMBP.PerformClick()
+            Dim lfrmGrab As frmGrabAnalysis = modMDI.gfrmGabAnalysis
+            Assert.True(lfrmGrab IsNot Nothing AndAlso lfrmGrab.Visible)
+            Dim lobjDepth As ListView = modMDI.gfrmMarketByPrice.lvwDepth
+            Assert.True(StartTests.WaitFor(Function() lobjDepth.Items(1).SubItems(4).Text <> "", 10000), "depth")
+            Dim lfnAsk = Function(pintLevel As Integer, pintColumn As Integer) CDbl(Val(lobjDepth.Items(pintLevel).SubItems(pintColumn).Text))
+            Dim lintQty As Integer = CInt(lfnAsk(0, 4)) + 1
+            lfrmGrab.txtQty.Text = CStr(lintQty)
+            Assert.True(StartTests.WaitFor(Function() lfrmGrab.txtBuyAvlQty.Text = CStr(lintQty), 10000), lfrmGrab.txtBuyAvlQty.Text)
+            Assert.Equal(lfnAsk(1, 3).ToString("0.00"), lfrmGrab.txtBuyLimitPrc.Text)
+            Assert.Equal(((lfnAsk(0, 3) * (lintQty - 1) + lfnAsk(1, 3)) / lintQty).ToString("0.00"), lfrmGrab.txtBuyAvgprc.Text)
+        Finally
+            If modMDI.gfrmGabAnalysis IsNot Nothing Then modMDI.gfrmGabAnalysis.Dispose()
+            If modMDI.gfrmMarketByPrice IsNot Nothing Then modMDI.gfrmMarketByPrice.Dispose()
+            If lfrmOddLot IsNot Nothing Then lfrmOddLot.Dispose()
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
