@@ -83,7 +83,7 @@ Public Class FrmOddLot
             ' lookup finds nothing, SecurityInfo stays Nothing and ValidateControls later stops
             ' the order.
             If mobjCashOrderInfo.SecurityInfo Is Nothing Then
-                Dim value As IScript = gobjUtilityScript.GetScript(General.EX_ZALVITRO_VALUE, General.SELRANEX_EQUITY_VALUE, mobjCashOrderInfo.Symbol, Nothing)
+                Dim value As IScript = gobjUtilityScript.GetZalvitroScripCodeForSymbol(mobjCashOrderInfo.Symbol)
                 If Not value Is Nothing Then
                     If value.Token.ToString.Length > 0 Then
                         txtSymbol.Text = mobjCashOrderInfo.Symbol
@@ -134,7 +134,7 @@ Public Class FrmOddLot
         If Mode = OrderEntry.BuySellCashControl.MODES.None Then InitializeData()
     End Sub
     Private Sub txtSymbol_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtSymbol.SelectedIndexChanged
-        Dim objScrip As Utilities.IScript = gobjUtilityScript.GetScript(General.EX_ZALVITRO_VALUE, General.SELRANEX_EQUITY_VALUE, txtSymbol.Text, Nothing)
+        Dim objScrip As Utilities.IScript = gobjUtilityScript.GetZalvitroScripCodeForSymbol(txtSymbol.Text)
         If Not objScrip Is Nothing Then
             If objScrip.Token.ToString.Length > 0 Then
                 cboScripCode.Text = objScrip.Token
@@ -1244,6 +1244,11 @@ last1:
         Try
             gfrmMarketByPrice.SetFormDetails()
             gfrmMarketByPrice.Show()
+            ' Beside the depth, the grab analysis works out what a quantity would fill at from its five levels
+            ' (the depth window hands them on).
+            If gfrmGabAnalysis Is Nothing OrElse gfrmGabAnalysis.IsDisposed Then gfrmGabAnalysis = New frmGrabAnalysis With {.Location = New Point(gfrmMarketByPrice.Right, gfrmMarketByPrice.Top)}
+            If gfrmGabAnalysis.Owner Is Nothing Then gfrmGabAnalysis.Owner = gfrmMDIMain
+            gfrmGabAnalysis.Show()
         Catch ex As Exception
         End Try
 
