@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' Portfolio > Modify's list of lots, the order book's Close button and the quote entry's Escape, each run from the main
+''' Portfolio > Modify's list of lots, the books' Close buttons and the quote entry's Escape, each run from the main
 ''' window's menu.
 ''' </summary>
 <Collection("TradingServer")>
@@ -50,17 +50,24 @@ Public Class ListsAndWindowsTests
     End Sub
 
     ''' <summary>
-    ''' View > Order Book: its Close button hides the book, as its close box does, also while the key books are frozen (the
-    ''' user settings' default, which keeps Escape from closing them).
+    ''' View > Order Book, Trade Book, Net Position: the book's Close button hides the book, as its close box does, also while
+    ''' the key books are frozen (the user settings' default, which keeps Escape from closing them).
     ''' </summary>
-    <Fact>
-    Public Sub OrderBookCloseButtonHidesTheBook()
+    <Theory>
+    <InlineData("MyOrderBook", "frmListOrders")>
+    <InlineData("MyTradeBook", "frmListTrades")>
+    <InlineData("MyNetPosition", "frmListNetPosition")>
+    Public Sub BookCloseButtonHidesTheBook(ByVal pstrMenu As String, ByVal pstrForm As String)
         Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
         Try
             modMDI.gblnFeezeKeyBooks = True
-            ATSJobsTests.ClickMenu(lfrmMain, "MyOrderBook")
-            Dim lfrmBook As frmListOrders = ATSJobsTests.OpenForm(Of frmListOrders)()
-            lfrmBook.btnCancel.PerformClick()
+            ATSJobsTests.ClickMenu(lfrmMain, pstrMenu)
+            Dim lfrmBook As Form = Nothing
+            Assert.True(StartTests.WaitFor(Function()
+                                               lfrmBook = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType.Name = pstrForm)
+                                               Return lfrmBook IsNot Nothing
+                                           End Function, 5000))
+            CType(lfrmBook.Controls.Find("btnCancel", True)(0), Button).PerformClick()
             Assert.True(StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
