@@ -255,6 +255,16 @@ Partial Public Class frmListTrades
                            pstrBookType, pstrAggregate, ctlSearchControl.SelectedLongExpiryDate, "", "", pstrFromTime, pstrToTime)
         Me.Visible = True
         Me.Invalidate()
+        ' As the order book: one entry in the pop-up windows' switch list, and the book kept by its
+        ' Name, where the next opening (and the quote entry) finds it after a close hid it.
+        If gfrmSwitchPopupWinColl IsNot Nothing Then
+            gfrmSwitchPopupWinColl.Remove(Me)
+            gfrmSwitchPopupWinColl.Add(Me)
+        End If
+        If gfrmPopupWinColl IsNot Nothing Then
+            If gfrmPopupWinColl.Contains(Me.Name) Then gfrmPopupWinColl.Remove(Me.Name)
+            gfrmPopupWinColl.Add(Me.Name, Me)
+        End If
         ' The parameters just set are used as they are: not read again from the controls.
         FindTrade(False, False)
     End Sub

@@ -51,7 +51,8 @@ Public Class ListsAndWindowsTests
 
     ''' <summary>
     ''' View > Order Book, Trade Book, Net Position: the book's Close button hides the book, as its close box does, also while
-    ''' the key books are frozen (the user settings' default, which keeps Escape from closing them).
+    ''' the key books are frozen (the user settings' default, which keeps Escape from closing them); the menu shows that book
+    ''' again.
     ''' </summary>
     <Theory>
     <InlineData("MyOrderBook", "frmListOrders")>
@@ -69,6 +70,10 @@ Public Class ListsAndWindowsTests
                                            End Function, 5000))
             CType(lfrmBook.Controls.Find("btnCancel", True)(0), Button).PerformClick()
             Assert.True(StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000))
+            ' The menu shows the same book again.
+            ATSJobsTests.ClickMenu(lfrmMain, pstrMenu)
+            Assert.True(lfrmBook.Visible)
+            Assert.Equal(1, Application.OpenForms.Cast(Of Form).Count(Function(f) f.GetType.Name = pstrForm))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
