@@ -161,6 +161,9 @@ Partial Public Class frmQuoteOrderEntry
                 ' After the first save of a new strategy the mode becomes Modify, so later saves
                 ' update the same object and Start is allowed.
                 If mintMode <> modMDI.enumBOLMineLixtryMode.Add Then
+                    ' A result ends the modal window, which under Mono gives back the windows
+                    ' it disabled (a Hide alone leaves them disabled).
+                    Me.DialogResult = DialogResult.OK
                     Me.Hide()
                 Else
                     mintMode = modMDI.enumBOLMineLixtryMode.Modify
@@ -208,6 +211,8 @@ Partial Public Class frmQuoteOrderEntry
                 lblStatus.Text = GetStatusString("I")
                 gobjActiveStrategyCache.Remove(strStrategyCacheId)
                 objStrategy = Nothing
+                ' As Save: the result gives back the windows the modal window disabled.
+                Me.DialogResult = DialogResult.OK
                 Me.Hide()
             Else
                 MyMessage.Show("Failed to Stop. Strategy not present.", gstrMyTitle, Me.Text, CustomDialogIcons.icnInformation)

@@ -115,4 +115,48 @@ Public Class ListsAndWindowsTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' ATS > Auto Quote Entry > Add, as its Add button opens it: a strategy saved once is in Modify mode, and Save then hides the
+    ''' window and the main window is enabled again. The strategies' store is a SQL Server database, which is not had here: the
+    ''' test answers the entry's save in its place.
+    ''' </summary>
+    <Fact>
+    Public Sub QuoteEntrySaveInModifyGivesTheMainWindowBack()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            ATSJobsTests.ClickMenu(lfrmMain, "AutoQuoteEntry")
+            ATSJobsTests.OpenForm(Of frmQuoteStrategies)()
+            Dim lfrmEntry As New frmQuoteOrderEntry With {.IsManulaEntry = False, .Mode = 1}
+            AddHandler lfrmEntry.SaveStrategyDetails, Sub()
+                                                      End Sub
+            Dim lobjTimer As New Timer() With {.Interval = 200}
+            AddHandler lobjTimer.Tick, Sub()
+                                           If Not lfrmEntry.Visible Then Return
+                                           lobjTimer.Stop()
+                                           lfrmEntry.txtStrategyName.Text = "QSAVE"
+                                           lfrmEntry.ctlSymbol.Text = "TCS"
+                                           lfrmEntry.txtSeries.Text = "EQ"
+                                           lfrmEntry.txtQuantity.Text = "1"
+                                           lfrmEntry.txtBuyPrice.Text = "3300"
+                                           lfrmEntry.txtSellPriceDiff.Text = "2"
+                                           lfrmEntry.txtRounds.Text = "1"
+                                           lfrmEntry.btnSave.PerformClick()
+                                           lfrmEntry.btnSave.PerformClick()
+                                       End Sub
+            Dim lstrMessage As String = Nothing
+            Using lobjTimer
+                StartTests.RunAnsweringDialog(Function()
+                                                  lobjTimer.Start()
+                                                  lfrmEntry.ShowDialog()
+                                                  Return True
+                                              End Function, lstrMessage)
+            End Using
+            Assert.Equal(2, Split(lstrMessage, "Successfully Saved.").Length - 1)
+            Assert.False(lfrmEntry.Visible)
+            Assert.True(lfrmMain.Enabled)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
 End Class
