@@ -242,6 +242,7 @@ Public Class frmMypf
                 objRecordset = New RecordSplitter.RecordHelper(account)
 
                 ctlInheritedList.SetMessage(objRecordset)
+                ctlInheritedList.Columns(0).Width = 20
             Else
                 MyMessage.Show("No Records Found !!", gstrMyTitle, Text, CustomDialogIcons.btiExclamation)
                 ctlInheritedList.Items.Clear()
@@ -260,12 +261,12 @@ Public Class frmMypf
                 objRecordset = New RecordSplitter.RecordHelper(str)
 
                 ctlInheritedList.SetMessage(objRecordset)
+                ctlInheritedList.Columns(0).Width = 20
             Else
                 MyMessage.Show("No Records Found !!", gstrMyTitle, Text, CustomDialogIcons.btiExclamation)
             End If
             Me.Cursor = Cursors.Default
         End If
-        ctlInheritedList.Columns(0).Width = 20
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -1213,7 +1214,9 @@ Public Class frmMypf
             txtQty.Text = curtotalqty(4)
             txtPrice.Text = curtotalqty(5)
 
-            txtSaudaDate.Text = curtotalqty(8)
+            ' The lot's date comes as the list shows it, day/month/year; the short-date picker's
+            ' text follows the culture, so its value is set.
+            txtSaudaDate.Value = Date.ParseExact(curtotalqty(8), "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture)
 
             ' The one-based buy/sell code becomes the list index, so "1" is Buy and "2" is Sell;
             ' going through CDbl also accepts "2.0".

@@ -672,6 +672,7 @@ Namespace TradingServer
                 Case "adderrorrectification" : Return OrderEntries.AddErrorRectification(lobjParams, lobjSession)
                 Case "listcontractmargin" : Return Reports.ContractMargins(lobjParams)
                 Case "listportfolioscript" : Return Portfolios.ListScripts(lobjParams, lobjSession)
+                Case "editportfolioscript" : Return Portfolios.EditHolding(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

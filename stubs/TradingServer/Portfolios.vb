@@ -1,7 +1,7 @@
 ' Part of the trading-server stand-in: the ATS portfolios. The arbitrage portfolios of 024_Portfolio
 ' (a name and a future leg, and details of symbols or indices with weightages, in hundredths) and the
 ' prices of their cash and future legs for the portfolio mapping; and the user's holdings of the
-' ATS > Portfolio screen (lots of a client's scrips, and those of one scrip for its Modify). Each is kept in the store and answered in the
+' ATS > Portfolio screen (lots of a client's scrips, and those of one scrip for its Modify and Edit). Each is kept in the store and answered in the
 ' column order that its screen reads by position.
 Imports System.Globalization
 
@@ -210,6 +210,17 @@ Namespace TradingServer
                     {"Token", lobjContract.Token}, {"BuySell", If(pobjParams.Find({"buysell"}) = "2", "SELL", "BUY")}, {"Qty", CStr(CLng(Market.Dec(pobjParams.Find({"quantity"}))))},
                     {"Price", Market.Txt(Market.Dec(pobjParams.Find({"price"})))}, {"SaudaDate", If(ldteSauda = Date.MinValue, "", ldteSauda.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture))}})
                 Return Reply.Ok("Record added successfully")
+            End SyncLock
+        End Function
+
+        ''' <summary>EditPortfolioScript (Portfolio > Modify > Edit): the user's lot CPFID1 takes the quantity QUANTITY1 and the price PRICE1.</summary>
+        Public Function EditHolding(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjLot As Dictionary(Of String, String) = Store.GetTable("portfolioscript").FindById(If(pobjParams.Find({"cpfid1"}), "").Trim)
+                If lobjLot Is Nothing OrElse lobjLot("UserId") <> pobjSession.UserId Then Return Reply.Fail("Record not found")
+                lobjLot("Qty") = CStr(CLng(Market.Dec(pobjParams.Find({"quantity1"}))))
+                lobjLot("Price") = Market.Txt(Market.Dec(pobjParams.Find({"price1"})))
+                Return Reply.Ok("Record modified successfully")
             End SyncLock
         End Function
 

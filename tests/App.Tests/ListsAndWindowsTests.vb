@@ -1,7 +1,7 @@
 Imports Xunit
 
 ''' <summary>
-''' Portfolio > Modify's list of lots, the books' Close buttons and the quote entry's Escape, each run from the main
+''' Portfolio's Refresh, Modify and Edit, the books' Close buttons and the quote entry's Escape, each run from the main
 ''' window's menu.
 ''' </summary>
 <Collection("TradingServer")>
@@ -9,10 +9,11 @@ Public Class ListsAndWindowsTests
 
     ''' <summary>
     ''' ATS > Portfolio > Modify on a scrip with two lots lists both lots, the last one too, and tells their holding as the
-    ''' quantity that can be edited (the record the screen takes off the end of the list).
+    ''' quantity that can be edited (the record the screen takes off the end of the list); Edit of a lot fills the panel with
+    ''' it, its sauda date too, and the panel's Modify gives the lot the quantity and price typed, as the lots listed again show.
     ''' </summary>
     <Fact>
-    Public Sub PortfolioModifyListsEveryLotOfTheScrip()
+    Public Sub PortfolioModifyListsEveryLotOfTheScripAndEditChangesOne()
         Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
         Try
             ATSJobsTests.ClickMenu(lfrmMain, "Portfolio")
@@ -44,6 +45,34 @@ Public Class ListsAndWindowsTests
             Assert.Equal(2, lobjLots.Count)
             Assert.Contains(lobjLots, Function(r) r.Contains("|5|3300.00|"))
             Assert.Contains(lobjLots, Function(r) r.Contains("|7|3350.00|"))
+            lfrmHoldings.ctlInheritedList.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(4).Text = "7").Checked = True
+            lfrmHoldings.btnEdit.PerformClick()
+            Assert.Equal(ldteSauda, lfrmHoldings.txtSaudaDate.Value.Date)
+            lfrmHoldings.txtQty.Text = "9"
+            lfrmHoldings.txtPrice.Text = "3412.5"
+            StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmHoldings.btnScrpitmodify), lstrMessage)
+            Assert.Contains("Record modified successfully", lstrMessage)
+            Assert.Contains("For TCS,Quantity 14 can be editable", lstrMessage)
+            Assert.Contains(BooksTests.ListedRows("frmMypf", "|9|3412.50|"), Function(r) r.Contains("|9|3412.50|"))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>ATS > Portfolio: Refresh over days that hold no lot says so, and nothing else (the empty list has no column to size).</summary>
+    <Fact>
+    Public Sub PortfolioRefreshWithNoHoldingsSaysSo()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            ATSJobsTests.ClickMenu(lfrmMain, "Portfolio")
+            Dim lfrmHoldings As frmMypf = ATSJobsTests.OpenForm(Of frmMypf)()
+            lfrmHoldings.cmbExchange.SelectedIndex = 1
+            lfrmHoldings.frmdate.Value = New Date(2001, 1, 2)
+            lfrmHoldings.todate.Value = New Date(2001, 1, 2)
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmHoldings.btnRefresh), lstrMessage)
+            Assert.Equal(1, Split(lstrMessage, vbLf).Count(Function(m) m.Length > 0))
+            Assert.Contains("No Records Found !!", lstrMessage)
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
