@@ -147,13 +147,13 @@ namespace UserConfiguration
             string lstrError = ValidateValues();
             if (lstrError != "")
             {
-                CommonDialog.MyMessage.Show(lstrError, "", Text, CommonDialog.CustomDialogIcons.Exclamation);
+                CommonDialog.MyMessage.Show(lstrError, GUI.Constants.MY_TITLE, ConfigurationServer.ScreenName(this), CommonDialog.CustomDialogIcons.Exclamation);
                 return;
             }
             string lstrReply = ConfigurationServer.Send(mlngId == Constants.General.ADD_MODE ? mstrAddServlet : mstrEditServlet, GetValues());
             if (!ConfigurationServer.IsSuccess(lstrReply))
             {
-                CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), "", Text, CommonDialog.CustomDialogIcons.Error);
+                CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), GUI.Constants.MY_TITLE, ConfigurationServer.ScreenName(this), CommonDialog.CustomDialogIcons.Error);
                 return;
             }
             CloseEditor();

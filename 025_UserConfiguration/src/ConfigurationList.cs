@@ -224,13 +224,13 @@ namespace UserConfiguration
         {
             Dictionary<string, string> lobjRecord = SelectedRecord();
             if (lobjRecord == null) return;
-            if (CommonDialog.MyMessage.Show("Do you want to delete the selected record?", "", Text, CommonDialog.CustomDialogButtons.csdbYesNo, CommonDialog.CustomDialogIcons.csdiQuestion) == CommonDialog.CustomDialogResults.csdrNo)
+            if (CommonDialog.MyMessage.Show("Do you want to delete the selected record?", GUI.Constants.MY_TITLE, ConfigurationServer.ScreenName(this), CommonDialog.CustomDialogButtons.csdbYesNo, CommonDialog.CustomDialogIcons.csdiQuestion) == CommonDialog.CustomDialogResults.csdrNo)
                 return;
             Dictionary<string, string> lobjParams = new Dictionary<string, string>();
             lobjParams[ConfigurationEditor.FIELD_ID] = lobjRecord[ConfigurationEditor.FIELD_ID];
             string lstrReply = ConfigurationServer.Send(mstrDeleteServlet, lobjParams);
             if (!ConfigurationServer.IsSuccess(lstrReply))
-                CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), "", Text, CommonDialog.CustomDialogIcons.Error);
+                CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), GUI.Constants.MY_TITLE, ConfigurationServer.ScreenName(this), CommonDialog.CustomDialogIcons.Error);
             RefreshList();
         }
     }

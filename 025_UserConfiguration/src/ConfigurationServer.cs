@@ -29,6 +29,13 @@ namespace UserConfiguration
             return (pobjServer ?? DataForStocks.GetDataForStocks.GetInstance).GetDataFromServer(pstrServlet, lobjNames, lobjValues, false, null);
         }
 
+        /// <summary>The name of the screen that holds the control: the heading of its messages, as the program's screens head theirs.</summary>
+        public static string ScreenName(System.Windows.Forms.Control pobjControl)
+        {
+            System.Windows.Forms.Form lobjForm = pobjControl.FindForm();
+            return lobjForm == null ? pobjControl.Text : lobjForm.Text;
+        }
+
         public static bool IsSuccess(string pstrReply)
         {
             return new RecordHelper(pstrReply ?? "").getField(0, 0) == Constants.General.SUCCESS_FLAG;

@@ -256,16 +256,16 @@ namespace UserConfiguration
             string lstrError = ValidateValues();
             if (lstrError != "")
             {
-                CommonDialog.MyMessage.Show(lstrError, "", Text, CommonDialog.CustomDialogIcons.Exclamation);
+                CommonDialog.MyMessage.Show(lstrError, GUI.Constants.MY_TITLE, ConfigurationServer.ScreenName(this), CommonDialog.CustomDialogIcons.Exclamation);
                 return;
             }
             string lstrReply = ConfigurationServer.Send(mlngId == Constants.General.ADD_MODE ? SERVLET_ADD : SERVLET_EDIT, GetValues());
             if (!ConfigurationServer.IsSuccess(lstrReply))
             {
-                CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), "", Text, CommonDialog.CustomDialogIcons.Error);
+                CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), GUI.Constants.MY_TITLE, ConfigurationServer.ScreenName(this), CommonDialog.CustomDialogIcons.Error);
                 return;
             }
-            CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), "", Text, CommonDialog.CustomDialogIcons.Information);
+            CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), GUI.Constants.MY_TITLE, ConfigurationServer.ScreenName(this), CommonDialog.CustomDialogIcons.Information);
             CloseForm();
         }
 

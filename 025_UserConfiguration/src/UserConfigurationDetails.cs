@@ -148,7 +148,7 @@ namespace UserConfiguration
                 string lstrReply = ConfigurationServer.Send(lobjChange.Key, lobjChange.Value, GetDataFromServer);
                 if (!ConfigurationServer.IsSuccess(lstrReply))
                 {
-                    CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), "", Text, CommonDialog.CustomDialogIcons.Error);
+                    CommonDialog.MyMessage.Show(ConfigurationServer.Message(lstrReply), GUI.Constants.MY_TITLE, ConfigurationServer.ScreenName(this), CommonDialog.CustomDialogIcons.Error);
                     return;
                 }
             }

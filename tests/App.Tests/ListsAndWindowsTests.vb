@@ -1,8 +1,8 @@
 Imports Xunit
 
 ''' <summary>
-''' Portfolio's Refresh, Modify and Edit, the books' Close buttons and the quote entry's Escape, each run from the main
-''' window's menu.
+''' Portfolio's Refresh, Modify and Edit, the books' Close buttons, the quote entry's Escape and Save, and Span Margin's
+''' Delete, each run from the main window's menu.
 ''' </summary>
 <Collection("TradingServer")>
 Public Class ListsAndWindowsTests
@@ -183,6 +183,28 @@ Public Class ListsAndWindowsTests
             Assert.Equal(2, Split(lstrMessage, "Successfully Saved.").Length - 1)
             Assert.False(lfrmEntry.Visible)
             Assert.True(lfrmMain.Enabled)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' View > Span Margin: Delete on a row asks whether to delete it, under the screen's name (the list's messages had neither
+    ''' caption nor heading); No keeps the row.
+    ''' </summary>
+    <Fact>
+    Public Sub SpanMarginDeleteAsksUnderTheScreensName()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            ATSJobsTests.ClickMenu(lfrmMain, "SpanMargin")
+            Dim lfrmMargins As frmListContractMargin = ATSJobsTests.OpenForm(Of frmListContractMargin)()
+            AdminTests.AllControls(lfrmMargins).OfType(Of Button).First(Function(b) b.Text = "&Find").PerformClick()
+            Dim lobjList As ListView = AdminTests.AllControls(lfrmMargins).OfType(Of ListView).First
+            lobjList.Items(0).Selected = True
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(AdminTests.AllControls(lfrmMargins).OfType(Of Button).First(Function(b) b.Text = "&Delete")), lstrMessage)
+            Assert.Contains("User Margin|Do you want to delete the selected record?", lstrMessage)
+            Assert.Equal(lfrmMargins.ctlListContractMargin.Records.Count, lobjList.Items.Count)
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
