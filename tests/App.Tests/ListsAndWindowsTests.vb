@@ -1,18 +1,19 @@
 Imports Xunit
 
 ''' <summary>
-''' Portfolio > Modify's list of lots, the order book's Close button and the quote entry's Escape, each run from the main
-''' window's menu.
+''' Portfolio's Refresh, Modify and Edit, the books' Close buttons, the quote entry's Escape and Save, and Span Margin's
+''' Delete, each run from the main window's menu.
 ''' </summary>
 <Collection("TradingServer")>
 Public Class ListsAndWindowsTests
 
     ''' <summary>
     ''' ATS > Portfolio > Modify on a scrip with two lots lists both lots, the last one too, and tells their holding as the
-    ''' quantity that can be edited (the record the screen takes off the end of the list).
+    ''' quantity that can be edited (the record the screen takes off the end of the list); Edit of a lot fills the panel with
+    ''' it, its sauda date too, and the panel's Modify gives the lot the quantity and price typed, as the lots listed again show.
     ''' </summary>
     <Fact>
-    Public Sub PortfolioModifyListsEveryLotOfTheScrip()
+    Public Sub PortfolioModifyListsEveryLotOfTheScripAndEditChangesOne()
         Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
         Try
             ATSJobsTests.ClickMenu(lfrmMain, "Portfolio")
@@ -44,24 +45,64 @@ Public Class ListsAndWindowsTests
             Assert.Equal(2, lobjLots.Count)
             Assert.Contains(lobjLots, Function(r) r.Contains("|5|3300.00|"))
             Assert.Contains(lobjLots, Function(r) r.Contains("|7|3350.00|"))
+            lfrmHoldings.ctlInheritedList.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(4).Text = "7").Checked = True
+            lfrmHoldings.btnEdit.PerformClick()
+            Assert.Equal(ldteSauda, lfrmHoldings.txtSaudaDate.Value.Date)
+            lfrmHoldings.txtQty.Text = "9"
+            lfrmHoldings.txtPrice.Text = "3412.5"
+            StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmHoldings.btnScrpitmodify), lstrMessage)
+            Assert.Contains("Record modified successfully", lstrMessage)
+            Assert.Contains("For TCS,Quantity 14 can be editable", lstrMessage)
+            Assert.Contains(BooksTests.ListedRows("frmMypf", "|9|3412.50|"), Function(r) r.Contains("|9|3412.50|"))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>ATS > Portfolio: Refresh over days that hold no lot says so, and nothing else (the empty list has no column to size).</summary>
+    <Fact>
+    Public Sub PortfolioRefreshWithNoHoldingsSaysSo()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            ATSJobsTests.ClickMenu(lfrmMain, "Portfolio")
+            Dim lfrmHoldings As frmMypf = ATSJobsTests.OpenForm(Of frmMypf)()
+            lfrmHoldings.cmbExchange.SelectedIndex = 1
+            lfrmHoldings.frmdate.Value = New Date(2001, 1, 2)
+            lfrmHoldings.todate.Value = New Date(2001, 1, 2)
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmHoldings.btnRefresh), lstrMessage)
+            Assert.Equal(1, Split(lstrMessage, vbLf).Count(Function(m) m.Length > 0))
+            Assert.Contains("No Records Found !!", lstrMessage)
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
     End Sub
 
     ''' <summary>
-    ''' View > Order Book: its Close button hides the book, as its close box does, also while the key books are frozen (the
-    ''' user settings' default, which keeps Escape from closing them).
+    ''' View > Order Book, Trade Book, Net Position: the book's Close button hides the book, as its close box does, also while
+    ''' the key books are frozen (the user settings' default, which keeps Escape from closing them); the menu shows that book
+    ''' again.
     ''' </summary>
-    <Fact>
-    Public Sub OrderBookCloseButtonHidesTheBook()
+    <Theory>
+    <InlineData("MyOrderBook", "frmListOrders")>
+    <InlineData("MyTradeBook", "frmListTrades")>
+    <InlineData("MyNetPosition", "frmListNetPosition")>
+    Public Sub BookCloseButtonHidesTheBook(ByVal pstrMenu As String, ByVal pstrForm As String)
         Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
         Try
             modMDI.gblnFeezeKeyBooks = True
-            ATSJobsTests.ClickMenu(lfrmMain, "MyOrderBook")
-            Dim lfrmBook As frmListOrders = ATSJobsTests.OpenForm(Of frmListOrders)()
-            lfrmBook.btnCancel.PerformClick()
+            ATSJobsTests.ClickMenu(lfrmMain, pstrMenu)
+            Dim lfrmBook As Form = Nothing
+            Assert.True(StartTests.WaitFor(Function()
+                                               lfrmBook = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType.Name = pstrForm)
+                                               Return lfrmBook IsNot Nothing
+                                           End Function, 5000))
+            CType(lfrmBook.Controls.Find("btnCancel", True)(0), Button).PerformClick()
             Assert.True(StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000))
+            ' The menu shows the same book again.
+            ATSJobsTests.ClickMenu(lfrmMain, pstrMenu)
+            Assert.True(lfrmBook.Visible)
+            Assert.Equal(1, Application.OpenForms.Cast(Of Form).Count(Function(f) f.GetType.Name = pstrForm))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
@@ -98,6 +139,72 @@ Public Class ListsAndWindowsTests
             Assert.False(lfrmEntry.Visible)
             Assert.True(lfrmMain.Enabled)
             Assert.True(lfrmStrategies.Enabled)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' ATS > Auto Quote Entry > Add, as its Add button opens it: a strategy saved once is in Modify mode, and Save then hides the
+    ''' window and the main window is enabled again. The strategies' store is a SQL Server database, which is not had here: the
+    ''' test answers the entry's save in its place.
+    ''' </summary>
+    <Fact>
+    Public Sub QuoteEntrySaveInModifyGivesTheMainWindowBack()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            ATSJobsTests.ClickMenu(lfrmMain, "AutoQuoteEntry")
+            ATSJobsTests.OpenForm(Of frmQuoteStrategies)()
+            Dim lfrmEntry As New frmQuoteOrderEntry With {.IsManulaEntry = False, .Mode = 1}
+            AddHandler lfrmEntry.SaveStrategyDetails, Sub()
+                                                      End Sub
+            Dim lobjTimer As New Timer() With {.Interval = 200}
+            AddHandler lobjTimer.Tick, Sub()
+                                           If Not lfrmEntry.Visible Then Return
+                                           lobjTimer.Stop()
+                                           lfrmEntry.txtStrategyName.Text = "QSAVE"
+                                           lfrmEntry.ctlSymbol.Text = "TCS"
+                                           lfrmEntry.txtSeries.Text = "EQ"
+                                           lfrmEntry.txtQuantity.Text = "1"
+                                           lfrmEntry.txtBuyPrice.Text = "3300"
+                                           lfrmEntry.txtSellPriceDiff.Text = "2"
+                                           lfrmEntry.txtRounds.Text = "1"
+                                           lfrmEntry.btnSave.PerformClick()
+                                           lfrmEntry.btnSave.PerformClick()
+                                       End Sub
+            Dim lstrMessage As String = Nothing
+            Using lobjTimer
+                StartTests.RunAnsweringDialog(Function()
+                                                  lobjTimer.Start()
+                                                  lfrmEntry.ShowDialog()
+                                                  Return True
+                                              End Function, lstrMessage)
+            End Using
+            Assert.Equal(2, Split(lstrMessage, "Successfully Saved.").Length - 1)
+            Assert.False(lfrmEntry.Visible)
+            Assert.True(lfrmMain.Enabled)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' View > Span Margin: Delete on a row asks whether to delete it, under the screen's name (the list's messages had neither
+    ''' caption nor heading); No keeps the row.
+    ''' </summary>
+    <Fact>
+    Public Sub SpanMarginDeleteAsksUnderTheScreensName()
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            ATSJobsTests.ClickMenu(lfrmMain, "SpanMargin")
+            Dim lfrmMargins As frmListContractMargin = ATSJobsTests.OpenForm(Of frmListContractMargin)()
+            AdminTests.AllControls(lfrmMargins).OfType(Of Button).First(Function(b) b.Text = "&Find").PerformClick()
+            Dim lobjList As ListView = AdminTests.AllControls(lfrmMargins).OfType(Of ListView).First
+            lobjList.Items(0).Selected = True
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(AdminTests.AllControls(lfrmMargins).OfType(Of Button).First(Function(b) b.Text = "&Delete")), lstrMessage)
+            Assert.Contains("User Margin|Do you want to delete the selected record?", lstrMessage)
+            Assert.Equal(lfrmMargins.ctlListContractMargin.Records.Count, lobjList.Items.Count)
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
