@@ -886,6 +886,24 @@ Public Class cmpForm
         MyBase.OnLoad(e)
     End Sub
 
+    Private mobjHandleThread As System.Threading.Thread
+
+    Protected Overrides Sub OnHandleCreated(ByVal e As System.EventArgs)
+        mobjHandleThread = System.Threading.Thread.CurrentThread
+        MyBase.OnHandleCreated(e)
+    End Sub
+
+    ''' <summary>
+    ''' Whether a caller must go through Invoke: also on another thread than the one that made the handle. Mono's own
+    ''' check knows that thread only once the handle is finished, which is after Load has run, so a server reply
+    ''' that comes while Load still runs was taken on the request's thread.
+    ''' </summary>
+    Public Shadows ReadOnly Property InvokeRequired() As Boolean
+        Get
+            Return MyBase.InvokeRequired OrElse (mobjHandleThread IsNot Nothing AndAlso mobjHandleThread IsNot System.Threading.Thread.CurrentThread)
+        End Get
+    End Property
+
 #Region "Methods/Property for opening form in Tab"
 
     Private Sub cmpForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed

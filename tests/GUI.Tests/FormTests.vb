@@ -102,4 +102,20 @@ Public Class FormTests
         End Try
     End Sub
 
+    ''' <summary>A server reply that comes on its request's thread while the screen's Load still runs (Load asks the server) is handed to the screen's thread.</summary>
+    <Fact>
+    Public Sub ReplyDuringLoadIsHandedToTheFormsThread()
+        Using lobjForm As New cmpForm()
+            Dim lblnFromRequest As Boolean
+            AddHandler lobjForm.Load, Sub()
+                                          Dim lobjRequest As New Threading.Thread(Sub() lblnFromRequest = lobjForm.InvokeRequired)
+                                          lobjRequest.Start()
+                                          lobjRequest.Join()
+                                      End Sub
+            lobjForm.Show()
+            Assert.True(lblnFromRequest)
+            Assert.False(lobjForm.InvokeRequired)
+        End Using
+    End Sub
+
 End Class
