@@ -138,9 +138,10 @@ Public Class frmStatus
         lbxStatus.BorderStyle = BorderStyle.FixedSingle
         lbxStatus.Name = "lbxStatus"
         ctlInheritedList.FullRowSelect = False
-        ' The list box is hosted inside the list view, so its location is in list view client
-        ' coordinates.
-        ctlInheritedList.Controls.Add(lbxStatus)
+        ' The list box is hosted beside the list view, in front of it: Mono draws a list view's rows
+        ' over any control put inside the list view.
+        ctlInheritedList.Parent.Controls.Add(lbxStatus)
+        lbxStatus.BringToFront()
         lbxStatus.Visible = False
     End Sub
     Private Sub FillListBoxStatus()
@@ -205,8 +206,9 @@ Public Class frmStatus
 
             lbxStatus.Height = 100
 
-            ' The list box opens just below the checked row, lined up with the status column.
-            lbxStatus.Location() = New Point(intRightXStart, objitem.Bounds.Bottom)
+            ' The list box opens just below the checked row, lined up with the status column (a
+            ' point of the list view's client area, moved into its host's).
+            lbxStatus.Location() = lbxStatus.Parent.PointToClient(ctlInheritedList.PointToScreen(New Point(intRightXStart, objitem.Bounds.Bottom)))
             ' The list box opens only on a click strictly inside the status cell of the checked
             ' row; any other click hides it.
             If e.X > intRightXStart And _

@@ -172,16 +172,23 @@ Public Class AdminMenuTests
         End Try
     End Sub
 
-    ''' <summary>Status lists each exchange and market with its status, and Update stores a changed status.</summary>
+    ''' <summary>Status lists each exchange and market with its status; a click on the checked row's status opens the status picker in front of the list, and Update stores the status picked.</summary>
     <Fact>
     Public Sub StatusListsTheMarketsAndStoresAChange()
         Dim lfrmMain As frmMDI = OpenMain()
         Try
             Dim lfrmStatus As frmStatus = Menu(Of frmStatus)(lfrmMain, "Status")
-            Dim lRow As Func(Of ListViewItem) = Function() lfrmStatus.ctlInheritedList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "NSE" AndAlso i.SubItems(2).Text = "VELROREN")
+            Dim lctlList As ListView = lfrmStatus.ctlInheritedList
+            Dim lRow As Func(Of ListViewItem) = Function() lctlList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "NSE" AndAlso i.SubItems(2).Text = "VELROREN")
             Assert.Equal(Constants.General.STATUS_OPEN, lRow().SubItems(3).Text)
             lRow().Checked = True
-            lRow().SubItems(3).Text = Constants.General.STATUS_CLOSE
+            Dim lintX As Integer = lctlList.Columns(0).Width + lctlList.Columns(1).Width + lctlList.Columns(2).Width + lctlList.Columns(3).Width \ 2
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lctlList, {New MouseEventArgs(MouseButtons.Left, 1, lintX, lRow().Bounds.Top + lRow().Bounds.Height \ 2, 0)})
+            Dim lctlPicker As ListBox = Find(Of ListBox)(lfrmStatus, "lbxStatus")
+            Assert.True(lctlPicker.Visible)
+            Assert.Same(lctlPicker, lfrmStatus.GetChildAtPoint(lfrmStatus.PointToClient(lctlPicker.PointToScreen(New Point(5, 5)))))
+            lctlPicker.SelectedItem = Constants.General.STATUS_CLOSE
+            Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
             Assert.Contains("Status set to CLOSE", Answering(Sub() lfrmStatus.btnEdit.PerformClick()))
             Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
         Finally
