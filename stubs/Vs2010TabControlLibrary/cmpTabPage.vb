@@ -21,6 +21,17 @@ Namespace Vs2010TabControlLibrary
             End Set
         End Property
 
+        ''' <summary>
+        ''' Brings the page to the front of its container. In a tab control that keeps the page at its place among the
+        ''' tabs, as on Windows, where only the selected page shows whatever the stacking. Mono's tab control takes the
+        ''' tab order from the order of its controls: the page would become the first tab, and a tab change then hid a
+        ''' page that wasn't showing and left the one showing in front.
+        ''' </summary>
+        Public Shadows Sub BringToFront()
+            If TypeOf Me.Parent Is TabControl Then Return
+            MyBase.BringToFront()
+        End Sub
+
     End Class
 
 End Namespace

@@ -182,7 +182,7 @@ Public Class MarketDataTests
         Return CType(pobjScreen.GetType.GetProperty(pstrName, NON_PUBLIC Or Reflection.BindingFlags.Public).GetValue(pobjScreen), T)
     End Function
 
-    ''' <summary>View > Security Details: RELIANCE found and its details got fill the security, its NSE token and its ZALVITRO scrip code.</summary>
+    ''' <summary>View > Security Details: RELIANCE found and its details got fill the security, its NSE token and its ZALVITRO scrip code; a click on the NSE tab shows the NSE page, the tabs staying in their order.</summary>
     <Fact>
     Public Sub SecurityDetailsFillTheFoundSecurity()
         Dim lstrMessage As String = Nothing
@@ -199,6 +199,12 @@ Public Class MarketDataTests
             Assert.Equal("RELIANCE", Part(Of Control)(lfrmSecurity, "txtSCSymbol").Text)
             Assert.Equal("2885", Part(Of Control)(lfrmSecurity, "txtNSCToken").Text)
             Assert.Equal("500325", Part(Of Control)(lfrmSecurity, "txtBSCScripCode").Text)
+            Dim lctlTabs As TabControl = Part(Of TabControl)(lfrmSecurity, "tabSecurity")
+            Dim lobjNse As TabPage = Part(Of TabPage)(lfrmSecurity, "tapNSESecurity")
+            Dim lobjTab As Rectangle = lctlTabs.GetTabRect(lctlTabs.TabPages.IndexOf(lobjNse))
+            GetType(Control).GetMethod("OnMouseDown", NON_PUBLIC).Invoke(lctlTabs, {New MouseEventArgs(MouseButtons.Left, 1, lobjTab.X + lobjTab.Width \ 2, lobjTab.Y + lobjTab.Height \ 2, 0)})
+            Assert.Equal({lobjNse}, lctlTabs.TabPages.Cast(Of TabPage).Where(Function(p) p.Visible))
+            Assert.Equal({"tapSecurity", "tapNSESecurity", "tapZALVITROSecurity"}, lctlTabs.TabPages.Cast(Of TabPage).Select(Function(p) p.Name))
         Finally
             CloseMain(lfrmMain)
         End Try
