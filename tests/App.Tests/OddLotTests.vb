@@ -84,8 +84,9 @@ Public Class OddLotTests
             Assert.Equal(lfnAsk(1, 3).ToString("0.00"), lfrmGrab.txtBuyLimitPrc.Text)
             Assert.Equal(((lfnAsk(0, 3) * (lintQty - 1) + lfnAsk(1, 3)) / lintQty).ToString("0.00"), lfrmGrab.txtBuyAvgprc.Text)
         Finally
-            If modMDI.gfrmGabAnalysis IsNot Nothing Then modMDI.gfrmGabAnalysis.Dispose()
-            If modMDI.gfrmMarketByPrice IsNot Nothing Then modMDI.gfrmMarketByPrice.Dispose()
+            ' Closed as the user closes them: the grab analysis stops its refresh and hides, the depth stops its feed.
+            If modMDI.gfrmGabAnalysis IsNot Nothing Then modMDI.gfrmGabAnalysis.Close()
+            If modMDI.gfrmMarketByPrice IsNot Nothing Then modMDI.gfrmMarketByPrice.Close()
             If lfrmOddLot IsNot Nothing Then lfrmOddLot.Dispose()
             StartTests.CloseMainWindow(lfrmMain)
         End Try
