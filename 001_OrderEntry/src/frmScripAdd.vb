@@ -301,11 +301,13 @@ Public Class frmScripAdd
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
         ' Enter validates only when no event has set the flag. An Enter while the flag is set only
-        ' clears it, so the next Enter validates again. RefreshForm and AddRowToMW also clear it.
+        ' clears it, so the next Enter validates again. The flag is set before validating, so that
+        ' RefreshForm and AddRowToMW, which clear it once a row is added, leave the next Enter
+        ' adding the next scrip.
         If keyData = Keys.Enter Then
             If Not mblnIsEvntRaised Then
-                ctlScriptAdd.validateNReturn()
                 mblnIsEvntRaised = True
+                ctlScriptAdd.validateNReturn()
             Else
                 mblnIsEvntRaised = False
             End If

@@ -12,7 +12,7 @@ Public Class MonoCallsTests
     ''' with pblnWithWatch a one-column market watch is saved on the server first (its id in
     ''' mintWatch), as New Market Watch saves it.
     ''' </summary>
-    Private Shared Sub InMainWindow(ByVal pblnWithWatch As Boolean, ByVal pAction As System.Action(Of frmMDI))
+    Friend Shared Sub InMainWindow(ByVal pblnWithWatch As Boolean, ByVal pAction As System.Action(Of frmMDI))
         Dim lstrMessage As String = Nothing
         Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
         If pblnWithWatch Then
@@ -68,7 +68,7 @@ Public Class MonoCallsTests
     End Sub
 
     ''' <summary>The saved watch opened from File > Market Watch.</summary>
-    Private Shared Function OpenWatch(ByVal pfrmMain As frmMDI, ByRef pstrMessage As String) As frmMultiLegMW
+    Friend Shared Function OpenWatch(ByVal pfrmMain As frmMDI, ByRef pstrMessage As String) As frmMultiLegMW
         StartTests.RunAnsweringDialog(Function()
                                           pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, "MyMarketWatch").PerformClick()
                                           Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First

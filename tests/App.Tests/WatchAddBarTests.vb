@@ -1,0 +1,39 @@
+Imports System.Reflection
+Imports Xunit
+
+''' <summary>The market watch's add bar (File > Add Scrip / Contract, F4) adding scrips one after another.</summary>
+<Collection("TradingServer")>
+Public Class WatchAddBarTests
+
+    ''' <summary>Enter pressed in the add bar (its ProcessCmdKey), the message boxes it raises answered.</summary>
+    Private Shared Function PressEnter() As String
+        Return OrderEntryTests.Answered(Sub() GetType(frmScripAdd).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(modMDI.gfrmScripAdd, {New Message, Keys.Enter}))
+    End Function
+
+    ''' <summary>
+    ''' RELIANCE, then the NIFTY future, each picked in the same bar and added with one Enter, stand as the watch's two
+    ''' rows (after the first row the bar took the next Enter as already handled, and the second scrip was not added).
+    ''' </summary>
+    <Fact>
+    Public Sub TheBarAddsTheSecondScripWithItsEnter()
+        MonoCallsTests.InMainWindow(True, Sub(lfrmMain)
+                                              Dim lstrMessage As String = Nothing
+                                              Dim lfrmWatch As frmMultiLegMW = MonoCallsTests.OpenWatch(lfrmMain, lstrMessage)
+                                              OrderEntryTests.ClickMenu(lfrmMain, "AddScript")
+                                              Dim lobjLeg As OrderEntry.ScriptAddControl = modMDI.gfrmScripAdd.getctlScript.Controls.OfType(Of OrderEntry.ScriptAddControl).Single
+                                              lobjLeg.cboMarket.Text = Constants.General.SELRANEX_EQUITY
+                                              lobjLeg.Symbol = "RELIANCE"
+                                              Assert.Equal("", PressEnter())
+                                              lobjLeg.cboMarket.Text = Constants.General.SELRANEX_DERIVATIVE
+                                              lobjLeg.ctlContractSelector.InstrumentName = "FUTIDX"
+                                              lobjLeg.ctlContractSelector.Symbol = "NIFTY"
+                                              lobjLeg.ctlContractSelector.ExpiryDate = lobjLeg.ctlContractSelector.ExpiryDates(0)
+                                              Assert.Equal("", PressEnter())
+                                              Dim lobjRows = lfrmWatch.ctlMarketWatchControl.MW_Rows_Array.Take(lfrmWatch.ctlMarketWatchControl.MaxRow).Select(Function(r) r.KeysTEM(0))
+                                              Assert.Equal({OrderEntryTests.MastersId(2, 1, Function(s) CType(s, Utilities.SecurityBase).Symbol = "RELIANCE") & "^2^1",
+                                                            OrderEntryTests.MastersId(2, 2, Function(c) CType(c, Utilities.ContractBase).InstrumentName = "FUTIDX") & "^2^2"}, lobjRows)
+                                              modMDI.gfrmScripAdd.Close()
+                                          End Sub)
+    End Sub
+
+End Class
