@@ -83,7 +83,7 @@ Public Class frmErrorRectification
     Private Sub btnSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSubmit.Click
 
         Dim objClient As RecordSplitter.RecordHelper
-        Dim strPairs(10), strValues(10), strData As String
+        Dim strPairs(12), strValues(12), strData As String
 
         strData = ""
 
@@ -95,8 +95,9 @@ Public Class frmErrorRectification
 
             ' Slots 0 to 6 carry series, price, quantity, buy type, buy id, sell type and sell id
             ' in that order, under the order requests' names (the sell side's with a 2 after them,
-            ' as a second leg's); 7 and 8 the exchange and the token of the contract the form
-            ' opened on while the series code is still its symbol.
+            ' as a second leg's); 7 to 10 the exchange, market, masters id and exchange token of
+            ' the contract the form opened on, as an order sends them, while the series code is
+            ' still its symbol.
             strPairs(0) = OrderBean.f_Symbol : strValues(0) = txtSeriesCode.Text.Trim
             strPairs(1) = OrderBean.f_Price : strValues(1) = txtPrice.Text.Trim
             strPairs(2) = OrderBean.f_Volume : strValues(2) = txtQuantity.Text.Trim
@@ -106,7 +107,9 @@ Public Class frmErrorRectification
             strPairs(6) = UserBean.f_BackOfficeId & "2" : strValues(6) = ctlSellClientBackOffice.SubUserBackOfficeId
             If mobjContract IsNot Nothing AndAlso mstrSeriesCode.ToUpper = txtSeriesCode.Text.Trim.ToUpper Then
                 strPairs(7) = OrderBean.f_Destination : strValues(7) = CStr(mobjContract.ExchangeId)
-                strPairs(8) = OrderBean.f_Token : strValues(8) = CStr(mobjContract.Token)
+                strPairs(8) = OrderBean.f_Market : strValues(8) = CStr(mobjContract.MarketId)
+                strPairs(9) = OrderBean.f_Token : strValues(9) = CStr(mobjContract.Id)
+                strPairs(10) = OrderBean.f_NseToken : strValues(10) = CStr(mobjContract.Token)
             End If
 
             strData = modMDI.GetDataFromServer("AddErrorRectification", strPairs, strValues, False, Nothing, False, "")
@@ -263,7 +266,7 @@ Public Class frmErrorRectification
 
     End Sub
 
-    Private Sub cboSellClientType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboSellClientType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboSellClientType.SelectedIndexChanged
 
         If cboSellClientType.Text.Trim.ToUpper = General.OWN.ToUpper Then
             ctlSellClientBackOffice.SetTxtBackOfficeId = BROKER_ID

@@ -111,12 +111,12 @@ Namespace TradingServer
         End Function
 
         ''' <summary>
-        ''' AddErrorRectification: the contract by its exchange and token (OEDestination, OEToken), else the first by its symbol
+        ''' AddErrorRectification: the contract by its exchange and token (OEDestination, OENSEToken), else the first by its symbol
         ''' (OESymbol); the quantity, price and both clients (USBackOfficeId, USBackOfficeId2) must be given.
         ''' </summary>
         Public Function AddErrorRectification(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             Dim lstrSymbol As String = If(pobjParams.Find({"oesymbol"}), "")
-            Dim lobjContract As Contract = Market.FindContract(pobjParams.Find({"oedestination"}), pobjParams.Find({"oetoken"}))
+            Dim lobjContract As Contract = Market.FindContract(pobjParams.Find({"oedestination"}), pobjParams.Find({"oensetoken"}))
             If lobjContract Is Nothing Then lobjContract = Market.Contracts.Find(Function(c) String.Equals(c.Symbol, lstrSymbol, StringComparison.OrdinalIgnoreCase))
             If lobjContract Is Nothing Then Return Reply.Fail("Contract " & lstrSymbol & " not found")
             Dim lstrQty As String = pobjParams.Find({"oevolume"}), lstrPrice As String = pobjParams.Find({"oeprice"})

@@ -279,7 +279,7 @@ Public Class OrderEntryTests
 
     ''' <summary>
     ''' Admin > Error Rectification opens on the derivative selected in the market watch (on its own exchange, not only NMCE),
-    ''' and Submit sends the correction under the order requests' names, the stand-in's answer shown.
+    ''' both sides' OWN account filled, and Submit sends the correction under the order requests' names, the stand-in's answer shown.
     ''' </summary>
     <Fact>
     Public Sub ErrorRectificationSubmitsTheCorrectionOfTheSelectedContract()
@@ -292,6 +292,7 @@ Public Class OrderEntryTests
             Assert.DoesNotContain("Contract not Found", ClickMenu(lfrmMain, "ErrorRectification"))
             Dim lfrmRectify As frmErrorRectification = Application.OpenForms.OfType(Of frmErrorRectification).Single
             Assert.Equal("NIFTY", lfrmRectify.txtSeriesCode.Text)
+            Assert.Equal(lfrmRectify.ctlBuyClientBackOffice.SubUserBackOfficeId, lfrmRectify.ctlSellClientBackOffice.SubUserBackOfficeId)
             lfrmRectify.txtQuantity.Text = "50"
             lfrmRectify.txtPrice.Text = "19870"
             Assert.Contains("Error rectification of 50 NIFTY @ 19870", Answered(Sub() lfrmRectify.btnSubmit.PerformClick(), 0))
