@@ -166,7 +166,9 @@ Public Class frmFloatingOrder
             ctlBuySellControl.Height = 100
         End If
         ctlBuySellControl.Width = intMaxScreenWidth
+        ' In front of the books and lists opened since (Mono doesn't raise a hidden window shown again).
         Me.Visible = True
+        Me.BringToFront()
 
         ' ResumeLayout and focus still run when AddOrder throws, since the exception is caught.
         ctlBuySellControl.SuspendLayout()
@@ -206,6 +208,7 @@ Public Class frmFloatingOrder
 
         ctlBuySellControl.Width = intMaxScreenWidth
         Me.Visible = True
+        Me.BringToFront()
 
         Try
             ctlBuySellControl.Visible = True
