@@ -150,6 +150,8 @@ Namespace TradingServer
                 lobjRow("BackOfficeId") = pobjSession.User("BackOfficeId")
                 lobjRow("OrderTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
                 lobjRow("BookType") = lstrBookType
+                ' The order entry's delivery (CNC) flag, OEField3 Y or N, passes to the order's trades.
+                lobjRow("TradeToDelivery") = If(pobjParams.Find({"oefield3"}) = "Y", "Y", "N")
                 Store.GetTable("order").Insert(lobjRow)
                 Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_ENTRY_CONFIRM", Constants.StockConstants.ORDER_ENTRY_CONFIRMATION)))
                 If lobjGrabbed IsNot Nothing Then
@@ -295,7 +297,7 @@ Namespace TradingServer
             lobjTrade("LoginId") = pobjOrder("LoginId")
             lobjTrade("BackOfficeId") = pobjOrder("BackOfficeId")
             lobjTrade("TradeTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
-            lobjTrade("TradeToDelivery") = "N"
+            lobjTrade("TradeToDelivery") = If(Books.Field(pobjOrder, "TradeToDelivery") = "Y", "Y", "N")
             Store.GetTable("trade").Insert(lobjTrade)
             Users.Notify(pobjOrder("UserId"), TradeMessage(lobjTrade))
         End Sub

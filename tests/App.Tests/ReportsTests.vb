@@ -220,6 +220,19 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>A buy the order entry sends as delivery (CNC, OEField3 Y) is a holding User Stock lists without a conversion.</summary>
+    <Fact>
+    Public Sub UserStockListsTheDeliveryBuyOfTheOrderEntry()
+        WithMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Constants.OrderBean.f_Field3, Nothing, Nothing}
+                Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"1", "532540", "1", "3", "3400", "Y", Nothing, Nothing}, False, Nothing, False, ""))
+                Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
+                lfrmStocks.btnFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmUserStocks", "TCS"), Function(r) r.Contains("|TCS|3|3|"))
+            End Sub)
+    End Sub
+
     ''' <summary>The text the screen's browser control shows (under Mono, the address it was sent to).</summary>
     Private Shared Function BrowserText(ByVal pobjParent As Control) As String
         For Each lobjControl As Control In pobjParent.Controls
