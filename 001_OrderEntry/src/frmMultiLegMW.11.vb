@@ -590,7 +590,8 @@ Partial Public Class frmMultiLegMW
                     MyMessage.Show("Some Error Occured While opening excel file" & vbNewLine & ex.Message, gstrMyTitle, GUI.Constants.MY_TITLE, CommonDialog.CustomDialogIcons.DialogError)
                 End Try
             Else
-                MessageBox_Show(Me, "Please reopen MarketWatch To open Excel(ATS) again", gstrMyTitle, Me.Text, MessageBoxIcon.Information)
+                ' The export runs on its own thread: the message is shown on the window's (Mono shows no window that another thread makes).
+                Me.BeginInvoke(New MethodInvoker(Sub() MessageBox_Show(Me, "Please reopen MarketWatch To open Excel(ATS) again", gstrMyTitle, Me.Text, MessageBoxIcon.Information)))
             End If
         Catch ex As Exception
             ' Errors reaching this handler, including any from ReadExcelConfigration, are only
