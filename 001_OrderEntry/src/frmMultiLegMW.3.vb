@@ -449,6 +449,9 @@ Partial Public Class frmMultiLegMW
                 mobjMarketWatchHelper.LoadUserSelectedColors()
                 SetMaxBlackRowImageIndex()
             End If
+            ' A watch in a Multiple Market Watch pane is activated as a click activates it (Mono's Show activates
+            ' no form that a pane holds, and the inactive grid draws no rows).
+            If SetMultiFrmOnwer IsNot Nothing AndAlso Not ctlMarketWatchControl.IsActive Then OnActivated(EventArgs.Empty)
         Catch ex As Exception
             Logger.WriteLog("Error in LoadMultilegMW." + ex.Message)
         End Try
