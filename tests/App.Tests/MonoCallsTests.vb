@@ -17,8 +17,8 @@ Public Class MonoCallsTests
         Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
         If pblnWithWatch Then
             Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
-                {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Type, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, Constants.MarketWatchFieldBean.f_FieldId & "0", Nothing, Nothing},
-                {"Watch " & Guid.NewGuid.ToString("N").Substring(0, 6), "1", "1", "1", "1", Nothing, Nothing}))
+                {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Type, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, Constants.MarketWatchFieldBean.f_FieldId & "0", Constants.MarketWatchBean.f_Field4, Nothing, Nothing},
+                {"Watch " & Guid.NewGuid.ToString("N").Substring(0, 6), "1", "1", "1", "1", "^^", Nothing, Nothing}))
             Assert.True(lobjReply.getField(0, 0) = "0", lobjReply.getField(0, 1))
             mintWatch = CInt(lobjReply.getField(1, 0))
         End If

@@ -206,13 +206,16 @@ Public Class ReportsTests
     Public Sub UserStockListsTheDeliveryHoldingAndSquaresItOffInTheFloatingOrder()
         WithMainWindow("trader1", "trade123",
             Sub(lfrmMain)
+                ' The RELIANCE delivery quantity that trader1's earlier orders left (Net Available, the fourth column).
+                Dim lintBefore As Integer = modMDI.GetDataFromServer(Constants.UserConstants.URL_LIST_USER_STOCKS, {Nothing, Nothing}, {Nothing, Nothing}, False, Nothing, False, "").Split("~"c).
+                    Select(Function(r) r.Split("|"c)).Where(Function(f) f.Length > 3 AndAlso f(1) = "RELIANCE").Select(Function(f) CInt(f(3))).DefaultIfEmpty(0).First
                 PlaceOrder("2", "2885", "1", "5", "2470")
                 ' As the net position's conversion sends it.
                 Assert.StartsWith("0|", modMDI.GetDataFromServer("PositionConversion", {"TRExchange", "TRToken", "TRTradeToDelivery", "TRVolume", Nothing, Nothing}, {"2", "2885", "Y", "5", Nothing, Nothing}, False, Nothing, False, ""))
                 Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
                 lfrmStocks.btnFind.PerformClick()
                 ' Stock Name, Qty, Net Available, CMP, then the client
-                Assert.Contains(BooksTests.ListedRows("frmUserStocks", "RELIANCE"), Function(r) r.Contains("|RELIANCE|5|5|") AndAlso r.Contains("|CL0001|2|Y|"))
+                Assert.Contains(BooksTests.ListedRows("frmUserStocks", "RELIANCE"), Function(r) r.Split("|"c)(1) = "RELIANCE" AndAlso r.Split("|"c)(3) = CStr(lintBefore + 5) AndAlso r.Contains("|CL0001|2|Y|"))
                 lfrmStocks.ctlInheritedList.CheckBoxes = True
                 lfrmStocks.ctlInheritedList.CheckObject(lfrmStocks.ctlInheritedList.GetModelObject(0))
                 lfrmStocks.btnSquareOff.PerformClick()
