@@ -572,7 +572,11 @@ Public Class frmMDI
         Dim lfrmScreen As Form = TryCast(GetFormFromString(pstrFormTypeName), Form)
         Dim llngToken As Long = If(gintCurrentSegment > SELRANEX_EQUITY_VALUE AndAlso gstrFNOExchange = pstrExchange, glngFNOToken, 0)
         If TypeOf lfrmScreen Is frmExercise Then CType(lfrmScreen, frmExercise).Token = llngToken
-        If TypeOf lfrmScreen Is frmExerciseNCDEX Then CType(lfrmScreen, frmExerciseNCDEX).Token = llngToken
+        If TypeOf lfrmScreen Is frmExerciseNCDEX Then
+            ' The contract decides the request, which the screen lays out by its Status (set before the token): an option is exercised, a future delivered.
+            CType(lfrmScreen, frmExerciseNCDEX).Status = If(If(gstrFNOInstrumentName, "").StartsWith("OPT"), ORDER_TYPE_EXERCISE, ORDER_TYPE_DELIVERY)
+            CType(lfrmScreen, frmExerciseNCDEX).Token = llngToken
+        End If
         ShowScreen(lfrmScreen, pstrFormTypeName)
     End Sub
 

@@ -700,6 +700,7 @@ Namespace TradingServer
                 Case "listcontractmargin" : Return Reports.ContractMargins(lobjParams)
                 Case "listportfolioscript" : Return Portfolios.ListScripts(lobjParams, lobjSession)
                 Case "editportfolioscript" : Return Portfolios.EditHolding(lobjParams, lobjSession)
+                Case "listwarehousedetails" : Return Commodities.ListWarehouses(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -1,7 +1,8 @@
 ' Part of the trading-server stand-in: the masters download. At start it writes files/<MASTERS_FILE>
 ' (default Masters.zip), a zip holding Masters.db (the name the client opens), a SQLite database of the contracts in
 ' data/contracts.txt: equities in Securities (one row per symbol, with its NSE token and its other
-' exchange's scrip code), derivatives in Contracts, the indices of data/indices.txt in Indices, and an empty SecureServlets table.
+' exchange's scrip code), derivatives in Contracts, the indices of data/indices.txt in Indices, an empty SecureServlets table, the
+' client's contract field-name map, and the tables it names for the contracts of the other markets (NCDEX commodities).
 Imports System.Globalization
 Imports System.IO
 Imports System.IO.Compression
@@ -84,11 +85,41 @@ Namespace TradingServer
                 Execute(lobjConnection, "INSERT INTO Indices VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", lintIndexId, lstrIndex(0), lstrIndex(0), lstrIndex(0),
                         If(lstrIndex(0).ToUpper.Contains("SENSEX"), CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.EX_NSE_VALUE)), CInt(Constants.General.SELRANEX_EQUITY_VALUE))
             Next
+            BuildMappedTables(lobjConnection)
             lobjConnection.Close()
             Using lobjZip As ZipArchive = ZipFile.Open(lstrZip, ZipArchiveMode.Create)
                 lobjZip.CreateEntryFromFile(lstrDb, Constants.General.DATABASE_MASTERS & ".db")
             End Using
             File.Delete(lstrDb)
+        End Sub
+
+        ''' <summary>
+        ''' The field-name map the client reaches its contract tables through (MyContractFieldNameMap): the client's own defaults, as its
+        ''' MyContractFieldController makes them on a database without one; then the contracts of the other markets that have a map (NCDEX
+        ''' commodities), their token as their id, in the tables and columns the map names.
+        ''' </summary>
+        Private Sub BuildMappedTables(ByVal pobjConnection As SQLiteConnection)
+            Dim lobjMaps As New Utilities.MyContractFieldController(pobjConnection)
+            For Each c As Contract In Market.Contracts
+                If c.MarketId = Constants.General.SELRANEX_EQUITY_VALUE OrElse c.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE Then Continue For
+                Dim lobjMap As Utilities.MyContractFieldName = lobjMaps.GetMyContractFieldNames(CInt(c.ExchangeId), CInt(c.MarketId))
+                If lobjMap Is Nothing Then Continue For
+                Dim llngExpiry As Long = CLng(Market.Dec(c.Expiry))
+                Dim lobjValues As New Dictionary(Of String, Object) From {
+                    {"Id", CLng(c.Token)}, {"Token", CLng(c.Token)}, {"InstrumentName", c.Instrument}, {"Symbol", c.Symbol}, {"ExpiryDate", llngExpiry},
+                    {"StrikePrice", If(c.OptionType = "", -1L, CLng(Market.Dec(c.Strike) * 100))}, {"OptionType", If(c.OptionType = "", "XX", c.OptionType)}, {"Series", c.Series},
+                    {"DisplayExpiryDate", New DateTime(1980, 1, 1).AddSeconds(llngExpiry).ToString("dd MMM yyyy", CultureInfo.InvariantCulture)}, {"BoardLotQuantity", c.LotSize},
+                    {"TickSize", 5}, {"Name", c.Symbol}, {"SequenceId", CLng(c.Token)}, {"Numerator", 1}, {"Denominator", 1}, {"PQFactor", 1}, {"TradingUnit", 1}}
+                ' The map's columns, typed as the values (the lookups compare them with text parameters): a column mapped twice is one; "", "0" and "-999" name none.
+                Dim lobjColumns As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
+                For Each lobjValue As KeyValuePair(Of String, Object) In lobjValues
+                    Dim lstrColumn As String = If(CStr(GetType(Utilities.MyContractFieldName).GetProperty(lobjValue.Key).GetValue(lobjMap, Nothing)), "").Trim
+                    If lstrColumn <> "" AndAlso lstrColumn <> "0" AndAlso lstrColumn <> "-999" AndAlso Not lobjColumns.ContainsKey(lstrColumn) Then lobjColumns(lstrColumn) = lobjValue.Value
+                Next
+                Execute(pobjConnection, "CREATE TABLE IF NOT EXISTS " & lobjMap.TableName & " (" & String.Join(", ", lobjColumns.Select(Function(k) k.Key & If(TypeOf k.Value Is String, " VARCHAR(40)", " INTEGER"))) & ")")
+                Execute(pobjConnection, "INSERT INTO " & lobjMap.TableName & " (" & String.Join(", ", lobjColumns.Keys) & ") VALUES (" &
+                        String.Join(", ", lobjColumns.Keys.Select(Function(k, i) "@p" & i)) & ")", lobjColumns.Values.ToArray)
+            Next
         End Sub
     End Module
 
