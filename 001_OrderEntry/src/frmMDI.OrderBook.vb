@@ -23,6 +23,19 @@ Partial Public Class frmMDI
         End If
         Dim f As Func(Of String, String) = Function(n) lobjOrder.getFieldByName(Constants.General.ROW_DATA_START, n)
         Dim lstrMarket As String = f(Constants.OrderBean.f_Market)
+        If lstrMarket = Constants.General.SELRANEX_MF_VALUE Then
+            ' A scheme order is modified on the scheme order screen: a purchase's amount is its price, a redemption's units its volume.
+            Dim lblnPurchase As Boolean = f(Constants.OrderBean.f_BuySellIndicator) = Constants.General.BUY_VALUE
+            Dim lfrmScheme As New frmStarMFBuySell(f(Constants.OrderBean.f_Symbol), "0", f(Constants.OrderBean.f_Token), lblnPurchase, True,
+                                                   f(If(lblnPurchase, Constants.OrderBean.f_Price, Constants.OrderBean.f_Volume)), lobjOrder)
+            ' Placed as the scheme search places it.
+            lfrmScheme.MdiParent = Me
+            lfrmScheme.TopMost = True
+            lfrmScheme.StartPosition = FormStartPosition.Manual
+            lfrmScheme.FormBorderStyle = FormBorderStyle.FixedToolWindow
+            lfrmScheme.Show()
+            Return
+        End If
         Dim lobjOrders As ArrayList = GetCurrentlySelectedScript(f(Constants.OrderBean.f_Token) & "^" & f(Constants.OrderBean.f_Source) & "^" & lstrMarket, CInt(f(Constants.OrderBean.f_BuySellIndicator)),
                                                                  CLng(f(Constants.OrderBean.f_Volume)), lstrMarket = Constants.General.SELRANEX_EQUITY_VALUE, f(Constants.OrderBean.f_USBackOfficeId), False)
         If lobjOrders.Count = 0 Then Return

@@ -111,6 +111,7 @@ Namespace TradingServer
         End Sub
 
         Public Function AddOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            If pobjParams.Find({"oemarket"}) = Constants.General.SELRANEX_MF_VALUE Then Return MutualFunds.AddOrder(pobjParams, pobjSession)
             Dim lobjContract As Contract = FindContract(pobjParams.Find({"exchangeid", "exchange", "exch"}), pobjParams.Find({"token", "scripcode", "securityid", "contractid"}, {"nse", "bse", "zalvitro"}))
             ' A cash order names the security's own id as its token and the exchange's token beside it.
             If lobjContract Is Nothing Then lobjContract = FindContract(pobjParams.Find({"destination"}), pobjParams.Find({If(pobjParams.Find({"destination"}) = "1", "bsetoken", "nsetoken")}))
@@ -134,8 +135,7 @@ Namespace TradingServer
                     If lstrRefusal IsNot Nothing Then Return Reply.Fail(lstrRefusal)
                 End If
                 Dim lobjRow As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-                mlngOrderNo += 1
-                lobjRow("OrderNo") = CStr(mlngOrderNo)
+                lobjRow("OrderNo") = NextOrderNo()
                 FillContractFields(lobjRow, lobjContract)
                 lobjRow("BuySell") = lstrSide
                 lobjRow("Quantity") = CStr(llngQty)
@@ -191,6 +191,7 @@ Namespace TradingServer
                 If lstrPrice IsNot Nothing Then lobjRow("Price") = Txt(Dec(lstrPrice))
                 Dim lstrTrigger As String = pobjParams.Find({"triggerprice", "trigger"})
                 If lstrTrigger IsNot Nothing Then lobjRow("TriggerPrice") = Txt(Dec(lstrTrigger))
+                If lobjRow("MarketId") = Constants.General.SELRANEX_MF_VALUE Then MutualFunds.KeepFields(lobjRow, pobjParams)
                 Users.Notify(pobjSession.UserId, OrderMessage(lobjRow, Setting("ACT_MODIFY_CONFIRM", Constants.StockConstants.ORDER_MODIFICATION_CONFIRMATION)))
                 Match(lobjRow, FindContract(lobjRow("ExchangeId"), lobjRow("Token")))
                 Return Reply.List("Order " & lobjRow("OrderNo") & " modified", OrderColumns, {lobjRow})
@@ -219,7 +220,8 @@ Namespace TradingServer
         End Function
 
         ''' <summary>PreEditOrder: the user's order (OEId) as the order entry edits it: OrderBean's OE* names in record 2, the values in 3
-        ''' (the exchange id as OESource; the token is the masters' id of the security or contract, as the order entry looks it up).</summary>
+        ''' (the exchange id as OESource; the token is the masters' id of the security or contract, as the order entry looks it up; a scheme
+        ''' order's own fields as it was placed).</summary>
         Public Function PreEditOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
                 Dim o As Dictionary(Of String, String) = Store.GetTable("order").Rows.Find(Function(r) r("Id") = pobjParams.Find({"oeid"}) AndAlso r("UserId") = pobjSession.UserId)
@@ -231,7 +233,10 @@ Namespace TradingServer
                     {"OEId", o("Id")}, {"OESource", o("ExchangeId")}, {"OEMarket", o("MarketId")}, {"OEToken", lstrToken}, {"OESymbol", o("Symbol")}, {"OESeries", o("Series")},
                     {"OEInstrumentType", o("InstrumentName")}, {"OEExpiryDate", o("ExpiryDate")}, {"OEStrikePrice", o("StrikePrice")}, {"OEOptionType", o("OptionType")},
                     {"OEBuySellIndicator", If(o("BuySell") = "BUY", "1", "2")}, {"OEVolume", o("Quantity")}, {"OEPrice", o("Price")}, {"OETriggerPrice", o("TriggerPrice")},
-                    {"OEDisclosedVolume", o("DisclosedQuantity")}, {"OEUSBackOfficeId", o("BackOfficeId")}, {"OEOrderNumber", o("OrderNo")}, {"OERowState", "1"}}
+                    {"OEDisclosedVolume", o("DisclosedQuantity")}, {"OEUSBackOfficeId", o("BackOfficeId")}, {"OEOrderNumber", o("OrderNo")}, {"OERowState", "1"}, {"OEUsId", o("UserId")}}
+                For Each lstrField As String In MutualFunds.OrderFields.Where(AddressOf o.ContainsKey)
+                    lobjRow(lstrField) = o(lstrField)
+                Next
                 Return "0||1~1|~" & String.Join("|", lobjRow.Keys) & "~" & String.Join("|", lobjRow.Values.Select(AddressOf Reply.Clean))
             End SyncLock
         End Function
@@ -383,6 +388,11 @@ Namespace TradingServer
                 Next
                 Return Reply.Ok(lobjTrades.Count & " trade(s) modified")
             End SyncLock
+        End Function
+
+        Friend Function NextOrderNo() As String
+            mlngOrderNo += 1
+            Return CStr(mlngOrderNo)
         End Function
 
         Friend Function NextTradeNo() As String

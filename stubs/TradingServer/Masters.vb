@@ -2,7 +2,8 @@
 ' (default Masters.zip), a zip holding Masters.db (the name the client opens), a SQLite database of the contracts in
 ' data/contracts.txt: equities in Securities (one row per symbol, with its NSE token and its other
 ' exchange's scrip code), derivatives in Contracts, the indices of data/indices.txt in Indices, an empty SecureServlets table, the
-' client's contract field-name map, and the tables it names for the contracts of the other markets (NCDEX commodities).
+' client's contract field-name map with the mutual-fund schemes' (data/mfschemes.txt), and the tables the map names for the schemes and
+' the contracts of the other markets (NCDEX commodities).
 Imports System.Globalization
 Imports System.IO
 Imports System.IO.Compression
@@ -95,11 +96,22 @@ Namespace TradingServer
 
         ''' <summary>
         ''' The field-name map the client reaches its contract tables through (MyContractFieldNameMap): the client's own defaults, as its
-        ''' MyContractFieldController makes them on a database without one; then the contracts of the other markets that have a map (NCDEX
+        ''' MyContractFieldController makes them on a database without one, and the map of the mutual-fund schemes (ZALVITRO, market MF),
+        ''' which the defaults lack; then the schemes of data/mfschemes.txt, and the contracts of the other markets that have a map (NCDEX
         ''' commodities), their token as their id, in the tables and columns the map names.
         ''' </summary>
         Private Sub BuildMappedTables(ByVal pobjConnection As SQLiteConnection)
             Dim lobjMaps As New Utilities.MyContractFieldController(pobjConnection)
+            For Each lobjPair As KeyValuePair(Of String, String) In New Dictionary(Of String, String) From {{"TableName", MutualFunds.TABLE_NAME}, {"ID", "UniqueNo"}, {"Token", "UniqueNo"},
+                    {"Symbol", "SchemeCode"}, {"Name", "SchemeName"}, {"SchemeCode", "SchemeCode"}, {"SchemeName", "SchemeName"}, {"AMCCode", "AMCCode"}, {"SchemeType", "SchemeType"}}
+                Execute(pobjConnection, "INSERT INTO MyContractFieldNameMap (ExchangeId, MarketId, CommonName, ActualName) VALUES (@p0, @p1, @p2, @p3)",
+                        CInt(Constants.General.EX_ZALVITRO_VALUE), CInt(Constants.General.SELRANEX_MF_VALUE), lobjPair.Key, lobjPair.Value)
+            Next
+            Dim lobjSchemes As List(Of String()) = MutualFunds.Schemes()
+            Execute(pobjConnection, "CREATE TABLE " & MutualFunds.TABLE_NAME & " (" & String.Join(", ", lobjSchemes(0).Select(Function(c) c & " VARCHAR(60)")) & ")")
+            For Each lstrScheme As String() In lobjSchemes.Skip(1)
+                Execute(pobjConnection, "INSERT INTO " & MutualFunds.TABLE_NAME & " VALUES (" & String.Join(", ", lstrScheme.Select(Function(v, i) "@p" & i)) & ")", lstrScheme)
+            Next
             For Each c As Contract In Market.Contracts
                 If c.MarketId = Constants.General.SELRANEX_EQUITY_VALUE OrElse c.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE Then Continue For
                 Dim lobjMap As Utilities.MyContractFieldName = lobjMaps.GetMyContractFieldNames(CInt(c.ExchangeId), CInt(c.MarketId))
