@@ -229,7 +229,11 @@ Public Class frmEarlyRecallReturn
                 ' RollOver") is what gets saved as ErlyRecallRepay, so changing those captions
                 ' changes the stored value.
                 DirectCast(mobjOrderEntry(index), DerivativesOrderEntry).ErlyRecallRepay = btnPlaceOrder.Text.Trim
-                lblnOrderSaved = DirectCast(mobjOrderEntry(index), DerivativesOrderEntry).SaveOrder(lstrKey, lintOrderSerialId, False, False, True, False)
+                ' With control on order entry the first save only validates; the button is the confirmation, so the second sends.
+                For lintPass As Integer = 1 To If(DerivativesOrderEntry.CONTROL_ON_ORDER_ENTRY, 2, 1)
+                    lblnOrderSaved = DirectCast(mobjOrderEntry(index), DerivativesOrderEntry).SaveOrder(lstrKey, lintOrderSerialId, False, False, True, False)
+                    If Not lblnOrderSaved Then Exit For
+                Next
             End If
 
             If lblnOrderSaved = False Then

@@ -320,7 +320,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "MySLBOI", "SLB OI", Sub() OpenScreen("frmListSLBOI"))
         AddItem(lmnu, "MyVELRORENSelranexData", "VELROREN SELRANEX Data", Sub() OpenScreen("frmListVELRORENTrades"))
         AddItem(lmnu, "MySLBOIData", "SLB OI Data", Sub() OpenScreen("frmListSLBOI"))
-        AddItem(lmnu, "MySLBNEWTRADEDWD", "SLB New Trade Download", Sub() OpenScreen("frmDownloadTrades"))
+        AddItem(lmnu, "MySLBNEWTRADEDWD", "SLB New Trade Download", Sub() OpenSLBTradeDownload())
 
         '--- ATS
         lmnu = AddItem(m, "ATS", "&ATS")

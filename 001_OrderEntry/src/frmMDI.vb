@@ -564,6 +564,13 @@ Public Class frmMDI
         ShowScreen(lfrmEntry, "frmQuoteOrderEntry")
     End Sub
 
+    ''' <summary>SLB New Trade Download: the trade download locked to the user's ZALVITRO lending trades in the new file format, as the screen takes it before it first shows.</summary>
+    Public Sub OpenSLBTradeDownload()
+        Dim lfrmDownload As frmDownloadTrades = TryCast(GetFormFromString("frmDownloadTrades"), frmDownloadTrades)
+        If lfrmDownload IsNot Nothing AndAlso Not lfrmDownload.IsHandleCreated Then lfrmDownload.mblnIsSLBNEWTRADEFORMAT = True
+        ShowScreen(lfrmDownload, "frmDownloadTrades")
+    End Sub
+
     ''' <summary>
     ''' Exercise (NSE options) or Exercise Delivery NCDEX for the derivative of that exchange selected in the market watch, as the
     ''' screens take their contract from the token they are given (none: the screen's own prompt or choice).

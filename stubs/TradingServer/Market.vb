@@ -711,6 +711,7 @@ Namespace TradingServer
                 Case "listportfolioscript" : Return Portfolios.ListScripts(lobjParams, lobjSession)
                 Case "editportfolioscript" : Return Portfolios.EditHolding(lobjParams, lobjSession)
                 Case "listwarehousedetails" : Return Commodities.ListWarehouses(lobjParams)
+                Case "listvelrorenopenint" : Return Lending.ListOpenInterest()
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

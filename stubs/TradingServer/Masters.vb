@@ -3,7 +3,7 @@
 ' data/contracts.txt: equities in Securities (one row per symbol, with its NSE token and its other
 ' exchange's scrip code), derivatives in Contracts, the indices of data/indices.txt in Indices, an empty SecureServlets table, the
 ' client's contract field-name map with the mutual-fund schemes' (data/mfschemes.txt), and the tables the map names for the schemes and
-' the contracts of the other markets (NCDEX commodities).
+' the contracts of the other markets (NCDEX commodities, ZALVITRO lending).
 Imports System.Globalization
 Imports System.IO
 Imports System.IO.Compression
@@ -98,7 +98,7 @@ Namespace TradingServer
         ''' The field-name map the client reaches its contract tables through (MyContractFieldNameMap): the client's own defaults, as its
         ''' MyContractFieldController makes them on a database without one, and the map of the mutual-fund schemes (ZALVITRO, market MF),
         ''' which the defaults lack; then the schemes of data/mfschemes.txt, and the contracts of the other markets that have a map (NCDEX
-        ''' commodities), their token as their id, in the tables and columns the map names.
+        ''' commodities, ZALVITRO lending), their token as their id, in the tables and columns the map names.
         ''' </summary>
         Private Sub BuildMappedTables(ByVal pobjConnection As SQLiteConnection)
             Dim lobjMaps As New Utilities.MyContractFieldController(pobjConnection)

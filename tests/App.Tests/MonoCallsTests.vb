@@ -37,7 +37,7 @@ Public Class MonoCallsTests
     End Sub
 
     ''' <summary>The first control of type T under pobjParent.</summary>
-    Private Shared Function Find(Of T As Control)(ByVal pobjParent As Control) As T
+    Friend Shared Function Find(Of T As Control)(ByVal pobjParent As Control) As T
         For Each lobjControl As Control In pobjParent.Controls
             If TypeOf lobjControl Is T Then Return CType(lobjControl, T)
             Dim lobjFound As T = Find(Of T)(lobjControl)
@@ -47,7 +47,7 @@ Public Class MonoCallsTests
     End Function
 
     ''' <summary>A key pressed in pobjControl (its KeyDown), the message boxes it raises answered.</summary>
-    Private Shared Sub PressKey(ByVal pobjControl As Control, ByVal penmKey As Keys, ByRef pstrMessage As String)
+    Friend Shared Sub PressKey(ByVal pobjControl As Control, ByVal penmKey As Keys, ByRef pstrMessage As String)
         StartTests.RunAnsweringDialog(Function()
                                           GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pobjControl, {New KeyEventArgs(penmKey)})
                                           Return True

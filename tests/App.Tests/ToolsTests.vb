@@ -20,7 +20,7 @@ Public Class ToolsTests
     End Function
 
     ''' <summary>Runs pAction while a timer presses Save in the file dialogs it opens and answers its message boxes; returns their texts.</summary>
-    Private Shared Function RunSavingFiles(ByVal pAction As System.Action) As String
+    Friend Shared Function RunSavingFiles(ByVal pAction As System.Action) As String
         Dim lstrText As String = Nothing
         Dim lobjTimer As New Timer() With {.Interval = 150}
         AddHandler lobjTimer.Tick, Sub()
