@@ -200,7 +200,8 @@ Namespace FasTradeListview
                 Return MyBase.ForeColor
             End Get
             Set(ByVal value As Color)
-                MyBase.ForeColor = If(IsSkipOverrideForeColor OrElse Parent Is Nothing, value, Parent.ForeColor)
+                ' Before the list is shown its designer's colour stands (IsSkipOverrideForeColor may be set after it); OnCreateControl overrides it.
+                MyBase.ForeColor = If(IsSkipOverrideForeColor OrElse Not Created OrElse Parent Is Nothing, value, Parent.ForeColor)
             End Set
         End Property
 
