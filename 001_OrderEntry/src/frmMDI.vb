@@ -564,6 +564,13 @@ Public Class frmMDI
         ShowScreen(lfrmEntry, "frmQuoteOrderEntry")
     End Sub
 
+    ''' <summary>SLB New Trade Download: the trade download locked to the user's ZALVITRO lending trades in the new file format, as the screen takes it before it first shows.</summary>
+    Public Sub OpenSLBTradeDownload()
+        Dim lfrmDownload As frmDownloadTrades = TryCast(GetFormFromString("frmDownloadTrades"), frmDownloadTrades)
+        If lfrmDownload IsNot Nothing AndAlso Not lfrmDownload.IsHandleCreated Then lfrmDownload.mblnIsSLBNEWTRADEFORMAT = True
+        ShowScreen(lfrmDownload, "frmDownloadTrades")
+    End Sub
+
     ''' <summary>
     ''' Exercise (NSE options) or Exercise Delivery NCDEX for the derivative of that exchange selected in the market watch, as the
     ''' screens take their contract from the token they are given (none: the screen's own prompt or choice).
@@ -572,7 +579,11 @@ Public Class frmMDI
         Dim lfrmScreen As Form = TryCast(GetFormFromString(pstrFormTypeName), Form)
         Dim llngToken As Long = If(gintCurrentSegment > SELRANEX_EQUITY_VALUE AndAlso gstrFNOExchange = pstrExchange, glngFNOToken, 0)
         If TypeOf lfrmScreen Is frmExercise Then CType(lfrmScreen, frmExercise).Token = llngToken
-        If TypeOf lfrmScreen Is frmExerciseNCDEX Then CType(lfrmScreen, frmExerciseNCDEX).Token = llngToken
+        If TypeOf lfrmScreen Is frmExerciseNCDEX Then
+            ' The contract decides the request, which the screen lays out by its Status (set before the token): an option is exercised, a future delivered.
+            CType(lfrmScreen, frmExerciseNCDEX).Status = If(If(gstrFNOInstrumentName, "").StartsWith("OPT"), ORDER_TYPE_EXERCISE, ORDER_TYPE_DELIVERY)
+            CType(lfrmScreen, frmExerciseNCDEX).Token = llngToken
+        End If
         ShowScreen(lfrmScreen, pstrFormTypeName)
     End Sub
 
