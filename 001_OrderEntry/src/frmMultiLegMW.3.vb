@@ -189,7 +189,7 @@ Partial Public Class frmMultiLegMW
                     lobjMWRef.MWDataArray(lintField).State = Constant.GridConstants.CellState.CELL_NO_CHANGE
                 End If
             Next
-            If ctlMarketWatchControl.IsActive Then mobjMarketWatchHelper.PaintTick(lobjMWRef)
+            mobjMarketWatchHelper.PaintTick(lobjMWRef)
         End SyncLock
     End Sub
 

@@ -262,8 +262,6 @@ Partial Public Class frmMultiLegMW
         gstrActivePopupWin = ""
         gfrmActiveMarketWatch = Me
         ctlMarketWatchControl.IsActive = True
-        ' The grid draws no cells while inactive, so what was uncovered meanwhile is drawn now.
-        ctlMarketWatchControl.Invalidate()
         ctlMarketWatchControl.Focus()
 
         ' Activating any window restarts the shared timers, and deactivating any window stops

@@ -752,12 +752,10 @@ Public Class MarketWatchHelper
                     Else
                         ' Held across setAttributes and PaintTick, so any other code locking the
                         ' same entry waits until both finish. The cell is repainted only when
-                        ' setAttributes reports a change and the control is active.
+                        ' setAttributes reports a change.
                         SyncLock lobjMWRef
                             If lobjMWRef.setAttributes(larrBroadCast, pstrBCMessageArrived_OR_ReturnKeys) Then
-                                If mobjMarketWatchControl.IsActive Then
-                                    PaintTick(lobjMWRef)
-                                End If
+                                PaintTick(lobjMWRef)
                             End If
                         End SyncLock
                     End If
@@ -1037,9 +1035,7 @@ Public Class MarketWatchHelper
                         If lobjMWRef.MWDataArray(lintMWDataArrayIndex) IsNot Nothing Then lobjMWRef.MWDataArray(lintMWDataArrayIndex).State = Constant.GridConstants.CellState.CELL_NO_CHANGE
                     Next
 
-                    If mobjMarketWatchControl.IsActive Then
-                        PaintTick(lobjMWRef)
-                    End If
+                    PaintTick(lobjMWRef)
                 End If
             End If
         Catch ex As Exception

@@ -197,8 +197,8 @@ Public Class MultiLegMW
     End Sub
 
     ''' <summary>
-    ''' RePaintCell draws nothing while this is False. The field starts False, so a grid shows
-    ''' no cells until a caller sets it True, even after data and columns are assigned.
+    ''' True while the grid's window is the active market watch. The grid paints its cells and
+    ''' their ticks either way, so an inactive watch keeps showing its rows and prices.
     ''' </summary>
     Public Property IsActive() As Boolean
         Get
@@ -1112,11 +1112,6 @@ Public Class MultiLegMW
     End Function
 
     Public Function RePaintCell(ByVal pintRow As Integer, ByVal pintCol As Integer) As Boolean
-
-        ' FillData ignores the return value, so a False result only tells direct callers that
-        ' nothing was drawn.
-        If IsActive = False Then Return False
-
 
         Dim intColPosition As Integer
         Dim intColWidth As Integer

@@ -63,7 +63,7 @@ Public Class MonoCallsTests
     End Sub
 
     ''' <summary>RELIANCE as a row of the saved watch, as its add bar puts it there.</summary>
-    Private Shared Sub AddReliance()
+    Friend Shared Sub AddReliance()
         modMDI.GetDataFromServer("/AddArbitrageMarketWatchTokens", {"rowcount", "MWTMWID0", "MWTEXID0", "MWTSegmentId0", "MWTToken0", "MWTRowNo0", Nothing, Nothing}, {"1", CStr(mintWatch), "2", "1", "2885", "1", Nothing, Nothing})
     End Sub
 
