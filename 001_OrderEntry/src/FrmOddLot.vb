@@ -1249,6 +1249,8 @@ last1:
             If gfrmGabAnalysis Is Nothing OrElse gfrmGabAnalysis.IsDisposed Then gfrmGabAnalysis = New frmGrabAnalysis With {.Location = New Point(gfrmMarketByPrice.Right, gfrmMarketByPrice.Top)}
             If gfrmGabAnalysis.Owner Is Nothing Then gfrmGabAnalysis.Owner = gfrmMDIMain
             gfrmGabAnalysis.Show()
+            ' The depth takes the focus back from the grab analysis shown after it, so its Escape closes it.
+            gfrmMarketByPrice.lvwDepth.Focus()
         Catch ex As Exception
         End Try
 

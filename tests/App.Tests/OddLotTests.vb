@@ -75,6 +75,8 @@ Public Class OddLotTests
             lfrmOddLot.btnMBP.PerformClick()
             Dim lfrmGrab As frmGrabAnalysis = modMDI.gfrmGabAnalysis
             Assert.True(lfrmGrab IsNot Nothing AndAlso lfrmGrab.Visible)
+            ' The depth keeps the focus, so its Escape closes it (the grab analysis shown after it took it).
+            Assert.True(modMDI.gfrmMarketByPrice.ContainsFocus)
             Dim lobjDepth As ListView = modMDI.gfrmMarketByPrice.lvwDepth
             Assert.True(StartTests.WaitFor(Function() lobjDepth.Items(1).SubItems(4).Text <> "", 10000), "depth")
             Dim lfnAsk = Function(pintLevel As Integer, pintColumn As Integer) CDbl(Val(lobjDepth.Items(pintLevel).SubItems(pintColumn).Text))
