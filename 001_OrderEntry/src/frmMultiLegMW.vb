@@ -113,6 +113,8 @@ Partial Public Class frmMultiLegMW
         ' True, so the event repeats until the timer is stopped.
         AddHandler Close_BroadcastControllerTimer.Elapsed, AddressOf Close_BroadcastControllerHandler
         AddHandler Open_BroadcastControllerTimer.Elapsed, AddressOf Open_BroadcastControllerHandler
+        ' The grids' Open (a row added) and Remove (a row deleted) messages go to the server as the window's own do.
+        AddHandler MultiLegMW.MarketWatchHelper.SendOpenCloseMessageToServer, AddressOf modMDI.SendMessagesOverSocket
     End Sub
 
     ''' <summary>
