@@ -24,18 +24,18 @@ Namespace TradingServer
         End Function
 
         ''' <summary>The user's deposit row (EditUserDeposit), or Nothing.</summary>
-        Private Function DepositOf(ByVal pobjUser As Dictionary(Of String, String)) As Dictionary(Of String, String)
+        Friend Function DepositOf(ByVal pobjUser As Dictionary(Of String, String)) As Dictionary(Of String, String)
             Return Store.GetTable("userdeposit").Rows.Find(Function(d) String.Equals(Books.Field(d, "USLoginId"), pobjUser("LoginId"), StringComparison.OrdinalIgnoreCase))
         End Function
 
         ''' <summary>The amount of a deposit's account (0: the user level; 1 on: the levels), as the deposit screen sends it (UDDeposit and the account's number, times AMOUNT_FACTOR).</summary>
-        Private Function DepositAmount(ByVal pobjDeposit As Dictionary(Of String, String), Optional ByVal pintAccount As Integer = 0) As Decimal
+        Friend Function DepositAmount(ByVal pobjDeposit As Dictionary(Of String, String), Optional ByVal pintAccount As Integer = 0) As Decimal
             If pobjDeposit Is Nothing Then Return 0D
             Return Market.Dec(Books.Field(pobjDeposit, "UDDeposit" & pintAccount)) / Constants.General.AMOUNT_FACTOR
         End Function
 
         ''' <summary>A position as a margin row: its open quantity valued at the LTP, the margin it blocks and its M2M; the key is the back office id, exchange, market and segment.</summary>
-        Private Function MarginRow(ByVal pobjPosition As Dictionary(Of String, String)) As Dictionary(Of String, String)
+        Friend Function MarginRow(ByVal pobjPosition As Dictionary(Of String, String)) As Dictionary(Of String, String)
             Dim c As Contract = Market.FindContract(pobjPosition("Exch"), pobjPosition("Select"))
             Dim llngNet As Long = CLng(pobjPosition("C/F Qty"))
             Dim ldecValue As Decimal = Math.Abs(llngNet) * c.LTP

@@ -702,6 +702,12 @@ Namespace TradingServer
                 Case "listcontractmargin" : Return Reports.ContractMargins(lobjParams)
                 Case "listportfolioscript" : Return Portfolios.ListScripts(lobjParams, lobjSession)
                 Case "editportfolioscript" : Return Portfolios.EditHolding(lobjParams, lobjSession)
+                Case "addexchangelimits" : Return ExchangeLimits.Add(lobjParams, lobjSession)
+                Case "rptcolateralfetch" : Return ExchangeLimits.ListMembers(lobjParams, lobjSession)
+                Case "rptcolateral" : Return ExchangeLimits.ListGroups(lobjParams, lobjSession)
+                Case "rptcolateraldetails" : Return ExchangeLimits.ListCollaterals(lobjParams, lobjSession)
+                Case "rptusemtmdetails" : Return ExchangeLimits.ListMTM(lobjParams, lobjSession)
+                Case "getcollaterals", "getusemtm" : Return ExchangeLimits.Query(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
