@@ -143,6 +143,11 @@ Partial Public Class frmCMExchangeLimit
 
     End Sub
     Private Sub DisplayTrdGrpLimit(ByVal pstrResponse As String)
+        ' The reply comes on the request's thread; the list is filled on the form's (Mono paints only there).
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayTrdGrpLimit), pstrResponse)
+            Exit Sub
+        End If
         Try
             Dim recHelper As New RecordSplitter.RecordHelper(pstrResponse)
             ' A positive status in field 0 means the server refused the request, and field 1 holds
@@ -196,6 +201,11 @@ Partial Public Class frmCMExchangeLimit
     End Sub
 
     Private Sub DisplayColletralLimit(ByVal pstrResponse As String)
+        ' The reply comes on the request's thread; the list is filled on the form's (Mono paints only there).
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayColletralLimit), pstrResponse)
+            Exit Sub
+        End If
         Try
             Dim recHelper As New RecordSplitter.RecordHelper(pstrResponse)
             If CInt(recHelper.getField(0, 0)) > 0 Then
@@ -216,6 +226,11 @@ Partial Public Class frmCMExchangeLimit
     End Sub
 
     Private Sub DisplayMTM(ByVal pstrResponse As String)
+        ' The reply comes on the request's thread; the list is filled on the form's (Mono paints only there).
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayMTM), pstrResponse)
+            Exit Sub
+        End If
         Try
             Dim recHelper As New RecordSplitter.RecordHelper(pstrResponse)
             If CInt(recHelper.getField(0, 0)) > 0 Then
