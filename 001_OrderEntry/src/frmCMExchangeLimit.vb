@@ -422,6 +422,11 @@ Partial Public Class frmCMExchangeLimit
     End Sub
 
     Private Sub previewDtls(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's (Mono paints only there).
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf previewDtls), pstrResult)
+            Exit Sub
+        End If
         Try
             chkUploadValuesInLakhs.Enabled = True
             Dim recHelper As New RecordSplitter.RecordHelper(pstrResult)

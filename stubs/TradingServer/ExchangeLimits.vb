@@ -58,7 +58,7 @@ Namespace TradingServer
                 If lstrMember = "" Then lstrMember = pobjSession.User("LoginId").ToUpper
                 mobjGroupLimits(lstrCode & "^" & lstrMember) = New Dictionary(Of String, String) From {{"Group Code", lstrCode}, {"Member Code", lstrMember},
                     {"Limit", Market.Txt(ldecLimit)}, {"Clearing Limit", Value(pobjParams, "clearinglimitvalue")}, {"ELM Margin", Value(pobjParams, "cmelmmarginflag")}, {"Set By", pobjSession.User("LoginId")}}
-                Return Reply.Ok("Limit of group " & lstrCode & " set to " & Market.Txt(ldecLimit))
+                Return Reply.Ok("Limit of group " & lstrCode & " of " & lstrMember & " set to " & Market.Txt(ldecLimit))
             End SyncLock
         End Function
 
