@@ -60,6 +60,8 @@ Partial Public Class frmCMExchangeLimit
             tabMain.TabPages.Remove(tpCMtrdMemLimits)
             tabMain.TabPages.Remove(tpColaterLimit)
             tabMain.TabPages.Remove(tpTrdMemLimitUpd)
+            ' Mono shows no page once the selected first page is removed, until the tab changes.
+            tabMain.SelectedTab.Show()
         End If
         RefreshTrdGrpLimit()
     End Sub
