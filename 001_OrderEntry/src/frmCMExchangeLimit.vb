@@ -386,6 +386,10 @@ Partial Public Class frmCMExchangeLimit
         ofdUpdFile.Filter = "Comma Seperated file (*.csv)|*.csv|All files (*.*)|"
         If ofdUpdFile.ShowDialog = DialogResult.OK Then
             lblFile.Text = ofdUpdFile.FileName
+            ' Mono sizes a bordered label to its text alone and then draws none of it, so the label is
+            ' made as large as its text and its border.
+            lblFile.AutoSize = False
+            lblFile.Size = TextRenderer.MeasureText(lblFile.Text, lblFile.Font) + New Size(4, 4)
         End If
     End Sub
 
