@@ -60,6 +60,8 @@ Partial Public Class frmCMExchangeLimit
             tabMain.TabPages.Remove(tpCMtrdMemLimits)
             tabMain.TabPages.Remove(tpColaterLimit)
             tabMain.TabPages.Remove(tpTrdMemLimitUpd)
+            ' Mono shows no page once the selected first page is removed, until the tab changes.
+            tabMain.SelectedTab.Show()
         End If
         RefreshTrdGrpLimit()
     End Sub
@@ -143,6 +145,11 @@ Partial Public Class frmCMExchangeLimit
 
     End Sub
     Private Sub DisplayTrdGrpLimit(ByVal pstrResponse As String)
+        ' The reply comes on the request's thread; the list is filled on the form's (Mono paints only there).
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayTrdGrpLimit), pstrResponse)
+            Exit Sub
+        End If
         Try
             Dim recHelper As New RecordSplitter.RecordHelper(pstrResponse)
             ' A positive status in field 0 means the server refused the request, and field 1 holds
@@ -196,6 +203,11 @@ Partial Public Class frmCMExchangeLimit
     End Sub
 
     Private Sub DisplayColletralLimit(ByVal pstrResponse As String)
+        ' The reply comes on the request's thread; the list is filled on the form's (Mono paints only there).
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayColletralLimit), pstrResponse)
+            Exit Sub
+        End If
         Try
             Dim recHelper As New RecordSplitter.RecordHelper(pstrResponse)
             If CInt(recHelper.getField(0, 0)) > 0 Then
@@ -216,6 +228,11 @@ Partial Public Class frmCMExchangeLimit
     End Sub
 
     Private Sub DisplayMTM(ByVal pstrResponse As String)
+        ' The reply comes on the request's thread; the list is filled on the form's (Mono paints only there).
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf DisplayMTM), pstrResponse)
+            Exit Sub
+        End If
         Try
             Dim recHelper As New RecordSplitter.RecordHelper(pstrResponse)
             If CInt(recHelper.getField(0, 0)) > 0 Then
@@ -369,6 +386,10 @@ Partial Public Class frmCMExchangeLimit
         ofdUpdFile.Filter = "Comma Seperated file (*.csv)|*.csv|All files (*.*)|"
         If ofdUpdFile.ShowDialog = DialogResult.OK Then
             lblFile.Text = ofdUpdFile.FileName
+            ' Mono sizes a bordered label to its text alone and then draws none of it, so the label is
+            ' made as large as its text and its border.
+            lblFile.AutoSize = False
+            lblFile.Size = TextRenderer.MeasureText(lblFile.Text, lblFile.Font) + New Size(4, 4)
         End If
     End Sub
 
@@ -407,6 +428,11 @@ Partial Public Class frmCMExchangeLimit
     End Sub
 
     Private Sub previewDtls(ByVal pstrResult As String)
+        ' The reply comes on the request's thread; the list is filled on the form's (Mono paints only there).
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf previewDtls), pstrResult)
+            Exit Sub
+        End If
         Try
             chkUploadValuesInLakhs.Enabled = True
             Dim recHelper As New RecordSplitter.RecordHelper(pstrResult)

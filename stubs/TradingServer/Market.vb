@@ -714,6 +714,12 @@ Namespace TradingServer
                 Case "editportfolioscript" : Return Portfolios.EditHolding(lobjParams, lobjSession)
                 Case "listwarehousedetails" : Return Commodities.ListWarehouses(lobjParams)
                 Case "listvelrorenopenint" : Return Lending.ListOpenInterest()
+                Case "addexchangelimits" : Return ExchangeLimits.Add(lobjParams, lobjSession)
+                Case "rptcolateralfetch" : Return ExchangeLimits.ListMembers(lobjParams, lobjSession)
+                Case "rptcolateral" : Return ExchangeLimits.ListGroups(lobjParams, lobjSession)
+                Case "rptcolateraldetails" : Return ExchangeLimits.ListCollaterals(lobjParams, lobjSession)
+                Case "rptusemtmdetails" : Return ExchangeLimits.ListMTM(lobjParams, lobjSession)
+                Case "getcollaterals", "getusemtm" : Return ExchangeLimits.Query(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"
