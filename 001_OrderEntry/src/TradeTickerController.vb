@@ -13,6 +13,8 @@ Public Class TradeTickerController
 
     Public Sub New(ByRef pobjSbar As System.Windows.Forms.StatusStrip)
         mobjSbar = pobjSbar
+        ' A session's ticker starts empty: the shared queue drops the trades of the last session's user.
+        mobjTradeTickerQueue.Clear()
     End Sub
 
 

@@ -221,6 +221,10 @@ Public Class frmMDI
         Next
         gfrmMarketWatch.Clear()
         pnlIndicesContainer.Controls.Clear()
+        ' The user's order and trade messages leave with the user: broadcast line, message panel and trade ticker.
+        txtBroadcast.Clear()
+        lstMessageBoard.Items.Clear()
+        sbarTradeTicker.Items.Clear()
         SetGlobalValuesToDefault()
         mobjLDBSteps.Clear()
         sbpUser.Text = ""
