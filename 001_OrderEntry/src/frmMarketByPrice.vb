@@ -112,7 +112,8 @@ Public Class frmMarketByPrice
     End Sub
 
     Private Sub frmMarketByPrice_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.Escape Then Me.Close()
+        ' Escape closes the window; other keys go on to the main window's key map, as an owned window's keys don't reach its preview.
+        If e.KeyCode = Keys.Escape Then Me.Close() Else gfrmMDIMain.frmMDI_KeyDown(sender, e)
     End Sub
 
     ''' <summary>

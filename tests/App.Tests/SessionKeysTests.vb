@@ -1,3 +1,4 @@
+Imports System.IO
 Imports Xunit
 
 ''' <summary>The session's log out and the key map reached from the main window's screens.</summary>
@@ -16,6 +17,22 @@ Public Class SessionKeysTests
             Assert.Equal("", lfrmMain.txtBroadcast.Text)
             Assert.Empty(lfrmMain.lstMessageBoard.Items)
             Assert.Empty(lfrmMain.sbarTradeTicker.Items)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>A key of the main window's key map pressed in the market depth window (an owned window) runs its command: F3, the order book.</summary>
+    <Fact>
+    Public Sub MappedKeyInTheMarketDepthRunsTheMainWindowsCommand()
+        ' trader1 (user 2) starts from the Standard keys beside the program (the runner's folder here).
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "2"))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "KeyMap2.db"), Path.Combine(Application.StartupPath, "2", "KeyMap.db"), True)
+        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Try
+            lfrmMain.ShowMarketByPrice(Nothing)
+            GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(modMDI.gfrmMarketByPrice, {New KeyEventArgs(Keys.F3)})
+            Assert.True(StartTests.WaitFor(Function() Application.OpenForms.OfType(Of frmListOrders)().Any(Function(f) f.Visible), 3000))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
