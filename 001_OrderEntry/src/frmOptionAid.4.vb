@@ -247,8 +247,11 @@ Partial Public Class frmOptionAid
                 If Not crtPutFairValue.Series("seriesPutFairValue") Is Nothing Then
                     ' DataBindXY takes one X array and an array of Y arrays. The single Y array is
                     ' wrapped so each spot point gets one fair value.
-                    crtCallFairValue.Series("seriesCallFairValue").Points.DataBindXY(larrintSpotPrice, New System.Collections.IEnumerable() {larrintCallFairValue})
-                    crtPutFairValue.Series("seriesPutFairValue").Points.DataBindXY(larrintSpotPrice, New System.Collections.IEnumerable() {larrintPutFairValue})
+                    ' Bound on the window's thread: this runs on its own thread, and drawing from there can end the process under Mono.
+                    Me.BeginInvoke(Sub()
+                                       crtCallFairValue.Series("seriesCallFairValue").Points.DataBindXY(larrintSpotPrice, New System.Collections.IEnumerable() {larrintCallFairValue})
+                                       crtPutFairValue.Series("seriesPutFairValue").Points.DataBindXY(larrintSpotPrice, New System.Collections.IEnumerable() {larrintPutFairValue})
+                                   End Sub)
                 End If
 
             End If
@@ -332,8 +335,11 @@ Partial Public Class frmOptionAid
             Next
             If Not crtCallDelta.Series("seriesCallDelta") Is Nothing Then
                 If Not crtPutDelta.Series("seriesPutDelta") Is Nothing Then
-                    crtCallDelta.Series("seriesCallDelta").Points.DataBindXY(larrintSpotPrice, New System.Collections.IEnumerable() {larrintCallDeltaValue})
-                    crtPutDelta.Series("seriesPutDelta").Points.DataBindXY(larrintSpotPrice, New System.Collections.IEnumerable() {larrintPutDeltaValue})
+                    ' Bound on the window's thread, as the fair values are.
+                    Me.BeginInvoke(Sub()
+                                       crtCallDelta.Series("seriesCallDelta").Points.DataBindXY(larrintSpotPrice, New System.Collections.IEnumerable() {larrintCallDeltaValue})
+                                       crtPutDelta.Series("seriesPutDelta").Points.DataBindXY(larrintSpotPrice, New System.Collections.IEnumerable() {larrintPutDeltaValue})
+                                   End Sub)
                 End If
             End If
 
