@@ -37,6 +37,12 @@ Namespace FasTradeListview
         Public Shadows Event Scroll As ScrollEventHandler
 
         Public Property CellEditActivation As CellEditActivateMode = CellEditActivateMode.None
+        ''' <summary>
+        ''' Kept, not handed to the list view: cells are edited through CellEditActivation. Mono starts a label edit when a
+        ''' selected row is clicked, and ends it pumping that click's mouse-up, which fails the click (ItemsMouseDown's
+        ''' "Object reference not set") and leaves the row's first cell blank.
+        ''' </summary>
+        Public Shadows Property LabelEdit As Boolean
         Public Property SelectColumnsOnRightClickBehaviour As ColumnSelectBehaviour = ColumnSelectBehaviour.InlineMenu
         Public Property SelectColumnsOnRightClick As Boolean = True
         Public Property SelectColumnsMenuStaysOpen As Boolean = True
