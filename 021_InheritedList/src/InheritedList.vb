@@ -1187,6 +1187,13 @@ Public Class InheritedList
 
     End Sub
 
+    ''' <summary>
+    ''' Kept, not handed to the list view, whose label edits are all cancelled below: Mono starts a label edit when a
+    ''' selected row is clicked, and ends it pumping that click's mouse-up, which fails the click (ItemsMouseDown's
+    ''' "Object reference not set").
+    ''' </summary>
+    Public Shadows Property LabelEdit As Boolean
+
     Private Sub InheritedList_BeforeLabelEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.LabelEditEventArgs) Handles Me.BeforeLabelEdit
         ' Label editing is always cancelled, so item text can never be edited in place.
         e.CancelEdit = True
