@@ -120,11 +120,6 @@ Partial Public Class frmUserAlerts
                 txtUANSEToken.Text = "-1"
                 txtUABSEToken.Text = "-1"
 
-                ' A symbol and series that name no security (a symbol picked without its series) can't be saved.
-                If lobjSelectedSecurity Is Nothing Then
-                    MyMessage.Show("Please select a valid Security", gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
-                    Return
-                End If
                 If lobjSelectedSecurity IsNot Nothing Then
 
                     txtUAToken.Text = lobjSelectedSecurity.Id
@@ -146,6 +141,10 @@ Partial Public Class frmUserAlerts
                         End If
                     End If
 
+                Else
+                    ' A symbol and series that name no security (a symbol picked without its series) can't be saved.
+                    MyMessage.Show("Please select a valid Security", gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
+                    Return
                 End If
             Else
                 ' The prompt appears only when all five contract fields are empty. A partial
