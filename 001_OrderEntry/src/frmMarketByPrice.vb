@@ -62,6 +62,8 @@ Public Class frmMarketByPrice
     Private mblnLoadCompleted As Boolean
     ''' <summary>A snapshot that arrived before the window had a handle; shown on Load.</summary>
     Private mstrPendingSnapshot() As String
+    ''' <summary>The masters' entry of the contract shown (set with its title), which each depth hands to the grab analysis.</summary>
+    Private mobjScript As Utilities.IScript
 
 #End Region
 
@@ -127,6 +129,7 @@ Public Class frmMarketByPrice
             Logger.WriteLog("frmMarketByPrice.Closing : " & ex.Message)
         End Try
         mstrTokenString = ""
+        mobjScript = Nothing
         ClearValues()
         If gfrmSwitchPopupWinColl IsNot Nothing Then gfrmSwitchPopupWinColl.Remove(Me)
         If e.CloseReason = CloseReason.UserClosing Then
@@ -274,7 +277,7 @@ Public Class frmMarketByPrice
                 ldblAsks(lintLevel, 0) = Val(lfnField(lintAsk)) : ldblAsks(lintLevel, 1) = Val(lfnField(lintAsk + 1))
             Next
             If gfrmGabAnalysis IsNot Nothing AndAlso Not gfrmGabAnalysis.IsDisposed AndAlso gfrmGabAnalysis.Visible Then
-                gfrmGabAnalysis.UpdateData(ldblBids, ldblAsks, GetScript(mstrTokenString.Split("|"c)))
+                gfrmGabAnalysis.UpdateData(ldblBids, ldblAsks, mobjScript)
             End If
             lvwDepth.Items(LEVELS).SubItems(1).Text = lfnField(MBPField.TOTALBUYQTY)
             lvwDepth.Items(LEVELS).SubItems(4).Text = lfnField(MBPField.TOTALSELLQTY)
@@ -309,15 +312,12 @@ Public Class frmMarketByPrice
         Next
     End Sub
 
-    ''' <summary>The contract of the parts of a "market||token||exchange" string.</summary>
-    Private Function GetScript(ByVal pstrParts() As String) As Utilities.IScript
-        Return gobjUtilityScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(pstrParts(4))), CLng(pstrParts(2)), CInt(pstrParts(0)))
-    End Function
-
+    ''' <summary>The title of the contract shown, whose masters' entry it keeps in mobjScript.</summary>
     Private Function GetTitle(ByVal pstrParts() As String) As String
+        mobjScript = Nothing
         Try
-            Dim lobjScript As Utilities.IScript = GetScript(pstrParts)
-            If lobjScript IsNot Nothing Then Return pstrParts(4) & " " & lobjScript.Symbol
+            mobjScript = gobjUtilityScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(pstrParts(4))), CLng(pstrParts(2)), CInt(pstrParts(0)))
+            If mobjScript IsNot Nothing Then Return pstrParts(4) & " " & mobjScript.Symbol
         Catch ex As Exception
             Logger.WriteLog("frmMarketByPrice.GetTitle : " & ex.Message)
         End Try
