@@ -26,14 +26,6 @@ Public Class frmMultipleMW
     Dim mstrMWinPnl4 As String = ""
 
 
-    ''' <summary>
-    ''' Win32 call that re-parents a form's window into a panel's window, so the watch keeps being a
-    ''' Form while it is drawn inside the panel.
-    ''' </summary>
-    <DllImport("user32", CharSet:=CharSet.Auto, SetLastError:=True)> _
-    Public Shared Function SetParent(ByVal hWndChild As System.IntPtr, ByVal nWndPArent As System.IntPtr) As Integer
-    End Function
-
     Private Sub frmMultipleMW_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' The combos must be filled before the saved names are assigned below, or no item can
         ' match.
