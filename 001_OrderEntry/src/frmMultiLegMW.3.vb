@@ -450,7 +450,7 @@ Partial Public Class frmMultiLegMW
                 SetMaxBlackRowImageIndex()
             End If
             ' A watch in a Multiple Market Watch pane is activated as a click activates it (Mono's Show activates
-            ' no form that a pane holds, and the inactive grid draws no rows).
+            ' no form that a pane holds): it becomes the active watch, its first row selected and its feed kept.
             If SetMultiFrmOnwer IsNot Nothing AndAlso Not ctlMarketWatchControl.IsActive Then OnActivated(EventArgs.Empty)
         Catch ex As Exception
             Logger.WriteLog("Error in LoadMultilegMW." + ex.Message)
