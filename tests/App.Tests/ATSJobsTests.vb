@@ -12,11 +12,7 @@ Public Class ATSJobsTests
         modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
         modMDI.gfrmMDIMain = New frmMDI
         Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        StartTests.RunAnsweringDialog(Function()
-                                          lfrmMain.StartSession()
-                                          lfrmMain.Show()
-                                          Return True
-                                      End Function, lstrMessage)
+        StartTests.StartMainWindow(lfrmMain, lstrMessage)
         Return lfrmMain
     End Function
 

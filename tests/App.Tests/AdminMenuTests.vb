@@ -15,11 +15,7 @@ Public Class AdminMenuTests
         modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
         modMDI.gfrmMDIMain = New frmMDI
         Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        StartTests.RunAnsweringDialog(Function()
-                                          lfrmMain.StartSession()
-                                          lfrmMain.Show()
-                                          Return True
-                                      End Function, lstrMessage)
+        StartTests.StartMainWindow(lfrmMain, lstrMessage)
         Return lfrmMain
     End Function
 

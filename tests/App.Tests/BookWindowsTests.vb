@@ -15,33 +15,24 @@ Public Class BookWindowsTests
     ''' </summary>
     <Fact>
     Public Sub OrderBookListsThePendingOrdersAndHidesOnClose()
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        Try
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.StartSession()
-                                              lfrmMain.Show()
-                                              Return True
-                                          End Function, lstrMessage)
-            Assert.Equal("0", PlaceOrder("22", "2", "7", "1790").getField(0, 0))
-            Assert.Equal("0", PlaceOrder("22", "1", "5", "1600").getField(0, 0))
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyOrderBook").PerformClick()
-                                              Return True
-                                          End Function, lstrMessage)
-            Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListOrders", "|OPEN|")
-            Assert.Contains(lobjRows, Function(r) r.Contains("|ACC|") AndAlso r.Contains("|1600"))
-            Assert.DoesNotContain(lobjRows, Function(r) r.Contains("|TRADED|"))
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lstrMessage As String = Nothing
+                Assert.Equal("0", PlaceOrder("22", "2", "7", "1790").getField(0, 0))
+                Assert.Equal("0", PlaceOrder("22", "1", "5", "1600").getField(0, 0))
+                StartTests.RunAnsweringDialog(Function()
+                                                  lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyOrderBook").PerformClick()
+                                                  Return True
+                                              End Function, lstrMessage)
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListOrders", "|OPEN|")
+                Assert.Contains(lobjRows, Function(r) r.Contains("|ACC|") AndAlso r.Contains("|1600"))
+                Assert.DoesNotContain(lobjRows, Function(r) r.Contains("|TRADED|"))
 
-            Dim lfrmBook As frmListOrders = Application.OpenForms.OfType(Of frmListOrders)().First()
-            lfrmBook.Close()
-            StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000)
-            Assert.False(lfrmBook.Visible)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+                Dim lfrmBook As frmListOrders = Application.OpenForms.OfType(Of frmListOrders)().First()
+                lfrmBook.Close()
+                StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000)
+                Assert.False(lfrmBook.Visible)
+            End Sub)
     End Sub
 
 End Class

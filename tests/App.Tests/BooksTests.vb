@@ -37,33 +37,24 @@ Public Class BooksTests
     ''' </summary>
     <Fact>
     Public Sub TradeBookAndNetPositionListTheTradeOfACrossingOrder()
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        Try
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.StartSession()
-                                              lfrmMain.Show()
-                                              Return True
-                                          End Function, lstrMessage)
-            Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
-            Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "11536", "2", "3", "3300", Nothing, Nothing}, False, Nothing, False, ""))
-            Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lstrMessage As String = Nothing
+                Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+                Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "11536", "2", "3", "3300", Nothing, Nothing}, False, Nothing, False, ""))
+                Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
 
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyTradeBook").PerformClick()
-                                              Return True
-                                          End Function, lstrMessage)
-            Assert.Contains(ListedRows("frmListTrades"), Function(r) r.Contains("|TCS|") AndAlso r.Contains("|SELL|3|3389.5|"))
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyNetPosition").PerformClick()
-                                              Return True
-                                          End Function, lstrMessage)
-            Assert.Contains(ListedRows("frmListNetPosition"), Function(r) r.Contains("TCS") AndAlso r.Contains("|-3|"))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+                StartTests.RunAnsweringDialog(Function()
+                                                  lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyTradeBook").PerformClick()
+                                                  Return True
+                                              End Function, lstrMessage)
+                Assert.Contains(ListedRows("frmListTrades"), Function(r) r.Contains("|TCS|") AndAlso r.Contains("|SELL|3|3389.5|"))
+                StartTests.RunAnsweringDialog(Function()
+                                                  lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyNetPosition").PerformClick()
+                                                  Return True
+                                              End Function, lstrMessage)
+                Assert.Contains(ListedRows("frmListNetPosition"), Function(r) r.Contains("TCS") AndAlso r.Contains("|-3|"))
+            End Sub)
     End Sub
 
 End Class

@@ -39,34 +39,27 @@ Public Class ExchangeLimitTests
         Dim lstrFile As String = Path.Combine(Path.GetTempPath, "exchlimits.csv")
         File.WriteAllLines(lstrFile, {"TM Code,Limit", "TM9001,5", "TM9002,abc"})
         modMDI.gstrExchLimitMemType = "C"
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("admin", "admin123", lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
         Try
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.StartSession()
-                                              lfrmMain.Show()
-                                              Return True
-                                          End Function, lstrMessage)
-            Answering(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ExchangeLimit").PerformClick())
-            Dim lfrmLimit As frmCMExchangeLimit = Application.OpenForms.OfType(Of frmCMExchangeLimit).Single
-            Find(Of Label)(lfrmLimit, "lblFile").Text = lstrFile
-            Click(lfrmLimit, "btnUpload")
-            Click(lfrmLimit, "btnPreview")
-            Dim lctlPreview As ListView = Find(Of ListView)(lfrmLimit, "ctlPreview")
-            Assert.True(StartTests.WaitFor(Function() lctlPreview.Items.Count > 0 AndAlso lctlPreview.Columns.Count > 6, 5000))
-            Assert.Equal({"TM9001"}, lctlPreview.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
-            Assert.Equal("500000", lctlPreview.Items(0).SubItems(3).Text)
-            Assert.Contains("Select Trading Member", Answering(Sub() Click(lfrmLimit, "btnRelease")))
-            lctlPreview.Items(0).Checked = True
-            Assert.Contains("TM9001", Answering(Sub() Click(lfrmLimit, "btnRelease")))
-            Click(lfrmLimit, "btnViewCmLimit")
-            Dim lobjRow As ListViewItem = Find(Of ListView)(lfrmLimit, "CtlTrdMemLimits").Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "TM9001")
-            Assert.Equal("5.00", lobjRow.SubItems(4).Text)
+            StartTests.InMainWindow("admin", "admin123",
+                Sub(lfrmMain)
+                    Answering(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ExchangeLimit").PerformClick())
+                    Dim lfrmLimit As frmCMExchangeLimit = Application.OpenForms.OfType(Of frmCMExchangeLimit).Single
+                    Find(Of Label)(lfrmLimit, "lblFile").Text = lstrFile
+                    Click(lfrmLimit, "btnUpload")
+                    Click(lfrmLimit, "btnPreview")
+                    Dim lctlPreview As ListView = Find(Of ListView)(lfrmLimit, "ctlPreview")
+                    Assert.True(StartTests.WaitFor(Function() lctlPreview.Items.Count > 0 AndAlso lctlPreview.Columns.Count > 6, 5000))
+                    Assert.Equal({"TM9001"}, lctlPreview.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+                    Assert.Equal("500000", lctlPreview.Items(0).SubItems(3).Text)
+                    Assert.Contains("Select Trading Member", Answering(Sub() Click(lfrmLimit, "btnRelease")))
+                    lctlPreview.Items(0).Checked = True
+                    Assert.Contains("TM9001", Answering(Sub() Click(lfrmLimit, "btnRelease")))
+                    Click(lfrmLimit, "btnViewCmLimit")
+                    Dim lobjRow As ListViewItem = Find(Of ListView)(lfrmLimit, "CtlTrdMemLimits").Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "TM9001")
+                    Assert.Equal("5.00", lobjRow.SubItems(4).Text)
+                End Sub)
         Finally
             modMDI.gstrExchLimitMemType = ""
-            StartTests.CloseMainWindow(lfrmMain)
         End Try
     End Sub
 End Class

@@ -7,23 +7,12 @@ Public Class IndicesChartTests
     ''' <summary>Indices By Quarter from the menu charts an index (the first of the masters' when no indices board is open).</summary>
     <Fact>
     Public Sub IndicesByQuarterChartsAnIndex()
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        Try
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.StartSession()
-                                              lfrmMain.Show()
-                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "IndicesByQuarter").PerformClick()
-                                              Return True
-                                          End Function, lstrMessage)
-            Assert.NotNull(modMDI.gobjfrmIndicesChart)
-            Assert.NotNull(modMDI.gobjfrmIndicesChart.Indice)
-            Assert.Equal(modMDI.gobjfrmIndicesChart.Indice.Name, modMDI.gobjfrmIndicesChart.Text)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Assert.NotNull(modMDI.gobjfrmIndicesChart)
+                Assert.NotNull(modMDI.gobjfrmIndicesChart.Indice)
+                Assert.Equal(modMDI.gobjfrmIndicesChart.Indice.Name, modMDI.gobjfrmIndicesChart.Text)
+            End Sub, {"IndicesByQuarter"})
     End Sub
 
 End Class

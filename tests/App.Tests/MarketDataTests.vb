@@ -24,14 +24,7 @@ Public Class MarketDataTests
         modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
         modMDI.gfrmMDIMain = New frmMDI
         Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        StartTests.RunAnsweringDialog(Function()
-                                          lfrmMain.StartSession()
-                                          lfrmMain.Show()
-                                          For Each lstrItem As String In pstrItems
-                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lstrItem).PerformClick()
-                                          Next
-                                          Return True
-                                      End Function, pstrMessage)
+        StartTests.StartMainWindow(lfrmMain, pstrMessage, pstrItems)
         Return lfrmMain
     End Function
 

@@ -30,23 +30,12 @@ Public Class MarketEyeBoardTests
     ''' <summary>Top Gainers lists the contracts whose last price is above their close (ACC and RELIANCE in the stand-in's prices), not TCS, which fell.</summary>
     <Fact>
     Public Sub TopGainersListTheContractsAboveTheirClose()
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        Try
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.StartSession()
-                                              lfrmMain.Show()
-                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "TopGainers").PerformClick()
-                                              Return True
-                                          End Function, lstrMessage)
-            Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListTopGainers", "RELIANCE")
-            Assert.Contains(lobjRows, Function(r) r.Contains("|ACC|") OrElse r.StartsWith("ACC|"))
-            Assert.DoesNotContain(lobjRows, Function(r) r.Contains("TCS"))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListTopGainers", "RELIANCE")
+                Assert.Contains(lobjRows, Function(r) r.Contains("|ACC|") OrElse r.StartsWith("ACC|"))
+                Assert.DoesNotContain(lobjRows, Function(r) r.Contains("TCS"))
+            End Sub, {"TopGainers"})
     End Sub
 
 End Class

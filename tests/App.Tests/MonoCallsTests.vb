@@ -13,27 +13,16 @@ Public Class MonoCallsTests
     ''' mintWatch), as New Market Watch saves it.
     ''' </summary>
     Friend Shared Sub InMainWindow(ByVal pblnWithWatch As Boolean, ByVal pAction As System.Action(Of frmMDI))
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        If pblnWithWatch Then
-            Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
-                {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Type, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, Constants.MarketWatchFieldBean.f_FieldId & "0", Constants.MarketWatchBean.f_Field4, Nothing, Nothing},
-                {"Watch " & Guid.NewGuid.ToString("N").Substring(0, 6), "1", "1", "1", "1", "^^", Nothing, Nothing}))
-            Assert.True(lobjReply.getField(0, 0) = "0", lobjReply.getField(0, 1))
-            mintWatch = CInt(lobjReply.getField(1, 0))
-        End If
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        Try
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.StartSession()
-                                              lfrmMain.Show()
-                                              Return True
-                                          End Function, lstrMessage)
-            pAction(lfrmMain)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123", pAction, pBeforeWindow:=If(pblnWithWatch, New System.Action(AddressOf SaveWatch), Nothing))
+    End Sub
+
+    ''' <summary>Saves a one-column market watch on the server, its id in mintWatch.</summary>
+    Private Shared Sub SaveWatch()
+        Dim lobjReply As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.MarketwatchConstants.URL_ADD_ARBITRAGE_MARKET_WATCH,
+            {Constants.MarketWatchBean.f_Name, Constants.MarketWatchBean.f_NoOfLegs, Constants.MarketWatchBean.f_Type, Constants.MarketwatchConstants.PARAMNUMBEROFMARKETWATCHFIELDS, Constants.MarketWatchFieldBean.f_FieldId & "0", Constants.MarketWatchBean.f_Field4, Nothing, Nothing},
+            {"Watch " & Guid.NewGuid.ToString("N").Substring(0, 6), "1", "1", "1", "1", "^^", Nothing, Nothing}))
+        Assert.True(lobjReply.getField(0, 0) = "0", lobjReply.getField(0, 1))
+        mintWatch = CInt(lobjReply.getField(1, 0))
     End Sub
 
     ''' <summary>The first control of type T under pobjParent.</summary>

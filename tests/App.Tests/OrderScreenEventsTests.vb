@@ -4,24 +4,6 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class OrderScreenEventsTests
 
-    ''' <summary>Logs trader1 in, starts the main window and runs pAction on it, closing it after.</summary>
-    Private Shared Sub WithMainWindow(ByVal pAction As Action(Of frmMDI))
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        Try
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.StartSession()
-                                              lfrmMain.Show()
-                                              Return True
-                                          End Function, lstrMessage)
-            pAction(lfrmMain)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
-    End Sub
-
     Private Shared Function FindControl(Of T As Control)(ByVal pobjParent As Control) As T
         For Each lobjControl As Control In pobjParent.Controls
             If TypeOf lobjControl Is T Then Return CType(lobjControl, T)
@@ -38,16 +20,16 @@ Public Class OrderScreenEventsTests
     ''' </summary>
     <Fact>
     Public Sub CashRowExchangeChangeSetsTheRowUpForTheExchange()
-        WithMainWindow(Sub(lfrmMain)
-                           modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_EQUITY_VALUE) : modMDI.glngCMToken = 1 : modMDI.gstrCMExchange = Constants.General.EX_NSE
-                           lfrmMain.CMBuyOrder(Nothing)
-                           Dim lctlRow As OrderEntry.BuySellCashControl = FindControl(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
-                           Assert.DoesNotContain(Constants.General.ORDER_TYPE_OCO, lctlRow.cboBookType.Items.Cast(Of Object).Select(Function(o) CStr(o)))
-                           lctlRow.cboExchange.Text = Constants.General.EX_ZALVITRO
-                           Assert.Contains(Constants.General.ORDER_TYPE_OCO, lctlRow.cboBookType.Items.Cast(Of Object).Select(Function(o) CStr(o)))
-                           Assert.True(lctlRow.txtSymbol.Visible)
-                           Assert.False(lctlRow.txtSymbolNse.Visible)
-                       End Sub)
+        StartTests.InMainWindow("trader1", "trade123", Sub(lfrmMain)
+                                                           modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_EQUITY_VALUE) : modMDI.glngCMToken = 1 : modMDI.gstrCMExchange = Constants.General.EX_NSE
+                                                           lfrmMain.CMBuyOrder(Nothing)
+                                                           Dim lctlRow As OrderEntry.BuySellCashControl = FindControl(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
+                                                           Assert.DoesNotContain(Constants.General.ORDER_TYPE_OCO, lctlRow.cboBookType.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                                                           lctlRow.cboExchange.Text = Constants.General.EX_ZALVITRO
+                                                           Assert.Contains(Constants.General.ORDER_TYPE_OCO, lctlRow.cboBookType.Items.Cast(Of Object).Select(Function(o) CStr(o)))
+                                                           Assert.True(lctlRow.txtSymbol.Visible)
+                                                           Assert.False(lctlRow.txtSymbolNse.Visible)
+                                                       End Sub)
     End Sub
 
     ''' <summary>
@@ -56,15 +38,15 @@ Public Class OrderScreenEventsTests
     ''' </summary>
     <Fact>
     Public Sub FuturesRowGoodTillDateShowsTheDate()
-        WithMainWindow(Sub(lfrmMain)
-                           modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_DERIVATIVE_VALUE) : modMDI.glngFNOToken = 4 : modMDI.gstrFNOExchange = Constants.General.EX_NSE
-                           lfrmMain.FNOBuyOrder(Nothing)
-                           Dim lctlRow As OrderEntry.BuySellFuturesControl = FindControl(Of OrderEntry.BuySellFuturesControl)(modMDI.gfrmFloatingOrder)
-                           lctlRow.cboExchange.Text = Constants.General.EX_MCX
-                           lctlRow.cboGoodTillCancel.Text = Constants.General.GOOD_TILL_DATE
-                           Assert.True(lctlRow.dtpGoodTillDate.Visible)
-                           Assert.False(lctlRow.txtGTD.Visible)
-                       End Sub)
+        StartTests.InMainWindow("trader1", "trade123", Sub(lfrmMain)
+                                                           modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_DERIVATIVE_VALUE) : modMDI.glngFNOToken = 4 : modMDI.gstrFNOExchange = Constants.General.EX_NSE
+                                                           lfrmMain.FNOBuyOrder(Nothing)
+                                                           Dim lctlRow As OrderEntry.BuySellFuturesControl = FindControl(Of OrderEntry.BuySellFuturesControl)(modMDI.gfrmFloatingOrder)
+                                                           lctlRow.cboExchange.Text = Constants.General.EX_MCX
+                                                           lctlRow.cboGoodTillCancel.Text = Constants.General.GOOD_TILL_DATE
+                                                           Assert.True(lctlRow.dtpGoodTillDate.Visible)
+                                                           Assert.False(lctlRow.txtGTD.Visible)
+                                                       End Sub)
     End Sub
 
     ''' <summary>
@@ -73,18 +55,18 @@ Public Class OrderScreenEventsTests
     ''' </summary>
     <Fact>
     Public Sub TradeBookActivatedSelectsItsFirstRow()
-        WithMainWindow(Sub(lfrmMain)
-                           Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
-                           modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "11536", "2", "2", "3300", Nothing, Nothing}, False, Nothing, False, "")
-                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyTradeBook").PerformClick()
-                           BooksTests.ListedRows("frmListTrades")
-                           Dim lfrmBook As frmListTrades = Application.OpenForms.OfType(Of frmListTrades)().First()
-                           modMDI.gstrActivePopupWin = ""
-                           ' Coming back to the book, as a window manager reports it (Xvfb has none to).
-                           GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lfrmBook, {EventArgs.Empty})
-                           Assert.Equal("frmListTrades", modMDI.gstrActivePopupWin)
-                           Assert.Equal(1, lfrmBook.ctlInheritedList.SelectedItems.Count)
-                       End Sub)
+        StartTests.InMainWindow("trader1", "trade123", Sub(lfrmMain)
+                                                           Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+                                                           modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "11536", "2", "2", "3300", Nothing, Nothing}, False, Nothing, False, "")
+                                                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyTradeBook").PerformClick()
+                                                           BooksTests.ListedRows("frmListTrades")
+                                                           Dim lfrmBook As frmListTrades = Application.OpenForms.OfType(Of frmListTrades)().First()
+                                                           modMDI.gstrActivePopupWin = ""
+                                                           ' Coming back to the book, as a window manager reports it (Xvfb has none to).
+                                                           GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lfrmBook, {EventArgs.Empty})
+                                                           Assert.Equal("frmListTrades", modMDI.gstrActivePopupWin)
+                                                           Assert.Equal(1, lfrmBook.ctlInheritedList.SelectedItems.Count)
+                                                       End Sub)
     End Sub
 
     ''' <summary>
@@ -93,17 +75,17 @@ Public Class OrderScreenEventsTests
     ''' </summary>
     <Fact>
     Public Sub OrderSlicingFieldsFollowSliceTypeAndOrderType()
-        WithMainWindow(Sub(lfrmMain)
-                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "AutoOrderSlicing").PerformClick()
-                           Dim lfrmSlicing As frmOrderSlicing = Application.OpenForms.OfType(Of frmOrderSlicing)().First()
-                           Assert.True(lfrmSlicing.txtRounds.Enabled)
-                           Assert.False(lfrmSlicing.dtpEndTime.Enabled)
-                           lfrmSlicing.cboSliceType.Text = "Limited Time"
-                           Assert.False(lfrmSlicing.txtRounds.Enabled)
-                           Assert.True(lfrmSlicing.dtpEndTime.Enabled)
-                           lfrmSlicing.cboOrderType.Text = "Stop Loss"
-                           Assert.True(lfrmSlicing.txtTriggerPrice.Enabled)
-                       End Sub)
+        StartTests.InMainWindow("trader1", "trade123", Sub(lfrmMain)
+                                                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "AutoOrderSlicing").PerformClick()
+                                                           Dim lfrmSlicing As frmOrderSlicing = Application.OpenForms.OfType(Of frmOrderSlicing)().First()
+                                                           Assert.True(lfrmSlicing.txtRounds.Enabled)
+                                                           Assert.False(lfrmSlicing.dtpEndTime.Enabled)
+                                                           lfrmSlicing.cboSliceType.Text = "Limited Time"
+                                                           Assert.False(lfrmSlicing.txtRounds.Enabled)
+                                                           Assert.True(lfrmSlicing.dtpEndTime.Enabled)
+                                                           lfrmSlicing.cboOrderType.Text = "Stop Loss"
+                                                           Assert.True(lfrmSlicing.txtTriggerPrice.Enabled)
+                                                       End Sub)
     End Sub
 
     ''' <summary>
@@ -112,19 +94,19 @@ Public Class OrderScreenEventsTests
     ''' </summary>
     <Fact>
     Public Sub QuoteEntrySellPriceFollowsBuyPriceAndProClientLocksTheAccount()
-        WithMainWindow(Sub(lfrmMain)
-                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ManualQuoteEntry").PerformClick()
-                           Dim lfrmQuote As frmQuoteOrderEntry = Application.OpenForms.OfType(Of frmQuoteOrderEntry)().First()
-                           lfrmQuote.txtBuyPrice.Text = "100.05"
-                           lfrmQuote.txtSellPriceDiff.Text = "2.5"
-                           Assert.Equal(102.55D, CDec(lfrmQuote.txtSellPrice.Text))
-                           Dim lstrAccount As String = lfrmQuote.ctlUserControl.SubUserBackOfficeId
-                           lfrmQuote.chkProClient.Checked = True
-                           Assert.Equal(modMDI.BROKER_ID, lfrmQuote.ctlUserControl.SubUserBackOfficeId)
-                           Assert.False(lfrmQuote.ctlUserControl.Enabled)
-                           lfrmQuote.chkProClient.Checked = False
-                           Assert.Equal(lstrAccount, lfrmQuote.ctlUserControl.SubUserBackOfficeId)
-                       End Sub)
+        StartTests.InMainWindow("trader1", "trade123", Sub(lfrmMain)
+                                                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ManualQuoteEntry").PerformClick()
+                                                           Dim lfrmQuote As frmQuoteOrderEntry = Application.OpenForms.OfType(Of frmQuoteOrderEntry)().First()
+                                                           lfrmQuote.txtBuyPrice.Text = "100.05"
+                                                           lfrmQuote.txtSellPriceDiff.Text = "2.5"
+                                                           Assert.Equal(102.55D, CDec(lfrmQuote.txtSellPrice.Text))
+                                                           Dim lstrAccount As String = lfrmQuote.ctlUserControl.SubUserBackOfficeId
+                                                           lfrmQuote.chkProClient.Checked = True
+                                                           Assert.Equal(modMDI.BROKER_ID, lfrmQuote.ctlUserControl.SubUserBackOfficeId)
+                                                           Assert.False(lfrmQuote.ctlUserControl.Enabled)
+                                                           lfrmQuote.chkProClient.Checked = False
+                                                           Assert.Equal(lstrAccount, lfrmQuote.ctlUserControl.SubUserBackOfficeId)
+                                                       End Sub)
     End Sub
 
 End Class

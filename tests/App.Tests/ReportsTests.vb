@@ -4,24 +4,6 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class ReportsTests
 
-    ''' <summary>Logs in, starts the main window's session and runs pBody with it; the window is closed after.</summary>
-    Private Shared Sub WithMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pBody As System.Action(Of frmMDI))
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        Try
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.StartSession()
-                                              lfrmMain.Show()
-                                              Return True
-                                          End Function, lstrMessage)
-            pBody(lfrmMain)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
-    End Sub
-
     ''' <summary>Clicks the menu item (answering the message boxes it raises) and returns the open form of the type.</summary>
     Friend Shared Function OpenFromMenu(Of T As Form)(ByVal pfrmMain As frmMDI, ByVal pstrItem As String) As T
         Dim lstrMessage As String = Nothing
@@ -75,7 +57,7 @@ Public Class ReportsTests
     <Fact>
     Public Sub OrderTradeSummaryListsExecutedAndPendingQuantities()
         WithinSeconds(60, Sub()
-                              WithMainWindow("trader1", "trade123",
+                              StartTests.InMainWindow("trader1", "trade123",
                                   Sub(lfrmMain)
                                       PlaceOrder("2", "11536", "2", "4", "3300")
                                       PlaceOrder("2", "11536", "1", "6", "3000")
@@ -95,7 +77,7 @@ Public Class ReportsTests
     ''' </summary>
     <Fact>
     Public Sub TradeNetPositionListsTheTradedPosition()
-        WithMainWindow("trader2", "trade456",
+        StartTests.InMainWindow("trader2", "trade456",
             Sub(lfrmMain)
                 Dim lfrmPosition As frmListNetPosition_TradeWise = OpenFromMenu(Of frmListNetPosition_TradeWise)(lfrmMain, "MyTradeNetPosition")
                 ' The row's fields: exchange (2), market (3), symbol (4), token (5), ..., bought quantity (11), average (12), value (13).
@@ -120,7 +102,7 @@ Public Class ReportsTests
     ''' <summary>Activity Log, opened from the menu, lists the user's order events: the entry and the trade of a crossing order.</summary>
     <Fact>
     Public Sub ActivityLogListsTheOrderEvents()
-        WithMainWindow("trader2", "trade456",
+        StartTests.InMainWindow("trader2", "trade456",
             Sub(lfrmMain)
                 Dim lstrOrderNo As String = PlaceOrder("2", "22", "2", "9", "1790")
                 OpenFromMenu(Of frmListActivityLog)(lfrmMain, "ActivityLog")
@@ -133,7 +115,7 @@ Public Class ReportsTests
     ''' <summary>MTM User: a user whose M2M loss has reached the limit of the Mark To Market record the admin gave is listed as blocked.</summary>
     <Fact>
     Public Sub MtmUserListsTheUserBlockedForTheLoss()
-        WithMainWindow("trader2", "trade456",
+        StartTests.InMainWindow("trader2", "trade456",
             Sub(lfrmMain)
                 ' As the Mark To Market editor sends a record of trader2; a buy at the ask and a sell at the bid lose the spread.
                 Assert.StartsWith("0|", modMDI.GetDataFromServer("AddMarkToMarket", {"LoginId", "BackofficeId", "ProfileId", "MTMLimit", Nothing, Nothing}, {"trader2", "CL0002", "", "25", Nothing, Nothing}, False, Nothing, False, ""))
@@ -157,7 +139,7 @@ Public Class ReportsTests
         ' As the transfer screen sends it: trader1's (CL0001) bought ACC to CL0002 at 1801.
         Assert.StartsWith("0|", modMDI.GetDataFromServer("TransferInstitutionalPosition", {"TROldUSBackOfficeId", "TRUSBackOfficeId", "TRBuySellIndicator", "TRExchange", "TRMarket", "TRSymbol", "TRSeries", "TRVolume", "TRPrice", Nothing, Nothing},
                                                          {"CL0001", "CL0002", "1", "2", "1", "ACC", "EQ", "2", "1801", Nothing, Nothing}, False, Nothing, False, ""))
-        WithMainWindow("admin", "admin123",
+        StartTests.InMainWindow("admin", "admin123",
             Sub(lfrmMain)
                 Dim lfrmTrades As frmInstitutionalClients = OpenFromMenu(Of frmInstitutionalClients)(lfrmMain, "CheckedforClicked")
                 lfrmTrades.cmdFind.PerformClick()
@@ -178,7 +160,7 @@ Public Class ReportsTests
     ''' </summary>
     <Fact>
     Public Sub NewUserDepositIsListedAndItsAccountsOfferedForTransfer()
-        WithMainWindow("admin", "admin123",
+        StartTests.InMainWindow("admin", "admin123",
             Sub(lfrmMain)
                 ' The user's deposit as the deposit screen saves it, then the new screen's: two exchange accounts (NSE, ZALVITRO).
                 Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, {"UDDepositLevel0", "UDDeposit0", "ROWCOUNT", "USLoginId", "USBackOfficeId", Nothing, Nothing},
@@ -191,7 +173,7 @@ Public Class ReportsTests
                 ' Login id, back office id, level, the first row's amount, two accounts
                 Assert.Contains(BooksTests.ListedRows("frmNewListUserDeposit", "EMP001"), Function(r) r.Contains("|emp1|EMP001|21|400000.00|2|admin"))
             End Sub)
-        WithMainWindow("emp1", "emp123",
+        StartTests.InMainWindow("emp1", "emp123",
             Sub(lfrmMain)
                 Dim lfrmTransfer As frmTransferDeposit = OpenFromMenu(Of frmTransferDeposit)(lfrmMain, "TransferFunds")
                 Assert.Equal(1, lfrmTransfer.cboTransferTo.Items.Count)
@@ -204,7 +186,7 @@ Public Class ReportsTests
     ''' </summary>
     <Fact>
     Public Sub UserStockListsTheDeliveryHoldingAndSquaresItOffInTheFloatingOrder()
-        WithMainWindow("trader1", "trade123",
+        StartTests.InMainWindow("trader1", "trade123",
             Sub(lfrmMain)
                 ' The RELIANCE delivery quantity that trader1's earlier orders left (Net Available, the fourth column).
                 Dim lintBefore As Integer = modMDI.GetDataFromServer(Constants.UserConstants.URL_LIST_USER_STOCKS, {Nothing, Nothing}, {Nothing, Nothing}, False, Nothing, False, "").Split("~"c).
@@ -226,7 +208,7 @@ Public Class ReportsTests
     ''' <summary>A buy the order entry sends as delivery (CNC, OEField3 Y) is a holding User Stock lists without a conversion.</summary>
     <Fact>
     Public Sub UserStockListsTheDeliveryBuyOfTheOrderEntry()
-        WithMainWindow("trader2", "trade456",
+        StartTests.InMainWindow("trader2", "trade456",
             Sub(lfrmMain)
                 Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Constants.OrderBean.f_Field3, Nothing, Nothing}
                 Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"1", "532540", "1", "3", "3400", "Y", Nothing, Nothing}, False, Nothing, False, ""))
@@ -249,7 +231,7 @@ Public Class ReportsTests
     ''' <summary>Each web report screen opened from the menu shows the address it builds from the user's login.</summary>
     <Fact>
     Public Sub WebReportScreensShowTheAddressTheyBuild()
-        WithMainWindow("trader1", "trade123",
+        StartTests.InMainWindow("trader1", "trade123",
             Sub(lfrmMain)
                 Dim lstrKey As String = modMDI.gobjUtilityLoginDetails.LoginKeyValue
                 For Each lobjItem As KeyValuePair(Of String, String) In {
@@ -286,7 +268,7 @@ Public Class ReportsTests
     Public Sub SpanMarginListsTheContractMargins()
         ' The program's start hands the connection to the shared server path the configuration screens use.
         modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
-        WithMainWindow("trader1", "trade123",
+        StartTests.InMainWindow("trader1", "trade123",
             Sub(lfrmMain)
                 Dim lfrmMargins As frmListContractMargin = OpenFromMenu(Of frmListContractMargin)(lfrmMain, "SpanMargin")
                 ButtonOf(lfrmMargins, "&Find").PerformClick()
@@ -305,7 +287,7 @@ Public Class ReportsTests
             {"Id", "9"}, {"TradeNo", "5000099"}, {"OrderNo", "1000099"}, {"ExchangeId", "2"}, {"MarketId", "2"}, {"Token", "35001"}, {"Symbol", "NIFTY"}, {"Series", ""},
             {"InstrumentName", "FUTIDX"}, {"ExpiryDate", "1356912000"}, {"StrikePrice", "0"}, {"OptionType", ""}, {"BuySell", "BUY"}, {"Quantity", "1"}, {"Price", "19873.00"},
             {"Value", "19873.00"}, {"UserId", "3"}, {"LoginId", "trader2"}, {"BackOfficeId", "CL0002"}, {"TradeTime", "14-Dec-2026 10:00:00"}, {"TradeToDelivery", "N"}})
-        WithMainWindow("trader2", "trade456",
+        StartTests.InMainWindow("trader2", "trade456",
             Sub(lfrmMain)
                 PlaceOrder("2", "35002", "1", "1", "120")
                 Dim lfrmBook As frmListTrades = OpenFromMenu(Of frmListTrades)(lfrmMain, "MyTradeBook")

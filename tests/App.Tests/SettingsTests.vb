@@ -65,25 +65,14 @@ Public Class SettingsTests
     Public Sub NewAlertOpensTheAlertScreenInAddMode()
         Dim lstrTemplate As String = Path.Combine(Application.StartupPath, "UserAlerts.db")
         If Not File.Exists(lstrTemplate) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UserAlerts.db"), lstrTemplate)
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        Try
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmMain.StartSession()
-                                              lfrmMain.Show()
-                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "NewAlert").PerformClick()
-                                              Return True
-                                          End Function, lstrMessage)
-            Assert.NotNull(modMDI.gobjUserAlertConnection)
-            Dim lfrmAlert As frmUserAlerts = Application.OpenForms.OfType(Of frmUserAlerts).Single()
-            Assert.True(lfrmAlert.Visible)
-            Assert.Equal(CStr(Constants.General.ADD_MODE), lfrmAlert.UserAlertId)
-            lfrmAlert.Close()
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Assert.NotNull(modMDI.gobjUserAlertConnection)
+                Dim lfrmAlert As frmUserAlerts = Application.OpenForms.OfType(Of frmUserAlerts).Single()
+                Assert.True(lfrmAlert.Visible)
+                Assert.Equal(CStr(Constants.General.ADD_MODE), lfrmAlert.UserAlertId)
+                lfrmAlert.Close()
+            End Sub, {"NewAlert"})
     End Sub
 
     ''' <summary>Request/response log: the servlet list holds every servlet asked, the latest too.</summary>

@@ -153,6 +153,36 @@ Public Class StartTests
         End Using
     End Function
 
+    ''' <summary>Starts the main window's session and shows it as the start does, then clicks the named menu items in turn, answering the message boxes (their texts in pstrMessage).</summary>
+    Friend Shared Sub StartMainWindow(ByVal pfrmMain As frmMDI, ByRef pstrMessage As String, ByVal ParamArray pstrMenuItems() As String)
+        RunAnsweringDialog(Function()
+                               pfrmMain.StartSession()
+                               pfrmMain.Show()
+                               For Each lstrItem As String In pstrMenuItems
+                                   pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, lstrItem).PerformClick()
+                               Next
+                               Return True
+                           End Function, pstrMessage)
+    End Sub
+
+    ''' <summary>
+    ''' Logs in, runs pBeforeWindow (if any), opens the main window as the start does (clicking pstrMenuItems after),
+    ''' runs pBody with it and closes it after.
+    ''' </summary>
+    Friend Shared Sub InMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pBody As System.Action(Of frmMDI), Optional ByVal pstrMenuItems As String() = Nothing, Optional ByVal pBeforeWindow As System.Action = Nothing)
+        Dim lstrMessage As String = Nothing
+        Assert.True(LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
+        If pBeforeWindow IsNot Nothing Then pBeforeWindow()
+        modMDI.gfrmMDIMain = New frmMDI
+        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        Try
+            StartMainWindow(lfrmMain, lstrMessage, If(pstrMenuItems, New String() {}))
+            pBody(lfrmMain)
+        Finally
+            CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub LoginOpensTheMainWindowWithItsMenuAndTheBroadcast()
         Dim lstrMessage As String = Nothing
@@ -167,11 +197,7 @@ Public Class StartTests
         modMDI.gfrmMDIMain = New frmMDI
         Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
         Try
-            RunAnsweringDialog(Function()
-                                   lfrmMain.StartSession()
-                                   lfrmMain.Show()
-                                   Return True
-                               End Function, lstrMessage)
+            StartMainWindow(lfrmMain, lstrMessage)
             Assert.True(lfrmMain.IsMdiContainer)
             Assert.Same(lfrmMain.mnuMain, lfrmMain.Menu)
             Assert.NotNull(lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyOrderBook"))
@@ -196,27 +222,18 @@ Public Class StartTests
 
     <Fact>
     Public Sub MenuItemOpensItsScreenAsAnMdiChild()
-        Dim lstrMessage As String = Nothing
-        Assert.True(LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        Try
-            RunAnsweringDialog(Function()
-                                   lfrmMain.StartSession()
-                                   lfrmMain.Show()
-                                   Return True
-                               End Function, lstrMessage)
-            RunAnsweringDialog(Function()
-                                   lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ActivityLog").PerformClick()
-                                   Return WaitFor(Function() lfrmMain.MdiChildren.Length > 0, 2000)
-                               End Function, lstrMessage)
-            Dim lfrmChild As Form = Array.Find(lfrmMain.MdiChildren, Function(f) TypeOf f Is frmListActivityLog)
-            Assert.NotNull(lfrmChild)
-            Assert.Same(lfrmMain, lfrmChild.MdiParent)
-            Assert.True(lfrmChild.Visible)
-        Finally
-            CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lstrMessage As String = Nothing
+                RunAnsweringDialog(Function()
+                                       lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ActivityLog").PerformClick()
+                                       Return WaitFor(Function() lfrmMain.MdiChildren.Length > 0, 2000)
+                                   End Function, lstrMessage)
+                Dim lfrmChild As Form = Array.Find(lfrmMain.MdiChildren, Function(f) TypeOf f Is frmListActivityLog)
+                Assert.NotNull(lfrmChild)
+                Assert.Same(lfrmMain, lfrmChild.MdiParent)
+                Assert.True(lfrmChild.Visible)
+            End Sub)
     End Sub
 
 End Class
