@@ -6,18 +6,15 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class AdminMenuTests
 
-    ''' <summary>Logs in (as the admin unless named) and opens the main window.</summary>
-    Private Shared Function OpenMain(Optional ByVal pstrLoginId As String = "admin", Optional ByVal pstrPassword As String = "admin123") As frmMDI
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
-        ' The program's start hands its connection to the request object the search and configuration screens use.
-        DataForStocks.GetDataForStocks.HttpTimeOut = modMDI.gintHTTPTimeOut
-        modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        StartTests.StartMainWindow(lfrmMain, lstrMessage)
-        Return lfrmMain
-    End Function
+    ''' <summary>Logs the admin in and runs pBody in the main window, opened as the start opens it and closed after.</summary>
+    Private Shared Sub InMainWindow(ByVal pBody As System.Action(Of frmMDI))
+        StartTests.InMainWindow("admin", "admin123", pBody,
+            pBeforeWindow:=Sub()
+                               ' The program's start hands its connection to the request object the search and configuration screens use.
+                               DataForStocks.GetDataForStocks.HttpTimeOut = modMDI.gintHTTPTimeOut
+                               modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
+                           End Sub)
+    End Sub
 
     ''' <summary>Runs pAction while the message boxes it opens are answered, and returns their texts.</summary>
     Private Shared Function Answering(ByVal pAction As System.Action) As String
@@ -64,132 +61,118 @@ Public Class AdminMenuTests
     ''' <summary>Trading Rights asks for the user first, then stores the right it is given for that user.</summary>
     <Fact>
     Public Sub TradingRightsStoresARightForThePickedUser()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Answering(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "TradingRights").PerformClick())
-            PickUser("trader2")
-            Dim lfrmRights As frmTradingRights = Shown(Of frmTradingRights)()
-            Find(Of TextBox)(lfrmRights, "txtTRExchange").Text = "NSE"
-            Find(Of TextBox)(lfrmRights, "txtTRSymbol").Text = "INFY"
-            Find(Of TextBox)(lfrmRights, "txtTRBuyAllowed").Text = "Y"
-            Assert.DoesNotContain("Please select", Answering(Sub() lfrmRights.TradingRightsControl.GetAcceptButton.PerformClick()))
-            Assert.True(lfrmRights.IsDisposed)
-            Dim lobjRights As List(Of Dictionary(Of String, String)) = UserConfiguration.ConfigurationServer.ReadRows(Send("ListTradingRights", {"LoginId"}, {"trader2"}))
-            Assert.Contains(lobjRights, Function(r) r("TRSymbol") = "INFY" AndAlso r("BackofficeId") = "CL0002")
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Answering(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "TradingRights").PerformClick())
+                PickUser("trader2")
+                Dim lfrmRights As frmTradingRights = Shown(Of frmTradingRights)()
+                Find(Of TextBox)(lfrmRights, "txtTRExchange").Text = "NSE"
+                Find(Of TextBox)(lfrmRights, "txtTRSymbol").Text = "INFY"
+                Find(Of TextBox)(lfrmRights, "txtTRBuyAllowed").Text = "Y"
+                Assert.DoesNotContain("Please select", Answering(Sub() lfrmRights.TradingRightsControl.GetAcceptButton.PerformClick()))
+                Assert.True(lfrmRights.IsDisposed)
+                Dim lobjRights As List(Of Dictionary(Of String, String)) = UserConfiguration.ConfigurationServer.ReadRows(Send("ListTradingRights", {"LoginId"}, {"trader2"}))
+                Assert.Contains(lobjRights, Function(r) r("TRSymbol") = "INFY" AndAlso r("BackofficeId") = "CL0002")
+            End Sub)
     End Sub
 
     ''' <summary>Mark To Market lists the records of the user picked, not another user's.</summary>
     <Fact>
     Public Sub MarkToMarketListsThePickedUsersRecords()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Send("AddMarkToMarket", {"LoginId", "MTMExchange", "MTMLimit"}, {"trader1", "NSE", "11111"})
-            Send("AddMarkToMarket", {"LoginId", "BackofficeId", "MTMExchange", "MTMLimit"}, {"trader2", "CL0002", "NSE", "22222"})
-            Answering(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MarkToMarket").PerformClick())
-            PickUser("trader2")
-            Dim lobjRecords As List(Of Dictionary(Of String, String)) = Shown(Of frmListMTM)().ctlListMarkToMarket.Records
-            Assert.Contains(lobjRecords, Function(r) r("MTMLimit") = "22222")
-            Assert.All(lobjRecords, Sub(r) Assert.Equal("trader2", r("LoginId")))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Send("AddMarkToMarket", {"LoginId", "MTMExchange", "MTMLimit"}, {"trader1", "NSE", "11111"})
+                Send("AddMarkToMarket", {"LoginId", "BackofficeId", "MTMExchange", "MTMLimit"}, {"trader2", "CL0002", "NSE", "22222"})
+                Answering(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MarkToMarket").PerformClick())
+                PickUser("trader2")
+                Dim lobjRecords As List(Of Dictionary(Of String, String)) = Shown(Of frmListMTM)().ctlListMarkToMarket.Records
+                Assert.Contains(lobjRecords, Function(r) r("MTMLimit") = "22222")
+                Assert.All(lobjRecords, Sub(r) Assert.Equal("trader2", r("LoginId")))
+            End Sub)
     End Sub
 
     ''' <summary>Add Limits takes its user in its own boxes, filled from the user search its "..." opens; Cancel closes it.</summary>
     <Fact>
     Public Sub AddLimitsPicksItsUserAndCancelClosesIt()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Dim lfrmLimits As frmRightsLimits = Menu(Of frmRightsLimits)(lfrmMain, "AddLimits")
-            Dim lobjLimits As UserConfiguration.RightsLimits = lfrmLimits.RightsLimits
-            Dim ltxtLoginId As TextBox = Member(Of TextBox)(lobjLimits, "txtUSLOGINID")
-            Assert.True(ltxtLoginId.Enabled)
-            Member(Of Button)(lobjLimits, "btnFindUser").PerformClick()
-            PickUser("trader2")
-            Assert.Equal({"trader2", "CL0002"}, {ltxtLoginId.Text, Member(Of TextBox)(lobjLimits, "txtUSBackOfficeId").Text})
-            Member(Of Button)(lobjLimits, "cmdCancel").PerformClick()
-            Assert.True(lfrmLimits.IsDisposed)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmLimits As frmRightsLimits = Menu(Of frmRightsLimits)(lfrmMain, "AddLimits")
+                Dim lobjLimits As UserConfiguration.RightsLimits = lfrmLimits.RightsLimits
+                Dim ltxtLoginId As TextBox = Member(Of TextBox)(lobjLimits, "txtUSLOGINID")
+                Assert.True(ltxtLoginId.Enabled)
+                Member(Of Button)(lobjLimits, "btnFindUser").PerformClick()
+                PickUser("trader2")
+                Assert.Equal({"trader2", "CL0002"}, {ltxtLoginId.Text, Member(Of TextBox)(lobjLimits, "txtUSBackOfficeId").Text})
+                Member(Of Button)(lobjLimits, "cmdCancel").PerformClick()
+                Assert.True(lfrmLimits.IsDisposed)
+            End Sub)
     End Sub
 
     ''' <summary>IP Address lists a saved range (not a blank line) and Edit loads it into the maintain screen.</summary>
     <Fact>
     Public Sub IPAddressListsTheSavedRangeAndEditLoadsIt()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Assert.StartsWith("0|", Send(Constants.UserConstants.URL_ADD_I_P_ADDRESS, {"IPId", "IPBrId", "IPUsId", "IPAddressFrom", "IPAddressTo", "IPAllow"}, {"", "1", "3", "10.2.2.1", "10.2.2.9", "1"}))
-            Dim lfrmList As frmListIPAddress = Menu(Of frmListIPAddress)(lfrmMain, "IPAddress")
-            Dim lobjRange As ListViewItem = lfrmList.ctlInheritedList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(3).Text = "10.2.2.1")
-            lobjRange.Selected = True
-            lfrmList.cmdEdit.PerformClick()
-            Dim lfrmRange As frmMaintainIPAddress = Shown(Of frmMaintainIPAddress)()
-            Assert.Equal({"10", "2", "2", "9", "trader2"}, {lfrmRange.txtIP21.Text, lfrmRange.txtIP22.Text, lfrmRange.txtIP23.Text, lfrmRange.txtIP24.Text, lfrmRange.txtUser.Text})
-            lfrmRange.Close()
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Assert.StartsWith("0|", Send(Constants.UserConstants.URL_ADD_I_P_ADDRESS, {"IPId", "IPBrId", "IPUsId", "IPAddressFrom", "IPAddressTo", "IPAllow"}, {"", "1", "3", "10.2.2.1", "10.2.2.9", "1"}))
+                Dim lfrmList As frmListIPAddress = Menu(Of frmListIPAddress)(lfrmMain, "IPAddress")
+                Dim lobjRange As ListViewItem = lfrmList.ctlInheritedList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(3).Text = "10.2.2.1")
+                lobjRange.Selected = True
+                lfrmList.cmdEdit.PerformClick()
+                Dim lfrmRange As frmMaintainIPAddress = Shown(Of frmMaintainIPAddress)()
+                Assert.Equal({"10", "2", "2", "9", "trader2"}, {lfrmRange.txtIP21.Text, lfrmRange.txtIP22.Text, lfrmRange.txtIP23.Text, lfrmRange.txtIP24.Text, lfrmRange.txtUser.Text})
+                lfrmRange.Close()
+            End Sub)
     End Sub
 
     ''' <summary>NNF Location ID finds a user's location id and Edit loads it.</summary>
     <Fact>
     Public Sub NnfLocationIdEditLoadsTheSavedIdentifier()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Send(Constants.UserConstants.URL_ADD_EXCHANGEIDENTIFIER, {"UEUserId", "UEExchange", "UEMarket", "UESegment", "UENnfExchangeId", "UETraderId", "UEBrokerId"}, {"trader2", "2", "1", "0", "4000010010011002", "T22", "B22"})
-            Dim lfrmNnf As frmUserExchangeIdentifier = Menu(Of frmUserExchangeIdentifier)(lfrmMain, "UserExchangeIdentifier")
-            lfrmNnf.txtUserId.Text = "trader2"
-            lfrmNnf.btnFind.PerformClick()
-            Assert.Equal("trader2", lfrmNnf.ctlExchangeIdentifier.SelectedItems(0).SubItems(1).Text)
-            lfrmNnf.txtUserId.Text = ""
-            lfrmNnf.btnEdit.PerformClick()
-            Assert.Equal({"trader2", "B22", "T22"}, {lfrmNnf.txtUserId.Text, lfrmNnf.txtBrokerId.Text, lfrmNnf.txtTraderID.Text})
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Send(Constants.UserConstants.URL_ADD_EXCHANGEIDENTIFIER, {"UEUserId", "UEExchange", "UEMarket", "UESegment", "UENnfExchangeId", "UETraderId", "UEBrokerId"}, {"trader2", "2", "1", "0", "4000010010011002", "T22", "B22"})
+                Dim lfrmNnf As frmUserExchangeIdentifier = Menu(Of frmUserExchangeIdentifier)(lfrmMain, "UserExchangeIdentifier")
+                lfrmNnf.txtUserId.Text = "trader2"
+                lfrmNnf.btnFind.PerformClick()
+                Assert.Equal("trader2", lfrmNnf.ctlExchangeIdentifier.SelectedItems(0).SubItems(1).Text)
+                lfrmNnf.txtUserId.Text = ""
+                lfrmNnf.btnEdit.PerformClick()
+                Assert.Equal({"trader2", "B22", "T22"}, {lfrmNnf.txtUserId.Text, lfrmNnf.txtBrokerId.Text, lfrmNnf.txtTraderID.Text})
+            End Sub)
     End Sub
 
     ''' <summary>Admin Report shows its page; the exchange surveillance screen's Close closes it.</summary>
     <Fact>
     Public Sub AdminReportOpensItsPageAndSurveillanceCloses()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Dim lfrmReport As frmReportsAdmin = Menu(Of frmReportsAdmin)(lfrmMain, "AdminReport")
-            Assert.Contains("LoginKey=" & modMDI.gobjUtilityConnParameters.LoginKeyValue, lfrmReport.ctlWebBrowser.Controls(0).Text)
-            Dim lfrmSurveillance As frmExchangeAdminReportUSE = Menu(Of frmExchangeAdminReportUSE)(lfrmMain, "ZALVITROSurveillance")
-            lfrmSurveillance.btnClose.PerformClick()
-            Assert.True(lfrmSurveillance.IsDisposed)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmReport As frmReportsAdmin = Menu(Of frmReportsAdmin)(lfrmMain, "AdminReport")
+                Assert.Contains("LoginKey=" & modMDI.gobjUtilityConnParameters.LoginKeyValue, lfrmReport.ctlWebBrowser.Controls(0).Text)
+                Dim lfrmSurveillance As frmExchangeAdminReportUSE = Menu(Of frmExchangeAdminReportUSE)(lfrmMain, "ZALVITROSurveillance")
+                lfrmSurveillance.btnClose.PerformClick()
+                Assert.True(lfrmSurveillance.IsDisposed)
+            End Sub)
     End Sub
 
     ''' <summary>Status lists each exchange and market with its status; a click on the checked row's status opens the status picker in front of the list, and Update stores the status picked.</summary>
     <Fact>
     Public Sub StatusListsTheMarketsAndStoresAChange()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Dim lfrmStatus As frmStatus = Menu(Of frmStatus)(lfrmMain, "Status")
-            Dim lctlList As ListView = lfrmStatus.ctlInheritedList
-            Dim lRow As Func(Of ListViewItem) = Function() lctlList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "NSE" AndAlso i.SubItems(2).Text = "VELROREN")
-            Assert.Equal(Constants.General.STATUS_OPEN, lRow().SubItems(3).Text)
-            lRow().Checked = True
-            Dim lintX As Integer = lctlList.Columns(0).Width + lctlList.Columns(1).Width + lctlList.Columns(2).Width + lctlList.Columns(3).Width \ 2
-            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lctlList, {New MouseEventArgs(MouseButtons.Left, 1, lintX, lRow().Bounds.Top + lRow().Bounds.Height \ 2, 0)})
-            Dim lctlPicker As ListBox = Find(Of ListBox)(lfrmStatus, "lbxStatus")
-            Assert.True(lctlPicker.Visible)
-            Assert.Same(lctlPicker, lfrmStatus.GetChildAtPoint(lfrmStatus.PointToClient(lctlPicker.PointToScreen(New Point(5, 5)))))
-            lctlPicker.SelectedItem = Constants.General.STATUS_CLOSE
-            Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
-            Assert.Contains("Status set to CLOSE", Answering(Sub() lfrmStatus.btnEdit.PerformClick()))
-            Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmStatus As frmStatus = Menu(Of frmStatus)(lfrmMain, "Status")
+                Dim lctlList As ListView = lfrmStatus.ctlInheritedList
+                Dim lRow As Func(Of ListViewItem) = Function() lctlList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "NSE" AndAlso i.SubItems(2).Text = "VELROREN")
+                Assert.Equal(Constants.General.STATUS_OPEN, lRow().SubItems(3).Text)
+                lRow().Checked = True
+                Dim lintX As Integer = lctlList.Columns(0).Width + lctlList.Columns(1).Width + lctlList.Columns(2).Width + lctlList.Columns(3).Width \ 2
+                GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lctlList, {New MouseEventArgs(MouseButtons.Left, 1, lintX, lRow().Bounds.Top + lRow().Bounds.Height \ 2, 0)})
+                Dim lctlPicker As ListBox = Find(Of ListBox)(lfrmStatus, "lbxStatus")
+                Assert.True(lctlPicker.Visible)
+                Assert.Same(lctlPicker, lfrmStatus.GetChildAtPoint(lfrmStatus.PointToClient(lctlPicker.PointToScreen(New Point(5, 5)))))
+                lctlPicker.SelectedItem = Constants.General.STATUS_CLOSE
+                Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
+                Assert.Contains("Status set to CLOSE", Answering(Sub() lfrmStatus.btnEdit.PerformClick()))
+                Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
+            End Sub)
     End Sub
 
     ''' <summary>Limits Summary shows a client's traded and outstanding values.</summary>
@@ -200,111 +183,99 @@ Public Class AdminMenuTests
         Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price}
         Assert.StartsWith("0|", Send(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "11536", "1", "2", "3400"}))
         Assert.StartsWith("0|", Send(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "11536", "1", "1", "3000"}))
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Dim lfrmSummary As frmLimitsSummary = Menu(Of frmLimitsSummary)(lfrmMain, "LimitsSummary")
-            Find(Of TextBox)(lfrmSummary.ctlBackOfficeId, "txtBackOfficeId").Text = "EMP001"
-            Answering(Sub() lfrmSummary.btnRefresh.PerformClick())
-            Assert.True(CDec(lfrmSummary.lblBuyIntraDayTradesDisplay.Text) >= 2 * 3390.2D, lfrmSummary.lblBuyIntraDayTradesDisplay.Text)
-            Assert.True(CDec(lfrmSummary.lblOutstandingIntradayBuyDisplay.Text) >= 3000D, lfrmSummary.lblOutstandingIntradayBuyDisplay.Text)
-            Assert.Equal(CDec(lfrmSummary.lblBuyIntraDayTradesDisplay.Text) + CDec(lfrmSummary.lblSellIntraDayTradesDisplay.Text) + CDec(lfrmSummary.lblOutstandingIntradayBuyDisplay.Text) + CDec(lfrmSummary.lblOutstandingIntradaySellDisplay.Text),
-                         CDec(lfrmSummary.lblIntradayTurnOverTotalDisplay.Text))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmSummary As frmLimitsSummary = Menu(Of frmLimitsSummary)(lfrmMain, "LimitsSummary")
+                Find(Of TextBox)(lfrmSummary.ctlBackOfficeId, "txtBackOfficeId").Text = "EMP001"
+                Answering(Sub() lfrmSummary.btnRefresh.PerformClick())
+                Assert.True(CDec(lfrmSummary.lblBuyIntraDayTradesDisplay.Text) >= 2 * 3390.2D, lfrmSummary.lblBuyIntraDayTradesDisplay.Text)
+                Assert.True(CDec(lfrmSummary.lblOutstandingIntradayBuyDisplay.Text) >= 3000D, lfrmSummary.lblOutstandingIntradayBuyDisplay.Text)
+                Assert.Equal(CDec(lfrmSummary.lblBuyIntraDayTradesDisplay.Text) + CDec(lfrmSummary.lblSellIntraDayTradesDisplay.Text) + CDec(lfrmSummary.lblOutstandingIntradayBuyDisplay.Text) + CDec(lfrmSummary.lblOutstandingIntradaySellDisplay.Text),
+                             CDec(lfrmSummary.lblIntradayTurnOverTotalDisplay.Text))
+            End Sub)
     End Sub
 
     ''' <summary>Add DMAT Account Number refuses an empty number and lists one added for a user.</summary>
     <Fact>
     Public Sub DmatAccountNumberIsRefusedEmptyAndListedWhenAdded()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Dim lfrmDmat As frmAddDMatAccountNumber = Menu(Of frmAddDMatAccountNumber)(lfrmMain, "AddDMATAccountNumber")
-            Find(Of TextBox)(lfrmDmat.ctlBackOfficeIdControl, "txtBackOfficeId").Text = "CL0002"
-            lfrmDmat.btnADD.PerformClick()
-            Assert.Contains("Please enter the DMAT account number", Answering(Sub() lfrmDmat.btnAddAccountNo.PerformClick()))
-            lfrmDmat.txtAccountNumber.Text = "1208160000099999"
-            Assert.Contains("Successfully Added", Answering(Sub() lfrmDmat.btnAddAccountNo.PerformClick()))
-            Assert.Contains(lfrmDmat.lstListView.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "1208160000099999" AndAlso i.SubItems(2).Text = "CL0002")
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmDmat As frmAddDMatAccountNumber = Menu(Of frmAddDMatAccountNumber)(lfrmMain, "AddDMATAccountNumber")
+                Find(Of TextBox)(lfrmDmat.ctlBackOfficeIdControl, "txtBackOfficeId").Text = "CL0002"
+                lfrmDmat.btnADD.PerformClick()
+                Assert.Contains("Please enter the DMAT account number", Answering(Sub() lfrmDmat.btnAddAccountNo.PerformClick()))
+                lfrmDmat.txtAccountNumber.Text = "1208160000099999"
+                Assert.Contains("Successfully Added", Answering(Sub() lfrmDmat.btnAddAccountNo.PerformClick()))
+                Assert.Contains(lfrmDmat.lstListView.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "1208160000099999" AndAlso i.SubItems(2).Text = "CL0002")
+            End Sub)
     End Sub
 
     ''' <summary>Profiles: a profile loaded again takes a new description.</summary>
     <Fact>
     Public Sub ProfileLoadedAgainTakesANewDescription()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Dim lfrmProfile As frmProfile = Menu(Of frmProfile)(lfrmMain, "Profiles")
-            lfrmProfile.btnAddProfile.PerformClick()
-            lfrmProfile.txtPFName.Text = "Swing"
-            lfrmProfile.txtPFDescription.Text = "Swing traders"
-            Answering(Sub() lfrmProfile.btnSaveProfile.PerformClick())
-            lfrmProfile.btnCancelProfile.PerformClick()
-            lfrmProfile.txtProfileName.Text = "Swing"
-            lfrmProfile.btnFindProfiles.PerformClick()
-            lfrmProfile.lstProfiles.Items(0).Selected = True
-            lfrmProfile.btnGetProfileDetails.PerformClick()
-            Assert.True(lfrmProfile.txtPFName.Enabled AndAlso lfrmProfile.txtPFDescription.Enabled)
-            lfrmProfile.txtPFDescription.Text = "Swing, two days"
-            Assert.Contains("Profile Swing modified", Answering(Sub() lfrmProfile.btnSaveProfile.PerformClick()))
-            lfrmProfile.txtPFDescription.Text = ""
-            lfrmProfile.btnGetProfileDetails.PerformClick()
-            Assert.Equal("Swing, two days", lfrmProfile.txtPFDescription.Text)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmProfile As frmProfile = Menu(Of frmProfile)(lfrmMain, "Profiles")
+                lfrmProfile.btnAddProfile.PerformClick()
+                lfrmProfile.txtPFName.Text = "Swing"
+                lfrmProfile.txtPFDescription.Text = "Swing traders"
+                Answering(Sub() lfrmProfile.btnSaveProfile.PerformClick())
+                lfrmProfile.btnCancelProfile.PerformClick()
+                lfrmProfile.txtProfileName.Text = "Swing"
+                lfrmProfile.btnFindProfiles.PerformClick()
+                lfrmProfile.lstProfiles.Items(0).Selected = True
+                lfrmProfile.btnGetProfileDetails.PerformClick()
+                Assert.True(lfrmProfile.txtPFName.Enabled AndAlso lfrmProfile.txtPFDescription.Enabled)
+                lfrmProfile.txtPFDescription.Text = "Swing, two days"
+                Assert.Contains("Profile Swing modified", Answering(Sub() lfrmProfile.btnSaveProfile.PerformClick()))
+                lfrmProfile.txtPFDescription.Text = ""
+                lfrmProfile.btnGetProfileDetails.PerformClick()
+                Assert.Equal("Swing, two days", lfrmProfile.txtPFDescription.Text)
+            End Sub)
     End Sub
 
     ''' <summary>Download Reports > Branch adds a broker.</summary>
     <Fact>
     Public Sub BranchAddsABroker()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Dim lfrmBroker As frmBroker = Menu(Of frmBroker)(lfrmMain, "Branch")
-            lfrmBroker.txtBRNAME.Text = "North Branch"
-            lfrmBroker.txtBRBrokerId.Text = "BR7"
-            lfrmBroker.txtBRTraderId.Text = "TR7"
-            lfrmBroker.txtBRBranchId.Text = "007"
-            Assert.Contains("Successfully Added", Answering(Sub() lfrmBroker.btnSave.PerformClick()))
-            Assert.Contains("North Branch", Send(Constants.Brokers.SERVLET_NAME_LIST_BROKERS, {}, {}))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmBroker As frmBroker = Menu(Of frmBroker)(lfrmMain, "Branch")
+                lfrmBroker.txtBRNAME.Text = "North Branch"
+                lfrmBroker.txtBRBrokerId.Text = "BR7"
+                lfrmBroker.txtBRTraderId.Text = "TR7"
+                lfrmBroker.txtBRBranchId.Text = "007"
+                Assert.Contains("Successfully Added", Answering(Sub() lfrmBroker.btnSave.PerformClick()))
+                Assert.Contains("North Branch", Send(Constants.Brokers.SERVLET_NAME_LIST_BROKERS, {}, {}))
+            End Sub)
     End Sub
 
     ''' <summary>User Payout writes a payout file of its own; Payment Release offers the banks.</summary>
     <Fact>
     Public Sub UserPayoutWritesItsOwnFileAndPaymentReleaseOffersBanks()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Dim lfrmPayout As frmDownloadUserPayoutTransaction = Menu(Of frmDownloadUserPayoutTransaction)(lfrmMain, "DownloadUserPayoutTransaction")
-            Find(Of TextBox)(lfrmPayout.ctlBackOffice, "txtBackOfficeId").Text = "CL0001"
-            Answering(Sub() lfrmPayout.btnDownload.PerformClick())
-            Assert.NotEmpty(Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads"), "UserPayout_CL0001_*.txt"))
-            Dim lfrmRelease As frmDownloadPaymentRelease = Menu(Of frmDownloadPaymentRelease)(lfrmMain, "DownloadPaymentRelease")
-            Assert.Contains("ICICI BANK", lfrmRelease.cboBank.Items.Cast(Of Object).Select(Function(b) b.ToString))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmPayout As frmDownloadUserPayoutTransaction = Menu(Of frmDownloadUserPayoutTransaction)(lfrmMain, "DownloadUserPayoutTransaction")
+                Find(Of TextBox)(lfrmPayout.ctlBackOffice, "txtBackOfficeId").Text = "CL0001"
+                Answering(Sub() lfrmPayout.btnDownload.PerformClick())
+                Assert.NotEmpty(Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads"), "UserPayout_CL0001_*.txt"))
+                Dim lfrmRelease As frmDownloadPaymentRelease = Menu(Of frmDownloadPaymentRelease)(lfrmMain, "DownloadPaymentRelease")
+                Assert.Contains("ICICI BANK", lfrmRelease.cboBank.Items.Cast(Of Object).Select(Function(b) b.ToString))
+            End Sub)
     End Sub
 
     ''' <summary>Deposit Transactions writes a file of the users' deposits.</summary>
     <Fact>
     Public Sub DepositTransactionsWritesTheUsersDeposits()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Send(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, {"UDDepositLevel0", "UDDeposit0", "USLoginId", "USBackOfficeId"}, {"0", CStr(5000 * Constants.General.AMOUNT_FACTOR), "emp1", "EMP001"})
-            Dim lfrmDeposits As frmDownloadDepositTransaction = Menu(Of frmDownloadDepositTransaction)(lfrmMain, "DownloadDepositTransactions")
-            lfrmDeposits.dtpStartDateTime.Checked = False
-            lfrmDeposits.dtpEndDateTime.Checked = False
-            Assert.Contains("Download Complete", Answering(Sub() lfrmDeposits.btnDownload.PerformClick()))
-            Dim lstrFile As String = Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads"), "DepositTransactions_*.csv").Single
-            Assert.Contains("emp1,EMP001,5000.00,admin", File.ReadAllLines(lstrFile))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Send(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, {"UDDepositLevel0", "UDDeposit0", "USLoginId", "USBackOfficeId"}, {"0", CStr(5000 * Constants.General.AMOUNT_FACTOR), "emp1", "EMP001"})
+                Dim lfrmDeposits As frmDownloadDepositTransaction = Menu(Of frmDownloadDepositTransaction)(lfrmMain, "DownloadDepositTransactions")
+                lfrmDeposits.dtpStartDateTime.Checked = False
+                lfrmDeposits.dtpEndDateTime.Checked = False
+                Assert.Contains("Download Complete", Answering(Sub() lfrmDeposits.btnDownload.PerformClick()))
+                Dim lstrFile As String = Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads"), "DepositTransactions_*.csv").Single
+                Assert.Contains("emp1,EMP001,5000.00,admin", File.ReadAllLines(lstrFile))
+            End Sub)
     End Sub
 
     ''' <summary>DP Release writes the delivery sales of the users with an account at the participant picked.</summary>
@@ -314,46 +285,48 @@ Public Class AdminMenuTests
         Assert.True(StartTests.LoginAs("emp1", "emp123", lstrMessage), lstrMessage)
         Assert.StartsWith("0|", Send(Constants.OrderConstants.URL_ADD_ORDER, {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price}, {"2", "2885", "2", "5", "2400"}))
         Assert.StartsWith("0|", Send("PositionConversion", {"TRExchange", "TRToken", Constants.TradeBean.TRADETODELIVERY, "TRVolume"}, {"2", "2885", "Y", "5"}))
-        Dim lfrmMain As frmMDI = OpenMain()
-        Try
-            Send(Constants.UserDPBean.URL_EDIT_DP, {"UDPDpId", "USBackOfficeId", "UDPDPAccountNumber", "UDPDPSystem"}, {"1", "EMP001", "1208160000077777", "1"})
-            Dim lfrmRelease As frmDownloadDPRelease = Menu(Of frmDownloadDPRelease)(lfrmMain, "DownloadDPRelease")
-            lfrmRelease.cboDP.SelectedIndex = 0
-            lfrmRelease.cboBank.SelectedItem = lfrmRelease.cboBank.Items.Cast(Of Object).Single(Function(b) b.ToString = "Central DP")
-            lfrmRelease.dtpDateTime.Checked = True
-            Assert.Contains("Download Complete", Answering(Sub() lfrmRelease.btnDownload.PerformClick()))
-            Dim lstrFile As String = Path.Combine(Application.StartupPath, "Downloads", "DPRelease_1_" & Date.Today.ToString("yyyyMMdd") & ".csv")
-            Assert.Contains(File.ReadAllLines(lstrFile), Function(l) l.StartsWith("EMP001,1208160000077777,RELIANCE,5,"))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        InMainWindow(
+            Sub(lfrmMain)
+                Send(Constants.UserDPBean.URL_EDIT_DP, {"UDPDpId", "USBackOfficeId", "UDPDPAccountNumber", "UDPDPSystem"}, {"1", "EMP001", "1208160000077777", "1"})
+                Dim lfrmRelease As frmDownloadDPRelease = Menu(Of frmDownloadDPRelease)(lfrmMain, "DownloadDPRelease")
+                lfrmRelease.cboDP.SelectedIndex = 0
+                lfrmRelease.cboBank.SelectedItem = lfrmRelease.cboBank.Items.Cast(Of Object).Single(Function(b) b.ToString = "Central DP")
+                lfrmRelease.dtpDateTime.Checked = True
+                Assert.Contains("Download Complete", Answering(Sub() lfrmRelease.btnDownload.PerformClick()))
+                Dim lstrFile As String = Path.Combine(Application.StartupPath, "Downloads", "DPRelease_1_" & Date.Today.ToString("yyyyMMdd") & ".csv")
+                Assert.Contains(File.ReadAllLines(lstrFile), Function(l) l.StartsWith("EMP001,1208160000077777,RELIANCE,5,"))
+            End Sub)
     End Sub
 
     ''' <summary>View Client Masters lists the users the client master download (Tools > Download > Client Master) wrote.</summary>
     <Fact>
     Public Sub ClientMastersListsTheDownloadedUsers()
-        Dim lfrmMain As frmMDI = OpenMain()
-        Dim lstrFolder As String = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId))
+        Dim lstrFolder As String = Nothing
         Try
-            ' The download's file layout (Schema.ini) is built by its own part of the program.
-            frmDownloadClientMaster.InitializeSchema()
-            Dim lfrmDownload As frmDownloadClientMaster = Menu(Of frmDownloadClientMaster)(lfrmMain, "DownloadClientMasters")
-            Dim lstrMessage As String = Answering(Sub()
-                                                      lfrmDownload.btnFetch.PerformClick()
-                                                      StartTests.WaitFor(Function() lfrmDownload.IsDisposed, 10000)
-                                                  End Sub)
-            Assert.Contains("Users Successfully Downloaded", lstrMessage)
-            Dim lfrmMasters As frmClientMasters = Menu(Of frmClientMasters)(lfrmMain, "ViewClientMasters")
-            lfrmMasters.btnListAll.PerformClick()
-            Assert.Equal(CInt(Text.RegularExpressions.Regex.Match(lstrMessage, "(\d+) Users Successfully").Groups(1).Value), lfrmMasters.ctlInheritedList.GetItemCount)
-            lfrmMasters.txtLoginID.Text = "TRADER2"
-            lfrmMasters.btnSearch.PerformClick()
-            Assert.Equal(1, lfrmMasters.ctlInheritedList.GetItemCount)
+            InMainWindow(
+                Sub(lfrmMain)
+                    lstrFolder = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId))
+                    ' The download's file layout (Schema.ini) is built by its own part of the program.
+                    frmDownloadClientMaster.InitializeSchema()
+                    Dim lfrmDownload As frmDownloadClientMaster = Menu(Of frmDownloadClientMaster)(lfrmMain, "DownloadClientMasters")
+                    Dim lstrMessage As String = Answering(Sub()
+                                                              lfrmDownload.btnFetch.PerformClick()
+                                                              StartTests.WaitFor(Function() lfrmDownload.IsDisposed, 10000)
+                                                          End Sub)
+                    Assert.Contains("Users Successfully Downloaded", lstrMessage)
+                    Dim lfrmMasters As frmClientMasters = Menu(Of frmClientMasters)(lfrmMain, "ViewClientMasters")
+                    lfrmMasters.btnListAll.PerformClick()
+                    Assert.Equal(CInt(Text.RegularExpressions.Regex.Match(lstrMessage, "(\d+) Users Successfully").Groups(1).Value), lfrmMasters.ctlInheritedList.GetItemCount)
+                    lfrmMasters.txtLoginID.Text = "TRADER2"
+                    lfrmMasters.btnSearch.PerformClick()
+                    Assert.Equal(1, lfrmMasters.ctlInheritedList.GetItemCount)
+                End Sub)
         Finally
-            StartTests.CloseMainWindow(lfrmMain)
             ' Other screens read this file too: the next tests start without it.
-            File.Delete(Path.Combine(lstrFolder, "Users.txt"))
-            File.Delete(Path.Combine(lstrFolder, "Schema.ini"))
+            If lstrFolder IsNot Nothing Then
+                File.Delete(Path.Combine(lstrFolder, "Users.txt"))
+                File.Delete(Path.Combine(lstrFolder, "Schema.ini"))
+            End If
         End Try
     End Sub
 
