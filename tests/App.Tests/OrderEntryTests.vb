@@ -10,10 +10,7 @@ Public Class OrderEntryTests
         Dim lstrMessage As String = Nothing
         Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
         modMDI.gfrmMDIMain = New frmMDI
-        Answered(Sub()
-                     modMDI.gfrmMDIMain.StartSession()
-                     modMDI.gfrmMDIMain.Show()
-                 End Sub, 0)
+        StartTests.StartMainWindow(modMDI.gfrmMDIMain, lstrMessage)
         Return modMDI.gfrmMDIMain
     End Function
 

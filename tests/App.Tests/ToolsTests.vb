@@ -11,11 +11,7 @@ Public Class ToolsTests
         Dim lstrMessage As String = Nothing
         Assert.True(StartTests.LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
         modMDI.gfrmMDIMain = New frmMDI
-        StartTests.RunAnsweringDialog(Function()
-                                          modMDI.gfrmMDIMain.StartSession()
-                                          modMDI.gfrmMDIMain.Show()
-                                          Return True
-                                      End Function, lstrMessage)
+        StartTests.StartMainWindow(modMDI.gfrmMDIMain, lstrMessage)
         Return modMDI.gfrmMDIMain
     End Function
 
