@@ -198,23 +198,21 @@ Public Class OrderEntryTests
     ''' </summary>
     <Fact>
     Public Sub OddLotsPlacesAnOddLotBidThatItsQueryLists()
-        Dim lfrmMain As frmMDI = OpenMainWindow()
-        Try
-            ClickMenu(lfrmMain, "OddLots")
-            Dim lfrmOddLot As FrmOddLot = Application.OpenForms.OfType(Of FrmOddLot).Single
-            Assert.Equal({Constants.General.BUY, Constants.General.SELL}, lfrmOddLot.cboBuySell.Items.Cast(Of String).ToArray)
-            Answered(Sub() lfrmOddLot.cboScripCode.SelectedItem = "500325", 0)
-            Assert.Equal("RELIANCE", lfrmOddLot.txtSymbol.Text)
-            lfrmOddLot.cboBuySell.SelectedItem = Constants.General.BUY
-            lfrmOddLot.txtoddLotQty.Text = "3"
-            lfrmOddLot.txtOddlotPrice.Text = "2400"
-            Answered(Sub() lfrmOddLot.btnPlaceOddLotOrder.PerformClick(), 10000, Function() lfrmOddLot.ctlinheritedlistBuyDepth.Items.Count > 0)
-            Dim lobjBid As ListViewItem = lfrmOddLot.ctlinheritedlistBuyDepth.Items.Cast(Of ListViewItem).Last
-            Assert.Equal({"2400.00", "3", Constants.General.BUY_VALUE}, {lobjBid.SubItems(1).Text, lobjBid.SubItems(2).Text, lobjBid.SubItems(3).Text})
-            Assert.Equal(0, lfrmOddLot.ctlinheritedlistSellDepth.Items.Count)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                ClickMenu(lfrmMain, "OddLots")
+                Dim lfrmOddLot As FrmOddLot = Application.OpenForms.OfType(Of FrmOddLot).Single
+                Assert.Equal({Constants.General.BUY, Constants.General.SELL}, lfrmOddLot.cboBuySell.Items.Cast(Of String).ToArray)
+                Answered(Sub() lfrmOddLot.cboScripCode.SelectedItem = "500325", 0)
+                Assert.Equal("RELIANCE", lfrmOddLot.txtSymbol.Text)
+                lfrmOddLot.cboBuySell.SelectedItem = Constants.General.BUY
+                lfrmOddLot.txtoddLotQty.Text = "3"
+                lfrmOddLot.txtOddlotPrice.Text = "2400"
+                Answered(Sub() lfrmOddLot.btnPlaceOddLotOrder.PerformClick(), 10000, Function() lfrmOddLot.ctlinheritedlistBuyDepth.Items.Count > 0)
+                Dim lobjBid As ListViewItem = lfrmOddLot.ctlinheritedlistBuyDepth.Items.Cast(Of ListViewItem).Last
+                Assert.Equal({"2400.00", "3", Constants.General.BUY_VALUE}, {lobjBid.SubItems(1).Text, lobjBid.SubItems(2).Text, lobjBid.SubItems(3).Text})
+                Assert.Equal(0, lfrmOddLot.ctlinheritedlistSellDepth.Items.Count)
+            End Sub)
     End Sub
 
     ''' <summary>
@@ -223,29 +221,27 @@ Public Class OrderEntryTests
     ''' </summary>
     <Fact>
     Public Sub SixASevenAAddsADealThatRefreshLists()
-        Dim lfrmMain As frmMDI = OpenMainWindow()
-        Try
-            ClickMenu(lfrmMain, "Add6A7A")
-            Dim lfrmDeal As frm6A_7A = Application.OpenForms.OfType(Of frm6A_7A).Single
-            lfrmDeal.ctlSymbols.Text = "RELIANCE"
-            lfrmDeal.txtCustodian.Text = "CUST01"
-            lfrmDeal.txtVolume.Text = "10"
-            lfrmDeal.txtContractNumber.Text = "C101"
-            lfrmDeal.txtContractValue.Text = "24500"
-            Dim lstrMessage As String = Answered(Sub() lfrmDeal.btnADD.PerformClick(), 0)
-            Assert.Contains("Record added successfully", lstrMessage)
-            Assert.DoesNotContain("~", lstrMessage)
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                ClickMenu(lfrmMain, "Add6A7A")
+                Dim lfrmDeal As frm6A_7A = Application.OpenForms.OfType(Of frm6A_7A).Single
+                lfrmDeal.ctlSymbols.Text = "RELIANCE"
+                lfrmDeal.txtCustodian.Text = "CUST01"
+                lfrmDeal.txtVolume.Text = "10"
+                lfrmDeal.txtContractNumber.Text = "C101"
+                lfrmDeal.txtContractValue.Text = "24500"
+                Dim lstrMessage As String = Answered(Sub() lfrmDeal.btnADD.PerformClick(), 0)
+                Assert.Contains("Record added successfully", lstrMessage)
+                Assert.DoesNotContain("~", lstrMessage)
 
-            lfrmDeal.btnRefresh.PerformClick()
-            Dim lobjList As ListView = lfrmDeal.ctlInheritedList
-            Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count > 0, 5000))
-            Dim lobjDeal As ListViewItem = lobjList.Items(lobjList.Items.Count - 1)
-            Dim lstrFields As String = String.Join("|", lobjDeal.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(f) f.Text))
-            Assert.Contains("|C101|CUST01|10|24500|", lstrFields)
-            Assert.True(Math.Abs(lobjDeal.ForeColor.GetBrightness - lobjList.BackColor.GetBrightness) >= 0.1, lobjDeal.ForeColor.ToString)
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+                lfrmDeal.btnRefresh.PerformClick()
+                Dim lobjList As ListView = lfrmDeal.ctlInheritedList
+                Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count > 0, 5000))
+                Dim lobjDeal As ListViewItem = lobjList.Items(lobjList.Items.Count - 1)
+                Dim lstrFields As String = String.Join("|", lobjDeal.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(f) f.Text))
+                Assert.Contains("|C101|CUST01|10|24500|", lstrFields)
+                Assert.True(Math.Abs(lobjDeal.ForeColor.GetBrightness - lobjList.BackColor.GetBrightness) >= 0.1, lobjDeal.ForeColor.ToString)
+            End Sub)
     End Sub
 
     ''' <summary>
@@ -254,24 +250,22 @@ Public Class OrderEntryTests
     ''' </summary>
     <Fact>
     Public Sub TradeBookModifyShowsTheTradesValuesReadably()
-        Dim lfrmMain As frmMDI = OpenMainWindow()
-        Try
-            PlaceNseOrder("2885", "7", "2470")
-            ClickMenu(lfrmMain, "MyTradeBook")
-            BooksTests.ListedRows("frmListTrades", "|BUY|7|")
-            Dim lfrmTrades As frmListTrades = Application.OpenForms.OfType(Of frmListTrades).Last(Function(f) f.Visible)
-            Dim lobjTrades As ListView = Named(Of ListView)(lfrmTrades, "ctlInheritedList")
-            Dim lstrRow = Function(i As Integer) String.Join("|", lobjTrades.Items(i).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(f) f.Text))
-            lobjTrades.Items(Enumerable.Range(0, lobjTrades.Items.Count).First(Function(i) lstrRow(i).Contains("|RELIANCE|") AndAlso lstrRow(i).Contains("|BUY|7|"))).Selected = True
-            Answered(Sub() Named(Of Button)(lfrmTrades, "btnModify").PerformClick(), 500)
-            Dim lfrmModify As frmModifyTrade = Application.OpenForms.OfType(Of frmModifyTrade).Single
-            Dim lobjValues As Label() = {lfrmModify.lblExchvalue, lfrmModify.lblSymbolDisplay, lfrmModify.lblPriceDisplay, lfrmModify.lblQtyDisplay}
-            Assert.Equal({"NSE", "RELIANCE", "2461.50", "7"}, lobjValues.Select(Function(l) l.Text).ToArray)
-            Assert.NotEqual("", lfrmModify.lblTradeNoDisplay.Text)
-            Assert.All(lobjValues, Sub(l) Assert.True(l.ClientSize.Height >= TextRenderer.MeasureText(l.Text, l.Font).Height, l.Name))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                PlaceNseOrder("2885", "7", "2470")
+                ClickMenu(lfrmMain, "MyTradeBook")
+                BooksTests.ListedRows("frmListTrades", "|BUY|7|")
+                Dim lfrmTrades As frmListTrades = Application.OpenForms.OfType(Of frmListTrades).Last(Function(f) f.Visible)
+                Dim lobjTrades As ListView = Named(Of ListView)(lfrmTrades, "ctlInheritedList")
+                Dim lstrRow = Function(i As Integer) String.Join("|", lobjTrades.Items(i).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(f) f.Text))
+                lobjTrades.Items(Enumerable.Range(0, lobjTrades.Items.Count).First(Function(i) lstrRow(i).Contains("|RELIANCE|") AndAlso lstrRow(i).Contains("|BUY|7|"))).Selected = True
+                Answered(Sub() Named(Of Button)(lfrmTrades, "btnModify").PerformClick(), 500)
+                Dim lfrmModify As frmModifyTrade = Application.OpenForms.OfType(Of frmModifyTrade).Single
+                Dim lobjValues As Label() = {lfrmModify.lblExchvalue, lfrmModify.lblSymbolDisplay, lfrmModify.lblPriceDisplay, lfrmModify.lblQtyDisplay}
+                Assert.Equal({"NSE", "RELIANCE", "2461.50", "7"}, lobjValues.Select(Function(l) l.Text).ToArray)
+                Assert.NotEqual("", lfrmModify.lblTradeNoDisplay.Text)
+                Assert.All(lobjValues, Sub(l) Assert.True(l.ClientSize.Height >= TextRenderer.MeasureText(l.Text, l.Font).Height, l.Name))
+            End Sub)
     End Sub
 
     ''' <summary>
@@ -280,22 +274,20 @@ Public Class OrderEntryTests
     ''' </summary>
     <Fact>
     Public Sub ErrorRectificationSubmitsTheCorrectionOfTheSelectedContract()
-        Dim lfrmMain As frmMDI = OpenMainWindow()
-        Try
-            modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_DERIVATIVE_VALUE)
-            modMDI.glngFNOToken = MastersId(2, 2, Function(c) CType(c, Utilities.ContractBase).InstrumentName = "FUTIDX")
-            modMDI.gstrFNOExchange = "NSE"
-            modMDI.gstrFNOSymbol = "NIFTY"
-            Assert.DoesNotContain("Contract not Found", ClickMenu(lfrmMain, "ErrorRectification"))
-            Dim lfrmRectify As frmErrorRectification = Application.OpenForms.OfType(Of frmErrorRectification).Single
-            Assert.Equal("NIFTY", lfrmRectify.txtSeriesCode.Text)
-            Assert.Equal(lfrmRectify.ctlBuyClientBackOffice.SubUserBackOfficeId, lfrmRectify.ctlSellClientBackOffice.SubUserBackOfficeId)
-            lfrmRectify.txtQuantity.Text = "50"
-            lfrmRectify.txtPrice.Text = "19870"
-            Assert.Contains("Error rectification of 50 NIFTY @ 19870", Answered(Sub() lfrmRectify.btnSubmit.PerformClick(), 0))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_DERIVATIVE_VALUE)
+                modMDI.glngFNOToken = MastersId(2, 2, Function(c) CType(c, Utilities.ContractBase).InstrumentName = "FUTIDX")
+                modMDI.gstrFNOExchange = "NSE"
+                modMDI.gstrFNOSymbol = "NIFTY"
+                Assert.DoesNotContain("Contract not Found", ClickMenu(lfrmMain, "ErrorRectification"))
+                Dim lfrmRectify As frmErrorRectification = Application.OpenForms.OfType(Of frmErrorRectification).Single
+                Assert.Equal("NIFTY", lfrmRectify.txtSeriesCode.Text)
+                Assert.Equal(lfrmRectify.ctlBuyClientBackOffice.SubUserBackOfficeId, lfrmRectify.ctlSellClientBackOffice.SubUserBackOfficeId)
+                lfrmRectify.txtQuantity.Text = "50"
+                lfrmRectify.txtPrice.Text = "19870"
+                Assert.Contains("Error rectification of 50 NIFTY @ 19870", Answered(Sub() lfrmRectify.btnSubmit.PerformClick(), 0))
+            End Sub)
     End Sub
 
     ''' <summary>Runs pAction answering its message boxes with their Yes button, else their first, and returns their texts.</summary>
@@ -325,28 +317,26 @@ Public Class OrderEntryTests
     ''' </summary>
     <Fact>
     Public Sub CancelUnsentOrdersListsTheOpenOrdersAndCancelsThem()
-        Dim lfrmMain As frmMDI = OpenMainWindow()
-        Try
-            PlaceNseOrder("11536", "2", "3300")
-            PlaceNseOrder("11536", "2", "3310")
-            ClickMenu(lfrmMain, "CancelUnsentOrders")
-            Dim lfrmUnsent As frmCancelUnsentOrders = Application.OpenForms.OfType(Of frmCancelUnsentOrders).Single
-            Dim lobjList As ListView = lfrmUnsent.ctlInheritedList
-            Dim lintListed As Integer = 0
-            lfrmUnsent.cmdFind.PerformClick()
-            Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count >= 2, 5000))
-            lintListed = lobjList.Items.Count
-            Assert.True(lobjList.Items.Cast(Of ListViewItem).All(Function(i) i.SubItems(0).Text <> ""))
-            lobjList.Items(0).Checked = True
-            AnsweredYes(Sub() lfrmUnsent.btnDelete.PerformClick())
-            Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = lintListed - 1, 5000))
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                PlaceNseOrder("11536", "2", "3300")
+                PlaceNseOrder("11536", "2", "3310")
+                ClickMenu(lfrmMain, "CancelUnsentOrders")
+                Dim lfrmUnsent As frmCancelUnsentOrders = Application.OpenForms.OfType(Of frmCancelUnsentOrders).Single
+                Dim lobjList As ListView = lfrmUnsent.ctlInheritedList
+                Dim lintListed As Integer = 0
+                lfrmUnsent.cmdFind.PerformClick()
+                Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count >= 2, 5000))
+                lintListed = lobjList.Items.Count
+                Assert.True(lobjList.Items.Cast(Of ListViewItem).All(Function(i) i.SubItems(0).Text <> ""))
+                lobjList.Items(0).Checked = True
+                AnsweredYes(Sub() lfrmUnsent.btnDelete.PerformClick())
+                Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = lintListed - 1, 5000))
 
-            AnsweredYes(Sub() lfrmUnsent.btnDeleteAll.PerformClick())
-            lfrmUnsent.cmdFind.PerformClick()
-            Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = 0, 5000))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+                AnsweredYes(Sub() lfrmUnsent.btnDeleteAll.PerformClick())
+                lfrmUnsent.cmdFind.PerformClick()
+                Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = 0, 5000))
+            End Sub)
     End Sub
 
 End Class

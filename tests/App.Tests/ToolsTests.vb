@@ -117,23 +117,21 @@ Public Class ToolsTests
     ''' <summary>Tools > Download > Client Master writes the users the server lists into the user's Users.txt (with its Schema.ini), which the back office id pickers read.</summary>
     <Fact>
     Public Sub ClientMasterDownloadWritesTheUsersFile()
-        Dim lfrmMain As frmMDI = StartMainWindow("admin", "admin123")
-        Try
-            Dim lstrFolder As String = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId))
-            If File.Exists(Path.Combine(lstrFolder, "Users.txt")) Then File.Delete(Path.Combine(lstrFolder, "Users.txt"))
-            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "DownloadClientMasters").PerformClick()
-            Dim lfrmDownload As frmDownloadClientMaster = Application.OpenForms.OfType(Of frmDownloadClientMaster).Single()
-            Dim lstrMessage As String = Nothing
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmDownload.btnFetch.PerformClick()
-                                              Return StartTests.WaitFor(Function() lfrmDownload.IsDisposed, 15000)
-                                          End Function, lstrMessage)
-            Assert.Matches("[1-9][0-9]* Users Successfully Downloaded", lstrMessage)
-            Assert.Contains("2,FIRST,TRADER,TRADER1,CL0001,1,1", File.ReadAllText(Path.Combine(lstrFolder, "Users.txt")))
-            Assert.Contains("Col4=USLOGINID", File.ReadAllText(Path.Combine(lstrFolder, "Schema.ini")))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                Dim lstrFolder As String = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId))
+                If File.Exists(Path.Combine(lstrFolder, "Users.txt")) Then File.Delete(Path.Combine(lstrFolder, "Users.txt"))
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "DownloadClientMasters").PerformClick()
+                Dim lfrmDownload As frmDownloadClientMaster = Application.OpenForms.OfType(Of frmDownloadClientMaster).Single()
+                Dim lstrMessage As String = Nothing
+                StartTests.RunAnsweringDialog(Function()
+                                                  lfrmDownload.btnFetch.PerformClick()
+                                                  Return StartTests.WaitFor(Function() lfrmDownload.IsDisposed, 15000)
+                                              End Function, lstrMessage)
+                Assert.Matches("[1-9][0-9]* Users Successfully Downloaded", lstrMessage)
+                Assert.Contains("2,FIRST,TRADER,TRADER1,CL0001,1,1", File.ReadAllText(Path.Combine(lstrFolder, "Users.txt")))
+                Assert.Contains("Col4=USLOGINID", File.ReadAllText(Path.Combine(lstrFolder, "Schema.ini")))
+            End Sub)
     End Sub
 
     ''' <summary>The default exchange chosen under Tools > Default Exchange is saved with the session and ticked when the next one starts.</summary>
@@ -157,50 +155,46 @@ Public Class ToolsTests
     ''' <summary>File > OFS places a bid on an equity in its exchange's offer for sale; a symbol the masters don't hold is refused.</summary>
     <Fact>
     Public Sub OfsBidIsPlacedInTheOfferForSaleMarket()
-        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
-        Try
-            modMDI.gstrTransactionPwd = "trade123"
-            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "OFS").PerformClick()
-            Dim lfrmOFS As frmOFS = Application.OpenForms.OfType(Of frmOFS).Single()
-            lfrmOFS.cboExchange.Text = Constants.General.EX_NSE
-            lfrmOFS.txtQuantity.Text = "10"
-            lfrmOFS.txtPrice.Text = "1795"
-            Dim lstrMessage As String = Nothing
-            For Each lstrSymbol As String In {"ACX", "ACC"}
-                lfrmOFS.txtSymbol.Text = lstrSymbol
-                StartTests.RunAnsweringDialog(Function()
-                                                  lfrmOFS.btnPlaceBid.PerformClick()
-                                                  Return True
-                                              End Function, lstrMessage)
-                If lstrSymbol = "ACX" Then Assert.Contains("Not a valid Security.", lstrMessage)
-            Next
-            Assert.DoesNotContain("Symbol not found", lstrMessage)
-            Dim lstrNames() As String = {Constants.SearchConstants.PARAMUSERID, Constants.OrderConstants.PARAMORDERSOURCE, Constants.OrderConstants.PARAMORDERMARKET, Nothing, Nothing}
-            Assert.True(StartTests.WaitFor(Function() modMDI.GetDataFromServer("DownloadOrderFile", lstrNames, {"", Constants.General.EX_NSE_VALUE, Constants.General.SELRANEX_OFS_VALUE, Nothing, Nothing}, False, Nothing, False, "").Contains(",NSE,OFS,9022,ACC,EQ,,,0,,BUY,10,1795.00,"), 10000), lstrMessage)
-            lfrmOFS.Close()
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                modMDI.gstrTransactionPwd = "trade123"
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "OFS").PerformClick()
+                Dim lfrmOFS As frmOFS = Application.OpenForms.OfType(Of frmOFS).Single()
+                lfrmOFS.cboExchange.Text = Constants.General.EX_NSE
+                lfrmOFS.txtQuantity.Text = "10"
+                lfrmOFS.txtPrice.Text = "1795"
+                Dim lstrMessage As String = Nothing
+                For Each lstrSymbol As String In {"ACX", "ACC"}
+                    lfrmOFS.txtSymbol.Text = lstrSymbol
+                    StartTests.RunAnsweringDialog(Function()
+                                                      lfrmOFS.btnPlaceBid.PerformClick()
+                                                      Return True
+                                                  End Function, lstrMessage)
+                    If lstrSymbol = "ACX" Then Assert.Contains("Not a valid Security.", lstrMessage)
+                Next
+                Assert.DoesNotContain("Symbol not found", lstrMessage)
+                Dim lstrNames() As String = {Constants.SearchConstants.PARAMUSERID, Constants.OrderConstants.PARAMORDERSOURCE, Constants.OrderConstants.PARAMORDERMARKET, Nothing, Nothing}
+                Assert.True(StartTests.WaitFor(Function() modMDI.GetDataFromServer("DownloadOrderFile", lstrNames, {"", Constants.General.EX_NSE_VALUE, Constants.General.SELRANEX_OFS_VALUE, Nothing, Nothing}, False, Nothing, False, "").Contains(",NSE,OFS,9022,ACC,EQ,,,0,,BUY,10,1795.00,"), 10000), lstrMessage)
+                lfrmOFS.Close()
+            End Sub)
     End Sub
 
     ''' <summary>Help > Socket Messages lists the messages the broadcast socket brought under their codes' names and columns (the shipped code and column files).</summary>
     <Fact>
     Public Sub SocketMessagesListUnderTheirCodesNames()
-        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
-        Try
-            Assert.True(StartTests.WaitFor(Function() SocketConnection.SocketMessagesCollection.ReadArrivedMessages().ContainsKey(74) AndAlso CInt(SocketConnection.SocketMessagesCollection.ReadArrivedMessages()(74)) > 1, 15000))
-            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "SocketMessages").PerformClick()
-            Dim lfrmMessages As frmSocketMessages = Application.OpenForms.OfType(Of frmSocketMessages).Single()
-            lfrmMessages.btnGetKeys.PerformClick()
-            Dim lobjTime As TabPage = AdminTests.AllControls(lfrmMessages.pnlTabs).OfType(Of TabPage).Single(Function(p) p.Name = "tpg74")
-            Assert.Equal("Time", lobjTime.Text)
-            Dim lobjList As ListView = lobjTime.Controls.OfType(Of ListView).Single()
-            Assert.Equal({"Message Code", "Time", "Source", "Market"}, lobjList.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text))
-            Assert.NotEmpty(lobjList.Items)
-            lfrmMessages.Close()
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Assert.True(StartTests.WaitFor(Function() SocketConnection.SocketMessagesCollection.ReadArrivedMessages().ContainsKey(74) AndAlso CInt(SocketConnection.SocketMessagesCollection.ReadArrivedMessages()(74)) > 1, 15000))
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "SocketMessages").PerformClick()
+                Dim lfrmMessages As frmSocketMessages = Application.OpenForms.OfType(Of frmSocketMessages).Single()
+                lfrmMessages.btnGetKeys.PerformClick()
+                Dim lobjTime As TabPage = AdminTests.AllControls(lfrmMessages.pnlTabs).OfType(Of TabPage).Single(Function(p) p.Name = "tpg74")
+                Assert.Equal("Time", lobjTime.Text)
+                Dim lobjList As ListView = lobjTime.Controls.OfType(Of ListView).Single()
+                Assert.Equal({"Message Code", "Time", "Source", "Market"}, lobjList.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text))
+                Assert.NotEmpty(lobjList.Items)
+                lfrmMessages.Close()
+            End Sub)
     End Sub
 
     ''' <summary>The tool tip the control's hover shows (the ToolTip among its MouseEnter handlers), or Nothing.</summary>
@@ -236,54 +230,48 @@ Public Class ToolsTests
     <Fact>
     Public Sub AdminMessageReachesTheUsersAdminMessages()
         Dim lstrText As String = "Margin call " & Guid.NewGuid.ToString("N").Substring(0, 6)
-        Dim lfrmMain As frmMDI = StartMainWindow("admin", "admin123")
-        Try
-            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "SendMessages").PerformClick()
-            Dim lfrmSend As frmAdminMessages = Application.OpenForms.OfType(Of frmAdminMessages).Single()
-            lfrmSend.cmbSelect.Text = "User"
-            lfrmSend.txtMessage.Text = lstrText
-            Dim lstrMessage As String = Nothing
-            StartTests.RunAnsweringDialog(Function()
-                                              lfrmSend.btnSend.PerformClick()
-                                              Return StartTests.WaitFor(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "frmMyMessage"), 10000) AndAlso StartTests.WaitFor(Function() False, 500)
-                                          End Function, lstrMessage)
-            Assert.Contains("Please select the user", lstrMessage)
-            lfrmSend.txtClientId.Text = "trader1"
-            lfrmSend.btnSend.PerformClick()
-            Assert.True(StartTests.WaitFor(Function() lfrmSend.lstMessages.Text.Contains(lstrText), 10000))
-            lfrmSend.Close()
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
-        lfrmMain = StartMainWindow("trader1", "trade123")
-        Try
-            For Each lstrItem As String In {"AllOrdersandTradeMessages", "OpenAdminMessages"}
-                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lstrItem).PerformClick()
-                Dim lfrmList As frmUserAlertMessages = Application.OpenForms.OfType(Of frmUserAlertMessages).Last()
-                lfrmList.btnGetMessages.PerformClick()
-                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmUserAlertMessages", lstrText)
-                Assert.Equal(lstrItem = "OpenAdminMessages", lobjRows.Exists(Function(r) r.Contains(lstrText)))
-                ' The generic store's list ends with its last row: no blank record shows as a row (Order / Trade Messages lists none).
-                Assert.DoesNotContain(lobjRows, Function(r) r.Replace("|", "").Trim = "")
-                lfrmList.Close()
-            Next
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "SendMessages").PerformClick()
+                Dim lfrmSend As frmAdminMessages = Application.OpenForms.OfType(Of frmAdminMessages).Single()
+                lfrmSend.cmbSelect.Text = "User"
+                lfrmSend.txtMessage.Text = lstrText
+                Dim lstrMessage As String = Nothing
+                StartTests.RunAnsweringDialog(Function()
+                                                  lfrmSend.btnSend.PerformClick()
+                                                  Return StartTests.WaitFor(Function() Application.OpenForms.Cast(Of Form).Any(Function(f) f.GetType.Name = "frmMyMessage"), 10000) AndAlso StartTests.WaitFor(Function() False, 500)
+                                              End Function, lstrMessage)
+                Assert.Contains("Please select the user", lstrMessage)
+                lfrmSend.txtClientId.Text = "trader1"
+                lfrmSend.btnSend.PerformClick()
+                Assert.True(StartTests.WaitFor(Function() lfrmSend.lstMessages.Text.Contains(lstrText), 10000))
+                lfrmSend.Close()
+            End Sub)
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                For Each lstrItem As String In {"AllOrdersandTradeMessages", "OpenAdminMessages"}
+                    lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, lstrItem).PerformClick()
+                    Dim lfrmList As frmUserAlertMessages = Application.OpenForms.OfType(Of frmUserAlertMessages).Last()
+                    lfrmList.btnGetMessages.PerformClick()
+                    Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmUserAlertMessages", lstrText)
+                    Assert.Equal(lstrItem = "OpenAdminMessages", lobjRows.Exists(Function(r) r.Contains(lstrText)))
+                    ' The generic store's list ends with its last row: no blank record shows as a row (Order / Trade Messages lists none).
+                    Assert.DoesNotContain(lobjRows, Function(r) r.Replace("|", "").Trim = "")
+                    lfrmList.Close()
+                Next
+            End Sub)
     End Sub
 
     ''' <summary>Tools > LDB Summary lists each table of the session's local databases with its rows and the step that last ran on its database.</summary>
     <Fact>
     Public Sub LDBSummaryListsTheLocalTables()
-        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
-        Try
-            lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "LDBSummary").PerformClick()
-            Dim lobjRows As List(Of String) = AdminTests.AllControls(modMDI.gobjFrmLDBSummary).OfType(Of ListView).Single().Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToList
-            Assert.Contains(lobjRows, Function(r) r.StartsWith("Masters.Securities|") AndAlso Not r.StartsWith("Masters.Securities|0|") AndAlso (r.Contains("|Opened ") OrElse r.Contains("|Downloaded ")))
-            modMDI.gobjFrmLDBSummary.Close()
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "LDBSummary").PerformClick()
+                Dim lobjRows As List(Of String) = AdminTests.AllControls(modMDI.gobjFrmLDBSummary).OfType(Of ListView).Single().Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))).ToList
+                Assert.Contains(lobjRows, Function(r) r.StartsWith("Masters.Securities|") AndAlso Not r.StartsWith("Masters.Securities|0|") AndAlso (r.Contains("|Opened ") OrElse r.Contains("|Downloaded ")))
+                modMDI.gobjFrmLDBSummary.Close()
+            End Sub)
     End Sub
 
     ''' <summary>
@@ -297,39 +285,37 @@ Public Class ToolsTests
         File.Copy(lstrTemplate, Path.Combine(Application.StartupPath, "KeyMap2.db"), True)
         Directory.CreateDirectory(Path.Combine(Application.StartupPath, "2"))
         File.Copy(lstrTemplate, Path.Combine(Application.StartupPath, "2", "KeyMap.db"), True)
-        Dim lfrmMain As frmMDI = StartMainWindow("trader1", "trade123")
-        Try
-            Dim lstrMessage As String = Nothing
-            Dim lstrRow As String = Nothing
-            Dim lobjKeyDown As MethodInfo = GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
-            Dim lobjTimer As New Timer() With {.Interval = 200}
-            AddHandler lobjTimer.Tick, Sub()
-                                           Dim lfrmKeys As KeyMaps.frmListShortCutKeys = Application.OpenForms.OfType(Of KeyMaps.frmListShortCutKeys).FirstOrDefault(Function(f) f.Visible)
-                                           If lfrmKeys Is Nothing OrElse lstrRow IsNot Nothing Then Return
-                                           Dim lobjRow As ListViewItem = AdminTests.AllControls(lfrmKeys).OfType(Of ListView).Single().Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems.Count > 1 AndAlso i.SubItems(1).Text = "Market Watch")
-                                           lobjRow.Selected = True
-                                           lstrRow = ""
-                                           For Each lenmKey As Keys In {Keys.F3, Keys.F4, Keys.Escape}
-                                               lstrRow = String.Join("|", lobjRow.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
-                                               lobjKeyDown.Invoke(lfrmKeys, {New KeyEventArgs(lenmKey)})
-                                           Next
-                                       End Sub
-            lobjTimer.Start()
-            Try
-                StartTests.RunAnsweringDialog(Function()
-                                                  lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "OpenKeyMap").PerformClick()
-                                                  Return True
-                                              End Function, lstrMessage)
-            Finally
-                lobjTimer.Dispose()
-            End Try
-            Assert.Contains("F3 is already mapped to Order Book", lstrMessage)
-            Assert.Equal("Main Window|Market Watch|F4", lstrRow)
-            Assert.True(lfrmMain.CallKeyMappedFunction(New KeyEventArgs(Keys.F4)))
-            Assert.NotNull(Array.Find(lfrmMain.MdiChildren, Function(f) TypeOf f Is frmListMarketWatch))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lstrMessage As String = Nothing
+                Dim lstrRow As String = Nothing
+                Dim lobjKeyDown As MethodInfo = GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+                Dim lobjTimer As New Timer() With {.Interval = 200}
+                AddHandler lobjTimer.Tick, Sub()
+                                               Dim lfrmKeys As KeyMaps.frmListShortCutKeys = Application.OpenForms.OfType(Of KeyMaps.frmListShortCutKeys).FirstOrDefault(Function(f) f.Visible)
+                                               If lfrmKeys Is Nothing OrElse lstrRow IsNot Nothing Then Return
+                                               Dim lobjRow As ListViewItem = AdminTests.AllControls(lfrmKeys).OfType(Of ListView).Single().Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems.Count > 1 AndAlso i.SubItems(1).Text = "Market Watch")
+                                               lobjRow.Selected = True
+                                               lstrRow = ""
+                                               For Each lenmKey As Keys In {Keys.F3, Keys.F4, Keys.Escape}
+                                                   lstrRow = String.Join("|", lobjRow.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
+                                                   lobjKeyDown.Invoke(lfrmKeys, {New KeyEventArgs(lenmKey)})
+                                               Next
+                                           End Sub
+                lobjTimer.Start()
+                Try
+                    StartTests.RunAnsweringDialog(Function()
+                                                      lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "OpenKeyMap").PerformClick()
+                                                      Return True
+                                                  End Function, lstrMessage)
+                Finally
+                    lobjTimer.Dispose()
+                End Try
+                Assert.Contains("F3 is already mapped to Order Book", lstrMessage)
+                Assert.Equal("Main Window|Market Watch|F4", lstrRow)
+                Assert.True(lfrmMain.CallKeyMappedFunction(New KeyEventArgs(Keys.F4)))
+                Assert.NotNull(Array.Find(lfrmMain.MdiChildren, Function(f) TypeOf f Is frmListMarketWatch))
+            End Sub)
     End Sub
 
 End Class
