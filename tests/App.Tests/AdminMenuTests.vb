@@ -16,19 +16,9 @@ Public Class AdminMenuTests
                            End Sub)
     End Sub
 
-    ''' <summary>Runs pAction while the message boxes it opens are answered, and returns their texts.</summary>
-    Private Shared Function Answering(ByVal pAction As System.Action) As String
-        Dim lstrText As String = Nothing
-        StartTests.RunAnsweringDialog(Function()
-                                          pAction()
-                                          Return StartTests.WaitFor(Function() False, 300)
-                                      End Function, lstrText)
-        Return lstrText
-    End Function
-
     ''' <summary>Clicks the menu item and returns the open screen of the type it shows.</summary>
     Private Shared Function Menu(Of T As Form)(ByVal pfrmMain As frmMDI, ByVal pstrItem As String) As T
-        Answering(Sub() pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrItem).PerformClick())
+        OrderEntryTests.Answered(Sub() pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrItem).PerformClick())
         Return Shown(Of T)()
     End Function
 
@@ -47,7 +37,7 @@ Public Class AdminMenuTests
         Find(Of TextBox)(lfrmSearch, "txtLoginId").Text = pstrLoginId
         Find(Of Button)(lfrmSearch, "cmdFind").PerformClick()
         Find(Of ListView)(lfrmSearch, "lvwFoundUsers").Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(3).Text = pstrLoginId).Selected = True
-        Answering(Sub() Find(Of Button)(lfrmSearch, "cmdDone").PerformClick())
+        OrderEntryTests.Answered(Sub() Find(Of Button)(lfrmSearch, "cmdDone").PerformClick())
     End Sub
 
     Private Shared Function Send(ByVal pstrServlet As String, ByVal pstrNames As String(), ByVal pstrValues As String()) As String
@@ -63,13 +53,13 @@ Public Class AdminMenuTests
     Public Sub TradingRightsStoresARightForThePickedUser()
         InMainWindow(
             Sub(lfrmMain)
-                Answering(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "TradingRights").PerformClick())
+                OrderEntryTests.Answered(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "TradingRights").PerformClick())
                 PickUser("trader2")
                 Dim lfrmRights As frmTradingRights = Shown(Of frmTradingRights)()
                 Find(Of TextBox)(lfrmRights, "txtTRExchange").Text = "NSE"
                 Find(Of TextBox)(lfrmRights, "txtTRSymbol").Text = "INFY"
                 Find(Of TextBox)(lfrmRights, "txtTRBuyAllowed").Text = "Y"
-                Assert.DoesNotContain("Please select", Answering(Sub() lfrmRights.TradingRightsControl.GetAcceptButton.PerformClick()))
+                Assert.DoesNotContain("Please select", OrderEntryTests.Answered(Sub() lfrmRights.TradingRightsControl.GetAcceptButton.PerformClick()))
                 Assert.True(lfrmRights.IsDisposed)
                 Dim lobjRights As List(Of Dictionary(Of String, String)) = UserConfiguration.ConfigurationServer.ReadRows(Send("ListTradingRights", {"LoginId"}, {"trader2"}))
                 Assert.Contains(lobjRights, Function(r) r("TRSymbol") = "INFY" AndAlso r("BackofficeId") = "CL0002")
@@ -83,7 +73,7 @@ Public Class AdminMenuTests
             Sub(lfrmMain)
                 Send("AddMarkToMarket", {"LoginId", "MTMExchange", "MTMLimit"}, {"trader1", "NSE", "11111"})
                 Send("AddMarkToMarket", {"LoginId", "BackofficeId", "MTMExchange", "MTMLimit"}, {"trader2", "CL0002", "NSE", "22222"})
-                Answering(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MarkToMarket").PerformClick())
+                OrderEntryTests.Answered(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MarkToMarket").PerformClick())
                 PickUser("trader2")
                 Dim lobjRecords As List(Of Dictionary(Of String, String)) = Shown(Of frmListMTM)().ctlListMarkToMarket.Records
                 Assert.Contains(lobjRecords, Function(r) r("MTMLimit") = "22222")
@@ -170,7 +160,7 @@ Public Class AdminMenuTests
                 Assert.Same(lctlPicker, lfrmStatus.GetChildAtPoint(lfrmStatus.PointToClient(lctlPicker.PointToScreen(New Point(5, 5)))))
                 lctlPicker.SelectedItem = Constants.General.STATUS_CLOSE
                 Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
-                Assert.Contains("Status set to CLOSE", Answering(Sub() lfrmStatus.btnEdit.PerformClick()))
+                Assert.Contains("Status set to CLOSE", OrderEntryTests.Answered(Sub() lfrmStatus.btnEdit.PerformClick()))
                 Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
             End Sub)
     End Sub
@@ -187,7 +177,7 @@ Public Class AdminMenuTests
             Sub(lfrmMain)
                 Dim lfrmSummary As frmLimitsSummary = Menu(Of frmLimitsSummary)(lfrmMain, "LimitsSummary")
                 Find(Of TextBox)(lfrmSummary.ctlBackOfficeId, "txtBackOfficeId").Text = "EMP001"
-                Answering(Sub() lfrmSummary.btnRefresh.PerformClick())
+                OrderEntryTests.Answered(Sub() lfrmSummary.btnRefresh.PerformClick())
                 Assert.True(CDec(lfrmSummary.lblBuyIntraDayTradesDisplay.Text) >= 2 * 3390.2D, lfrmSummary.lblBuyIntraDayTradesDisplay.Text)
                 Assert.True(CDec(lfrmSummary.lblOutstandingIntradayBuyDisplay.Text) >= 3000D, lfrmSummary.lblOutstandingIntradayBuyDisplay.Text)
                 Assert.Equal(CDec(lfrmSummary.lblBuyIntraDayTradesDisplay.Text) + CDec(lfrmSummary.lblSellIntraDayTradesDisplay.Text) + CDec(lfrmSummary.lblOutstandingIntradayBuyDisplay.Text) + CDec(lfrmSummary.lblOutstandingIntradaySellDisplay.Text),
@@ -203,9 +193,9 @@ Public Class AdminMenuTests
                 Dim lfrmDmat As frmAddDMatAccountNumber = Menu(Of frmAddDMatAccountNumber)(lfrmMain, "AddDMATAccountNumber")
                 Find(Of TextBox)(lfrmDmat.ctlBackOfficeIdControl, "txtBackOfficeId").Text = "CL0002"
                 lfrmDmat.btnADD.PerformClick()
-                Assert.Contains("Please enter the DMAT account number", Answering(Sub() lfrmDmat.btnAddAccountNo.PerformClick()))
+                Assert.Contains("Please enter the DMAT account number", OrderEntryTests.Answered(Sub() lfrmDmat.btnAddAccountNo.PerformClick()))
                 lfrmDmat.txtAccountNumber.Text = "1208160000099999"
-                Assert.Contains("Successfully Added", Answering(Sub() lfrmDmat.btnAddAccountNo.PerformClick()))
+                Assert.Contains("Successfully Added", OrderEntryTests.Answered(Sub() lfrmDmat.btnAddAccountNo.PerformClick()))
                 Assert.Contains(lfrmDmat.lstListView.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "1208160000099999" AndAlso i.SubItems(2).Text = "CL0002")
             End Sub)
     End Sub
@@ -219,7 +209,7 @@ Public Class AdminMenuTests
                 lfrmProfile.btnAddProfile.PerformClick()
                 lfrmProfile.txtPFName.Text = "Swing"
                 lfrmProfile.txtPFDescription.Text = "Swing traders"
-                Answering(Sub() lfrmProfile.btnSaveProfile.PerformClick())
+                OrderEntryTests.Answered(Sub() lfrmProfile.btnSaveProfile.PerformClick())
                 lfrmProfile.btnCancelProfile.PerformClick()
                 lfrmProfile.txtProfileName.Text = "Swing"
                 lfrmProfile.btnFindProfiles.PerformClick()
@@ -227,7 +217,7 @@ Public Class AdminMenuTests
                 lfrmProfile.btnGetProfileDetails.PerformClick()
                 Assert.True(lfrmProfile.txtPFName.Enabled AndAlso lfrmProfile.txtPFDescription.Enabled)
                 lfrmProfile.txtPFDescription.Text = "Swing, two days"
-                Assert.Contains("Profile Swing modified", Answering(Sub() lfrmProfile.btnSaveProfile.PerformClick()))
+                Assert.Contains("Profile Swing modified", OrderEntryTests.Answered(Sub() lfrmProfile.btnSaveProfile.PerformClick()))
                 lfrmProfile.txtPFDescription.Text = ""
                 lfrmProfile.btnGetProfileDetails.PerformClick()
                 Assert.Equal("Swing, two days", lfrmProfile.txtPFDescription.Text)
@@ -244,7 +234,7 @@ Public Class AdminMenuTests
                 lfrmBroker.txtBRBrokerId.Text = "BR7"
                 lfrmBroker.txtBRTraderId.Text = "TR7"
                 lfrmBroker.txtBRBranchId.Text = "007"
-                Assert.Contains("Successfully Added", Answering(Sub() lfrmBroker.btnSave.PerformClick()))
+                Assert.Contains("Successfully Added", OrderEntryTests.Answered(Sub() lfrmBroker.btnSave.PerformClick()))
                 Assert.Contains("North Branch", Send(Constants.Brokers.SERVLET_NAME_LIST_BROKERS, {}, {}))
             End Sub)
     End Sub
@@ -256,7 +246,7 @@ Public Class AdminMenuTests
             Sub(lfrmMain)
                 Dim lfrmPayout As frmDownloadUserPayoutTransaction = Menu(Of frmDownloadUserPayoutTransaction)(lfrmMain, "DownloadUserPayoutTransaction")
                 Find(Of TextBox)(lfrmPayout.ctlBackOffice, "txtBackOfficeId").Text = "CL0001"
-                Answering(Sub() lfrmPayout.btnDownload.PerformClick())
+                OrderEntryTests.Answered(Sub() lfrmPayout.btnDownload.PerformClick())
                 Assert.NotEmpty(Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads"), "UserPayout_CL0001_*.txt"))
                 Dim lfrmRelease As frmDownloadPaymentRelease = Menu(Of frmDownloadPaymentRelease)(lfrmMain, "DownloadPaymentRelease")
                 Assert.Contains("ICICI BANK", lfrmRelease.cboBank.Items.Cast(Of Object).Select(Function(b) b.ToString))
@@ -272,7 +262,7 @@ Public Class AdminMenuTests
                 Dim lfrmDeposits As frmDownloadDepositTransaction = Menu(Of frmDownloadDepositTransaction)(lfrmMain, "DownloadDepositTransactions")
                 lfrmDeposits.dtpStartDateTime.Checked = False
                 lfrmDeposits.dtpEndDateTime.Checked = False
-                Assert.Contains("Download Complete", Answering(Sub() lfrmDeposits.btnDownload.PerformClick()))
+                Assert.Contains("Download Complete", OrderEntryTests.Answered(Sub() lfrmDeposits.btnDownload.PerformClick()))
                 Dim lstrFile As String = Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads"), "DepositTransactions_*.csv").Single
                 Assert.Contains("emp1,EMP001,5000.00,admin", File.ReadAllLines(lstrFile))
             End Sub)
@@ -292,7 +282,7 @@ Public Class AdminMenuTests
                 lfrmRelease.cboDP.SelectedIndex = 0
                 lfrmRelease.cboBank.SelectedItem = lfrmRelease.cboBank.Items.Cast(Of Object).Single(Function(b) b.ToString = "Central DP")
                 lfrmRelease.dtpDateTime.Checked = True
-                Assert.Contains("Download Complete", Answering(Sub() lfrmRelease.btnDownload.PerformClick()))
+                Assert.Contains("Download Complete", OrderEntryTests.Answered(Sub() lfrmRelease.btnDownload.PerformClick()))
                 Dim lstrFile As String = Path.Combine(Application.StartupPath, "Downloads", "DPRelease_1_" & Date.Today.ToString("yyyyMMdd") & ".csv")
                 Assert.Contains(File.ReadAllLines(lstrFile), Function(l) l.StartsWith("EMP001,1208160000077777,RELIANCE,5,"))
             End Sub)
@@ -309,7 +299,7 @@ Public Class AdminMenuTests
                     ' The download's file layout (Schema.ini) is built by its own part of the program.
                     frmDownloadClientMaster.InitializeSchema()
                     Dim lfrmDownload As frmDownloadClientMaster = Menu(Of frmDownloadClientMaster)(lfrmMain, "DownloadClientMasters")
-                    Dim lstrMessage As String = Answering(Sub()
+                    Dim lstrMessage As String = OrderEntryTests.Answered(Sub()
                                                               lfrmDownload.btnFetch.PerformClick()
                                                               StartTests.WaitFor(Function() lfrmDownload.IsDisposed, 10000)
                                                           End Sub)

@@ -20,15 +20,6 @@ Public Class ExchangeLimitTests
         lbtnButton.PerformClick()
     End Sub
 
-    Private Shared Function Answering(ByVal pAction As System.Action) As String
-        Dim lstrText As String = Nothing
-        StartTests.RunAnsweringDialog(Function()
-                                          pAction()
-                                          Return StartTests.WaitFor(Function() False, 300)
-                                      End Function, lstrText)
-        Return lstrText
-    End Function
-
     ''' <summary>
     ''' A clearing member's upload: the file's limits (in lakhs; a line with no numeric limit dropped) are previewed
     ''' beside the member's current figures, the checked member's limit is released, and the member list shows it.
@@ -42,7 +33,7 @@ Public Class ExchangeLimitTests
         Try
             StartTests.InMainWindow("admin", "admin123",
                 Sub(lfrmMain)
-                    Answering(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ExchangeLimit").PerformClick())
+                    OrderEntryTests.Answered(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "ExchangeLimit").PerformClick())
                     Dim lfrmLimit As frmCMExchangeLimit = Application.OpenForms.OfType(Of frmCMExchangeLimit).Single
                     Find(Of Label)(lfrmLimit, "lblFile").Text = lstrFile
                     Click(lfrmLimit, "btnUpload")
@@ -51,9 +42,9 @@ Public Class ExchangeLimitTests
                     Assert.True(StartTests.WaitFor(Function() lctlPreview.Items.Count > 0 AndAlso lctlPreview.Columns.Count > 6, 5000))
                     Assert.Equal({"TM9001"}, lctlPreview.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
                     Assert.Equal("500000", lctlPreview.Items(0).SubItems(3).Text)
-                    Assert.Contains("Select Trading Member", Answering(Sub() Click(lfrmLimit, "btnRelease")))
+                    Assert.Contains("Select Trading Member", OrderEntryTests.Answered(Sub() Click(lfrmLimit, "btnRelease")))
                     lctlPreview.Items(0).Checked = True
-                    Assert.Contains("TM9001", Answering(Sub() Click(lfrmLimit, "btnRelease")))
+                    Assert.Contains("TM9001", OrderEntryTests.Answered(Sub() Click(lfrmLimit, "btnRelease")))
                     Click(lfrmLimit, "btnViewCmLimit")
                     Dim lobjRow As ListViewItem = Find(Of ListView)(lfrmLimit, "CtlTrdMemLimits").Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text = "TM9001")
                     Assert.Equal("5.00", lobjRow.SubItems(4).Text)
