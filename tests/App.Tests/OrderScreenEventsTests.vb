@@ -4,15 +4,6 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class OrderScreenEventsTests
 
-    Private Shared Function FindControl(Of T As Control)(ByVal pobjParent As Control) As T
-        For Each lobjControl As Control In pobjParent.Controls
-            If TypeOf lobjControl Is T Then Return CType(lobjControl, T)
-            Dim lobjFound As T = FindControl(Of T)(lobjControl)
-            If lobjFound IsNot Nothing Then Return lobjFound
-        Next
-        Return Nothing
-    End Function
-
     ''' <summary>
     ''' The cash row of the scrip picked in the watch (ACC on NSE, security 1, set as the watch's
     ''' row selection sets it): changing its exchange to ZALVITRO shows the ZALVITRO symbol box and
@@ -23,7 +14,7 @@ Public Class OrderScreenEventsTests
         StartTests.InMainWindow("trader1", "trade123", Sub(lfrmMain)
                                                            modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_EQUITY_VALUE) : modMDI.glngCMToken = 1 : modMDI.gstrCMExchange = Constants.General.EX_NSE
                                                            lfrmMain.CMBuyOrder(Nothing)
-                                                           Dim lctlRow As OrderEntry.BuySellCashControl = FindControl(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
+                                                           Dim lctlRow As OrderEntry.BuySellCashControl = MonoCallsTests.Find(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
                                                            Assert.DoesNotContain(Constants.General.ORDER_TYPE_OCO, lctlRow.cboBookType.Items.Cast(Of Object).Select(Function(o) CStr(o)))
                                                            lctlRow.cboExchange.Text = Constants.General.EX_ZALVITRO
                                                            Assert.Contains(Constants.General.ORDER_TYPE_OCO, lctlRow.cboBookType.Items.Cast(Of Object).Select(Function(o) CStr(o)))
@@ -41,7 +32,7 @@ Public Class OrderScreenEventsTests
         StartTests.InMainWindow("trader1", "trade123", Sub(lfrmMain)
                                                            modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_DERIVATIVE_VALUE) : modMDI.glngFNOToken = 4 : modMDI.gstrFNOExchange = Constants.General.EX_NSE
                                                            lfrmMain.FNOBuyOrder(Nothing)
-                                                           Dim lctlRow As OrderEntry.BuySellFuturesControl = FindControl(Of OrderEntry.BuySellFuturesControl)(modMDI.gfrmFloatingOrder)
+                                                           Dim lctlRow As OrderEntry.BuySellFuturesControl = MonoCallsTests.Find(Of OrderEntry.BuySellFuturesControl)(modMDI.gfrmFloatingOrder)
                                                            lctlRow.cboExchange.Text = Constants.General.EX_MCX
                                                            lctlRow.cboGoodTillCancel.Text = Constants.General.GOOD_TILL_DATE
                                                            Assert.True(lctlRow.dtpGoodTillDate.Visible)
