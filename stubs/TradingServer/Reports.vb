@@ -71,19 +71,7 @@ Namespace TradingServer
             "CMP", "Day M2M", "M2M", "Dealer Id", "CMP Identifier", "Unique Identifier"}
 
         ''' <summary>
-        ''' ListActivitylog: the order and trade messages streamed to the users (Users.Notify records them), newest first, each with
-' its activity and the fields the activity log reads from a streamed message.
-' ListMtmBlockUsers: the users blocked for their mark-to-market loss: a user whose positions' M2M loss has reached the limit of
-' a Mark To Market record of the user (AddMarkToMarket/EditMarkToMarket, kept by the store) is blocked when the list is asked
-' for; DeleteMtmTradingRight (TRRId, comma separated) unblocks, and the block is not made again for that record.
-' ListInstitutionalTrade: the institutional trades (those TransferInstitutionalPosition made, with their Permission: P pending
-' approval, A approved, R rejected) under the trade book's columns, a totals row last; InstTrades_AppRej approves (ActionType A)
-' or rejects (R, with its RejectionId) the pending ones TRId names (comma separated).
-' ListUserStocks: a user's holdings, the delivery (CNC) quantities of the equities bought less those sold, a security a row
-' (its masters' id as Token), valued at the last price, a totals row, then the date they are as on ("0|": no such client).
-' ListContractMargin: the contract margins of the user or profile named (those AddContractMargin stored); with none named, those
-' stored for no one and the margin the stand-in charges on each contract (MARGIN_PERCENT of a lot at the last price).
-' ListTradeNetPosition: the positions of the users the request names (BackOfficeId), filtered by exchange, market,
+        ''' ListTradeNetPosition: the positions of the users the request names (BackOfficeId), filtered by exchange, market,
         ''' token and symbol; as nothing is brought forward the day's net is the carried-forward position. Segment shows the
         ''' market and the identifiers are keyed as the screen keys a streamed trade (token^exchange^market, then segment,
         ''' user, delivery flag and dealer).
