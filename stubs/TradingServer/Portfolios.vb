@@ -35,6 +35,11 @@ Namespace TradingServer
             Return Store.GetTable("arbitrageportfoliodetail").Rows.FindAll(Function(d) d("APDAPID") = pstrPortfolioId)
         End Function
 
+        ''' <summary>The detail APDID names, or Nothing.</summary>
+        Private Function DetailOf(ByVal pobjParams As Params) As Dictionary(Of String, String)
+            Return Store.GetTable("arbitrageportfoliodetail").FindById(If(pobjParams.Find({"apdid"}), ""))
+        End Function
+
         ''' <summary>AddArbitragePortfolio: APNAME and APFUTURELEG (1 current, 2 near, 3 far month).</summary>
         Public Function AddPortfolio(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
@@ -99,7 +104,7 @@ Namespace TradingServer
         ''' <summary>AddArbitragePortfolioDetail / EditArbitragePortfolioDetail (APDID): the detail's row in the detail list's columns.</summary>
         Public Function SaveDetail(ByVal pobjParams As Params, ByVal pobjSession As Session, ByVal pblnAdd As Boolean) As String
             SyncLock Store.Tables
-                Dim d As Dictionary(Of String, String) = If(pblnAdd, New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase), Store.GetTable("arbitrageportfoliodetail").FindById(If(pobjParams.Find({"apdid"}), "")))
+                Dim d As Dictionary(Of String, String) = If(pblnAdd, New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase), DetailOf(pobjParams))
                 If d Is Nothing Then Return Reply.Fail("Portfolio detail not found")
                 Dim lstrError As String = SetDetail(d, pobjParams)
                 If lstrError IsNot Nothing Then Return Reply.Fail(lstrError)
@@ -126,7 +131,7 @@ Namespace TradingServer
         ''' <summary>PreEditArbitragePortfolioDetail: the detail (APDID) in record 3.</summary>
         Public Function PreEditDetail(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim d As Dictionary(Of String, String) = Store.GetTable("arbitrageportfoliodetail").FindById(If(pobjParams.Find({"apdid"}), ""))
+                Dim d As Dictionary(Of String, String) = DetailOf(pobjParams)
                 If d Is Nothing Then Return Reply.Fail("Portfolio detail not found")
                 Return RowReply("", mstrDetailColumns, d)
             End SyncLock
@@ -134,7 +139,7 @@ Namespace TradingServer
 
         Public Function DeleteDetail(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim d As Dictionary(Of String, String) = Store.GetTable("arbitrageportfoliodetail").FindById(If(pobjParams.Find({"apdid"}), ""))
+                Dim d As Dictionary(Of String, String) = DetailOf(pobjParams)
                 If d Is Nothing Then Return Reply.Fail("Portfolio detail not found")
                 Store.GetTable("arbitrageportfoliodetail").Rows.Remove(d)
                 Return Deleted("Record deleted successfully")
