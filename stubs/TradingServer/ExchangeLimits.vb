@@ -39,6 +39,11 @@ Namespace TradingServer
             Return Books.NetPositionRows(pobjUser, pobjSession.UserId).Sum(Function(p) Market.Dec(Margins.MarginRow(p)("Margin")))
         End Function
 
+        ''' <summary>The margin all users' open positions use.</summary>
+        Private Function MarginUsedByAll(ByVal pobjSession As Session) As Decimal
+            Return Store.GetTable("user").Rows.Sum(Function(u) MarginUsed(u, pobjSession))
+        End Function
+
         Private Function Clients() As List(Of Dictionary(Of String, String))
             Return Store.GetTable("user").Rows.FindAll(Function(u) Books.Field(u, "UserType", "USUserType") = "1")
         End Function
@@ -82,7 +87,7 @@ Namespace TradingServer
                         {"Used Limit", Amount(pobjParams, ldecUsed)}, {"Total Limit", Amount(pobjParams, ldecLimit)}, {"Remaining Limit", Amount(pobjParams, ldecLimit - ldecUsed)}})
                 Next
                 Dim ldecCollateral As Decimal = Store.GetTable("userdeposit").Rows.Sum(Function(d) Margins.DepositAmount(d))
-                Dim ldecUsedAll As Decimal = Store.GetTable("user").Rows.Sum(Function(u) MarginUsed(u, pobjSession))
+                Dim ldecUsedAll As Decimal = MarginUsedByAll(pobjSession)
                 Dim lstrReply As String = Reply.List("", mstrMemberColumns, lobjRows)
                 ' The header (status, message, rows, columns) gets the totals row index (none), the collateral and the margin used.
                 Dim lintHeaderEnd As Integer = lstrReply.IndexOf("~"c)
@@ -99,7 +104,7 @@ Namespace TradingServer
                     If lstrGroup <> "" AndAlso g("Group Code") <> lstrGroup Then Continue For
                     Dim lobjUser As Dictionary(Of String, String) = Books.FindUser(g("Member Code"))
                     Dim ldecUsed As Decimal = If(lobjUser IsNot Nothing AndAlso Books.Field(lobjUser, "UserType", "USUserType") = "1", MarginUsed(lobjUser, pobjSession),
-                        Store.GetTable("user").Rows.Sum(Function(u) MarginUsed(u, pobjSession)))
+                        MarginUsedByAll(pobjSession))
                     Dim ldecLimit As Decimal = Market.Dec(g("Limit"))
                     Dim r As New Dictionary(Of String, String)(g)
                     r("Sr No") = CStr(lobjRows.Count + 1) : r("Limit") = Amount(pobjParams, ldecLimit)
