@@ -265,7 +265,7 @@ Namespace TradingServer
                 Dim lobjLines As New List(Of String) From {"LoginId,BackOfficeId,Deposit,LastUpdatedBy"}
                 For Each d As Dictionary(Of String, String) In Store.GetTable("userdeposit").Rows
                     lobjLines.Add(String.Join(",", Books.Field(d, "USLoginId"), Books.Field(d, "USBackOfficeId"),
-                        Market.Txt(Market.Dec(Books.Field(d, "UDDeposit0")) / Constants.General.AMOUNT_FACTOR), Books.Field(d, "UDLastUpdatedBy")))
+                        Market.Txt(Margins.DepositAmount(d)), Books.Field(d, "UDLastUpdatedBy")))
                 Next
                 Dim lobjFiles As New Dictionary(Of String, List(Of String))
                 If lobjLines.Count > 1 Then lobjFiles("DepositTransactions_" & DateTime.Now.ToString("ddMMyyyy", CultureInfo.InvariantCulture) & ".csv") = lobjLines

@@ -24,7 +24,7 @@ Namespace TradingServer
                 For Each d As Dictionary(Of String, String) In Store.GetTable("userdeposit").Rows
                     If lstrUser <> "" AndAlso Not {Books.Field(d, "USBackOfficeId"), Books.Field(d, "USLoginId")}.Contains(lstrUser, StringComparer.OrdinalIgnoreCase) Then Continue For
                     lobjRows.Add(New Dictionary(Of String, String) From {{"Id", d("Id")}, {"Login Id", Books.Field(d, "USLoginId")}, {"Back Office Id", Books.Field(d, "USBackOfficeId")},
-                        {"Deposit Level", Books.Field(d, "UDDepositLevel0")}, {"Deposit", Market.Txt(Market.Dec(Books.Field(d, "UDDeposit0")) / Constants.General.AMOUNT_FACTOR)},
+                        {"Deposit Level", Books.Field(d, "UDDepositLevel0")}, {"Deposit", Market.Txt(Margins.DepositAmount(d))},
                         {"Accounts", CStr(RowNumbers(d).Count)}, {"Last Updated By", Books.Field(d, "UDLastUpdatedBy")}})
                 Next
                 Return Reply.List("", ListColumns, lobjRows)
