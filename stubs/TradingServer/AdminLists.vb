@@ -153,7 +153,7 @@ Namespace TradingServer
         ''' <summary>The users with a deposit, a trade or an order, else the one pstrBackOfficeId names.</summary>
         Private Function ClientsOf(ByVal pstrBackOfficeId As String) As List(Of Dictionary(Of String, String))
             If pstrBackOfficeId <> "" Then Return New List(Of Dictionary(Of String, String)) From {Books.FindUser(pstrBackOfficeId)}.FindAll(Function(u) u IsNot Nothing)
-            Return Store.GetTable("user").Rows.FindAll(Function(u) Store.GetTable("userdeposit").Rows.Exists(Function(d) String.Equals(Books.Field(d, "USLoginId"), u("LoginId"), StringComparison.OrdinalIgnoreCase)) OrElse
+            Return Store.GetTable("user").Rows.FindAll(Function(u) Margins.DepositOf(u) IsNot Nothing OrElse
                 Store.GetTable("trade").Rows.Exists(Function(t) t("UserId") = u("Id")) OrElse Store.GetTable("order").Rows.Exists(Function(o) o("UserId") = u("Id")))
         End Function
 
