@@ -128,7 +128,7 @@ Namespace TradingServer
             SyncLock Store.Tables
                 Dim lstrExchange As String = If(pobjParams.Find({"sqexid"}), "").Trim, lstrMarket As String = If(pobjParams.Find({"sqmarket"}), "").Trim, lstrToken As String = If(pobjParams.Find({"sqtoken"}), "").Trim
                 Dim c As Contract = Market.FindContract(lstrExchange, lstrToken)
-                If c Is Nothing Then c = Masters.MasterIds().Keys.FirstOrDefault(Function(x) x.ExchangeId = lstrExchange AndAlso x.MarketId = lstrMarket AndAlso CStr(Masters.MasterIds()(x)) = lstrToken)
+                If c Is Nothing Then c = Masters.ContractOf(lstrExchange, lstrMarket, lstrToken)
                 If c Is Nothing Then Return Reply.Fail("Contract not found")
                 Dim lintInterval As Integer = Math.Max(1, CInt(Market.Dec(pobjParams.Find({"roundinterval"}))))
                 Dim lobjSlots As New SortedDictionary(Of TimeSpan, Dictionary(Of String, String))

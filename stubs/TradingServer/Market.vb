@@ -86,7 +86,7 @@ Namespace TradingServer
                         lobjContract = FindContract(p(1), p(2))
                         If lobjContract Is Nothing OrElse lobjContract.MarketId <> p(0).Trim Then lobjContract = If(FindContract(p(1), p(0)), lobjContract)
                         ' "id^exchange^market" with the masters' id of the security or contract as the token (market watch rows)
-                        If lobjContract Is Nothing Then lobjContract = Masters.MasterIds().Keys.FirstOrDefault(Function(c) c.ExchangeId = p(1).Trim AndAlso c.MarketId = p(2).Trim AndAlso CStr(Masters.MasterIds()(c)) = p(0).Trim)
+                        If lobjContract Is Nothing Then lobjContract = Masters.ContractOf(p(1).Trim, p(2).Trim, p(0).Trim)
                     ElseIf p.Length = 2 Then
                         lobjContract = If(FindContract(p(0), p(1)), FindContract(p(1), p(0)))
                     End If

@@ -45,6 +45,11 @@ Namespace TradingServer
             Return lobjIds
         End Function
 
+        ''' <summary>The first contract of the exchange and market whose masters' id is pstrId (as a market watch row or a request names it), or Nothing.</summary>
+        Public Function ContractOf(ByVal pstrExchange As String, ByVal pstrMarket As String, ByVal pstrId As String) As Contract
+            Return MasterIds().FirstOrDefault(Function(p) p.Key.ExchangeId = pstrExchange AndAlso p.Key.MarketId = pstrMarket AndAlso CStr(p.Value) = pstrId).Key
+        End Function
+
         Public Sub Build(ByVal pstrFilesFolder As String)
             Dim lstrZip As String = Path.Combine(pstrFilesFolder, Setting("MASTERS_FILE", "Masters.zip"))
             If File.Exists(lstrZip) Then Return

@@ -27,7 +27,7 @@ Namespace TradingServer
                 Dim lstrSuffix As String = If(lintLeg = 1, "", CStr(lintLeg))
                 Dim lstrLegValue = Function(pstrName As String) pobjParams.Find({pstrName & lstrSuffix})
                 Dim lobjContract As Contract = Market.FindContract(lstrExchange, lstrLegValue("oensetoken"))
-                If lobjContract Is Nothing Then lobjContract = Masters.MasterIds().Keys.FirstOrDefault(Function(c) c.ExchangeId = lstrExchange AndAlso c.MarketId = lstrLegValue("oemarket") AndAlso CStr(Masters.MasterIds()(c)) = lstrLegValue("oetoken"))
+                If lobjContract Is Nothing Then lobjContract = Masters.ContractOf(lstrExchange, lstrLegValue("oemarket"), lstrLegValue("oetoken"))
                 If lobjContract Is Nothing Then Return Reply.Fail("Contract not found in leg " & lintLeg)
                 lobjLegs.Add(New Params({New KeyValuePair(Of String, String)("ExchangeId", lobjContract.ExchangeId), New KeyValuePair(Of String, String)("Token", lobjContract.Token),
                                          New KeyValuePair(Of String, String)("BuySell", lstrLegValue("oebuysellindicator")), New KeyValuePair(Of String, String)("Quantity", lstrLegValue("oevolume")),
