@@ -121,8 +121,7 @@ Namespace TradingServer
                     lstrReference = CStr(mintReference)
                 End If
                 For Each lobjOrder As KeyValuePair(Of Contract, String) In lobjOrders
-                    Dim lstrReply As String = Market.AddOrder(New Params({New KeyValuePair(Of String, String)("ExchangeId", lobjOrder.Key.ExchangeId), New KeyValuePair(Of String, String)("Token", lobjOrder.Key.Token),
-                        New KeyValuePair(Of String, String)("BuySell", pobjParams.Find({"oebuysellindicator"})), New KeyValuePair(Of String, String)("Quantity", lobjOrder.Value), New KeyValuePair(Of String, String)("Price", "0")}), pobjSession)
+                    Dim lstrReply As String = Market.AddOrder(OrderEntries.OrderRequest(lobjOrder.Key, pobjParams.Find({"oebuysellindicator"}), lobjOrder.Value, "0"), pobjSession)
                     If lstrReply.StartsWith("1|") Then Return lstrReply
                     Store.GetTable("basketorder").Insert(New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
                         {"Reference", lstrReference}, {"BasketName", If(pobjParams.Find({"basketname"}), "")}, {"UserId", pobjSession.UserId}, {"OrderNo", Store.GetTable("order").Rows.Last()("OrderNo")},

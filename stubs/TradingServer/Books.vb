@@ -234,11 +234,7 @@ Namespace TradingServer
                         lobjFailed.Add(c.Symbol & ": no open position")
                         Continue For
                     End If
-                    Dim lobjOrder As New List(Of KeyValuePair(Of String, String)) From {
-                        New KeyValuePair(Of String, String)("ExchangeId", c.ExchangeId), New KeyValuePair(Of String, String)("Token", c.Token),
-                        New KeyValuePair(Of String, String)("BuySell", If(llngNet > 0, "SELL", "BUY")), New KeyValuePair(Of String, String)("Quantity", CStr(llngQty)),
-                        New KeyValuePair(Of String, String)("Price", "0")}
-                    Dim lstrReply As String = Market.AddOrder(New Params(lobjOrder), New Session With {.User = lobjUser})
+                    Dim lstrReply As String = Market.AddOrder(OrderEntries.OrderRequest(c, If(llngNet > 0, "SELL", "BUY"), CStr(llngQty), "0"), New Session With {.User = lobjUser})
                     If Not lstrReply.StartsWith("0|") Then
                         lobjFailed.Add(c.Symbol & ": " & lstrReply.Split("|"c)(1))
                         Continue For

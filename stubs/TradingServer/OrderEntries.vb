@@ -14,6 +14,12 @@ Namespace TradingServer
 
     Public Module OrderEntries
 
+        ''' <summary>The request Market.AddOrder places: an order of the contract on the side, of the quantity, at the price (0: at the market).</summary>
+        Friend Function OrderRequest(ByVal pobjContract As Contract, ByVal pstrSide As String, ByVal pstrQty As String, ByVal pstrPrice As String) As Params
+            Return New Params({New KeyValuePair(Of String, String)("ExchangeId", pobjContract.ExchangeId), New KeyValuePair(Of String, String)("Token", pobjContract.Token),
+                               New KeyValuePair(Of String, String)("BuySell", pstrSide), New KeyValuePair(Of String, String)("Quantity", pstrQty), New KeyValuePair(Of String, String)("Price", pstrPrice)})
+        End Function
+
         ''' <summary>
         ''' AddMultiLegOrder: TotalMultiLegOrders legs on the exchange OEDestination; a leg's contract is its
         ''' exchange token (OENSEToken), else the masters' id (OEToken). Every leg is checked before any is placed.
@@ -29,9 +35,7 @@ Namespace TradingServer
                 Dim lobjContract As Contract = Market.FindContract(lstrExchange, lstrLegValue("oensetoken"))
                 If lobjContract Is Nothing Then lobjContract = Masters.ContractOf(lstrExchange, lstrLegValue("oemarket"), lstrLegValue("oetoken"))
                 If lobjContract Is Nothing Then Return Reply.Fail("Contract not found in leg " & lintLeg)
-                lobjLegs.Add(New Params({New KeyValuePair(Of String, String)("ExchangeId", lobjContract.ExchangeId), New KeyValuePair(Of String, String)("Token", lobjContract.Token),
-                                         New KeyValuePair(Of String, String)("BuySell", lstrLegValue("oebuysellindicator")), New KeyValuePair(Of String, String)("Quantity", lstrLegValue("oevolume")),
-                                         New KeyValuePair(Of String, String)("Price", lstrLegValue("oeprice"))}))
+                lobjLegs.Add(OrderRequest(lobjContract, lstrLegValue("oebuysellindicator"), lstrLegValue("oevolume"), lstrLegValue("oeprice")))
                 If Market.Side(lobjLegs.Last.Find({"buysell"})) Is Nothing OrElse Val(lobjLegs.Last.Find({"quantity"})) <= 0 Then Return Reply.Fail("Buy/Sell and a quantity are needed in leg " & lintLeg)
             Next
             Dim lobjOrderNos As New List(Of String)
