@@ -49,7 +49,7 @@ Namespace TradingServer
                 If c.MarketId <> Constants.General.SELRANEX_DERIVATIVE_VALUE OrElse CStr(lobjPair.Value) <> lstrId Then Continue For
                 Return String.Join("~", {"0||1", "",
                     Record("NCNID", "NCNToken", "NCNInstrumentName", "NCNSymbol", "NCNExpiryDate", "NCNStrikePrice", "NCNOptionType", "NCNBoardLotQuantity", "NCNTickSize", "NCNName", "NCNAssetName"),
-                    Record(lstrId, c.Token, c.Instrument, c.Symbol, New DateTime(1980, 1, 1).AddSeconds(CLng(c.Expiry)).ToString("dd MMM yyyy", CultureInfo.InvariantCulture), If(c.OptionType = "", "", c.Strike),
+                    Record(lstrId, c.Token, c.Instrument, c.Symbol, Masters.DisplayExpiry(CLng(c.Expiry)), If(c.OptionType = "", "", c.Strike),
                            If(c.OptionType = "", "XX", c.OptionType), CStr(c.LotSize), TickSize(), c.Symbol, c.Symbol)})
             Next
             Return Reply.Fail("Contract not found")

@@ -17,7 +17,7 @@ Namespace TradingServer
                     Dim llngOpen As Long = lobjContract.GroupBy(Function(t) t("UserId")).Sum(Function(u) Math.Abs(lfncQty(u, "SELL") - lfncQty(u, "BUY")))
                     lobjRows.Add(New Dictionary(Of String, String) From {
                         {"Exch", Market.IdName("EX_", lobjFirst("ExchangeId"))}, {"Symbol", lobjFirst("Symbol")}, {"Series", lobjFirst("Series")},
-                        {"Expiry Dt", New DateTime(1980, 1, 1).AddSeconds(Market.Dec(lobjFirst("ExpiryDate"))).ToString("dd MMM yyyy", CultureInfo.InvariantCulture)},
+                        {"Expiry Dt", Masters.DisplayExpiry(Market.Dec(lobjFirst("ExpiryDate")))},
                         {"Lent Qty", CStr(lfncQty(lobjContract, "SELL"))}, {"Borrowed Qty", CStr(lfncQty(lobjContract, "BUY"))}, {"Open Interest", CStr(llngOpen)}})
                 Next
             End SyncLock

@@ -50,6 +50,11 @@ Namespace TradingServer
             Return MasterIds().FirstOrDefault(Function(p) p.Key.ExchangeId = pstrExchange AndAlso p.Key.MarketId = pstrMarket AndAlso CStr(p.Value) = pstrId).Key
         End Function
 
+        ''' <summary>An expiry (seconds since 1 Jan 1980) as the masters' DisplayExpiryDate shows it: dd MMM yyyy.</summary>
+        Friend Function DisplayExpiry(ByVal pdblSeconds As Double) As String
+            Return New DateTime(1980, 1, 1).AddSeconds(pdblSeconds).ToString("dd MMM yyyy", CultureInfo.InvariantCulture)
+        End Function
+
         Public Sub Build(ByVal pstrFilesFolder As String)
             Dim lstrZip As String = Path.Combine(pstrFilesFolder, Setting("MASTERS_FILE", "Masters.zip"))
             If File.Exists(lstrZip) Then Return
@@ -76,7 +81,7 @@ Namespace TradingServer
                 ElseIf lobjContract.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
                     lintId += 1
                     Dim llngExpiry As Long = CLng(lobjContract.Expiry)
-                    Dim lstrDisplay As String = New DateTime(1980, 1, 1).AddSeconds(llngExpiry).ToString("dd MMM yyyy", CultureInfo.InvariantCulture)
+                    Dim lstrDisplay As String = DisplayExpiry(llngExpiry)
                     Execute(lobjConnection, "INSERT INTO Contracts VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, 5, @p9, @p10)",
                             lintId, CLng(lobjContract.Token), lobjContract.Instrument, lobjContract.Symbol, llngExpiry, lstrDisplay,
                             If(lobjContract.OptionType = "", -1L, CLng(CDec(lobjContract.Strike) * 100)), If(lobjContract.OptionType = "", "XX", lobjContract.OptionType),
@@ -125,7 +130,7 @@ Namespace TradingServer
                 Dim lobjValues As New Dictionary(Of String, Object) From {
                     {"Id", CLng(c.Token)}, {"Token", CLng(c.Token)}, {"InstrumentName", c.Instrument}, {"Symbol", c.Symbol}, {"ExpiryDate", llngExpiry},
                     {"StrikePrice", If(c.OptionType = "", -1L, CLng(Market.Dec(c.Strike) * 100))}, {"OptionType", If(c.OptionType = "", "XX", c.OptionType)}, {"Series", c.Series},
-                    {"DisplayExpiryDate", New DateTime(1980, 1, 1).AddSeconds(llngExpiry).ToString("dd MMM yyyy", CultureInfo.InvariantCulture)}, {"BoardLotQuantity", c.LotSize},
+                    {"DisplayExpiryDate", DisplayExpiry(llngExpiry)}, {"BoardLotQuantity", c.LotSize},
                     {"TickSize", 5}, {"Name", c.Symbol}, {"SequenceId", CLng(c.Token)}, {"Numerator", 1}, {"Denominator", 1}, {"PQFactor", 1}, {"TradingUnit", 1}}
                 ' The map's columns, typed as the values (the lookups compare them with text parameters): a column mapped twice is one; "", "0" and "-999" name none.
                 Dim lobjColumns As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)

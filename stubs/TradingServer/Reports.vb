@@ -250,7 +250,7 @@ Namespace TradingServer
                     Dim ldecPercent As Decimal = Market.Dec(Setting("MARGIN_PERCENT", "100"))
                     For Each c As Contract In Market.Contracts
                         lobjRows.Add(New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"CMExchange", Market.IdName("EX_", c.ExchangeId)}, {"CMMarket", Market.IdName("SELRANEX_", c.MarketId)},
-                            {"CMInstrumentType", c.Instrument}, {"CMSymbol", c.Symbol}, {"CMExpiryDate", If(c.Expiry = "", "", New DateTime(1980, 1, 1).AddSeconds(CLng(c.Expiry)).ToString("dd MMM yyyy", CultureInfo.InvariantCulture))},
+                            {"CMInstrumentType", c.Instrument}, {"CMSymbol", c.Symbol}, {"CMExpiryDate", If(c.Expiry = "", "", Masters.DisplayExpiry(CLng(c.Expiry)))},
                             {"CMMarginType", "%"}, {"CMMarginPercent", Market.Txt(ldecPercent)}, {"CMMarginAmount", Market.Txt(c.LotSize * c.LTP * ldecPercent / 100D)}})
                     Next
                 End If
