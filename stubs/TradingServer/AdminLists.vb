@@ -153,7 +153,7 @@ Namespace TradingServer
         ''' <summary>The users with a deposit, a trade or an order, else the one pstrBackOfficeId names.</summary>
         Private Function ClientsOf(ByVal pstrBackOfficeId As String) As List(Of Dictionary(Of String, String))
             If pstrBackOfficeId <> "" Then Return New List(Of Dictionary(Of String, String)) From {Books.FindUser(pstrBackOfficeId)}.FindAll(Function(u) u IsNot Nothing)
-            Return Store.GetTable("user").Rows.FindAll(Function(u) Store.GetTable("userdeposit").Rows.Exists(Function(d) String.Equals(Books.Field(d, "USLoginId"), u("LoginId"), StringComparison.OrdinalIgnoreCase)) OrElse
+            Return Store.GetTable("user").Rows.FindAll(Function(u) Margins.DepositOf(u) IsNot Nothing OrElse
                 Store.GetTable("trade").Rows.Exists(Function(t) t("UserId") = u("Id")) OrElse Store.GetTable("order").Rows.Exists(Function(o) o("UserId") = u("Id")))
         End Function
 
@@ -265,7 +265,7 @@ Namespace TradingServer
                 Dim lobjLines As New List(Of String) From {"LoginId,BackOfficeId,Deposit,LastUpdatedBy"}
                 For Each d As Dictionary(Of String, String) In Store.GetTable("userdeposit").Rows
                     lobjLines.Add(String.Join(",", Books.Field(d, "USLoginId"), Books.Field(d, "USBackOfficeId"),
-                        Market.Txt(Market.Dec(Books.Field(d, "UDDeposit0")) / Constants.General.AMOUNT_FACTOR), Books.Field(d, "UDLastUpdatedBy")))
+                        Market.Txt(Margins.DepositAmount(d)), Books.Field(d, "UDLastUpdatedBy")))
                 Next
                 Dim lobjFiles As New Dictionary(Of String, List(Of String))
                 If lobjLines.Count > 1 Then lobjFiles("DepositTransactions_" & DateTime.Now.ToString("ddMMyyyy", CultureInfo.InvariantCulture) & ".csv") = lobjLines
