@@ -72,4 +72,14 @@ Public Class NewsFeedTests
         Assert.Equal({2}, Items.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("ID"))).ToArray())
     End Sub
 
+    <Fact>
+    Public Sub ProxyCredentialsAreReadFromTheFileTheProgramWritesForItsProfile()
+        ' The first line of CurrentConnSettings.txt names the profile; 001's ConnSettings writes
+        ' the profile's name without spaces, then ConnSettings.txt.
+        Assert.Equal("LANConnSettings.txt", Path.GetFileName(ConnSettingsFile("LAN")))
+        Assert.Equal("LEASEDLINEConnSettings.txt", Path.GetFileName(ConnSettingsFile(" Leased Line ")))
+        Assert.Equal("LANConnSettings.txt", Path.GetFileName(ConnSettingsFile("")))
+        Assert.Equal(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DRConnSettings.txt")), Path.GetFullPath(ConnSettingsFile("DR")))
+    End Sub
+
 End Class
