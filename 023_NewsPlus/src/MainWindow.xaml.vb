@@ -472,7 +472,7 @@ Partial Public Class MainWindow
                     Cursor = Cursors.Wait
 
                     ' The feed is downloaded and parsed before anything is written. If it returns
-                    ' Nothing, no RSSMaster row is created.
+                    ' Nothing, no RSSMaster row is created. Its items are stored once its row is.
                     Dim feed As SyndicationFeed = RSSReadClass.ReadRssFile(txtAddurl.Text.Trim, mstrUserName, mstrpassword, mstrDomain)
 
                     If feed IsNot Nothing Then
@@ -508,6 +508,8 @@ Partial Public Class MainWindow
                         lobjWhereColsVal.Add(id)
 
                         RSSDataAccessLayer.UpdateDataIntoTable("RSSMaster", columns, values, lobjWhereCols, lobjWhereColsVal)
+                        RSSReadClass.StoreNewItems(txtAddurl.Text.Trim, feed)
+                        dataBinding(False)
 
                         MessageBox.Show("Record Inserted Sucessfully", AppTitle, MessageBoxButton.OK, MessageBoxImage.Information)
                     Else

@@ -60,7 +60,7 @@ Public Class RSSReadClass
     ''' Adds each item of the feed to ItemMaster under every RSSMaster row with this URL, unless that
     ''' feed already holds an item with the same link. New items are unread.
     ''' </summary>
-    Private Shared Sub StoreNewItems(ByVal pstrUrl As String, ByVal pobjFeed As SyndicationFeed)
+    Public Shared Sub StoreNewItems(ByVal pstrUrl As String, ByVal pobjFeed As SyndicationFeed)
         RSSDataAccessLayer.ChangeData(Function(pobjData)
                                           Dim lobjItems As DataTable = pobjData.Tables("ItemMaster")
                                           Dim lintNextID As Integer = RSSDataAccessLayer.MaxID(lobjItems, "ID") + 1

@@ -73,6 +73,20 @@ Public Class NewsFeedTests
     End Sub
 
     <Fact>
+    Public Sub AFeedTheUserAddsHasTheItemsOfItsFirstReadStoredOnceItsRowIs()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "shipped", "ReadURL.XML"), RSSDataAccessLayer.DataFilePath, True)
+        Dim lstrUrl As String = Path.GetTempFileName()
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LocalNews.xml"), lstrUrl, True)
+
+        ' As MainWindow.txtAddurl_KeyDown: read, then its RSSMaster row, then its items.
+        Dim lobjFeed = RSSReadClass.ReadRssFile(lstrUrl, "", "", "")
+        Assert.Equal(0, Items.Rows.Count)
+        RSSDataAccessLayer.InsertDataIntoTable("RSSMaster", New ArrayList From {"ID", "URL", "IsFavorite", "SectorID"}, New ArrayList From {2, lstrUrl, 0, 3})
+        RSSReadClass.StoreNewItems(lstrUrl, lobjFeed)
+        Assert.Equal({2, 2, 2}, Items.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("SourceID"))).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub ProxyCredentialsAreReadFromTheFileTheProgramWritesForItsProfile()
         ' The first line of CurrentConnSettings.txt names the profile; 001's ConnSettings writes
         ' the profile's name without spaces, then ConnSettings.txt.
