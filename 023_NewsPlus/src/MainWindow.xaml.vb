@@ -704,6 +704,7 @@ Partial Public Class MainWindow
                 lstrIDList.Add(lobjdtblSectorMaster.Rows(llngCounter)("ID"))
             Next
 
+            Dim lintLastItemID As Integer = RSSDataAccessLayer.SelectMaxID("ItemMaster", "ID")
             lobjPO = New ParallelOptions()
             lobjCTS = New CancellationTokenSource()
             lobjPO.CancellationToken = lobjCTS.Token
@@ -730,6 +731,17 @@ Partial Public Class MainWindow
                                                      Next
 
                                                  End Sub)
+
+            ' Each item this fetch stored goes into the headline scroller and, off the Home page
+            ' (reloaded below), into its feed's column, oldest first so that the newest ends on top.
+            ' Both touch bound collections, so they are queued to the UI thread.
+            For Each lobjItem As DataRow In RSSDataAccessLayer.SelectItemsAfter(lintLastItemID).Rows
+                Dim lobjArgs As Object() = {lobjItem("SourceID").ToString, lobjItem("Title").ToString, lobjItem("URL").ToString, lobjItem("Details").ToString, lobjItem("LastUpdateTime")}
+                Me.Dispatcher.BeginInvoke(New LoadRSS(AddressOf AddToNewsScroller), lobjArgs)
+                If Not IsHomePage Then
+                    Me.Dispatcher.BeginInvoke(New LoadRSS(AddressOf UpdateNewsItem), lobjArgs)
+                End If
+            Next
 
             ' IsHomePage is read on the worker thread. The home reload touches bound collections,
             ' so it is queued to the UI thread.

@@ -85,6 +85,20 @@ Public Class RSSDataAccessLayer
     End Sub
 
     ''' <summary>
+    ''' The ItemMaster rows stored since SelectMaxID gave pintLastID (their ID is above it), oldest
+    ''' first.
+    ''' </summary>
+    Public Shared Function SelectItemsAfter(ByVal pintLastID As Integer) As DataTable
+        Dim lobjItems As DataTable = SelectDataFromTable("ItemMaster", , , , "LastUpdateTime")
+        For lintIndex = lobjItems.Rows.Count - 1 To 0 Step -1
+            If CInt(lobjItems.Rows(lintIndex)("ID")) <= pintLastID Then
+                lobjItems.Rows.RemoveAt(lintIndex)
+            End If
+        Next
+        Return lobjItems
+    End Function
+
+    ''' <summary>
     ''' The highest value of the column, 0 for an empty table.
     ''' </summary>
     Public Shared Function SelectMaxID(ByVal pstrTableName As String, ByVal pstrColumnName As String) As Integer

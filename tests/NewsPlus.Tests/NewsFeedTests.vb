@@ -16,7 +16,9 @@ Public Class NewsFeedTests
     Public Sub RefreshReadsTheFeedsTheShippedStoreNamesAndStoresEachItemOnce()
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "shipped", "ReadURL.XML"), RSSDataAccessLayer.DataFilePath, True)
 
-        ' As MainWindow.LoadRssMasterFilesFromNet: every feed of every sector.
+        ' As MainWindow.LoadRssMasterFilesFromNet: every feed of every sector, then what it stored
+        ' goes to the columns and the headline scroller.
+        Dim lintLastID As Integer = RSSDataAccessLayer.SelectMaxID("ItemMaster", "ID")
         For Each lobjSector As DataRow In RSSDataAccessLayer.SelectDataFromTable("SectorMaster").Rows
             Dim lobjCols As New ArrayList From {"SectorID"}
             Dim lobjVals As New ArrayList From {lobjSector("ID")}
@@ -29,10 +31,13 @@ Public Class NewsFeedTests
         Assert.Equal("Markets open higher on banking shares", Items.Rows(0)("Title"))
         Assert.Equal("http://127.0.0.1/news/1", Items.Rows(0)("URL"))
         Assert.Equal(0, CInt(Items.Rows(0)("IsRead")))
+        Assert.Equal({"Metal stocks slip on weak global cues", "Rupee steady against the dollar", "Markets open higher on banking shares"}, RSSDataAccessLayer.SelectItemsAfter(lintLastID).Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Title"))).ToArray())
 
         ' A second refresh finds nothing new.
+        lintLastID = RSSDataAccessLayer.SelectMaxID("ItemMaster", "ID")
         RSSReadClass.ReadRssFile("LocalNews.xml", "", "", "")
         Assert.Equal(3, Items.Rows.Count)
+        Assert.Equal(0, RSSDataAccessLayer.SelectItemsAfter(lintLastID).Rows.Count)
 
         ' As MainWindow.OnReadNews: the opened item alone is marked read.
         RSSDataAccessLayer.UpdateDataIntoTable("ItemMaster", New ArrayList From {"IsRead"}, New ArrayList From {1}, New ArrayList From {"URL"}, New ArrayList From {"http://127.0.0.1/news/2"})
