@@ -124,13 +124,17 @@ Public Class SocketHelper
             Using lobjReader As New StreamReader(mobjStream, Encoding.UTF8)
                 Dim lstrLine As String = lobjReader.ReadLine()
                 While lstrLine IsNot Nothing
-                    If lstrLine.StartsWith(GZIP_PREFIX) Then lstrLine = Decompress(lstrLine.Substring(GZIP_PREFIX.Length))
-                    If lstrLine.StartsWith(DEFLATE_PREFIX) Then lstrLine = Decompress(lstrLine.Substring(DEFLATE_PREFIX.Length), True)
-                    If lstrLine.Length > 0 Then
-                        Dim lobjArgs As New MessageArrivedEventArgs(lstrLine)
-                        SocketMessagesCollection.AddArrivedMessage(lobjArgs)
-                        RaiseEvent MessageArrived(Me, lobjArgs)
-                    End If
+                    Try
+                        If lstrLine.StartsWith(GZIP_PREFIX) Then lstrLine = Decompress(lstrLine.Substring(GZIP_PREFIX.Length))
+                        If lstrLine.StartsWith(DEFLATE_PREFIX) Then lstrLine = Decompress(lstrLine.Substring(DEFLATE_PREFIX.Length), True)
+                        If lstrLine.Length > 0 Then
+                            Dim lobjArgs As New MessageArrivedEventArgs(lstrLine)
+                            SocketMessagesCollection.AddArrivedMessage(lobjArgs)
+                            RaiseEvent MessageArrived(Me, lobjArgs)
+                        End If
+                    Catch ex As Exception
+                        Logger.WriteLog("Error:While handling socket message " & lstrLine & " " & ex.Message.ToString)
+                    End Try
                     lstrLine = lobjReader.ReadLine()
                 End While
             End Using

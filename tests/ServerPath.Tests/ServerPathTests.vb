@@ -196,6 +196,33 @@ Public Class ServerPathTests
     End Sub
 
     <Fact>
+    Public Sub ASubscribersFaultLeavesTheReadingOnAndAClosedStreamDisconnects()
+        Dim lobjListener As New TcpListener(Net.IPAddress.Loopback, StandIns.FreePort())
+        lobjListener.Start()
+        Dim lobjClient As New SocketHelper("127.0.0.1", CType(lobjListener.LocalEndpoint, Net.IPEndPoint).Port)
+        Dim lobjNext As New ManualResetEvent(False)
+        Dim lobjDisconnected As New ManualResetEvent(False)
+        AddHandler lobjClient.MessageArrived, Sub(sender As Object, e As MessageArrivedEventArgs)
+                                                  If e.MessageCode = "61" Then Throw New InvalidOperationException("bad quote")
+                                                  lobjNext.Set()
+                                              End Sub
+        AddHandler lobjClient.Disconnected, Sub(sender As Object) lobjDisconnected.Set()
+        Try
+            Assert.True(lobjClient.Connect())
+            Using lobjServer As TcpClient = lobjListener.AcceptTcpClient()
+                Dim lbytData() As Byte = Text.Encoding.UTF8.GetBytes("61|10:00:00|1|1|22" & vbLf & "62|10:00:01|1|1|22" & vbLf)
+                lobjServer.GetStream().Write(lbytData, 0, lbytData.Length)
+                Assert.True(lobjNext.WaitOne(5000))
+                Assert.False(lobjDisconnected.WaitOne(0))
+            End Using
+            Assert.True(lobjDisconnected.WaitOne(5000))
+        Finally
+            lobjClient.Disconnect()
+            lobjListener.Stop()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub OtherMarketIndicesAreReadFromTheIndicesService()
         Dim lobjForm As New System.Windows.Forms.Form
         Dim lintHandle As IntPtr = lobjForm.Handle
