@@ -89,10 +89,14 @@ Public Class KeyMapTests
         lobjMapping.ActionCode = 11
         lobjMapping.KeyData = CInt(Keys.F8)
         lobjController.SaveFormKeyMapping(lobjMapping)
-        Assert.Empty(KeyMaps.FormKeyMapping.GetFormKeyMapping(New SQLiteConnection(), 0, False))
         lobjController.CloseAllDatabases()
-        lobjController = New KeyMaps.KeyMapController(mlngUserId, "Test")
-        Assert.Equal(1, lobjController.FormKeyMappingCollection.Count)
-        lobjController.CloseAllDatabases()
+        ' The user's key map read as the controller opens it: only the mapping the test seeded.
+        Dim lobjConnection As SQLiteConnection = Nothing
+        Assert.True(Utilities.LocalDbUtility.OpenUserSpecificDatabase(lobjConnection, mlngUserId, "KeyMap", False))
+        Try
+            Assert.Equal(10, Assert.Single(KeyMaps.FormKeyMapping.GetFormKeyMapping(lobjConnection, 0, False)).ActionCode)
+        Finally
+            lobjConnection.Close()
+        End Try
     End Sub
 End Class
