@@ -67,7 +67,6 @@ Public Class MyMessageTests
             "Yes",
             Sub(pfrmDialog) Return)
         Assert.True(lResult = 6)
-        Assert.True(lResult = DialogResult.Yes)
     End Sub
 
 End Class

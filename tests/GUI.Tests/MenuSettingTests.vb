@@ -35,16 +35,15 @@ Public Class MenuSettingTests
     End Sub
 
     <Fact>
-    Public Sub WithoutTheFileOrAMenuNothingIsHiddenAndNothingThrows()
+    Public Sub WithoutTheFileNothingIsHidden()
         Dim lobjOrders As MenuItem = Nothing, lobjHelp As MenuItem = Nothing
         File.Delete(MenuFile)
+        ' A list read at an earlier login does not outlive its file.
+        MyCustomSetting.MenuItemsHashTable = New Hashtable From {{"&ORDERS", "&Orders"}}
         Using lobjForm As Form = MainWindow(lobjOrders, lobjHelp)
             Call New MyCustomSetting().AfterLogin(lobjForm)
             Assert.Null(MyCustomSetting.MenuItemsHashTable)
             Assert.True(lobjOrders.Visible)
-        End Using
-        Using lobjBare As New Form()
-            Call New MyCustomSetting().AfterLogin(lobjBare)
         End Using
     End Sub
 

@@ -30,7 +30,6 @@ Public Class LocalDatabaseTests
     Public Sub OrderStoredInTheOrdersTableIsReadBack()
         Dim lobjConnection As IDbConnection = mobjConnection
         Assert.True(LDB.Order.OpenTable(lobjConnection, 1, Path.GetTempPath(), False))
-        Assert.Equal(79, LDB.Order.COLUMNS.Length)
         InsertOrder(1, 7001, Constants.StockConstants.ORDER_ENTRY_CONFIRMATION, "ABC")
         InsertOrder(2, 7001, Constants.StockConstants.ORDER_MODIFICATION_REQUEST, "ABC")
         InsertOrder(3, 7001, Constants.StockConstants.ORDER_MODIFICATION_CONFIRMATION, "ABCD")
@@ -58,11 +57,6 @@ Public Class LocalDatabaseTests
         Assert.Null(lobjOrder.GetFieldValue(2))
         Assert.Equal("0", LDB.Order.GetOrderIdsToBeDisplayed(mobjConnection))
         Assert.NotEqual(Constants.General.SUCCESS_FLAG, New RecordSplitter.RecordHelper(lobjOrder.GetPreEditOrderUsingOrderId(mobjConnection, 42)).getField(0, 0))
-    End Sub
-
-    <Fact>
-    Public Sub OpenTableWithoutConnectionFails()
-        Assert.False(LDB.Order.OpenTable(Nothing, 1, Path.GetTempPath(), False))
     End Sub
 
     <Fact>

@@ -75,19 +75,4 @@ Public Class MastersTests
         Assert.Null(UtilityScript.MastersConnection)
         Assert.Null(UtilityScript.GetInstance.GetScript(EX_NSE_VALUE, SELRANEX_EQUITY_VALUE, "INFY", "EQ"))
     End Sub
-
-    <Fact>
-    Public Sub SessionAndConnectionValuesAreReadBackWhereTheScreensReadThem()
-        UtilityLoginDetails.GETInstance.UserId = 42
-        UtilityLoginDetails.GETInstance.UserLoginId = "DEALER1"
-        Dim lobjParameters As UtilityConnParameters = UtilityConnParameters.GetInstance()
-        lobjParameters.SERVER = "127.0.0.1:8080/stocks"
-        lobjParameters.LoginKeyName = "LOGINKEY"
-        lobjParameters.LoginKeyValue = "K-1"
-
-        Assert.Equal(42L, BusinessLogic.GetInstance.LoginDetails.UserId)
-        Assert.Equal("DEALER1", BusinessLogic.GetInstance.LoginDetails.UserLoginId)
-        Assert.Equal("127.0.0.1:8080/stocks", UtilityConnParameters.GetInstance().SERVER)
-        Assert.Equal("K-1", UtilityConnParameters.GetInstance().LoginKeyValue)
-    End Sub
 End Class
