@@ -82,17 +82,26 @@ Public Class MultiLegTests
         Assert.Throws(Of FormatException)(Function() New clsReadColors("0||"))
     End Sub
 
-    ''' <summary>A cell as the indices board loads it (a new MWData, not yet ticked) is painted in the grid's own colours.</summary>
+    ''' <summary>
+    ''' A new cell of a market watch, once the watch has loaded the user's colour settings (MWColors.txt,
+    ''' one line as User Settings writes it), is painted in the settings' grid colours.
+    ''' </summary>
     <Fact>
-    Public Sub NewCellGetsTheGridColours()
-        Using lfrmBoard As New System.Windows.Forms.Form
+    Public Sub NewCellGetsTheGridColoursOfTheSettings()
+        Dim lstrColors As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(lstrColors, "0||~0|~" & Constant.GridConstants.BGColor & "|" & Constant.GridConstants.FGColor & "|" & Constant.GridConstants.GridFont &
+                             "~" & Color.Navy.ToArgb & "|" & Color.Gold.ToArgb & "|Arial,10,0,0" & vbCrLf)
+        Using lfrmWatch As New System.Windows.Forms.Form
             Dim lctlGrid As New MultiLegMW.MultiLegMW With {.GridFont = New Font("Arial", 12)}
-            lfrmBoard.Controls.Add(lctlGrid)
-            lfrmBoard.Show()
+            lfrmWatch.Controls.Add(lctlGrid)
+            lfrmWatch.Show()
             System.Windows.Forms.Application.DoEvents()
+            MarketWatchHelper.mstrMWColorFilePath = lstrColors
+            Assert.True(New MarketWatchHelper(Nothing, lctlGrid).LoadUserSelectedColors())
             lctlGrid.MWData_2D_Array = New MWData()() {New MWData() {New MWData("NIFTY 50", Constant.GridConstants.DataType.Initialized)}}
-            Assert.NotNull(lctlGrid.GetCellBGFillColor(0, 0))
-            Assert.NotNull(lctlGrid.GetCellFGFillColor(0, 0))
+            Assert.Equal(Color.Navy.ToArgb, CType(lctlGrid.GetCellBGFillColor(0, 0), SolidBrush).Color.ToArgb)
+            Assert.Equal(Color.Gold.ToArgb, CType(lctlGrid.GetCellFGFillColor(0, 0), SolidBrush).Color.ToArgb)
         End Using
+        IO.File.Delete(lstrColors)
     End Sub
 End Class
