@@ -65,9 +65,11 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub UserSearchListsTheUsersWithoutHeaderRows()
+    Public Sub UserSearchListsTheUsersWithoutHeaderRowsAndHandsOnThosePicked()
         Login("admin", "admin123")
-        Dim lfrmSearch As New Search.frmUserSearch
+        Dim lfrmSearch As New Search.frmUserSearch With {.MultiSelect = True}
+        Dim lobjPicked As Microsoft.VisualBasic.Collection = Nothing
+        AddHandler lfrmSearch.SelectionFinished, Sub(sender, e) lobjPicked = e.Users
         lfrmSearch.Show()
         Try
             Find(Of TextBox)(lfrmSearch, "txtLoginId").Text = "trader"
@@ -75,6 +77,11 @@ Public Class ScreenTests
             Dim lobjFound As ListView = Find(Of ListView)(lfrmSearch, "lvwFoundUsers")
             Assert.Equal(2, lobjFound.Items.Count)
             Assert.Equal({"2", "trader1", "CL0001"}, {lobjFound.Items(0).Text, lobjFound.Items(0).SubItems(3).Text, lobjFound.Items(0).SubItems(4).Text})
+            ' Both users picked go back to the caller.
+            lobjFound.Items(0).Selected = True
+            lobjFound.Items(1).Selected = True
+            Find(Of Button)(lfrmSearch, "cmdDone").PerformClick()
+            Assert.Equal({"trader1", "trader2"}, lobjPicked.Cast(Of Search.SearchedUser).Select(Function(u) u.LoginId).ToArray)
         Finally
             lfrmSearch.Dispose()
         End Try

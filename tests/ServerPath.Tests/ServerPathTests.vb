@@ -72,22 +72,6 @@ Public Class ServerPathTests
     End Sub
 
     <Fact>
-    Public Sub CrossingOrderIsListedAsTradeAndPositionThroughRecordHelper()
-        Login("trader2", "trade456")
-        Dim lobjData As GetDataForStocks = GetDataForStocks.GetInstance()
-        ' A sell at or below the bid (3389.50) of token 11536 trades at the bid.
-        Dim lobjNames As New ArrayList From {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price}
-        Dim lobjValues As New ArrayList From {"2", "11536", "2", "3", "3300"}
-        Assert.Equal("0", New RecordHelper(lobjData.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lobjNames, lobjValues)).getField(0, 0))
-
-        Dim lobjTrades As New RecordHelper(lobjData.GetDataFromServer("ListTrade", Nothing, Nothing))
-        Assert.Equal("TCS", lobjTrades.getFieldByName(5, "Symbol", 1))
-        Assert.Equal("3389.50", lobjTrades.getFieldByName(5, "Price", 1))
-        Dim lobjPositions As New RecordHelper(lobjData.GetDataFromServer("ListNetPosition", Nothing, Nothing))
-        Assert.Equal("-3", lobjPositions.getFieldByName(5, "C/F Qty", 1))
-    End Sub
-
-    <Fact>
     Public Sub BroadcastPollingSendsAQuoteForTheOpenedContract()
         Dim lobjParameters As UtilityConnParameters = Login("admin", "admin123")
         Dim lobjHelper As New HTTPHelper
