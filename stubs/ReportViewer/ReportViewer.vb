@@ -83,6 +83,7 @@ Namespace Microsoft.Reporting.WinForms
                 lobjGrid.Height = Math.Max(100, mobjPages.ClientSize.Height - 8)
                 lobjGrid.DataSource = lobjSource.Value
                 mobjPages.Controls.Add(lobjGrid)
+                lobjGrid.AutoResizeRows(DataGridViewAutoSizeRowsMode.AllCells)
             Next
             mobjPages.ResumeLayout()
         End Sub

@@ -720,6 +720,8 @@ Namespace TradingServer
                 Case "rptcolateraldetails" : Return ExchangeLimits.ListCollaterals(lobjParams, lobjSession)
                 Case "rptusemtmdetails" : Return ExchangeLimits.ListMTM(lobjParams, lobjSession)
                 Case "getcollaterals", "getusemtm" : Return ExchangeLimits.Query(lobjParams)
+                Case "listuserlicences" : Return Licences.ListUserLicences(lobjParams)
+                Case "userpindetails" : Return Licences.UserPinDetails(lobjParams)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

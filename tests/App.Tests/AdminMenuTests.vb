@@ -7,7 +7,7 @@ Imports Xunit
 Public Class AdminMenuTests
 
     ''' <summary>Logs the admin in and runs pBody in the main window, opened as the start opens it and closed after.</summary>
-    Private Shared Sub InMainWindow(ByVal pBody As System.Action(Of frmMDI))
+    Friend Shared Sub InMainWindow(ByVal pBody As System.Action(Of frmMDI))
         StartTests.InMainWindow("admin", "admin123", pBody,
             pBeforeWindow:=Sub()
                                ' The program's start hands its connection to the request object the search and configuration screens use.
@@ -17,7 +17,7 @@ Public Class AdminMenuTests
     End Sub
 
     ''' <summary>Clicks the menu item and returns the open screen of the type it shows.</summary>
-    Private Shared Function Menu(Of T As Form)(ByVal pfrmMain As frmMDI, ByVal pstrItem As String) As T
+    Friend Shared Function Menu(Of T As Form)(ByVal pfrmMain As frmMDI, ByVal pstrItem As String) As T
         OrderEntryTests.Answered(Sub() pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrItem).PerformClick())
         Return Shown(Of T)()
     End Function
