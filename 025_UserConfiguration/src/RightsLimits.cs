@@ -253,12 +253,15 @@ namespace UserConfiguration
 			// other category reloads both lists for its category type id.
 			if (Operators.CompareString(cboRLCategory.Text, "", false) == 0 || Operators.CompareString(cboRLCategory.Text, "ALL", false) == 0){
 			}else{
+				int pintCategoryTypeId = Conversions.ToInteger(modGeneralUtility.GetCategoryTypeId(Conversions.ToString(cboRLCategory.SelectedItem)));
 				System.Windows.Forms.ComboBox pcboExchange = this.cboRLExchange;
 				System.Windows.Forms.ComboBox pcboMarket = this.cboRLMarket;
+				mobjUtilityEMS.FillCategoryExchgSelranexCombo(ref pintCategoryTypeId, ref pcboExchange, ref pcboMarket);
 				System.Windows.Forms.ComboBox pcboCategory = this.cboRLCategory;
-				// The segment combo holds the products, so the segments of the category go to a list of their own.
-				System.Windows.Forms.ComboBox pcboOther = new System.Windows.Forms.ComboBox();
-				mobjUtilityEMS.OnCategoryChanged(ref pcboCategory, ref pcboExchange, ref pcboMarket, ref pcboOther);
+				pcboExchange = this.cboRLExchange;
+				pcboMarket = this.cboRLMarket;
+				System.Windows.Forms.ComboBox pcboOther = null;
+				mobjUtilityEMS.OnCategoryChangedNEW(ref pcboCategory, ref pcboExchange, ref pcboMarket, ref pcboOther, true);
 			}
 			// A blank entry may be added to the exchange list when it is refilled, and it is
 			// removed here so that it cannot be picked.
@@ -292,7 +295,7 @@ namespace UserConfiguration
 			System.Windows.Forms.ComboBox pcboMarket = this.cboRLMarket;
 			System.Windows.Forms.ComboBox pcboOther = null;
 			System.Windows.Forms.ComboBox pcboCategory = this.cboRLCategory;
-			mobjUtilityEMS.OnExchangesChanged(ref pcboExchange, ref pcboMarket, ref pcboOther, true, ref pcboCategory, true);
+			mobjUtilityEMS.OnExchangesChangedNEW(ref pcboExchange, ref pcboMarket, ref pcboOther, true, ref pcboCategory, true);
 			// Choosing the "ALL" exchange applies to every segment and contract. It clears the
 			// contract and disables both symbol and contract selection.
 			if (Operators.CompareString(this.cboRLExchange.Text.Trim(), "ALL", false) == 0) {

@@ -23,6 +23,12 @@ namespace UserConfiguration
             plbxOrderType.Items.Add(Constants.General.ORDER_TYPE_DELIVERY);
         }
 
+        /// <summary>The category's type id (CTGRY_*_VALUE), as the EMS tables number it; "" for no known category.</summary>
+        public static string GetCategoryTypeId(string pstrCategory)
+        {
+            return Utilities.UtilitiesHelper.UtilityEMS.GetInstance.GetCategory(pstrCategory);
+        }
+
         /// <summary>Empties the five contract fields without firing the selector's change events.</summary>
         public static void ClearContract(ref ContractSelector.ContractSelector pobjContractSelector)
         {

@@ -98,6 +98,31 @@ Public Class AdminMenuTests
             End Sub)
     End Sub
 
+    ''' <summary>Add Limits: a category picked lists only its exchanges and markets, and an exchange picked then only its markets in that category.</summary>
+    <Fact>
+    Public Sub AddLimitsCategoryListsItsExchangesAndMarkets()
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lobjLimits As UserConfiguration.RightsLimits = Menu(Of frmRightsLimits)(lfrmMain, "AddLimits").RightsLimits
+                Dim lcboCategory As ComboBox = Member(Of ComboBox)(lobjLimits, "cboRLCategory")
+                Dim lcboExchange As ComboBox = Member(Of ComboBox)(lobjLimits, "cboRLExchange")
+                Dim lcboMarket As ComboBox = Member(Of ComboBox)(lobjLimits, "cboRLMarket")
+                Dim Listed As Func(Of ComboBox, String()) = Function(c) c.Items.Cast(Of Object).Select(Function(i) CStr(i)).ToArray
+                lcboCategory.SelectedItem = Constants.General.CTGRY_SECURITIES
+                Assert.Equal({"All", "ZALVITRO", "NSE", "MCX", "USE"}, Listed(lcboExchange))
+                Assert.Equal({"All", "Equity", "Derivative", "Currency"}, Listed(lcboMarket))
+                lcboExchange.SelectedItem = "MCX"
+                Assert.Equal({"All", "Currency"}, Listed(lcboMarket))
+                lcboExchange.SelectedItem = "All"
+                Assert.Equal({"All", "Equity", "Derivative", "Currency"}, Listed(lcboMarket))
+                ' Another category drops the exchange chosen under the first.
+                lcboCategory.SelectedItem = Constants.General.CTGRY_COMMODITIES
+                Assert.Equal({"All", "NCDEX", "NMCE", "MCX", "DGCX"}, Listed(lcboExchange))
+                Assert.Equal({"All", "Commodities"}, Listed(lcboMarket))
+                Assert.Equal("", lcboExchange.Text)
+            End Sub)
+    End Sub
+
     ''' <summary>IP Address lists a saved range (not a blank line) and Edit loads it into the maintain screen.</summary>
     <Fact>
     Public Sub IPAddressListsTheSavedRangeAndEditLoadsIt()

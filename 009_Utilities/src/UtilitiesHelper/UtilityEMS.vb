@@ -228,6 +228,34 @@ Public Class UtilityEMS
     End Sub
 
     ''' <summary>
+    ''' FillExchangeCombo and FillMarketCombo for one category: the exchanges of the table that belong
+    ''' to the category type id (CTGRY_*_VALUE, as GetCategory gives it), and the markets those
+    ''' exchanges hold in that category, each once. No "All" entry is added.
+    ''' </summary>
+    Public Sub FillCategoryExchgSelranexCombo(ByRef pintCategoryTypeId As Integer, ByRef pcboExchange As ComboBox, ByRef pcboMarket As ComboBox)
+        Dim lintCategoryTypeId As Integer = pintCategoryTypeId
+        ' ValidCategoryEMSCombination takes the category's name; an unknown id finds none and so limits nothing.
+        Dim lstrCategory As String = Array.Find({CTGRY_SECURITIES, CTGRY_COMMODITIES}, Function(c) GetCategory(c) = CStr(lintCategoryTypeId))
+
+        ' Both lists are cleared before refilling, so an earlier choice of another category is dropped.
+        pcboExchange.Items.Clear()
+        pcboExchange.Text = ""
+        pcboMarket.Items.Clear()
+        pcboMarket.Text = ""
+        For lintExchange As Integer = 1 To mArrExchangesID.Length - 1
+            If mArrExchangesID(lintExchange) <> 0 AndAlso ValidCategoryEMSCombination(lstrCategory, Exchange(lintExchange), "", "") = "" Then
+                pcboExchange.Items.Add(Exchange(lintExchange))
+                For lintMarket As Integer = 1 To mintMaxMarketId
+                    If mArrMarketsID(lintExchange, lintMarket) <> 0 AndAlso Not pcboMarket.Items.Contains(Market(lintMarket)) AndAlso _
+                       ValidCategoryEMSCombination(lstrCategory, Exchange(lintExchange), "", Market(lintMarket)) = "" Then
+                        pcboMarket.Items.Add(Market(lintMarket))
+                    End If
+                Next
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
     ''' pstrExchangeId and pstrMarketId are ids, not names. An id that is 0 or invalid turns into
     ''' "", which ValidEMSCombination treats as "any". In that case the instrument names for every
     ''' segment that fits the other value are listed.
@@ -1498,6 +1526,50 @@ Public Class UtilityEMS
     End Sub
 
     ''' <summary>
+    '''   OnExchangesChanged within the category: the markets (and, given a list, the segments) that
+    '''   the chosen exchange holds in the category, or that all its exchanges hold when "All", a
+    '''   blank or an unknown exchange is chosen. Only the table's valid entries are listed, and
+    '''   pblnAllFlag puts "All" first. The older variant narrows by category only when no exchange
+    '''   is chosen, and leaves no market at all for a chosen "All".
+    ''' </summary>
+    Public Sub OnExchangesChangedNEW(ByRef pcboExchange As ComboBox, ByRef pcboMarket As ComboBox, _
+   Optional ByRef pcboSegment As ComboBox = Nothing, Optional ByVal pblnAllFlag As Boolean = True, Optional ByRef pobjCategory As ComboBox = Nothing, _
+   Optional ByVal pblnShowDeliverySegments As Boolean = False)
+        ' pblnShowDeliverySegments is taken as the callers pass it; the segment tables hold no
+        ' delivery segments, so the lists are the same either way.
+        Dim lstrCategory As String = ""
+        Dim lintChosen As Integer = CInt(GetExchangeId(pcboExchange))
+
+        If Not pobjCategory Is Nothing Then lstrCategory = pobjCategory.Text
+        pcboMarket.Items.Clear()
+        pcboMarket.Text = ""
+        If pblnAllFlag Then pcboMarket.Items.Add(Market(0))
+        If Not pcboSegment Is Nothing Then
+            pcboSegment.Items.Clear()
+            pcboSegment.Text = ""
+            If pblnAllFlag Then pcboSegment.Items.Add(Segment(0))
+        End If
+
+        For lintExchange As Integer = 1 To mArrExchangesID.Length - 1
+            If mArrExchangesID(lintExchange) <> 0 AndAlso (lintChosen = 0 OrElse lintChosen = lintExchange) Then
+                For lintMarket As Integer = 1 To mintMaxMarketId
+                    If mArrMarketsID(lintExchange, lintMarket) <> 0 AndAlso ValidCategoryEMSCombination(lstrCategory, Exchange(lintExchange), "", Market(lintMarket)) = "" Then
+                        If Not pcboMarket.Items.Contains(Market(lintMarket)) Then pcboMarket.Items.Add(Market(lintMarket))
+                        If Not pcboSegment Is Nothing Then
+                            For lintSegment As Integer = 1 To mintMaxSegmentId
+                                If mArrSegmentsID(lintExchange, lintMarket, lintSegment) <> 0 AndAlso Not pcboSegment.Items.Contains(Segment(lintSegment)) AndAlso _
+                                   ValidCategoryEMSCombination(lstrCategory, Exchange(lintExchange), Segment(lintSegment), Market(lintMarket)) = "" Then
+                                    pcboSegment.Items.Add(Segment(lintSegment))
+                                End If
+                            Next
+                        End If
+                    End If
+                Next
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
     '''   Changes the markets and segments on the Cateory change on UI.
     ''' </summary>
     ''' <param name="pcboCategory"></param>
@@ -1549,6 +1621,22 @@ Public Class UtilityEMS
         Next
 
 
+    End Sub
+
+    ''' <summary>
+    '''   OnCategoryChanged for lists that FillCategoryExchgSelranexCombo has filled with the
+    '''   category's valid exchanges and markets: those stay (the older variant rebuilds them from
+    '''   every name, enabled or not, and needs a segment list). pblnAllFlag puts "All" first in
+    '''   both, and a segment list, when one is given, gets the category's segments.
+    ''' </summary>
+    Public Sub OnCategoryChangedNEW(ByRef pcboCategory As ComboBox, ByRef pcboExchange As ComboBox, ByRef pcboMarket As ComboBox, ByRef pcbosegment As ComboBox, ByVal pblnAllFlag As Boolean)
+        If pblnAllFlag Then
+            If Not pcboExchange.Items.Contains(Exchange(0)) Then pcboExchange.Items.Insert(0, Exchange(0))
+            If Not pcboMarket.Items.Contains(Market(0)) Then pcboMarket.Items.Insert(0, Market(0))
+        End If
+        If Not pcbosegment Is Nothing Then
+            OnExchangesChangedNEW(pcboExchange, pcboMarket, pcbosegment, pblnAllFlag, pcboCategory)
+        End If
     End Sub
 
     ''' <summary>
