@@ -10,7 +10,7 @@ Namespace TradingServer
         Private ReadOnly mstrNoFilter As String() = {"", "ALL", "-1", "0"}
 
         Private Function Filter(ByVal pobjParams As Params, ByVal pstrName As String) As String
-            Dim lstrValue As String = If(pobjParams.Find({pstrName}), "").Trim
+            Dim lstrValue As String = pobjParams.Value(pstrName)
             Return If(Array.IndexOf(mstrNoFilter, lstrValue.ToUpper) >= 0, Nothing, lstrValue)
         End Function
 

@@ -19,10 +19,6 @@ Namespace TradingServer
         ''' <summary>The generic store's table of AddIPAddress (the dispatcher drops the entity's closing "s").</summary>
         Private Const IP_TABLE As String = "ipaddres"
 
-        Private Function Value(ByVal pobjParams As Params, ByVal pstrName As String) As String
-            Return If(pobjParams.Find({pstrName}), "").Trim
-        End Function
-
         Private Function LoginOf(ByVal pstrUserId As String) As String
             Dim lobjUser As Dictionary(Of String, String) = Store.GetTable("user").FindById(pstrUserId)
             Return If(lobjUser Is Nothing, "", Books.Field(lobjUser, "LoginId"))
@@ -31,7 +27,7 @@ Namespace TradingServer
         ''' <summary>ListIPAddress: the IP ranges of the user USERLOGINID names (all when none), with the user's login id.</summary>
         Public Function ListIPAddresses(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim lstrLoginId As String = Value(pobjParams, "userloginid")
+                Dim lstrLoginId As String = pobjParams.Value("userloginid")
                 Dim lobjUser As Dictionary(Of String, String) = Books.FindUser(lstrLoginId)
                 Dim lobjRows As New List(Of Dictionary(Of String, String))
                 For Each lobjRow As Dictionary(Of String, String) In Store.GetTable(IP_TABLE).Rows
@@ -47,7 +43,7 @@ Namespace TradingServer
         ''' <summary>PreEditIPAddress: the range IPADDRESSID names in record 1, in the order the maintain screen sends it back (Id, BrId, UsId, from, to, allow, created and updated, four fields, row state), the user's login id in field 17.</summary>
         Public Function PreEditIPAddress(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim r As Dictionary(Of String, String) = Store.GetTable(IP_TABLE).FindById(Value(pobjParams, "ipaddressid"))
+                Dim r As Dictionary(Of String, String) = Store.GetTable(IP_TABLE).FindById(pobjParams.Value("ipaddressid"))
                 If r Is Nothing Then Return Reply.Fail("IP address not found")
                 Dim lstrFields As String() = {r("Id"), Books.Field(r, "IPBrId"), Books.Field(r, "IPUsId"), Books.Field(r, "IPAddressFrom"), Books.Field(r, "IPAddressTo"), Books.Field(r, "IPAllow"),
                     Books.Field(r, "IPCreatedBy", "CreatedBy"), Books.Field(r, "IPCreatedAt"), Books.Field(r, "IPLastUpdatedBy"), Books.Field(r, "IPLastUpdatedAt"), Books.Field(r, "IPField1"),
@@ -67,8 +63,8 @@ Namespace TradingServer
         ''' <summary>ListExchangeIdentifier: the NNF location ids of the user, exchange, market, segment, broker and trader given (blank: any), exchange and market by name.</summary>
         Public Function ListExchangeIdentifiers(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim lobjFilters As New Dictionary(Of String, String) From {{"UEUserId", Value(pobjParams, "userloginid")}, {"UEExchange", Value(pobjParams, "userexchange")},
-                    {"UEMarket", Value(pobjParams, "usermarket")}, {"UESegment", Value(pobjParams, "usersegment")}, {"UEBrokerId", Value(pobjParams, "userexchangebrid")}, {"UETraderId", Value(pobjParams, "userexchangetraderid")}}
+                Dim lobjFilters As New Dictionary(Of String, String) From {{"UEUserId", pobjParams.Value("userloginid")}, {"UEExchange", pobjParams.Value("userexchange")},
+                    {"UEMarket", pobjParams.Value("usermarket")}, {"UESegment", pobjParams.Value("usersegment")}, {"UEBrokerId", pobjParams.Value("userexchangebrid")}, {"UETraderId", pobjParams.Value("userexchangetraderid")}}
                 Dim lobjRows As New List(Of Dictionary(Of String, String))
                 For Each r As Dictionary(Of String, String) In Store.GetTable("exchangeidentifier").Rows
                     If lobjFilters.Any(Function(f) f.Value <> "" AndAlso Not String.Equals(Books.Field(r, f.Key), f.Value, StringComparison.OrdinalIgnoreCase)) Then Continue For
@@ -84,7 +80,7 @@ Namespace TradingServer
         ''' <summary>PreEditExchangeIdentifier: the NNF location id UEId names, its names in record 2 and its values in record 3 (the screen sends both back to EditExchangeIdentifier).</summary>
         Public Function PreEditExchangeIdentifier(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim r As Dictionary(Of String, String) = Store.GetTable("exchangeidentifier").FindById(Value(pobjParams, "ueid"))
+                Dim r As Dictionary(Of String, String) = Store.GetTable("exchangeidentifier").FindById(pobjParams.Value("ueid"))
                 If r Is Nothing Then Return Reply.Fail("NNF location id not found")
                 Dim n As Dictionary(Of String, String) = NnfRow(r)
                 Return "0||1~~" & String.Join("|", mstrNnfColumns) & "~" & String.Join("|", mstrNnfColumns.Select(Function(c) Reply.Clean(Books.Field(n, c))))
@@ -115,9 +111,9 @@ Namespace TradingServer
         ''' <summary>EditStatus: the status (STStatus, a STATUS_x_VALUE) of the exchange (STExId) and market (STExSegmentId).</summary>
         Public Function EditStatus(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim lstrKey As String = Value(pobjParams, "stexid") & "^" & Value(pobjParams, "stexsegmentid")
+                Dim lstrKey As String = pobjParams.Value("stexid") & "^" & pobjParams.Value("stexsegmentid")
                 If Not Market.Contracts.Exists(Function(c) c.ExchangeId & "^" & c.MarketId = lstrKey) Then Return Reply.Fail("No such exchange and market")
-                Dim lstrStatus As String = Value(pobjParams, "ststatus")
+                Dim lstrStatus As String = pobjParams.Value("ststatus")
                 If Market.IdName("STATUS_", lstrStatus) = lstrStatus Then Return Reply.Fail("Please select a status")
                 mobjStatuses(lstrKey) = lstrStatus
                 Return Reply.Ok("Status set to " & StatusName(lstrStatus))
@@ -128,22 +124,22 @@ Namespace TradingServer
         Public Function DmatDetails(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
                 Dim lobjTable As Table = Store.GetTable("dmat")
-                Dim lstrUser As String = Value(pobjParams, "usbackofficeid"), lstrNumber As String = Value(pobjParams, "newdmataccno")
-                Select Case Value(pobjParams, "rtype")
+                Dim lstrUser As String = pobjParams.Value("usbackofficeid"), lstrNumber As String = pobjParams.Value("newdmataccno")
+                Select Case pobjParams.Value("rtype")
                     Case "2", "3"
                         If lstrNumber = "" Then Return Reply.Fail("Please enter the DMAT account number")
                         Dim r As Dictionary(Of String, String)
-                        If Value(pobjParams, "rtype") = "2" Then
+                        If pobjParams.Value("rtype") = "2" Then
                             If Books.FindUser(lstrUser) Is Nothing Then Return Reply.Fail("Please select a user")
                             r = lobjTable.Insert(New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {{"BackOffice Id", lstrUser}})
                         Else
-                            r = lobjTable.FindById(Value(pobjParams, "lids"))
+                            r = lobjTable.FindById(pobjParams.Value("lids"))
                             If r Is Nothing Then Return Reply.Fail("Account not found")
                         End If
                         r("DMAT Account No") = lstrNumber
                         Return Reply.Ok("DMAT account number " & lstrNumber & " saved")
                     Case "4"
-                        lobjTable.Rows.RemoveAll(Function(r) Array.IndexOf(Value(pobjParams, "ldelids").Split(","c), r("Id")) >= 0)
+                        lobjTable.Rows.RemoveAll(Function(r) Array.IndexOf(pobjParams.Value("ldelids").Split(","c), r("Id")) >= 0)
                         Return Reply.Ok("Deleted")
                 End Select
                 Return Reply.List("", {"Id", "DMAT Account No", "BackOffice Id"}, lobjTable.Rows.FindAll(Function(r) lstrUser = "" OrElse String.Equals(r("BackOffice Id"), lstrUser, StringComparison.OrdinalIgnoreCase)))
@@ -198,8 +194,8 @@ Namespace TradingServer
         ''' </summary>
         Public Function ListLimitsSummary(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Dim lstrClient As String = Value(pobjParams, "usbackofficeid"), lstrExchange As String = Value(pobjParams, "mpexid")
-                Dim lstrMarket As String = Value(pobjParams, "mpmarketid"), lstrSegment As String = Value(pobjParams, "mpcnid")
+                Dim lstrClient As String = pobjParams.Value("usbackofficeid"), lstrExchange As String = pobjParams.Value("mpexid")
+                Dim lstrMarket As String = pobjParams.Value("mpmarketid"), lstrSegment As String = pobjParams.Value("mpcnid")
                 ' The segment by its name (Constants.General SGT_x), as the contracts give it.
                 If lstrSegment = "0" Then lstrSegment = "" Else If lstrSegment <> "" Then lstrSegment = Market.IdName("SGT_", lstrSegment)
                 Dim lobjClients As List(Of Dictionary(Of String, String)) = ClientsOf(lstrClient)
@@ -207,7 +203,7 @@ Namespace TradingServer
                 Dim lPicked As Func(Of Contract, String, String, String, Boolean) = Function(c, e, m, s) c IsNot Nothing AndAlso (e = "" OrElse e = "0" OrElse c.ExchangeId = e) AndAlso
                     (m = "" OrElse m = "0" OrElse c.MarketId = m) AndAlso (s = "" OrElse Market.SegmentName(c.Instrument) = s)
                 Dim lFormat As Func(Of Decimal, String) = AddressOf Market.Txt
-                If lstrClient <> "" AndAlso Value(pobjParams, "mpdetails") <> "Y" Then
+                If lstrClient <> "" AndAlso pobjParams.Value("mpdetails") <> "Y" Then
                     Dim v As Dictionary(Of String, Decimal) = LimitUse(lobjClients(0), Function(c) lPicked(c, lstrExchange, lstrMarket, lstrSegment), pobjSession)
                     Dim lobjFields As New List(Of String) From {"0", "", lstrClient}
                     For Each lstrColumn As String In {"Buy Intraday", "Buy Delivery", "Sell Intraday", "Sell Delivery", "Outstanding Buy", "Outstanding Delivery Buy", "Outstanding Sell", "Outstanding Delivery Sell",
@@ -232,8 +228,8 @@ Namespace TradingServer
                     If lstrClient <> "" Then
                         ' The breakdown the show flags ask for: each exchange, market or segment of the contracts on its own row.
                         lobjGroups = Market.Contracts.Where(Function(c) lPicked(c, lstrExchange, lstrMarket, lstrSegment)).Select(Function(c) New String() {
-                            If(Value(pobjParams, "mpshowexchange") = "Y", c.ExchangeId, lstrExchange), If(Value(pobjParams, "mpshowmarket") = "Y", c.MarketId, lstrMarket),
-                            If(Value(pobjParams, "mpshowsegment") = "Y", Market.SegmentName(c.Instrument), lstrSegment)}).GroupBy(Function(g) String.Join("^", g)).Select(Function(g) g.First)
+                            If(pobjParams.Value("mpshowexchange") = "Y", c.ExchangeId, lstrExchange), If(pobjParams.Value("mpshowmarket") = "Y", c.MarketId, lstrMarket),
+                            If(pobjParams.Value("mpshowsegment") = "Y", Market.SegmentName(c.Instrument), lstrSegment)}).GroupBy(Function(g) String.Join("^", g)).Select(Function(g) g.First)
                     End If
                     For Each g As String() In lobjGroups
                         Dim lstrGroup() As String = g
@@ -280,9 +276,9 @@ Namespace TradingServer
         ''' </summary>
         Public Function DpRelease(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim lstrDate As String = Value(pobjParams, "date")
+                Dim lstrDate As String = pobjParams.Value("date")
                 Dim lobjLines As New List(Of String) From {"BackOfficeId,DPAccount,Symbol,Quantity,TradeNo"}
-                For Each a As Dictionary(Of String, String) In Store.GetTable("userdp").Rows.FindAll(Function(r) r("UDPDpId") = Value(pobjParams, "dpid") AndAlso Books.Field(r, "UDPDPSystem") = Value(pobjParams, "dp"))
+                For Each a As Dictionary(Of String, String) In Store.GetTable("userdp").Rows.FindAll(Function(r) r("UDPDpId") = pobjParams.Value("dpid") AndAlso Books.Field(r, "UDPDPSystem") = pobjParams.Value("dp"))
                     Dim u As Dictionary(Of String, String) = Books.FindUser(a("USBackOfficeId"))
                     If u Is Nothing Then Continue For
                     For Each t As Dictionary(Of String, String) In Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = u("Id") AndAlso r("BuySell") = "SELL" AndAlso Books.Field(r, "TradeToDelivery") = "Y")
@@ -292,7 +288,7 @@ Namespace TradingServer
                     Next
                 Next
                 Dim lobjFiles As New Dictionary(Of String, List(Of String))
-                If lobjLines.Count > 1 Then lobjFiles("DPRelease_" & Value(pobjParams, "dpid") & "_" & If(lstrDate = "", DateTime.Now.ToString("yyyyMMdd", CultureInfo.InvariantCulture), lstrDate) & ".csv") = lobjLines
+                If lobjLines.Count > 1 Then lobjFiles("DPRelease_" & pobjParams.Value("dpid") & "_" & If(lstrDate = "", DateTime.Now.ToString("yyyyMMdd", CultureInfo.InvariantCulture), lstrDate) & ".csv") = lobjLines
                 Return Files("No delivery sales to release", lobjFiles)
             End SyncLock
         End Function

@@ -9,7 +9,7 @@ Namespace TradingServer
 
         ''' <summary>ListWarehouseDetails (WHSymbol): the warehouses of the symbol, every one without it.</summary>
         Public Function ListWarehouses(ByVal pobjParams As Params) As String
-            Dim lstrSymbol As String = If(pobjParams.Find({"whsymbol"}), "").Trim
+            Dim lstrSymbol As String = pobjParams.Value("whsymbol")
             Dim lobjRows As New List(Of Dictionary(Of String, String))
             Dim lstrFile As String = Path.Combine(DataFolder, "warehouses.txt")
             If File.Exists(lstrFile) Then

@@ -24,13 +24,9 @@ Namespace TradingServer
         ''' <summary>The group limits, by group code and member code, as the screen set them.</summary>
         Private ReadOnly mobjGroupLimits As New Dictionary(Of String, Dictionary(Of String, String))
 
-        Private Function Value(ByVal pobjParams As Params, ByVal pstrName As String) As String
-            Return If(pobjParams.Find({pstrName}), "").Trim
-        End Function
-
         ''' <summary>An amount as the list shows it: in lakhs when VALUES_IN_LAKHS is Y.</summary>
         Private Function Amount(ByVal pobjParams As Params, ByVal pdecValue As Decimal) As String
-            Return Market.Txt(If(Value(pobjParams, "valuesinlakhs").ToUpper = "Y", Math.Round(pdecValue / LAKH, 4), pdecValue))
+            Return Market.Txt(If(pobjParams.Value("valuesinlakhs").ToUpper = "Y", Math.Round(pdecValue / LAKH, 4), pdecValue))
         End Function
 
         ''' <summary>The margin the user's open positions use (Nothing: no such user, none).</summary>
@@ -51,18 +47,18 @@ Namespace TradingServer
         ''' <summary>AddExchangeLimits: stores the limit (see the top of this file).</summary>
         Public Function Add(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             Dim ldecLimit As Decimal
-            If Not Decimal.TryParse(Value(pobjParams, "limitvalue"), NumberStyles.Number, CultureInfo.InvariantCulture, ldecLimit) OrElse ldecLimit < 0 Then Return Reply.Fail("Enter a valid limit value")
-            Dim lstrCode As String = Value(pobjParams, "tmgrpcode").ToUpper
+            If Not Decimal.TryParse(pobjParams.Value("limitvalue"), NumberStyles.Number, CultureInfo.InvariantCulture, ldecLimit) OrElse ldecLimit < 0 Then Return Reply.Fail("Enter a valid limit value")
+            Dim lstrCode As String = pobjParams.Value("tmgrpcode").ToUpper
             If lstrCode = "" Then Return Reply.Fail("Select Trading Member")
             SyncLock Store.Tables
-                If Value(pobjParams, "membertype").ToUpper = "C" Then
+                If pobjParams.Value("membertype").ToUpper = "C" Then
                     mobjMemberLimits(lstrCode) = ldecLimit
                     Return Reply.Ok("Limit of " & lstrCode & " set to " & Market.Txt(ldecLimit))
                 End If
-                Dim lstrMember As String = Value(pobjParams, "tmcodeforautogrouplimit").ToUpper
+                Dim lstrMember As String = pobjParams.Value("tmcodeforautogrouplimit").ToUpper
                 If lstrMember = "" Then lstrMember = pobjSession.User("LoginId").ToUpper
                 mobjGroupLimits(lstrCode & "^" & lstrMember) = New Dictionary(Of String, String) From {{"Group Code", lstrCode}, {"Member Code", lstrMember},
-                    {"Limit", Market.Txt(ldecLimit)}, {"Clearing Limit", Value(pobjParams, "clearinglimitvalue")}, {"ELM Margin", Value(pobjParams, "cmelmmarginflag")}, {"Set By", pobjSession.User("LoginId")}}
+                    {"Limit", Market.Txt(ldecLimit)}, {"Clearing Limit", pobjParams.Value("clearinglimitvalue")}, {"ELM Margin", pobjParams.Value("cmelmmarginflag")}, {"Set By", pobjSession.User("LoginId")}}
                 Return Reply.Ok("Limit of group " & lstrCode & " of " & lstrMember & " set to " & Market.Txt(ldecLimit))
             End SyncLock
         End Function
@@ -71,11 +67,11 @@ Namespace TradingServer
         Public Function ListMembers(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
                 Dim lobjCodes As New List(Of String)
-                If Value(pobjParams, "membertype").ToUpper = "C" Then
+                If pobjParams.Value("membertype").ToUpper = "C" Then
                     lobjCodes.AddRange(Clients().Select(Function(u) Books.Field(u, "BackOfficeId", "USBackOfficeId").ToUpper))
                     lobjCodes.AddRange(mobjMemberLimits.Keys)
                 Else
-                    lobjCodes.AddRange(Value(pobjParams, "tmcode").Split(","c).Select(Function(c) c.Trim.ToUpper).Where(Function(c) c <> ""))
+                    lobjCodes.AddRange(pobjParams.Value("tmcode").Split(","c).Select(Function(c) c.Trim.ToUpper).Where(Function(c) c <> ""))
                 End If
                 Dim lobjRows As New List(Of Dictionary(Of String, String))
                 For Each lstrCode As String In lobjCodes.Distinct
@@ -98,7 +94,7 @@ Namespace TradingServer
         ''' <summary>RptColateral: the group limits set, with the margin used by the member's positions (the member who set its own group: all users').</summary>
         Public Function ListGroups(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Dim lstrGroup As String = Value(pobjParams, "groupcode").ToUpper
+                Dim lstrGroup As String = pobjParams.Value("groupcode").ToUpper
                 Dim lobjRows As New List(Of Dictionary(Of String, String))
                 For Each g As Dictionary(Of String, String) In mobjGroupLimits.Values
                     If lstrGroup <> "" AndAlso g("Group Code") <> lstrGroup Then Continue For
@@ -148,7 +144,7 @@ Namespace TradingServer
 
         ''' <summary>GetCollaterals and GetUSEMTM: a query of a known type is taken (the lists are answered from the stand-in's own figures).</summary>
         Public Function Query(ByVal pobjParams As Params) As String
-            If Not mstrQueryTypes.Contains(Value(pobjParams, "collateralquerytype").ToUpper) Then Return Reply.Fail("Unknown query type")
+            If Not mstrQueryTypes.Contains(pobjParams.Value("collateralquerytype").ToUpper) Then Return Reply.Fail("Unknown query type")
             Return Reply.Ok("Query taken")
         End Function
     End Module

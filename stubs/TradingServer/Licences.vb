@@ -9,14 +9,10 @@ Namespace TradingServer
 
     Public Module Licences
 
-        Private Function Value(ByVal pobjParams As Params, ByVal pstrName As String) As String
-            Return If(pobjParams.Find({pstrName}), "").Trim
-        End Function
-
         ''' <summary>ListUserLicences: the users (of the LoginId or BackofficeId given, else all) with their type, status and logins in use.</summary>
         Public Function ListUserLicences(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim lstrLoginId As String = Value(pobjParams, "loginid"), lstrBackOfficeId As String = Value(pobjParams, "backofficeid")
+                Dim lstrLoginId As String = pobjParams.Value("loginid"), lstrBackOfficeId As String = pobjParams.Value("backofficeid")
                 Dim lobjRows As New List(Of Dictionary(Of String, String))
                 For Each u As Dictionary(Of String, String) In Store.GetTable("user").Rows
                     If lstrLoginId <> "" AndAlso Not String.Equals(u("LoginId"), lstrLoginId, StringComparison.OrdinalIgnoreCase) Then Continue For
@@ -44,8 +40,8 @@ Namespace TradingServer
         ''' </summary>
         Public Function UserPinDetails(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim lstrLoginId As String = Value(pobjParams, "userloginid"), lstrStatus As String = Value(pobjParams, "userstatus"), lstrOwner As String = Value(pobjParams, "userownerid")
-                Dim ldteFrom As Date? = ToDate(Value(pobjParams, "fromcreatedat")), ldteTo As Date? = ToDate(Value(pobjParams, "tocreatedat"))
+                Dim lstrLoginId As String = pobjParams.Value("userloginid"), lstrStatus As String = pobjParams.Value("userstatus"), lstrOwner As String = pobjParams.Value("userownerid")
+                Dim ldteFrom As Date? = ToDate(pobjParams.Value("fromcreatedat")), ldteTo As Date? = ToDate(pobjParams.Value("tocreatedat"))
                 Dim lobjText As New StringBuilder
                 Dim lintCount As Integer
                 For Each u As Dictionary(Of String, String) In Store.GetTable("user").Rows

@@ -221,7 +221,7 @@ Namespace TradingServer
         ''' <summary>EditPortfolioScript (Portfolio > Modify > Edit): the user's lot CPFID1 takes the quantity QUANTITY1 and the price PRICE1.</summary>
         Public Function EditHolding(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Dim lobjLot As Dictionary(Of String, String) = Store.GetTable("portfolioscript").FindById(If(pobjParams.Find({"cpfid1"}), "").Trim)
+                Dim lobjLot As Dictionary(Of String, String) = Store.GetTable("portfolioscript").FindById(pobjParams.Value("cpfid1"))
                 If lobjLot Is Nothing OrElse lobjLot("UserId") <> pobjSession.UserId Then Return Reply.Fail("Record not found")
                 lobjLot("Qty") = CStr(CLng(Market.Dec(pobjParams.Find({"quantity1"}))))
                 lobjLot("Price") = Market.Txt(Market.Dec(pobjParams.Find({"price1"})))
@@ -234,7 +234,7 @@ Namespace TradingServer
             Dim lstrExchange As String = If(pobjParams.Find({"exchange"}), "3")
             Dim ldteFrom As Date = DateOf(pobjParams.Find({"fromdate1"}), "dd/MM/yyyy", "MM-dd-yyyy"), ldteTo As Date = DateOf(pobjParams.Find({"todate1"}), "dd/MM/yyyy", "MM-dd-yyyy")
             Return Store.GetTable("portfolioscript").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso
-                String.Equals(r("Client"), If(pobjParams.Find({"usbackofficeid"}), "").Trim, StringComparison.OrdinalIgnoreCase) AndAlso (lstrExchange = "3" OrElse r("Exchange") = lstrExchange) AndAlso
+                String.Equals(r("Client"), pobjParams.Value("usbackofficeid"), StringComparison.OrdinalIgnoreCase) AndAlso (lstrExchange = "3" OrElse r("Exchange") = lstrExchange) AndAlso
                 (ldteFrom = Date.MinValue OrElse DateOf(r("SaudaDate"), "dd/MM/yyyy") >= ldteFrom) AndAlso (ldteTo = Date.MinValue OrElse DateOf(r("SaudaDate"), "dd/MM/yyyy") <= ldteTo))
         End Function
 
@@ -271,7 +271,7 @@ Namespace TradingServer
         ''' </summary>
         Public Function ListScripts(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
-                Dim lobjLots As List(Of Dictionary(Of String, String)) = LotsOf(pobjParams, pobjSession).FindAll(Function(r) String.Equals(r("Symbol"), If(pobjParams.Find({"newsymbol"}), "").Trim, StringComparison.OrdinalIgnoreCase))
+                Dim lobjLots As List(Of Dictionary(Of String, String)) = LotsOf(pobjParams, pobjSession).FindAll(Function(r) String.Equals(r("Symbol"), pobjParams.Value("newsymbol"), StringComparison.OrdinalIgnoreCase))
                 Dim lobjRows As List(Of Dictionary(Of String, String)) = lobjLots.ConvertAll(Function(r) New Dictionary(Of String, String) From {
                     {"Id", r("Id")}, {"Symbol", r("Symbol")}, {"Series", r("Series")}, {"Exchange", Market.IdName("EX_", r("Exchange"))}, {"Qty", r("Qty")}, {"Price", r("Price")},
                     {"Value", Market.Txt(Market.Dec(r("Price")) * CLng(r("Qty")))}, {"Token", r("Token")}, {"Sauda Date", r("SaudaDate")}, {"Buy/Sell", If(r("BuySell") = "BUY", "1", "2")}})

@@ -94,6 +94,11 @@ Namespace TradingServer
             Next
             Return Nothing
         End Function
+
+        ''' <summary>The value Find gives for the name, trimmed; "" when there is none.</summary>
+        Public Function Value(ByVal pstrName As String) As String
+            Return If(Find({pstrName}), "").Trim
+        End Function
     End Class
 
     Public Class Session
