@@ -140,8 +140,9 @@ Partial Public Class MainWindow
             Dim lstrarr = System.IO.File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory + "/CurrentConnSettings.txt")
 
             If lstrarr.Length > 0 Then
-                If System.IO.File.Exists(ConnSettingsFile(lstrarr(0))) = True Then
-                    Dim lstrSettings = System.IO.File.ReadAllLines(ConnSettingsFile(lstrarr(0)))
+                Dim lstrSettingsFile As String = ConnSettingsFile(lstrarr(0))
+                If System.IO.File.Exists(lstrSettingsFile) = True Then
+                    Dim lstrSettings = System.IO.File.ReadAllLines(lstrSettingsFile)
                     SetCredentials(lstrSettings)
                 Else
                     MessageBox.Show("Setting file does not exists", AppTitle, MessageBoxButton.OK, MessageBoxImage.Information)
