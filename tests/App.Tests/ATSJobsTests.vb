@@ -4,28 +4,6 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class ATSJobsTests
 
-    ''' <summary>Logs pstrLoginId in and starts the main window's session; the caller closes the window.</summary>
-    Friend Shared Function OpenMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String) As frmMDI
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
-        ' The server path of the parts' screens, which the program's start makes from its connection settings.
-        modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        StartTests.StartMainWindow(lfrmMain, lstrMessage)
-        Return lfrmMain
-    End Function
-
-    ''' <summary>Clicks the menu item; the message boxes it raises are answered and their texts returned.</summary>
-    Friend Shared Function ClickMenu(ByVal pfrmMain As frmMDI, ByVal pstrItem As String) As String
-        Dim lstrMessage As String = Nothing
-        StartTests.RunAnsweringDialog(Function()
-                                          pfrmMain.FindMenuItem(pfrmMain.Menu.MenuItems, pstrItem).PerformClick()
-                                          Return StartTests.WaitFor(Function() False, 300)
-                                      End Function, lstrMessage)
-        Return lstrMessage
-    End Function
-
     ''' <summary>The open window of type T.</summary>
     Friend Shared Function OpenForm(Of T As Form)() As T
         Dim lfrmFound As T = Nothing
@@ -47,9 +25,9 @@ Public Class ATSJobsTests
     ''' <summary>Manual Quote Entry from the File menu opens the quote entry in its manual layout: no strategy name to type, no scheme, summary or Save.</summary>
     <Fact>
     Public Sub ManualQuoteEntryOpensInTheManualLayout()
-        Dim lfrmMain As frmMDI = OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            ClickMenu(lfrmMain, "ManualQuoteEntry")
+            OrderEntryTests.ClickMenu(lfrmMain, "ManualQuoteEntry")
             Dim lfrmEntry As frmQuoteOrderEntry = OpenForm(Of frmQuoteOrderEntry)()
             Assert.Equal("Manual Entry", lfrmEntry.txtStrategyName.Text)
             Assert.False(lfrmEntry.pnlScheme.Visible)
@@ -70,9 +48,9 @@ Public Class ATSJobsTests
     ''' </summary>
     <Fact>
     Public Sub ArbitragePortfolioListsWhatItAddsAndTheMappingOffersIt()
-        Dim lfrmMain As frmMDI = OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            ClickMenu(lfrmMain, "ArbitragePortfolio")
+            OrderEntryTests.ClickMenu(lfrmMain, "ArbitragePortfolio")
             Dim lfrmPortfolio As Form = OpenForm(Of Portfolio.frmPortfolio)()
             ControlNamed(Of Button)(lfrmPortfolio, "btnAddPortfolio").PerformClick()
             ControlNamed(Of TextBox)(lfrmPortfolio, "txtName").Text = "ARBTEST"
@@ -87,7 +65,7 @@ Public Class ATSJobsTests
             StartTests.RunAnsweringDialog(Function() Click(ControlNamed(Of Button)(lfrmPortfolio, "btnAddRecord")), lstrMessage)
             Assert.Contains(ControlNamed(Of ListView)(lfrmPortfolio, "lstPortfolioDetails").Items.Cast(Of ListViewItem), Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(c) c.Text = "ACC"))
 
-            lstrMessage = ClickMenu(lfrmMain, "PortfolioMapping")
+            lstrMessage = OrderEntryTests.ClickMenu(lfrmMain, "PortfolioMapping")
             Dim lfrmMapping As Form = OpenForm(Of Portfolio.frmPortfolioMapping)()
             Assert.Equal("", lstrMessage)
             Assert.Contains("ARBTEST", ControlNamed(Of ComboBox)(lfrmMapping, "cboPortfolios1").Items.Cast(Of Portfolio.ArbitragePortfolio).Select(Function(p) p.Name))
@@ -105,9 +83,9 @@ Public Class ATSJobsTests
     ''' <summary>ATS > Portfolio: a bought lot added for the client is listed among the current holdings of its sauda date, with the total.</summary>
     <Fact>
     Public Sub PortfolioListsTheLotItAdds()
-        Dim lfrmMain As frmMDI = OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            ClickMenu(lfrmMain, "Portfolio")
+            OrderEntryTests.ClickMenu(lfrmMain, "Portfolio")
             Dim lfrmHoldings As frmMypf = OpenForm(Of frmMypf)()
             lfrmHoldings.cmbExchange.SelectedIndex = 1
             lfrmHoldings.btnAdd.PerformClick()
@@ -133,7 +111,7 @@ Public Class ATSJobsTests
     ''' <summary>Order slicing stopped while it waits between slices sends no further slice.</summary>
     <Fact>
     Public Sub OrderSlicingSendsNoSliceAfterStop()
-        Dim lfrmMain As frmMDI = OpenMainWindow("trader2", "trade456")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
             modMDI.gstrTransactionPwd = "trade456"
             Dim lobjInfo As New OrderEntry.CashOrderInfo

@@ -8,12 +8,7 @@ Public Class AdminMenuTests
 
     ''' <summary>Logs the admin in and runs pBody in the main window, opened as the start opens it and closed after.</summary>
     Friend Shared Sub InMainWindow(ByVal pBody As System.Action(Of frmMDI))
-        StartTests.InMainWindow("admin", "admin123", pBody,
-            pBeforeWindow:=Sub()
-                               ' The program's start hands its connection to the request object the search and configuration screens use.
-                               DataForStocks.GetDataForStocks.HttpTimeOut = modMDI.gintHTTPTimeOut
-                               modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
-                           End Sub)
+        StartTests.InMainWindow("admin", "admin123", pBody)
     End Sub
 
     ''' <summary>Clicks the menu item and returns the open screen of the type it shows.</summary>

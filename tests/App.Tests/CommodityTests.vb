@@ -16,14 +16,14 @@ Public Class CommodityTests
     ''' </summary>
     <Fact>
     Public Sub ExerciseDeliveryNCDEXSendsTheDeliveryOfTheWatchsFuture()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader2", "trade456")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
             ' The watch publishes the row's market, contract (its masters' id) and instrument.
             modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_COMMODITIES_VALUE)
             modMDI.gstrFNOExchange = Constants.General.EX_NCDEX
             modMDI.glngFNOToken = 45001
             modMDI.gstrFNOInstrumentName = "FUTCOM"
-            Dim lstrMessage As String = ATSJobsTests.ClickMenu(lfrmMain, "ExerciseDeliveryNCDEX")
+            Dim lstrMessage As String = OrderEntryTests.ClickMenu(lfrmMain, "ExerciseDeliveryNCDEX")
             Dim lfrmDelivery As frmExerciseNCDEX = ATSJobsTests.OpenForm(Of frmExerciseNCDEX)()
             Assert.Equal("", lstrMessage)
             Assert.Equal("Delivery", lfrmDelivery.MyText)

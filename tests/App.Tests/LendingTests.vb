@@ -25,7 +25,7 @@ Public Class LendingTests
     ''' </summary>
     <Fact>
     Public Sub LendingTradeIsListedRecalledAndCountedInTheOpenInterest()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader2", "trade456")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
             Dim lstrMessage As String = Nothing
             Dim llngOpenBefore As Long = OpenInterest()
@@ -34,7 +34,7 @@ Public Class LendingTests
             modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_VELROREN_VALUE)
             modMDI.gstrFNOExchange = Constants.General.EX_ZALVITRO
             modMDI.glngFNOToken = 70101
-            lstrMessage = ATSJobsTests.ClickMenu(lfrmMain, "SellOrderCM")
+            lstrMessage = OrderEntryTests.ClickMenu(lfrmMain, "SellOrderCM")
             Dim lctlRow As OrderEntry.BuySellFuturesControl = MonoCallsTests.Find(Of OrderEntry.BuySellFuturesControl)(modMDI.gfrmFloatingOrder)
             StartTests.WaitFor(Function() False, 500)
             lctlRow.txtVolume.Text = "5"
@@ -45,7 +45,7 @@ Public Class LendingTests
             MonoCallsTests.PressKey(lctlRow.lblConfirm, Keys.ControlKey, lstrMessage)
             Assert.True(StartTests.WaitFor(Function() ListedTrades("ACC").Contains("ZALVITRO|VELROREN|SELL|5|12.30"), 5000), lstrMessage & String.Join(";", ListedTrades("ACC")))
 
-            ATSJobsTests.ClickMenu(lfrmMain, "MyVELRORENTrades")
+            OrderEntryTests.ClickMenu(lfrmMain, "MyVELRORENTrades")
             Dim lfrmBook As frmListVELRORENTrades = ATSJobsTests.OpenForm(Of frmListVELRORENTrades)()
             lfrmBook.cmdFind.PerformClick()
             Assert.Contains(BooksTests.ListedRows("frmListVELRORENTrades", "70101"), Function(r) r.Contains("|70101|"))
@@ -63,7 +63,7 @@ Public Class LendingTests
             StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmRecall.btnPlaceOrder), lstrMessage)
             Assert.True(StartTests.WaitFor(Function() ListedTrades("ACC").Contains("ZALVITRO|VELROREN|BUY|2|12.60"), 5000), lstrMessage & String.Join(";", ListedTrades("ACC")))
 
-            ATSJobsTests.ClickMenu(lfrmMain, "MySLBOI")
+            OrderEntryTests.ClickMenu(lfrmMain, "MySLBOI")
             Assert.Contains(BooksTests.ListedRows("frmListSLBOI", "MCF"), Function(r) r.StartsWith("ZALVITRO|ACC|MCF|") AndAlso r.EndsWith("|" & (llngOpenBefore + 3)))
         Finally
             CommodityTests.ClearWatchSelection()
@@ -77,12 +77,12 @@ Public Class LendingTests
     ''' </summary>
     <Fact>
     Public Sub SLBNewTradeDownloadWritesTheUsersLendingTrades()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
             Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
             Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"1", "70101", "2", "4", "12.30", Nothing, Nothing}, False, Nothing, False, ""))
             Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
-            ATSJobsTests.ClickMenu(lfrmMain, "MySLBNEWTRADEDWD")
+            OrderEntryTests.ClickMenu(lfrmMain, "MySLBNEWTRADEDWD")
             Dim lfrmDownload As frmDownloadTrades = ATSJobsTests.OpenForm(Of frmDownloadTrades)()
             Assert.Equal(Constants.General.EX_ZALVITRO & "|" & Constants.General.SELRANEX_VELROREN, lfrmDownload.cboExchange.Text & "|" & lfrmDownload.cboMarket.Text)
             Assert.False(lfrmDownload.cboMarket.Enabled)

@@ -14,9 +14,9 @@ Public Class ListsAndWindowsTests
     ''' </summary>
     <Fact>
     Public Sub PortfolioModifyListsEveryLotOfTheScripAndEditChangesOne()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            ATSJobsTests.ClickMenu(lfrmMain, "Portfolio")
+            OrderEntryTests.ClickMenu(lfrmMain, "Portfolio")
             Dim lfrmHoldings As frmMypf = ATSJobsTests.OpenForm(Of frmMypf)()
             lfrmHoldings.cmbExchange.SelectedIndex = 1
             ' A day above 12, which no picker's short date can take for a month.
@@ -62,9 +62,9 @@ Public Class ListsAndWindowsTests
     ''' <summary>ATS > Portfolio: Refresh over days that hold no lot says so, and nothing else (the empty list has no column to size).</summary>
     <Fact>
     Public Sub PortfolioRefreshWithNoHoldingsSaysSo()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            ATSJobsTests.ClickMenu(lfrmMain, "Portfolio")
+            OrderEntryTests.ClickMenu(lfrmMain, "Portfolio")
             Dim lfrmHoldings As frmMypf = ATSJobsTests.OpenForm(Of frmMypf)()
             lfrmHoldings.cmbExchange.SelectedIndex = 1
             lfrmHoldings.frmdate.Value = New Date(2001, 1, 2)
@@ -88,10 +88,10 @@ Public Class ListsAndWindowsTests
     <InlineData("MyTradeBook", "frmListTrades")>
     <InlineData("MyNetPosition", "frmListNetPosition")>
     Public Sub BookCloseButtonHidesTheBook(ByVal pstrMenu As String, ByVal pstrForm As String)
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
             modMDI.gblnFeezeKeyBooks = True
-            ATSJobsTests.ClickMenu(lfrmMain, pstrMenu)
+            OrderEntryTests.ClickMenu(lfrmMain, pstrMenu)
             Dim lfrmBook As Form = Nothing
             Assert.True(StartTests.WaitFor(Function()
                                                lfrmBook = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType.Name = pstrForm)
@@ -100,7 +100,7 @@ Public Class ListsAndWindowsTests
             CType(lfrmBook.Controls.Find("btnCancel", True)(0), Button).PerformClick()
             Assert.True(StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000))
             ' The menu shows the same book again.
-            ATSJobsTests.ClickMenu(lfrmMain, pstrMenu)
+            OrderEntryTests.ClickMenu(lfrmMain, pstrMenu)
             Assert.True(lfrmBook.Visible)
             Assert.Equal(1, Application.OpenForms.Cast(Of Form).Count(Function(f) f.GetType.Name = pstrForm))
         Finally
@@ -114,9 +114,9 @@ Public Class ListsAndWindowsTests
     ''' </summary>
     <Fact>
     Public Sub QuoteEntryEscapeGivesTheMainWindowBack()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            ATSJobsTests.ClickMenu(lfrmMain, "AutoQuoteEntry")
+            OrderEntryTests.ClickMenu(lfrmMain, "AutoQuoteEntry")
             Dim lfrmStrategies As frmQuoteStrategies = ATSJobsTests.OpenForm(Of frmQuoteStrategies)()
             Dim lfrmEntry As frmQuoteOrderEntry = Nothing
             Dim lobjTimer As New Timer() With {.Interval = 200}
@@ -151,9 +151,9 @@ Public Class ListsAndWindowsTests
     ''' </summary>
     <Fact>
     Public Sub QuoteEntrySaveInModifyGivesTheMainWindowBack()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            ATSJobsTests.ClickMenu(lfrmMain, "AutoQuoteEntry")
+            OrderEntryTests.ClickMenu(lfrmMain, "AutoQuoteEntry")
             ATSJobsTests.OpenForm(Of frmQuoteStrategies)()
             Dim lfrmEntry As New frmQuoteOrderEntry With {.IsManulaEntry = False, .Mode = 1}
             AddHandler lfrmEntry.SaveStrategyDetails, Sub()
@@ -194,9 +194,9 @@ Public Class ListsAndWindowsTests
     ''' </summary>
     <Fact>
     Public Sub SpanMarginDeleteAsksUnderTheScreensName()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            ATSJobsTests.ClickMenu(lfrmMain, "SpanMargin")
+            OrderEntryTests.ClickMenu(lfrmMain, "SpanMargin")
             Dim lfrmMargins As frmListContractMargin = ATSJobsTests.OpenForm(Of frmListContractMargin)()
             AdminTests.AllControls(lfrmMargins).OfType(Of Button).First(Function(b) b.Text = "&Find").PerformClick()
             Dim lobjList As ListView = AdminTests.AllControls(lfrmMargins).OfType(Of ListView).First

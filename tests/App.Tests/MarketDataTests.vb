@@ -19,13 +19,7 @@ Public Class MarketDataTests
             IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, lstrFile), lstrTemplate)
             mobjCopied.Add(lstrTemplate)
         Next
-        Assert.True(StartTests.LoginAs("trader1", "trade123", pstrMessage), pstrMessage)
-        ' The program's start hands the connection to the shared server path (ReadSettingsInGlobalVars), which the builder's save takes.
-        modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
-        modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
-        StartTests.StartMainWindow(lfrmMain, pstrMessage, pstrItems)
-        Return lfrmMain
+        Return StartTests.OpenMainWindow("trader1", "trade123", pstrItems, pstrMessage:=pstrMessage)
     End Function
 
     ''' <summary>Closes the main window OpenFromMenu opened and takes away the templates it copied.</summary>

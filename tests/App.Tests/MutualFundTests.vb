@@ -25,9 +25,9 @@ Public Class MutualFundTests
     ''' </summary>
     <Fact>
     Public Sub SchemeIsFoundPurchasedRedeemedAndThePurchaseModified()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader2", "trade456")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
-            ATSJobsTests.ClickMenu(lfrmMain, "ZALVITROStarMF")
+            OrderEntryTests.ClickMenu(lfrmMain, "ZALVITROStarMF")
             Dim lfrmSchemes As frmStarMF = ATSJobsTests.OpenForm(Of frmStarMF)()
             Assert.Equal({"ALPHAMF", "BETAMF"}, lfrmSchemes.cmbSerachAmcCode.Choices)
             lfrmSchemes.cmbSerachAmcCode.Text = "ALPHAMF"
@@ -49,7 +49,7 @@ Public Class MutualFundTests
             Place(lfrmOrder, "10")
             Assert.True(StartTests.WaitFor(Function() ATSJobsTests.ListedOrders("ALPHABCG").Contains("SELL|100000|0.00|ZALVITRO"), 5000), String.Join(";", ATSJobsTests.ListedOrders("ALPHABCG")))
 
-            ATSJobsTests.ClickMenu(lfrmMain, "MyOrderBook")
+            OrderEntryTests.ClickMenu(lfrmMain, "MyOrderBook")
             BooksTests.ListedRows("frmListOrders", "ALPHABCG")
             Dim lfrmBook As frmListOrders = Application.OpenForms.OfType(Of frmListOrders)().First()
             Dim lctlBook As ListView = lfrmBook.ctlInheritedList

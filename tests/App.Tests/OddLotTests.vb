@@ -18,7 +18,7 @@ Public Class OddLotTests
     ''' <summary>A ZALVITRO scrip picked by its symbol is found in the masters: its scrip code fills in, and no message says otherwise.</summary>
     <Fact>
     Public Sub PickingAScripBySymbolFillsItsScripCode()
-        Dim lfrmMain As frmMDI = OrderEntryTests.OpenMainWindow()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Dim lfrmOddLot As FrmOddLot = Nothing
         Try
             Assert.Equal("", OpenOnSymbol(lfrmMain, "TCS", lfrmOddLot))
@@ -36,7 +36,7 @@ Public Class OddLotTests
     ''' </summary>
     <Fact>
     Public Sub AGrabTakesUpTheOddLotOfferItNames()
-        Dim lfrmMain As frmMDI = OrderEntryTests.OpenMainWindow()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Dim lfrmOddLot As FrmOddLot = Nothing
         Try
             OpenOnSymbol(lfrmMain, "RELIANCE", lfrmOddLot)
@@ -68,7 +68,7 @@ Public Class OddLotTests
     ''' </summary>
     <Fact>
     Public Sub MBPOpensTheGrabAnalysisOnTheScripsDepth()
-        Dim lfrmMain As frmMDI = OrderEntryTests.OpenMainWindow()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Dim lfrmOddLot As FrmOddLot = Nothing
         Try
             OpenOnSymbol(lfrmMain, "RELIANCE", lfrmOddLot)

@@ -5,15 +5,6 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class OrderEntryTests
 
-    ''' <summary>Logs trader1 in and opens the main window, as the login does.</summary>
-    Friend Shared Function OpenMainWindow() As frmMDI
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        modMDI.gfrmMDIMain = New frmMDI
-        StartTests.StartMainWindow(modMDI.gfrmMDIMain, lstrMessage)
-        Return modMDI.gfrmMDIMain
-    End Function
-
     ''' <summary>Runs pAction answering the message boxes it raises until pDone holds (at most pintWait ms), and returns their texts.</summary>
     Friend Shared Function Answered(ByVal pAction As System.Action, Optional ByVal pintWait As Integer = 300, Optional ByVal pDone As Func(Of Boolean) = Nothing) As String
         Dim lstrMessage As String = Nothing
@@ -68,7 +59,7 @@ Public Class OrderEntryTests
     ''' </summary>
     <Fact>
     Public Sub MenuOrderWithNoContractOpensAnEmptyRowOnTheDefaultExchangeAndPlacesIt()
-        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
             modMDI.gintCurrentSegment = 0 : modMDI.glngCMToken = 0 : modMDI.glngFNOToken = 0
             ClickMenu(lfrmMain, "ZALVITRO", "DefaultExchange")
@@ -105,7 +96,7 @@ Public Class OrderEntryTests
     ''' </summary>
     <Fact>
     Public Sub WatchRowOrderShowsItsContractAndItsBuyButton()
-        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
             ' The globals a market watch row's selection sets (frmMultiLegMW).
             modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_EQUITY_VALUE)
@@ -162,7 +153,7 @@ Public Class OrderEntryTests
     ''' </summary>
     <Fact>
     Public Sub SpreadOrderPlacesTheTwoLegsPickedInTheContractSearch()
-        Dim lfrmMain As frmMDI = OpenMainWindow()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
             ClickMenu(lfrmMain, "SpreadOrder")
             Dim lfrmOrder As frmMultilegOrderEntryPanel = modMDI.gobjfrmmultilegorderEntry

@@ -7,9 +7,9 @@ Public Class OrderJobsTests
     ''' <summary>View > Auction Details > ZALVITRO Auctions: Sell on the checked auction opens its order screen, which sells into it.</summary>
     <Fact>
     Public Sub AuctionSellOpensTheAuctionOrderAndSellsIntoIt()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader2", "trade456")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
-            ATSJobsTests.ClickMenu(lfrmMain, "ZALVITROAuctions")
+            OrderEntryTests.ClickMenu(lfrmMain, "ZALVITROAuctions")
             Dim lfrmBook As frmListAuction = ATSJobsTests.OpenForm(Of frmListAuction)()
             BooksTests.ListedRows("frmListAuction", "8101")
             lfrmBook.ctlInheritedList.Items(0).Checked = True
@@ -28,9 +28,9 @@ Public Class OrderJobsTests
     ''' <summary>File > Order > Basket Order > Create Basket: a new basket of two ZALVITRO equities whose weightages make 100% is saved and offered among the user's baskets.</summary>
     <Fact>
     Public Sub CreateBasketSavesABasketThatUserBasketsOffer()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader2", "trade456")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
-            ATSJobsTests.ClickMenu(lfrmMain, "Createbasket")
+            OrderEntryTests.ClickMenu(lfrmMain, "Createbasket")
             Dim lfrmBaskets As frmListBasket = ATSJobsTests.OpenForm(Of frmListBasket)()
             Dim lstrMessage As String = Nothing
             StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmBaskets.btnNew), lstrMessage)
@@ -59,11 +59,11 @@ Public Class OrderJobsTests
     ''' </summary>
     <Fact>
     Public Sub PlaceBasketOrderBuysTheBasketAndSquaresItOff()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader2", "trade456")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
             Dim lstrNames() As String = {"BasketId", "BasketName", "USID", "ExchangeId", "MarketId", "rowcount", "ScriptCode0", "ScriptName0", "Weightage0", "ScriptCode1", "ScriptName1", "Weightage1", Nothing, Nothing}
             Assert.StartsWith("0|", modMDI.GetDataFromServer("AddEditBasketDetails", lstrNames, {"", "DUO", "3", "1", "1", "2", "500325", "RELIANCE", "50", "500209", "INFY", "50", Nothing, Nothing}, False, Nothing, False, ""))
-            ATSJobsTests.ClickMenu(lfrmMain, "PlaceBasketOrder")
+            OrderEntryTests.ClickMenu(lfrmMain, "PlaceBasketOrder")
             Dim lfrmOrder As frmAddBasketOrders = ATSJobsTests.OpenForm(Of frmAddBasketOrders)()
             Assert.True(StartTests.WaitFor(Function() lfrmOrder.cboBaskets.Items.Count > 0, 5000))
             lfrmOrder.cboBaskets.SelectedIndex = lfrmOrder.cboBaskets.FindStringExact("DUO")
@@ -107,10 +107,10 @@ Public Class OrderJobsTests
     ''' </summary>
     <Fact>
     Public Sub ExerciseOffersTheOptionsToChooseAndSendsTheChosenOne()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader2", "trade456")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
             modMDI.gintCurrentSegment = 0
-            Dim lstrMessage As String = ATSJobsTests.ClickMenu(lfrmMain, "Exercise")
+            Dim lstrMessage As String = OrderEntryTests.ClickMenu(lfrmMain, "Exercise")
             Dim lfrmExercise As frmExercise = ATSJobsTests.OpenForm(Of frmExercise)()
             Assert.Equal("", lstrMessage)
             Dim lctlContract As ContractSelector.ContractSelector = lfrmExercise.ctlContractSelector

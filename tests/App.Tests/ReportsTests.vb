@@ -266,8 +266,6 @@ Public Class ReportsTests
     ''' <summary>Span Margin, opened from the menu, lists on Find the margin the stand-in charges on each contract (MARGIN_PERCENT of a lot).</summary>
     <Fact>
     Public Sub SpanMarginListsTheContractMargins()
-        ' The program's start hands the connection to the shared server path the configuration screens use.
-        modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
         StartTests.InMainWindow("trader1", "trade123",
             Sub(lfrmMain)
                 Dim lfrmMargins As frmListContractMargin = OpenFromMenu(Of frmListContractMargin)(lfrmMain, "SpanMargin")

@@ -8,7 +8,7 @@ Public Class SessionKeysTests
     ''' <summary>Log Out ends the session: the user's order and trade messages leave the broadcast line, message panel and trade ticker.</summary>
     <Fact>
     Public Sub LogOutClearsTheUsersMessagesAndTicker()
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
             lfrmMain.OrderSentShowBroadCastMsg("Trade 5000001 ACC 1 @ 1795.20", Constants.General.BUY_VALUE)
             lfrmMain.sbarTradeTicker.Items.Add("ACC EQ 1 @ 1795.20")
@@ -28,7 +28,7 @@ Public Class SessionKeysTests
         ' trader1 (user 2) starts from the Standard keys beside the program (the runner's folder here).
         Directory.CreateDirectory(Path.Combine(Application.StartupPath, "2"))
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "KeyMap2.db"), Path.Combine(Application.StartupPath, "2", "KeyMap.db"), True)
-        Dim lfrmMain As frmMDI = ATSJobsTests.OpenMainWindow("trader1", "trade123")
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
             lfrmMain.ShowMarketByPrice(Nothing)
             GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(modMDI.gfrmMarketByPrice, {New KeyEventArgs(Keys.F3)})

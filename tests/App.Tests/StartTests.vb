@@ -166,17 +166,25 @@ Public Class StartTests
     End Sub
 
     ''' <summary>
-    ''' Logs in, runs pBeforeWindow (if any), opens the main window as the start does (clicking pstrMenuItems after),
-    ''' runs pBody with it and closes it after.
+    ''' Logs in, runs pBeforeWindow (if any) and opens the main window as the start does (clicking pstrMenuItems after),
+    ''' the texts of the message boxes in pstrMessage; the caller closes it.
     ''' </summary>
-    Friend Shared Sub InMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pBody As System.Action(Of frmMDI), Optional ByVal pstrMenuItems As String() = Nothing, Optional ByVal pBeforeWindow As System.Action = Nothing)
-        Dim lstrMessage As String = Nothing
-        Assert.True(LoginAs(pstrLoginId, pstrPassword, lstrMessage), lstrMessage)
+    Friend Shared Function OpenMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String, Optional ByVal pstrMenuItems As String() = Nothing,
+                                          Optional ByVal pBeforeWindow As System.Action = Nothing, Optional ByRef pstrMessage As String = Nothing) As frmMDI
+        Assert.True(LoginAs(pstrLoginId, pstrPassword, pstrMessage), pstrMessage)
         If pBeforeWindow IsNot Nothing Then pBeforeWindow()
+        ' The program's start hands its connection settings to the server path the parts' screens share.
+        DataForStocks.GetDataForStocks.HttpTimeOut = modMDI.gintHTTPTimeOut
+        modMDI.gobjGetDataForStocks = modMDI.GetNewDataForStocksObject()
         modMDI.gfrmMDIMain = New frmMDI
-        Dim lfrmMain As frmMDI = modMDI.gfrmMDIMain
+        StartMainWindow(modMDI.gfrmMDIMain, pstrMessage, If(pstrMenuItems, New String() {}))
+        Return modMDI.gfrmMDIMain
+    End Function
+
+    ''' <summary>OpenMainWindow, then runs pBody with the window and closes it after.</summary>
+    Friend Shared Sub InMainWindow(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pBody As System.Action(Of frmMDI), Optional ByVal pstrMenuItems As String() = Nothing, Optional ByVal pBeforeWindow As System.Action = Nothing)
+        Dim lfrmMain As frmMDI = OpenMainWindow(pstrLoginId, pstrPassword, pstrMenuItems, pBeforeWindow)
         Try
-            StartMainWindow(lfrmMain, lstrMessage, If(pstrMenuItems, New String() {}))
             pBody(lfrmMain)
         Finally
             CloseMainWindow(lfrmMain)
