@@ -3,9 +3,9 @@ Imports Infrastructure
 ''' <summary>
 ''' One connection profile (LAN, INTERNET, LEASED LINE or DR, the name CurrentConnSettings.txt
 ''' holds): the application server, proxy, FTP masters download, time-outs and transport flags.
-''' Each profile is a file of KEY=VALUE lines in the program's folder, named after the profile
-''' with its spaces dropped: LANConnSettings.txt, INTERNETConnSettings.txt,
-''' LEASEDLINEConnSettings.txt, DRConnSettings.txt. SERVER is host:port[/path], joined by the
+''' Each profile is a file of KEY=VALUE lines in the program's folder, the one NewsPlus reads its
+''' proxy credentials from: LAN's is Settings.txt, INTERNET's ISettings.txt and any other's
+''' LSettings.txt. SERVER is host:port[/path], joined by the
 ''' HTTP helper as Protocol &amp; SERVER &amp; "/" &amp; servlet; a comma-separated list names
 ''' several servers. Times are in milliseconds; flags are Y or N.
 ''' </summary>
@@ -15,8 +15,6 @@ Public Class ConnSettings
 
     Public Const DEFAULT_LOCK_INTERVAL As Long = 15 * 60000
     Public Const DEFAULT_LOGOUT_INTERVAL As Long = 30 * 60000
-
-    Private Const FILE_SUFFIX As String = "ConnSettings.txt"
 
     ''' <summary>File keys, matched after trimming and upper-casing on read.</summary>
     Private Const KEY_SERVER As String = "SERVER"
@@ -104,11 +102,13 @@ Public Class ConnSettings
         VSATUser = False
     End Sub
 
-    ''' <summary>The profile's file: its name upper-cased without spaces, then "ConnSettings.txt".</summary>
+    ''' <summary>The profile's file: Settings.txt for LAN, ISettings.txt for INTERNET, LSettings.txt for any other.</summary>
     Private Shared Function GetFileName(ByVal pstrProfile As String) As String
-        Dim strProfile As String = If(pstrProfile, "").Trim
-        If strProfile.Length = 0 Then strProfile = "LAN"
-        Return Application.StartupPath & "\" & strProfile.Replace(" ", "").ToUpper & FILE_SUFFIX
+        Select Case If(pstrProfile, "").Trim.ToUpper
+            Case "LAN" : Return Application.StartupPath & "\Settings.txt"
+            Case "INTERNET" : Return Application.StartupPath & "\ISettings.txt"
+        End Select
+        Return Application.StartupPath & "\LSettings.txt"
     End Function
 
     ''' <summary>

@@ -133,19 +133,34 @@ Partial Public Class MainWindow
             mobjMarketWatchFeed = New Dictionary(Of String, ServiceModel.Syndication.SyndicationFeed)
             DeleteOldRecords()
 
-            ' The first line of CurrentConnSettings.txt names the trading program's connection
-            ' profile, and its proxy credentials are in the file the program writes for that
-            ' profile (see modGlobal.ConnSettingsFile). ReadAllLines throws if the file is missing,
-            ' and the Catch below then skips the rest of the setup.
+            ' The first line of CurrentConnSettings.txt picks the credentials file. LAN (any case,
+            ' trimmed) means Settings.txt, INTERNET means ISettings.txt, and anything else means
+            ' LSettings.txt. ReadAllLines throws if the file is missing, and the Catch below then
+            ' skips the rest of the setup.
             Dim lstrarr = System.IO.File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory + "/CurrentConnSettings.txt")
 
             If lstrarr.Length > 0 Then
-                Dim lstrSettingsFile As String = ConnSettingsFile(lstrarr(0))
-                If System.IO.File.Exists(lstrSettingsFile) = True Then
-                    Dim lstrSettings = System.IO.File.ReadAllLines(lstrSettingsFile)
-                    SetCredentials(lstrSettings)
+                If lstrarr(0).Trim.ToUpper() = "LAN" Then
+                    If System.IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory + "/Settings.txt") = True Then
+                        Dim lstrSettings = System.IO.File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory + "/Settings.txt")
+                        SetCredentials(lstrSettings)
+                    Else
+                        MessageBox.Show("Setting file does not exists", AppTitle, MessageBoxButton.OK, MessageBoxImage.Information)
+                    End If
+                ElseIf lstrarr(0).Trim.ToUpper() = "INTERNET" Then
+                    If System.IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory + "/ISettings.txt") = True Then
+                        Dim lstrSettings = System.IO.File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory + "/ISettings.txt")
+                        SetCredentials(lstrSettings)
+                    Else
+                        MessageBox.Show("Setting file does not exists", AppTitle, MessageBoxButton.OK, MessageBoxImage.Information)
+                    End If
                 Else
-                    MessageBox.Show("Setting file does not exists", AppTitle, MessageBoxButton.OK, MessageBoxImage.Information)
+                    If System.IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory + "/LSettings.txt") = True Then
+                        Dim lstrSettings = System.IO.File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory + "/LSettings.txt")
+                        SetCredentials(lstrSettings)
+                    Else
+                        MessageBox.Show("Setting file does not exists", AppTitle, MessageBoxButton.OK, MessageBoxImage.Information)
+                    End If
                 End If
             Else
                 MessageBox.Show("Setting file does not exists", AppTitle, MessageBoxButton.OK, MessageBoxImage.Information)

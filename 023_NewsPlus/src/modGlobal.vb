@@ -22,15 +22,4 @@ Public Module modGlobal
         Return "News items are shown as published by the feeds listed in NewsPlus. They are for information only and are not advice to buy or sell any security. The sources alone are responsible for their content."
     End Function
 
-    ''' <summary>
-    ''' The file in which the trading program keeps a connection profile (its proxy user and
-    ''' password among its KEY=VALUE lines), beside NewsPlus: the profile's name (LAN, INTERNET,
-    ''' LEASED LINE or DR; blank means LAN) upper-cased without spaces, then ConnSettings.txt,
-    ''' e.g. LEASEDLINEConnSettings.txt.
-    ''' </summary>
-    Public Function ConnSettingsFile(ByVal pstrProfile As String) As String
-        Dim lstrProfile As String = pstrProfile.Trim.Replace(" ", "").ToUpper()
-        Return AppDomain.CurrentDomain.BaseDirectory + "/" + If(lstrProfile.Length = 0, "LAN", lstrProfile) + "ConnSettings.txt"
-    End Function
-
 End Module

@@ -63,7 +63,7 @@ Namespace TradingServer
         ''' <summary>
         ''' The HTTP ports the program's settings point at: the profile named on the first line of
         ''' CurrentConnSettings.txt, its ports file (INTERACTIVEIP) and its connection settings
-        ''' (SERVER), when present in the program's folder.
+        ''' (SERVER; Settings.txt, ISettings.txt or LSettings.txt), when present in the program's folder.
         ''' </summary>
         Private Function PortsFromProgram(ByVal pstrAppFolder As String) As List(Of Integer)
             Dim lobjPorts As New List(Of Integer)
@@ -74,12 +74,14 @@ Namespace TradingServer
                 If lstrLines.Length > 0 AndAlso lstrLines(0).Trim.Length > 0 Then lstrProfile = lstrLines(0).Trim.ToUpper
             End If
             Dim lstrPortsFile As String = "ports.txt"
+            Dim lstrSettingsFile As String = "LSettings.txt"
             Select Case lstrProfile
-                Case "INTERNET" : lstrPortsFile = "Iports.txt"
+                Case "LAN" : lstrSettingsFile = "Settings.txt"
+                Case "INTERNET" : lstrPortsFile = "Iports.txt" : lstrSettingsFile = "ISettings.txt"
                 Case "LEASED LINE" : lstrPortsFile = "Lports.txt"
                 Case "DR" : lstrPortsFile = "DRports.txt"
             End Select
-            For Each lstrFile As String In New String() {lstrProfile & ".txt", lstrProfile.Replace(" ", "") & "ConnSettings.txt", "ConnSettings.txt", lstrPortsFile}
+            For Each lstrFile As String In New String() {lstrProfile & ".txt", lstrSettingsFile, "ConnSettings.txt", lstrPortsFile}
                 Dim lobjValues As Dictionary(Of String, String) = ReadKeyValues(Path.Combine(pstrAppFolder, lstrFile))
                 Dim lintSocket As Integer = PortOf(If(lobjValues.ContainsKey("BROADCASTSERVERIP"), lobjValues("BROADCASTSERVERIP"), Nothing))
                 If lintSocket > 0 Then SocketPort = lintSocket

@@ -8,7 +8,7 @@
 #   stubs/TradingServer/start.sh stop                                   stop what start started
 #   stubs/TradingServer/start.sh run [--app <program folder>] -- <command...>
 #                                                                      start, run the command, stop; exits with its status
-# --app: the folder holding the program's CurrentConnSettings.txt and ports files; the trading server listens on the
+# --app: the folder holding the program's CurrentConnSettings.txt, Settings.txt and ports files; the trading server listens on the
 # ports they name (SERVER, INTERACTIVEIP). Each stand-in is built first if its exe is missing.
 set -uo pipefail
 here="$(cd "$(dirname "$0")" && pwd)"

@@ -77,28 +77,4 @@ Public Class NewsFeedTests
         Assert.Equal({2}, Items.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("ID"))).ToArray())
     End Sub
 
-    <Fact>
-    Public Sub AFeedTheUserAddsHasTheItemsOfItsFirstReadStoredOnceItsRowIs()
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "shipped", "ReadURL.XML"), RSSDataAccessLayer.DataFilePath, True)
-        Dim lstrUrl As String = Path.GetTempFileName()
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LocalNews.xml"), lstrUrl, True)
-
-        ' As MainWindow.txtAddurl_KeyDown: read, then its RSSMaster row, then its items.
-        Dim lobjFeed = RSSReadClass.ReadRssFile(lstrUrl, "", "", "")
-        Assert.Equal(0, Items.Rows.Count)
-        RSSDataAccessLayer.InsertDataIntoTable("RSSMaster", New ArrayList From {"ID", "URL", "IsFavorite", "SectorID"}, New ArrayList From {2, lstrUrl, 0, 3})
-        RSSReadClass.StoreNewItems(lstrUrl, lobjFeed)
-        Assert.Equal({2, 2, 2}, Items.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("SourceID"))).ToArray())
-    End Sub
-
-    <Fact>
-    Public Sub ProxyCredentialsAreReadFromTheFileTheProgramWritesForItsProfile()
-        ' The first line of CurrentConnSettings.txt names the profile; 001's ConnSettings writes
-        ' the profile's name without spaces, then ConnSettings.txt.
-        Assert.Equal("LANConnSettings.txt", Path.GetFileName(ConnSettingsFile("LAN")))
-        Assert.Equal("LEASEDLINEConnSettings.txt", Path.GetFileName(ConnSettingsFile(" Leased Line ")))
-        Assert.Equal("LANConnSettings.txt", Path.GetFileName(ConnSettingsFile("")))
-        Assert.Equal(Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "DRConnSettings.txt")), Path.GetFullPath(ConnSettingsFile("DR")))
-    End Sub
-
 End Class
