@@ -187,9 +187,8 @@ Partial Public Class frmListNetPosition
         End If
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' The Close button closes the book as its close box does (frmListNetPosition_Closing hides
-        ' it); the frozen key books keep only the Escape key from closing it.
-        Me.Close()
+        ' Cancel goes through the Escape key path, so both close the form the same way.
+        frmListNetPosition_KeyDown(Nothing, New System.Windows.Forms.KeyEventArgs(Keys.Escape))
     End Sub
 
     Private Sub btnSquareoffAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSquareoffAll.Click

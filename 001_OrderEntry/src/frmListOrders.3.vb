@@ -234,9 +234,9 @@ Partial Public Class frmListOrders
         End SyncLock
     End Sub
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' The Close button closes the book as its close box does (frmListOrders_Closing hides it);
-        ' the frozen key books keep only the Escape key from closing it.
-        Me.Close()
+        ' The Cancel button follows the same Escape rules, including the frozen-books and owner
+        ' checks.
+        frmListOrders_KeyDown(Nothing, New KeyEventArgs(Keys.Escape))
     End Sub
 #End Region
 

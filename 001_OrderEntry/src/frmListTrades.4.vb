@@ -352,9 +352,8 @@ Partial Public Class frmListTrades
     End Sub
 
     Private Sub btnCancel_Click(sender As Object, e As EventArgs) Handles btnCancel.Click
-        ' The Close button closes the book as its close box does (frmListTrades_Closing hides it);
-        ' the frozen key books keep only the Escape key from closing it.
-        Me.Close()
+        ' Cancel goes through the same Escape-key path as the keyboard.
+        frmListTrades_KeyDown(Nothing, New KeyEventArgs(Keys.Escape))
     End Sub
 
     Private Sub btnMarkForDelivery_Click(sender As Object, e As EventArgs) Handles btnMarkForIntraday.Click, btnMarkForDelivery.Click

@@ -79,15 +79,14 @@ Public Class ListsAndWindowsTests
     End Sub
 
     ''' <summary>
-    ''' View > Order Book, Trade Book, Net Position: the book's Close button hides the book, as its close box does, also while
-    ''' the key books are frozen (the user settings' default, which keeps Escape from closing them); the menu shows that book
-    ''' again.
+    ''' View > Order Book, Trade Book, Net Position: the book's Close button takes the Escape path: with the key books frozen
+    ''' (the user settings' default) the book stays, unfrozen it is hidden; the menu shows that book again.
     ''' </summary>
     <Theory>
     <InlineData("MyOrderBook", "frmListOrders")>
     <InlineData("MyTradeBook", "frmListTrades")>
     <InlineData("MyNetPosition", "frmListNetPosition")>
-    Public Sub BookCloseButtonHidesTheBook(ByVal pstrMenu As String, ByVal pstrForm As String)
+    Public Sub BookCloseButtonTakesTheEscapePath(ByVal pstrMenu As String, ByVal pstrForm As String)
         Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
             modMDI.gblnFeezeKeyBooks = True
@@ -97,7 +96,10 @@ Public Class ListsAndWindowsTests
                                                lfrmBook = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType.Name = pstrForm)
                                                Return lfrmBook IsNot Nothing
                                            End Function, 5000))
-            CType(lfrmBook.Controls.Find("btnCancel", True)(0), Button).PerformClick()
+            OrderEntryTests.Named(Of Button)(lfrmBook, "btnCancel").PerformClick()
+            Assert.False(StartTests.WaitFor(Function() Not lfrmBook.Visible, 1000))
+            modMDI.gblnFeezeKeyBooks = False
+            OrderEntryTests.Named(Of Button)(lfrmBook, "btnCancel").PerformClick()
             Assert.True(StartTests.WaitFor(Function() Not lfrmBook.Visible, 5000))
             ' The menu shows the same book again.
             OrderEntryTests.ClickMenu(lfrmMain, pstrMenu)
