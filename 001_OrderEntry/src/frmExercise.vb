@@ -188,9 +188,8 @@ Public Class frmExercise
                 btnSubmit.Enabled = False
             End If
         Else
-            ' No contract given (no option selected in the market watch): the selector offers the NSE options to choose from.
-            ctlContractSelector.SetExchangeMarket(EX_NSE_VALUE, SELRANEX_DERIVATIVE_VALUE)
-            btnSubmit.Enabled = True
+            CommonDialog.MyMessage.Show("Please select a valid Options Contract to Exercise Option.", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.MsgStopSign)
+            btnSubmit.Enabled = False
         End If
 
     End Sub

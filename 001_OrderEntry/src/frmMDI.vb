@@ -582,8 +582,10 @@ Public Class frmMDI
     Public Sub OpenExercise(ByVal pstrFormTypeName As String, ByVal pstrExchange As String)
         Dim lfrmScreen As Form = TryCast(GetFormFromString(pstrFormTypeName), Form)
         Dim llngToken As Long = If(gintCurrentSegment > SELRANEX_EQUITY_VALUE AndAlso gstrFNOExchange = pstrExchange, glngFNOToken, 0)
-        If TypeOf lfrmScreen Is frmExercise Then CType(lfrmScreen, frmExercise).Token = llngToken
+        ' A screen still open from a refusal (no contract given) takes the new contract with Submit enabled, as a new one does.
+        If TypeOf lfrmScreen Is frmExercise Then CType(lfrmScreen, frmExercise).btnSubmit.Enabled = True : CType(lfrmScreen, frmExercise).Token = llngToken
         If TypeOf lfrmScreen Is frmExerciseNCDEX Then
+            CType(lfrmScreen, frmExerciseNCDEX).btnSubmit.Enabled = True
             ' The contract decides the request, which the screen lays out by its Status (set before the token): an option is exercised, a future delivered.
             CType(lfrmScreen, frmExerciseNCDEX).Status = If(If(gstrFNOInstrumentName, "").StartsWith("OPT"), ORDER_TYPE_EXERCISE, ORDER_TYPE_DELIVERY)
             CType(lfrmScreen, frmExerciseNCDEX).Token = llngToken

@@ -11,13 +11,16 @@ Public Class CommodityTests
     End Sub
 
     ''' <summary>
-    ''' File > Order > Batch > Exercise Delivery NCDEX for the NCDEX future picked in a watch opens in the delivery layout with the
-    ''' contract and its symbol's warehouses; Submit without a side is refused, with one the delivery is sent and ListExercise lists it.
+    ''' File > Order > Batch > Exercise Delivery NCDEX with nothing picked in a watch is refused; for the NCDEX future picked in a watch
+    ''' the screen, still open, takes the delivery layout with the contract and its symbol's warehouses; Submit without a side is
+    ''' refused, with one the delivery is sent and ListExercise lists it.
     ''' </summary>
     <Fact>
     Public Sub ExerciseDeliveryNCDEXSendsTheDeliveryOfTheWatchsFuture()
         Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
+            ClearWatchSelection()
+            Assert.Contains("Please select a valid Options Contract to Exercise Option.", OrderEntryTests.ClickMenu(lfrmMain, "ExerciseDeliveryNCDEX"))
             ' The watch publishes the row's market, contract (its masters' id) and instrument.
             modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_COMMODITIES_VALUE)
             modMDI.gstrFNOExchange = Constants.General.EX_NCDEX

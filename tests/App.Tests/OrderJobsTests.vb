@@ -102,30 +102,34 @@ Public Class OrderJobsTests
     End Sub
 
     ''' <summary>
-    ''' File > Order > Batch > Exercise with no option selected in the market watch: the contract selector offers the NSE options, and
-    ''' Submit sends the exercise of the one chosen, which the server then lists.
+    ''' File > Order > Batch > Exercise with no option selected in the market watch refuses it (Submit disabled); with the watch's
+    ''' NIFTY option the screen, still open, takes that contract, and Submit sends its exercise, which the server then lists.
     ''' </summary>
     <Fact>
-    Public Sub ExerciseOffersTheOptionsToChooseAndSendsTheChosenOne()
+    Public Sub ExerciseSendsTheWatchsOptionAndRefusesWithoutOne()
         Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
         Try
-            modMDI.gintCurrentSegment = 0
+            CommodityTests.ClearWatchSelection()
             Dim lstrMessage As String = OrderEntryTests.ClickMenu(lfrmMain, "Exercise")
             Dim lfrmExercise As frmExercise = ATSJobsTests.OpenForm(Of frmExercise)()
+            Assert.Contains("Please select a valid Options Contract to Exercise Option.", lstrMessage)
+            Assert.False(lfrmExercise.btnSubmit.Enabled)
+            ' The watch publishes the row's market, contract (its masters' id), exchange and instrument.
+            modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_DERIVATIVE_VALUE)
+            modMDI.gstrFNOExchange = Constants.General.EX_NSE
+            modMDI.glngFNOToken = OrderEntryTests.MastersId(2, 2, Function(c) CType(c, Utilities.ContractBase).InstrumentName = "OPTIDX")
+            modMDI.gstrFNOInstrumentName = "OPTIDX"
+            lstrMessage = OrderEntryTests.ClickMenu(lfrmMain, "Exercise")
+            lfrmExercise = ATSJobsTests.OpenForm(Of frmExercise)()
             Assert.Equal("", lstrMessage)
-            Dim lctlContract As ContractSelector.ContractSelector = lfrmExercise.ctlContractSelector
-            lctlContract.InstrumentName = "OPTIDX"
-            Assert.Equal("OPTIDX", lctlContract.InstrumentName)
-            lctlContract.Symbol = "NIFTY"
-            lctlContract.ExpiryDate = lctlContract.ExpiryDates(0)
-            lctlContract.DisplayStrikePrice = "20000"
-            lctlContract.OptionType = "CE"
+            Assert.Equal({"NIFTY", "CE"}, {lfrmExercise.ctlContractSelector.Symbol, lfrmExercise.ctlContractSelector.OptionType})
             lfrmExercise.txtEXQuantity.Text = "100"
             StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmExercise.btnSubmit), lstrMessage)
             Assert.True(lfrmExercise.IsDisposed, lstrMessage)
             Dim lobjList As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer("ListExercise", New String(1) {}, New String(1) {}, False, Nothing, False, ""))
             Assert.Contains(Enumerable.Range(5, lobjList.numberOfRecords - 5), Function(r) lobjList.getFieldByName(r, Constants.ExerciseBean.f_Symbol, 1) = "NIFTY" AndAlso lobjList.getFieldByName(r, Constants.ExerciseBean.f_Quantity, 1) = "100")
         Finally
+            CommodityTests.ClearWatchSelection()
             StartTests.CloseMainWindow(lfrmMain)
         End Try
     End Sub
