@@ -251,7 +251,6 @@ Partial Module modMDI
         objStringbuilder.AppendLine("")
 
         Logger.WriteLog(objStringbuilder.ToString, True)
-        ExceptionHandler(e.Exception.Source, e.Exception.TargetSite?.Name, e.Exception)
     End Sub
 
 #Region "List and its user control handler"

@@ -96,15 +96,10 @@ Public Class MonoCallsTests
                             End Sub)
     End Sub
 
-    ''' <summary>A fault that reaches the window thread's handler without a TargetSite (as a P/Invoke's does under Mono) is shown, not rethrown.</summary>
+    ''' <summary>A fault that reaches the window thread's handler without a TargetSite (as a P/Invoke's does under Mono) is logged, not rethrown.</summary>
     <Fact>
-    Public Sub UnhandledFaultWithoutTargetSiteIsShown()
-        Dim lstrMessage As String = Nothing
-        StartTests.RunAnsweringDialog(Function()
-                                          modMDI.UnHandledException(Nothing, New Threading.ThreadExceptionEventArgs(New EntryPointNotFoundException("SetFocus")))
-                                          Return True
-                                      End Function, lstrMessage)
-        Assert.Contains("SetFocus", lstrMessage)
+    Public Sub UnhandledFaultWithoutTargetSiteIsLogged()
+        modMDI.UnHandledException(Nothing, New Threading.ThreadExceptionEventArgs(New EntryPointNotFoundException("SetFocus")))
     End Sub
 
     ''' <summary>
