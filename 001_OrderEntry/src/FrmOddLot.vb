@@ -1244,15 +1244,15 @@ last1:
         Try
             gfrmMarketByPrice.SetFormDetails()
             gfrmMarketByPrice.Show()
-            ' Beside the depth, the grab analysis works out what a quantity would fill at from its five levels
-            ' (the depth window hands them on).
-            If gfrmGabAnalysis Is Nothing OrElse gfrmGabAnalysis.IsDisposed Then gfrmGabAnalysis = New frmGrabAnalysis With {.Location = New Point(gfrmMarketByPrice.Right, gfrmMarketByPrice.Top)}
-            If gfrmGabAnalysis.Owner Is Nothing Then gfrmGabAnalysis.Owner = gfrmMDIMain
-            gfrmGabAnalysis.Show()
-            ' The depth takes the focus back from the grab analysis shown after it, so its Escape closes it.
-            gfrmMarketByPrice.lvwDepth.Focus()
         Catch ex As Exception
         End Try
+        ' Beside the depth, the grab analysis works out what a quantity would fill at from its five levels
+        ' (the depth window hands them on).
+        If gfrmGabAnalysis Is Nothing OrElse gfrmGabAnalysis.IsDisposed Then gfrmGabAnalysis = New frmGrabAnalysis With {.Location = New Point(gfrmMarketByPrice.Right, gfrmMarketByPrice.Top)}
+        If gfrmGabAnalysis.Owner Is Nothing Then gfrmGabAnalysis.Owner = gfrmMDIMain
+        gfrmGabAnalysis.Show()
+        ' The depth takes the focus back from the grab analysis shown after it, so its Escape closes it.
+        gfrmMarketByPrice.lvwDepth.Focus()
 
         ' A newly created window receives the scrip again after Show; an existing one receives it
         ' only before Show.
