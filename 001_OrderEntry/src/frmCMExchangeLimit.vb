@@ -386,10 +386,6 @@ Partial Public Class frmCMExchangeLimit
         ofdUpdFile.Filter = "Comma Seperated file (*.csv)|*.csv|All files (*.*)|"
         If ofdUpdFile.ShowDialog = DialogResult.OK Then
             lblFile.Text = ofdUpdFile.FileName
-            ' Mono sizes a bordered label to its text alone and then draws none of it, so the label is
-            ' made as large as its text and its border.
-            lblFile.AutoSize = False
-            lblFile.Size = TextRenderer.MeasureText(lblFile.Text, lblFile.Font) + New Size(4, 4)
         End If
     End Sub
 
@@ -428,11 +424,6 @@ Partial Public Class frmCMExchangeLimit
     End Sub
 
     Private Sub previewDtls(ByVal pstrResult As String)
-        ' The reply comes on the request's thread; the list is filled on the form's (Mono paints only there).
-        If Me.InvokeRequired Then
-            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf previewDtls), pstrResult)
-            Exit Sub
-        End If
         Try
             chkUploadValuesInLakhs.Enabled = True
             Dim recHelper As New RecordSplitter.RecordHelper(pstrResult)
