@@ -8,13 +8,6 @@ Namespace TradingServer
     Public Module Formulas
         Private ReadOnly mstrColumns As String() = {"ID", "Name", "Formula", "Display Formula", "No of Legs", "User"}
 
-        Private Function Value(ByVal pobjParams As Params, ByVal pstrName As String) As String
-            For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
-                If String.Equals(lobjPair.Key, pstrName, StringComparison.OrdinalIgnoreCase) Then Return If(lobjPair.Value, "").Trim
-            Next
-            Return ""
-        End Function
-
         ''' <summary>The back-office id a value names: a user's back-office id, or the back-office id of the user of that login id.</summary>
         Private Function BackOfficeOf(ByVal pstrValue As String) As String
             Dim lobjUser As Dictionary(Of String, String) = Store.GetTable("user").Rows.Find(Function(u) String.Equals(u("LoginId"), pstrValue, StringComparison.OrdinalIgnoreCase))
@@ -22,20 +15,20 @@ Namespace TradingServer
         End Function
 
         Public Function Add(ByVal pobjParams As Params) As String
-            Dim lstrBackOffice As String = Value(pobjParams, Constants.Formula.f_UsBackOfficeid)
-            If lstrBackOffice = "" Then lstrBackOffice = Value(pobjParams, Constants.UserConstants.PARAMUSERBACKOFFICEID)
-            Dim lstrFormula As String = Value(pobjParams, Constants.Formula.f_FormuLa)
+            Dim lstrBackOffice As String = pobjParams.Value("fmusbackofficeid")
+            If lstrBackOffice = "" Then lstrBackOffice = pobjParams.Value("userbackofficeid")
+            Dim lstrFormula As String = pobjParams.Value("fmformula")
             SyncLock Store.Tables
                 Dim lobjTable As Table = Store.GetTable("formula")
-                Dim lobjRow As Dictionary(Of String, String) = lobjTable.FindById(Value(pobjParams, Constants.Formula.f_Id))
+                Dim lobjRow As Dictionary(Of String, String) = lobjTable.FindById(pobjParams.Value("fmid"))
                 If lobjRow Is Nothing Then
-                    If lobjTable.Rows.Exists(Function(r) String.Equals(r("Name"), Value(pobjParams, Constants.Formula.f_Name), StringComparison.OrdinalIgnoreCase) AndAlso r("User") = BackOfficeOf(lstrBackOffice)) Then Return Reply.Fail("A formula with this name already exists")
+                    If lobjTable.Rows.Exists(Function(r) String.Equals(r("Name"), pobjParams.Value("fmname"), StringComparison.OrdinalIgnoreCase) AndAlso r("User") = BackOfficeOf(lstrBackOffice)) Then Return Reply.Fail("A formula with this name already exists")
                     lobjRow = lobjTable.Insert(New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase))
                 End If
-                lobjRow("Name") = Value(pobjParams, Constants.Formula.f_Name)
+                lobjRow("Name") = pobjParams.Value("fmname")
                 lobjRow("Formula") = lstrFormula
                 lobjRow("Display Formula") = lstrFormula
-                lobjRow("No of Legs") = Value(pobjParams, Constants.Formula.f_NoofleGs)
+                lobjRow("No of Legs") = pobjParams.Value("fmnooflegs")
                 lobjRow("User") = BackOfficeOf(lstrBackOffice)
                 Return Reply.List("Formula saved", mstrColumns, {lobjRow})
             End SyncLock
@@ -44,7 +37,7 @@ Namespace TradingServer
         Public Function Delete(ByVal pobjParams As Params) As String
             SyncLock Store.Tables
                 Dim lobjTable As Table = Store.GetTable("formula")
-                Dim lobjRow As Dictionary(Of String, String) = lobjTable.FindById(Value(pobjParams, Constants.Formula.f_Id))
+                Dim lobjRow As Dictionary(Of String, String) = lobjTable.FindById(pobjParams.Value("fmid"))
                 If lobjRow Is Nothing Then Return Reply.Fail("Formula not found")
                 lobjTable.Rows.Remove(lobjRow)
                 Return Reply.Ok("Formula deleted")
@@ -52,9 +45,9 @@ Namespace TradingServer
         End Function
 
         Public Function List(ByVal pobjParams As Params) As String
-            Dim lstrId As String = Value(pobjParams, Constants.Formula.f_Id), lstrName As String = Value(pobjParams, Constants.Formula.f_Name)
-            Dim lstrBackOffice As String = Value(pobjParams, Constants.Formula.f_UsBackOfficeid)
-            If lstrBackOffice = "" Then lstrBackOffice = Value(pobjParams, Constants.UserConstants.PARAMUSERBACKOFFICEID)
+            Dim lstrId As String = pobjParams.Value("fmid"), lstrName As String = pobjParams.Value("fmname")
+            Dim lstrBackOffice As String = pobjParams.Value("fmusbackofficeid")
+            If lstrBackOffice = "" Then lstrBackOffice = pobjParams.Value("userbackofficeid")
             SyncLock Store.Tables
                 Dim lobjRows As List(Of Dictionary(Of String, String)) = Store.GetTable("formula").Rows.FindAll(Function(r) (lstrId = "" OrElse r("Id") = lstrId) AndAlso
                     (lstrName = "" OrElse String.Equals(r("Name"), lstrName, StringComparison.OrdinalIgnoreCase)) AndAlso
