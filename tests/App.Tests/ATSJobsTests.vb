@@ -37,11 +37,6 @@ Public Class ATSJobsTests
         End Try
     End Sub
 
-    ''' <summary>The control of the name on the form (a part's screens keep their controls to themselves).</summary>
-    Friend Shared Function ControlNamed(Of T As Control)(ByVal pobjParent As Control, ByVal pstrName As String) As T
-        Return CType(pobjParent.Controls.Find(pstrName, True).First(), T)
-    End Function
-
     ''' <summary>
     ''' ATS > Arbitrage Portfolio lists a portfolio it added (not the reply's widths) and its detail; ATS > Portfolio Mapping then opens
     ''' on no error and offers the portfolio, whose weightages make 100%, to map.
@@ -52,23 +47,23 @@ Public Class ATSJobsTests
         Try
             OrderEntryTests.ClickMenu(lfrmMain, "ArbitragePortfolio")
             Dim lfrmPortfolio As Form = OpenForm(Of Portfolio.frmPortfolio)()
-            ControlNamed(Of Button)(lfrmPortfolio, "btnAddPortfolio").PerformClick()
-            ControlNamed(Of TextBox)(lfrmPortfolio, "txtName").Text = "ARBTEST"
+            OrderEntryTests.Named(Of Button)(lfrmPortfolio, "btnAddPortfolio").PerformClick()
+            OrderEntryTests.Named(Of TextBox)(lfrmPortfolio, "txtName").Text = "ARBTEST"
             Dim lstrMessage As String = Nothing
-            StartTests.RunAnsweringDialog(Function() Click(ControlNamed(Of Button)(lfrmPortfolio, "btnSavePortfolio")), lstrMessage)
-            Dim lcboPortfolios As ComboBox = ControlNamed(Of ComboBox)(lfrmPortfolio, "cboPortfolios")
+            StartTests.RunAnsweringDialog(Function() Click(OrderEntryTests.Named(Of Button)(lfrmPortfolio, "btnSavePortfolio")), lstrMessage)
+            Dim lcboPortfolios As ComboBox = OrderEntryTests.Named(Of ComboBox)(lfrmPortfolio, "cboPortfolios")
             Assert.Contains("ARBTEST", lcboPortfolios.Items.Cast(Of Portfolio.ArbitragePortfolio).Select(Function(p) p.Name))
             lcboPortfolios.SelectedItem = lcboPortfolios.Items.Cast(Of Portfolio.ArbitragePortfolio).First(Function(p) p.Name = "ARBTEST")
-            ControlNamed(Of RadioButton)(lfrmPortfolio, "optSymbol").Checked = True
-            ControlNamed(Of TextBox)(lfrmPortfolio, "txtSymbolIndex").Text = "ACC"
-            ControlNamed(Of TextBox)(lfrmPortfolio, "txtWeightage").Text = "100"
-            StartTests.RunAnsweringDialog(Function() Click(ControlNamed(Of Button)(lfrmPortfolio, "btnAddRecord")), lstrMessage)
-            Assert.Contains(ControlNamed(Of ListView)(lfrmPortfolio, "lstPortfolioDetails").Items.Cast(Of ListViewItem), Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(c) c.Text = "ACC"))
+            OrderEntryTests.Named(Of RadioButton)(lfrmPortfolio, "optSymbol").Checked = True
+            OrderEntryTests.Named(Of TextBox)(lfrmPortfolio, "txtSymbolIndex").Text = "ACC"
+            OrderEntryTests.Named(Of TextBox)(lfrmPortfolio, "txtWeightage").Text = "100"
+            StartTests.RunAnsweringDialog(Function() Click(OrderEntryTests.Named(Of Button)(lfrmPortfolio, "btnAddRecord")), lstrMessage)
+            Assert.Contains(OrderEntryTests.Named(Of ListView)(lfrmPortfolio, "lstPortfolioDetails").Items.Cast(Of ListViewItem), Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(c) c.Text = "ACC"))
 
             lstrMessage = OrderEntryTests.ClickMenu(lfrmMain, "PortfolioMapping")
             Dim lfrmMapping As Form = OpenForm(Of Portfolio.frmPortfolioMapping)()
             Assert.Equal("", lstrMessage)
-            Assert.Contains("ARBTEST", ControlNamed(Of ComboBox)(lfrmMapping, "cboPortfolios1").Items.Cast(Of Portfolio.ArbitragePortfolio).Select(Function(p) p.Name))
+            Assert.Contains("ARBTEST", OrderEntryTests.Named(Of ComboBox)(lfrmMapping, "cboPortfolios1").Items.Cast(Of Portfolio.ArbitragePortfolio).Select(Function(p) p.Name))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try

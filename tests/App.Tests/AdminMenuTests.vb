@@ -21,18 +21,14 @@ Public Class AdminMenuTests
         Return Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible)
     End Function
 
-    Private Shared Function Find(Of T As Control)(ByVal pobjParent As Control, ByVal pstrName As String) As T
-        Return CType(pobjParent.Controls.Find(pstrName, True)(0), T)
-    End Function
-
     ''' <summary>In the user search that is showing: finds the login id and picks that user.</summary>
     Private Shared Sub PickUser(ByVal pstrLoginId As String)
         Dim lfrmSearch As Search.frmUserSearch = Shown(Of Search.frmUserSearch)()
         Assert.NotNull(lfrmSearch)
-        Find(Of TextBox)(lfrmSearch, "txtLoginId").Text = pstrLoginId
-        Find(Of Button)(lfrmSearch, "cmdFind").PerformClick()
-        Find(Of ListView)(lfrmSearch, "lvwFoundUsers").Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(3).Text = pstrLoginId).Selected = True
-        OrderEntryTests.Answered(Sub() Find(Of Button)(lfrmSearch, "cmdDone").PerformClick())
+        OrderEntryTests.Named(Of TextBox)(lfrmSearch, "txtLoginId").Text = pstrLoginId
+        OrderEntryTests.Named(Of Button)(lfrmSearch, "cmdFind").PerformClick()
+        OrderEntryTests.Named(Of ListView)(lfrmSearch, "lvwFoundUsers").Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(3).Text = pstrLoginId).Selected = True
+        OrderEntryTests.Answered(Sub() OrderEntryTests.Named(Of Button)(lfrmSearch, "cmdDone").PerformClick())
     End Sub
 
     Private Shared Function Send(ByVal pstrServlet As String, ByVal pstrNames As String(), ByVal pstrValues As String()) As String
@@ -51,9 +47,9 @@ Public Class AdminMenuTests
                 OrderEntryTests.Answered(Sub() lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "TradingRights").PerformClick())
                 PickUser("trader2")
                 Dim lfrmRights As frmTradingRights = Shown(Of frmTradingRights)()
-                Find(Of TextBox)(lfrmRights, "txtTRExchange").Text = "NSE"
-                Find(Of TextBox)(lfrmRights, "txtTRSymbol").Text = "INFY"
-                Find(Of TextBox)(lfrmRights, "txtTRBuyAllowed").Text = "Y"
+                OrderEntryTests.Named(Of TextBox)(lfrmRights, "txtTRExchange").Text = "NSE"
+                OrderEntryTests.Named(Of TextBox)(lfrmRights, "txtTRSymbol").Text = "INFY"
+                OrderEntryTests.Named(Of TextBox)(lfrmRights, "txtTRBuyAllowed").Text = "Y"
                 Assert.DoesNotContain("Please select", OrderEntryTests.Answered(Sub() lfrmRights.TradingRightsControl.GetAcceptButton.PerformClick()))
                 Assert.True(lfrmRights.IsDisposed)
                 Dim lobjRights As List(Of Dictionary(Of String, String)) = UserConfiguration.ConfigurationServer.ReadRows(Send("ListTradingRights", {"LoginId"}, {"trader2"}))
@@ -175,7 +171,7 @@ Public Class AdminMenuTests
                 lRow().Checked = True
                 Dim lintX As Integer = lctlList.Columns(0).Width + lctlList.Columns(1).Width + lctlList.Columns(2).Width + lctlList.Columns(3).Width \ 2
                 GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lctlList, {New MouseEventArgs(MouseButtons.Left, 1, lintX, lRow().Bounds.Top + lRow().Bounds.Height \ 2, 0)})
-                Dim lctlPicker As ListBox = Find(Of ListBox)(lfrmStatus, "lbxStatus")
+                Dim lctlPicker As ListBox = OrderEntryTests.Named(Of ListBox)(lfrmStatus, "lbxStatus")
                 Assert.True(lctlPicker.Visible)
                 Assert.Same(lctlPicker, lfrmStatus.GetChildAtPoint(lfrmStatus.PointToClient(lctlPicker.PointToScreen(New Point(5, 5)))))
                 lctlPicker.SelectedItem = Constants.General.STATUS_CLOSE
@@ -196,7 +192,7 @@ Public Class AdminMenuTests
         InMainWindow(
             Sub(lfrmMain)
                 Dim lfrmSummary As frmLimitsSummary = Menu(Of frmLimitsSummary)(lfrmMain, "LimitsSummary")
-                Find(Of TextBox)(lfrmSummary.ctlBackOfficeId, "txtBackOfficeId").Text = "EMP001"
+                OrderEntryTests.Named(Of TextBox)(lfrmSummary.ctlBackOfficeId, "txtBackOfficeId").Text = "EMP001"
                 OrderEntryTests.Answered(Sub() lfrmSummary.btnRefresh.PerformClick())
                 Assert.True(CDec(lfrmSummary.lblBuyIntraDayTradesDisplay.Text) >= 2 * 3390.2D, lfrmSummary.lblBuyIntraDayTradesDisplay.Text)
                 Assert.True(CDec(lfrmSummary.lblOutstandingIntradayBuyDisplay.Text) >= 3000D, lfrmSummary.lblOutstandingIntradayBuyDisplay.Text)
@@ -211,7 +207,7 @@ Public Class AdminMenuTests
         InMainWindow(
             Sub(lfrmMain)
                 Dim lfrmDmat As frmAddDMatAccountNumber = Menu(Of frmAddDMatAccountNumber)(lfrmMain, "AddDMATAccountNumber")
-                Find(Of TextBox)(lfrmDmat.ctlBackOfficeIdControl, "txtBackOfficeId").Text = "CL0002"
+                OrderEntryTests.Named(Of TextBox)(lfrmDmat.ctlBackOfficeIdControl, "txtBackOfficeId").Text = "CL0002"
                 lfrmDmat.btnADD.PerformClick()
                 Assert.Contains("Please enter the DMAT account number", OrderEntryTests.Answered(Sub() lfrmDmat.btnAddAccountNo.PerformClick()))
                 lfrmDmat.txtAccountNumber.Text = "1208160000099999"
@@ -265,7 +261,7 @@ Public Class AdminMenuTests
         InMainWindow(
             Sub(lfrmMain)
                 Dim lfrmPayout As frmDownloadUserPayoutTransaction = Menu(Of frmDownloadUserPayoutTransaction)(lfrmMain, "DownloadUserPayoutTransaction")
-                Find(Of TextBox)(lfrmPayout.ctlBackOffice, "txtBackOfficeId").Text = "CL0001"
+                OrderEntryTests.Named(Of TextBox)(lfrmPayout.ctlBackOffice, "txtBackOfficeId").Text = "CL0001"
                 OrderEntryTests.Answered(Sub() lfrmPayout.btnDownload.PerformClick())
                 Assert.NotEmpty(Directory.GetFiles(Path.Combine(Application.StartupPath, "Downloads"), "UserPayout_CL0001_*.txt"))
                 Dim lfrmRelease As frmDownloadPaymentRelease = Menu(Of frmDownloadPaymentRelease)(lfrmMain, "DownloadPaymentRelease")

@@ -164,11 +164,6 @@ Public Class MarketDataTests
         End Try
     End Sub
 
-    ''' <summary>A control of a screen by the name its designer gives it.</summary>
-    Private Shared Function Part(Of T)(ByVal pobjScreen As Form, ByVal pstrName As String) As T
-        Return CType(pobjScreen.GetType.GetProperty(pstrName, NON_PUBLIC Or Reflection.BindingFlags.Public).GetValue(pobjScreen), T)
-    End Function
-
     ''' <summary>View > Security Details: RELIANCE found and its details got fill the security, its NSE token and its ZALVITRO scrip code; a click on the NSE tab shows the NSE page, the tabs staying in their order.</summary>
     <Fact>
     Public Sub SecurityDetailsFillTheFoundSecurity()
@@ -176,18 +171,18 @@ Public Class MarketDataTests
         Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "SecurityDetails")
         Try
             Dim lfrmSecurity As Search.frmSecurity = Application.OpenForms.OfType(Of Search.frmSecurity).First
-            Part(Of Control)(lfrmSecurity, "txtSymbol").Text = "RELIANCE"
-            Part(Of Button)(lfrmSecurity, "btnFind").PerformClick()
-            Dim lctlList As ListView = Part(Of ListView)(lfrmSecurity, "lvwSecurity")
+            OrderEntryTests.Named(Of Control)(lfrmSecurity, "txtSymbol").Text = "RELIANCE"
+            OrderEntryTests.Named(Of Button)(lfrmSecurity, "btnFind").PerformClick()
+            Dim lctlList As ListView = OrderEntryTests.Named(Of ListView)(lfrmSecurity, "lvwSecurity")
             Assert.True(StartTests.WaitFor(Function() lctlList.Items.Count > 0, 5000))
             lctlList.Items(0).Selected = True
-            Part(Of Button)(lfrmSecurity, "btnGetSelectedSecurity").PerformClick()
-            Assert.True(StartTests.WaitFor(Function() Part(Of Control)(lfrmSecurity, "txtBSCScripCode").Text <> "", 5000), lstrMessage)
-            Assert.Equal("RELIANCE", Part(Of Control)(lfrmSecurity, "txtSCSymbol").Text)
-            Assert.Equal("2885", Part(Of Control)(lfrmSecurity, "txtNSCToken").Text)
-            Assert.Equal("500325", Part(Of Control)(lfrmSecurity, "txtBSCScripCode").Text)
-            Dim lctlTabs As TabControl = Part(Of TabControl)(lfrmSecurity, "tabSecurity")
-            Dim lobjNse As TabPage = Part(Of TabPage)(lfrmSecurity, "tapNSESecurity")
+            OrderEntryTests.Named(Of Button)(lfrmSecurity, "btnGetSelectedSecurity").PerformClick()
+            Assert.True(StartTests.WaitFor(Function() OrderEntryTests.Named(Of Control)(lfrmSecurity, "txtBSCScripCode").Text <> "", 5000), lstrMessage)
+            Assert.Equal("RELIANCE", OrderEntryTests.Named(Of Control)(lfrmSecurity, "txtSCSymbol").Text)
+            Assert.Equal("2885", OrderEntryTests.Named(Of Control)(lfrmSecurity, "txtNSCToken").Text)
+            Assert.Equal("500325", OrderEntryTests.Named(Of Control)(lfrmSecurity, "txtBSCScripCode").Text)
+            Dim lctlTabs As TabControl = OrderEntryTests.Named(Of TabControl)(lfrmSecurity, "tabSecurity")
+            Dim lobjNse As TabPage = OrderEntryTests.Named(Of TabPage)(lfrmSecurity, "tapNSESecurity")
             Dim lobjTab As Rectangle = lctlTabs.GetTabRect(lctlTabs.TabPages.IndexOf(lobjNse))
             GetType(Control).GetMethod("OnMouseDown", NON_PUBLIC).Invoke(lctlTabs, {New MouseEventArgs(MouseButtons.Left, 1, lobjTab.X + lobjTab.Width \ 2, lobjTab.Y + lobjTab.Height \ 2, 0)})
             Assert.Equal({lobjNse}, lctlTabs.TabPages.Cast(Of TabPage).Where(Function(p) p.Visible))
@@ -204,17 +199,17 @@ Public Class MarketDataTests
         Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "DetailsSecurityContract")
         Try
             Dim lfrmContract As Search.frmContract = Application.OpenForms.OfType(Of Search.frmContract).First
-            Part(Of Control)(lfrmContract, "txtSymbol").Text = "NIFTY"
+            OrderEntryTests.Named(Of Control)(lfrmContract, "txtSymbol").Text = "NIFTY"
             StartTests.RunAnsweringDialog(Function()
-                                              Part(Of Button)(lfrmContract, "btnFind").PerformClick()
-                                              Dim lctlList As ListView = Part(Of ListView)(lfrmContract, "lstContract")
+                                              OrderEntryTests.Named(Of Button)(lfrmContract, "btnFind").PerformClick()
+                                              Dim lctlList As ListView = OrderEntryTests.Named(Of ListView)(lfrmContract, "lstContract")
                                               Dim lobjOption As ListViewItem = lctlList.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text = "OPTIDX"))
                                               lobjOption.Selected = True
-                                              Part(Of Button)(lfrmContract, "btnGetSelectedContract").PerformClick()
+                                              OrderEntryTests.Named(Of Button)(lfrmContract, "btnGetSelectedContract").PerformClick()
                                               Return True
                                           End Function, lstrMessage)
-            Assert.Equal("35002", Part(Of Control)(lfrmContract, "txtNCNToken").Text)
-            Assert.Equal("31 Dec 2022", Part(Of Control)(lfrmContract, "txtNCNExpiryDate").Text)
+            Assert.Equal("35002", OrderEntryTests.Named(Of Control)(lfrmContract, "txtNCNToken").Text)
+            Assert.Equal("31 Dec 2022", OrderEntryTests.Named(Of Control)(lfrmContract, "txtNCNExpiryDate").Text)
         Finally
             CloseMain(lfrmMain)
         End Try
@@ -230,8 +225,8 @@ Public Class MarketDataTests
         Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "MyMarketWatch")
         Try
             Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
-            Part(Of TabControl)(lfrmList, "tbMarketwatch").SelectedIndex = 1
-            Dim lbtnTopGainers As Button = Part(Of Button)(lfrmList, "btnTopGainers")
+            OrderEntryTests.Named(Of TabControl)(lfrmList, "tbMarketwatch").SelectedIndex = 1
+            Dim lbtnTopGainers As Button = OrderEntryTests.Named(Of Button)(lfrmList, "btnTopGainers")
             Assert.True(StartTests.WaitFor(Function() lbtnTopGainers.CanSelect, 5000))
             StartTests.RunAnsweringDialog(Function()
                                               lbtnTopGainers.PerformClick()
@@ -239,26 +234,12 @@ Public Class MarketDataTests
                                               Return True
                                           End Function, lstrMessage)
             ' The action watch has read the day's highs and lows of the watch's contracts once its list has its columns.
-            Dim lctlAction As ListView = Part(Of ListView)(Application.OpenForms.OfType(Of frmActionwatch).First, "lvwAction")
+            Dim lctlAction As ListView = OrderEntryTests.Named(Of ListView)(Application.OpenForms.OfType(Of frmActionwatch).First, "lvwAction")
             Assert.True(StartTests.WaitFor(Function() lctlAction.Columns.Count > 0, 10000))
             Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
             Dim lobjPlaced As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", "35001", "1", "50", "19900", Nothing, Nothing}, False, Nothing, False, ""))
             Assert.True(lobjPlaced.getField(0, 0) = "0", lobjPlaced.getField(0, 1))
             Assert.Contains(BooksTests.ListedRows("frmActionwatch", "New High"), Function(r) r.Contains("NIFTY") AndAlso r.Contains("|New High|"))
-        Finally
-            CloseMain(lfrmMain)
-        End Try
-    End Sub
-
-    ''' <summary>Alert Details and Corporate Info Analysis, opened from the menu, draw their rows' text dark on their light lists.</summary>
-    <Fact>
-    Public Sub AlertDetailsAndCorporateInfoAnalysisAreReadable()
-        Dim lstrMessage As String = Nothing
-        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "UserAlertDetails", "CorporateInfoAnalysis")
-        Try
-            For Each lctlList As ListView In {Part(Of ListView)(Application.OpenForms.OfType(Of frmListUserAlerts).First, "ctlInheritedList"), Part(Of ListView)(Application.OpenForms.OfType(Of frmCorporateAnalysis).First, "ctlInheritedList")}
-                Assert.True(lctlList.BackColor.GetBrightness - lctlList.ForeColor.GetBrightness > 0.5, lctlList.ForeColor.ToString & " on " & lctlList.BackColor.ToString)
-            Next
         Finally
             CloseMain(lfrmMain)
         End Try
@@ -275,21 +256,21 @@ Public Class MarketDataTests
         Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "NewAlert")
         Try
             Dim lfrmAlert As frmUserAlerts = Application.OpenForms.OfType(Of frmUserAlerts).First
-            Part(Of ComboBox)(lfrmAlert, "cboUAEXID").Text = "NSE"
-            Part(Of ComboBox)(lfrmAlert, "cboUASegmentId").Text = "Equity"
-            Part(Of Control)(lfrmAlert, "txtUASymbol").Text = "RELIANCE"
-            Part(Of CheckBox)(lfrmAlert, "chkLTP").Checked = True
-            Part(Of ComboBox)(lfrmAlert, "cboLTP").Text = "<="
-            Part(Of Control)(lfrmAlert, "txtLTP").Text = "5000"
-            Part(Of Control)(lfrmAlert, "txtUACount").Text = "1"
-            Dim lbtnSave As Button = Part(Of Button)(lfrmAlert, "btnSave")
+            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboUAEXID").Text = "NSE"
+            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboUASegmentId").Text = "Equity"
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASymbol").Text = "RELIANCE"
+            OrderEntryTests.Named(Of CheckBox)(lfrmAlert, "chkLTP").Checked = True
+            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboLTP").Text = "<="
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtLTP").Text = "5000"
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUACount").Text = "1"
+            Dim lbtnSave As Button = OrderEntryTests.Named(Of Button)(lfrmAlert, "btnSave")
             StartTests.RunAnsweringDialog(Function()
                                               lbtnSave.PerformClick()
                                               Return True
                                           End Function, lstrMessage)
             Assert.Contains("Please select a valid Security", lstrMessage)
             Assert.False(lfrmAlert.IsDisposed)
-            Part(Of Control)(lfrmAlert, "txtUASeries").Text = "EQ"
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASeries").Text = "EQ"
             StartTests.RunAnsweringDialog(Function()
                                               lbtnSave.PerformClick()
                                               Return True

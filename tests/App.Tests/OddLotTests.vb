@@ -15,31 +15,20 @@ Public Class OddLotTests
         Return OrderEntryTests.Answered(Sub() lfrmOddLot.txtSymbol.SelectedItem = pstrSymbol, 0)
     End Function
 
-    ''' <summary>A ZALVITRO scrip picked by its symbol is found in the masters: its scrip code fills in, and no message says otherwise.</summary>
-    <Fact>
-    Public Sub PickingAScripBySymbolFillsItsScripCode()
-        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
-        Dim lfrmOddLot As FrmOddLot = Nothing
-        Try
-            Assert.Equal("", OpenOnSymbol(lfrmMain, "TCS", lfrmOddLot))
-            Assert.Equal("532540", lfrmOddLot.cboScripCode.Text)
-        Finally
-            If lfrmOddLot IsNot Nothing Then lfrmOddLot.Dispose()
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
-    End Sub
-
     ''' <summary>
-    ''' An odd lot offer placed on the screen rests in the odd lot book (below the bid, where a regular order would trade), and
-    ''' a grab of it (Grab on the offers, then Buy Sell) takes it up: it leaves the offers, and both sides trade its quantity
-    ''' at its rate.
+    ''' Odd Lots offers both sides, and a ZALVITRO scrip picked by its symbol is found in the masters (its scrip code fills in,
+    ''' no message). An odd lot offer placed on the screen rests in the odd lot book (below the bid, where a regular order
+    ''' would trade), and a grab of it (Grab on the offers, then Buy Sell) takes it up: it leaves the offers, and both sides
+    ''' trade its quantity at its rate.
     ''' </summary>
     <Fact>
     Public Sub AGrabTakesUpTheOddLotOfferItNames()
         Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Dim lfrmOddLot As FrmOddLot = Nothing
         Try
-            OpenOnSymbol(lfrmMain, "RELIANCE", lfrmOddLot)
+            Assert.Equal("", OpenOnSymbol(lfrmMain, "RELIANCE", lfrmOddLot))
+            Assert.Equal("500325", lfrmOddLot.cboScripCode.Text)
+            Assert.Equal({Constants.General.BUY, Constants.General.SELL}, lfrmOddLot.cboBuySell.Items.Cast(Of String).ToArray)
             lfrmOddLot.cboBuySell.SelectedItem = Constants.General.SELL
             lfrmOddLot.txtoddLotQty.Text = "4"
             lfrmOddLot.txtOddlotPrice.Text = "2455"

@@ -40,16 +40,10 @@ Public Class OrderEntryTests
         Return modMDI.gfrmFloatingOrder.ClientRectangle.Contains(lobjBounds)
     End Function
 
-    ''' <summary>
-    ''' Presses the row's confirm key (Ctrl) on an order waiting for confirmation. The row's own user32 SetFocus,
-    ''' which it calls once the order is sent, isn't there under Mono (issue 17 replaces it).
-    ''' </summary>
-    Private Shared Sub Confirm(ByVal pobjRow As OrderEntry.BuySellControlBase)
+    ''' <summary>Presses the row's confirm key (Ctrl) on an order waiting for confirmation.</summary>
+    Friend Shared Sub Confirm(ByVal pobjRow As OrderEntry.BuySellControlBase)
         StartTests.WaitFor(Function() False, 400)
-        Try
-            GetType(OrderEntry.BuySellControlBase).GetMethod("ControlKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pobjRow, {pobjRow, New KeyEventArgs(Keys.ControlKey)})
-        Catch ex As TargetInvocationException When TypeOf ex.InnerException Is EntryPointNotFoundException
-        End Try
+        GetType(OrderEntry.BuySellControlBase).GetMethod("ControlKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(pobjRow, {pobjRow, New KeyEventArgs(Keys.ControlKey)})
     End Sub
 
     ''' <summary>
@@ -121,16 +115,6 @@ Public Class OrderEntryTests
         End Try
     End Sub
 
-    ''' <summary>The controls of type T on the form, at any depth.</summary>
-    Private Shared Function AllOf(Of T As Control)(ByVal pobjParent As Control) As List(Of T)
-        Dim lobjFound As New List(Of T)
-        For Each lobjControl As Control In pobjParent.Controls
-            If TypeOf lobjControl Is T Then lobjFound.Add(CType(lobjControl, T))
-            lobjFound.AddRange(AllOf(Of T)(lobjControl))
-        Next
-        Return lobjFound
-    End Function
-
     ''' <summary>Places a buy order on the NSE contract of the token, as the order rows send it.</summary>
     Private Shared Sub PlaceNseOrder(ByVal pstrToken As String, ByVal pstrQty As String, ByVal pstrPrice As String)
         Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
@@ -181,29 +165,6 @@ Public Class OrderEntryTests
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
-    End Sub
-
-    ''' <summary>
-    ''' File > Order > Odd Lots opens for a new odd lot order (its sides and scrips listed); an odd lot bid placed there on a
-    ''' ZALVITRO scrip rests, and the screen's query lists it among the scrip's odd lot bids.
-    ''' </summary>
-    <Fact>
-    Public Sub OddLotsPlacesAnOddLotBidThatItsQueryLists()
-        StartTests.InMainWindow("trader1", "trade123",
-            Sub(lfrmMain)
-                ClickMenu(lfrmMain, "OddLots")
-                Dim lfrmOddLot As FrmOddLot = Application.OpenForms.OfType(Of FrmOddLot).Single
-                Assert.Equal({Constants.General.BUY, Constants.General.SELL}, lfrmOddLot.cboBuySell.Items.Cast(Of String).ToArray)
-                Answered(Sub() lfrmOddLot.cboScripCode.SelectedItem = "500325", 0)
-                Assert.Equal("RELIANCE", lfrmOddLot.txtSymbol.Text)
-                lfrmOddLot.cboBuySell.SelectedItem = Constants.General.BUY
-                lfrmOddLot.txtoddLotQty.Text = "3"
-                lfrmOddLot.txtOddlotPrice.Text = "2400"
-                Answered(Sub() lfrmOddLot.btnPlaceOddLotOrder.PerformClick(), 10000, Function() lfrmOddLot.ctlinheritedlistBuyDepth.Items.Count > 0)
-                Dim lobjBid As ListViewItem = lfrmOddLot.ctlinheritedlistBuyDepth.Items.Cast(Of ListViewItem).Last
-                Assert.Equal({"2400.00", "3", Constants.General.BUY_VALUE}, {lobjBid.SubItems(1).Text, lobjBid.SubItems(2).Text, lobjBid.SubItems(3).Text})
-                Assert.Equal(0, lfrmOddLot.ctlinheritedlistSellDepth.Items.Count)
-            End Sub)
     End Sub
 
     ''' <summary>
@@ -281,27 +242,6 @@ Public Class OrderEntryTests
             End Sub)
     End Sub
 
-    ''' <summary>Runs pAction answering its message boxes with their Yes button, else their first, and returns their texts.</summary>
-    Private Shared Function AnsweredYes(ByVal pAction As System.Action) As String
-        Dim lstrText As String = ""
-        Dim lobjTimer As New Timer() With {.Interval = 100}
-        AddHandler lobjTimer.Tick, Sub()
-                                       Dim lfrmBox As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.Modal)
-                                       If lfrmBox Is Nothing Then Return
-                                       Dim lobjButtons As List(Of Button) = AllOf(Of Button)(lfrmBox)
-                                       lstrText &= String.Join("|", AllOf(Of Control)(lfrmBox).Select(Function(c) c.Text)) & vbLf
-                                       Dim lbtnAnswer As Button = If(lobjButtons.Find(Function(b) b.Text = "Yes"), lobjButtons.FirstOrDefault)
-                                       If lbtnAnswer IsNot Nothing Then lbtnAnswer.PerformClick()
-                                   End Sub
-        lobjTimer.Start()
-        Try
-            pAction()
-        Finally
-            lobjTimer.Dispose()
-        End Try
-        Return lstrText
-    End Function
-
     ''' <summary>
     ''' Admin > Cancel Unsent Orders lists the user's orders still to go (entered, not traded or cancelled); Cancel cancels
     ''' the checked one and Cancel All the rest, so that the list is empty when refreshed.
@@ -321,10 +261,10 @@ Public Class OrderEntryTests
                 lintListed = lobjList.Items.Count
                 Assert.True(lobjList.Items.Cast(Of ListViewItem).All(Function(i) i.SubItems(0).Text <> ""))
                 lobjList.Items(0).Checked = True
-                AnsweredYes(Sub() lfrmUnsent.btnDelete.PerformClick())
+                StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmUnsent.btnDelete), Nothing, "Yes")
                 Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = lintListed - 1, 5000))
 
-                AnsweredYes(Sub() lfrmUnsent.btnDeleteAll.PerformClick())
+                StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmUnsent.btnDeleteAll), Nothing, "Yes")
                 lfrmUnsent.cmdFind.PerformClick()
                 Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = 0, 5000))
             End Sub)

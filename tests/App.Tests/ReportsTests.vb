@@ -205,16 +205,32 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
-    ''' <summary>A buy the order entry sends as delivery (CNC, OEField3 Y) is a holding User Stock lists without a conversion.</summary>
+    ''' <summary>A buy placed in the cash order row with its CNC box ticked (sent as delivery, OEField3 Y) is a holding User Stock lists without a conversion.</summary>
     <Fact>
     Public Sub UserStockListsTheDeliveryBuyOfTheOrderEntry()
         StartTests.InMainWindow("trader2", "trade456",
             Sub(lfrmMain)
-                Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Constants.OrderBean.f_Field3, Nothing, Nothing}
-                Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"1", "532540", "1", "3", "3400", "Y", Nothing, Nothing}, False, Nothing, False, ""))
-                Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
-                lfrmStocks.btnFind.PerformClick()
-                Assert.Contains(BooksTests.ListedRows("frmUserStocks", "TCS"), Function(r) r.Contains("|TCS|3|3|"))
+                Try
+                    ' The globals a market watch row's selection sets: ZALVITRO TCS.
+                    modMDI.gintCurrentSegment = CInt(Constants.General.SELRANEX_EQUITY_VALUE)
+                    modMDI.glngCMToken = OrderEntryTests.MastersId(1, 1, Function(c) CType(c, Utilities.SecurityBase).Symbol = "TCS")
+                    modMDI.gstrCMExchange = Constants.General.EX_ZALVITRO
+                    modMDI.gstrTransactionPwd = "trade456"
+                    OrderEntryTests.ClickMenu(lfrmMain, "BuyOrderCM")
+                    Dim lctlRow As OrderEntry.BuySellCashControl = MonoCallsTests.Find(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
+                    lctlRow.chkDelivery.Checked = True
+                    lctlRow.txtVolume.Text = "3"
+                    lctlRow.txtPrice.Text = "3400"
+                    OrderEntryTests.Answered(Sub()
+                                                 lctlRow.btnSaveOrder.PerformClick()
+                                                 If lctlRow.lblConfirm.Visible Then OrderEntryTests.Confirm(lctlRow)
+                                             End Sub, 500)
+                    Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
+                    lfrmStocks.btnFind.PerformClick()
+                    Assert.Contains(BooksTests.ListedRows("frmUserStocks", "TCS"), Function(r) r.Contains("|TCS|3|3|"))
+                Finally
+                    CommodityTests.ClearWatchSelection()
+                End Try
             End Sub)
     End Sub
 

@@ -79,15 +79,15 @@ End Class
 <Collection("TradingServer")>
 Public Class StartTests
 
-    ''' <summary>Runs pAction while a timer answers every message box that opens (its first button) and records their texts.</summary>
-    Friend Shared Function RunAnsweringDialog(Of T)(ByVal pAction As Func(Of T), ByRef pstrDialogText As String) As T
+    ''' <summary>Runs pAction while a timer answers every message box that opens (its button of the text pstrButton, else its first) and records their texts.</summary>
+    Friend Shared Function RunAnsweringDialog(Of T)(ByVal pAction As Func(Of T), ByRef pstrDialogText As String, Optional ByVal pstrButton As String = Nothing) As T
         Dim lstrText As String = ""
         Dim lobjTimer As New Timer() With {.Interval = 100}
         AddHandler lobjTimer.Tick, Sub()
                                        For Each lfrmOpen As Form In Application.OpenForms
                                            If lfrmOpen.Visible AndAlso lfrmOpen.Modal AndAlso (lfrmOpen.GetType.Name = "frmMyMessage" OrElse lfrmOpen.GetType.Name = "MessageBoxForm") Then
                                                lstrText &= AllText(lfrmOpen) & vbLf
-                                               Dim lbtnFirst As Button = FindButton(lfrmOpen)
+                                               Dim lbtnFirst As Button = If(FindButton(lfrmOpen, pstrButton), FindButton(lfrmOpen))
                                                If lbtnFirst IsNot Nothing Then lbtnFirst.PerformClick() Else lfrmOpen.Close()
                                                Return
                                            End If
@@ -116,10 +116,10 @@ Public Class StartTests
         pfrmMain.Dispose()
     End Sub
 
-    Private Shared Function FindButton(ByVal pobjParent As Control) As Button
+    Private Shared Function FindButton(ByVal pobjParent As Control, Optional ByVal pstrText As String = Nothing) As Button
         For Each lobjControl As Control In pobjParent.Controls
-            If TypeOf lobjControl Is Button Then Return CType(lobjControl, Button)
-            Dim lbtnFound As Button = FindButton(lobjControl)
+            If TypeOf lobjControl Is Button AndAlso (pstrText Is Nothing OrElse lobjControl.Text = pstrText) Then Return CType(lobjControl, Button)
+            Dim lbtnFound As Button = FindButton(lobjControl, pstrText)
             If lbtnFound IsNot Nothing Then Return lbtnFound
         Next
         Return Nothing
