@@ -121,6 +121,33 @@ Public Class OrderEntryTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' File > Order > Buy Order MCX (MCX the default exchange) after a futures row was shown: the commodity row's price,
+    ''' disclosed quantity and pro/client boxes stand beside its weight box, each in its own place (they piled up under it).
+    ''' </summary>
+    <Fact>
+    Public Sub CommodityRowAfterAFuturesRowShowsItsBoxesSideBySide()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
+        Dim lstrDefault As String = modMDI.gstrDefaultExchange
+        Try
+            modMDI.gintCurrentSegment = 0 : modMDI.glngCMToken = 0 : modMDI.glngFNOToken = 0
+            ClickMenu(lfrmMain, "NSE", "DefaultExchange")
+            ClickMenu(lfrmMain, "BuyOrderFNO")
+            ClickMenu(lfrmMain, "MCX", "DefaultExchange")
+            ClickMenu(lfrmMain, "BuyOrderMCX")
+            Dim lobjRow As OrderEntry.BuySellFuturesControl = OrderRow(Of OrderEntry.BuySellFuturesControl)()
+            Assert.Equal("Lot", lobjRow.lblQuantity.Text)
+            Dim lobjBoxes As Control() = {lobjRow.pnlQtyMCX, lobjRow.pnlPrice, lobjRow.pnlDisclosedVolume, lobjRow.pnlProClient}
+            Dim lstrBounds As String = String.Join(" ", lobjBoxes.Select(Function(b) b.Name & b.Bounds.ToString))
+            Assert.True(lobjRow.pnlPrice.Left >= lobjRow.pnlQtyMCX.Right, lstrBounds)
+            Assert.True(Enumerable.Range(1, lobjBoxes.Length - 1).All(Function(i) lobjBoxes(i).Left > lobjBoxes(i - 1).Left), lstrBounds)
+        Finally
+            modMDI.gstrDefaultExchange = lstrDefault
+            If modMDI.gfrmFloatingOrder IsNot Nothing Then modMDI.gfrmFloatingOrder.Dispose()
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>The controls of type T on the form, at any depth.</summary>
     Private Shared Function AllOf(Of T As Control)(ByVal pobjParent As Control) As List(Of T)
         Dim lobjFound As New List(Of T)

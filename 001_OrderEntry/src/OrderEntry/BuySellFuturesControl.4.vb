@@ -86,6 +86,17 @@ DefineControlCollection:
                     lblPrice.Text = lblPrice.Text & " (" & mobjOrderEntry.ContractInfo.QuotationUnit & " " & mobjOrderEntry.ContractInfo.QuotationMetric & ")"
                 End If
 
+                ' Docking is switched off before the fixed points below are set, so that they take
+                ' effect (an undock after them brings back the docked places under Mono). The wider
+                ' spacing leaves room for the weight panel.
+                pnlPrice.Dock = DockStyle.None
+                pnlDisclosedVolume.Dock = DockStyle.None
+                pnlProClient.Dock = DockStyle.None
+                pnlClientType.Dock = DockStyle.None
+                pnlDMA_Brokers.Dock = DockStyle.None
+                pnlBackOfficeId.Dock = DockStyle.None
+                pnlControlToConfirm.Dock = DockStyle.None
+
                 pnlPrice.Location = New Point(520, 0)
                 lblPrice.AutoSize = False
                 lblPrice.Location = New Point(0, 3)
@@ -101,16 +112,6 @@ DefineControlCollection:
                 pnlDMA_Brokers.Location = New Point(830, 0)
                 pnlBackOfficeId.Location = New Point(882, 0)
                 pnlControlToConfirm.Location = New Point(1100, 0)
-
-                ' Docking is switched off so the fixed points above take effect. The wider spacing
-                ' leaves room for the weight panel.
-                pnlPrice.Dock = DockStyle.None
-                pnlDisclosedVolume.Dock = DockStyle.None
-                pnlProClient.Dock = DockStyle.None
-                pnlClientType.Dock = DockStyle.None
-                pnlDMA_Brokers.Dock = DockStyle.None
-                pnlBackOfficeId.Dock = DockStyle.None
-                pnlControlToConfirm.Dock = DockStyle.None
 
                 GoTo EndOfControlCollection
 
