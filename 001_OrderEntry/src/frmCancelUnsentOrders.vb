@@ -590,6 +590,8 @@ Public Class frmCancelUnsentOrders
             Try
                 Call EnabledDisable(False)
                 lobjMessage = GetDataFromServer(Orders.SERVLET_NAME_DELETE_UNSENTORDER, lstrParameters, lstrValues, False, Nothing, False, "")
+                ' The list is reloaded after the request, as Cancel reloads it.
+                tmrRefresh.Enabled = True
                 lobjSplitstr = lobjMessage.Split("|"c)
 
                 If Not lobjSplitstr(0) = SUCCESS_FLAG Then

@@ -331,7 +331,7 @@ Public Class OrderEntryTests
 
     ''' <summary>
     ''' Admin > Cancel Unsent Orders lists the user's orders still to go (entered, not traded or cancelled); Cancel cancels
-    ''' the checked one and Cancel All the rest, so that the list is empty when refreshed.
+    ''' the checked one and Cancel All the rest, the list reloaded after each (Cancel All left it listed until Refresh).
     ''' </summary>
     <Fact>
     Public Sub CancelUnsentOrdersListsTheOpenOrdersAndCancelsThem()
@@ -352,7 +352,6 @@ Public Class OrderEntryTests
                 Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = lintListed - 1, 5000))
 
                 AnsweredYes(Sub() lfrmUnsent.btnDeleteAll.PerformClick())
-                lfrmUnsent.cmdFind.PerformClick()
                 Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = 0, 5000))
             End Sub)
     End Sub
