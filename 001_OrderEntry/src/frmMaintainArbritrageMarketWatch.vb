@@ -430,11 +430,11 @@ Public Class frmMaintainArbritrageMarketWatch
 
     ''' <summary>
     ''' Attached to each server-side leg list in CreateListViews. An uncheck is overridden unless
-    ''' the item text converts to the number 1.
+    ''' the item text is the number 1; a column name is not.
     ''' </summary>
     Private Sub lvwColumns_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs)
         Dim lobjListViewItem As ListViewItem = sender.Items(e.Index)
-        If CDbl(lobjListViewItem.Text) <> 1 Then
+        If Not IsNumeric(lobjListViewItem.Text) OrElse CDbl(lobjListViewItem.Text) <> 1 Then
             e.NewValue = CheckState.Checked
         End If
 

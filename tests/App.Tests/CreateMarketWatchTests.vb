@@ -40,4 +40,40 @@ Public Class CreateMarketWatchTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' File > New Market Watch, New: in Maintain MarketWatch a column of the leg's list (HIGH) is ticked with no error
+    ''' (the list's check rule read its column names as numbers).
+    ''' </summary>
+    <Fact>
+    Public Sub MaintainMarketWatchTicksAColumn()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                OrderEntryTests.ClickMenu(lfrmMain, "NewMarketWatch")
+                Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
+                Dim lblnChecked As Boolean = False
+                Dim lstrError As String = ""
+                Dim lobjTimer As New Timer With {.Interval = 100}
+                AddHandler lobjTimer.Tick, Sub()
+                                               Dim lfrmMaintain As frmMaintainArbritrageMarketWatch = Application.OpenForms.OfType(Of frmMaintainArbritrageMarketWatch).FirstOrDefault
+                                               If lfrmMaintain Is Nothing OrElse Not lfrmMaintain.Visible Then Return
+                                               Dim lobjList As ListView = OrderEntryTests.Named(Of ListView)(lfrmMaintain, "lvwColumns0")
+                                               If lobjList Is Nothing OrElse lobjList.Items.Count = 0 Then Return
+                                               lobjTimer.Stop()
+                                               Dim lobjItem As ListViewItem = lobjList.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "HIGH")
+                                               Try
+                                                   lobjItem.Checked = True
+                                               Catch ex As Exception
+                                                   lstrError = ex.Message
+                                               End Try
+                                               lblnChecked = lobjItem.Checked
+                                               lfrmMaintain.Close()
+                                           End Sub
+                lobjTimer.Start()
+                Dim lstrMessage As String = OrderEntryTests.Answered(Sub() lfrmList.cmdNew.PerformClick(), 0)
+                lobjTimer.Dispose()
+                Assert.Equal("", lstrError & lstrMessage)
+                Assert.True(lblnChecked)
+            End Sub)
+    End Sub
+
 End Class
