@@ -2,7 +2,7 @@
 ' offers the columns of data/mwfields.txt; AddArbitrageMarketWatch stores a watch with its chosen columns;
 ' ListArbitrageMarketWatch sends the watch, its columns, a quote (61) per contract and its rows (without a watch id, the user's watches);
 ' AddArbitrageMarketWatchTokens adds a row (one contract per leg) and DeleteArbitrageMarketWatchTokens
-' removes one, in the record layout the client's MarketWatchHelper reads.
+' removes one (the rows left numbered 0..n-1 again), in the record layout the client's MarketWatchHelper reads.
 Imports System.Globalization
 Imports System.IO
 
@@ -264,6 +264,13 @@ Namespace TradingServer
                     Dim lstrId As String = Value(pobjParams, "MWTID" & lintI)
                     For Each lobjTokens As List(Of String()) In mobjTokens.Values
                         lobjTokens.RemoveAll(Function(t) t(0) = lstrId)
+                    Next
+                Next
+                ' The rows left are numbered 0..n-1 in their order, as the watch counts its rows when it numbers the next one.
+                For Each lobjTokens As List(Of String()) In mobjTokens.Values
+                    Dim lobjRows As List(Of Decimal) = lobjTokens.Select(Function(t) Market.Dec(t(4))).Distinct.OrderBy(Function(r) r).ToList
+                    For Each t As String() In lobjTokens
+                        t(4) = CStr(lobjRows.IndexOf(Market.Dec(t(4))))
                     Next
                 Next
             End SyncLock

@@ -36,4 +36,34 @@ Public Class WatchAddBarTests
                                           End Sub)
     End Sub
 
+    ''' <summary>
+    ''' RELIANCE and TCS added with the bar, RELIANCE deleted, ACC added: the watch reopens with TCS and ACC (the stand-in
+    ''' kept TCS under row number 1 after the delete, ACC took the row count, 1, too, and the reopened watch asked to
+    ''' delete rows of that number, showing neither).
+    ''' </summary>
+    <Fact>
+    Public Sub ARowAddedAfterADeleteReopensWithTheOthers()
+        MonoCallsTests.InMainWindow(True, Sub(lfrmMain)
+                                              Dim lstrMessage As String = Nothing
+                                              Dim lfrmWatch As frmMultiLegMW = MonoCallsTests.OpenWatch(lfrmMain, lstrMessage)
+                                              OrderEntryTests.ClickMenu(lfrmMain, "AddScript")
+                                              Dim lobjLeg As OrderEntry.ScriptAddControl = modMDI.gfrmScripAdd.getctlScript.Controls.OfType(Of OrderEntry.ScriptAddControl).Single
+                                              lobjLeg.cboMarket.Text = Constants.General.SELRANEX_EQUITY
+                                              lobjLeg.Symbol = "RELIANCE"
+                                              PressEnter()
+                                              lobjLeg.Symbol = "TCS"
+                                              PressEnter()
+                                              lfrmWatch.ctlMarketWatchControl.OnItemClicked(0, 0)
+                                              OrderEntryTests.ClickMenu(lfrmMain, "DeleteScrip")
+                                              Assert.Equal(1, lfrmWatch.ctlMarketWatchControl.MaxRow)
+                                              lobjLeg.Symbol = "ACC"
+                                              PressEnter()
+                                              modMDI.gfrmScripAdd.Close()
+                                              OrderEntryTests.Answered(Sub() lfrmWatch.Close())
+                                              lfrmWatch = MonoCallsTests.OpenWatch(lfrmMain, lstrMessage)
+                                              Dim lstrKey = Function(pstrSymbol As String) OrderEntryTests.MastersId(2, 1, Function(s) CType(s, Utilities.SecurityBase).Symbol = pstrSymbol) & "^2^1"
+                                              Assert.Equal({lstrKey("TCS"), lstrKey("ACC")}, lfrmWatch.ctlMarketWatchControl.MW_Rows_Array.Take(lfrmWatch.ctlMarketWatchControl.MaxRow).Select(Function(r) r.KeysTEM(0)))
+                                          End Sub)
+    End Sub
+
 End Class
