@@ -482,7 +482,11 @@ Namespace TradingServer
             Return "0|" & DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture) & "|" & lobjMessages.Count & "~" & String.Join("~", lobjMessages)
         End Function
 
-        ''' <summary>A message that starts with OPEN subscribes the contracts its keys name; one with CLOSE or REMOVE unsubscribes them (OPENMBP/CLOSEMBP: market depth; OPENBSEAUCTION/CLOSEBSEAUCTION: auction depth).</summary>
+        ''' <summary>
+        ''' A message that starts with OPEN subscribes the contracts its keys name; one with CLOSE or REMOVE takes back one open
+        ''' of each, a contract's quotes stopping once none stands (the market watches open twice, so that another watch's REMOVE
+        ''' leaves the active one its quotes) (OPENMBP/CLOSEMBP: market depth; OPENBSEAUCTION/CLOSEBSEAUCTION: auction depth).
+        ''' </summary>
         Public Sub Apply(ByVal pstrMessage As String, ByVal pobjSession As Session)
             If pstrMessage Is Nothing Then Return
             Dim lobjKeys As New List(Of String)(pstrMessage.Split("|"c))
@@ -495,9 +499,15 @@ Namespace TradingServer
             ElseIf lstrVerb = "CLOSEMBP" Then
                 For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.DepthSubscriptions.Remove(lobjContract) : Next
             ElseIf lstrVerb.StartsWith("OPEN") Then
-                For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Add(lobjContract) : Next
+                For Each lobjContract As Contract In ContractsIn(lobjKeys)
+                    pobjSession.Subscriptions(lobjContract) = If(pobjSession.Subscriptions.ContainsKey(lobjContract), pobjSession.Subscriptions(lobjContract), 0) + 1
+                Next
             ElseIf lstrVerb.StartsWith("CLOSE") OrElse lstrVerb.StartsWith("REMOVE") Then
-                For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Remove(lobjContract) : Next
+                For Each lobjContract As Contract In ContractsIn(lobjKeys)
+                    If Not pobjSession.Subscriptions.ContainsKey(lobjContract) Then Continue For
+                    pobjSession.Subscriptions(lobjContract) -= 1
+                    If pobjSession.Subscriptions(lobjContract) <= 0 Then pobjSession.Subscriptions.Remove(lobjContract)
+                Next
             End If
         End Sub
 
@@ -509,7 +519,7 @@ Namespace TradingServer
                 lobjMessages.Add(Setting("INDEX_CODE", "72") & "||||" & MarketWatches.IndexFields(lstrIndex))
             Next
             Dim lobjMasterIds As Dictionary(Of Contract, Integer) = Masters.MasterIds()
-            For Each lobjContract As Contract In pobjSession.Subscriptions
+            For Each lobjContract As Contract In pobjSession.Subscriptions.Keys
                 lobjMessages.Add(QuoteMessage(lobjContract))
                 ' The same quote under the masters' id, as the market watch keys its rows by it.
                 If lobjMasterIds.ContainsKey(lobjContract) Then

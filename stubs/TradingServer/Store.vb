@@ -104,7 +104,8 @@ Namespace TradingServer
     Public Class Session
         Public Key As String
         Public User As Dictionary(Of String, String)
-        Public ReadOnly Subscriptions As New HashSet(Of Contract)
+        ''' <summary>The contracts opened (OPEN) and not yet closed as often (CLOSE or REMOVE), with the count of opens still standing: a quote (61) each poll.</summary>
+        Public ReadOnly Subscriptions As New Dictionary(Of Contract, Integer)
         ''' <summary>The contracts opened with OPENMBP: a market-by-price message (60) each poll.</summary>
         Public ReadOnly DepthSubscriptions As New HashSet(Of Contract)
         ''' <summary>The contracts opened with OPENBSEAUCTION, by the token the auction screen keys them with: an auction picture (4141) each poll.</summary>
