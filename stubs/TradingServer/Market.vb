@@ -454,7 +454,7 @@ Namespace TradingServer
             Return String.Join("|", f)
         End Function
 
-        ''' <summary>The market-watch message (61) in the field order of the direct-broadcast part; the contract's name follows (field 36, the watch's CONTRACT column).</summary>
+        ''' <summary>The market-watch message (61) in the field order of the direct-broadcast part (fields 0 to 36: the contract's own fields from 37 on don't change and aren't broadcast).</summary>
         Public Function QuoteMessage(ByVal c As Contract) As String
             Dim ldecChange As Decimal = If(c.Volume > 0 OrElse c.LTP <> c.Close, c.LTP - c.Close, 0D)
             Dim lstrPercent As String = If(c.Close = 0, "0", (ldecChange * 100 / c.Close).ToString("0.00", CultureInfo.InvariantCulture))
@@ -462,7 +462,7 @@ Namespace TradingServer
                 CStr(c.Volume), Txt(c.LTP), If(ldecChange >= 0, "+", "-"), Txt(ldecChange), lstrPercent, CStr(c.LastQty), c.LastTime, Txt(c.LTP),
                 CStr(c.LotSize), Txt(c.Bid), CStr(c.LotSize * 10), CStr(c.LotSize), Txt(c.Ask), CStr(c.LotSize * 10), Txt(c.Close), Txt(c.Open), Txt(c.High), Txt(c.Low),
                 Txt(c.Low), Txt(c.High), (c.Volume * c.LTP / 10000000D).ToString("0.00", CultureInfo.InvariantCulture), CStr(c.Trades),
-                Txt(c.Close * 1.2D), Txt(c.Close * 0.8D), c.ExchangeId, c.ExchangeId, Txt(Math.Abs(ldecChange)), "0", "0", c.Symbol & If(c.Series <> "", " " & c.Series, "") & If(c.Instrument <> "", " " & c.Instrument, "") & If(c.OptionType <> "", " " & c.Strike & " " & c.OptionType, "")}
+                Txt(c.Close * 1.2D), Txt(c.Close * 0.8D), c.ExchangeId, c.ExchangeId, Txt(Math.Abs(ldecChange)), "0", "0", ""}
             Return String.Join("|", f)
         End Function
 

@@ -92,13 +92,18 @@ Namespace TradingServer
             Return String.Join("|", lobjFields)
         End Function
 
-        ''' <summary>A quote per contract of the rows, its token field (4) the one the row names, as the watch keys its rows by it.</summary>
+        ''' <summary>
+        ''' A quote per contract of the rows, its token field (4) the one the row names, as the watch keys its rows by it, and
+        ''' the contract's symbol as field 37 (the CONTRACT column), as the program fills it for the rows of its own watches.
+        ''' </summary>
         Private Function Quotes(ByVal pobjTokens As IEnumerable(Of String())) As List(Of String)
             Dim lobjQuotes As New List(Of String), lobjSeen As New HashSet(Of String)
             For Each t As String() In pobjTokens
                 Dim lobjContract As Contract = ContractOf(t(1), t(2), t(3))
                 If lobjContract Is Nothing OrElse Not lobjSeen.Add(t(3) & "^" & t(1) & "^" & t(2)) Then Continue For
                 Dim lstrFields() As String = Market.QuoteMessage(lobjContract).Split("|"c)
+                ReDim Preserve lstrFields(37)
+                lstrFields(37) = lobjContract.Symbol
                 lstrFields(4) = t(3)
                 lobjQuotes.Add(String.Join("|", lstrFields))
             Next

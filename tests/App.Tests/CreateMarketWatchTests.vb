@@ -6,7 +6,10 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class CreateMarketWatchTests
 
-    ''' <summary>Top Gainers from the menu, every row selected, its Create Market Watch button: a market watch window opens holding a row per listed contract.</summary>
+    ''' <summary>
+    ''' Top Gainers from the menu, every row selected, its Create Market Watch button: a market watch window opens holding a
+    ''' row per listed contract, each row's CONTRACT cell holding its symbol as it opens (it was blank until a click repainted it).
+    ''' </summary>
     <Fact>
     Public Sub TopGainersCreateMarketWatchOpensAWatchWithTheRows()
         Dim lstrTemplate As String = Path.Combine(Application.StartupPath, "KeyMap2.db")
@@ -30,6 +33,9 @@ Public Class CreateMarketWatchTests
                     Assert.True(lfrmWatch IsNot Nothing, lstrMessage)
                     Assert.True(lintRows > 0)
                     Assert.Equal(lintRows, lfrmWatch.ctlMarketWatchControl.MaxRow)
+                    Dim lctlGrid As MultiLegMW.MultiLegMW = lfrmWatch.ctlMarketWatchControl
+                    Dim lintContract As Integer = lctlGrid.MW_Columns_Array.First(Function(c) c.Name = "CONTRACT").Position
+                    Assert.Contains("RELIANCE", Enumerable.Range(0, lintRows).Select(Function(r) lctlGrid.MWData_2D_Array(r)(lintContract).Value))
                 End Sub, {"TopGainers"},
                 Sub()
                     lblnCopied = Not File.Exists(lstrTemplate)

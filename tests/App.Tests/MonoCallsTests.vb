@@ -198,7 +198,7 @@ Public Class MonoCallsTests
                                OpenWatch(lfrmMain, lstrMessage)
                                Dim lstrText As String = ExportedText(Sub() ClickMenu(lfrmMain, "ExportToExcel", lstrMessage))
                                Assert.Contains("CONTRACT", lstrText)
-                               Assert.Contains("RELIANCE EQ", lstrText)
+                               Assert.Contains("RELIANCE", lstrText)
                            End Sub)
     End Sub
 
