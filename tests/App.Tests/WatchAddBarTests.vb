@@ -10,6 +10,16 @@ Public Class WatchAddBarTests
         Return OrderEntryTests.Answered(Sub() GetType(frmScripAdd).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(modMDI.gfrmScripAdd, {New Message, Keys.Enter}))
     End Function
 
+    ''' <summary>The saved watch opened from File > Market Watch and its add bar from File > Add Scrip / Contract, on the equity market; the bar's leg.</summary>
+    Private Shared Function OpenWatchAndBar(ByVal pfrmMain As frmMDI, ByRef pfrmWatch As frmMultiLegMW) As OrderEntry.ScriptAddControl
+        Dim lstrMessage As String = Nothing
+        pfrmWatch = MonoCallsTests.OpenWatch(pfrmMain, lstrMessage)
+        OrderEntryTests.ClickMenu(pfrmMain, "AddScript")
+        Dim lobjLeg As OrderEntry.ScriptAddControl = modMDI.gfrmScripAdd.getctlScript.Controls.OfType(Of OrderEntry.ScriptAddControl).Single
+        lobjLeg.cboMarket.Text = Constants.General.SELRANEX_EQUITY
+        Return lobjLeg
+    End Function
+
     ''' <summary>
     ''' RELIANCE, then the NIFTY future, each picked in the same bar and added with one Enter, stand as the watch's two
     ''' rows (after the first row the bar took the next Enter as already handled, and the second scrip was not added).
@@ -17,11 +27,8 @@ Public Class WatchAddBarTests
     <Fact>
     Public Sub TheBarAddsTheSecondScripWithItsEnter()
         MonoCallsTests.InMainWindow(True, Sub(lfrmMain)
-                                              Dim lstrMessage As String = Nothing
-                                              Dim lfrmWatch As frmMultiLegMW = MonoCallsTests.OpenWatch(lfrmMain, lstrMessage)
-                                              OrderEntryTests.ClickMenu(lfrmMain, "AddScript")
-                                              Dim lobjLeg As OrderEntry.ScriptAddControl = modMDI.gfrmScripAdd.getctlScript.Controls.OfType(Of OrderEntry.ScriptAddControl).Single
-                                              lobjLeg.cboMarket.Text = Constants.General.SELRANEX_EQUITY
+                                              Dim lfrmWatch As frmMultiLegMW = Nothing
+                                              Dim lobjLeg As OrderEntry.ScriptAddControl = OpenWatchAndBar(lfrmMain, lfrmWatch)
                                               lobjLeg.Symbol = "RELIANCE"
                                               Assert.Equal("", PressEnter())
                                               lobjLeg.cboMarket.Text = Constants.General.SELRANEX_DERIVATIVE
@@ -45,10 +52,8 @@ Public Class WatchAddBarTests
     Public Sub ARowAddedAfterADeleteReopensWithTheOthers()
         MonoCallsTests.InMainWindow(True, Sub(lfrmMain)
                                               Dim lstrMessage As String = Nothing
-                                              Dim lfrmWatch As frmMultiLegMW = MonoCallsTests.OpenWatch(lfrmMain, lstrMessage)
-                                              OrderEntryTests.ClickMenu(lfrmMain, "AddScript")
-                                              Dim lobjLeg As OrderEntry.ScriptAddControl = modMDI.gfrmScripAdd.getctlScript.Controls.OfType(Of OrderEntry.ScriptAddControl).Single
-                                              lobjLeg.cboMarket.Text = Constants.General.SELRANEX_EQUITY
+                                              Dim lfrmWatch As frmMultiLegMW = Nothing
+                                              Dim lobjLeg As OrderEntry.ScriptAddControl = OpenWatchAndBar(lfrmMain, lfrmWatch)
                                               lobjLeg.Symbol = "RELIANCE"
                                               PressEnter()
                                               lobjLeg.Symbol = "TCS"
