@@ -454,7 +454,7 @@ Namespace TradingServer
             Return String.Join("|", f)
         End Function
 
-        ''' <summary>The market-watch message (61) in the field order of the direct-broadcast part; the contract's name follows (field 36, the watch's CONTRACT column).</summary>
+        ''' <summary>The market-watch message (61) in the field order of the direct-broadcast part (fields 0 to 36: the contract's own fields from 37 on don't change and aren't broadcast).</summary>
         Public Function QuoteMessage(ByVal c As Contract) As String
             Dim ldecChange As Decimal = If(c.Volume > 0 OrElse c.LTP <> c.Close, c.LTP - c.Close, 0D)
             Dim lstrPercent As String = If(c.Close = 0, "0", (ldecChange * 100 / c.Close).ToString("0.00", CultureInfo.InvariantCulture))
@@ -462,7 +462,7 @@ Namespace TradingServer
                 CStr(c.Volume), Txt(c.LTP), If(ldecChange >= 0, "+", "-"), Txt(ldecChange), lstrPercent, CStr(c.LastQty), c.LastTime, Txt(c.LTP),
                 CStr(c.LotSize), Txt(c.Bid), CStr(c.LotSize * 10), CStr(c.LotSize), Txt(c.Ask), CStr(c.LotSize * 10), Txt(c.Close), Txt(c.Open), Txt(c.High), Txt(c.Low),
                 Txt(c.Low), Txt(c.High), (c.Volume * c.LTP / 10000000D).ToString("0.00", CultureInfo.InvariantCulture), CStr(c.Trades),
-                Txt(c.Close * 1.2D), Txt(c.Close * 0.8D), c.ExchangeId, c.ExchangeId, Txt(Math.Abs(ldecChange)), "0", "0", c.Symbol & If(c.Series <> "", " " & c.Series, "") & If(c.Instrument <> "", " " & c.Instrument, "") & If(c.OptionType <> "", " " & c.Strike & " " & c.OptionType, "")}
+                Txt(c.Close * 1.2D), Txt(c.Close * 0.8D), c.ExchangeId, c.ExchangeId, Txt(Math.Abs(ldecChange)), "0", "0", ""}
             Return String.Join("|", f)
         End Function
 
@@ -482,7 +482,11 @@ Namespace TradingServer
             Return "0|" & DateTime.Now.ToString("HH:mm:ss", CultureInfo.InvariantCulture) & "|" & lobjMessages.Count & "~" & String.Join("~", lobjMessages)
         End Function
 
-        ''' <summary>A message that starts with OPEN subscribes the contracts its keys name; one with CLOSE or REMOVE unsubscribes them (OPENMBP/CLOSEMBP: market depth; OPENBSEAUCTION/CLOSEBSEAUCTION: auction depth).</summary>
+        ''' <summary>
+        ''' A message that starts with OPEN subscribes the contracts its keys name; one with CLOSE or REMOVE takes back one open
+        ''' of each, a contract's quotes stopping once none stands (the market watches open twice, so that another watch's REMOVE
+        ''' leaves the active one its quotes) (OPENMBP/CLOSEMBP: market depth; OPENBSEAUCTION/CLOSEBSEAUCTION: auction depth).
+        ''' </summary>
         Public Sub Apply(ByVal pstrMessage As String, ByVal pobjSession As Session)
             If pstrMessage Is Nothing Then Return
             Dim lobjKeys As New List(Of String)(pstrMessage.Split("|"c))
@@ -495,9 +499,15 @@ Namespace TradingServer
             ElseIf lstrVerb = "CLOSEMBP" Then
                 For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.DepthSubscriptions.Remove(lobjContract) : Next
             ElseIf lstrVerb.StartsWith("OPEN") Then
-                For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Add(lobjContract) : Next
+                For Each lobjContract As Contract In ContractsIn(lobjKeys)
+                    pobjSession.Subscriptions(lobjContract) = If(pobjSession.Subscriptions.ContainsKey(lobjContract), pobjSession.Subscriptions(lobjContract), 0) + 1
+                Next
             ElseIf lstrVerb.StartsWith("CLOSE") OrElse lstrVerb.StartsWith("REMOVE") Then
-                For Each lobjContract As Contract In ContractsIn(lobjKeys) : pobjSession.Subscriptions.Remove(lobjContract) : Next
+                For Each lobjContract As Contract In ContractsIn(lobjKeys)
+                    If Not pobjSession.Subscriptions.ContainsKey(lobjContract) Then Continue For
+                    pobjSession.Subscriptions(lobjContract) -= 1
+                    If pobjSession.Subscriptions(lobjContract) <= 0 Then pobjSession.Subscriptions.Remove(lobjContract)
+                Next
             End If
         End Sub
 
@@ -509,7 +519,7 @@ Namespace TradingServer
                 lobjMessages.Add(Setting("INDEX_CODE", "72") & "||||" & MarketWatches.IndexFields(lstrIndex))
             Next
             Dim lobjMasterIds As Dictionary(Of Contract, Integer) = Masters.MasterIds()
-            For Each lobjContract As Contract In pobjSession.Subscriptions
+            For Each lobjContract As Contract In pobjSession.Subscriptions.Keys
                 lobjMessages.Add(QuoteMessage(lobjContract))
                 ' The same quote under the masters' id, as the market watch keys its rows by it.
                 If lobjMasterIds.ContainsKey(lobjContract) Then

@@ -2,7 +2,7 @@
 ' offers the columns of data/mwfields.txt; AddArbitrageMarketWatch stores a watch with its chosen columns;
 ' ListArbitrageMarketWatch sends the watch, its columns, a quote (61) per contract and its rows (without a watch id, the user's watches);
 ' AddArbitrageMarketWatchTokens adds a row (one contract per leg) and DeleteArbitrageMarketWatchTokens
-' removes one, in the record layout the client's MarketWatchHelper reads.
+' removes one (the rows left numbered 0..n-1 again), in the record layout the client's MarketWatchHelper reads.
 Imports System.Globalization
 Imports System.IO
 
@@ -92,13 +92,18 @@ Namespace TradingServer
             Return String.Join("|", lobjFields)
         End Function
 
-        ''' <summary>A quote per contract of the rows, its token field (4) the one the row names, as the watch keys its rows by it.</summary>
+        ''' <summary>
+        ''' A quote per contract of the rows, its token field (4) the one the row names, as the watch keys its rows by it, and
+        ''' the contract's symbol as field 37 (the CONTRACT column), as the program fills it for the rows of its own watches.
+        ''' </summary>
         Private Function Quotes(ByVal pobjTokens As IEnumerable(Of String())) As List(Of String)
             Dim lobjQuotes As New List(Of String), lobjSeen As New HashSet(Of String)
             For Each t As String() In pobjTokens
                 Dim lobjContract As Contract = ContractOf(t(1), t(2), t(3))
                 If lobjContract Is Nothing OrElse Not lobjSeen.Add(t(3) & "^" & t(1) & "^" & t(2)) Then Continue For
                 Dim lstrFields() As String = Market.QuoteMessage(lobjContract).Split("|"c)
+                ReDim Preserve lstrFields(37)
+                lstrFields(37) = lobjContract.Symbol
                 lstrFields(4) = t(3)
                 lobjQuotes.Add(String.Join("|", lstrFields))
             Next
@@ -264,6 +269,13 @@ Namespace TradingServer
                     Dim lstrId As String = Value(pobjParams, "MWTID" & lintI)
                     For Each lobjTokens As List(Of String()) In mobjTokens.Values
                         lobjTokens.RemoveAll(Function(t) t(0) = lstrId)
+                    Next
+                Next
+                ' The rows left are numbered 0..n-1 in their order, as the watch counts its rows when it numbers the next one.
+                For Each lobjTokens As List(Of String()) In mobjTokens.Values
+                    Dim lobjRows As List(Of Decimal) = lobjTokens.Select(Function(t) Market.Dec(t(4))).Distinct.OrderBy(Function(r) r).ToList
+                    For Each t As String() In lobjTokens
+                        t(4) = CStr(lobjRows.IndexOf(Market.Dec(t(4))))
                     Next
                 Next
             End SyncLock

@@ -6,7 +6,10 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class CreateMarketWatchTests
 
-    ''' <summary>Top Gainers from the menu, every row selected, its Create Market Watch button: a market watch window opens holding a row per listed contract.</summary>
+    ''' <summary>
+    ''' Top Gainers from the menu, every row selected, its Create Market Watch button: a market watch window opens holding a
+    ''' row per listed contract, each row's CONTRACT cell holding its symbol as it opens (it was blank until a click repainted it).
+    ''' </summary>
     <Fact>
     Public Sub TopGainersCreateMarketWatchOpensAWatchWithTheRows()
         Dim lstrTemplate As String = Path.Combine(Application.StartupPath, "KeyMap2.db")
@@ -30,6 +33,9 @@ Public Class CreateMarketWatchTests
                     Assert.True(lfrmWatch IsNot Nothing, lstrMessage)
                     Assert.True(lintRows > 0)
                     Assert.Equal(lintRows, lfrmWatch.ctlMarketWatchControl.MaxRow)
+                    Dim lctlGrid As MultiLegMW.MultiLegMW = lfrmWatch.ctlMarketWatchControl
+                    Dim lintContract As Integer = lctlGrid.MW_Columns_Array.First(Function(c) c.Name = "CONTRACT").Position
+                    Assert.Contains("RELIANCE", Enumerable.Range(0, lintRows).Select(Function(r) lctlGrid.MWData_2D_Array(r)(lintContract).Value))
                 End Sub, {"TopGainers"},
                 Sub()
                     lblnCopied = Not File.Exists(lstrTemplate)
@@ -38,6 +44,44 @@ Public Class CreateMarketWatchTests
         Finally
             If lblnCopied Then File.Delete(lstrTemplate)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' File > New Market Watch, New: in Maintain MarketWatch a column of the leg's list (HIGH) is ticked with no error
+    ''' (the list's check rule read its column names as numbers), and its untick is refused, as the rule has it.
+    ''' </summary>
+    <Fact>
+    Public Sub MaintainMarketWatchTicksAColumnAndRefusesItsUntick()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                OrderEntryTests.ClickMenu(lfrmMain, "NewMarketWatch")
+                Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
+                Dim lblnChecked As Boolean = False
+                Dim lstrError As String = ""
+                Dim lobjTimer As New Timer With {.Interval = 100}
+                AddHandler lobjTimer.Tick, Sub()
+                                               Dim lfrmMaintain As frmMaintainArbritrageMarketWatch = Application.OpenForms.OfType(Of frmMaintainArbritrageMarketWatch).FirstOrDefault
+                                               If lfrmMaintain Is Nothing OrElse Not lfrmMaintain.Visible Then Return
+                                               Dim lobjList As ListView = OrderEntryTests.Named(Of ListView)(lfrmMaintain, "lvwColumns0")
+                                               If lobjList Is Nothing OrElse lobjList.Items.Count = 0 Then Return
+                                               lobjTimer.Stop()
+                                               Dim lobjItem As ListViewItem = lobjList.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "HIGH")
+                                               Try
+                                                   lobjItem.Checked = True
+                                                   lobjItem.Checked = False
+                                                   Application.DoEvents()
+                                               Catch ex As Exception
+                                                   lstrError = ex.Message
+                                               End Try
+                                               lblnChecked = lobjItem.Checked
+                                               lfrmMaintain.Close()
+                                           End Sub
+                lobjTimer.Start()
+                Dim lstrMessage As String = OrderEntryTests.Answered(Sub() lfrmList.cmdNew.PerformClick(), 0)
+                lobjTimer.Dispose()
+                Assert.Equal("", lstrError & lstrMessage)
+                Assert.True(lblnChecked)
+            End Sub)
     End Sub
 
 End Class

@@ -115,6 +115,33 @@ Public Class OrderEntryTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' File > Order > Buy Order MCX (MCX the default exchange) after a futures row was shown: the commodity row's price,
+    ''' disclosed quantity and pro/client boxes stand beside its weight box, each in its own place (they piled up under it).
+    ''' </summary>
+    <Fact>
+    Public Sub CommodityRowAfterAFuturesRowShowsItsBoxesSideBySide()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
+        Dim lstrDefault As String = modMDI.gstrDefaultExchange
+        Try
+            modMDI.gintCurrentSegment = 0 : modMDI.glngCMToken = 0 : modMDI.glngFNOToken = 0
+            ClickMenu(lfrmMain, "NSE", "DefaultExchange")
+            ClickMenu(lfrmMain, "BuyOrderFNO")
+            ClickMenu(lfrmMain, "MCX", "DefaultExchange")
+            ClickMenu(lfrmMain, "BuyOrderMCX")
+            Dim lobjRow As OrderEntry.BuySellFuturesControl = OrderRow(Of OrderEntry.BuySellFuturesControl)()
+            Assert.Equal("Lot", lobjRow.lblQuantity.Text)
+            Dim lobjBoxes As Control() = {lobjRow.pnlQtyMCX, lobjRow.pnlPrice, lobjRow.pnlDisclosedVolume, lobjRow.pnlProClient}
+            Dim lstrBounds As String = String.Join(" ", lobjBoxes.Select(Function(b) b.Name & b.Bounds.ToString))
+            Assert.True(lobjRow.pnlPrice.Left >= lobjRow.pnlQtyMCX.Right, lstrBounds)
+            Assert.True(Enumerable.Range(1, lobjBoxes.Length - 1).All(Function(i) lobjBoxes(i).Left > lobjBoxes(i - 1).Left), lstrBounds)
+        Finally
+            modMDI.gstrDefaultExchange = lstrDefault
+            If modMDI.gfrmFloatingOrder IsNot Nothing Then modMDI.gfrmFloatingOrder.Dispose()
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>Places a buy order on the NSE contract of the token, as the order rows send it.</summary>
     Private Shared Sub PlaceNseOrder(ByVal pstrToken As String, ByVal pstrQty As String, ByVal pstrPrice As String)
         Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
@@ -244,7 +271,7 @@ Public Class OrderEntryTests
 
     ''' <summary>
     ''' Admin > Cancel Unsent Orders lists the user's orders still to go (entered, not traded or cancelled); Cancel cancels
-    ''' the checked one and Cancel All the rest, so that the list is empty when refreshed.
+    ''' the checked one and Cancel All the rest, the list reloaded after each (Cancel All left it listed until Refresh).
     ''' </summary>
     <Fact>
     Public Sub CancelUnsentOrdersListsTheOpenOrdersAndCancelsThem()
@@ -265,7 +292,6 @@ Public Class OrderEntryTests
                 Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = lintListed - 1, 5000))
 
                 StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmUnsent.btnDeleteAll), Nothing, "Yes")
-                lfrmUnsent.cmdFind.PerformClick()
                 Assert.True(StartTests.WaitFor(Function() lobjList.Items.Count = 0, 5000))
             End Sub)
     End Sub
