@@ -437,7 +437,7 @@ Public Class frmMaintainArbritrageMarketWatch
         If Not IsNumeric(lobjListViewItem.Text) OrElse CDbl(lobjListViewItem.Text) <> 1 Then
             e.NewValue = CheckState.Checked
             ' Mono's list view takes the change whatever NewValue says, so the item is checked again after it.
-                        CType(sender, ListView).BeginInvoke(New MethodInvoker(Sub() lobjListViewItem.Checked = True))
+            CType(sender, ListView).BeginInvoke(New MethodInvoker(Sub() lobjListViewItem.Checked = True))
         End If
 
     End Sub
