@@ -86,6 +86,9 @@ Public Class frmMDI
             DownloadMasters(True)
         End If
         OpenLocalDatabases()
+        ' The users file the client master download writes lies in the user's folder: the sub-users and the back office id search read it.
+        LDB.User.FilePath = Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId
+        LoginBackOfficeIdControl.User.FilePath = Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId
         InitializeAdminJunior()
         GetGlobalSettings()
         gstruserMWColorFile = Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId & "\MWColors.txt"

@@ -205,6 +205,31 @@ Public Class AdminMenuTests
             End Sub)
     End Sub
 
+    ''' <summary>Employee > Limit Summary: after Tools > Download > Client Master the back office id box finds the employee's clients as they are typed.</summary>
+    <Fact>
+    Public Sub EmployeeLimitSummaryFindsTheDownloadedClients()
+        Dim lstrFolder As String = Nothing
+        Try
+            StartTests.InMainWindow("emp1", "emp123",
+                Sub(lfrmMain)
+                    lstrFolder = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId))
+                    Dim lfrmDownload As frmDownloadClientMaster = Menu(Of frmDownloadClientMaster)(lfrmMain, "DownloadClientMasters")
+                    OrderEntryTests.Answered(Sub() lfrmDownload.btnFetch.PerformClick(), 10000, Function() lfrmDownload.IsDisposed)
+                    Dim lfrmSummary As frmLimitsSummary = Menu(Of frmLimitsSummary)(lfrmMain, "EmployeeLimitSummary")
+                    Dim lcboIds As ComboBox = Find(Of ComboBox)(lfrmSummary.ctlBackOfficeId, "cboBackOfficeId")
+                    Assert.True(lcboIds.Visible AndAlso lcboIds.Enabled)
+                    lcboIds.Text = "TRADER2"
+                    lfrmSummary.ctlBackOfficeId.SearchUser()
+                    Assert.Equal({"TRADER2 - SECOND TRADER"}, lcboIds.Items.Cast(Of Object).Select(Function(u) u.ToString).ToArray)
+                End Sub)
+        Finally
+            If lstrFolder IsNot Nothing Then
+                File.Delete(Path.Combine(lstrFolder, "Users.txt"))
+                File.Delete(Path.Combine(lstrFolder, "Schema.ini"))
+            End If
+        End Try
+    End Sub
+
     ''' <summary>Add DMAT Account Number refuses an empty number and lists one added for a user.</summary>
     <Fact>
     Public Sub DmatAccountNumberIsRefusedEmptyAndListedWhenAdded()
