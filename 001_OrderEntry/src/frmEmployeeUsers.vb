@@ -302,15 +302,13 @@ Public Class frmEmployeeUsers
             lstRemoveSubUsers.DisplayMember = "Text"
             If lstSubUsers.SelectedItems.Count > 0 Then
 
-                ' Each pass takes SelectedItems(0) because the moved item is removed from
-                ' lstSubUsers, which drops it from the selection and brings the next selected item
-                ' to index 0. The loop count is fixed when the loop starts, so each selected item
-                ' is handled once.
-                For lintCounter = 0 To lstSubUsers.SelectedItems.Count - 1
+                ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
+                Dim lobjSelected As New ArrayList(lstSubUsers.SelectedItems)
+                For lintCounter = 0 To lobjSelected.Count - 1
 
                     ' IndexOf finds this exact item object in Items, so RemoveAt deletes that
                     ' entry even when two entries show the same text.
-                    lobjEmployeeItem = lstSubUsers.SelectedItems(0)
+                    lobjEmployeeItem = lobjSelected(lintCounter)
                     lintListBoxIndex = lstSubUsers.Items.IndexOf(lobjEmployeeItem)
                     mstrSubUserUSId = lobjEmployeeItem.USId
                     CheckDuplicateSubUsers(mstrSubUserUSId, lstRemoveSubUsers)
@@ -381,11 +379,11 @@ Public Class frmEmployeeUsers
         lstSubUsers.DisplayMember = "Text"
         If lstRemoveSubUsers.SelectedItems.Count > 0 Then
 
-            ' As in btnRemove_Click, index 0 is read each pass because the item just moved back
-            ' leaves lstRemoveSubUsers and the selection.
-            For lintCounter = 0 To lstRemoveSubUsers.SelectedItems.Count - 1
+            ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
+            Dim lobjSelected As New ArrayList(lstRemoveSubUsers.SelectedItems)
+            For lintCounter = 0 To lobjSelected.Count - 1
 
-                lobjEmployeeItem = lstRemoveSubUsers.SelectedItems(0)
+                lobjEmployeeItem = lobjSelected(lintCounter)
                 lintListBoxIndex = lstRemoveSubUsers.Items.IndexOf(lobjEmployeeItem)
 
                 mstrSubUserUSId = lobjEmployeeItem.USId
@@ -432,10 +430,10 @@ Public Class frmEmployeeUsers
         lstrAddUser.DisplayMember = "Text"
         If lstUsers.SelectedItems.Count > 0 Then
 
-            ' Index 0 is read each pass because RemoveAt takes the moved user out of lstUsers and
-            ' out of its selection.
-            For lintCounter = 0 To lstUsers.SelectedItems.Count - 1
-                lobjEmployeeItem = lstUsers.SelectedItems(0)
+            ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
+            Dim lobjSelected As New ArrayList(lstUsers.SelectedItems)
+            For lintCounter = 0 To lobjSelected.Count - 1
+                lobjEmployeeItem = lobjSelected(lintCounter)
                 lintListBoxIndex = lstUsers.Items.IndexOf(lobjEmployeeItem)
                 lstrUSId = lobjEmployeeItem.USId
                 CheckDuplicateSubUsers(lstrUSId, lstrAddUser)
@@ -480,11 +478,11 @@ Public Class frmEmployeeUsers
         lstUsers.DisplayMember = "Text"
         If lstrAddUser.SelectedItems.Count > 0 Then
 
-            ' Index 0 is read each pass because the item moved back leaves lstrAddUser and its
-            ' selection.
-            For lintCounter = 0 To lstrAddUser.SelectedItems.Count - 1
+            ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
+            Dim lobjSelected As New ArrayList(lstrAddUser.SelectedItems)
+            For lintCounter = 0 To lobjSelected.Count - 1
 
-                lobjEmployeeItem = lstrAddUser.SelectedItems(0)
+                lobjEmployeeItem = lobjSelected(lintCounter)
                 lintListBoxIndex = lstrAddUser.Items.IndexOf(lobjEmployeeItem)
 
                 mstrSubUserUSId = lobjEmployeeItem.USId

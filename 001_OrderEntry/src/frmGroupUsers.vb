@@ -221,12 +221,10 @@ Public Class frmGroupUsers
             End If
             Me.lstRemoveSubUsers.DisplayMember = "Text"
             If Me.lstSubUsers.SelectedItems.Count > 0 Then
-                For lintoldValue = 0 To Me.lstSubUsers.SelectedItems.Count - 1
-                    ' The index is always 0 because each pass removes the moved item from
-                    ' lstSubUsers, which drops it from SelectedItems too. The upper bound is read
-                    ' once, so the loop runs exactly as many times as items were selected at the
-                    ' start.
-                    lstrTempEmployeeItem = CType(Me.lstSubUsers.SelectedItems(0), EmployeeItem)
+                ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
+                Dim lobjSelected As New ArrayList(Me.lstSubUsers.SelectedItems)
+                For lintoldValue = 0 To lobjSelected.Count - 1
+                    lstrTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
                     lIntIndex = Me.lstSubUsers.Items.IndexOf(lstrTempEmployeeItem)
                     mstrSubUserUSId = lstrTempEmployeeItem.USId
                     ' This result comes back through mblnRemoveDuplicate, so it must be read right
@@ -265,9 +263,10 @@ Public Class frmGroupUsers
         End If
         Me.lstSubUsers.DisplayMember = "Text"
         If Me.lstRemoveSubUsers.SelectedItems.Count > 0 Then
-            ' This works like btnRemove_Click: index 0 on each pass, with the count read once.
-            For lintoldValue = 0 To Me.lstRemoveSubUsers.SelectedItems.Count - 1
-                lstrTempEmployeeItem = CType(Me.lstRemoveSubUsers.SelectedItems(0), EmployeeItem)
+            ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
+            Dim lobjSelected As New ArrayList(Me.lstRemoveSubUsers.SelectedItems)
+            For lintoldValue = 0 To lobjSelected.Count - 1
+                lstrTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
                 lIntIndex = Me.lstRemoveSubUsers.Items.IndexOf(lstrTempEmployeeItem)
                 mstrSubUserUSId = lstrTempEmployeeItem.USId
                 ' An item is refused if its USId is already in lstSubUsers.
@@ -368,11 +367,12 @@ Public Class frmGroupUsers
         Me.lstrAddUser.DisplayMember = "Text"
         If Me.lstUsers.SelectedItems.Count > 0 Then
 
-            For lintoldValue = 0 To Me.lstUsers.SelectedItems.Count - 1
+            ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
+            Dim lobjSelected As New ArrayList(Me.lstUsers.SelectedItems)
+            For lintoldValue = 0 To lobjSelected.Count - 1
                 Dim lstrTempEmployeeItem As EmployeeItem
                 Dim lstrUSId As String
-                ' This works like btnRemove_Click: index 0 on each pass, with the count read once.
-                lstrTempEmployeeItem = CType(Me.lstUsers.SelectedItems(0), EmployeeItem)
+                lstrTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
                 lIntIndex = Me.lstUsers.Items.IndexOf(lstrTempEmployeeItem)
                 lstrUSId = lstrTempEmployeeItem.USId
                 ' The duplicate check looks only at lstrAddUser, the pending list, not at the
@@ -412,11 +412,11 @@ Public Class frmGroupUsers
 
         If Me.lstrAddUser.SelectedItems.Count > 0 Then
 
-            For lintoldValue = 0 To Me.lstrAddUser.SelectedItems.Count - 1
+            ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
+            Dim lobjSelected As New ArrayList(Me.lstrAddUser.SelectedItems)
+            For lintoldValue = 0 To lobjSelected.Count - 1
                 Dim lstrTempEmployeeItem As EmployeeItem
-                ' Index 0 is correct because each pass removes the item from lstrAddUser, so the
-                ' next selected item moves to the front.
-                lstrTempEmployeeItem = CType(Me.lstrAddUser.SelectedItems(0), EmployeeItem)
+                lstrTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
                 lIntIndex = Me.lstrAddUser.Items.IndexOf(lstrTempEmployeeItem)
                 mstrSubUserUSId = lstrTempEmployeeItem.USId
                 CheckDuplicateSubUsers(mstrSubUserUSId, Me.lstUsers)

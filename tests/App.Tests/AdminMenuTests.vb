@@ -230,6 +230,22 @@ Public Class AdminMenuTests
         End Try
     End Sub
 
+    ''' <summary>Employee Users: two users picked and "&lt; Add" moves both to the users to be added.</summary>
+    <Fact>
+    Public Sub EmployeeUsersAddMovesEachPickedUser()
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmUsers As frmEmployeeUsers = Menu(Of frmEmployeeUsers)(lfrmMain, "EmployeeUsers")
+                lfrmUsers.btnUserFind.PerformClick()
+                lfrmUsers.lstUsers.SetSelected(0, True)
+                lfrmUsers.lstUsers.SetSelected(1, True)
+                Dim lstrPicked As String() = lfrmUsers.lstUsers.Items.Cast(Of EmployeeItem).Take(2).Select(Function(u) u.LoginId).ToArray
+                Assert.Equal("", If(OrderEntryTests.Answered(Sub() lfrmUsers.btnAdd.PerformClick()), ""))
+                Assert.Equal(lstrPicked, lfrmUsers.lstrAddUser.Items.Cast(Of EmployeeItem).Select(Function(u) u.LoginId).ToArray)
+                Assert.DoesNotContain(lfrmUsers.lstUsers.Items.Cast(Of EmployeeItem), Function(u) lstrPicked.Contains(u.LoginId))
+            End Sub)
+    End Sub
+
     ''' <summary>Add DMAT Account Number refuses an empty number and lists one added for a user.</summary>
     <Fact>
     Public Sub DmatAccountNumberIsRefusedEmptyAndListedWhenAdded()
