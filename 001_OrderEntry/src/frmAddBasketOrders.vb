@@ -339,7 +339,12 @@ Public Class frmAddBasketOrders
             Dim lobjRecordHelper = New RecordSplitter.RecordHelper(pstrResult)
             If lobjRecordHelper.getField(0, 0) = "0" Then
                 lsvDefault.SetMessage(lobjRecordHelper)
-
+                ' The actual amount is what the rows' quantities cost: the sum of their values.
+                Dim ldblActualAmount As Double = 0
+                For i As Integer = 0 To lsvDefault.GetItemCount - 1
+                    ldblActualAmount += CDbl(lsvDefault.GetItemAt(i, lsvDefault.GetColumnIndex("Value")))
+                Next
+                lblActualAmountValue.Text = ldblActualAmount.ToString("0.00")
             Else
                 MessageBox_Show(Me, lobjRecordHelper.getField(0, 1), gstrMyTitle, Text, MessageBoxIcon.Information)
             End If

@@ -71,6 +71,8 @@ Public Class OrderJobsTests
             lfrmOrder.btnGO.PerformClick()
             Assert.True(StartTests.WaitFor(Function() lfrmOrder.lsvDefault.GetItemCount = 2, 5000))
             Assert.Contains(Rows(lfrmOrder.lsvDefault), Function(r) r.StartsWith("500209|INFY|50|"))
+            ' Actual Amount: what the rows' quantities cost at their prices.
+            Assert.Equal(Rows(lfrmOrder.lsvDefault).Sum(Function(r) CDec(r.Split("|"c)(3)) * CInt(r.Split("|"c)(4))).ToString("0.00"), lfrmOrder.lblActualAmountValue.Text)
             lfrmOrder.cboBuySell.Text = Constants.General.BUY
             Dim lstrMessage As String = Nothing
             StartTests.RunAnsweringDialog(Function()
