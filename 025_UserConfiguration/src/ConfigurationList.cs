@@ -60,6 +60,8 @@ namespace UserConfiguration
             pnlButtons.Controls.Add(btnEdit);
             pnlButtons.Controls.Add(btnAdd);
             btnDelete.Visible = !string.IsNullOrEmpty(pstrDeleteServlet);
+            // Add and Edit show once a detail control is set (DetailControl).
+            btnAdd.Visible = btnEdit.Visible = false;
             pnlList.Dock = DockStyle.Fill;
             pnlList.Controls.Add(lvwRecords);
             pnlList.Controls.Add(pnlButtons);

@@ -4,12 +4,14 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class AdminScreensTests
 
-    ''' <summary>User Licence lists the stand-in's users, the admin's own licence in use.</summary>
+    ''' <summary>User Licence lists the stand-in's users, the admin's own licence in use, read only (no Add or Edit).</summary>
     <Fact>
     Public Sub UserLicenceListsTheUsersAndTheLicenceInUse()
         AdminMenuTests.InMainWindow(
             Sub(lfrmMain)
-                Dim lobjRecords As List(Of Dictionary(Of String, String)) = AdminMenuTests.Menu(Of frmUserLicence)(lfrmMain, "UserLicence").ctlListUserLicence.Records
+                Dim lfrmLicence As frmUserLicence = AdminMenuTests.Menu(Of frmUserLicence)(lfrmMain, "UserLicence")
+                Assert.DoesNotContain(AdminTests.AllControls(lfrmLicence), Function(c) c.Visible AndAlso (c.Text = "&Add" OrElse c.Text = "&Edit"))
+                Dim lobjRecords As List(Of Dictionary(Of String, String)) = lfrmLicence.ctlListUserLicence.Records
                 Assert.Contains(lobjRecords, Function(r) r("LoginId") = "trader2" AndAlso r("BackofficeId") = "CL0002")
                 Assert.NotEqual("0", lobjRecords.Single(Function(r) r("LoginId") = "admin")("LoginsInUse"))
             End Sub)
