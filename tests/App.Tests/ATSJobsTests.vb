@@ -74,6 +74,38 @@ Public Class ATSJobsTests
         End Try
     End Sub
 
+    ''' <summary>ATS > Portfolio Mapping: NIFTY mapped to a portfolio of stocks and recalculated for a quantity; each stock's current-month future prices its leg.</summary>
+    <Fact>
+    Public Sub PortfolioMappingRecalculatesAPortfolioOfStocks()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
+        Try
+            ' Each portfolio: its name, then symbol, index (2) or stock (1) flag and weightage in hundredths, in turn.
+            For Each lstrPortfolio As String() In {New String() {"MAPIDX", "NIFTY", "2", "10000"}, New String() {"MAPSTK", "ACC", "1", "4000", "RELIANCE", "1", "3000", "TCS", "1", "3000"}}
+                Dim lstrId As String = New RecordSplitter.RecordHelper(modMDI.GetDataFromServer("AddArbitragePortfolio", {"APNAME", "APFUTURELEG", Nothing, Nothing}, {lstrPortfolio(0), "1", Nothing, Nothing}, False, Nothing, False, "")).getField(3, 0)
+                For lintI As Integer = 1 To lstrPortfolio.Length - 1 Step 3
+                    Assert.StartsWith("0|", modMDI.GetDataFromServer("AddArbitragePortfolioDetail", {"APDAPID", "APDINDEXSTOCKFLAG", "APDSYSMBOLINDEX", "APDSERIES", "APDFILED1", "APDWEIGHTAGE", Nothing, Nothing},
+                                                                     {lstrId, lstrPortfolio(lintI + 1), lstrPortfolio(lintI), If(lstrPortfolio(lintI + 1) = "1", "EQ", ""), "1", lstrPortfolio(lintI + 2), Nothing, Nothing}, False, Nothing, False, ""))
+                Next
+            Next
+            OrderEntryTests.ClickMenu(lfrmMain, "PortfolioMapping")
+            Dim lfrmMapping As Form = OpenForm(Of Portfolio.frmPortfolioMapping)()
+            For Each lstrPick As String() In {New String() {"cboPortfolios1", "MAPIDX"}, New String() {"cboPortfolios2", "MAPSTK"}}
+                Dim lcboPortfolios As ComboBox = ControlNamed(Of ComboBox)(lfrmMapping, lstrPick(0))
+                lcboPortfolios.SelectedItem = lcboPortfolios.Items.Cast(Of Portfolio.ArbitragePortfolio).First(Function(p) p.Name = lstrPick(1))
+            Next
+            Dim lstrMessage As String = OrderEntryTests.Answered(Sub()
+                                                                     ControlNamed(Of Button)(lfrmMapping, "btnFetchPortfolioDetails").PerformClick()
+                                                                     ControlNamed(Of Button)(lfrmMapping, "btnFatchPrices").PerformClick()
+                                                                     ControlNamed(Of TextBox)(lfrmMapping, "txtQuantity").Text = "2"
+                                                                     ControlNamed(Of Button)(lfrmMapping, "btnCalculate").PerformClick()
+                                                                 End Sub)
+            Assert.True(String.IsNullOrEmpty(lstrMessage), lstrMessage)
+            Assert.True(CDbl(ControlNamed(Of TextBox)(lfrmMapping, "txtTotal2").Text) > 0)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>Clicks the button, for a RunAnsweringDialog.</summary>
     Friend Shared Function Click(ByVal pbtnButton As Button) As Boolean
         pbtnButton.PerformClick()

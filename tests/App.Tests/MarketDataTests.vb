@@ -61,8 +61,8 @@ Public Class MarketDataTests
                                           End Function, lstrMessage)
             Dim lfrmWatch As frmMultiLegMW = Application.OpenForms.OfType(Of frmMultiLegMW).FirstOrDefault
             Assert.True(lfrmWatch IsNot Nothing, lstrMessage)
-            ' Masters' id ^ exchange ^ market: RELIANCE (2) and ACC (1) on NSE (2), the NIFTY future (4).
-            Assert.Equal("2^2^1~1^2^1~4^2^2", lfrmWatch.GetAllSecurities)
+            ' Masters' id ^ exchange ^ market: RELIANCE (2) and its future (8), ACC (1) and its future (7) on NSE (2), the NIFTY future (4).
+            Assert.Equal("2^2^1~8^2^2~1^2^1~7^2^2~4^2^2", lfrmWatch.GetAllSecurities)
         Finally
             CloseMain(lfrmMain)
         End Try
