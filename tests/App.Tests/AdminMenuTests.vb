@@ -43,6 +43,29 @@ Public Class AdminMenuTests
         Return CType(pobjOwner.GetType.GetField(pstrField, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(pobjOwner), T)
     End Function
 
+    ''' <summary>
+    ''' Logs in and runs pBody in the main window after Tools > Download > Client Master, with the texts of the download's message boxes;
+    ''' the users file the download writes is deleted after, as other screens read it too.
+    ''' </summary>
+    Private Shared Sub AfterClientMasterDownload(ByVal pstrLoginId As String, ByVal pstrPassword As String, ByVal pBody As System.Action(Of frmMDI, String))
+        Dim lstrFolder As String = Nothing
+        Try
+            StartTests.InMainWindow(pstrLoginId, pstrPassword,
+                Sub(lfrmMain)
+                    lstrFolder = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId))
+                    ' The download's file layout (Schema.ini) is built by its own part of the program.
+                    frmDownloadClientMaster.InitializeSchema()
+                    Dim lfrmDownload As frmDownloadClientMaster = Menu(Of frmDownloadClientMaster)(lfrmMain, "DownloadClientMasters")
+                    pBody(lfrmMain, OrderEntryTests.Answered(Sub() lfrmDownload.btnFetch.PerformClick(), 10000, Function() lfrmDownload.IsDisposed))
+                End Sub)
+        Finally
+            If lstrFolder IsNot Nothing Then
+                File.Delete(Path.Combine(lstrFolder, "Users.txt"))
+                File.Delete(Path.Combine(lstrFolder, "Schema.ini"))
+            End If
+        End Try
+    End Sub
+
     ''' <summary>Trading Rights asks for the user first, then stores the right it is given for that user.</summary>
     <Fact>
     Public Sub TradingRightsStoresARightForThePickedUser()
@@ -208,26 +231,15 @@ Public Class AdminMenuTests
     ''' <summary>Employee > Limit Summary: after Tools > Download > Client Master the back office id box finds the employee's clients as they are typed.</summary>
     <Fact>
     Public Sub EmployeeLimitSummaryFindsTheDownloadedClients()
-        Dim lstrFolder As String = Nothing
-        Try
-            StartTests.InMainWindow("emp1", "emp123",
-                Sub(lfrmMain)
-                    lstrFolder = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId))
-                    Dim lfrmDownload As frmDownloadClientMaster = Menu(Of frmDownloadClientMaster)(lfrmMain, "DownloadClientMasters")
-                    OrderEntryTests.Answered(Sub() lfrmDownload.btnFetch.PerformClick(), 10000, Function() lfrmDownload.IsDisposed)
-                    Dim lfrmSummary As frmLimitsSummary = Menu(Of frmLimitsSummary)(lfrmMain, "EmployeeLimitSummary")
-                    Dim lcboIds As ComboBox = Find(Of ComboBox)(lfrmSummary.ctlBackOfficeId, "cboBackOfficeId")
-                    Assert.True(lcboIds.Visible AndAlso lcboIds.Enabled)
-                    lcboIds.Text = "TRADER2"
-                    lfrmSummary.ctlBackOfficeId.SearchUser()
-                    Assert.Equal({"TRADER2 - SECOND TRADER"}, lcboIds.Items.Cast(Of Object).Select(Function(u) u.ToString).ToArray)
-                End Sub)
-        Finally
-            If lstrFolder IsNot Nothing Then
-                File.Delete(Path.Combine(lstrFolder, "Users.txt"))
-                File.Delete(Path.Combine(lstrFolder, "Schema.ini"))
-            End If
-        End Try
+        AfterClientMasterDownload("emp1", "emp123",
+            Sub(lfrmMain, lstrMessage)
+                Dim lfrmSummary As frmLimitsSummary = Menu(Of frmLimitsSummary)(lfrmMain, "EmployeeLimitSummary")
+                Dim lcboIds As ComboBox = Find(Of ComboBox)(lfrmSummary.ctlBackOfficeId, "cboBackOfficeId")
+                Assert.True(lcboIds.Visible AndAlso lcboIds.Enabled)
+                lcboIds.Text = "TRADER2"
+                lfrmSummary.ctlBackOfficeId.SearchUser()
+                Assert.Equal({"TRADER2 - SECOND TRADER"}, lcboIds.Items.Cast(Of Object).Select(Function(u) u.ToString).ToArray)
+            End Sub)
     End Sub
 
     ''' <summary>Employee Users: two users picked and "&lt; Add" moves both to the users to be added.</summary>
@@ -352,33 +364,16 @@ Public Class AdminMenuTests
     ''' <summary>View Client Masters lists the users the client master download (Tools > Download > Client Master) wrote.</summary>
     <Fact>
     Public Sub ClientMastersListsTheDownloadedUsers()
-        Dim lstrFolder As String = Nothing
-        Try
-            InMainWindow(
-                Sub(lfrmMain)
-                    lstrFolder = Path.Combine(Application.StartupPath, CStr(modMDI.gobjUtilityLoginDetails.UserId))
-                    ' The download's file layout (Schema.ini) is built by its own part of the program.
-                    frmDownloadClientMaster.InitializeSchema()
-                    Dim lfrmDownload As frmDownloadClientMaster = Menu(Of frmDownloadClientMaster)(lfrmMain, "DownloadClientMasters")
-                    Dim lstrMessage As String = OrderEntryTests.Answered(Sub()
-                                                              lfrmDownload.btnFetch.PerformClick()
-                                                              StartTests.WaitFor(Function() lfrmDownload.IsDisposed, 10000)
-                                                          End Sub)
-                    Assert.Contains("Users Successfully Downloaded", lstrMessage)
-                    Dim lfrmMasters As frmClientMasters = Menu(Of frmClientMasters)(lfrmMain, "ViewClientMasters")
-                    lfrmMasters.btnListAll.PerformClick()
-                    Assert.Equal(CInt(Text.RegularExpressions.Regex.Match(lstrMessage, "(\d+) Users Successfully").Groups(1).Value), lfrmMasters.ctlInheritedList.GetItemCount)
-                    lfrmMasters.txtLoginID.Text = "TRADER2"
-                    lfrmMasters.btnSearch.PerformClick()
-                    Assert.Equal(1, lfrmMasters.ctlInheritedList.GetItemCount)
-                End Sub)
-        Finally
-            ' Other screens read this file too: the next tests start without it.
-            If lstrFolder IsNot Nothing Then
-                File.Delete(Path.Combine(lstrFolder, "Users.txt"))
-                File.Delete(Path.Combine(lstrFolder, "Schema.ini"))
-            End If
-        End Try
+        AfterClientMasterDownload("admin", "admin123",
+            Sub(lfrmMain, lstrMessage)
+                Assert.Contains("Users Successfully Downloaded", lstrMessage)
+                Dim lfrmMasters As frmClientMasters = Menu(Of frmClientMasters)(lfrmMain, "ViewClientMasters")
+                lfrmMasters.btnListAll.PerformClick()
+                Assert.Equal(CInt(Text.RegularExpressions.Regex.Match(lstrMessage, "(\d+) Users Successfully").Groups(1).Value), lfrmMasters.ctlInheritedList.GetItemCount)
+                lfrmMasters.txtLoginID.Text = "TRADER2"
+                lfrmMasters.btnSearch.PerformClick()
+                Assert.Equal(1, lfrmMasters.ctlInheritedList.GetItemCount)
+            End Sub)
     End Sub
 
 End Class
