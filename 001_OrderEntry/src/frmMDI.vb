@@ -139,6 +139,11 @@ Public Class frmMDI
         End If
         If gobjMarketWatchColl Is Nothing Then gobjMarketWatchColl = New LDB.LocalMarketWatch.MarketWatchCollection
         gintNumberOfMarketWatch = gobjMarketWatchColl.Count
+        ' The index watches, which the index tiles' and the Indices Board's menus open by the index's name.
+        gobjIndexMarketWatchColl = New LDB.LocalMarketWatch.MarketWatchCollection
+        For Each lobjWatch As LDB.LocalMarketWatch.MarketWatch In gobjMarketWatchColl
+            If Val(lobjWatch.Type) = LDB.LocalMarketWatch.MarketWatch.MWType.Index Then gobjIndexMarketWatchColl.Add(lobjWatch)
+        Next
         For Each lstrStore As String In {DATABASE_MASTERS, DATABASE_SCREENS, DATABASE_USER_SCREEN_FIELDS, DATABASE_TRANSACTION}
             If Not mobjLDBSteps.ContainsKey(lstrStore) Then SetLDBStatus(lstrStore, "Opened")
         Next

@@ -324,4 +324,21 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>A right-click on an index tile opens its menu (remove, alert, chart), without the open-watch item for an index that no index watch names.</summary>
+    <Fact>
+    Public Sub IndexTileRightClickOpensItsMenu()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage)
+        Try
+            Dim lobjTile As IndexInfoControl = lfrmMain.pnlIndicesContainer.Controls.OfType(Of IndexInfoControl).First
+            lobjTile.cmRemoveCntrl.Show(lobjTile, New Drawing.Point(5, 5))
+            Assert.True(lobjTile.cmRemoveCntrl.Visible)
+            Assert.True(lobjTile.mntRemoveIndex.Available)
+            Assert.False(lobjTile.mntOpenMW.Available)
+            lobjTile.cmRemoveCntrl.Close()
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
 End Class
