@@ -1,8 +1,9 @@
 Imports System.IO
 
 ''' <summary>
-''' The messages read from the sockets, by message code, for the socket-messages screen; with the
-''' code names (MessageCodes.txt: "code=name") and column names (MessageColumns.txt:
+''' The messages read from the sockets, by message code, for the socket-messages screen: each code's
+''' list as the screen reads it, its first message once more at the top for the columns, then the
+''' messages; with the code names (MessageCodes.txt: "code=name") and column names (MessageColumns.txt:
 ''' "code|col1|col2...") read from the program's folder.
 ''' </summary>
 Public Class SocketMessagesCollection
@@ -20,11 +21,11 @@ Public Class SocketMessagesCollection
         SyncLock mobjMessages
             Dim lobjList As ArrayList = CType(mobjMessages(lintCode), ArrayList)
             If lobjList Is Nothing Then
-                lobjList = New ArrayList
+                lobjList = New ArrayList From {pobjMessage.MessageString}
                 mobjMessages(lintCode) = lobjList
             End If
             lobjList.Add(pobjMessage.MessageString)
-            If lobjList.Count > MaxMessagesPerCode Then lobjList.RemoveAt(0)
+            If lobjList.Count > MaxMessagesPerCode + 1 Then lobjList.RemoveAt(1)
         End SyncLock
     End Sub
 
@@ -33,13 +34,13 @@ Public Class SocketMessagesCollection
         Dim lobjCodes As New Hashtable
         SyncLock mobjMessages
             For Each lobjEntry As DictionaryEntry In mobjMessages
-                lobjCodes(lobjEntry.Key) = CType(lobjEntry.Value, ArrayList).Count
+                lobjCodes(lobjEntry.Key) = CType(lobjEntry.Value, ArrayList).Count - 1
             Next
         End SyncLock
         Return lobjCodes
     End Function
 
-    ''' <summary>A copy of the messages: code to ArrayList of message strings.</summary>
+    ''' <summary>A copy of the lists: code to ArrayList of message strings (the columns' entry first).</summary>
     Public Shared Function GetSocketMessages() As Hashtable
         Dim lobjCopy As New Hashtable
         SyncLock mobjMessages

@@ -179,7 +179,7 @@ Public Class ToolsTests
             End Sub)
     End Sub
 
-    ''' <summary>Help > Socket Messages lists the messages the broadcast socket brought under their codes' names and columns (the shipped code and column files).</summary>
+    ''' <summary>Help > Socket Messages lists the messages the broadcast socket brought, each of them (the first too), under their codes' names and columns (the shipped code and column files).</summary>
     <Fact>
     Public Sub SocketMessagesListUnderTheirCodesNames()
         StartTests.InMainWindow("trader1", "trade123",
@@ -187,12 +187,13 @@ Public Class ToolsTests
                 Assert.True(StartTests.WaitFor(Function() SocketConnection.SocketMessagesCollection.ReadArrivedMessages().ContainsKey(74) AndAlso CInt(SocketConnection.SocketMessagesCollection.ReadArrivedMessages()(74)) > 1, 15000))
                 lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "SocketMessages").PerformClick()
                 Dim lfrmMessages As frmSocketMessages = Application.OpenForms.OfType(Of frmSocketMessages).Single()
+                Dim lintArrived As Integer = CInt(SocketConnection.SocketMessagesCollection.ReadArrivedMessages()(74))
                 lfrmMessages.btnGetKeys.PerformClick()
                 Dim lobjTime As TabPage = AdminTests.AllControls(lfrmMessages.pnlTabs).OfType(Of TabPage).Single(Function(p) p.Name = "tpg74")
                 Assert.Equal("Time", lobjTime.Text)
                 Dim lobjList As ListView = lobjTime.Controls.OfType(Of ListView).Single()
                 Assert.Equal({"Message Code", "Time", "Source", "Market"}, lobjList.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text))
-                Assert.NotEmpty(lobjList.Items)
+                Assert.InRange(lobjList.Items.Count, lintArrived, lintArrived + 2)
                 lfrmMessages.Close()
             End Sub)
     End Sub
