@@ -2,7 +2,8 @@
 ' offers the columns of data/mwfields.txt; AddArbitrageMarketWatch stores a watch with its chosen columns;
 ' ListArbitrageMarketWatch sends the watch, its columns, a quote (61) per contract and its rows (without a watch id, the user's watches);
 ' AddArbitrageMarketWatchTokens adds a row (one contract per leg) and DeleteArbitrageMarketWatchTokens
-' removes one, in the record layout the client's MarketWatchHelper reads.
+' removes one, in the record layout the client's MarketWatchHelper reads. The mover lists (top gainers, losers,
+' most active) are answered for the day and, as MarketAtGlancePeriodical, for a period, from the contracts and trades held.
 Imports System.Globalization
 Imports System.IO
 
@@ -206,19 +207,36 @@ Namespace TradingServer
         ''' <summary>
         ''' ListTopGainers / ListTopLosers / ListMostactiveByVolume / ListMostactiveByValue: the contracts of the
         ''' exchange and market asked for (none or 0 or less: all), ordered by percent change (up or down), traded volume or traded value,
-        ''' the first "Top" of them.
+        ''' the first "Top" of them. From pdteSince on (a period's movers) the volume and value are those of the trades made since,
+        ''' and a price band given (LowerPriceBand, UpperPriceBand) holds the last price.
         ''' </summary>
-        Public Function Movers(ByVal pobjParams As Params, ByVal pstrOrder As String) As String
+        Public Function Movers(ByVal pobjParams As Params, ByVal pstrOrder As String, Optional ByVal pdteSince As Date = Nothing) As String
             Dim lstrExchange As String = pobjParams.Find({"exid", "exchangeid", "exchange"}), lstrMarket As String = pobjParams.Find({"market", "marketid"})
             Dim lintTop As Integer = CInt(Market.Dec(pobjParams.Find({"top"})))
             If lintTop <= 0 Then lintTop = 20
             Dim lobjContracts As List(Of Contract) = Market.Contracts.FindAll(Function(c) (Market.Dec(lstrExchange) <= 0 OrElse c.ExchangeId = lstrExchange.Trim) AndAlso (Market.Dec(lstrMarket) <= 0 OrElse c.MarketId = lstrMarket.Trim))
             Dim lobjPercent As Func(Of Contract, Decimal) = Function(c) If(c.Close = 0, 0D, (c.LTP - c.Close) * 100 / c.Close)
+            Dim lobjVolume As Func(Of Contract, Long) = Function(c) c.Volume
+            Dim lobjValue As Func(Of Contract, Decimal) = Function(c) c.Volume * c.LTP
+            If pdteSince <> Nothing Then
+                Dim lobjTrades As List(Of Dictionary(Of String, String))
+                SyncLock Store.Tables
+                    lobjTrades = Store.GetTable("trade").Rows.FindAll(Function(t)
+                                                                          Dim ldteTime As DateTime
+                                                                          Return DateTime.TryParseExact(t("TradeTime"), "dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture, DateTimeStyles.None, ldteTime) AndAlso ldteTime >= pdteSince
+                                                                      End Function)
+                End SyncLock
+                Dim lobjOf As Func(Of Contract, IEnumerable(Of Dictionary(Of String, String))) = Function(c) lobjTrades.Where(Function(t) t("ExchangeId") = c.ExchangeId AndAlso t("Token") = c.Token)
+                lobjVolume = Function(c) lobjOf(c).Sum(Function(t) CLng(Market.Dec(t("Quantity"))))
+                lobjValue = Function(c) lobjOf(c).Sum(Function(t) Market.Dec(t("Value")))
+                Dim ldecLow As Decimal = Market.Dec(pobjParams.Value("lowerpriceband")), ldecHigh As Decimal = Market.Dec(pobjParams.Value("upperpriceband"))
+                lobjContracts = lobjContracts.FindAll(Function(c) (ldecLow <= 0 OrElse c.LTP >= ldecLow) AndAlso (ldecHigh <= 0 OrElse c.LTP <= ldecHigh))
+            End If
             Select Case pstrOrder
                 Case "gainers" : lobjContracts = lobjContracts.Where(Function(c) lobjPercent(c) > 0).OrderByDescending(lobjPercent).ToList
                 Case "losers" : lobjContracts = lobjContracts.Where(Function(c) lobjPercent(c) < 0).OrderBy(lobjPercent).ToList
-                Case "volume" : lobjContracts = lobjContracts.OrderByDescending(Function(c) c.Volume).ToList
-                Case Else : lobjContracts = lobjContracts.OrderByDescending(Function(c) c.Volume * c.LTP).ToList
+                Case "volume" : lobjContracts = lobjContracts.OrderByDescending(lobjVolume).ToList
+                Case Else : lobjContracts = lobjContracts.OrderByDescending(lobjValue).ToList
             End Select
             Dim lobjRows As New List(Of Dictionary(Of String, String))
             ' The create-watch code reads the exchange, market and segment names (turned back into ids) and the token as the masters' id.
@@ -226,10 +244,31 @@ Namespace TradingServer
             For Each c As Contract In lobjContracts.Take(lintTop)
                 lobjRows.Add(New Dictionary(Of String, String) From {{"Symbol", c.Symbol}, {"Series", c.Series}, {"InstrumentName", c.Instrument}, {"LTP", Market.Txt(c.LTP)},
                     {"PrevClose", Market.Txt(c.Close)}, {"Change", Market.Txt(c.LTP - c.Close)}, {"ChangePercent", lobjPercent(c).ToString("0.00", CultureInfo.InvariantCulture)},
-                    {"Volume", CStr(c.Volume)}, {"Value", Market.Txt(c.Volume * c.LTP)}, {"Token", If(lobjMasterIds.ContainsKey(c), CStr(lobjMasterIds(c)), c.Token)},
+                    {"Volume", CStr(lobjVolume(c))}, {"Value", Market.Txt(lobjValue(c))}, {"Token", If(lobjMasterIds.ContainsKey(c), CStr(lobjMasterIds(c)), c.Token)},
                     {"Exch", Market.IdName("EX_", c.ExchangeId)}, {"Market", Market.IdName("SELRANEX_", c.MarketId)}, {"Segment", Market.SegmentName(c.Instrument)}})
             Next
             Return Reply.List("", {"Symbol", "Series", "InstrumentName", "LTP", "PrevClose", "Change", "ChangePercent", "Volume", "Value", "Token", "Exch", "Market", "Segment"}, lobjRows)
+        End Function
+
+        ''' <summary>
+        ''' MarketAtGlancePeriodical, the mover lists with History ticked: the movers (Movers) of the period PeriodName names, back
+        ''' from now (WEEKLY, MONTHLY, QUARTERLY, YEARLY), as Action asks for them (TOPLOSERS, MOST_ACTIVE_BY_VOLUME,
+        ''' MOST_ACTIVE_BY_VALUE; else the gainers). The change is from the last close held.
+        ''' </summary>
+        Public Function Periodical(ByVal pobjParams As Params) As String
+            Dim ldteSince As Date
+            Select Case pobjParams.Value("periodname").ToUpper
+                Case "MONTHLY" : ldteSince = Date.Now.AddMonths(-1)
+                Case "QUARTERLY" : ldteSince = Date.Now.AddMonths(-3)
+                Case "YEARLY" : ldteSince = Date.Now.AddYears(-1)
+                Case Else : ldteSince = Date.Now.AddDays(-7)
+            End Select
+            Select Case pobjParams.Value("action").ToUpper
+                Case "TOPLOSERS" : Return Movers(pobjParams, "losers", ldteSince)
+                Case "MOST_ACTIVE_BY_VOLUME" : Return Movers(pobjParams, "volume", ldteSince)
+                Case "MOST_ACTIVE_BY_VALUE" : Return Movers(pobjParams, "value", ldteSince)
+                Case Else : Return Movers(pobjParams, "gainers", ldteSince)
+            End Select
         End Function
 
         ''' <summary>

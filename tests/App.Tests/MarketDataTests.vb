@@ -42,6 +42,23 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>Market Eye > Top Gainers with History ticked lists the period's movers (by the period's volume, as the list's request asks: TCS too, which the day's gainers leave out).</summary>
+    <Fact>
+    Public Sub TopGainersWithHistoryListsThePeriodsMovers()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "TopGainers")
+        Try
+            Assert.True(BooksTests.ListedRows("frmListTopGainers", "RELIANCE").Exists(Function(r) r.Contains("RELIANCE")), lstrMessage)
+            Dim lfrmList As frmListTopGainers = Application.OpenForms.OfType(Of frmListTopGainers).First
+            lfrmList.chkhistory.Checked = True
+            lfrmList.btnFind.PerformClick()
+            Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListTopGainers", "TCS")
+            Assert.True(lobjRows.Exists(Function(r) r.Contains("TCS")), String.Join(vbLf, lobjRows))
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' File > Market Watch, PreDefined, Top Gainers: a market watch opens with the gainers, RELIANCE as the NSE
     ''' scrip the list names (not the same security on ZALVITRO).
