@@ -182,6 +182,9 @@ Public Class cmpForm
     ''' methods called again, and even then they affect only forms created afterwards.
     ''' </summary>
     Shared Sub New()
+        ' The screens are laid out for their designed sizes: Mono's scaling of a form by its AutoScaleBaseSize against its
+        ' font's size there (the fonts it stands in measure wider) is turned off, so a screen and the bounds it restores keep their size.
+        Environment.SetEnvironmentVariable("MONO_MWF_SCALING", "disable")
         LoadForeColor()
         LoadBackColor()
         LoadFontDetails()

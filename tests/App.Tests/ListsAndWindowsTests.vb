@@ -109,6 +109,21 @@ Public Class ListsAndWindowsTests
     End Sub
 
     ''' <summary>
+    ''' View > Net Position opens at its designed size (1176 wide inside), not scaled by its AutoScaleBaseSize against the
+    ''' width Mono measures for its font, the scaling that also grew each window restored under Save Windows Location.
+    ''' </summary>
+    <Fact>
+    Public Sub NetPositionOpensAtItsDesignedSize()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
+        Try
+            OrderEntryTests.ClickMenu(lfrmMain, "MyNetPosition")
+            Assert.Equal(1176, ATSJobsTests.OpenForm(Of frmListNetPosition)().ClientSize.Width)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' ATS > Auto Quote Entry > Add: Save with nothing filled asks for the strategy name; Escape then hides the window and the
     ''' main window is enabled again (the modal window gave back the windows it disabled).
     ''' </summary>
