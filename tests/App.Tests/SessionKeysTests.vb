@@ -22,6 +22,21 @@ Public Class SessionKeysTests
         End Try
     End Sub
 
+    ''' <summary>Log Out takes the session's windows away: the exchange clock and the message screen (which only hides on closing), and its tab.</summary>
+    <Fact>
+    Public Sub LogOutClosesTheClockAndTheMessageScreensTabs()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123", {"ExchangeTime", "AllOrdersandTradeMessages"})
+        Try
+            Assert.True(modMDI.gfrmExchangeTime.Visible)
+            Assert.Contains(lfrmMain.TabMenu.TabPages.Cast(Of TabPage), Function(p) p.Text.Contains("Messages"))
+            lfrmMain.EndSession()
+            Assert.False(modMDI.gfrmExchangeTime.Visible)
+            Assert.Equal(0, lfrmMain.TabMenu.TabCount)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>A key of the main window's key map pressed in the market depth window (an owned window) runs its command: F3, the order book.</summary>
     <Fact>
     Public Sub MappedKeyInTheMarketDepthRunsTheMainWindowsCommand()
