@@ -221,11 +221,10 @@ Public Class frmMDI
         End Try
         KillDirectBcastProcess()
         CloseChartExe()
-        ' The session's screens go with it, its own windows too (the exchange clock, the message screens); those that only hide
-        ' on closing (the message screens, the books) are disposed, and their tabs, which a close takes away, go as well.
+        ' The session's screens close with it, its own windows too (the exchange clock, the message screens); the tabs of those
+        ' that only hide on closing (the message screens, the books) go as well.
         For Each lfrmChild As Form In Me.MdiChildren.Concat(Me.OwnedForms).ToArray
             lfrmChild.Close()
-            If Not lfrmChild.IsDisposed Then lfrmChild.Dispose()
         Next
         For Each lobjPage As TabPage In mobjTabForms.Keys.ToArray
             RemoveWindowTab(lobjPage)
