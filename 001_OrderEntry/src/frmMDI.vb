@@ -142,6 +142,11 @@ Public Class frmMDI
         End If
         If gobjMarketWatchColl Is Nothing Then gobjMarketWatchColl = New LDB.LocalMarketWatch.MarketWatchCollection
         gintNumberOfMarketWatch = gobjMarketWatchColl.Count
+        ' The index watches, which the index tiles' and the Indices Board's menus open by the index's name.
+        gobjIndexMarketWatchColl = New LDB.LocalMarketWatch.MarketWatchCollection
+        For Each lobjWatch As LDB.LocalMarketWatch.MarketWatch In gobjMarketWatchColl
+            If Val(lobjWatch.Type) = LDB.LocalMarketWatch.MarketWatch.MWType.Index Then gobjIndexMarketWatchColl.Add(lobjWatch)
+        Next
         For Each lstrStore As String In {DATABASE_MASTERS, DATABASE_SCREENS, DATABASE_USER_SCREEN_FIELDS, DATABASE_TRANSACTION}
             If Not mobjLDBSteps.ContainsKey(lstrStore) Then SetLDBStatus(lstrStore, "Opened")
         Next
@@ -219,8 +224,13 @@ Public Class frmMDI
         End Try
         KillDirectBcastProcess()
         CloseChartExe()
-        For Each lfrmChild As Form In Me.MdiChildren
+        ' The session's screens close with it, its own windows too (the exchange clock, the message screens); the tabs of those
+        ' that only hide on closing (the message screens, the books) go as well.
+        For Each lfrmChild As Form In Me.MdiChildren.Concat(Me.OwnedForms).ToArray
             lfrmChild.Close()
+        Next
+        For Each lobjPage As TabPage In mobjTabForms.Keys.ToArray
+            RemoveWindowTab(lobjPage)
         Next
         gfrmMarketWatch.Clear()
         pnlIndicesContainer.Controls.Clear()
