@@ -1861,7 +1861,7 @@ Final:
         ' Procedure   : GetKeys
         ' Description : Get Key(s) of the current scrip
         '               If row key is null we are returning ""
-        '               If row key length is less than lintlegno we are setting key as ""
+        '               If row key length is not more than lintlegno we are setting key as ""
         '-----------------------------------------------------------------------------
 
         If mobjMWRows Is Nothing OrElse mobjMWRows.Length = 0 Then Return Nothing
@@ -1897,7 +1897,7 @@ Final:
 
             If lintLegNo = -1 Then
                 GetKeys = Join(Keys, "~")
-            ElseIf Keys IsNot Nothing AndAlso Keys.Length >= lintLegNo Then
+            ElseIf Keys IsNot Nothing AndAlso Keys.Length > lintLegNo Then
                 GetKeys = Keys(lintLegNo)
             Else
                 GetKeys = ""

@@ -339,4 +339,22 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' View > Indices Board: a row clicked gives its key for the row drag that the left button starts; an index row has no
+    ''' contract keys, so its key is empty (the leg-0 key was read past the end of the empty list, and the click failed).
+    ''' </summary>
+    <Fact>
+    Public Sub IndicesBoardRowClickedGivesItsKey()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "IndicesBoard")
+        Try
+            Dim lobjGrid As MultiLegMW.MultiLegMW = modMDI.gobjfrmIndices.ctlIndices
+            Assert.True(StartTests.WaitFor(Function() lobjGrid.GetKeys() IsNot Nothing, 8000))
+            lobjGrid.OnItemClicked(0, 0)
+            Assert.Equal("", lobjGrid.GetCurrentKey())
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
 End Class
