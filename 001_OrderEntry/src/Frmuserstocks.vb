@@ -956,12 +956,13 @@ Public Class frmUserStocks
                 Else
                     Me.Cursor = Cursors.WaitCursor
 
-                    strExchange = gobjUtilityEMS.GetExchangeId(cboExchange)
+                    strExchange = If(chkZalvitroSymbol.Checked, EX_ZALVITRO_VALUE, EX_NSE_VALUE)
                     intToken = ctlInheritedList.GetColumnIndex("TOKEN")
                     intCMP = ctlInheritedList.GetColumnIndex("CMP")
                     intNetAvailable = ctlInheritedList.GetColumnIndex("NET AVAILABLE")
-                    ' Only the first checked row is sold, using the exchange chosen in cboExchange
-                    ' and the back-office id from the control.
+                    ' Only the first checked row is sold, on the exchange whose symbols cboExchange
+                    ' lists (ZALVITRO Symbol ticked: ZALVITRO, else NSE), with the back-office id
+                    ' from the control.
                     strToken = ctlInheritedList.CheckedItems(0).SubItems(intToken).Text
                     strPrice = CStr(0)
                     strVolume = ctlInheritedList.CheckedItems(0).SubItems(intNetAvailable).Text

@@ -181,8 +181,9 @@ Public Class ReportsTests
     End Sub
 
     ''' <summary>
-    ''' User Stock lists the delivery quantity bought (an intraday buy converted to delivery) at the last price; its square
-    ''' off of the checked stock opens the floating order entry.
+    ''' User Stock lists the delivery quantity bought (an intraday buy converted to delivery) at the last price; its Sell of
+    ''' the checked stock opens the floating order entry on the exchange whose symbols the screen lists (NSE unless
+    ''' ZALVITRO Symbol is ticked).
     ''' </summary>
     <Fact>
     Public Sub UserStockListsTheDeliveryHoldingAndSquaresItOffInTheFloatingOrder()
@@ -202,6 +203,8 @@ Public Class ReportsTests
                 lfrmStocks.ctlInheritedList.CheckObject(lfrmStocks.ctlInheritedList.GetModelObject(0))
                 lfrmStocks.btnSquareOff.PerformClick()
                 Assert.True(modMDI.gfrmFloatingOrder IsNot Nothing AndAlso modMDI.gfrmFloatingOrder.Visible)
+                Dim lctlRow As OrderEntry.BuySellCashControl = MonoCallsTests.Find(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
+                Assert.Equal({Constants.General.EX_NSE, "RELIANCE"}, {lctlRow.cboExchange.Text, lctlRow.txtSymbolNse.Text})
             End Sub)
     End Sub
 
