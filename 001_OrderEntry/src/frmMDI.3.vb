@@ -302,7 +302,12 @@ Partial Public Class frmMDI
         Dim lstrCode As String = lobjRecord.getField(0, 0)
         Dim lstrBuySell As String = If(lobjRecord.numberOfFields(0) > 7, lobjRecord.getField(0, 7), "")
         If lstrCode = MessageIdentifiers.MESSAGE_ORDER_STREAM Then
-            If gblnShowOrderSent Then OrderSentShowBroadCastMsg("Order " & lobjRecord.getField(0, 8) & " " & lobjRecord.getField(0, 1) & " " & lobjRecord.getField(0, 55) & " " & lobjRecord.getField(0, 10) & " @ " & lobjRecord.getField(0, 15), lstrBuySell)
+            Dim lstrQty As String = lobjRecord.getField(0, 10), lstrPrice As String = lobjRecord.getField(0, 15)
+            ' A scheme order (market MF) keeps its purchase amount or its redemption units scaled by 10000, as Star MF sends them.
+            If lobjRecord.getField(0, 6) = SELRANEX_MF_VALUE Then
+                If lstrBuySell = BUY_VALUE Then lstrPrice = Format(Val(lstrPrice) / 10000, "0.00") Else lstrQty = CStr(Val(lstrQty) / 10000)
+            End If
+            If gblnShowOrderSent Then OrderSentShowBroadCastMsg("Order " & lobjRecord.getField(0, 8) & " " & lobjRecord.getField(0, 1) & " " & lobjRecord.getField(0, 55) & " " & lstrQty & " @ " & lstrPrice, lstrBuySell)
         Else
             OrderSentShowBroadCastMsg("Trade " & lobjRecord.getField(0, 8) & " " & lobjRecord.getField(0, 36) & " " & lobjRecord.getField(0, 9) & " @ " & lobjRecord.getField(0, 10), lstrBuySell)
             If mobjTradeTickerController IsNot Nothing Then mobjTradeTickerController.SetMessageOnTicker(pstrMessage)

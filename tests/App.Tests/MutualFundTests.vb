@@ -21,7 +21,8 @@ Public Class MutualFundTests
     ''' <summary>
     ''' File > Mutual Fund > ZALVITRO Star MF: the search lists an AMC's schemes; Purchase of the first buys an amount (one below the
     ''' scheme's minimum refused first), Redeem sells units of it, and the purchase's Modify in the order book changes its amount.
-    ''' The order book keeps amounts and units scaled by 10000, as the scheme order window sends them.
+    ''' The order book keeps amounts and units scaled by 10000, as the scheme order window sends them; the message bar shows
+    ''' them as entered.
     ''' </summary>
     <Fact>
     Public Sub SchemeIsFoundPurchasedRedeemedAndThePurchaseModified()
@@ -43,11 +44,13 @@ Public Class MutualFundTests
             Assert.Contains("Purchase Amount must be >= 5000", Place(lfrmOrder, "100"))
             Place(lfrmOrder, "6000")
             Assert.True(StartTests.WaitFor(Function() ATSJobsTests.ListedOrders("ALPHABCG").Contains("BUY|1|60000000.00|ZALVITRO"), 5000), String.Join(";", ATSJobsTests.ListedOrders("ALPHABCG")))
+            Assert.True(StartTests.WaitFor(Function() lfrmMain.txtBroadcast.Text.EndsWith(" ALPHABCG 1 @ 6000.00"), 5000), lfrmMain.txtBroadcast.Text)
             lfrmSchemes.btnSell.PerformClick()
             lfrmOrder = SchemeOrderWindow()
             Assert.Contains("Min Redeem Qty : 1", lfrmOrder.Text)
             Place(lfrmOrder, "10")
             Assert.True(StartTests.WaitFor(Function() ATSJobsTests.ListedOrders("ALPHABCG").Contains("SELL|100000|0.00|ZALVITRO"), 5000), String.Join(";", ATSJobsTests.ListedOrders("ALPHABCG")))
+            Assert.True(StartTests.WaitFor(Function() lfrmMain.txtBroadcast.Text.EndsWith(" ALPHABCG 10 @ 0.00"), 5000), lfrmMain.txtBroadcast.Text)
 
             OrderEntryTests.ClickMenu(lfrmMain, "MyOrderBook")
             BooksTests.ListedRows("frmListOrders", "ALPHABCG")
