@@ -323,7 +323,7 @@ Namespace TradingServer
 
         Public Function ListOrders(ByVal pobjSession As Session, ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim lobjRows As List(Of Dictionary(Of String, String)) = Store.GetTable("order").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso InSearch(r, pobjParams)).ConvertAll(AddressOf BookRow)
+                Dim lobjRows As List(Of Dictionary(Of String, String)) = Reports.OfAccount(Store.GetTable("order").Rows.FindAll(Function(r) InSearch(r, pobjParams)), pobjParams.Find({"account"}), pobjSession).ConvertAll(AddressOf BookRow)
                 Return WithTotals(Reply.List("", OrderBookColumns, lobjRows, True, Screens.HiddenColumns(Constants.ScreenConstants.SCREEN_LIST_ORDER, pobjSession.UserId)), OrderBookColumns, lobjRows)
             End SyncLock
         End Function
@@ -404,7 +404,7 @@ Namespace TradingServer
 
         Public Function ListTrades(ByVal pobjSession As Session, ByVal pobjParams As Params) As String
             SyncLock Store.Tables
-                Dim lobjTrades As List(Of Dictionary(Of String, String)) = Store.GetTable("trade").Rows.FindAll(Function(r) r("UserId") = pobjSession.UserId AndAlso InSearch(r, pobjParams))
+                Dim lobjTrades As List(Of Dictionary(Of String, String)) = Reports.OfAccount(Store.GetTable("trade").Rows.FindAll(Function(r) InSearch(r, pobjParams)), pobjParams.Find({"account"}), pobjSession)
                 ' Newest first, as the trade book lists them (a streamed trade goes in at the top).
                 lobjTrades.Reverse()
                 Dim lobjRows As List(Of Dictionary(Of String, String)) = lobjTrades.ConvertAll(AddressOf BookRow)

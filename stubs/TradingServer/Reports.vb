@@ -44,8 +44,8 @@ Namespace TradingServer
             Return If(lobjUser Is Nothing, New List(Of Dictionary(Of String, String)), New List(Of Dictionary(Of String, String)) From {lobjUser})
         End Function
 
-        ''' <summary>The rows (orders, trades) of the users a report lists.</summary>
-        Private Function OfAccount(ByVal pobjRows As List(Of Dictionary(Of String, String)), ByVal pstrAccount As String, ByVal pobjSession As Session) As List(Of Dictionary(Of String, String))
+        ''' <summary>The rows (orders, trades) of the users a report or book lists.</summary>
+        Friend Function OfAccount(ByVal pobjRows As List(Of Dictionary(Of String, String)), ByVal pstrAccount As String, ByVal pobjSession As Session) As List(Of Dictionary(Of String, String))
             Dim lobjIds As List(Of String) = UsersFor(pstrAccount, pobjSession).ConvertAll(Function(u) u("Id"))
             Return pobjRows.FindAll(Function(r) lobjIds.Contains(r("UserId")))
         End Function

@@ -57,4 +57,23 @@ Public Class BooksTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' My Homepage as an administrator, for client CL0001: its order and trade panels list the client's order and the trade
+    ''' it made (the books send the client as Account).
+    ''' </summary>
+    <Fact>
+    Public Sub MyHomepageListsTheClientsOrdersAndTradesToTheAdministrator()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        Dim lstrOrderNo As String = ReportsTests.PlaceOrder("2", "11536", "2", "6", "3300")
+        StartTests.InMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                Dim lfrmHome As frmMasters = ReportsTests.OpenFromMenu(Of frmMasters)(lfrmMain, "Myhome")
+                lfrmHome.ctlBackOffice.SetTxtBackOfficeId = "CL0001"
+                lfrmHome.btnRefresh.PerformClick()
+                Assert.Contains(ListedRows("frmListOrders", "|" & lstrOrderNo & "|"), Function(r) r.Contains("|" & lstrOrderNo & "|") AndAlso r.Contains("|TCS|EQ|") AndAlso r.Contains("|CL0001|trader1|"))
+                Assert.Contains(ListedRows("frmListTrades", "|" & lstrOrderNo & "|"), Function(r) r.Contains("|" & lstrOrderNo & "|") AndAlso r.Contains("|SELL|6|3389.5|"))
+            End Sub)
+    End Sub
+
 End Class
