@@ -722,6 +722,7 @@ Namespace TradingServer
                 Case "getcollaterals", "getusemtm" : Return ExchangeLimits.Query(lobjParams)
                 Case "listuserlicences" : Return Licences.ListUserLicences(lobjParams)
                 Case "userpindetails" : Return Licences.UserPinDetails(lobjParams)
+                Case "listuseralertmessage" : Return Tools.ListMessages(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

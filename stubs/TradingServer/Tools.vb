@@ -3,7 +3,8 @@
 ' (DownloadOrderFile, DownloadTradeFileNew) of Tools > Download, Admin > Download Reports and
 ' VELROREN's SLB New Trade Download: one comma-separated file of the user's stored orders or trades
 ' of the exchange and market asked for, sent as "0|message|1~file name|file text"; and the messages sent
-' to users (AddUserAlertMessage), stored for the message lists when they name users it holds.
+' to users (AddUserAlertMessage), stored for the message lists when they name users it holds, and listed (ListUserAlertMessage)
+' to the user they were sent to.
 Imports System.Globalization
 
 Namespace TradingServer
@@ -100,6 +101,31 @@ Namespace TradingServer
                 Next
             End If
             Return Store.Add("useralertmessage", pobjParams, pobjSession)
+        End Function
+
+        ''' <summary>Whether a stored message went to the user: BMUserName names the user (login or back office id), every user (-1), or, with TOGROUP=Y, a group of the user.</summary>
+        Private Function SentTo(ByVal pobjMessage As Dictionary(Of String, String), ByVal pobjUser As Dictionary(Of String, String)) As Boolean
+            Dim lstrTo As String() = Books.Field(pobjMessage, "BMUserName").Split(","c).Select(Function(s) s.Trim).ToArray
+            If lstrTo.Contains("-1") Then Return True
+            If Books.Field(pobjMessage, "TOGROUP") = "Y" Then Return Store.GetTable("group").Rows.Exists(Function(g) lstrTo.Contains(g("GRName"), StringComparer.OrdinalIgnoreCase) AndAlso g("Members").Split(","c).Contains(pobjUser("Id")))
+            Return lstrTo.Contains(Books.Field(pobjUser, "LoginId", "USLoginId"), StringComparer.OrdinalIgnoreCase) OrElse lstrTo.Contains(Books.Field(pobjUser, "BackOfficeId", "USBackOfficeId"), StringComparer.OrdinalIgnoreCase)
+        End Function
+
+        ''' <summary>
+        ''' ListUserAlertMessage (the message lists): the messages sent to the user USBackOfficeId names (a client: itself; blank or -1:
+        ''' every user), of the BMMessageType asked for and, when BMCreatedBy names one, from that sender.
+        ''' </summary>
+        Public Function ListMessages(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lstrUser As String = pobjParams.Value("usbackofficeid"), lstrSender As String = pobjParams.Value("bmcreatedby"), lstrType As String = pobjParams.Value("bmmessagetype")
+                Dim lobjUser As Dictionary(Of String, String) = If(pobjSession.User("UserType") = "1", pobjSession.User, If(lstrUser = "" OrElse lstrUser = "-1", Nothing, FindUser(lstrUser)))
+                If lobjUser Is Nothing AndAlso lstrUser <> "" AndAlso lstrUser <> "-1" Then Return Reply.Fail("No user with id " & lstrUser)
+                Dim lobjSender As Dictionary(Of String, String) = If(lstrSender = "", Nothing, FindUser(lstrSender))
+                If lobjSender Is Nothing AndAlso lstrSender <> "" Then Return Reply.Fail("No user with id " & lstrSender)
+                Dim lobjTable As Table = Store.GetTable("useralertmessage")
+                Return Reply.List("", lobjTable.Columns, lobjTable.Rows.FindAll(Function(m) (lobjUser Is Nothing OrElse SentTo(m, lobjUser)) AndAlso (lstrType = "" OrElse Books.Field(m, "BMMessageType") = lstrType) AndAlso
+                    (lobjSender Is Nothing OrElse String.Equals(Books.Field(m, "CreatedBy"), Books.Field(lobjSender, "LoginId", "USLoginId"), StringComparison.OrdinalIgnoreCase))))
+            End SyncLock
         End Function
 
     End Module

@@ -262,6 +262,32 @@ Public Class ToolsTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Order / Trade Messages lists the interactive messages sent to the user only: of two chat messages trader2 sends, trader1
+    ''' finds the one sent to it and not the one sent to the administrator.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderTradeMessagesListOnlyTheUsersMessages()
+        Dim lstrMine As String = "To trader1 " & Guid.NewGuid.ToString("N").Substring(0, 6), lstrOther As String = "To admin " & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader2", "trade456", lstrMessage), lstrMessage)
+        ' As the Chat screen sends them (an interactive message, type 1).
+        For Each lobjSent As String() In {New String() {"trader1", lstrMine}, New String() {"admin", lstrOther}}
+            Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.AlertsConstants.URL_ADD_USER_ALERT_MESSAGE, {Constants.UserAlertMessageBean.f_UserName, Constants.UserAlertMessageBean.f_Message, Constants.UserAlertMessageBean.f_MessageType, Nothing, Nothing},
+                                                             {lobjSent(0), lobjSent(1), "1", Nothing, Nothing}, False, Nothing, False, ""))
+        Next
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "AllOrdersandTradeMessages").PerformClick()
+                Dim lfrmList As frmUserAlertMessages = Application.OpenForms.OfType(Of frmUserAlertMessages).Last()
+                lfrmList.btnGetMessages.PerformClick()
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmUserAlertMessages", lstrMine)
+                Assert.Contains(lobjRows, Function(r) r.Contains(lstrMine))
+                Assert.DoesNotContain(lobjRows, Function(r) r.Contains(lstrOther))
+                lfrmList.Close()
+            End Sub)
+    End Sub
+
     ''' <summary>Tools > LDB Summary lists each table of the session's local databases with its rows and the step that last ran on its database.</summary>
     <Fact>
     Public Sub LDBSummaryListsTheLocalTables()
