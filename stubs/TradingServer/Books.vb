@@ -1,6 +1,7 @@
 ' Part of the trading-server stand-in: the position servlets and the bulk order upload. A position is
 ' the sum of a user's trades (ListNetPosition), so a transfer moves trade quantity from one client
-' to the other, and a conversion re-marks trade quantity as delivery (TradeToDelivery Y) or intraday (N).
+' to the other (an institutional trade; those of data/institutionaltrades.txt are stored at start), and a
+' conversion re-marks trade quantity as delivery (TradeToDelivery Y) or intraday (N).
 ' An uploaded order file is a header line naming the order fields (the names AddOrder takes, e.g.
 ' OEExchange,OEToken,OEBuySellIndicator,OEVolume,OEPrice) and one order a line, fields separated by
 ' commas, "|" or tabs; each order is placed as AddOrder places it.
@@ -83,25 +84,42 @@ Namespace TradingServer
                 For Each lobjTrade As Dictionary(Of String, String) In lobjTrades : llngHeld += CLng(lobjTrade("Quantity")) : Next
                 If llngQty <= 0 OrElse llngQty > llngHeld Then Return Reply.Fail("The client's " & lstrSide.ToLower & " position in " & c.Symbol & " is " & llngHeld)
                 TakeQuantity(lobjTrades, llngQty, Nothing)
-                Dim lobjTrade2 As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-                lobjTrade2("TradeNo") = Market.NextTradeNo()
-                lobjTrade2("OrderNo") = ""
-                Market.FillContractFields(lobjTrade2, c)
-                lobjTrade2("BuySell") = lstrSide
-                lobjTrade2("Quantity") = CStr(llngQty)
-                lobjTrade2("Price") = Market.Txt(ldecPrice)
-                lobjTrade2("Value") = Market.Txt(ldecPrice * llngQty)
-                lobjTrade2("UserId") = lobjTo("Id")
-                lobjTrade2("LoginId") = Field(lobjTo, "LoginId", "USLoginId")
-                lobjTrade2("BackOfficeId") = Field(lobjTo, "BackOfficeId", "USBackOfficeId")
-                lobjTrade2("TradeTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
-                lobjTrade2("TradeToDelivery") = "N"
-                lobjTrade2("Permission") = "P"
-                Store.GetTable("trade").Insert(lobjTrade2)
+                Dim lobjTrade2 As Dictionary(Of String, String) = AddInstitutionalTrade(c, lstrSide, llngQty, ldecPrice, lobjTo)
                 Users.Notify(lobjTo("Id"), Market.TradeMessage(lobjTrade2))
                 Return Reply.List("Position transferred", Market.TradeColumns, {lobjTrade2})
             End SyncLock
         End Function
+
+        ''' <summary>Stores a trade of the contract that came to the institutional client, pending approval (Permission P).</summary>
+        Private Function AddInstitutionalTrade(ByVal c As Contract, ByVal pstrSide As String, ByVal plngQty As Long, ByVal pdecPrice As Decimal, ByVal pobjTo As Dictionary(Of String, String)) As Dictionary(Of String, String)
+            Dim lobjTrade As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            lobjTrade("TradeNo") = Market.NextTradeNo()
+            lobjTrade("OrderNo") = ""
+            Market.FillContractFields(lobjTrade, c)
+            lobjTrade("BuySell") = pstrSide
+            lobjTrade("Quantity") = CStr(plngQty)
+            lobjTrade("Price") = Market.Txt(pdecPrice)
+            lobjTrade("Value") = Market.Txt(pdecPrice * plngQty)
+            lobjTrade("UserId") = pobjTo("Id")
+            lobjTrade("LoginId") = Field(pobjTo, "LoginId", "USLoginId")
+            lobjTrade("BackOfficeId") = Field(pobjTo, "BackOfficeId", "USBackOfficeId")
+            lobjTrade("TradeTime") = DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+            lobjTrade("TradeToDelivery") = "N"
+            lobjTrade("Permission") = "P"
+            Store.GetTable("trade").Insert(lobjTrade)
+            Return lobjTrade
+        End Function
+
+        ''' <summary>The institutional trades of data/institutionaltrades.txt (BackOfficeId|ExchangeId|Token|BuySell|Quantity|Price), stored at start pending approval.</summary>
+        Public Sub LoadInstitutionalTrades(ByVal pstrFolder As String)
+            Dim lstrFile As String = IO.Path.Combine(pstrFolder, "institutionaltrades.txt")
+            If Not IO.File.Exists(lstrFile) Then Return
+            For Each lstrLine As String In IO.File.ReadAllLines(lstrFile)
+                If lstrLine.Trim.Length = 0 OrElse lstrLine.StartsWith("#") Then Continue For
+                Dim f() As String = lstrLine.Split("|"c).Select(Function(v) v.Trim).ToArray
+                AddInstitutionalTrade(Market.FindContract(f(1), f(2)), f(3), CLng(f(4)), Market.Dec(f(5)), FindUser(f(0)))
+            Next
+        End Sub
 
         ''' <summary>
         ''' PositionConversion: the quantity of the user's net position in the contract (token, exchange id

@@ -115,6 +115,7 @@ Namespace TradingServer
 
             Market.Load(DataFolder)
             Users.Load(Path.Combine(DataFolder, "users.txt"))
+            Books.LoadInstitutionalTrades(DataFolder)
             MarketWatches.Load(DataFolder)
             Masters.Build(FilesFolder)
             Screens.Load(DataFolder)

@@ -7,7 +7,8 @@
 ' ListMtmBlockUsers: the users blocked for their mark-to-market loss: a user whose positions' M2M loss has reached the limit of
 ' a Mark To Market record of the user (AddMarkToMarket/EditMarkToMarket, kept by the store) is blocked when the list is asked
 ' for; DeleteMtmTradingRight (TRRId, comma separated) unblocks, and the block is not made again for that record.
-' ListInstitutionalTrade: the institutional trades (those TransferInstitutionalPosition made, with their Permission: P pending
+' ListInstitutionalTrade: the institutional trades (those TransferInstitutionalPosition made and those of data/institutionaltrades.txt
+' that Books.vb stores at start, with their Permission: P pending
 ' approval, A approved, R rejected) under the trade book's columns, a totals row last; InstTrades_AppRej approves (ActionType A)
 ' or rejects (R, with its RejectionId) the pending ones TRId names (comma separated).
 ' ListUserStocks: a user's holdings, the delivery (CNC) quantities of the equities bought less those sold, a security a row

@@ -127,30 +127,42 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>Whether the screen's reply handler has let it go (it holds the screen, SyncLock, until its last step has run on this thread).</summary>
+    Private Shared Function ReplyHandled(ByVal pfrmScreen As Form) As Boolean
+        If Not Threading.Monitor.TryEnter(pfrmScreen) Then Return False
+        Threading.Monitor.Exit(pfrmScreen)
+        Return True
+    End Function
+
     ''' <summary>
-    ''' Institutional Trade Approval: a client's bought position transferred to an institutional client is listed, pending
-    ''' approval, under the institutional client; approved, it is listed as approved.
+    ''' The institutional trades the stand-in holds of client CL0002 (its data): View > Institutional Trades lists them to the
+    ''' client, pending approval; Admin > Institutional Trade Approval lists them, and one approved is listed as approved.
     ''' </summary>
     <Fact>
-    Public Sub InstitutionalTradeApprovalListsTheTransferredTrade()
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        PlaceOrder("2", "22", "1", "2", "1800")
-        ' As the transfer screen sends it: trader1's (CL0001) bought ACC to CL0002 at 1801.
-        Assert.StartsWith("0|", modMDI.GetDataFromServer("TransferInstitutionalPosition", {"TROldUSBackOfficeId", "TRUSBackOfficeId", "TRBuySellIndicator", "TRExchange", "TRMarket", "TRSymbol", "TRSeries", "TRVolume", "TRPrice", Nothing, Nothing},
-                                                         {"CL0001", "CL0002", "1", "2", "1", "ACC", "EQ", "2", "1801", Nothing, Nothing}, False, Nothing, False, ""))
+    Public Sub InstitutionalTradesAreListedAndApproved()
+        StartTests.InMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                Dim lfrmMine As frmInstitutionalClients = OpenFromMenu(Of frmInstitutionalClients)(lfrmMain, "MyInstitutionalTrades")
+                lfrmMine.cmdFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|TCS|"), Function(r) r.Contains("|TCS|EQ|") AndAlso r.Contains("|BUY|5|3389.90|16949.50|") AndAlso r.Contains("|CL0002|trader2|"))
+                Assert.True(StartTests.WaitFor(Function() ReplyHandled(lfrmMine), 5000))
+                lfrmMine.Close()
+            End Sub)
         StartTests.InMainWindow("admin", "admin123",
             Sub(lfrmMain)
                 Dim lfrmTrades As frmInstitutionalClients = OpenFromMenu(Of frmInstitutionalClients)(lfrmMain, "CheckedforClicked")
                 lfrmTrades.cmdFind.PerformClick()
-                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|ACC|EQ|") AndAlso r.Contains("|BUY|2|1801.00|3602.00|") AndAlso r.Contains("|CL0002|trader2|"))
-                ' Approved, it leaves the pending list for the approved one.
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|TCS|"), Function(r) r.Contains("|SELL|5|3389.90|16949.50|") AndAlso r.Contains("|CL0002|trader2|"))
+                ' The newest (the sell), approved, leaves the pending list for the approved one.
+                Assert.True(StartTests.WaitFor(Function() ReplyHandled(lfrmTrades), 5000))
                 lfrmTrades.ctlInheritedList.Items(0).Checked = True
                 lfrmTrades.btnAllowTrade.PerformClick()
                 lfrmTrades.cboPermission.SelectedItem = "Approved"
                 lfrmTrades.ctlInheritedList.Items.Clear()
                 lfrmTrades.cmdFind.PerformClick()
-                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|BUY|2|1801.00|3602.00|"))
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|TCS|"), Function(r) r.Contains("|SELL|5|3389.90|16949.50|"))
+                Assert.True(StartTests.WaitFor(Function() ReplyHandled(lfrmTrades), 5000))
+                lfrmTrades.Close()
             End Sub)
     End Sub
 
