@@ -3,6 +3,10 @@
 ' EditUserDeposit and AddUserDeposit): each deposit row's fields with the row's number (UDDepositLevel0, UDDeposit0: the
 ' user level; UDCategory1, UDExchange1, UDDeposit1...: the level accounts), amounts times AMOUNT_FACTOR, with ROWCOUNT,
 ' USLoginId and USBackOfficeId.
+' The payments: each change of a deposit's user-level amount (a deposit), each transfer to a level account and each payout
+' (TransferUserDeposit) is kept as the store's "payment" rows; ListPayments lists them in the payment book, DownloadNetPayFile
+' writes the bank transactions among them (deposits and payouts) with the client's bank account.
+Imports System.Globalization
 Imports System.Text.RegularExpressions
 
 Namespace TradingServer
@@ -48,6 +52,48 @@ Namespace TradingServer
                     lobjText.Append("~").Append(String.Join("|", lobjNames.Select(Function(c) Reply.Clean(If(String.Equals(c, Constants.UserDepositBean.f_Id, StringComparison.OrdinalIgnoreCase), d("Id"), Books.Field(d, c & n))))))
                 Next
                 Return lobjText.ToString
+            End SyncLock
+        End Function
+
+        Public ReadOnly PaymentColumns As String() = {"OEID", "Type", "ClientId", "Login Id", "Account", "Value", "Time", "User/Admin"}
+
+        ''' <summary>Keeps a payment of the user: its type (Deposit, Transfer, Payout), amount and the level account it went to, done by the session's user.</summary>
+        Friend Sub RecordPayment(ByVal pstrType As String, ByVal pobjUser As Dictionary(Of String, String), ByVal pdecAmount As Decimal, ByVal pstrAccount As String, ByVal pobjSession As Session)
+            Store.GetTable("payment").Insert(New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
+                {"Type", pstrType}, {"UserId", pobjUser("Id")}, {"ClientId", Books.Field(pobjUser, "BackOfficeId", "USBackOfficeId")}, {"Login Id", Books.Field(pobjUser, "LoginId", "USLoginId")},
+                {"Account", pstrAccount}, {"Value", Market.Txt(pdecAmount)}, {"Time", DateTime.Now.ToString("dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)}, {"User/Admin", pobjSession.User("LoginId")}})
+        End Sub
+
+        ''' <summary>ListPayments (the payment book): the payments of the users the Account names (a client: its own; none named: all), newest first, their total value last.</summary>
+        Public Function ListPayments(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lobjRows As List(Of Dictionary(Of String, String)) = Reports.OfAccount(Store.GetTable("payment").Rows, pobjParams.Value("account"), pobjSession).ConvertAll(Function(r) New Dictionary(Of String, String)(r, StringComparer.OrdinalIgnoreCase) From {{"OEID", r("Id")}})
+                lobjRows.Reverse()
+                Return Market.WithTotals(Reply.List("", PaymentColumns, lobjRows, True), PaymentColumns, lobjRows)
+            End SyncLock
+        End Function
+
+        ''' <summary>
+        ''' DownloadNetPayFile (TradeUserId: a back office id, or ALL; STARTTIME and ENDTIME, yyyy-MM-dd HH:mm, blank: open): the
+        ''' bank transactions (deposits in, payouts out) of the period, a line each with the client's first bank account.
+        ''' </summary>
+        Public Function NetPayFile(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            SyncLock Store.Tables
+                Dim lstrUser As String = pobjParams.Value("tradeuserid")
+                Dim ldtmFrom As DateTime = DateTime.MinValue, ldtmTo As DateTime = DateTime.MaxValue
+                DateTime.TryParseExact(pobjParams.Value("starttime"), "yyyy-MM-dd HH:mm", CultureInfo.InvariantCulture, DateTimeStyles.None, ldtmFrom)
+                If Not DateTime.TryParseExact(pobjParams.Value("endtime"), "yyyy-MM-dd HH:mm", CultureInfo.InvariantCulture, DateTimeStyles.None, ldtmTo) Then ldtmTo = DateTime.MaxValue
+                Dim lobjBanks As Dictionary(Of String, String) = UserMaster.ListBanks().Split("~"c).Skip(1).Select(Function(b) b.Split("|"c)).ToDictionary(Function(b) b(0), Function(b) b(1))
+                Dim lobjLines As New List(Of String) From {"ClientId,LoginId,Type,Amount,Bank,BankAccountNumber,Time"}
+                For Each p As Dictionary(Of String, String) In Reports.OfAccount(Store.GetTable("payment").Rows, If(lstrUser.ToUpper = "ALL", "", lstrUser), pobjSession)
+                    Dim ldtmTime As DateTime = DateTime.ParseExact(p("Time"), "dd-MMM-yyyy HH:mm:ss", CultureInfo.InvariantCulture)
+                    If p("Type") = "Transfer" OrElse ldtmTime < ldtmFrom OrElse ldtmTime > ldtmTo Then Continue For
+                    Dim lobjAccount As Dictionary(Of String, String) = Store.GetTable("userbank").Rows.Find(Function(b) String.Equals(b("USBackOfficeId"), p("ClientId"), StringComparison.OrdinalIgnoreCase))
+                    Dim lstrBank As String = If(lobjAccount Is Nothing, "", If(lobjBanks.ContainsKey(lobjAccount("UBBnkId")), lobjBanks(lobjAccount("UBBnkId")), ""))
+                    lobjLines.Add(String.Join(",", p("ClientId"), p("Login Id"), p("Type"), p("Value"), lstrBank, If(lobjAccount Is Nothing, "", Books.Field(lobjAccount, "UBBankAccountNumber")), p("Time")))
+                Next
+                If lobjLines.Count = 1 Then Return Reply.Fail("No bank transactions of " & If(lstrUser = "", "ALL", lstrUser) & " in the period")
+                Return "0|" & (lobjLines.Count - 1) & " bank transaction(s)|" & lobjLines.Count & "~" & String.Join("~", lobjLines.ConvertAll(AddressOf Reply.Clean))
             End SyncLock
         End Function
 

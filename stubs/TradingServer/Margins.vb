@@ -8,7 +8,7 @@
 ' users named (UserId: ids, login ids or back office ids, comma separated).
 ' PreTransferUserDeposit gives a deposit's free balance (its available margin) and the level accounts
 ' the deposit screen stored with it; TransferUserDeposit moves an amount of the free balance to one of
-' them (TRANSFER) or pays it out (PAYOUT), in the deposit's stored amounts.
+' them (TRANSFER) or pays it out (PAYOUT), in the deposit's stored amounts, and keeps it as a payment (Deposits.vb).
 Imports System.Globalization
 
 Namespace TradingServer
@@ -145,6 +145,11 @@ Namespace TradingServer
             Return Array.ConvertAll({"UDCategory", "UDExchange", "UDMarket", "UDSegment"}, Function(c) Books.Field(pobjDeposit, c & pintAccount).Trim)
         End Function
 
+        ''' <summary>A level account's name: its category, exchange, market and segment names.</summary>
+        Private Function AccountName(ByVal pstrKey() As String) As String
+            Return String.Join(" ", {Market.IdName("CTGRY_", pstrKey(0)), Market.IdName("EX_", pstrKey(1)), Market.IdName("SELRANEX_", pstrKey(2)), pstrKey(3)}).Trim
+        End Function
+
         ''' <summary>PreTransferUserDeposit: the status, the free balance, then one record per level account (category|exchange|market|segment|name).</summary>
         Public Function PreTransfer(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
@@ -154,8 +159,7 @@ Namespace TradingServer
                 Dim lintAccount As Integer = 1
                 While lobjDeposit.ContainsKey("UDDepositLevel" & lintAccount)
                     Dim lstrKey() As String = AccountKey(lobjDeposit, lintAccount)
-                    Dim lstrName As String = String.Join(" ", {Market.IdName("CTGRY_", lstrKey(0)), Market.IdName("EX_", lstrKey(1)), Market.IdName("SELRANEX_", lstrKey(2)), lstrKey(3)}).Trim
-                    lobjRecords.Add(String.Join("|", Array.ConvertAll(lstrKey, AddressOf Reply.Clean)) & "|" & Reply.Clean(lstrName))
+                    lobjRecords.Add(String.Join("|", Array.ConvertAll(lstrKey, AddressOf Reply.Clean)) & "|" & Reply.Clean(AccountName(lstrKey)))
                     lintAccount += 1
                 End While
                 Return "0||" & (lobjRecords.Count - 1) & "~" & String.Join("~", lobjRecords)
@@ -187,6 +191,8 @@ Namespace TradingServer
                 lobjDeposit("UDDeposit0") = CStr((DepositAmount(lobjDeposit) - ldecAmount) * ldecFactor)
                 If lblnTransfer Then lobjDeposit("UDDeposit" & lintTarget) = CStr((DepositAmount(lobjDeposit, lintTarget) + ldecAmount) * ldecFactor)
                 lobjDeposit("UDLastUpdatedBy") = pobjSession.User("LoginId")
+                Dim lobjUser As Dictionary(Of String, String) = Books.FindUser(Books.Field(lobjDeposit, "USLoginId"))
+                If lobjUser IsNot Nothing Then Deposits.RecordPayment(If(lblnTransfer, "Transfer", "Payout"), lobjUser, ldecAmount, If(lblnTransfer, AccountName(AccountKey(lobjDeposit, lintTarget)), ""), pobjSession)
                 Return Reply.Ok(Market.Txt(ldecAmount) & If(lblnTransfer, " transferred", " paid out"))
             End SyncLock
         End Function

@@ -723,6 +723,8 @@ Namespace TradingServer
                 Case "listuserlicences" : Return Licences.ListUserLicences(lobjParams)
                 Case "userpindetails" : Return Licences.UserPinDetails(lobjParams)
                 Case "listuseralertmessage" : Return Tools.ListMessages(lobjParams, lobjSession)
+                Case "listpayments" : Return Deposits.ListPayments(lobjParams, lobjSession)
+                Case "downloadnetpayfile" : Return Deposits.NetPayFile(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -4,7 +4,7 @@
 ' store the record the screen sends (names and values) and answer with the new id and row state in
 ' records 1 and 2; EditUserDeposit keeps a user's deposits, EditBank/PreEditBank a user's account at a
 ' bank of data/banks.txt (ListBank; AddUserBankDetail adds one by the bank's name), EditDp/PreEditDp one at a
-' participant of data/dps.txt (ListDp).
+' participant of data/dps.txt (ListDp). A change of a deposit's user-level amount is kept as a payment (Deposits.vb).
 ' Users are the rows of the store's "user" table (users.txt and those added here).
 Imports System.Text
 
@@ -117,6 +117,7 @@ Namespace TradingServer
                 Dim lobjTable As Table = Store.GetTable("userdeposit")
                 Dim lobjDeposit As Dictionary(Of String, String) = lobjTable.Rows.Find(Function(d) String.Equals(Books.Field(d, "USLoginId"), lstrLoginId, StringComparison.OrdinalIgnoreCase))
                 Dim lblnAdd As Boolean = lobjDeposit Is Nothing
+                Dim ldecBefore As Decimal = Margins.DepositAmount(lobjDeposit)
                 If lblnAdd Then lobjDeposit = New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
                 For Each lstrKey As String In lobjDeposit.Keys.Where(Function(k) k <> "Id").ToList : lobjDeposit.Remove(lstrKey) : Next
                 For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
@@ -126,6 +127,7 @@ Namespace TradingServer
                 lobjDeposit("USBackOfficeId") = Books.Field(lobjUser, "BackOfficeId", "USBackOfficeId")
                 lobjDeposit("UDLastUpdatedBy") = pobjSession.User("LoginId")
                 If lblnAdd Then lobjTable.Insert(lobjDeposit)
+                If Margins.DepositAmount(lobjDeposit) <> ldecBefore Then Deposits.RecordPayment("Deposit", lobjUser, Margins.DepositAmount(lobjDeposit) - ldecBefore, "", pobjSession)
                 Return Reply.Ok("Deposit of " & lstrLoginId & If(lblnAdd, " added", " modified"))
             End SyncLock
         End Function

@@ -288,6 +288,28 @@ Public Class AdminMenuTests
             End Sub)
     End Sub
 
+    ''' <summary>Bank Transactions writes the client's bank transactions (its deposit and a payout) with its bank account.</summary>
+    <Fact>
+    Public Sub BankTransactionsWritesTheClientsDepositAndPayout()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("emp1", "emp123", lstrMessage), lstrMessage)
+        Assert.StartsWith("0|", Send(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, {"UDDepositLevel0", "UDDeposit0", "USLoginId", "USBackOfficeId"}, {"0", CStr(1000000 * Constants.General.AMOUNT_FACTOR), "emp1", "EMP001"}))
+        Assert.StartsWith("0|", Send(Constants.UserConstants.URL_TRANSFER_USER_DEPOSIT, {Constants.UserConstants.PARAMTRANSACTIONTYPE, Constants.UserConstants.PARAMUSERDEPOSITTRANSFERAMOUNT}, {"PAYOUT", "1500"}))
+        InMainWindow(
+            Sub(lfrmMain)
+                Send(Constants.UserBankBean.URL_EDIT_BANK, {"UBBnkId", "USBackOfficeId", "UBBankAccountNumber"}, {"2", "EMP001", "50100012345"})
+                Dim lfrmBank As frmDownloadBankTransaction = Menu(Of frmDownloadBankTransaction)(lfrmMain, "DownloadBankTransaction")
+                Find(Of TextBox)(lfrmBank.ctlBackOffice, "txtBackOfficeId").Text = "EMP001"
+                lfrmBank.dtpStartDateTime.Checked = False
+                lfrmBank.dtpEndDateTime.Checked = False
+                Assert.Contains("Download Complete", OrderEntryTests.Answered(Sub() lfrmBank.btnDownload.PerformClick()))
+                Dim lstrToday As String = Date.Today.ToString("ddMMyyyy")
+                Dim lstrLines() As String = File.ReadAllLines(Path.Combine(Application.StartupPath, "Downloads", "BankTransaction_EMP001_" & lstrToday & "_" & lstrToday & "_.txt"))
+                Assert.Contains(lstrLines, Function(l) l.StartsWith("EMP001,emp1,Payout,1500.00,HDFC BANK,50100012345,"))
+                Assert.Contains(lstrLines, Function(l) l.StartsWith("EMP001,emp1,Deposit,"))
+            End Sub)
+    End Sub
+
     ''' <summary>DP Release writes the delivery sales of the users with an account at the participant picked.</summary>
     <Fact>
     Public Sub DpReleaseWritesTheDeliverySalesAtTheParticipant()

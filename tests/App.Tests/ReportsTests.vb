@@ -167,6 +167,32 @@ Public Class ReportsTests
     End Sub
 
     ''' <summary>
+    ''' View > Payment Book lists the client's payments, newest first: its deposit, a transfer to a level account and a payout.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentBookListsTheDepositTransferAndPayout()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader2", "trade456", lstrMessage), lstrMessage)
+        ' The deposit as the deposit screen sends it (a commodities level account), then a transfer to that account and a payout as Transfer Funds sends them.
+        Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, {"UDDepositLevel0", "UDDeposit0", "UDDepositLevel1", "UDCategory1", "UDDeposit1", "USLoginId", "USBackOfficeId", Nothing, Nothing},
+                                                         {"0", CStr(1000000 * Constants.General.AMOUNT_FACTOR), "2", Constants.General.CTGRY_COMMODITIES_VALUE, "0", "trader2", "CL0002", Nothing, Nothing}, False, Nothing, False, ""))
+        For Each lobjPayment As String() In {New String() {Constants.UserConstants.TRANSACTION_TYPE_TRANSFER, "300", Constants.General.CTGRY_COMMODITIES_VALUE}, New String() {"PAYOUT", "200", Nothing}}
+            Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.UserConstants.URL_TRANSFER_USER_DEPOSIT, {Constants.UserConstants.PARAMTRANSACTIONTYPE, Constants.UserConstants.PARAMUSERDEPOSITTRANSFERAMOUNT, Constants.UserConstants.PARAMUSERDEPOSITTOCATEGORY, Nothing, Nothing},
+                                                             {lobjPayment(0), lobjPayment(1), lobjPayment(2), Nothing, Nothing}, False, Nothing, False, ""))
+        Next
+        StartTests.InMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                Dim lfrmBook As frmListBankTransactions = OpenFromMenu(Of frmListBankTransactions)(lfrmMain, "MyPaymentsBook")
+                lfrmBook.cmdFind.PerformClick()
+                ' Id, type, client, login id, account, value
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListBankTransactions", "|Payout|")
+                Assert.Contains(lobjRows, Function(r) r.Contains("|Payout|CL0002|trader2||200|"))
+                Assert.Contains(lobjRows, Function(r) r.Contains("|Transfer|CL0002|trader2|" & Constants.General.CTGRY_COMMODITIES & "|300|"))
+                Assert.Contains(lobjRows, Function(r) r.Contains("|Deposit|CL0002|trader2||"))
+            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' New User Deposit: a deposit added as the new deposit screen adds it (AddUserDeposit, level accounts after the first row)
     ''' to a user's deposit is listed under the user, and the user's Transfer Funds offers its level accounts.
     ''' </summary>
