@@ -7,7 +7,8 @@
 ' ListMtmBlockUsers: the users blocked for their mark-to-market loss: a user whose positions' M2M loss has reached the limit of
 ' a Mark To Market record of the user (AddMarkToMarket/EditMarkToMarket, kept by the store) is blocked when the list is asked
 ' for; DeleteMtmTradingRight (TRRId, comma separated) unblocks, and the block is not made again for that record.
-' ListInstitutionalTrade: the institutional trades (those TransferInstitutionalPosition made, with their Permission: P pending
+' ListInstitutionalTrade: the institutional trades (those TransferInstitutionalPosition made and those of data/institutionaltrades.txt
+' that Books.vb stores at start, with their Permission: P pending
 ' approval, A approved, R rejected) under the trade book's columns, a totals row last; InstTrades_AppRej approves (ActionType A)
 ' or rejects (R, with its RejectionId) the pending ones TRId names (comma separated).
 ' ListUserStocks: a user's holdings, the delivery (CNC) quantities of the equities bought less those sold, a security a row
@@ -44,8 +45,8 @@ Namespace TradingServer
             Return If(lobjUser Is Nothing, New List(Of Dictionary(Of String, String)), New List(Of Dictionary(Of String, String)) From {lobjUser})
         End Function
 
-        ''' <summary>The rows (orders, trades) of the users a report lists.</summary>
-        Private Function OfAccount(ByVal pobjRows As List(Of Dictionary(Of String, String)), ByVal pstrAccount As String, ByVal pobjSession As Session) As List(Of Dictionary(Of String, String))
+        ''' <summary>The rows (orders, trades) of the users a report or book lists.</summary>
+        Friend Function OfAccount(ByVal pobjRows As List(Of Dictionary(Of String, String)), ByVal pstrAccount As String, ByVal pobjSession As Session) As List(Of Dictionary(Of String, String))
             Dim lobjIds As List(Of String) = UsersFor(pstrAccount, pobjSession).ConvertAll(Function(u) u("Id"))
             Return pobjRows.FindAll(Function(r) lobjIds.Contains(r("UserId")))
         End Function

@@ -127,30 +127,68 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>Whether the screen's reply handler has let it go (it holds the screen, SyncLock, until its last step has run on this thread).</summary>
+    Private Shared Function ReplyHandled(ByVal pfrmScreen As Form) As Boolean
+        If Not Threading.Monitor.TryEnter(pfrmScreen) Then Return False
+        Threading.Monitor.Exit(pfrmScreen)
+        Return True
+    End Function
+
     ''' <summary>
-    ''' Institutional Trade Approval: a client's bought position transferred to an institutional client is listed, pending
-    ''' approval, under the institutional client; approved, it is listed as approved.
+    ''' The institutional trades the stand-in holds of client CL0002 (its data): View > Institutional Trades lists them to the
+    ''' client, pending approval; Admin > Institutional Trade Approval lists them, and one approved is listed as approved.
     ''' </summary>
     <Fact>
-    Public Sub InstitutionalTradeApprovalListsTheTransferredTrade()
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
-        PlaceOrder("2", "22", "1", "2", "1800")
-        ' As the transfer screen sends it: trader1's (CL0001) bought ACC to CL0002 at 1801.
-        Assert.StartsWith("0|", modMDI.GetDataFromServer("TransferInstitutionalPosition", {"TROldUSBackOfficeId", "TRUSBackOfficeId", "TRBuySellIndicator", "TRExchange", "TRMarket", "TRSymbol", "TRSeries", "TRVolume", "TRPrice", Nothing, Nothing},
-                                                         {"CL0001", "CL0002", "1", "2", "1", "ACC", "EQ", "2", "1801", Nothing, Nothing}, False, Nothing, False, ""))
+    Public Sub InstitutionalTradesAreListedAndApproved()
+        StartTests.InMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                Dim lfrmMine As frmInstitutionalClients = OpenFromMenu(Of frmInstitutionalClients)(lfrmMain, "MyInstitutionalTrades")
+                lfrmMine.cmdFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|TCS|"), Function(r) r.Contains("|TCS|EQ|") AndAlso r.Contains("|BUY|5|3389.90|16949.50|") AndAlso r.Contains("|CL0002|trader2|"))
+                Assert.True(StartTests.WaitFor(Function() ReplyHandled(lfrmMine), 5000))
+                lfrmMine.Close()
+            End Sub)
         StartTests.InMainWindow("admin", "admin123",
             Sub(lfrmMain)
                 Dim lfrmTrades As frmInstitutionalClients = OpenFromMenu(Of frmInstitutionalClients)(lfrmMain, "CheckedforClicked")
                 lfrmTrades.cmdFind.PerformClick()
-                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|ACC|EQ|") AndAlso r.Contains("|BUY|2|1801.00|3602.00|") AndAlso r.Contains("|CL0002|trader2|"))
-                ' Approved, it leaves the pending list for the approved one.
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|TCS|"), Function(r) r.Contains("|SELL|5|3389.90|16949.50|") AndAlso r.Contains("|CL0002|trader2|"))
+                ' The newest (the sell), approved, leaves the pending list for the approved one.
+                Assert.True(StartTests.WaitFor(Function() ReplyHandled(lfrmTrades), 5000))
                 lfrmTrades.ctlInheritedList.Items(0).Checked = True
                 lfrmTrades.btnAllowTrade.PerformClick()
                 lfrmTrades.cboPermission.SelectedItem = "Approved"
                 lfrmTrades.ctlInheritedList.Items.Clear()
                 lfrmTrades.cmdFind.PerformClick()
-                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|ACC|"), Function(r) r.Contains("|BUY|2|1801.00|3602.00|"))
+                Assert.Contains(BooksTests.ListedRows("frmInstitutionalClients", "|TCS|"), Function(r) r.Contains("|SELL|5|3389.90|16949.50|"))
+                Assert.True(StartTests.WaitFor(Function() ReplyHandled(lfrmTrades), 5000))
+                lfrmTrades.Close()
+            End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' View > Payment Book lists the client's payments, newest first: its deposit, a transfer to a level account and a payout.
+    ''' </summary>
+    <Fact>
+    Public Sub PaymentBookListsTheDepositTransferAndPayout()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader2", "trade456", lstrMessage), lstrMessage)
+        ' The deposit as the deposit screen sends it (a commodities level account), then a transfer to that account and a payout as Transfer Funds sends them.
+        Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_EDIT, {"UDDepositLevel0", "UDDeposit0", "UDDepositLevel1", "UDCategory1", "UDDeposit1", "USLoginId", "USBackOfficeId", Nothing, Nothing},
+                                                         {"0", CStr(1000000 * Constants.General.AMOUNT_FACTOR), "2", Constants.General.CTGRY_COMMODITIES_VALUE, "0", "trader2", "CL0002", Nothing, Nothing}, False, Nothing, False, ""))
+        For Each lobjPayment As String() In {New String() {Constants.UserConstants.TRANSACTION_TYPE_TRANSFER, "300", Constants.General.CTGRY_COMMODITIES_VALUE}, New String() {"PAYOUT", "200", Nothing}}
+            Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.UserConstants.URL_TRANSFER_USER_DEPOSIT, {Constants.UserConstants.PARAMTRANSACTIONTYPE, Constants.UserConstants.PARAMUSERDEPOSITTRANSFERAMOUNT, Constants.UserConstants.PARAMUSERDEPOSITTOCATEGORY, Nothing, Nothing},
+                                                             {lobjPayment(0), lobjPayment(1), lobjPayment(2), Nothing, Nothing}, False, Nothing, False, ""))
+        Next
+        StartTests.InMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                Dim lfrmBook As frmListBankTransactions = OpenFromMenu(Of frmListBankTransactions)(lfrmMain, "MyPaymentsBook")
+                lfrmBook.cmdFind.PerformClick()
+                ' Id, type, client, login id, account, value
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmListBankTransactions", "|Payout|")
+                Assert.Contains(lobjRows, Function(r) r.Contains("|Payout|CL0002|trader2||200|"))
+                Assert.Contains(lobjRows, Function(r) r.Contains("|Transfer|CL0002|trader2|" & Constants.General.CTGRY_COMMODITIES & "|300|"))
+                Assert.Contains(lobjRows, Function(r) r.Contains("|Deposit|CL0002|trader2||"))
             End Sub)
     End Sub
 
@@ -181,8 +219,9 @@ Public Class ReportsTests
     End Sub
 
     ''' <summary>
-    ''' User Stock lists the delivery quantity bought (an intraday buy converted to delivery) at the last price; its square
-    ''' off of the checked stock opens the floating order entry.
+    ''' User Stock lists the delivery quantity bought (an intraday buy converted to delivery) at the last price; its Sell of
+    ''' the checked stock opens the floating order entry on the exchange whose symbols the screen lists (NSE unless
+    ''' ZALVITRO Symbol is ticked).
     ''' </summary>
     <Fact>
     Public Sub UserStockListsTheDeliveryHoldingAndSquaresItOffInTheFloatingOrder()
@@ -202,6 +241,8 @@ Public Class ReportsTests
                 lfrmStocks.ctlInheritedList.CheckObject(lfrmStocks.ctlInheritedList.GetModelObject(0))
                 lfrmStocks.btnSquareOff.PerformClick()
                 Assert.True(modMDI.gfrmFloatingOrder IsNot Nothing AndAlso modMDI.gfrmFloatingOrder.Visible)
+                Dim lctlRow As OrderEntry.BuySellCashControl = MonoCallsTests.Find(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
+                Assert.Equal({Constants.General.EX_NSE, "RELIANCE"}, {lctlRow.cboExchange.Text, lctlRow.txtSymbolNse.Text})
             End Sub)
     End Sub
 
