@@ -1070,7 +1070,7 @@ Public Class frmUserStocks
 
                     With ctlInheritedList
                         strName(i + index) = "OEDestination" & (i)
-                        strValue(i + index) = gobjUtilityEMS.GetExchangeId(cboExchange)
+                        strValue(i + index) = If(chkZalvitroSymbol.Checked, EX_ZALVITRO_VALUE, EX_NSE_VALUE)
                         index += 1
                         strName(i + index) = "OEMarket" & (i)
                         strValue(i + index) = SELRANEX_EQUITY_VALUE

@@ -6,7 +6,8 @@
 ' OEExchange,OEToken,OEBuySellIndicator,OEVolume,OEPrice) and one order a line, fields separated by
 ' commas, "|" or tabs; each order is placed as AddOrder places it.
 ' The net position book (ListNetPosition) lists each position under the column names the client's net
-' position screen reads, with a totals row last; square-off places a market order against a position.
+' position screen reads, with a totals row last; square-off places a market order against a position, and
+' User Stock's square-off (DpSquareOff) a market sell of a delivery holding.
 Imports System.Globalization
 
 Namespace TradingServer
@@ -266,6 +267,38 @@ Namespace TradingServer
             Next
             If lobjDone.Count = 0 Then Return Reply.Fail(If(lobjFailed.Count > 0, String.Join("; ", lobjFailed), "No position to square off"))
             Return Reply.Ok("Squared off " & String.Join(", ", lobjDone) & If(lobjFailed.Count > 0, " (" & String.Join("; ", lobjFailed) & ")", ""))
+        End Function
+
+        ''' <summary>
+        ''' DpSquareOff (User Stock's Square Off All): each of the NUMBEROFRECORDS holdings (OEToken i the security's masters' id,
+        ''' OEDestination i and OEMarket i its exchange and market, OEUSID i its user, Qty i the quantity) a market sell of that
+        ''' user's delivery holding (OEField3 Y) on that exchange, of no more than the user holds of the security (Reports.UserStocks).
+        ''' </summary>
+        Public Function DpSquareOff(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
+            Dim lobjDone As New List(Of String), lobjFailed As New List(Of String)
+            For i As Integer = 0 To CInt(Val(pobjParams.Find({"numberofrecords"}))) - 1
+                SyncLock Store.Tables
+                    Dim c As Contract = Masters.ContractOf(pobjParams.Value("oedestination" & i), pobjParams.Value("oemarket" & i), pobjParams.Value("oetoken" & i))
+                    Dim lobjUser As Dictionary(Of String, String) = If(FindUser(pobjParams.Find({"oeusid" & i})), pobjSession.User)
+                    If c Is Nothing Then
+                        lobjFailed.Add("security " & pobjParams.Value("oetoken" & i) & " not found")
+                        Continue For
+                    End If
+                    Dim llngHeld As Long = Store.GetTable("trade").Rows.Where(Function(t) t("UserId") = lobjUser("Id") AndAlso t("TradeToDelivery") = "Y" AndAlso t("MarketId") = c.MarketId AndAlso t("Symbol") = c.Symbol).
+                        Sum(Function(t) If(t("BuySell") = "BUY", 1, -1) * CLng(t("Quantity")))
+                    Dim llngQty As Long = CLng(Market.Dec(pobjParams.Find({"qty" & i})))
+                    If llngQty <= 0 OrElse llngQty > llngHeld Then
+                        lobjFailed.Add(c.Symbol & ": the holding is " & llngHeld)
+                        Continue For
+                    End If
+                    Dim lobjOrder As Params = OrderEntries.OrderRequest(c, "SELL", CStr(llngQty), "0")
+                    lobjOrder.Pairs.Add(New KeyValuePair(Of String, String)("OEField3", "Y"))
+                    Dim lstrReply As String = Market.AddOrder(lobjOrder, New Session With {.User = lobjUser})
+                    If lstrReply.StartsWith("0|") Then lobjDone.Add(c.Symbol & " " & llngQty) Else lobjFailed.Add(c.Symbol & ": " & lstrReply.Split("|"c)(1))
+                End SyncLock
+            Next
+            If lobjDone.Count = 0 AndAlso lobjFailed.Count > 0 Then Return Reply.Fail(String.Join("; ", lobjFailed))
+            Return Reply.Ok("Sold " & String.Join(", ", lobjDone) & If(lobjFailed.Count > 0, " (" & String.Join("; ", lobjFailed) & ")", ""))
         End Function
 
         ''' <summary>UploadBulkOrders with BULKORDERMODE UPLOAD: each order of the posted file placed as AddOrder places it.</summary>

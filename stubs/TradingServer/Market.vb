@@ -736,6 +736,7 @@ Namespace TradingServer
                 Case "listuseralertmessage" : Return Tools.ListMessages(lobjParams, lobjSession)
                 Case "listpayments" : Return Deposits.ListPayments(lobjParams, lobjSession)
                 Case "downloadnetpayfile" : Return Deposits.NetPayFile(lobjParams, lobjSession)
+                Case "dpsquareoff" : Return Books.DpSquareOff(lobjParams, lobjSession)
             End Select
             Select Case lstrEntity
                 Case "order", "neworder"

@@ -246,6 +246,21 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>User Stock's Square Off All, answered Yes, sells each listed holding at market on the exchange whose symbols it lists (NSE): trader1's RELIANCE holding leaves the list.</summary>
+    <Fact>
+    Public Sub UserStockSquareOffAllSellsTheHoldings()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                PlaceOrder("2", "2885", "1", "4", "2470")
+                Assert.StartsWith("0|", modMDI.GetDataFromServer("PositionConversion", {"TRExchange", "TRToken", "TRTradeToDelivery", "TRVolume", Nothing, Nothing}, {"2", "2885", "Y", "4", Nothing, Nothing}, False, Nothing, False, ""))
+                Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
+                lfrmStocks.btnFind.PerformClick()
+                Assert.Contains(BooksTests.ListedRows("frmUserStocks", "RELIANCE"), Function(r) r.Contains("|RELIANCE|"))
+                StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmStocks.btnSquareOffAll), Nothing, "Yes")
+                Assert.DoesNotContain(lfrmStocks.ctlInheritedList.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "RELIANCE")
+            End Sub)
+    End Sub
+
     ''' <summary>A buy placed in the cash order row with its CNC box ticked (sent as delivery, OEField3 Y) is a holding User Stock lists without a conversion.</summary>
     <Fact>
     Public Sub UserStockListsTheDeliveryBuyOfTheOrderEntry()
