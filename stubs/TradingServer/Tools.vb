@@ -3,8 +3,8 @@
 ' (DownloadOrderFile, DownloadTradeFileNew) of Tools > Download, Admin > Download Reports and
 ' VELROREN's SLB New Trade Download: one comma-separated file of the user's stored orders or trades
 ' of the exchange and market asked for, sent as "0|message|1~file name|file text"; and the messages sent
-' to users (AddUserAlertMessage), stored for the message lists when they name users it holds, and listed (ListUserAlertMessage)
-' to the user they were sent to.
+' to users (AddUserAlertMessage), stored for the message lists when they name users it holds, listed (ListUserAlertMessage)
+' to the user they were sent to, and recalled (ListUserAlertMessage with RECALLIDS).
 Imports System.Globalization
 
 Namespace TradingServer
@@ -111,19 +111,27 @@ Namespace TradingServer
             Return lstrTo.Contains(Books.Field(pobjUser, "LoginId", "USLoginId"), StringComparer.OrdinalIgnoreCase) OrElse lstrTo.Contains(Books.Field(pobjUser, "BackOfficeId", "USBackOfficeId"), StringComparer.OrdinalIgnoreCase)
         End Function
 
+        ''' <summary>The message lists' columns: the message id ninth, where the lists' Re-Call reads it.</summary>
+        Public ReadOnly MessageColumns As String() = {"BMMessageType", "BMBuySell", "BMExchangeId", "BMMarketId", "BMSegmentId", "BMUserName", "BMMessage", "CreatedBy", "Id", "TOGROUP"}
+
         ''' <summary>
         ''' ListUserAlertMessage (the message lists): the messages sent to the user USBackOfficeId names (a client: itself; blank or -1:
-        ''' every user), of the BMMessageType asked for and, when BMCreatedBy names one, from that sender.
+        ''' every user), of the BMMessageType asked for and, when BMCreatedBy names one, from that sender. With RECALLIDS (Re-Call: message
+        ''' ids, comma separated) the messages of those ids leave the lists instead; an unknown id is refused and none recalled.
         ''' </summary>
         Public Function ListMessages(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
+                Dim lobjTable As Table = Store.GetTable("useralertmessage")
+                Dim lstrRecalled As String() = pobjParams.Value("recallids").Split({","c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(i) i.Trim).ToArray
+                Dim lstrUnknown As String = lstrRecalled.FirstOrDefault(Function(i) lobjTable.FindById(i) Is Nothing)
+                If lstrUnknown IsNot Nothing Then Return Reply.Fail("No message with id " & lstrUnknown)
+                If lstrRecalled.Length > 0 Then Return Reply.Ok(lobjTable.Rows.RemoveAll(Function(m) lstrRecalled.Contains(m("Id"))) & " message(s) recalled")
                 Dim lstrUser As String = pobjParams.Value("usbackofficeid"), lstrSender As String = pobjParams.Value("bmcreatedby"), lstrType As String = pobjParams.Value("bmmessagetype")
                 Dim lobjUser As Dictionary(Of String, String) = If(pobjSession.User("UserType") = "1", pobjSession.User, If(lstrUser = "" OrElse lstrUser = "-1", Nothing, FindUser(lstrUser)))
                 If lobjUser Is Nothing AndAlso lstrUser <> "" AndAlso lstrUser <> "-1" Then Return Reply.Fail("No user with id " & lstrUser)
                 Dim lobjSender As Dictionary(Of String, String) = If(lstrSender = "", Nothing, FindUser(lstrSender))
                 If lobjSender Is Nothing AndAlso lstrSender <> "" Then Return Reply.Fail("No user with id " & lstrSender)
-                Dim lobjTable As Table = Store.GetTable("useralertmessage")
-                Return Reply.List("", lobjTable.Columns, lobjTable.Rows.FindAll(Function(m) (lobjUser Is Nothing OrElse SentTo(m, lobjUser)) AndAlso (lstrType = "" OrElse Books.Field(m, "BMMessageType") = lstrType) AndAlso
+                Return Reply.List("", MessageColumns, lobjTable.Rows.FindAll(Function(m) (lobjUser Is Nothing OrElse SentTo(m, lobjUser)) AndAlso (lstrType = "" OrElse Books.Field(m, "BMMessageType") = lstrType) AndAlso
                     (lobjSender Is Nothing OrElse String.Equals(Books.Field(m, "CreatedBy"), Books.Field(lobjSender, "LoginId", "USLoginId"), StringComparison.OrdinalIgnoreCase))))
             End SyncLock
         End Function

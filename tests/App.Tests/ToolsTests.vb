@@ -289,6 +289,34 @@ Public Class ToolsTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Open Admin Messages' Re-Call: of two admin messages sent to trader1, the one picked is recalled ("Successfully ReCalled")
+    ''' and leaves the list the screen reloads; the other stays.
+    ''' </summary>
+    <Fact>
+    Public Sub AdminMessageRecalledLeavesTheList()
+        Dim lstrKept As String = "Kept " & Guid.NewGuid.ToString("N").Substring(0, 6), lstrRecalled As String = "Recalled " & Guid.NewGuid.ToString("N").Substring(0, 6)
+        StartTests.InMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                ' As Send Messages sends them (an admin message, type 3).
+                For Each lstrText As String In {lstrKept, lstrRecalled}
+                    Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.AlertsConstants.URL_ADD_USER_ALERT_MESSAGE, {Constants.UserAlertMessageBean.f_UserName, Constants.UserAlertMessageBean.f_Message, Constants.UserAlertMessageBean.f_MessageType, "TOGROUP", Nothing, Nothing},
+                                                                     {"trader1", lstrText, "3", "N", Nothing, Nothing}, False, Nothing, False, ""))
+                Next
+                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "OpenAdminMessages").PerformClick()
+                Dim lfrmList As frmUserAlertMessages = Application.OpenForms.OfType(Of frmUserAlertMessages).Last()
+                lfrmList.ctlBackOffice.SetTxtBackOfficeId = "trader1"
+                lfrmList.btnGetMessages.PerformClick()
+                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmUserAlertMessages", lstrRecalled)
+                lfrmList.ctlInheritedList.Items(lobjRows.FindIndex(Function(r) r.Contains(lstrRecalled))).Selected = True
+                Dim lstrMessage As String = Nothing
+                StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmList.btnReCallMsg), lstrMessage)
+                Assert.Contains("Successfully ReCalled", lstrMessage)
+                Assert.True(StartTests.WaitFor(Function() Not BooksTests.ListedRows("frmUserAlertMessages", lstrKept).Exists(Function(r) r.Contains(lstrRecalled)), 15000))
+                lfrmList.Close()
+            End Sub)
+    End Sub
+
     ''' <summary>Tools > LDB Summary lists each table of the session's local databases with its rows and the step that last ran on its database.</summary>
     <Fact>
     Public Sub LDBSummaryListsTheLocalTables()
