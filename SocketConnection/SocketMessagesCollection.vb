@@ -1,9 +1,8 @@
 Imports System.IO
 
 ''' <summary>
-''' The messages read from the sockets, by message code, for the socket-messages screen: each code's
-''' list as the screen reads it, its first message once more at the top for the columns, then the
-''' messages; with the code names (MessageCodes.txt: "code=name") and column names (MessageColumns.txt:
+''' The messages read from the sockets, by message code, for the socket-messages screen; with the
+''' code names (MessageCodes.txt: "code=name") and column names (MessageColumns.txt:
 ''' "code|col1|col2...") read from the program's folder.
 ''' </summary>
 Public Class SocketMessagesCollection
@@ -21,11 +20,11 @@ Public Class SocketMessagesCollection
         SyncLock mobjMessages
             Dim lobjList As ArrayList = CType(mobjMessages(lintCode), ArrayList)
             If lobjList Is Nothing Then
-                lobjList = New ArrayList From {pobjMessage.MessageString}
+                lobjList = New ArrayList
                 mobjMessages(lintCode) = lobjList
             End If
             lobjList.Add(pobjMessage.MessageString)
-            If lobjList.Count > MaxMessagesPerCode + 1 Then lobjList.RemoveAt(1)
+            If lobjList.Count > MaxMessagesPerCode Then lobjList.RemoveAt(0)
         End SyncLock
     End Sub
 
@@ -34,18 +33,23 @@ Public Class SocketMessagesCollection
         Dim lobjCodes As New Hashtable
         SyncLock mobjMessages
             For Each lobjEntry As DictionaryEntry In mobjMessages
-                lobjCodes(lobjEntry.Key) = CType(lobjEntry.Value, ArrayList).Count - 1
+                lobjCodes(lobjEntry.Key) = CType(lobjEntry.Value, ArrayList).Count
             Next
         End SyncLock
         Return lobjCodes
     End Function
 
-    ''' <summary>A copy of the lists: code to ArrayList of message strings (the columns' entry first).</summary>
+    ''' <summary>
+    ''' A copy of the messages as the screen reads them: code to ArrayList of message strings, the first
+    ''' message once more at the top (the screen takes a list's first entry for its columns only).
+    ''' </summary>
     Public Shared Function GetSocketMessages() As Hashtable
         Dim lobjCopy As New Hashtable
         SyncLock mobjMessages
             For Each lobjEntry As DictionaryEntry In mobjMessages
-                lobjCopy(lobjEntry.Key) = New ArrayList(CType(lobjEntry.Value, ArrayList))
+                Dim lobjList As New ArrayList(CType(lobjEntry.Value, ArrayList))
+                lobjList.Insert(0, lobjList(0))
+                lobjCopy(lobjEntry.Key) = lobjList
             Next
         End SyncLock
         Return lobjCopy
