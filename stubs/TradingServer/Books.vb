@@ -272,7 +272,7 @@ Namespace TradingServer
         ''' <summary>
         ''' DpSquareOff (User Stock's Square Off All): each of the NUMBEROFRECORDS holdings (OEToken i the security's masters' id,
         ''' OEDestination i and OEMarket i its exchange and market, OEUSID i its user, Qty i the quantity) a market sell of that
-        ''' user's delivery holding (OEField3 Y) on that exchange, of no more than the user holds of the security (Reports.UserStocks).
+        ''' user's delivery holding (OEField3 Y) on that exchange, of no more than the user holds of the security (Reports.HoldingTrades, as User Stock counts it).
         ''' </summary>
         Public Function DpSquareOff(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             Dim lobjDone As New List(Of String), lobjFailed As New List(Of String)
@@ -284,8 +284,7 @@ Namespace TradingServer
                         lobjFailed.Add("security " & pobjParams.Value("oetoken" & i) & " not found")
                         Continue For
                     End If
-                    Dim llngHeld As Long = Store.GetTable("trade").Rows.Where(Function(t) t("UserId") = lobjUser("Id") AndAlso t("TradeToDelivery") = "Y" AndAlso t("MarketId") = c.MarketId AndAlso t("Symbol") = c.Symbol).
-                        Sum(Function(t) If(t("BuySell") = "BUY", 1, -1) * CLng(t("Quantity")))
+                    Dim llngHeld As Long = Reports.HoldingTrades(lobjUser).Where(Function(t) t("Symbol") = c.Symbol).Sum(Function(t) If(t("BuySell") = "BUY", 1, -1) * CLng(t("Quantity")))
                     Dim llngQty As Long = CLng(Market.Dec(pobjParams.Find({"qty" & i})))
                     If llngQty <= 0 OrElse llngQty > llngHeld Then
                         lobjFailed.Add(c.Symbol & ": the holding is " & llngHeld)

@@ -217,6 +217,11 @@ Namespace TradingServer
 
         Public ReadOnly UserStockColumns As String() = {"Token", "Stock Name", "Qty", "Net Available", "CMP", "CURR. VALUE", "User", "UserId", "Delv/Intra Day"}
 
+        ''' <summary>The trades of the user's holdings: its delivery (CNC) trades of equities, on any exchange.</summary>
+        Friend Function HoldingTrades(ByVal pobjUser As Dictionary(Of String, String)) As List(Of Dictionary(Of String, String))
+            Return Store.GetTable("trade").Rows.FindAll(Function(t) t("UserId") = pobjUser("Id") AndAlso t("TradeToDelivery") = "Y" AndAlso t("MarketId") = Constants.General.SELRANEX_EQUITY_VALUE)
+        End Function
+
         ''' <summary>ListUserStocks: the holdings of the user USBackOfficeId or USLoginId names (blank: the session user's, an administrator's: all users').</summary>
         Public Function UserStocks(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
@@ -225,7 +230,7 @@ Namespace TradingServer
                 Dim lobjIds As Dictionary(Of Contract, Integer) = Masters.MasterIds()
                 Dim lobjRows As New List(Of Dictionary(Of String, String))
                 For Each lobjUser As Dictionary(Of String, String) In UsersFor(lstrUser, pobjSession)
-                    Dim lobjTrades = Store.GetTable("trade").Rows.FindAll(Function(t) t("UserId") = lobjUser("Id") AndAlso t("TradeToDelivery") = "Y" AndAlso t("MarketId") = Constants.General.SELRANEX_EQUITY_VALUE)
+                    Dim lobjTrades = HoldingTrades(lobjUser)
                     For Each lobjHolding In lobjTrades.GroupBy(Function(t) t("Symbol"))
                         Dim lobjContract As Contract = Market.FindContract(lobjHolding.First()("ExchangeId"), lobjHolding.First()("Token"))
                         Dim llngBought As Long = lobjHolding.Where(Function(t) t("BuySell") = "BUY").Sum(Function(t) CLng(t("Quantity")))
