@@ -96,10 +96,26 @@ Public Class MonoCallsTests
                             End Sub)
     End Sub
 
-    ''' <summary>A fault that reaches the window thread's handler without a TargetSite (as a P/Invoke's does under Mono) is logged, not rethrown.</summary>
+    ''' <summary>A fault that reaches the window thread's handler without a TargetSite (as a P/Invoke's does under Mono) is logged to the alert file, not rethrown.</summary>
     <Fact>
     Public Sub UnhandledFaultWithoutTargetSiteIsLogged()
-        modMDI.UnHandledException(Nothing, New Threading.ThreadExceptionEventArgs(New EntryPointNotFoundException("SetFocus")))
+        Dim lstrFault As String = "SetFocus " & Guid.NewGuid.ToString("N")
+        ' The logger as the program's start starts it, its files under the working folder.
+        Infrastructure.LogProcessor.GetInstance.CurrentLogger = Infrastructure.TraceLogger.GetInstance
+        Infrastructure.LogProcessor.GetInstance.StartLogger()
+        Try
+            modMDI.UnHandledException(Nothing, New Threading.ThreadExceptionEventArgs(New EntryPointNotFoundException(lstrFault)))
+            Assert.True(StartTests.WaitFor(Function()
+                                               For Each lstrFile As String In IO.Directory.GetFiles(IO.Path.Combine("LogFiles", "Alerts"))
+                                                   Using lobjReader As New IO.StreamReader(New IO.FileStream(lstrFile, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
+                                                       If lobjReader.ReadToEnd.Contains("Message : " & lstrFault) Then Return True
+                                                   End Using
+                                               Next
+                                               Return False
+                                           End Function, 5000))
+        Finally
+            Infrastructure.LogProcessor.GetInstance.StopLogger()
+        End Try
     End Sub
 
     ''' <summary>
