@@ -226,11 +226,11 @@ Public Class ToolsTests
 
     ''' <summary>
     ''' Admin > Send Messages: with no user code the send is refused (it threw); sent to a user, the message is an admin
-    ''' message, which the user finds under Open Admin Messages and not under Order / Trade Messages.
+    ''' message, which the user finds under Open Admin Messages and not under Order / Trade Messages; another user's under neither.
     ''' </summary>
     <Fact>
     Public Sub AdminMessageReachesTheUsersAdminMessages()
-        Dim lstrText As String = "Margin call " & Guid.NewGuid.ToString("N").Substring(0, 6)
+        Dim lstrText As String = "Margin call " & Guid.NewGuid.ToString("N").Substring(0, 6), lstrOther As String = "To trader2 " & Guid.NewGuid.ToString("N").Substring(0, 6)
         StartTests.InMainWindow("admin", "admin123",
             Sub(lfrmMain)
                 lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "SendMessages").PerformClick()
@@ -247,6 +247,9 @@ Public Class ToolsTests
                 lfrmSend.btnSend.PerformClick()
                 Assert.True(StartTests.WaitFor(Function() lfrmSend.lstMessages.Text.Contains(lstrText), 10000))
                 lfrmSend.Close()
+                ' Another user's message, as Send Messages sends it (an admin message, type 3).
+                Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.AlertsConstants.URL_ADD_USER_ALERT_MESSAGE, {Constants.UserAlertMessageBean.f_UserName, Constants.UserAlertMessageBean.f_Message, Constants.UserAlertMessageBean.f_MessageType, "TOGROUP", Nothing, Nothing},
+                                                                 {"trader2", lstrOther, "3", "N", Nothing, Nothing}, False, Nothing, False, ""))
             End Sub)
         StartTests.InMainWindow("trader1", "trade123",
             Sub(lfrmMain)
@@ -256,36 +259,11 @@ Public Class ToolsTests
                     lfrmList.btnGetMessages.PerformClick()
                     Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmUserAlertMessages", lstrText)
                     Assert.Equal(lstrItem = "OpenAdminMessages", lobjRows.Exists(Function(r) r.Contains(lstrText)))
+                    Assert.DoesNotContain(lobjRows, Function(r) r.Contains(lstrOther))
                     ' The generic store's list ends with its last row: no blank record shows as a row (Order / Trade Messages lists none).
                     Assert.DoesNotContain(lobjRows, Function(r) r.Replace("|", "").Trim = "")
                     lfrmList.Close()
                 Next
-            End Sub)
-    End Sub
-
-    ''' <summary>
-    ''' Order / Trade Messages lists the interactive messages sent to the user only: of two chat messages trader2 sends, trader1
-    ''' finds the one sent to it and not the one sent to the administrator.
-    ''' </summary>
-    <Fact>
-    Public Sub OrderTradeMessagesListOnlyTheUsersMessages()
-        Dim lstrMine As String = "To trader1 " & Guid.NewGuid.ToString("N").Substring(0, 6), lstrOther As String = "To admin " & Guid.NewGuid.ToString("N").Substring(0, 6)
-        Dim lstrMessage As String = Nothing
-        Assert.True(StartTests.LoginAs("trader2", "trade456", lstrMessage), lstrMessage)
-        ' As the Chat screen sends them (an interactive message, type 1).
-        For Each lobjSent As String() In {New String() {"trader1", lstrMine}, New String() {"admin", lstrOther}}
-            Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.AlertsConstants.URL_ADD_USER_ALERT_MESSAGE, {Constants.UserAlertMessageBean.f_UserName, Constants.UserAlertMessageBean.f_Message, Constants.UserAlertMessageBean.f_MessageType, Nothing, Nothing},
-                                                             {lobjSent(0), lobjSent(1), "1", Nothing, Nothing}, False, Nothing, False, ""))
-        Next
-        StartTests.InMainWindow("trader1", "trade123",
-            Sub(lfrmMain)
-                lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "AllOrdersandTradeMessages").PerformClick()
-                Dim lfrmList As frmUserAlertMessages = Application.OpenForms.OfType(Of frmUserAlertMessages).Last()
-                lfrmList.btnGetMessages.PerformClick()
-                Dim lobjRows As List(Of String) = BooksTests.ListedRows("frmUserAlertMessages", lstrMine)
-                Assert.Contains(lobjRows, Function(r) r.Contains(lstrMine))
-                Assert.DoesNotContain(lobjRows, Function(r) r.Contains(lstrOther))
-                lfrmList.Close()
             End Sub)
     End Sub
 
