@@ -221,7 +221,8 @@ Public Class ReportsTests
     ''' <summary>
     ''' User Stock lists the delivery quantity bought (an intraday buy converted to delivery) at the last price; its Sell of
     ''' the checked stock opens the floating order entry on the exchange whose symbols the screen lists (NSE unless
-    ''' ZALVITRO Symbol is ticked).
+    ''' ZALVITRO Symbol is ticked). Its Square Off All, answered Yes, sells each listed holding at market on that exchange: the
+    ''' RELIANCE holding leaves the list.
     ''' </summary>
     <Fact>
     Public Sub UserStockListsTheDeliveryHoldingAndSquaresItOffInTheFloatingOrder()
@@ -243,19 +244,6 @@ Public Class ReportsTests
                 Assert.True(modMDI.gfrmFloatingOrder IsNot Nothing AndAlso modMDI.gfrmFloatingOrder.Visible)
                 Dim lctlRow As OrderEntry.BuySellCashControl = MonoCallsTests.Find(Of OrderEntry.BuySellCashControl)(modMDI.gfrmFloatingOrder)
                 Assert.Equal({Constants.General.EX_NSE, "RELIANCE"}, {lctlRow.cboExchange.Text, lctlRow.txtSymbolNse.Text})
-            End Sub)
-    End Sub
-
-    ''' <summary>User Stock's Square Off All, answered Yes, sells each listed holding at market on the exchange whose symbols it lists (NSE): trader1's RELIANCE holding leaves the list.</summary>
-    <Fact>
-    Public Sub UserStockSquareOffAllSellsTheHoldings()
-        StartTests.InMainWindow("trader1", "trade123",
-            Sub(lfrmMain)
-                PlaceOrder("2", "2885", "1", "4", "2470")
-                Assert.StartsWith("0|", modMDI.GetDataFromServer("PositionConversion", {"TRExchange", "TRToken", "TRTradeToDelivery", "TRVolume", Nothing, Nothing}, {"2", "2885", "Y", "4", Nothing, Nothing}, False, Nothing, False, ""))
-                Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
-                lfrmStocks.btnFind.PerformClick()
-                Assert.Contains(BooksTests.ListedRows("frmUserStocks", "RELIANCE"), Function(r) r.Contains("|RELIANCE|"))
                 StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmStocks.btnSquareOffAll), Nothing, "Yes")
                 Assert.DoesNotContain(lfrmStocks.ctlInheritedList.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "RELIANCE")
             End Sub)
