@@ -15,30 +15,6 @@ Public Class AdminTests
         End Using
     End Sub
 
-    ''' <summary>Runs pAction while a timer closes the message boxes it opens, and returns their texts.</summary>
-    Private Shared Function AnsweringDialogs(ByVal pAction As System.Action) As String
-        Dim lstrText As String = ""
-        Dim lobjTimer As New Timer() With {.Interval = 100}
-        AddHandler lobjTimer.Tick, Sub()
-                                       For Each lfrmOpen As Form In Application.OpenForms
-                                           If lfrmOpen.Visible AndAlso lfrmOpen.Modal Then
-                                               For Each lobjControl As Control In AllControls(lfrmOpen)
-                                                   lstrText &= lobjControl.Text & "|"
-                                               Next
-                                               lfrmOpen.Close()
-                                               Return
-                                           End If
-                                       Next
-                                   End Sub
-        lobjTimer.Start()
-        Try
-            pAction()
-        Finally
-            lobjTimer.Dispose()
-        End Try
-        Return lstrText
-    End Function
-
     Friend Shared Function AllControls(ByVal pobjParent As Control) As IEnumerable(Of Control)
         Dim lobjAll As New List(Of Control)
         For Each lobjControl As Control In pobjParent.Controls
@@ -64,7 +40,7 @@ Public Class AdminTests
             lfrmUser.txtUSFIELD4.Text = "ABCDE1234F"
             lfrmUser.txtUSTransactionPassword.Text = "tpw"
             lfrmUser.txtUSMobilePassword.Text = "mpw"
-            Dim lstrMessage As String = AnsweringDialogs(Sub() lfrmUser.btnSaveUser.PerformClick())
+            Dim lstrMessage As String = OrderEntryTests.Answered(Sub() lfrmUser.btnSaveUser.PerformClick())
             Assert.Contains("Record Edited Fine!", lstrMessage)
 
             ' The edit is stored: the user read again carries it.
@@ -85,7 +61,7 @@ Public Class AdminTests
             Dim lstrAction As String = lfrmRoles.lstActions.Items(0).Text
             lfrmRoles.lstActions.Items(0).Selected = True
             lfrmRoles.btnAddAllowAction.PerformClick()
-            Assert.Contains("Viewer added", AnsweringDialogs(Sub() lfrmRoles.btnSaveRoleActions.PerformClick()))
+            Assert.Contains("Viewer added", OrderEntryTests.Answered(Sub() lfrmRoles.btnSaveRoleActions.PerformClick()))
 
             lfrmRoles.txtRole.Text = "View"
             lfrmRoles.btnFindRoles.PerformClick()
@@ -103,7 +79,7 @@ Public Class AdminTests
             lfrmGroups.Show()
             lfrmGroups.radCreateGroups.Checked = True
             lfrmGroups.txtGroup.Text = "Desk"
-            Assert.Contains("Group Successfully Added.", AnsweringDialogs(Sub() lfrmGroups.btnSaveNewGroup.PerformClick()))
+            Assert.Contains("Group Successfully Added.", OrderEntryTests.Answered(Sub() lfrmGroups.btnSaveNewGroup.PerformClick()))
             lfrmGroups.radSearchGroups.Checked = True
             lfrmGroups.txtGroup.Text = "Desk"
             lfrmGroups.btnGroupFind.PerformClick()
@@ -115,7 +91,7 @@ Public Class AdminTests
             lfrmGroups.btnUserFind.PerformClick()
             lfrmGroups.lstUsers.SelectedItem = lfrmGroups.lstUsers.Items.Cast(Of EmployeeItem).Single(Function(u) u.LoginId = "trader2")
             lfrmGroups.btnAdd.PerformClick()
-            Assert.Contains("Successfully Saved", AnsweringDialogs(Sub() lfrmGroups.btnSave.PerformClick()))
+            Assert.Contains("Successfully Saved", OrderEntryTests.Answered(Sub() lfrmGroups.btnSave.PerformClick()))
 
             lfrmGroups.txtSubUser.Text = ""
             lfrmGroups.btnSubUsersFind.PerformClick()
@@ -131,7 +107,7 @@ Public Class AdminTests
             lfrmProfile.btnAddProfile.PerformClick()
             lfrmProfile.txtPFName.Text = "Intraday"
             lfrmProfile.txtPFDescription.Text = "Intraday traders"
-            Assert.Contains("Profile Intraday added", AnsweringDialogs(Sub() lfrmProfile.btnSaveProfile.PerformClick()))
+            Assert.Contains("Profile Intraday added", OrderEntryTests.Answered(Sub() lfrmProfile.btnSaveProfile.PerformClick()))
 
             lfrmProfile.txtProfileName.Text = "Intra"
             lfrmProfile.btnFindProfiles.PerformClick()
@@ -151,7 +127,7 @@ Public Class AdminTests
             lfrmRoleUsers.txtFindRoles.Text = "Auditor"
             lfrmRoleUsers.btnFindRoles.PerformClick()
             lfrmRoleUsers.lvwSelectedRoles.Items(0).Selected = True
-            AnsweringDialogs(Sub() lfrmRoleUsers.btnFindUserForRole.PerformClick())
+            OrderEntryTests.Answered(Sub() lfrmRoleUsers.btnFindUserForRole.PerformClick())
             Assert.Equal(0, lfrmRoleUsers.lvwAssociatedUsers.Items.Count)
 
             lfrmRoleUsers.radUserLoginID.Checked = True
@@ -159,7 +135,7 @@ Public Class AdminTests
             lfrmRoleUsers.btnSearchUsersForEdit.PerformClick()
             lfrmRoleUsers.lvwSelectedUsers.Items(0).Selected = True
             lfrmRoleUsers.btnAdd.PerformClick()
-            AnsweringDialogs(Sub() lfrmRoleUsers.btnSave.PerformClick())
+            OrderEntryTests.Answered(Sub() lfrmRoleUsers.btnSave.PerformClick())
 
             lfrmRoleUsers.lvwSelectedRoles.Items(0).Selected = True
             lfrmRoleUsers.btnFindUserForRole.PerformClick()
@@ -175,7 +151,7 @@ Public Class AdminTests
             Assert.True(lfrmBank.cmbBanks.Items.Count > 0)
             lfrmBank.txtBackOfficeId.Text = "CL0002"
             lfrmBank.txtBankAccountNumber.Text = "004512345"
-            AnsweringDialogs(Sub() lfrmBank.btnAction.PerformClick())
+            OrderEntryTests.Answered(Sub() lfrmBank.btnAction.PerformClick())
 
             lfrmBank.txtBankAccountNumber.Text = ""
             lfrmBank.btnGetAccNo.PerformClick()
@@ -192,7 +168,7 @@ Public Class AdminTests
             lfrmDP.txtBackOfficeId.Text = "CL0002"
             lfrmDP.txtDPAccountNumber.Text = "1201090000012345"
             lfrmDP.cboDPSystem.SelectedIndex = 1
-            AnsweringDialogs(Sub() lfrmDP.btnAction.PerformClick())
+            OrderEntryTests.Answered(Sub() lfrmDP.btnAction.PerformClick())
 
             lfrmDP.txtDPAccountNumber.Text = ""
             lfrmDP.cboDPSystem.SelectedIndex = 0
@@ -214,13 +190,13 @@ Public Class AdminTests
             Dim lstrAction As String = lfrmRoles.lstUserActions.Items(0).Text
             lfrmRoles.lstUserActions.Items(0).Selected = True
             lfrmRoles.btnAddAllowUserAction.PerformClick()
-            Assert.Contains("saved", AnsweringDialogs(Sub() lfrmRoles.btnSaveUserActions.PerformClick()))
+            Assert.Contains("saved", OrderEntryTests.Answered(Sub() lfrmRoles.btnSaveUserActions.PerformClick()))
 
             lfrmRoles.btnGetUserActionDetails.PerformClick()
             Assert.Equal({lstrAction}, lfrmRoles.lstAllowedUserActions.Items.Cast(Of ListViewItem).Select(Function(a) a.Text).ToArray)
         Finally
             ' Disposing the tab pages moves the selected tab, whose handler may report that no role is found.
-            AnsweringDialogs(Sub() lfrmRoles.Dispose())
+            OrderEntryTests.Answered(Sub() lfrmRoles.Dispose())
         End Try
     End Sub
 
