@@ -2,7 +2,6 @@
 ' command line (TickerRows.txt beside the program if none), one row a line, each split at "|" and given to a
 ' clsTickerData through AssignData; lines that are empty or start with "#" are skipped. The strip's < and > make it
 ' slower and faster; closing the window stops it.
-Imports System.IO
 
 Public Class TickerWindow
     Inherits Form

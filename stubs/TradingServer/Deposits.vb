@@ -6,8 +6,6 @@
 ' The payments: each change of a deposit's user-level amount (a deposit), each transfer to a level account and each payout
 ' (TransferUserDeposit) is kept as the store's "payment" rows; ListPayments lists them in the payment book, DownloadNetPayFile
 ' writes the bank transactions among them (deposits and payouts) with the client's bank account.
-Imports System.Globalization
-Imports System.Text.RegularExpressions
 
 Namespace TradingServer
 
