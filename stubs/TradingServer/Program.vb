@@ -81,7 +81,7 @@ Namespace TradingServer
                 Case "LEASED LINE" : lstrPortsFile = "Lports.txt"
                 Case "DR" : lstrPortsFile = "DRports.txt"
             End Select
-            For Each lstrFile As String In New String() {lstrProfile & ".txt", lstrSettingsFile, "ConnSettings.txt", lstrPortsFile}
+            For Each lstrFile As String In New String() {lstrSettingsFile, lstrPortsFile}
                 Dim lobjValues As Dictionary(Of String, String) = ReadKeyValues(Path.Combine(pstrAppFolder, lstrFile))
                 Dim lintSocket As Integer = PortOf(If(lobjValues.ContainsKey("BROADCASTSERVERIP"), lobjValues("BROADCASTSERVERIP"), Nothing))
                 If lintSocket > 0 Then SocketPort = lintSocket
