@@ -51,11 +51,11 @@ Namespace TradingServer
             Next
             If lobjWatch("MWName").Trim.Length = 0 Then Return Reply.Fail("Market watch name is missing")
             Dim lobjColumns As New List(Of String())
-            Dim lintCount As Integer = CInt(Market.Dec(Value(pobjParams, "NUMBEROFMARKETWATCHFIELDS")))
+            Dim lintCount As Integer = CInt(Market.Dec(pobjParams.Exact("NUMBEROFMARKETWATCHFIELDS")))
             For lintI As Integer = 0 To lintCount - 1
-                Dim lstrFieldId As String = Value(pobjParams, "MWFFieldId" & lintI)
+                Dim lstrFieldId As String = pobjParams.Exact("MWFFieldId" & lintI)
                 If FieldOf(lstrFieldId) Is Nothing Then Continue For
-                lobjColumns.Add({lstrFieldId, Value(pobjParams, "MWFLegId" & lintI), Value(pobjParams, "MWFPosition" & lintI)})
+                lobjColumns.Add({lstrFieldId, pobjParams.Exact("MWFLegId" & lintI), pobjParams.Exact("MWFPosition" & lintI)})
             Next
             SyncLock Store.Tables
                 For Each lobjOther As KeyValuePair(Of Integer, Dictionary(Of String, String)) In mobjWatches
@@ -68,10 +68,6 @@ Namespace TradingServer
                 mobjTokens(mintWatchId) = New List(Of String())
                 Return "0|Market watch saved|1~" & mintWatchId & "|" & pobjSession.UserId & "|" & Reply.Clean(lobjWatch("MWName"))
             End SyncLock
-        End Function
-
-        Private Function Value(ByVal pobjParams As Params, ByVal pstrName As String) As String
-            Return If(pobjParams.Pairs.Find(Function(p) String.Equals(p.Key, pstrName, StringComparison.OrdinalIgnoreCase)).Value, "")
         End Function
 
         ''' <summary>The contract by the exchange's token or, as the scrip-add screen names it, by the masters' id of the security or contract.</summary>
@@ -117,7 +113,7 @@ Namespace TradingServer
         ''' The watch is sent with sort type 2 (SortAll: no column sorted on each quote) and no sort timer.
         ''' </summary>
         Public Function List(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            Dim lintId As Integer = CInt(Market.Dec(Value(pobjParams, "MWID")))
+            Dim lintId As Integer = CInt(Market.Dec(pobjParams.Exact("MWID")))
             SyncLock Store.Tables
                 If lintId <= 0 Then Return Watches(pobjSession)
                 Dim lobjWatch As Dictionary(Of String, String) = Nothing
@@ -167,20 +163,20 @@ Namespace TradingServer
 
         ''' <summary>Adds a row: one contract per leg (rowcount legs). The reply holds the legs' quotes, then the row.</summary>
         Public Function AddTokens(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            Dim lintLegs As Integer = CInt(Market.Dec(Value(pobjParams, "rowcount")))
+            Dim lintLegs As Integer = CInt(Market.Dec(pobjParams.Exact("rowcount")))
             Dim lobjLegs As New List(Of String())
             SyncLock Store.Tables
                 For lintI As Integer = 0 To lintLegs - 1
-                    Dim lintWatch As Integer = CInt(Market.Dec(Value(pobjParams, "MWTMWID" & lintI)))
+                    Dim lintWatch As Integer = CInt(Market.Dec(pobjParams.Exact("MWTMWID" & lintI)))
                     If Not mobjTokens.ContainsKey(lintWatch) OrElse mobjWatches(lintWatch)("UserId") <> pobjSession.UserId Then Return Reply.Fail("Market watch not found")
-                    Dim lstrExchange As String = Value(pobjParams, "MWTEXID" & lintI), lstrMarket As String = Value(pobjParams, "MWTSegmentId" & lintI), lstrToken As String = Value(pobjParams, "MWTToken" & lintI)
-                    If ContractOf(lstrExchange, lstrMarket, lstrToken) Is Nothing Then Return Reply.Fail("Scrip " & Value(pobjParams, "SCSymbol" & lintI) & " (exchange " & lstrExchange & ", market " & lstrMarket & ", token " & lstrToken & ") is not traded")
+                    Dim lstrExchange As String = pobjParams.Exact("MWTEXID" & lintI), lstrMarket As String = pobjParams.Exact("MWTSegmentId" & lintI), lstrToken As String = pobjParams.Exact("MWTToken" & lintI)
+                    If ContractOf(lstrExchange, lstrMarket, lstrToken) Is Nothing Then Return Reply.Fail("Scrip " & pobjParams.Exact("SCSymbol" & lintI) & " (exchange " & lstrExchange & ", market " & lstrMarket & ", token " & lstrToken & ") is not traded")
                     mintTokenId += 1
-                    Dim t() As String = {CStr(mintTokenId), lstrExchange, lstrMarket, lstrToken, Value(pobjParams, "MWTRowNo" & lintI), CStr(lintI)}
+                    Dim t() As String = {CStr(mintTokenId), lstrExchange, lstrMarket, lstrToken, pobjParams.Exact("MWTRowNo" & lintI), CStr(lintI)}
                     lobjLegs.Add(t)
                 Next
                 For Each t As String() In lobjLegs
-                    mobjTokens(CInt(Market.Dec(Value(pobjParams, "MWTMWID0")))).Add(t)
+                    mobjTokens(CInt(Market.Dec(pobjParams.Exact("MWTMWID0")))).Add(t)
                 Next
                 Dim lobjQuotes As List(Of String) = Quotes(lobjLegs)
                 Dim lobjRecords As New List(Of String) From {"0|Scrip added|" & lobjQuotes.Count}
@@ -303,10 +299,10 @@ Namespace TradingServer
         End Function
 
         Public Function DeleteTokens(ByVal pobjParams As Params) As String
-            Dim lintCount As Integer = CInt(Market.Dec(Value(pobjParams, "rowcount")))
+            Dim lintCount As Integer = CInt(Market.Dec(pobjParams.Exact("rowcount")))
             SyncLock Store.Tables
                 For lintI As Integer = 0 To lintCount - 1
-                    Dim lstrId As String = Value(pobjParams, "MWTID" & lintI)
+                    Dim lstrId As String = pobjParams.Exact("MWTID" & lintI)
                     For Each lobjTokens As List(Of String()) In mobjTokens.Values
                         lobjTokens.RemoveAll(Function(t) t(0) = lstrId)
                     Next

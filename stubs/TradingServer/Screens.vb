@@ -141,10 +141,10 @@ Namespace TradingServer
         ''' kept columns, first in their order; with none kept, or SETDEFAULT=Y, the fields whose type has the default flag.
         ''' </summary>
         Public Function PreEdit(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            Dim lstrScreenId As String = Value(pobjParams, Constants.UserScreenFieldBean.f_ScrId)
+            Dim lstrScreenId As String = pobjParams.Exact(Constants.UserScreenFieldBean.f_ScrId)
             SyncLock Store.Tables
                 Dim lobjChosen As List(Of Dictionary(Of String, String)) = Chosen(pobjSession.UserId, lstrScreenId)
-                If Value(pobjParams, "SETDEFAULT") = "Y" Then lobjChosen.Clear()
+                If pobjParams.Exact("SETDEFAULT") = "Y" Then lobjChosen.Clear()
                 Dim lobjFields As List(Of String()) = Fields.FindAll(Function(f) f(1) = lstrScreenId)
                 If lobjFields.Count = 0 Then Return Reply.Fail("No fields are defined for screen " & lstrScreenId)
                 Dim lobjRecords As New List(Of String)
@@ -171,13 +171,13 @@ Namespace TradingServer
         ''' field (USFSfId) is kept with its position and width; a row with only its USFId takes that kept column off.
         ''' </summary>
         Public Function Edit(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            Dim lintRows As Integer = CInt(Market.Dec(Value(pobjParams, Constants.ScreenConstants.PARAMROWCOUNT)))
+            Dim lintRows As Integer = CInt(Market.Dec(pobjParams.Exact(Constants.ScreenConstants.PARAMROWCOUNT)))
             SyncLock Store.Tables
                 Dim lobjTable As Table = Store.GetTable("userscreenfield")
                 For lintI As Integer = 0 To lintRows - 1
-                    Dim lstrId As String = Value(pobjParams, Constants.UserScreenFieldBean.f_Id & lintI)
-                    Dim lstrScreenId As String = Value(pobjParams, Constants.UserScreenFieldBean.f_ScrId & lintI)
-                    Dim lstrFieldId As String = Value(pobjParams, Constants.UserScreenFieldBean.f_SfId & lintI)
+                    Dim lstrId As String = pobjParams.Exact(Constants.UserScreenFieldBean.f_Id & lintI)
+                    Dim lstrScreenId As String = pobjParams.Exact(Constants.UserScreenFieldBean.f_ScrId & lintI)
+                    Dim lstrFieldId As String = pobjParams.Exact(Constants.UserScreenFieldBean.f_SfId & lintI)
                     Dim lobjRow As Dictionary(Of String, String) = lobjTable.Rows.Find(Function(r) r("USFUsId") = pobjSession.UserId AndAlso
                         ((lstrId <> "" AndAlso r("Id") = lstrId) OrElse (lstrFieldId <> "" AndAlso r("USFScrId") = lstrScreenId AndAlso r("USFSfId") = lstrFieldId)))
                     If lstrFieldId = "" Then
@@ -188,8 +188,8 @@ Namespace TradingServer
                         lobjRow = lobjTable.Insert(New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
                             {"USFUsId", pobjSession.UserId}, {"USFScrId", lstrScreenId}, {"USFSfId", lstrFieldId}})
                     End If
-                    lobjRow("USFPosition") = Value(pobjParams, Constants.UserScreenFieldBean.f_Position & lintI)
-                    lobjRow("USFField3") = Value(pobjParams, Constants.UserScreenFieldBean.f_Field3 & lintI)
+                    lobjRow("USFPosition") = pobjParams.Exact(Constants.UserScreenFieldBean.f_Position & lintI)
+                    lobjRow("USFField3") = pobjParams.Exact(Constants.UserScreenFieldBean.f_Field3 & lintI)
                 Next
             End SyncLock
             Return Reply.Ok("Column Settings Successfully Saved")
@@ -207,10 +207,6 @@ Namespace TradingServer
                 Next
             End SyncLock
             Return lobjHidden
-        End Function
-
-        Private Function Value(ByVal pobjParams As Params, ByVal pstrName As String) As String
-            Return If(pobjParams.Pairs.Find(Function(p) String.Equals(p.Key, pstrName, StringComparison.OrdinalIgnoreCase)).Value, "").Trim
         End Function
 
         Private Sub Execute(ByVal pobjConnection As SQLiteConnection, ByVal pstrSql As String, ParamArray pobjValues() As Object)

@@ -99,6 +99,11 @@ Namespace TradingServer
         Public Function Value(ByVal pstrName As String) As String
             Return If(Find({pstrName}), "").Trim
         End Function
+
+        ''' <summary>The value of the parameter of this very name (case aside), trimmed; "" when there is none. For the names of numbered rows, where Value would give an empty row 1 the value of row 10.</summary>
+        Public Function Exact(ByVal pstrName As String) As String
+            Return If(Pairs.Find(Function(p) String.Equals(p.Key, pstrName, StringComparison.OrdinalIgnoreCase)).Value, "").Trim
+        End Function
     End Class
 
     Public Class Session

@@ -11,11 +11,6 @@ Namespace TradingServer
 
     Public Module Tools
 
-        Private Function FindUser(ByVal pstrId As String) As Dictionary(Of String, String)
-            Return Store.GetTable("user").Rows.Find(Function(u) String.Equals(Books.Field(u, "LoginId", "USLoginId"), pstrId, StringComparison.OrdinalIgnoreCase) OrElse
-                                                         String.Equals(Books.Field(u, "BackOfficeId", "USBackOfficeId"), pstrId, StringComparison.OrdinalIgnoreCase))
-        End Function
-
         ''' <summary>ForgotPassword (USERLOGINID): the password goes to the user's registered e-mail id; an unknown id is refused.</summary>
         Public Function ForgotPassword(ByVal pobjParams As Params) As String
             Dim lstrLoginId As String = If(pobjParams.Find({"userloginid", "loginid"}), "").Trim
@@ -35,7 +30,7 @@ Namespace TradingServer
         Private Function UsersOf(ByVal pstrId As String, ByVal pobjSession As Session, ByRef pstrRefusal As String) As List(Of String)
             Dim lblnStaff As Boolean = pobjSession.User("UserType") <> "1"
             If pstrId = "" Then Return If(lblnStaff, Nothing, New List(Of String) From {pobjSession.UserId})
-            Dim lobjUser As Dictionary(Of String, String) = FindUser(pstrId)
+            Dim lobjUser As Dictionary(Of String, String) = Books.FindUser(pstrId)
             If lobjUser Is Nothing Then
                 pstrRefusal = "No user with id " & pstrId
             ElseIf Not lblnStaff AndAlso lobjUser("Id") <> pobjSession.UserId Then
@@ -97,7 +92,7 @@ Namespace TradingServer
             If lstrTo = "" Then Return Reply.Fail("Please select the user to send the message to")
             If lstrTo <> "-1" AndAlso pobjParams.Find({"togroup"}) <> "Y" Then
                 For Each lstrId As String In lstrTo.Split(","c)
-                    If FindUser(lstrId.Trim) Is Nothing Then Return Reply.Fail("No user with id " & lstrId.Trim)
+                    If Books.FindUser(lstrId.Trim) Is Nothing Then Return Reply.Fail("No user with id " & lstrId.Trim)
                 Next
             End If
             Return Store.Add("useralertmessage", pobjParams, pobjSession)
@@ -127,9 +122,9 @@ Namespace TradingServer
                 If lstrUnknown IsNot Nothing Then Return Reply.Fail("No message with id " & lstrUnknown)
                 If lstrRecalled.Length > 0 Then Return Reply.Ok(lobjTable.Rows.RemoveAll(Function(m) lstrRecalled.Contains(m("Id"))) & " message(s) recalled")
                 Dim lstrUser As String = pobjParams.Value("usbackofficeid"), lstrSender As String = pobjParams.Value("bmcreatedby"), lstrType As String = pobjParams.Value("bmmessagetype")
-                Dim lobjUser As Dictionary(Of String, String) = If(pobjSession.User("UserType") = "1", pobjSession.User, If(lstrUser = "" OrElse lstrUser = "-1", Nothing, FindUser(lstrUser)))
+                Dim lobjUser As Dictionary(Of String, String) = If(pobjSession.User("UserType") = "1", pobjSession.User, If(lstrUser = "" OrElse lstrUser = "-1", Nothing, Books.FindUser(lstrUser)))
                 If lobjUser Is Nothing AndAlso lstrUser <> "" AndAlso lstrUser <> "-1" Then Return Reply.Fail("No user with id " & lstrUser)
-                Dim lobjSender As Dictionary(Of String, String) = If(lstrSender = "", Nothing, FindUser(lstrSender))
+                Dim lobjSender As Dictionary(Of String, String) = If(lstrSender = "", Nothing, Books.FindUser(lstrSender))
                 If lobjSender Is Nothing AndAlso lstrSender <> "" Then Return Reply.Fail("No user with id " & lstrSender)
                 Return Reply.List("", MessageColumns, lobjTable.Rows.FindAll(Function(m) (lobjUser Is Nothing OrElse SentTo(m, lobjUser)) AndAlso (lstrType = "" OrElse Books.Field(m, "BMMessageType") = lstrType) AndAlso
                     (lobjSender Is Nothing OrElse String.Equals(Books.Field(m, "CreatedBy"), Books.Field(lobjSender, "LoginId", "USLoginId"), StringComparison.OrdinalIgnoreCase))))

@@ -6,7 +6,7 @@ Namespace TradingServer
 
         ''' <summary>Status, then a line per contract of the watch's rows: exchange, market, token, symbol, series or instrument, expiry, strike and option type.</summary>
         Public Function TouchLine(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            Dim lintId As Integer = CInt(Market.Dec(Value(pobjParams, Constants.MarketwatchConstants.PARAMMARKETWATCHID)))
+            Dim lintId As Integer = CInt(Market.Dec(pobjParams.Exact(Constants.MarketwatchConstants.PARAMMARKETWATCHID)))
             SyncLock Store.Tables
                 If Not mobjTokens.ContainsKey(lintId) OrElse mobjWatches(lintId)("UserId") <> pobjSession.UserId Then Return Reply.Fail("Market watch not found")
                 Dim lobjLines As New List(Of String)
