@@ -182,9 +182,6 @@ Public Class cmpForm
     ''' methods called again, and even then they affect only forms created afterwards.
     ''' </summary>
     Shared Sub New()
-        ' The screens are laid out for their designed sizes: Mono's scaling of a form by its AutoScaleBaseSize against its
-        ' font's size there (the fonts it stands in measure wider) is turned off, so a screen and the bounds it restores keep their size.
-        Environment.SetEnvironmentVariable("MONO_MWF_SCALING", "disable")
         LoadForeColor()
         LoadBackColor()
         LoadFontDetails()
@@ -887,6 +884,8 @@ Public Class cmpForm
 
     Protected Overrides Sub OnLoad(e As System.EventArgs)
         MyBase.OnLoad(e)
+        ' A designer that ends with ResumeLayout(False) leaves the form's layout to its showing, which skips OnVisibleChanged here.
+        PerformLayout()
     End Sub
 
     Private mobjHandleThread As System.Threading.Thread

@@ -110,17 +110,17 @@ Public Class ListsAndWindowsTests
         End Try
     End Sub
 
-    ''' <summary>
-    ''' View > Net Position opens at its designed size (1176 wide inside), not scaled by its AutoScaleBaseSize against the
-    ''' width Mono measures for its font, the scaling that also grew each window restored under Save Windows Location.
-    ''' </summary>
+    ''' <summary>View > Market Depth, a window beside the main window, opens laid out: its depth list fills the window above the details docked at its bottom.</summary>
     <Fact>
-    Public Sub NetPositionOpensAtItsDesignedSize()
+    Public Sub MarketDepthOpensLaidOut()
         Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            OrderEntryTests.ClickMenu(lfrmMain, "MyNetPosition")
-            Assert.Equal(1176, ATSJobsTests.OpenForm(Of frmListNetPosition)().ClientSize.Width)
+            OrderEntryTests.ClickMenu(lfrmMain, "MarketDepth")
+            Dim lfrmDepth As frmMarketByPrice = modMDI.gfrmMarketByPrice
+            Assert.Equal(lfrmDepth.ClientSize.Height, OrderEntryTests.Named(Of Control)(lfrmDepth, "pnlDetails").Bottom)
+            Assert.Equal(lfrmDepth.ClientSize.Width, lfrmDepth.lvwDepth.Width)
         Finally
+            If modMDI.gfrmMarketByPrice IsNot Nothing Then modMDI.gfrmMarketByPrice.Close()
             StartTests.CloseMainWindow(lfrmMain)
         End Try
     End Sub
