@@ -884,8 +884,15 @@ Public Class cmpForm
 
     Protected Overrides Sub OnLoad(e As System.EventArgs)
         MyBase.OnLoad(e)
-        ' A designer that ends with ResumeLayout(False) leaves the form's layout to its showing, which skips OnVisibleChanged here.
-        PerformLayout()
+        ' Designers end with ResumeLayout(False), and showing lays out a form and its panels in OnVisibleChanged, which is skipped here.
+        LayoutControls(Me)
+    End Sub
+
+    Private Sub LayoutControls(ByVal pobjControl As Control)
+        pobjControl.PerformLayout()
+        For Each lobjChild As Control In pobjControl.Controls
+            LayoutControls(lobjChild)
+        Next
     End Sub
 
     Private mobjHandleThread As System.Threading.Thread

@@ -110,17 +110,18 @@ Public Class ListsAndWindowsTests
         End Try
     End Sub
 
-    ''' <summary>View > Market Depth, a window beside the main window, opens laid out: its depth list fills the window above the details docked at its bottom.</summary>
+    ''' <summary>View > Security / Contract Details > Security Details, a window beside the main window, opens laid out: the find pane fills the window's height, its list its width, and the panel with Find sits at its bottom.</summary>
     <Fact>
-    Public Sub MarketDepthOpensLaidOut()
+    Public Sub SecurityDetailsOpensLaidOut()
         Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            OrderEntryTests.ClickMenu(lfrmMain, "MarketDepth")
-            Dim lfrmDepth As frmMarketByPrice = modMDI.gfrmMarketByPrice
-            Assert.Equal(lfrmDepth.ClientSize.Height, OrderEntryTests.Named(Of Control)(lfrmDepth, "pnlDetails").Bottom)
-            Assert.Equal(lfrmDepth.ClientSize.Width, lfrmDepth.lvwDepth.Width)
+            OrderEntryTests.ClickMenu(lfrmMain, "SecurityDetails")
+            Dim lfrmSecurity As Search.frmSecurity = Application.OpenForms.OfType(Of Search.frmSecurity).First
+            Dim lctlPane As Control = OrderEntryTests.Named(Of Control)(lfrmSecurity, "pnlFindSecurity")
+            Assert.Equal(lfrmSecurity.ClientSize.Height, lctlPane.Height)
+            Assert.Equal(lctlPane.ClientSize.Width, OrderEntryTests.Named(Of Control)(lfrmSecurity, "lvwSecurity").Width)
+            Assert.Equal(lctlPane.ClientSize.Height, OrderEntryTests.Named(Of Button)(lfrmSecurity, "btnFind").Parent.Bottom)
         Finally
-            If modMDI.gfrmMarketByPrice IsNot Nothing Then modMDI.gfrmMarketByPrice.Close()
             StartTests.CloseMainWindow(lfrmMain)
         End Try
     End Sub
