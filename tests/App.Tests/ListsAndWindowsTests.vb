@@ -110,16 +110,17 @@ Public Class ListsAndWindowsTests
         End Try
     End Sub
 
-    ''' <summary>
-    ''' View > Net Position opens at its designed size (1176 wide inside), not scaled by its AutoScaleBaseSize against the
-    ''' width Mono measures for its font, the scaling that also grew each window restored under Save Windows Location.
-    ''' </summary>
+    ''' <summary>View > Security / Contract Details > Security Details, a window beside the main window, opens laid out: the find pane fills the window's height, its list its width, and the panel with Find sits at its bottom.</summary>
     <Fact>
-    Public Sub NetPositionOpensAtItsDesignedSize()
+    Public Sub SecurityDetailsOpensLaidOut()
         Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
         Try
-            OrderEntryTests.ClickMenu(lfrmMain, "MyNetPosition")
-            Assert.Equal(1176, ATSJobsTests.OpenForm(Of frmListNetPosition)().ClientSize.Width)
+            OrderEntryTests.ClickMenu(lfrmMain, "SecurityDetails")
+            Dim lfrmSecurity As Search.frmSecurity = Application.OpenForms.OfType(Of Search.frmSecurity).First
+            Dim lctlPane As Control = OrderEntryTests.Named(Of Control)(lfrmSecurity, "pnlFindSecurity")
+            Assert.Equal(lfrmSecurity.ClientSize.Height, lctlPane.Height)
+            Assert.Equal(lctlPane.ClientSize.Width, OrderEntryTests.Named(Of Control)(lfrmSecurity, "lvwSecurity").Width)
+            Assert.Equal(lctlPane.ClientSize.Height, OrderEntryTests.Named(Of Button)(lfrmSecurity, "btnFind").Parent.Bottom)
         Finally
             StartTests.CloseMainWindow(lfrmMain)
         End Try
