@@ -18,9 +18,9 @@ Namespace TradingServer
             Return pstrFilter Is Nothing OrElse If(pstrValue, "").StartsWith(pstrFilter, StringComparison.OrdinalIgnoreCase)
         End Function
 
-        ''' <summary>"0|0|count" and one record per row, no header records; no rows is a failure with the message.</summary>
+        ''' <summary>"0|0|count" and one record per row, no header records; no rows is "1|message", the search screens showing what follows its first two characters.</summary>
         Private Function Rows(ByVal pobjRows As List(Of String()), ByVal pstrNone As String) As String
-            If pobjRows.Count = 0 Then Return Reply.Fail(pstrNone)
+            If pobjRows.Count = 0 Then Return "1|" & Reply.Clean(pstrNone)
             Dim lobjText As New StringBuilder("0|0|" & pobjRows.Count)
             For Each lstrRow As String() In pobjRows
                 lobjText.Append("~").Append(String.Join("|", Array.ConvertAll(lstrRow, AddressOf Reply.Clean)))
