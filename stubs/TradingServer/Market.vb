@@ -166,12 +166,13 @@ Namespace TradingServer
         End Function
 
         Private Function TargetOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As Dictionary(Of String, String)
-            Dim lobjTable As Table = Store.GetTable("order")
+            ' The orders the session's books list: a client's own, an administrator's or employee's all.
+            Dim lobjRows As List(Of Dictionary(Of String, String)) = Reports.OfAccount(Store.GetTable("order").Rows, "", pobjSession)
             For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
                 Dim lstrName As String = Params.Normal(lobjPair.Key)
                 If lstrName.Contains("order") OrElse lstrName = "id" OrElse lstrName = "oeid" Then
-                    Dim lobjRow As Dictionary(Of String, String) = lobjTable.Rows.Find(Function(r) r("OrderNo") = lobjPair.Value OrElse ((lstrName = "id" OrElse lstrName = "oeid") AndAlso r("Id") = lobjPair.Value))
-                    If lobjRow IsNot Nothing AndAlso lobjRow("UserId") = pobjSession.UserId Then Return lobjRow
+                    Dim lobjRow As Dictionary(Of String, String) = lobjRows.Find(Function(r) r("OrderNo") = lobjPair.Value OrElse ((lstrName = "id" OrElse lstrName = "oeid") AndAlso r("Id") = lobjPair.Value))
+                    If lobjRow IsNot Nothing Then Return lobjRow
                 End If
             Next
             Return Nothing

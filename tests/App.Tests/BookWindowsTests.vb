@@ -35,4 +35,31 @@ Public Class BookWindowsTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' The order book as an administrator lists a client's open orders, and its Cancel cancels the one selected: it leaves
+    ''' the reloaded pending list, and the other stays.
+    ''' </summary>
+    <Fact>
+    Public Sub OrderBookCancelsAClientsOrderAsAdministrator()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        Dim lstrOrderNo As String = ReportsTests.PlaceOrder("2", "22", "1", "4", "1601")
+        Dim lstrOtherNo As String = ReportsTests.PlaceOrder("2", "22", "1", "4", "1602")
+        StartTests.InMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                StartTests.RunAnsweringDialog(Function()
+                                                  lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyOrderBook").PerformClick()
+                                                  Return True
+                                              End Function, lstrMessage)
+                BooksTests.ListedRows("frmListOrders", "|" & lstrOrderNo & "|")
+                Dim lfrmBook As frmListOrders = Application.OpenForms.OfType(Of frmListOrders)().First()
+                Dim lobjList As ListView = lfrmBook.ctlInheritedList
+                Dim Listed As Func(Of String, Integer) = Function(n) Enumerable.Range(0, lobjList.Items.Count).Where(Function(i) lobjList.Items(i).SubItems.Cast(Of ListViewItem.ListViewSubItem).Any(Function(s) s.Text = n)).DefaultIfEmpty(-1).First
+                lfrmBook.ctlInheritedList.SetFocusNSelection(Listed(lstrOrderNo), True)
+                StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmBook.btnDelete), lstrMessage, "Yes")
+                lfrmBook.cmdFind.PerformClick()
+                Assert.True(StartTests.WaitFor(Function() Listed(lstrOrderNo) < 0 AndAlso Listed(lstrOtherNo) >= 0, 5000))
+            End Sub)
+    End Sub
+
 End Class
