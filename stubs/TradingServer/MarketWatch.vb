@@ -213,8 +213,8 @@ Namespace TradingServer
         ''' <summary>
         ''' ListTopGainers / ListTopLosers / ListMostactiveByVolume / ListMostactiveByValue: the contracts of the
         ''' exchange and market asked for (none or 0 or less: all), ordered by percent change (up or down), traded volume or traded value,
-        ''' the first "Top" of them. From pdteSince on (a period's movers) the volume and value are those of the trades made since,
-        ''' and a price band given (LowerPriceBand, UpperPriceBand) holds the last price.
+        ''' the first "Top" of them, the last price within the price band given. From pdteSince on (a period's movers) the volume and
+        ''' value are those of the trades made since.
         ''' </summary>
         Public Function Movers(ByVal pobjParams As Params, ByVal pstrOrder As String, Optional ByVal pdteSince As Date = Nothing) As String
             Dim lstrExchange As String = pobjParams.Find({"exid", "exchangeid", "exchange"}), lstrMarket As String = pobjParams.Find({"market", "marketid"})
@@ -235,9 +235,10 @@ Namespace TradingServer
                 Dim lobjOf As Func(Of Contract, IEnumerable(Of Dictionary(Of String, String))) = Function(c) lobjTrades.Where(Function(t) t("ExchangeId") = c.ExchangeId AndAlso t("Token") = c.Token)
                 lobjVolume = Function(c) lobjOf(c).Sum(Function(t) CLng(Market.Dec(t("Quantity"))))
                 lobjValue = Function(c) lobjOf(c).Sum(Function(t) Market.Dec(t("Value")))
-                Dim ldecLow As Decimal = Market.Dec(pobjParams.Value("lowerpriceband")), ldecHigh As Decimal = Market.Dec(pobjParams.Value("upperpriceband"))
-                lobjContracts = lobjContracts.FindAll(Function(c) (ldecLow <= 0 OrElse c.LTP >= ldecLow) AndAlso (ldecHigh <= 0 OrElse c.LTP <= ldecHigh))
             End If
+            ' The price band: the day's lists send it as Low and High, a period's as LowerPriceBand and UpperPriceBand.
+            Dim ldecLow As Decimal = Market.Dec(pobjParams.Find({"lowerpriceband", "low"})), ldecHigh As Decimal = Market.Dec(pobjParams.Find({"upperpriceband", "high"}))
+            lobjContracts = lobjContracts.FindAll(Function(c) (ldecLow <= 0 OrElse c.LTP >= ldecLow) AndAlso (ldecHigh <= 0 OrElse c.LTP <= ldecHigh))
             Select Case pstrOrder
                 Case "gainers" : lobjContracts = lobjContracts.Where(Function(c) lobjPercent(c) > 0).OrderByDescending(lobjPercent).ToList
                 Case "losers" : lobjContracts = lobjContracts.Where(Function(c) lobjPercent(c) < 0).OrderBy(lobjPercent).ToList
