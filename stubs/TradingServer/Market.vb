@@ -166,12 +166,13 @@ Namespace TradingServer
         End Function
 
         Private Function TargetOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As Dictionary(Of String, String)
-            Dim lobjTable As Table = Store.GetTable("order")
+            ' The orders the session's books list: a client's own, an administrator's or employee's all.
+            Dim lobjRows As List(Of Dictionary(Of String, String)) = Reports.OfAccount(Store.GetTable("order").Rows, "", pobjSession)
             For Each lobjPair As KeyValuePair(Of String, String) In pobjParams.Pairs
                 Dim lstrName As String = Params.Normal(lobjPair.Key)
                 If lstrName.Contains("order") OrElse lstrName = "id" OrElse lstrName = "oeid" Then
-                    Dim lobjRow As Dictionary(Of String, String) = lobjTable.Rows.Find(Function(r) r("OrderNo") = lobjPair.Value OrElse ((lstrName = "id" OrElse lstrName = "oeid") AndAlso r("Id") = lobjPair.Value))
-                    If lobjRow IsNot Nothing AndAlso lobjRow("UserId") = pobjSession.UserId Then Return lobjRow
+                    Dim lobjRow As Dictionary(Of String, String) = lobjRows.Find(Function(r) r("OrderNo") = lobjPair.Value OrElse ((lstrName = "id" OrElse lstrName = "oeid") AndAlso r("Id") = lobjPair.Value))
+                    If lobjRow IsNot Nothing Then Return lobjRow
                 End If
             Next
             Return Nothing
@@ -201,11 +202,11 @@ Namespace TradingServer
         End Function
 
         Public Function CancelOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            ' The books cancel several orders at once as "OEID=3,4": each in turn, the reply the last one's (or the first refusal).
+            ' The books cancel several orders at once as "OEID=3,4" (Cancel All as "OEID0=3,4,"): each in turn, the reply the last one's (or the first refusal).
             Dim lstrIds As String = pobjParams.Find({"oeid"})
             If lstrIds IsNot Nothing AndAlso lstrIds.Contains(",") Then
                 Dim lstrReply As String = Nothing
-                For Each lstrId As String In lstrIds.Split(","c)
+                For Each lstrId As String In lstrIds.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
                     lstrReply = CancelOrder(New Params({New KeyValuePair(Of String, String)("OEID", lstrId.Trim)}), pobjSession)
                     If lstrReply.StartsWith("1|") Then Return lstrReply
                 Next
