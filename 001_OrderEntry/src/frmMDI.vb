@@ -263,8 +263,13 @@ Public Class frmMDI
     End Sub
 
     Private Sub frmMDI_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Exit and the close box end the program: a screen that cancels its own close to hide (the message screens) does not keep it.
+        e.Cancel = False
         gblnMDIClosing = True
         EndSession()
+        ' A screen's reply thread can hold the screen's lock till this thread has shown the reply (the Activity Log's list): that
+        ' runs now, as disposing the screen with this window waits for the lock.
+        Application.DoEvents()
         Application.RemoveMessageFilter(Me)
     End Sub
 

@@ -37,6 +37,18 @@ Public Class SessionKeysTests
         End Try
     End Sub
 
+    ''' <summary>File > Exit ends the program also once Broadcast Messages (which hides on closing) was opened: the main window closes.</summary>
+    <Fact>
+    Public Sub ExitEndsTheProgramAfterBroadcastMessages()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123", {"BroadcastMessages"})
+        Try
+            OrderEntryTests.ClickMenu(lfrmMain, "Exit")
+            Assert.True(lfrmMain.IsDisposed)
+        Finally
+            If Not lfrmMain.IsDisposed Then StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>A key of the main window's key map pressed in the market depth window (an owned window) runs its command: F3, the order book.</summary>
     <Fact>
     Public Sub MappedKeyInTheMarketDepthRunsTheMainWindowsCommand()
