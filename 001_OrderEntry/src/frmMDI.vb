@@ -225,9 +225,11 @@ Public Class frmMDI
         KillDirectBcastProcess()
         CloseChartExe()
         ' The session's screens close with it, its own windows too (the exchange clock, the message screens); the tabs of those
-        ' that only hide on closing (the message screens, the books) go as well.
+        ' that only hide on closing (the message screens, the books) go as well. One that queues its hide (the Auction MBP) hides
+        ' at once: Log Out hides this window before the queue runs, and showing it again would show the screen.
         For Each lfrmChild As Form In Me.MdiChildren.Concat(Me.OwnedForms).ToArray
             lfrmChild.Close()
+            If Not lfrmChild.IsDisposed Then lfrmChild.Hide()
         Next
         For Each lobjPage As TabPage In mobjTabForms.Keys.ToArray
             RemoveWindowTab(lobjPage)
@@ -475,8 +477,9 @@ Public Class frmMDI
     Private Sub SyncWindowTabs()
         mblnSyncingTabs = True
         Try
+            ' A screen that only hides on closing stays a child, without its tab.
             For Each lfrmChild As Form In Me.MdiChildren
-                AddWindowTab(lfrmChild)
+                If lfrmChild.Visible Then AddWindowTab(lfrmChild)
             Next
             For Each lobjPair As KeyValuePair(Of TabPage, Form) In mobjTabForms
                 If lobjPair.Value Is Me.ActiveMdiChild Then TabMenu.SelectedTab = lobjPair.Key

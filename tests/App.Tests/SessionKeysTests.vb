@@ -49,6 +49,27 @@ Public Class SessionKeysTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Log Out and the next login bring back no screen of the old session: neither the Auction MBP (which queues its hide)
+    ''' nor the tab of Exchange Messages closed with its X (which only hides).
+    ''' </summary>
+    <Fact>
+    Public Sub LogOutLeavesNoScreenOfTheOldSessionInTheNext()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123", {"AuctionMbp", "BroadcastMessages"})
+        Try
+            modMDI.gfrmBroadCastMessages.Close()
+            ' Log Out's steps: the session ends, the main window hides for the login and shows with the new session.
+            lfrmMain.EndSession()
+            lfrmMain.Hide()
+            Dim lstrMessage As String = Nothing
+            StartTests.StartMainWindow(lfrmMain, lstrMessage, "ActivityLog")
+            Assert.False(modMDI.gfrmAuctionMBP.Visible)
+            Assert.Equal({"Activity Log"}, lfrmMain.TabMenu.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>A key of the main window's key map pressed in the market depth window (an owned window) runs its command: F3, the order book.</summary>
     <Fact>
     Public Sub MappedKeyInTheMarketDepthRunsTheMainWindowsCommand()
