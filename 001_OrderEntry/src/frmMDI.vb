@@ -225,9 +225,11 @@ Public Class frmMDI
         KillDirectBcastProcess()
         CloseChartExe()
         ' The session's screens close with it, its own windows too (the exchange clock, the message screens); the tabs of those
-        ' that only hide on closing (the message screens, the books) go as well.
+        ' that only hide on closing (the message screens, the books) go as well. One that queues its hide (the Auction MBP) hides
+        ' at once: Log Out hides this window before the queue runs, and showing it again would show the screen.
         For Each lfrmChild As Form In Me.MdiChildren.Concat(Me.OwnedForms).ToArray
             lfrmChild.Close()
+            If Not lfrmChild.IsDisposed Then lfrmChild.Hide()
         Next
         For Each lobjPage As TabPage In mobjTabForms.Keys.ToArray
             RemoveWindowTab(lobjPage)
@@ -263,8 +265,13 @@ Public Class frmMDI
     End Sub
 
     Private Sub frmMDI_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Exit and the close box end the program: a screen that cancels its own close to hide (the message screens) does not keep it.
+        e.Cancel = False
         gblnMDIClosing = True
         EndSession()
+        ' A screen's reply thread can hold the screen's lock till this thread has shown the reply (the Activity Log's list): that
+        ' runs now, as disposing the screen with this window waits for the lock.
+        Application.DoEvents()
         Application.RemoveMessageFilter(Me)
     End Sub
 
@@ -470,8 +477,9 @@ Public Class frmMDI
     Private Sub SyncWindowTabs()
         mblnSyncingTabs = True
         Try
+            ' A screen that only hides on closing stays a child, without its tab.
             For Each lfrmChild As Form In Me.MdiChildren
-                AddWindowTab(lfrmChild)
+                If lfrmChild.Visible Then AddWindowTab(lfrmChild)
             Next
             For Each lobjPair As KeyValuePair(Of TabPage, Form) In mobjTabForms
                 If lobjPair.Value Is Me.ActiveMdiChild Then TabMenu.SelectedTab = lobjPair.Key

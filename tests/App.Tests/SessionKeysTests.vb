@@ -37,6 +37,39 @@ Public Class SessionKeysTests
         End Try
     End Sub
 
+    ''' <summary>File > Exit ends the program also once Broadcast Messages (which hides on closing) was opened: the main window closes.</summary>
+    <Fact>
+    Public Sub ExitEndsTheProgramAfterBroadcastMessages()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123", {"BroadcastMessages"})
+        Try
+            OrderEntryTests.ClickMenu(lfrmMain, "Exit")
+            Assert.True(lfrmMain.IsDisposed)
+        Finally
+            If Not lfrmMain.IsDisposed Then StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Log Out and the next login bring back no screen of the old session: neither the Auction MBP (which queues its hide)
+    ''' nor the tab of Exchange Messages closed with its X (which only hides).
+    ''' </summary>
+    <Fact>
+    Public Sub LogOutLeavesNoScreenOfTheOldSessionInTheNext()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123", {"AuctionMbp", "BroadcastMessages"})
+        Try
+            modMDI.gfrmBroadCastMessages.Close()
+            ' Log Out's steps: the session ends, the main window hides for the login and shows with the new session.
+            lfrmMain.EndSession()
+            lfrmMain.Hide()
+            Dim lstrMessage As String = Nothing
+            StartTests.StartMainWindow(lfrmMain, lstrMessage, "ActivityLog")
+            Assert.False(modMDI.gfrmAuctionMBP.Visible)
+            Assert.Equal({"Activity Log"}, lfrmMain.TabMenu.TabPages.Cast(Of TabPage).Select(Function(p) p.Text))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>A key of the main window's key map pressed in the market depth window (an owned window) runs its command: F3, the order book.</summary>
     <Fact>
     Public Sub MappedKeyInTheMarketDepthRunsTheMainWindowsCommand()
