@@ -15,7 +15,7 @@ Partial Public Class frmListOrders
     ''' </summary>
     Private mintPausePeriod As Integer
     Private mblnPauseCancelAllOrderNew As Boolean
-    Private mobjPauseCancellAllStopWatch As System.Diagnostics.Stopwatch
+    Private mobjPauseCancellAllStopWatch As New System.Diagnostics.Stopwatch
 
     ''' <summary>
     ''' These header and value fragments are joined in a fixed order around the variable fields of a

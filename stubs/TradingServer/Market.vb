@@ -201,11 +201,11 @@ Namespace TradingServer
         End Function
 
         Public Function CancelOrder(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
-            ' The books cancel several orders at once as "OEID=3,4": each in turn, the reply the last one's (or the first refusal).
+            ' The books cancel several orders at once as "OEID=3,4" (Cancel All's list ends with a comma): each in turn, the reply the last one's (or the first refusal).
             Dim lstrIds As String = pobjParams.Find({"oeid"})
             If lstrIds IsNot Nothing AndAlso lstrIds.Contains(",") Then
                 Dim lstrReply As String = Nothing
-                For Each lstrId As String In lstrIds.Split(","c)
+                For Each lstrId As String In lstrIds.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
                     lstrReply = CancelOrder(New Params({New KeyValuePair(Of String, String)("OEID", lstrId.Trim)}), pobjSession)
                     If lstrReply.StartsWith("1|") Then Return lstrReply
                 Next

@@ -35,4 +35,27 @@ Public Class BookWindowsTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Cancel All, answered Yes, cancels the open orders the book lists, and the book relists without them (the click
+    ''' did nothing while the stopwatch of the pause between two Cancel Alls was never made).
+    ''' </summary>
+    <Fact>
+    Public Sub OrderBookCancelAllCancelsTheOpenOrders()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Assert.Equal("0", PlaceOrder("22", "1", "3", "1500").getField(0, 0))
+                Assert.Equal("0", PlaceOrder("22", "1", "4", "1510").getField(0, 0))
+                OrderEntryTests.ClickMenu(lfrmMain, "MyOrderBook")
+                Assert.Contains(BooksTests.ListedRows("frmListOrders", "|1510"), Function(r) r.Contains("|ACC|") AndAlso r.Contains("|1500"))
+                Dim lfrmBook As frmListOrders = Application.OpenForms.OfType(Of frmListOrders)().First()
+                Dim lstrMessage As String = Nothing
+                Assert.True(StartTests.RunAnsweringDialog(Function()
+                                                              lfrmBook.btnDeleteAll.PerformClick()
+                                                              Return StartTests.WaitFor(Function() lfrmBook.ctlInheritedList.Items.Count = 0, 5000)
+                                                          End Function, lstrMessage, "Yes"), lstrMessage)
+                ' The question was the only box: a refused cancel shows the server's reply, then empties the list.
+                Assert.True(lstrMessage.Split({vbLf}, StringSplitOptions.RemoveEmptyEntries).Length = 1, lstrMessage)
+            End Sub)
+    End Sub
+
 End Class
