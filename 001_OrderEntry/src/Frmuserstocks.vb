@@ -949,7 +949,7 @@ Public Class frmUserStocks
         Dim strPrice As String
         Dim strVolume As String
         Try
-            If ctlInheritedList.Items(0).Text <> "" Then
+            If ctlInheritedList.Items.Count > 0 AndAlso ctlInheritedList.Items(0).Text <> "" Then
                 If Me.ctlInheritedList.CheckedItems.Count = 0 Then
                     MyMessage.Show("Please select a Stock to Sell", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                     Exit Sub
@@ -1050,7 +1050,7 @@ Public Class frmUserStocks
 
         Try
 
-            If ctlInheritedList.Items(0).Text = "" Then
+            If ctlInheritedList.Items.Count = 0 OrElse ctlInheritedList.Items(0).Text = "" Then
                 MyMessage.Show("There is no Stock to SquareoffAll", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 Exit Sub
             End If

@@ -290,6 +290,23 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>User Stock of an account with no holdings: Sell and Square Off All say there is no stock (they read the first row of the empty list and said nothing).</summary>
+    <Fact>
+    Public Sub UserStockWithNoHoldingsSaysThereIsNoStock()
+        StartTests.InMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
+                lfrmStocks.ctlBackOffice.SetTxtBackOfficeId = "ADM001"
+                lfrmStocks.btnFind.PerformClick()
+                Assert.Equal(0, lfrmStocks.ctlInheritedList.Items.Count)
+                Dim lstrMessage As String = Nothing
+                StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmStocks.btnSquareOff), lstrMessage)
+                Assert.Contains("There is no Stock to Sell", lstrMessage)
+                StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmStocks.btnSquareOffAll), lstrMessage)
+                Assert.Contains("There is no Stock to SquareoffAll", lstrMessage)
+            End Sub)
+    End Sub
+
     ''' <summary>The text the screen's browser control shows (under Mono, the address it was sent to).</summary>
     Private Shared Function BrowserText(ByVal pobjParent As Control) As String
         For Each lobjControl As Control In pobjParent.Controls
