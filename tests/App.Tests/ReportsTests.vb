@@ -249,7 +249,7 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
-    ''' <summary>A buy placed in the cash order row with its CNC box ticked (sent as delivery, OEField3 Y) is a holding User Stock lists without a conversion.</summary>
+    ''' <summary>A buy placed in the cash order row with its CNC box ticked (sent as delivery, OEField3 Y) is a holding User Stock lists without a conversion; while it waits for confirmation the window title says to press Ctrl.</summary>
     <Fact>
     Public Sub UserStockListsTheDeliveryBuyOfTheOrderEntry()
         StartTests.InMainWindow("trader2", "trade456",
@@ -265,10 +265,14 @@ Public Class ReportsTests
                     lctlRow.chkDelivery.Checked = True
                     lctlRow.txtVolume.Text = "3"
                     lctlRow.txtPrice.Text = "3400"
+                    Dim lstrCaption As String = ""
                     OrderEntryTests.Answered(Sub()
                                                  lctlRow.btnSaveOrder.PerformClick()
+                                                 lstrCaption = modMDI.gfrmFloatingOrder.Text
                                                  If lctlRow.lblConfirm.Visible Then OrderEntryTests.Confirm(lctlRow)
                                              End Sub, 500)
+                    ' The order waiting for its confirm key says so in the window's title (lblConfirm is a 1x1 focus holder).
+                    Assert.EndsWith("Press Ctrl To Confirm", lstrCaption)
                     Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
                     lfrmStocks.btnFind.PerformClick()
                     Assert.Contains(BooksTests.ListedRows("frmUserStocks", "TCS"), Function(r) r.Contains("|TCS|3|3|"))

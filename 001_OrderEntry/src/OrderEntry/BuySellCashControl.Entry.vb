@@ -122,6 +122,7 @@ Namespace OrderEntry
                         lblConfirm.Text = "Press Ctrl To Confirm"
                     End If
                     lblConfirm.Visible = True
+                    If Me.ParentForm IsNot Nothing Then Me.ParentForm.Text = Me.ParentForm.Text & " - " & lblConfirm.Text
                     lblConfirm.Focus()
                 End If
             ElseIf Not lblnStatus AndAlso mobjOrderEntry.OrderEntryState = CashOrderEntry.ORDER_ENTRY_STATE.ValidationRequired Then
