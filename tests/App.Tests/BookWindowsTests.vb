@@ -4,11 +4,6 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class BookWindowsTests
 
-    Private Shared Function PlaceOrder(ByVal pstrToken As String, ByVal pstrBuySell As String, ByVal pstrQty As String, ByVal pstrPrice As String) As RecordSplitter.RecordHelper
-        Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
-        Return New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"2", pstrToken, pstrBuySell, pstrQty, pstrPrice, Nothing, Nothing}, False, Nothing, False, ""))
-    End Function
-
     ''' <summary>
     ''' The order book opens with "Pending" selected and lists only the open orders (not the traded
     ''' one); closing it (the title-bar X) hides it.
@@ -18,8 +13,8 @@ Public Class BookWindowsTests
         StartTests.InMainWindow("trader1", "trade123",
             Sub(lfrmMain)
                 Dim lstrMessage As String = Nothing
-                Assert.Equal("0", PlaceOrder("22", "2", "7", "1790").getField(0, 0))
-                Assert.Equal("0", PlaceOrder("22", "1", "5", "1600").getField(0, 0))
+                ReportsTests.PlaceOrder("2", "22", "2", "7", "1790")
+                ReportsTests.PlaceOrder("2", "22", "1", "5", "1600")
                 StartTests.RunAnsweringDialog(Function()
                                                   lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyOrderBook").PerformClick()
                                                   Return True
@@ -67,8 +62,8 @@ Public Class BookWindowsTests
     Public Sub OrderBookCancelAllCancelsTheOpenOrders()
         StartTests.InMainWindow("trader1", "trade123",
             Sub(lfrmMain)
-                Assert.Equal("0", PlaceOrder("22", "1", "3", "1500").getField(0, 0))
-                Assert.Equal("0", PlaceOrder("22", "1", "4", "1510").getField(0, 0))
+                ReportsTests.PlaceOrder("2", "22", "1", "3", "1500")
+                ReportsTests.PlaceOrder("2", "22", "1", "4", "1510")
                 OrderEntryTests.ClickMenu(lfrmMain, "MyOrderBook")
                 Assert.Contains(BooksTests.ListedRows("frmListOrders", "|1510"), Function(r) r.Contains("|ACC|") AndAlso r.Contains("|1500"))
                 Dim lfrmBook As frmListOrders = Application.OpenForms.OfType(Of frmListOrders)().First()
