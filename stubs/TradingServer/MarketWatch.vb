@@ -47,7 +47,7 @@ Namespace TradingServer
         Public Function Add(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             Dim lobjWatch As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
             For Each lstrName As String In {"MWName", "MWNoOfLegs", "MWField4", "MWType", "MWSegmentId", "MWFormat"}
-                lobjWatch(lstrName) = If(pobjParams.Pairs.Find(Function(p) String.Equals(p.Key, lstrName, StringComparison.OrdinalIgnoreCase)).Value, "")
+                lobjWatch(lstrName) = pobjParams.Exact(lstrName)
             Next
             If lobjWatch("MWName").Trim.Length = 0 Then Return Reply.Fail("Market watch name is missing")
             Dim lobjColumns As New List(Of String())
