@@ -497,10 +497,25 @@ Public Class frmMDI
         Dim lobjPage As New TabPage(pfrmScreen.Text) With {.Tag = "1"}
         mobjTabForms.Add(lobjPage, pfrmScreen)
         TabMenu.TabPages.Add(lobjPage)
-        AddHandler pfrmScreen.FormClosed, Sub(s, ev) RemoveWindowTab(lobjPage)
-        AddHandler pfrmScreen.TextChanged, Sub(s, ev) lobjPage.Text = pfrmScreen.Text
+        ' The tab follows its screen: it goes when the screen closes or hides (one that only hides on closing, a book at Log Out)
+        ' and comes back when it shows again; the handlers are joined once, however often the tab is made again.
+        RemoveHandler pfrmScreen.FormClosed, AddressOf WindowTabScreen_Changed : AddHandler pfrmScreen.FormClosed, AddressOf WindowTabScreen_Changed
+        RemoveHandler pfrmScreen.VisibleChanged, AddressOf WindowTabScreen_Changed : AddHandler pfrmScreen.VisibleChanged, AddressOf WindowTabScreen_Changed
+        RemoveHandler pfrmScreen.TextChanged, AddressOf WindowTabScreen_Changed : AddHandler pfrmScreen.TextChanged, AddressOf WindowTabScreen_Changed
         Return lobjPage
     End Function
+
+    Private Sub WindowTabScreen_Changed(ByVal sender As Object, ByVal e As EventArgs)
+        Dim lfrmScreen As Form = CType(sender, Form)
+        Dim lobjPage As TabPage = mobjTabForms.FirstOrDefault(Function(p) p.Value Is lfrmScreen).Key
+        If TypeOf e Is FormClosedEventArgs OrElse Not lfrmScreen.Visible Then
+            If lobjPage IsNot Nothing Then RemoveWindowTab(lobjPage)
+        ElseIf lobjPage Is Nothing Then
+            AddTabPage(lfrmScreen, False)
+        Else
+            lobjPage.Text = lfrmScreen.Text
+        End If
+    End Sub
 
     ''' <summary>
     ''' GUI.cmpForm calls this by reflection for a screen opened in a tab, or linked to a market

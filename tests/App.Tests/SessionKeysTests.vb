@@ -70,6 +70,25 @@ Public Class SessionKeysTests
         End Try
     End Sub
 
+    ''' <summary>A screen's tab follows the screen: the Trade Book closed with its X (it only hides) loses its tab, and gets it back when opened again.</summary>
+    <Fact>
+    Public Sub TabGoesWithAScreenThatHidesAndComesBackWithIt()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123", {"MyTradeBook"})
+        Dim lfnTabs As Func(Of String()) = Function() lfrmMain.TabMenu.TabPages.Cast(Of TabPage).Select(Function(p) p.Text).ToArray
+        Try
+            Dim lfrmBook As frmListTrades = Application.OpenForms.OfType(Of frmListTrades)().Single
+            Assert.Contains(lfrmBook.Text, lfnTabs())
+            lfrmBook.Close()
+            Assert.True(StartTests.WaitFor(Function() Not lfrmBook.Visible, 3000))
+            Assert.DoesNotContain(lfrmBook.Text, lfnTabs())
+            OrderEntryTests.ClickMenu(lfrmMain, "MyTradeBook")
+            Assert.True(lfrmBook.Visible)
+            Assert.Contains(lfrmBook.Text, lfnTabs())
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>A key of the main window's key map pressed in the market depth window (an owned window) runs its command: F3, the order book.</summary>
     <Fact>
     Public Sub MappedKeyInTheMarketDepthRunsTheMainWindowsCommand()
