@@ -528,10 +528,14 @@ Public Class frmMDI
         End Try
     End Sub
 
-    Private Sub TabMenu_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabMenu.SelectedIndexChanged
+    ''' <summary>
+    ''' A tab clicked brings its screen forward, also when it is the selected one (a book's tab isn't selected when the book
+    ''' opens). Activate raises no top-level window (a book) where no window manager does it; BringToFront raises it.
+    ''' </summary>
+    Private Sub TabMenu_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabMenu.SelectedIndexChanged, TabMenu.Click
         If mblnSyncingTabs OrElse TabMenu.SelectedTab Is Nothing Then Return
         Dim lfrmChild As Form = Nothing
-        If mobjTabForms.TryGetValue(TabMenu.SelectedTab, lfrmChild) AndAlso Not lfrmChild.IsDisposed Then lfrmChild.Activate()
+        If mobjTabForms.TryGetValue(TabMenu.SelectedTab, lfrmChild) AndAlso Not lfrmChild.IsDisposed Then lfrmChild.Activate() : lfrmChild.BringToFront()
     End Sub
 
 #End Region
