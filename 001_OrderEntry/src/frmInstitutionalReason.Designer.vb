@@ -56,7 +56,7 @@ Partial Class frmInstitutionalReason
         '
         'frmInstitutionalReason
         '
-        Me.ClientSize = New System.Drawing.Size(360, 74)
+        Me.ClientSize = New System.Drawing.Size(360, 96)
         Me.Controls.Add(Me.lblReason)
         Me.Controls.Add(Me.cboReason)
         Me.Controls.Add(Me.btnOk)
