@@ -665,12 +665,13 @@ Public Class frmMDI
         If lfrmBook IsNot Nothing Then lfrmBook.OpenNetPosition(e)
     End Sub
 
-    ''' <summary>The books are kept in gfrmPopupWinColl by class name; an open one is brought forward.</summary>
+    ''' <summary>The books are kept in gfrmPopupWinColl by class name; an open one is brought forward, with its tab.</summary>
     Private Function OpenBook(ByVal pstrFormTypeName As String) As Form
         Dim lfrmOpen As Form = TryCast(gfrmPopupWinColl(pstrFormTypeName), Form)
         If lfrmOpen IsNot Nothing AndAlso Not lfrmOpen.IsDisposed Then
             lfrmOpen.Show()
             lfrmOpen.Activate()
+            AddTabPage(lfrmOpen, True)
             Return lfrmOpen
         End If
         Return OpenScreen(pstrFormTypeName)
