@@ -670,7 +670,7 @@ Public Class frmMDI
         Dim lfrmOpen As Form = TryCast(gfrmPopupWinColl(pstrFormTypeName), Form)
         If lfrmOpen IsNot Nothing AndAlso Not lfrmOpen.IsDisposed Then
             lfrmOpen.Show()
-            lfrmOpen.Activate()
+            lfrmOpen.Activate() : lfrmOpen.BringToFront()
             AddTabPage(lfrmOpen, True)
             Return lfrmOpen
         End If
