@@ -502,8 +502,17 @@ Public Class frmMDI
         RemoveHandler pfrmScreen.FormClosed, AddressOf WindowTabScreen_Changed : AddHandler pfrmScreen.FormClosed, AddressOf WindowTabScreen_Changed
         RemoveHandler pfrmScreen.VisibleChanged, AddressOf WindowTabScreen_Changed : AddHandler pfrmScreen.VisibleChanged, AddressOf WindowTabScreen_Changed
         RemoveHandler pfrmScreen.TextChanged, AddressOf WindowTabScreen_Changed : AddHandler pfrmScreen.TextChanged, AddressOf WindowTabScreen_Changed
+        If pfrmScreen.IsMdiChild Then RemoveHandler pfrmScreen.Parent.Layout, AddressOf MdiArea_Layout : AddHandler pfrmScreen.Parent.Layout, AddressOf MdiArea_Layout
         Return lobjPage
     End Function
+
+    ''' <summary>
+    ''' The MDI area lays out a child that hides. A GUI.cmpForm raises VisibleChanged only when it saves its bounds (AllowWinStateSave),
+    ''' and an MDI child hiding without it raises no MdiChildActivate under Mono either (the user search): its tab goes here.
+    ''' </summary>
+    Private Sub MdiArea_Layout(ByVal sender As Object, ByVal e As LayoutEventArgs)
+        If e.AffectedProperty = "Visible" AndAlso TypeOf e.AffectedComponent Is Form AndAlso Not CType(e.AffectedComponent, Form).Visible Then WindowTabScreen_Changed(e.AffectedComponent, e)
+    End Sub
 
     Private Sub WindowTabScreen_Changed(ByVal sender As Object, ByVal e As EventArgs)
         Dim lfrmScreen As Form = CType(sender, Form)

@@ -80,6 +80,20 @@ Public Class AdminMenuTests
             End Sub)
     End Sub
 
+    ''' <summary>The user search that User Limits opens (an MDI child that raises no VisibleChanged) loses its tab when Cancel hides it.</summary>
+    <Fact>
+    Public Sub UserSearchTabGoesWhenCancelHidesIt()
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfnTabs As Func(Of String()) = Function() lfrmMain.TabMenu.TabPages.Cast(Of TabPage).Select(Function(p) p.Text).ToArray
+                Dim lfrmSearch As Search.frmUserSearch = Menu(Of Search.frmUserSearch)(lfrmMain, "Limits")
+                Assert.Contains(lfrmSearch.Text, lfnTabs())
+                OrderEntryTests.Named(Of Button)(lfrmSearch, "cmdCancel").PerformClick()
+                Assert.False(lfrmSearch.Visible)
+                Assert.DoesNotContain(lfrmSearch.Text, lfnTabs())
+            End Sub)
+    End Sub
+
     ''' <summary>Mark To Market lists the records of the user picked, not another user's.</summary>
     <Fact>
     Public Sub MarkToMarketListsThePickedUsersRecords()
