@@ -546,11 +546,13 @@ Public Class frmMDI
     ''' <summary>
     ''' A tab clicked brings its screen forward, also when it is the selected one (a book's tab isn't selected when the book
     ''' opens). Activate raises no top-level window (a book) where no window manager does it; BringToFront raises it.
+    ''' An MDI child shown again is put first in the MDI area's list before its window is mapped, so its window stays behind
+    ''' and BringToFront, seeing it first, restacks nothing: SendToBack first makes BringToFront restack it.
     ''' </summary>
     Private Sub TabMenu_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabMenu.SelectedIndexChanged, TabMenu.Click
         If mblnSyncingTabs OrElse TabMenu.SelectedTab Is Nothing Then Return
         Dim lfrmChild As Form = Nothing
-        If mobjTabForms.TryGetValue(TabMenu.SelectedTab, lfrmChild) AndAlso Not lfrmChild.IsDisposed Then lfrmChild.Activate() : lfrmChild.BringToFront()
+        If mobjTabForms.TryGetValue(TabMenu.SelectedTab, lfrmChild) AndAlso Not lfrmChild.IsDisposed Then lfrmChild.Activate() : lfrmChild.SendToBack() : lfrmChild.BringToFront()
     End Sub
 
 #End Region
@@ -633,7 +635,7 @@ Public Class frmMDI
         ShowScreen(lfrmScreen, pstrFormTypeName)
     End Sub
 
-    ''' <summary>Shows a screen kept in a global: the existing one when it is still open, else the new one made by pNew.</summary>
+    ''' <summary>Shows a screen kept in a global: the existing one when it is still open, else the new one made by pNew, in front as its tab click brings it.</summary>
     Private Function ShowKept(Of T As Form)(ByRef pfrmKept As T, ByVal pNew As Func(Of T)) As T
         If pfrmKept Is Nothing OrElse pfrmKept.IsDisposed Then
             pfrmKept = pNew()
@@ -645,7 +647,7 @@ Public Class frmMDI
         End If
         pfrmKept.Show()
         If pfrmKept.WindowState = FormWindowState.Minimized Then pfrmKept.WindowState = FormWindowState.Normal
-        pfrmKept.Activate()
+        pfrmKept.Activate() : pfrmKept.SendToBack() : pfrmKept.BringToFront()
         Return pfrmKept
     End Function
 
