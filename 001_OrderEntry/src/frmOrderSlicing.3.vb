@@ -232,7 +232,7 @@ Partial Public Class frmOrderSlicing
         mobjSlicingStrategy.StrategyDetails = lobjDetails
         mobjSlicingStrategy.StartTime = Now
         mobjSlicingStrategy.PoolFrequency = CInt(Math.Max(llngInterval, 0) * 1000 + 50)
-        mobjSlicingStrategy.StrategyThread = New System.Threading.Thread(AddressOf mobjSlicingStrategy.Run)
+        mobjSlicingStrategy.StrategyThread = New System.Threading.Thread(AddressOf mobjSlicingStrategy.Run) With {.IsBackground = True}
         AddHandler mobjSlicingStrategy.Event_ExecutedRoundsChanged, Sub(pintSide As Short, plngValue As Long) BeginInvoke(Sub() ShowSlicingProgress(plngValue))
         AddHandler mobjSlicingStrategy.ValidationFailed, Sub(pstrMessage As String) BeginInvoke(Sub() SlicingEnded(pstrMessage))
         If Not TokenColl.Contains(lstrKey) Then TokenColl.Add(lstrKey)
