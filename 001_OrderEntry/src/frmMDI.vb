@@ -608,7 +608,7 @@ Public Class frmMDI
         End If
         lfrmScreen.Show()
         If lfrmScreen.WindowState = FormWindowState.Minimized Then lfrmScreen.WindowState = FormWindowState.Normal
-        lfrmScreen.Activate()
+        lfrmScreen.Activate() : lfrmScreen.SendToBack() : lfrmScreen.BringToFront()
         Return lfrmScreen
     End Function
 

@@ -669,7 +669,7 @@ Partial Public Class frmQuoteOrderEntry
         lobjStrategy.OrderEntryForm = Me
         lobjStrategy.StrategyDetails = mobjStrategyDetails
         lobjStrategy.StartTime = Now
-        lobjStrategy.StrategyThread = New System.Threading.Thread(AddressOf lobjStrategy.Run)
+        lobjStrategy.StrategyThread = New System.Threading.Thread(AddressOf lobjStrategy.Run) With {.IsBackground = True}
         AddHandler lobjStrategy.Event_ExecutedQtyChanged, Sub(pintSide As Short, plngValue As Long) BeginInvoke(Sub() UpdateExecutedQty(pintSide, plngValue))
         AddHandler lobjStrategy.Event_PendingQtyChanged, Sub(pintSide As Short, plngValue As Long) BeginInvoke(Sub() UpdatePendingQty(pintSide, plngValue))
         AddHandler lobjStrategy.Event_ExecutedRoundsChanged, Sub(pintSide As Short, plngValue As Long) BeginInvoke(Sub() UpdateExecutedRounds(pintSide, plngValue))
