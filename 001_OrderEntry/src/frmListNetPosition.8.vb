@@ -387,6 +387,7 @@ Partial Public Class frmListNetPosition
         mobjUniqueLTP_PerScrip = Hashtable.Synchronized(mobjWrapperUniqueLTP_PerScrip)
         mobjCMPThread = New Thread(AddressOf UpdateUniqueCMP_MTM)
         mobjCMPThread.Name = "MTM_CMP_Thread"
+        mobjCMPThread.IsBackground = True
         mobjCMPThread.Start()
     End Sub
 
