@@ -17,7 +17,7 @@ Partial Public Class frmMDI
         mfrmUserPicker.MultiSelect = False
         If gblnMDIChild Then mfrmUserPicker.MdiParent = Me
         mfrmUserPicker.Show()
-        mfrmUserPicker.Activate() : mfrmUserPicker.SendToBack() : mfrmUserPicker.BringToFront()
+        BringScreenForward(mfrmUserPicker)
     End Sub
 
     Private Sub UserPicked(ByVal sender As Object, ByVal e As Search.UserSearchEventArgs)

@@ -554,14 +554,21 @@ Public Class frmMDI
 
     ''' <summary>
     ''' A tab clicked brings its screen forward, also when it is the selected one (a book's tab isn't selected when the book
-    ''' opens). Activate raises no top-level window (a book) where no window manager does it; BringToFront raises it.
-    ''' An MDI child shown again is put first in the MDI area's list before its window is mapped, so its window stays behind
-    ''' and BringToFront, seeing it first, restacks nothing: SendToBack first makes BringToFront restack it.
+    ''' opens).
     ''' </summary>
     Private Sub TabMenu_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles TabMenu.SelectedIndexChanged, TabMenu.Click
         If mblnSyncingTabs OrElse TabMenu.SelectedTab Is Nothing Then Return
         Dim lfrmChild As Form = Nothing
-        If mobjTabForms.TryGetValue(TabMenu.SelectedTab, lfrmChild) AndAlso Not lfrmChild.IsDisposed Then lfrmChild.Activate() : lfrmChild.SendToBack() : lfrmChild.BringToFront()
+        If mobjTabForms.TryGetValue(TabMenu.SelectedTab, lfrmChild) AndAlso Not lfrmChild.IsDisposed Then BringScreenForward(lfrmChild)
+    End Sub
+
+    ''' <summary>
+    ''' Brings a screen in front of the others. Activate raises no top-level window (a book) where no window manager does it;
+    ''' BringToFront raises it. An MDI child shown again is put first in the MDI area's list before its window is mapped, so its
+    ''' window stays behind and BringToFront, seeing it first, restacks nothing: SendToBack first makes BringToFront restack it.
+    ''' </summary>
+    Private Sub BringScreenForward(ByVal pfrmScreen As Form)
+        pfrmScreen.Activate() : pfrmScreen.SendToBack() : pfrmScreen.BringToFront()
     End Sub
 
 #End Region
@@ -608,7 +615,7 @@ Public Class frmMDI
         End If
         lfrmScreen.Show()
         If lfrmScreen.WindowState = FormWindowState.Minimized Then lfrmScreen.WindowState = FormWindowState.Normal
-        lfrmScreen.Activate() : lfrmScreen.SendToBack() : lfrmScreen.BringToFront()
+        BringScreenForward(lfrmScreen)
         Return lfrmScreen
     End Function
 
@@ -656,7 +663,7 @@ Public Class frmMDI
         End If
         pfrmKept.Show()
         If pfrmKept.WindowState = FormWindowState.Minimized Then pfrmKept.WindowState = FormWindowState.Normal
-        pfrmKept.Activate() : pfrmKept.SendToBack() : pfrmKept.BringToFront()
+        BringScreenForward(pfrmKept)
         Return pfrmKept
     End Function
 
@@ -681,7 +688,7 @@ Public Class frmMDI
         Dim lfrmOpen As Form = TryCast(gfrmPopupWinColl(pstrFormTypeName), Form)
         If lfrmOpen IsNot Nothing AndAlso Not lfrmOpen.IsDisposed Then
             lfrmOpen.Show()
-            lfrmOpen.Activate() : lfrmOpen.BringToFront()
+            BringScreenForward(lfrmOpen)
             AddTabPage(lfrmOpen, True)
             Return lfrmOpen
         End If
