@@ -233,8 +233,8 @@ Partial Public Class frmOrderSlicing
         mobjSlicingStrategy.StartTime = Now
         mobjSlicingStrategy.PoolFrequency = CInt(Math.Max(llngInterval, 0) * 1000 + 50)
         mobjSlicingStrategy.StrategyThread = New System.Threading.Thread(AddressOf mobjSlicingStrategy.Run) With {.IsBackground = True}
-        AddHandler mobjSlicingStrategy.Event_ExecutedRoundsChanged, Sub(pintSide As Short, plngValue As Long) BeginInvoke(Sub() ShowSlicingProgress(plngValue))
-        AddHandler mobjSlicingStrategy.ValidationFailed, Sub(pstrMessage As String) BeginInvoke(Sub() SlicingEnded(pstrMessage))
+        AddHandler mobjSlicingStrategy.Event_ExecutedRoundsChanged, Sub(pintSide As Short, plngValue As Long) If IsHandleCreated Then BeginInvoke(Sub() ShowSlicingProgress(plngValue))
+        AddHandler mobjSlicingStrategy.ValidationFailed, Sub(pstrMessage As String) If IsHandleCreated Then BeginInvoke(Sub() SlicingEnded(pstrMessage))
         If Not TokenColl.Contains(lstrKey) Then TokenColl.Add(lstrKey)
         mobjSlicingStrategy.StrategyStarted = True
         lblSlicingIndicator.Text = "Slicing In Process..."
