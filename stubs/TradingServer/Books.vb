@@ -165,25 +165,12 @@ Namespace TradingServer
         ''' the session's user, one row per contract and delivery flag, summed from the trades. Nothing is
         ''' brought forward, so the carried-forward quantity is the day's net, its average price the net
         ''' value over it, M2M the day's marked-to-market result at the LTP and P/L (earlier profit) 0.
-        ''' The last row holds the totals (blank user id); the row count includes it.
+        ''' The last row holds the totals (blank user id), its index in the header's totals field; the row count includes it.
         ''' </summary>
         Public Function ListNetPosition(ByVal pobjParams As Params, ByVal pobjSession As Session) As String
             SyncLock Store.Tables
                 Dim lobjUser As Dictionary(Of String, String) = If(FindUser(pobjParams.Find({"usbackofficeid"})), If(FindUser(pobjParams.Find({"userid"})), pobjSession.User))
-                Dim lobjRows As List(Of Dictionary(Of String, String)) = NetPositionRows(lobjUser, pobjSession.UserId)
-                Dim lobjTotals As New Dictionary(Of String, Decimal)
-                For Each r As Dictionary(Of String, String) In lobjRows
-                    For Each lstrColumn As String In mstrNetPositionTotals
-                        lobjTotals(lstrColumn) = If(lobjTotals.ContainsKey(lstrColumn), lobjTotals(lstrColumn), 0D) + Market.Dec(r(lstrColumn))
-                    Next
-                Next
-                Dim lobjTotalsRow As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-                For Each lstrColumn As String In mstrNetPositionTotals
-                    Dim ldecTotal As Decimal = If(lobjTotals.ContainsKey(lstrColumn), lobjTotals(lstrColumn), 0D)
-                    lobjTotalsRow(lstrColumn) = If(lstrColumn.Contains("Qty"), CStr(CLng(ldecTotal)), Market.Txt(ldecTotal))
-                Next
-                lobjRows.Add(lobjTotalsRow)
-                Return Reply.List("", NetPositionColumns, lobjRows)
+                Return Reports.WithTotalsRow(NetPositionColumns, NetPositionRows(lobjUser, pobjSession.UserId), mstrNetPositionTotals)
             End SyncLock
         End Function
 

@@ -39,4 +39,44 @@ Public Class LiveMTMTests
                            End Sub)
     End Sub
 
+    ''' <summary>
+    ''' With "Auto Refresh MTM in NetPosition" on, a market-by-price message at another price reprices the position's row and
+    ''' moves the totals row (the last) with it: its M2M stays the sum of the rows'.
+    ''' </summary>
+    <Fact>
+    Public Sub DepthBroadcastMovesTheNetPositionTotalsRow()
+        Dim lfrmLeft As Form = TryCast(modMDI.gfrmPopupWinColl("frmListNetPosition"), Form)
+        If lfrmLeft IsNot Nothing Then lfrmLeft.Dispose()
+        modMDI.gfrmPopupWinColl.Remove("frmListNetPosition")
+        Dim lstrMessage As String = Nothing
+        ' The net position finds its columns through the key map, whose template OpenFromMenu puts beside the runner.
+        Dim lfrmMain As frmMDI = MarketDataTests.OpenFromMenu(lstrMessage)
+        Try
+            ReportsTests.PlaceOrder("2", "11536", "2", "3", "3300")
+            StartTests.RunAnsweringDialog(Function()
+                                              modMDI.gblnRefreshMTM = True
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyNetPosition").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            BooksTests.ListedRows("frmListNetPosition")
+            Dim lfrmNet As frmListNetPosition = Application.OpenForms.OfType(Of frmListNetPosition).Last
+            Assert.True(StartTests.WaitFor(Function() lfrmNet.TokenColl IsNot Nothing AndAlso lfrmNet.TokenColl.Contains("11536^2^1"), 5000))
+            Dim lctlList As InheritedList.InheritedVirtualListfast = lfrmNet.ctlInheritedList
+            Dim lintCMP As Integer = lctlList.GetColumnIndex("CMP"), lintM2M As Integer = lctlList.GetColumnIndex("M2M")
+            Dim lintTotals As Integer = lctlList.GetItemCount - 1
+            Dim lintTCS As Integer = Enumerable.Range(0, lintTotals).First(Function(i) lctlList.GetItemAt(i, lctlList.GetColumnIndex("CMP Identifier")) = "11536^2^1")
+            Assert.True(StartTests.WaitFor(Function()
+                                               ' Sent again while the row is not at 3000: the stand-in's own depth message, each second, puts its last price back.
+                                               If CDbl(lctlList.GetItemAt(lintTCS, lintCMP)) <> 3000 Then
+                                                   GetType(frmMDI).GetMethod("DispatchBroadcast", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lfrmMain, {"60|10:00:00|2|1|11536|||5|3000.00|-|389.50|11.49|1|10:00:00|3000.00"})
+                                                   Return False
+                                               End If
+                                               Return Math.Round(Enumerable.Range(0, lintTotals).Sum(Function(i) CDbl(lctlList.GetItemAt(i, lintM2M))), 2) = CDbl(lctlList.GetItemAt(lintTotals, lintM2M))
+                                           End Function, 5000))
+        Finally
+            modMDI.gblnRefreshMTM = False
+            MarketDataTests.CloseMain(lfrmMain)
+        End Try
+    End Sub
+
 End Class
