@@ -31,12 +31,14 @@ Public Class LiveMTMTests
                 Dim lobjQueued As Hashtable = CType(GetType(frmListNetPosition).GetField("mobjUniqueCMP_MTM", NON_PUBLIC).GetValue(lfrmNet), Hashtable)
                 Assert.True(lobjQueued.ContainsKey("11536^2^1"))
             End Sub,
-            pBeforeWindow:=Sub()
-                               ' A net position left by an earlier test's window would be brought forward instead of a new one.
-                               Dim lfrmLeft As Form = TryCast(modMDI.gfrmPopupWinColl("frmListNetPosition"), Form)
-                               If lfrmLeft IsNot Nothing Then lfrmLeft.Dispose()
-                               modMDI.gfrmPopupWinColl.Remove("frmListNetPosition")
-                           End Sub)
+            pBeforeWindow:=AddressOf DisposeLeftNetPosition)
+    End Sub
+
+    ''' <summary>A net position left by an earlier test's window would be brought forward instead of a new one.</summary>
+    Private Shared Sub DisposeLeftNetPosition()
+        Dim lfrmLeft As Form = TryCast(modMDI.gfrmPopupWinColl("frmListNetPosition"), Form)
+        If lfrmLeft IsNot Nothing Then lfrmLeft.Dispose()
+        modMDI.gfrmPopupWinColl.Remove("frmListNetPosition")
     End Sub
 
     ''' <summary>
@@ -45,9 +47,7 @@ Public Class LiveMTMTests
     ''' </summary>
     <Fact>
     Public Sub DepthBroadcastMovesTheNetPositionTotalsRow()
-        Dim lfrmLeft As Form = TryCast(modMDI.gfrmPopupWinColl("frmListNetPosition"), Form)
-        If lfrmLeft IsNot Nothing Then lfrmLeft.Dispose()
-        modMDI.gfrmPopupWinColl.Remove("frmListNetPosition")
+        DisposeLeftNetPosition()
         Dim lstrMessage As String = Nothing
         ' The net position finds its columns through the key map, whose template OpenFromMenu puts beside the runner.
         Dim lfrmMain As frmMDI = MarketDataTests.OpenFromMenu(lstrMessage)
