@@ -26,6 +26,7 @@ namespace DirectMessageController
         /// instances and all concurrent callers.
         /// </summary>
         private static CancellationTokenSource cts;
+        private static readonly object mobjCtsLock = new object();
 
         public bool GetIndexBCast
         {
@@ -294,6 +295,8 @@ namespace DirectMessageController
         {
             try
             {
+                lock (mobjCtsLock)
+                {
                 // A new source is created per call. A match cancels it, which ends the scan of the
                 // remaining slots for this client.
                 cts = new CancellationTokenSource();
@@ -319,6 +322,7 @@ namespace DirectMessageController
                         }
                     }
                     return null;
+                }
             }
             catch (Exception ex)
             {
@@ -354,8 +358,8 @@ namespace DirectMessageController
             if (pobjDataColl[0].ContainsKey(pintScriptCode))
             {
                 pstrResult = pobjDataColl[0][pintScriptCode];
-                // Cancels the shared static source. A concurrent call that replaced the source has
-                // its own token cancelled instead.
+                // Cancels the shared static source. Calls that use it hold the lock, so it belongs
+                // to the current call.
                 cts.Cancel();
             }
 
