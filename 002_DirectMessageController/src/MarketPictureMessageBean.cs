@@ -241,9 +241,9 @@ namespace DirectMessageController
                 // For example, "1234.50" with a close of 120000 gives 123450 - 120000 = 3450. The
                 // string is parsed with the current culture, the same culture that formatted it.
                 if (Segment == 4)
-                    intNetChange = (int)(Convert.ToDouble(LastTradePrice) * 10000 - ClosePrice);
+                    intNetChange = (int)(Convert.ToDecimal(LastTradePrice) * 10000 - ClosePrice);
                 else
-                    intNetChange = (int)(Convert.ToDouble(LastTradePrice) * 100 - ClosePrice);
+                    intNetChange = (int)(Convert.ToDecimal(LastTradePrice) * 100 - ClosePrice);
 
                 // With no volume traded today, the LTP is not a trade from this session, so the
                 // net change is forced to zero.

@@ -175,9 +175,9 @@ namespace DirectMessageController
                 // compared with ClosePrice, which was never scaled. The parse uses the current
                 // culture, as the earlier ToString did.
                 if (Market == 4)
-                    iNetChange = (int)(Convert.ToDouble(LastTradePrice) * 10000 - (ClosePrice));
+                    iNetChange = (int)(Convert.ToDecimal(LastTradePrice) * 10000 - (ClosePrice));
                 else
-                    iNetChange = (int)(Convert.ToDouble(LastTradePrice) * 100 - (ClosePrice));
+                    iNetChange = (int)(Convert.ToDecimal(LastTradePrice) * 100 - (ClosePrice));
                 // With no volume today, the LTP is not a price from today, so net change and its
                 // percentage are reported as 0.
                 if (
