@@ -75,9 +75,12 @@ namespace Infrastructure
         bool CheckIfLoggingEnabled()
         {
             AppSettingsReader configurationAppSettings = new AppSettingsReader();
-            // Throws if "StartTrace" is missing or not a bool, and that exception escapes the
-            // singleton's static initializer.
-            return ((bool)(configurationAppSettings.GetValue("StartTrace", typeof(bool))));
+            // If "StartTrace" is missing or not a bool, full tracing stays off.
+            try
+            {
+                return ((bool)(configurationAppSettings.GetValue("StartTrace", typeof(bool))));
+            }
+            catch { return false; }
         }
         /// <summary>
         /// Does nothing while CurrentLogger is null, so the logger must be assigned before
@@ -105,7 +108,7 @@ namespace Infrastructure
                 mblnStopProcessing = true;
                 // Throws NullReferenceException if StopLogger runs before any StartLogger; the
                 // catch swallows it.
-                try { mobjMessageCollection.CompleteAdding(); }
+                try { mobjMessageCollection.CompleteAdding(); mobjLoggerThread.Join(); }
                 catch { }
                 try
                 {
@@ -128,7 +131,7 @@ namespace Infrastructure
         {
             // Messages arriving while stopped or after CompleteAdding are silently dropped, not
             // queued.
-            if (Logging && !mobjMessageCollection.IsCompleted)
+            if (Logging && !mobjMessageCollection.IsAddingCompleted)
             {
                 // The timestamp is taken when the message is queued, not when it is written, so
                 // file times reflect the caller's time.
@@ -157,7 +160,7 @@ namespace Infrastructure
             try
             {
                 Tuple<bool, string, DateTime> message = null;
-                while (!mblnStopProcessing)
+                while (!mblnStopProcessing || !mobjMessageCollection.IsCompleted)
                 {
                     try
                     {
