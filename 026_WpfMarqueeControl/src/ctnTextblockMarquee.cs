@@ -201,7 +201,8 @@ namespace WpfMarqueeControl
             if (mblnIsValueControl)
                 this.tbmarquee.Foreground = System.Windows.Media.Brushes.White;
             // A wider text or a smaller font changes ActualWidth only after the next layout pass.
-            // The comparison therefore uses the width from before this change.
+            // The layout is therefore updated so the comparison uses the width after this change.
+            this.tbmarquee.UpdateLayout();
             if (this.mintTextBlockWidht >= this.tbmarquee.ActualWidth)
             {
                 stopAnimation();
@@ -231,9 +232,9 @@ namespace WpfMarqueeControl
             if (this.mintTextBlockWidht < this.tbmarquee.ActualWidth)
             {
                 // The timer is local and never disposed. It waits 5 seconds once, then stops
-                // itself in the handler and starts the scroll, so a wide text stays still briefly
-                // after load. The check uses mintTextBlockWidht as it stands at load; a narrow
-                // text never starts a timer here.
+                // itself in the handler and starts the scroll if the text is still wider, so a
+                // wide text stays still briefly after load. The check uses mintTextBlockWidht as
+                // it stands at load; a narrow text never starts a timer here.
                 System.Timers.Timer tmpTimer = new System.Timers.Timer();
                 tmpTimer.Interval = 5000;
                 tmpTimer.Elapsed += timerstate_Elapsed;
@@ -304,6 +305,8 @@ namespace WpfMarqueeControl
                 this.Dispatcher.Invoke(DispatcherPriority.Normal, new dlstratAnimation(startAnimation));
                 return;
             }
+            if (this.mintTextBlockWidht >= this.tbmarquee.ActualWidth)
+                return;
             // Vertical gap between canvas and text; it is computed here but never read afterwards.
             double dblDifHeight = this.canMain.ActualHeight - this.tbmarquee.ActualHeight;
             tbmarquee.Margin = new System.Windows.Thickness(0, 0, 0, 0);
