@@ -1,5 +1,0 @@
-Partial Public Class frmMultiLegMW
-    Inherits GUI.cmpForm
-    Implements IBaseForm
-
-End Class
