@@ -38,6 +38,20 @@ namespace DirectMessageController.Tests
         }
 
         [Fact]
+        public void MarketWatchBroadcastCarriesTheNetChangeOfATwoDecimalPrice()
+        {
+            var record = new DirectMarketPictureBCastBase.SubStructure { Market = 1, LTP = 113, PreviousCloseRate = 100, Volume = 10, NoOfPricePoints = 1 };
+            record.BuyPricePoints[0] = new DirectMarketPictureBCastBase.PricePoint();
+            record.SellPricePoints[0] = new DirectMarketPictureBCastBase.PricePoint();
+            var bean = new MarketWatchMessageBean();
+            bean.FillMessage(record, typeof(DirectMarketPictureBCastBase.SubStructure));
+            string[] fields = bean.GetMessage().Split('|');
+            Assert.Equal("1.13", fields[8]);
+            Assert.Equal("0.13", fields[10]);
+            Assert.Equal("13.00", fields[11]);
+        }
+
+        [Fact]
         public void ContractCollectionKeepsTheLastValueForAToken()
         {
             ContractCollection.AddValueInCollection(42, 1);
