@@ -28,7 +28,12 @@ Public Class LoggerTests
             LogProcessor.GetInstance.StartLogger()
             Logger.WriteLog("order sent" & vbLf & "second line", True)
             Dim lstrAlerts As String = WaitForText(Path.Combine(lstrDir, "LogFiles", "Alerts"), "order sent")
+            ' Messages still queued when the logger stops are written before its files close.
+            For lintMessage As Integer = 1 To 5000
+                Logger.WriteLog("queued " & lintMessage, True)
+            Next
             LogProcessor.GetInstance.StopLogger()
+            Assert.Contains("queued 5000", WaitForText(Path.Combine(lstrDir, "LogFiles", "Alerts"), "queued 5000"))
             Assert.Contains("order sent", lstrAlerts)
             Assert.Contains(vbTab, lstrAlerts)
             Assert.DoesNotContain("before start", lstrAlerts)
