@@ -401,7 +401,6 @@ Partial Public Class frmCMExchangeLimit
             Dim mobjDelegate As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf previewDtls)
             grpPreview.Visible = True
 
-            'UAT 113
             ReDim mstrViewNameParam(8)
             ReDim mstrViewValueParam(8)
             mstrViewNameParam(View_Param.MEMTYPE) = "membertype"
@@ -433,7 +432,6 @@ Partial Public Class frmCMExchangeLimit
                 Exit Sub
             End If
 
-            'UAT 113
             ctlPreview.SetMessage(recHelper)
             ' Inserting the uploaded value at index 3 shifts the server's columns to the right.
             ' The current value compared below now sits at index 4, and the release buttons read
@@ -484,7 +482,7 @@ Partial Public Class frmCMExchangeLimit
         mobjUpdLimitColl = New Hashtable
         mobjupdTmcds = New System.Text.StringBuilder
         chkUploadValuesInLakhs.Enabled = False
-        'UAT-113 changed Value to open in lakh or rupees
+        'Value opens in lakh or rupees
         If lblFile.Text.Trim.Length > 0 Then
             Dim blnEror As Boolean
             Dim lobjStreamReader As IO.StreamReader
@@ -529,7 +527,6 @@ Partial Public Class frmCMExchangeLimit
         End If
         Dim mstrResponse As String
 
-        'UAT-113 
         mblnQueryToExchange = False
         For Each litem As ListViewItem In ctlPreview.CheckedItems
 

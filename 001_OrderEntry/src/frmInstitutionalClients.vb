@@ -371,7 +371,7 @@ Partial Public Class frmInstitutionalClients
                             ' then appended to serve as the totals row.
                             If lobjRecordHelper.numberOfRecords = 6 Then
                                 If Me.ctlInheritedList.Columns.Count = 0 Then
-                                    'Fix for ISSUE 3.3.6.13 (No headers when downloading orders)
+                                    'A list with no columns gets its headers first, so downloaded orders show them.
                                     lobjRecordHelper = New RecordSplitter.RecordHelper(pstrMessage)
                                     Me.ctlInheritedList.SetMessage(lobjRecordHelper)
                                 End If
@@ -398,7 +398,7 @@ Partial Public Class frmInstitutionalClients
                         ElseIf Me.ctlInheritedList.Items.Count = 1 AndAlso Me.ctlInheritedList.Items(0).Text.Length = 0 Then
                             If lobjRecordHelper.numberOfRecords = 6 Then
                                 If Me.ctlInheritedList.Columns.Count = 0 Then
-                                    'Fix for ISSUE 3.3.6.13 (No headers when downloading orders)
+                                    'A list with no columns gets its headers first, so downloaded orders show them.
                                     lobjRecordHelper = New RecordSplitter.RecordHelper(pstrMessage)
                                     Me.ctlInheritedList.SetMessage(lobjRecordHelper)
                                 End If

@@ -127,11 +127,11 @@ Partial Public Class frmListNetPosition
     Private lintBFQtyColIndx As Short = 0
     Private lintBFValColIndx As Short = 0
     Private lintBFAPRColIndx As Short = 0
-    Private lintCMPColIndx As Short = 0 'IND-395
-    Private lintLTRColIndx As Short = 0 'IND-395
+    Private lintCMPColIndx As Short = 0
+    Private lintLTRColIndx As Short = 0
     Private lintDealerIndex As Short = 0
     Private lintuniqueIndex As Short = 0
-    Private lintCMPIdentifierIndex As Short = 0 'IND-395
+    Private lintCMPIdentifierIndex As Short = 0
     Private lintMarketLotIndex As Short = 0 'Locating market Lot index
 
     'variable used for getting the Updated quantities,Value,Marketorder status for particular token value.

@@ -1052,7 +1052,6 @@ Partial Public Class frmListVELRORENTrades
                 lstbOverAllWhereClause.Append(" = ")
                 lstbOverAllWhereClause.Append(llngOrderNumber.ToString(System.Globalization.CultureInfo.InvariantCulture))
             End If
-            '  BugNo: 4414
             If mstrValueParameters(TradeList.BuySellIndicator) IsNot Nothing AndAlso mstrValueParameters(TradeList.BuySellIndicator) <> "" AndAlso _
                           mstrValueParameters(TradeList.BuySellIndicator) <> "0" Then
                 If lstbOverAllWhereClause.Length > 0 Then
@@ -1063,7 +1062,6 @@ Partial Public Class frmListVELRORENTrades
                 lstbOverAllWhereClause.Append(ToSqlNumber(mstrValueParameters(TradeList.BuySellIndicator)))
             End If
 
-            'Bug:3412 Start Point
             lblnAggregateTrades = True
             If lblnAggregateTrades Then
                 ' The date part is fetched once and reused while it is non-empty. Only the time of
@@ -1334,9 +1332,7 @@ Partial Public Class frmListVELRORENTrades
                     sbpBuyAvgPrc.Text = "BAP = "
                     sbpSellAvgPrc.Text = "SAP = "
                     If lstrMarketLot IsNot Nothing AndAlso lstrMarketLot.Trim.Length > 0 Then
-                        'Change for BugNo: 10591
                         If lintTotalBuyQty > 0 Then
-                            'Code Changes for Bug Id: 10858
                             If lstrInstrumentType.Trim.Length > 0 AndAlso lstrInstrumentType.ToUpper.IndexOf("CUR") > 0 Then
                                 sbpBuyAvgPrc.Text = sbpBuyAvgPrc.Text & FormatNumber((((lintTotalBuyValue / lintTotalBuyQty) * CType(lstrMarketLot, Integer)) / 1000000), 4)
                             Else
@@ -1350,7 +1346,6 @@ Partial Public Class frmListVELRORENTrades
                         End If
 
                         If lintTotalSellQty > 0 Then
-                            'Code Changes for Bug Id: 10858
                             If lstrInstrumentType.Trim.Length > 0 AndAlso lstrInstrumentType.ToUpper.IndexOf("CUR") > 0 Then
                                 sbpSellAvgPrc.Text = sbpSellAvgPrc.Text & FormatNumber((((lintTotalSellValue / lintTotalSellQty) * CType(lstrMarketLot, Integer)) / 1000000), 4)
                             Else
@@ -1360,7 +1355,6 @@ Partial Public Class frmListVELRORENTrades
                         Else
                             sbpSellAvgPrc.Text = sbpSellAvgPrc.Text & CType(0, String)
                         End If
-                        'Change for BugNo: 10591
 
                     Else
                         ' Without a market lot the average is plain value over quantity, to 2
@@ -1871,7 +1865,6 @@ Partial Public Class frmListVELRORENTrades
         End If
 
 
-        'Bug : 3412 Start Point
         dtpToTradeTime.Checked = True
         dtpToTradeTime.Value = pobjEndTime
         dtpTradeTime.Checked = True
@@ -1891,7 +1884,7 @@ Partial Public Class frmListVELRORENTrades
         ' controls and no account prefix is applied.
         FindTrade(False, False)
 
-        'Bug 3412 Revert the Trade Time
+        'Revert the Trade Time
         dtpToTradeTime.Checked = False
         dtpTradeTime.Checked = False
 
@@ -1969,7 +1962,7 @@ Partial Public Class frmListVELRORENTrades
             pstrBackOfficeId = ctlSearchControl.SelectedAccount()
         End If
 
-        'Bug 3412 Reset the TradeTime
+        'Reset the TradeTime
         dtpToTradeTime.Checked = False
         dtpTradeTime.Checked = False
 
@@ -2036,7 +2029,6 @@ Partial Public Class frmListVELRORENTrades
                             Dim lstrExchangeName As String = ctlInheritedList.GetSelectedValue(lobjMap)
                             lobjReturnValue = gobjUtilityEMS.GetExchangeId(lstrExchangeName)
                         Case KeyMaps.KeyMapConstants.MARKET.ToUpper
-                            'Change For BugId :-36
                             Dim lstrSegmentID As String
                             Dim lstrInstrumetype As String
                             Dim lstrMarketString As String
@@ -2047,7 +2039,6 @@ Partial Public Class frmListVELRORENTrades
 
                                 lobjReturnValue = CStr(gobjUtilityEMS.GetMarketIDBasedOnSegmentNInstrumentName(lstrSegmentID, lstrInstrumetype))
                             End If
-                            'End of Change For BugId :-36
                         Case KeyMaps.KeyMapConstants.SEGMENT.ToUpper
                             Dim lstrSegmentName As String = ctlInheritedList.GetSelectedValue(lobjMap)
                             lobjReturnValue = gobjUtilityEMS.GetSegmentId(lstrSegmentName)

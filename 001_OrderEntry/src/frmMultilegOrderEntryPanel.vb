@@ -728,7 +728,7 @@ Public Class frmMultilegOrderEntryPanel
                 ' Exchanges other than NSE, NCDEX, NMCE, ZALVITRO and USE jump past the tick checks to
                 ' L1. A zero or blank rate skips them too.
                 If lmnuSelectedItem.txtrate.Text.Length > 0 AndAlso CType(lmnuSelectedItem.txtrate.Text.Trim, Double) > 0 Then
-                    If lmnuSelectedItem.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then  'P.I.N. No. : 3885, 23/7/07
+                    If lmnuSelectedItem.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
                         ' Currency tick size is held in units of 1/10000000 rupee, so the rate is
                         ' shifted 7 places. With tick 25000 (0.0025 rupees), 74.1225 (741225000)
                         ' passes and 74.1230 (741230000) fails.
@@ -749,7 +749,7 @@ Public Class frmMultilegOrderEntryPanel
                             Return False
                         End If
                     Else
-                        If CLng(UtilityValidateChar.ShiftDecimalInText(lmnuSelectedItem.txtrate.Text, 2)) Mod lobjContractInfo.TickSize <> 0 Then ' P.I.N. No. : 3885, 23/7/07
+                        If CLng(UtilityValidateChar.ShiftDecimalInText(lmnuSelectedItem.txtrate.Text, 2)) Mod lobjContractInfo.TickSize <> 0 Then
                             lstrReply = "Please enter a valid Price which is a multiple of " & lobjContractInfo.TickSize & " paise"
                             pstrError = lstrReply
                             lmnuSelectedItem.txtrate.Focus()
@@ -757,7 +757,7 @@ Public Class frmMultilegOrderEntryPanel
                         End If
                     End If
                 End If
-L1:  'P.I.N. No. : 4013,6,7,9 'P.I.N. No. : 10763
+L1:
                 'Purpose:No Need Of Qty Validations For MCX and DGCX As No Qty Validation Is Required at MCX and DGCX
                 If mintExchangeId <> Constants.General.EX_MCX_VALUE AndAlso mintExchangeId <> Constants.General.EX_DGCX_VALUE AndAlso mintExchangeId <> Constants.General.EX_USE_VALUE AndAlso lmnuSelectedItem.ScriptDetail.MarketId <> Constants.General.SELRANEX_CURRENCY_VALUE Then
                     ' The quantity must be a whole number of board lots: with lot 75, 150 passes

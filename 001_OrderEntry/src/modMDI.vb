@@ -194,7 +194,7 @@ Partial Module modMDI
 
 #End Region
 
-    'Issue Id 90591 - All Trade alert
+    'All Trade alert
     Public gobjServerSocket As SocketConnection.ServerSocket
     ''' <summary>
     ''' ArrayList has no locking of its own. If more than one thread touches this list, every access

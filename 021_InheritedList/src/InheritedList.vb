@@ -194,7 +194,7 @@ Public Class InheritedList
         Try
             mintAutoAdjust = lsrConfig.GetValue("AutoAdjust", GetType(Integer))
         Catch ex As Exception
-            'if key is not found, mintAutoAdjust remains 0 thus giving no auto adjust BUG: 6477
+            'if key is not found, mintAutoAdjust remains 0 thus giving no auto adjust
             Logger.WriteLog("Error while fetching AutoAdjust from config file. ")
         End Try
 
@@ -932,7 +932,7 @@ Public Class InheritedList
         End If
 
 
-        'Bug 3071 Enable/Disable Menu Item
+        'Enable/Disable Menu Item
         Dim blnReturn As Boolean
 
         ' With DisableRightClick set, everything except Copy is hidden. The toggle item and the
@@ -1262,7 +1262,7 @@ Public Class InheritedList
                 ' value comes from the row when exactly one is selected. Header names match after
                 ' trimming, ignoring case.
                 If Me.CheckBoxes = True Then
-                    If Me.CheckedItems.Count = 1 Then  'Bug 678
+                    If Me.CheckedItems.Count = 1 Then
                         For Each lobjColHeader As ColumnHeader In Columns
                             If lobjColHeader.Text.Trim.ToUpper = pstrColumnHeader.Trim.ToUpper Then
                                 Return CType(CheckedItems(0).SubItems(CType(lobjColHeader.Index, Integer)), ListViewItem.ListViewSubItem).Text

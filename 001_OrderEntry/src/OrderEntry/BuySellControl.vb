@@ -168,14 +168,13 @@ Partial Public Class BuySellControl
     ''' </summary>
     ''' <value></value>
     ''' <returns></returns>
-    ''' <remarks>08/2/2008: Fix for MITS ID-661 </remarks>
+    ''' <remarks></remarks>
     Public Shared Property SEGMENTVALUES() As String
         Get
             ' Never Nothing once set, because the setter turns Nothing into an empty string.
             Return mstrSegmentValue
         End Get
         Set(ByVal Value As String)
-            'Fixed For MITS ID-661
             If Value Is Nothing Then
                 Value = ""
             End If
@@ -311,7 +310,6 @@ Partial Public Class BuySellControl
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub ActivateSpecificControl(ByVal lobjOrdDtls As OrderInfo, ByVal lstrOrdCtl As String, ByVal lblnArbtageOrd As Boolean)
-        'fix part-2 for MITS id- 480
         Dim lblnUsed As Boolean = False
         ' Takes the first free row of the wanted type. Only rows whose Tag is still empty qualify,
         ' so two orders of one type fill two different rows.
@@ -426,7 +424,6 @@ Partial Public Class BuySellControl
         Return lobjKeyString.ToString
 
     End Function
-    'bug id- 431
     ''' <summary>
     ''' This method intitates the setfocusoncontrol method in the control class.
     ''' </summary>
@@ -755,7 +752,7 @@ Partial Public Class BuySellControl
         ' Saving starts only when every row passes, so an arbitrage set is never saved in part.
         mblnValidatedAllOrders = lblnValidated
         ' if validation is success then only store in backend string
-        '[BugID :4427 ] - only save the order in that control in which the arbitage order is generated,not all the Orders....
+        'only save the order in that control in which the arbitage order is generated,not all the Orders....
         If mblnValidatedAllOrders Then
             For Each lctrControl As Control In Controls
                 If lctrControl.GetType Is GetType(BuySellFuturesControl) Then

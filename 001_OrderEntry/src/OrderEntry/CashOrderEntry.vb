@@ -433,7 +433,6 @@ Namespace OrderEntry
                     End If
 
                     'Note: For currencies lot size is zero. Hence before taking remainder it should be checked that it's not zero
-                    '2013-08-03: Ticket 31666: Request to enable CF to buy/sell single qty
                     If (lngQtyMultiple <> 0) Then
                         ' Example: with a board lot of 50, a volume of 120 leaves 20 and is
                         ' rejected, while 150 passes.
@@ -653,7 +652,6 @@ Namespace OrderEntry
 
                     'The Script is of "T" group
                     'An Alert should be shown to avoid rejected order.
-                    'Added: 2015-02-03 for ticket 45524.
                     If mobjBusinessLogic.EMS.GetExchangeId(Exchange) = Constants.General.EX_ZALVITRO_VALUE Then
                         ' The ZALVITRO warning is shown only when the stored security still matches the
                         ' current Symbol and has a message.
