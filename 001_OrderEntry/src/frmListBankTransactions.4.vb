@@ -150,7 +150,7 @@ Partial Public Class frmListBankTransactions
 
         'If rows are selected in OrderList and if External order no column governed in the column setting of form
 
-        'Bug no. 41049: Format Changes: As soon as value of External Order no was copied and J, N, or O keys
+        'Format Changes: As soon as value of External Order no was copied and J, N, or O keys
         'are pressed & final value was selected for pasting operation, visible value would be subject to
         'character / case masking. This attach a different behaviour that which was copied to clipboard.
         'That is, Orignal value copied to clipboard was concealed & masked irrespective of level1/level2 account.

@@ -172,7 +172,7 @@ Partial Public Class frmListNetPosition
             mobjNetPosLocationMap.Add("REPOTYPE", 63)
             mobjNetPosLocationMap.Add("BORROW AMT(IN LACS)", 64)
             mobjNetPosLocationMap.Add("LEND AMT(IN LACS)", 65)
-            'Bug 39149 - In the Custom Filter the LTP column is not getting disappear while the column has been hide by the user, in the List Net Position.
+            'In the Custom Filter the LTP column is not getting disappear while the column has been hide by the user, in the List Net Position.
             mobjNetPosLocationMap.Add("LT REPO RATE", -99)
             ' column added for DMA order placement column addition.
             mobjNetPosLocationMap.Add("CLIENT NAME", 66)
@@ -383,7 +383,7 @@ Partial Public Class frmListNetPosition
         ' Hashtable.Synchronized throws if the wrapper table is Nothing, so both wrapper tables
         ' must exist before this call. Each call starts another thread.
         mobjUniqueCMP_MTM = Hashtable.Synchronized(mobjWrapperUniqueCMP_MTM)
-        ' Regarding Bug 39149 - In the Custom Filter the LTP column is not getting disappear while the column has been hide by the user, in the List Net Position.
+        ' In the Custom Filter the LTP column is not getting disappear while the column has been hide by the user, in the List Net Position.
         mobjUniqueLTP_PerScrip = Hashtable.Synchronized(mobjWrapperUniqueLTP_PerScrip)
         mobjCMPThread = New Thread(AddressOf UpdateUniqueCMP_MTM)
         mobjCMPThread.Name = "MTM_CMP_Thread"
@@ -468,7 +468,7 @@ Partial Public Class frmListNetPosition
                 ' cleared and the thread ends within one pass plus 5 ms.
                 If IsStopAutoupdateThread Then
                     mobjUniqueCMP_MTM.Clear()
-                    ' Regarding Bug 39149 - In the Custom Filter the LTP column is not getting disappear while the column has been hide by the user, in the List Net Position.
+                    ' In the Custom Filter the LTP column is not getting disappear while the column has been hide by the user, in the List Net Position.
                     mobjUniqueLTP_PerScrip.Clear()
                     Exit Sub
                 Else

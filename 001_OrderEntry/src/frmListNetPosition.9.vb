@@ -168,8 +168,8 @@ Partial Public Class frmListNetPosition
     ''' CF quantity means no update.
     ''' </summary>
     Private Function CheckLTPUpdateCondition(ByVal pintSearchedIndex As Integer, ByVal pstrLTP As String) As Boolean
-        'Bug 17453: MTM P/L calculations 
-        ' as per this bug if CFQTY is zero and mtm contains some value do the calculation firstime
+        'MTM P/L calculations
+        ' if CFQTY is zero and mtm contains some value do the calculation firstime
         Dim lstrCFQty As String = ctlInheritedList.GetItemAt(pintSearchedIndex, lintCFQTYColIndx)
         Dim lstrMTM As String = ctlInheritedList.GetItemAt(pintSearchedIndex, lintMTMIndex)
         If lstrCFQty.Length > 0 AndAlso IsNumeric(lstrCFQty.Trim()) AndAlso CDbl(lstrCFQty.Trim()) <> 0.0 Then  'If CFQTY is not zero
@@ -356,7 +356,7 @@ Partial Public Class frmListNetPosition
                         Me.ctlInheritedList.BeginUpdate()
                         Try
 
-                            'Bug-9647: if tracker is detached then in netposition wrong record is highlighted
+                            'Without this, a detached tracker highlights the wrong record in netposition
                             InitializeColumnIndexes()
                             lintRowCounter = Me.ctlInheritedList.GetItemCount - 1
 

@@ -255,7 +255,6 @@ Partial Public Class frmListTrades
             'Assign the user details to the Search Control.
             ctlSearchControl.LoginDetails = gobjUtilityLoginDetails
 
-            'Issue No.20705 05Dec07
             'To Fill the default ComboBox values in the Search Control.
             modMDI.FillSearchControlDefaults(ctlSearchControl)
             ctlSearchControl.Focus()

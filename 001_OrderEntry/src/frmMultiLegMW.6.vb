@@ -99,7 +99,6 @@ Partial Public Class frmMultiLegMW
         End Try
         DirectCast(gfrmDetailsSecurityContract, Search.frmContractZALVITROComm).ShowContracts(pstrSymbol, pstrInstrument, pstrExpiryDate, pstrOptionType, plngToken)
     End Sub
-    'Start Bug ID 1280
     Public Sub ShowNSECOMMContracts(ByVal pstrSymbol As String, ByVal pstrInstrument As String, ByVal pstrExpiryDate As String, ByVal pstrOptionType As String, ByVal plngToken As Long)
         ' Same reuse-or-replace pattern, keyed on the NSE commodity form's name.
         If gfrmDetailsSecurityContract IsNot Nothing Then
@@ -507,7 +506,7 @@ Partial Public Class frmMultiLegMW
             ' Without a multi-frame owner, or when the owner is a frmMultipleMW, the shared popup
             ' order book is used. Other owners go through frmMasters.OpenOrd.
             If IsNothing(SetMultiFrmOnwer) OrElse SetMultiFrmOnwer.GetType Is GetType(frmMultipleMW) Then
-                Dim lFrm As frmListOrders             'Bug ID 24273
+                Dim lFrm As frmListOrders
 
                 If Not gfrmPopupWinColl Is Nothing AndAlso gfrmPopupWinColl.Count > 0 AndAlso gfrmPopupWinColl.ContainsKey("frmListOrders") Then
                     lFrm = DirectCast(gfrmPopupWinColl("frmListOrders"), frmListOrders)
@@ -519,7 +518,6 @@ Partial Public Class frmMultiLegMW
                 End If
 
                 lFrm.RefreshControls()
-                ''Bug ID: 25464; start
                 'changes done to open scrip level order book instead of top order book
                 If gintCurrentSegment = 1 Then
                     ' Segment 1 filters by symbol and series; other segments filter by symbol and
@@ -530,7 +528,6 @@ Partial Public Class frmMultiLegMW
                     lFrm.SetSymbol = gstrFNOSymbol
                     lFrm.SetInstrumentName = gstrFNOInstrumentName
                 End If
-                ''Bug ID : 25464; End
                 lFrm.ListOrder(True, True, "", "", "", "", "", "", Nothing)
                 lFrm.Show()
                 lFrm.Focus()
@@ -552,7 +549,7 @@ Partial Public Class frmMultiLegMW
         Try
             ' Same routing as the order book, but errors here are swallowed without logging.
             If IsNothing(SetMultiFrmOnwer) OrElse SetMultiFrmOnwer.GetType Is GetType(frmMultipleMW) Then
-                Dim lFrm As frmListTrades             'Bug ID 24273
+                Dim lFrm As frmListTrades
 
                 If Not gfrmPopupWinColl Is Nothing AndAlso gfrmPopupWinColl.Count > 0 AndAlso gfrmPopupWinColl.ContainsKey("frmListTrades") Then
                     lFrm = DirectCast(gfrmPopupWinColl("frmListTrades"), frmListTrades)
@@ -564,7 +561,6 @@ Partial Public Class frmMultiLegMW
                 End If
 
                 lFrm.RefreshControls()
-                ''Bug ID: 25464; start
                 'changes done to open scrip level order book instead of top order book
                 If gintCurrentSegment = 1 Then
                     ' Segment 1 filters by symbol and series; other segments filter by symbol and
@@ -575,7 +571,6 @@ Partial Public Class frmMultiLegMW
                     lFrm.SetSymbol = gstrFNOSymbol
                     lFrm.SetInstrumentName = gstrFNOInstrumentName
                 End If
-                ''Bug ID : 25464; End
 
                 lFrm.FindTrade(True, True, "", "", "", "", "", Nothing)
                 lFrm.Show()

@@ -75,7 +75,7 @@ Partial Public Class frmOptionAid
 
     End Sub
 
-    'CEP 010-Shortcut key
+    'Shortcut key
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         ' Escape returns False without reaching the base handler, so the base class never sees it.
         ' The window closes first, then either leaves the popup switch collection and hands focus

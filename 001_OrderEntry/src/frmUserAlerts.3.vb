@@ -19,7 +19,7 @@ Partial Public Class frmUserAlerts
         gobjUtilityEMS.FillExchangeCombo(cboUAEXID, False)
         gobjUtilityEMS.SetExchangeId(cboUAEXID, gobjUtilityEMS.GetExchangeId(modMDI.gstrDefaultExchange))
         gobjUtilityEMS.FillMarketCombo(cboUASegmentId, False)
-        FillAlertComboboxes()              ' as per defect no.1104
+        FillAlertComboboxes()
         SetAmountTag()
         SetPriceTypeTagsForCheckBoxes()
         cboUAIndexName.DisplayMember = "Text"
@@ -42,7 +42,6 @@ Partial Public Class frmUserAlerts
     ''' means the same operator in all of them.
     ''' </summary>
     Private Sub FillAlertComboboxes()
-        ' as per defect ID 1104
         With cboLTP
             .Items.Add(Constants.UserAlertDetailBean.TYPE_GREATER_EQUAL)
             .Items.Add(Constants.UserAlertDetailBean.TYPE_LESS_EQUAL)

@@ -172,7 +172,7 @@ Partial Module modMDI
         End If
     End Sub
     Public Function CastHTTPRequest(ByVal pstrUrl As String) As String
-        'Description : updated cast to handle the special chars & symbol taken from CR 1304
+        'Description : cast to handle the special chars & symbol
         If Not (pstrUrl Is Nothing OrElse Not pstrUrl.Trim.Length > 0) Then
             ' Percent signs must be escaped first; otherwise the "%26" and "%20" added below would
             ' become "%2526" and "%2520". Example: " A&B 50% " becomes "A%26B%2050%25". Null or

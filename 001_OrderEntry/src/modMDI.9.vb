@@ -41,7 +41,7 @@ Partial Module modMDI
             Dim lstLoginIds As ArrayList = objUser.SubUsersLoginIds
             Dim lstSubUserDetailsForSmartSearch As ArrayList = objUser.SubUserDetailsForSmartSearch
             Dim lstSubUserIds As ArrayList = objUser.SubUsersIds
-            Dim lstInstitutionalClients As ArrayList = objUser.InstitutionalClients 'TT#998 "Institutional clients in MSO Global Settings does not work"
+            Dim lstInstitutionalClients As ArrayList = objUser.InstitutionalClients
 
             If Not lstSubUserIds Is Nothing AndAlso lstSubUserIds.Count > 0 Then
 
@@ -67,7 +67,7 @@ Partial Module modMDI
             gobjUtilityLoginDetails.SubUserLoginIds = DirectCast(lstLoginIds.ToArray(GetType(String)), String())
             gobjUtilityLoginDetails.SubUserIds = DirectCast(lstSubUserIds.ToArray(GetType(String)), String())
             gobjUtilityLoginDetails.SubUserDetailsForSmartSearch = DirectCast(lstSubUserDetailsForSmartSearch.ToArray(GetType(UserDetails)), UserDetails())
-            gobjUtilityLoginDetails.InstitutionalClients = DirectCast(lstInstitutionalClients.ToArray(GetType(UserDetails)), UserDetails()) 'TT#998 "Institutional clients in MSO Global Settings does not work"
+            gobjUtilityLoginDetails.InstitutionalClients = DirectCast(lstInstitutionalClients.ToArray(GetType(UserDetails)), UserDetails())
             ' The broker lookup is keyed on the login id trimmed and upper-cased.
             gobjUtilityLoginDetails.DMA_Brokers = LoginBackOfficeIdControl.User.GetDistinctBrokerCodesForDMAUser(gobjUtilityLoginDetails.UserLoginId.Trim.ToUpper)
             LoginBackOfficeIdControl.User.LoginDetails = gobjUtilityLoginDetails

@@ -524,7 +524,6 @@ Namespace OrderEntry
             txtDisclosedVolume.SelectAll()
         End Sub
 
-        '-- MCXQT-296
         Private Sub txtQtyMCX_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtQtyMCX.KeyDown
             Try
                 Dim llngBoardlot As Long = 0

@@ -74,7 +74,6 @@ Partial Public Class BuySellFuturesControl
         If mobjOrderEntry.ContractInfo.IsDefaultOrdSettings = False Then
             If gblnUseDefaultPrice Then
                 txtPrice.Text = glngDefaultPrice
-                'Bug 27962
                 If (mobjOrderEntry.ExchangeID = EX_ZALVITRO_VALUE OrElse mobjOrderEntry.ExchangeID = EX_NSE_VALUE) AndAlso mobjOrderEntry.MarketID = SELRANEX_COMMODITIES_VALUE Then
                     ' A whole-number price is padded to the contract's DecimalLocator places, so
                     ' "250" with DecimalLocator 2 becomes "250.00". Values outside 1 to 4 leave
@@ -92,7 +91,6 @@ Partial Public Class BuySellFuturesControl
                     End If
                 End If
             Else
-                'Bug 27962
                 If (mobjOrderEntry.ExchangeID = EX_ZALVITRO_VALUE OrElse mobjOrderEntry.ExchangeID = EX_NSE_VALUE) AndAlso mobjOrderEntry.MarketID = SELRANEX_COMMODITIES_VALUE Then
                     If mobjOrderEntry.Price.IndexOf(".") < 1 Then
                         If mobjOrderEntry.ContractInfo.DecimalLocator() = 1 Then

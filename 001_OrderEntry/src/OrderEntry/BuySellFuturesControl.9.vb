@@ -343,7 +343,7 @@ Partial Public Class BuySellFuturesControl
         End If
     End Sub
 
-    ' BUG1316: CHANGE WRITTEN FOR PASTE OPERATION EXCEPT .-
+    ' Written for the paste operation: takes out . and -
     Private Sub Quantity_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtVolume.TextChanged, txtDisclosedVolume.TextChanged
         Dim arrDelimiter As Char() = {"."c, "-"c}
         Dim ary As String()
@@ -360,7 +360,6 @@ Partial Public Class BuySellFuturesControl
         Next
         txt.Text = build.ToString()
     End Sub
-    ' BUG1316: CHANGE END
 
     Private Sub ctlContractSelector_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ctlContractSelector.SizeChanged
         ' Keeps the panel 60 pixels wider than the selector.
@@ -387,7 +386,6 @@ Partial Public Class BuySellFuturesControl
 #Region "COPIED FROM EQUITY"
 
     ''' <summary>
-    ''' 'BUG#12862
     ''' </summary>
     ''' <remarks></remarks>
     Private Sub cboDMABrokers_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboDMABrokers.LostFocus
@@ -400,7 +398,7 @@ Partial Public Class BuySellFuturesControl
             ' A new broker clears the client ID, so an ID from the previous broker is not kept. A
             ' cleared selection (-1) changes nothing.
             ctlBackOfficeId.SetTxtBackOfficeId = ""
-        End If 'BUG1061
+        End If
     End Sub
 
     Public Sub ReceiveBackOfficeIdChange(ByVal pstrBackOfficeId As String) Implements IBuySellControl.ReceiveBackOfficeIdChange
@@ -426,7 +424,7 @@ Partial Public Class BuySellFuturesControl
 
         SetParticipantCodeOnBackOfficeIDChanged()
 
-        'bug 1312 // to change the value of the shared variable BACKOFFICE_ID_OF_PREVIOUS_ORDER
+        'to change the value of the shared variable BACKOFFICE_ID_OF_PREVIOUS_ORDER
         If RETAIN_CLIENT AndAlso chkRetainClient.Checked AndAlso Not String.IsNullOrWhiteSpace(Me.ctlBackOfficeId.SubUserDetail) Then
             ' The value is shared by every instance of this control. It changes only when
             ' retaining is on, the box is checked and the detail is not blank; otherwise the
