@@ -79,14 +79,12 @@ Public Class clsTickerData
         Get
             ' The leading space separates the value from the text drawn before it and is part of
             ' its measured width.
-            Dim strToShow As String = " " & Me.LTQ
-            Return strToShow
+            Return " " & Me.LTQ
         End Get
     End Property
     Public ReadOnly Property DisplayLTP() As String
         Get
-            Dim strToShow As String = " " & Me.LTP
-            Return strToShow
+            Return " " & Me.LTP
         End Get
     End Property
     Public WriteOnly Property AssignData() As String()

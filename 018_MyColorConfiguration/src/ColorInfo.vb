@@ -583,8 +583,7 @@ Public Class ColorInfo
                 ' number, and the method returns 0 after logging.
                 strQuery = "SELECT Max(ID)+1 FROM COLORINFO"
                 objCommand.CommandText = strQuery
-                Dim intResult As Integer = CInt(objCommand.ExecuteScalar())
-                Return intResult
+                Return CInt(objCommand.ExecuteScalar())
             Catch objException As Exception
                 Logger.WriteLog("Error in SQLGetcolorInfo " + objException.Message)
             Finally
@@ -605,8 +604,7 @@ Public Class ColorInfo
                 ' gives 0.
                 strQuery = "SELECT Max(ID)+1 FROM COLORINFO" 
 				objCommand.CommandText = strQuery
-				Dim intResult As Integer = CInt(objCommand.ExecuteScalar())
-				Return intResult
+				Return CInt(objCommand.ExecuteScalar())
 			Catch objException As Exception
 				Logger.WriteLog("Error in SQLGetcolorInfo " + objException.Message)
 			Finally

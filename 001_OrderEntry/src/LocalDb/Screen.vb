@@ -2560,8 +2560,7 @@ Namespace LocalDb
         End Function
 
         Private Function replaceConcatOpWith(ByVal pstrQuery As String, ByVal pstrExistingOpt As String, ByVal pstrOperator As String) As String
-            Dim lstrTemp As String = pstrQuery.Replace(pstrExistingOpt, pstrOperator)
-            Return lstrTemp
+            Return pstrQuery.Replace(pstrExistingOpt, pstrOperator)
         End Function
 
         ''' <summary>

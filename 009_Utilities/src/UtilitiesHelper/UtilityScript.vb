@@ -531,8 +531,7 @@ Namespace UtilitiesHelper
                 If (pintExchangeId = EX_ZALVITRO_VALUE OrElse _
                    pintExchangeId = EX_NSE_VALUE OrElse _
                    (pintExchangeId = 0)) Then
-                    Dim lobjSecurity As IScript = GetSecurity(plngScriptId, pintExchangeId)
-                    Return lobjSecurity
+                    Return GetSecurity(plngScriptId, pintExchangeId)
                 End If
             End If
             Dim lobjScript As ContractBase = Nothing

@@ -662,8 +662,7 @@ Namespace UtilitiesHelper
                 If (pintExchangeId = EX_ZALVITRO_VALUE OrElse _
                    pintExchangeId = EX_NSE_VALUE OrElse _
                    (pintExchangeId = 0)) Then
-                    Dim lobjSecurity As IScript = GetSecurity(plngScriptId)
-                    Return lobjSecurity
+                    Return GetSecurity(plngScriptId)
                 End If
             End If
             Dim lobjScript As Contract = Nothing
