@@ -234,8 +234,8 @@ Partial Public Class frmListTrades
             If lobjScript IsNot Nothing Then
                 ctlSearchControl.SelectedDisplayExpiryDate = lobjScript.DisplayExpiryDate
                 ctlSearchControl.SelectedOptionType = lobjScript.OptionType
-                If CStr(lobjScript.DisplayStrikePrice) <> "-0.01" AndAlso CStr(lobjScript.DisplayStrikePrice) <> "-1" Then
-                    ctlSearchControl.SelectedDisplayStrikePrice = CStr(lobjScript.DisplayStrikePrice)
+                If lobjScript.DisplayStrikePrice <> "-0.01" AndAlso lobjScript.DisplayStrikePrice <> "-1" Then
+                    ctlSearchControl.SelectedDisplayStrikePrice = lobjScript.DisplayStrikePrice
                 End If
             End If
         End If

@@ -196,7 +196,7 @@ Namespace TradingServer
             Dim lstrSource As String = If(pobjParams.Find({"indexsource"}), "")
             Dim lobjRows As New List(Of String)
             For Each lstrIndex As String() In Market.Indices
-                Dim lstrExchange As String = If(lstrIndex(0).ToUpper.Contains("SENSEX"), CStr(Constants.General.EX_ZALVITRO_VALUE), CStr(Constants.General.EX_NSE_VALUE))
+                Dim lstrExchange As String = If(lstrIndex(0).ToUpper.Contains("SENSEX"), Constants.General.EX_ZALVITRO_VALUE, Constants.General.EX_NSE_VALUE)
                 If lstrSource.Trim.Length > 0 AndAlso lstrSource.Trim <> lstrExchange Then Continue For
                 lobjRows.Add(IndexFields(lstrIndex))
             Next
