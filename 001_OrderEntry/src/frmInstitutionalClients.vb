@@ -1322,7 +1322,7 @@ Partial Public Class frmInstitutionalClients
         lobjRecordHelper = New RecordSplitter.RecordHelper(lstrResults)
         If lobjRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
             Dim lstrUserFlags As String
-            lstrUserFlags = lobjRecordHelper.getFieldByName(3, "USFlags")
+            lstrUserFlags = lobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, "USFlags")
             If lstrUserFlags Is Nothing OrElse lstrUserFlags.Trim.Length <= 0 OrElse lstrUserFlags <= 0 Then
                 Return False
             Else

@@ -1540,7 +1540,7 @@ Partial Public Class frmListVELRORENTrades
 
         Dim lobjMsgResult As New RecordHelper(lstrResult)
         If lobjMsgResult.getField(0, 0) = SUCCESS_FLAG Then
-            Dim lstrUserFlags As String = lobjMsgResult.getFieldByName(3, "USFlags")
+            Dim lstrUserFlags As String = lobjMsgResult.getFieldByName(ROW_DATA_START, "USFlags")
             ' Checking CDbl > 0 first means "0" never reaches the bit test. A non-numeric flags
             ' value throws to the caller.
             If Not lstrUserFlags Is Nothing AndAlso lstrUserFlags.Trim.Length > 0 _

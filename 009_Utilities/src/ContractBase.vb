@@ -56,7 +56,7 @@ Public Class ContractBase
     ''' </summary>
     Public Shared Function GetDisplayStrikePrice(ByVal pintMarketId As Integer, ByVal pstrStrikePrice As String) As String
         If pstrStrikePrice Is Nothing OrElse pstrStrikePrice.Trim = "" OrElse pstrStrikePrice.Trim = "-1" Then Return pstrStrikePrice
-        If pintMarketId = SELRANEX_CURRENCY_VALUE Then Return CStr(CDbl(pstrStrikePrice) / 10000)
+        If pintMarketId = SELRANEX_CURRENCY_VALUE Then Return CStr(CDbl(pstrStrikePrice) / Currency_Divisor)
         Return CStr(CDbl(pstrStrikePrice) / 100)
     End Function
 

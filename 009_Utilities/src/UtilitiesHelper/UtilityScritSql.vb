@@ -2018,7 +2018,7 @@ Namespace UtilitiesHelper
                 Case Is = "-1"
                 Case Else
                     If ((pintMarket = SELRANEX_CURRENCY_VALUE)) Then
-                        lstrStrikePrice = CStr(CDbl(pstrDisplayStrikePrice) * 10000)
+                        lstrStrikePrice = CStr(CDbl(pstrDisplayStrikePrice) * Currency_Divisor)
                     Else
                         lstrStrikePrice = CStr(CDbl(pstrDisplayStrikePrice) * 100)
                     End If
