@@ -59,11 +59,9 @@ namespace DirectMessageController
 
                 objStringBulder.Append(INDEXCODE);
                 objStringBulder.Append(Global.gstrMessageSeprator);
-                // A fixed 100 is used here rather than Global.PriceDivisior, which has the same
-                // value.
-                objStringBulder.Append((((decimal)IndexValue/100)));
+                objStringBulder.Append((((decimal)IndexValue/Global.PriceDivisior)));
                 objStringBulder.Append(Global.gstrMessageSeprator);
-                objStringBulder.Append(((decimal)IndexChangeValue / 100));
+                objStringBulder.Append(((decimal)IndexChangeValue / Global.PriceDivisior));
                 objStringBulder.Append(Global.gstrMessageSeprator);
                 objStringBulder.Append(Time);
                 objStringBulder.Append(Global.gstrMessageSeprator);

@@ -193,7 +193,7 @@ namespace DirectMessageController
                 }
                 else
                 {
-                    DailyPriceRange = ((decimal)Convert.ToDecimal(objSelranexPicture.LowerCircuitLimit) / 100).ToString("0.00") + "-" + ((decimal)Convert.ToDecimal(objSelranexPicture.UpperCircuitLimit) / 100).ToString("0.00");
+                    DailyPriceRange = (Convert.ToDecimal(objSelranexPicture.LowerCircuitLimit) / 100).ToString("0.00") + "-" + (Convert.ToDecimal(objSelranexPicture.UpperCircuitLimit) / 100).ToString("0.00");
                 }
                 this.OpenInterest = objSelranexPicture.OpenInterestQty;
 
