@@ -145,7 +145,7 @@ Partial Public Class frmListTrades
                 If gobjUtilityLoginDetails.HasSubUsers = False Then
                     mstrValueParameters(8) = CStr(gobjUtilityLoginDetails.UserId)
                 Else
-                    mstrValueParameters(8) = CStr(LDB.User.GetUserId(pstrBackOfficeId))
+                    mstrValueParameters(8) = LDB.User.GetUserId(pstrBackOfficeId)
                 End If
             End If
         Else

@@ -1706,7 +1706,7 @@ Namespace UtilitiesHelper
                         ' CInt throws on a non-numeric id, and a pair without a mapping throws on
                         ' the next line; both end in Nothing.
                         objMyContractFieldInfoName = _
-                                    mobjMyContractFieldController.GetMyContractFieldNames(CInt(pintExchangeId), CInt(pstrMarketId))
+                                    mobjMyContractFieldController.GetMyContractFieldNames(pintExchangeId, CInt(pstrMarketId))
 
                         ' The strikes' division reverses GetActualStrikePrice for non-currency
                         ' markets. It divides by 100.0, so an integer column keeps the remainder
