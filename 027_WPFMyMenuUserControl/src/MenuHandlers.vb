@@ -3,7 +3,7 @@ Imports Microsoft.Windows.Controls.Ribbon
 
 ''' <summary>
 ''' The menu handlers no other file holds: each item of UserControl1.xaml runs its command, whose
-''' handler raises the item's *_Clicked event for the host, as in UserControl1.6.xaml.vb.
+''' handler raises the item's *_Clicked event for the host, as in UserControl1.MenuClickHandlers.vb.
 ''' </summary>
 Partial Public Class UserControl1
     Inherits System.Windows.Controls.UserControl
