@@ -531,8 +531,7 @@ Namespace UtilitiesHelper
                 If (pintExchangeId = EX_ZALVITRO_VALUE OrElse _
                    pintExchangeId = EX_NSE_VALUE OrElse _
                    (pintExchangeId = 0)) Then
-                    Dim lobjSecurity As IScript = GetSecurity(plngScriptId, pintExchangeId)
-                    Return lobjSecurity
+                    Return GetSecurity(plngScriptId, pintExchangeId)
                 End If
             End If
             Dim lobjScript As ContractBase = Nothing
@@ -1707,7 +1706,7 @@ Namespace UtilitiesHelper
                         ' CInt throws on a non-numeric id, and a pair without a mapping throws on
                         ' the next line; both end in Nothing.
                         objMyContractFieldInfoName = _
-                                    mobjMyContractFieldController.GetMyContractFieldNames(CInt(pintExchangeId), CInt(pstrMarketId))
+                                    mobjMyContractFieldController.GetMyContractFieldNames(pintExchangeId, CInt(pstrMarketId))
 
                         ' The strikes' division reverses GetActualStrikePrice for non-currency
                         ' markets. It divides by 100.0, so an integer column keeps the remainder

@@ -662,8 +662,7 @@ Namespace UtilitiesHelper
                 If (pintExchangeId = EX_ZALVITRO_VALUE OrElse _
                    pintExchangeId = EX_NSE_VALUE OrElse _
                    (pintExchangeId = 0)) Then
-                    Dim lobjSecurity As IScript = GetSecurity(plngScriptId)
-                    Return lobjSecurity
+                    Return GetSecurity(plngScriptId)
                 End If
             End If
             Dim lobjScript As Contract = Nothing
@@ -2019,7 +2018,7 @@ Namespace UtilitiesHelper
                 Case Is = "-1"
                 Case Else
                     If ((pintMarket = SELRANEX_CURRENCY_VALUE)) Then
-                        lstrStrikePrice = CStr(CDbl(pstrDisplayStrikePrice) * 10000)
+                        lstrStrikePrice = CStr(CDbl(pstrDisplayStrikePrice) * Currency_Divisor)
                     Else
                         lstrStrikePrice = CStr(CDbl(pstrDisplayStrikePrice) * 100)
                     End If

@@ -145,7 +145,7 @@ Partial Public Class frmListTrades
                 If gobjUtilityLoginDetails.HasSubUsers = False Then
                     mstrValueParameters(8) = CStr(gobjUtilityLoginDetails.UserId)
                 Else
-                    mstrValueParameters(8) = CStr(LDB.User.GetUserId(pstrBackOfficeId))
+                    mstrValueParameters(8) = LDB.User.GetUserId(pstrBackOfficeId)
                 End If
             End If
         Else
@@ -234,8 +234,8 @@ Partial Public Class frmListTrades
             If lobjScript IsNot Nothing Then
                 ctlSearchControl.SelectedDisplayExpiryDate = lobjScript.DisplayExpiryDate
                 ctlSearchControl.SelectedOptionType = lobjScript.OptionType
-                If CStr(lobjScript.DisplayStrikePrice) <> "-0.01" AndAlso CStr(lobjScript.DisplayStrikePrice) <> "-1" Then
-                    ctlSearchControl.SelectedDisplayStrikePrice = CStr(lobjScript.DisplayStrikePrice)
+                If lobjScript.DisplayStrikePrice <> "-0.01" AndAlso lobjScript.DisplayStrikePrice <> "-1" Then
+                    ctlSearchControl.SelectedDisplayStrikePrice = lobjScript.DisplayStrikePrice
                 End If
             End If
         End If
