@@ -312,17 +312,9 @@ namespace WpfMarqueeControl
             tbmarquee.Margin = new System.Windows.Thickness(0, 0, 0, 0);
             DoubleAnimation newAnimation = new DoubleAnimation();
             newAnimation.From = 0;
-            // Scroll distance depends on which is wider. Example: canvas 200, text 150 gives 200 -
-            // 150 + 6 = 56, so To = -56. Text 300 in canvas 200 gives 300 + 6 - 200 = 106, so To =
-            // -106 and the text's right end ends 6 past the canvas edge.
-            if (this.mintTextBlockWidht > this.tbmarquee.ActualWidth + 6)
-            {
-                newAnimation.To = -(this.mintTextBlockWidht - this.tbmarquee.ActualWidth + 6);
-            }
-            else
-            {
-                newAnimation.To = -(this.tbmarquee.ActualWidth + 6 - this.mintTextBlockWidht);
-            }
+            // The text is wider than the canvas here. Example: text 300 in canvas 200 gives 300 + 6 -
+            // 200 = 106, so To = -106 and the text's right end ends 6 past the canvas edge.
+            newAnimation.To = -(this.tbmarquee.ActualWidth + 6 - this.mintTextBlockWidht);
             newAnimation.AutoReverse = false;
             newAnimation.Duration = new System.Windows.Duration(TimeSpan.FromSeconds(10));
             // Each 10 second pass snaps back to Left = 0 and starts over, because AutoReverse is
