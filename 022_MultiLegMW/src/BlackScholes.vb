@@ -59,7 +59,7 @@ Public Class BlackScholes
         ' The loop runs pintMaxIterations + 1 times, since For bounds are inclusive.
         For intIterator = 0 To pintMaxIterations
             dblMiddleRange = (dblTopRange + dblHigh) * 0.5
-            dblYPrice = CalculateOptionPrice(pCallPutFlag, pEuropeanAmericanFlag, pUnderlyingAssetPrice, pStrikePrice, pTimeToExpiry, pRiskFreeInterest, pDividendYield, dblHigh)
+            dblYPrice = CalculateOptionPrice(pCallPutFlag, pEuropeanAmericanFlag, pUnderlyingAssetPrice, pStrikePrice, pTimeToExpiry, pRiskFreeInterest, pDividendYield, dblMiddleRange)
 
             dblError = dblYPrice - pOptionPrice
 
@@ -405,14 +405,14 @@ Public Class BlackScholes
         End If
 
         'Gama 
-        mdblGamma = Formula.StandardNormalProbabilityDensity(pDistribution1) / (pUnderlyingAssetPrice * (pVolatality / 100) * Math.Sqrt(pTimeToExpiry / 365))
+        mdblGamma = Formula.StandardNormalProbabilityDensity(pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365)) / (pUnderlyingAssetPrice * (pVolatality / 100) * Math.Sqrt(pTimeToExpiry / 365))
 
         'Theta
         dblThetaFirstHalf = (-1.0 * (pUnderlyingAssetPrice * Formula.StandardNormalProbabilityDensity(pDistribution1) * (pVolatality / 100) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365))) / (2 * Math.Sqrt(pTimeToExpiry / 365)))
 
         If pCallPutFlag.Equals("Call") Then
 
-            mdblDelta = mobjFormula.StandardNormalCumulativeDistribution(pDistribution1)
+            mdblDelta = mobjFormula.StandardNormalCumulativeDistribution(pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365))
 
             dblThetaSecondHalf = ((pDividendYield / 100) * pUnderlyingAssetPrice * mobjFormula.StandardNormalCumulativeDistribution(pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365))) - ((pRiskFreeInterest / 100) * pStrikePrice * Math.Exp(-(pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * mobjFormula.StandardNormalCumulativeDistribution(pDistribution2))
 
@@ -422,19 +422,19 @@ Public Class BlackScholes
 
             ' Rho is per 1.0 of rate, so a one point move in the percent rate changes the price by
             ' about Rho / 100.
-            mdblRho = pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(-1 * (pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * mobjFormula.StandardNormalCumulativeDistribution(pDistribution2) * Math.Exp(-1 * (pDividendYield / 100) * (pTimeToExpiry / 365))
+            mdblRho = pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(-1 * (pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * mobjFormula.StandardNormalCumulativeDistribution(pDistribution2)
 
         Else
 
-            mdblDelta = -1.0 * mobjFormula.StandardNormalCumulativeDistribution(-pDistribution1)
+            mdblDelta = -1.0 * mobjFormula.StandardNormalCumulativeDistribution(-pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365))
 
-            dblThetaSecondHalf = (-(pDividendYield / 100) * pUnderlyingAssetPrice * mobjFormula.StandardNormalCumulativeDistribution(pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365))) + ((pRiskFreeInterest / 100) * pStrikePrice * Math.Exp(-(pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * mobjFormula.StandardNormalCumulativeDistribution(-pDistribution2))
+            dblThetaSecondHalf = (-(pDividendYield / 100) * pUnderlyingAssetPrice * mobjFormula.StandardNormalCumulativeDistribution(-pDistribution1) * Math.Exp(-(pDividendYield / 100) * (pTimeToExpiry / 365))) + ((pRiskFreeInterest / 100) * pStrikePrice * Math.Exp(-(pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * mobjFormula.StandardNormalCumulativeDistribution(-pDistribution2))
 
             mdblTheta = dblThetaFirstHalf + dblThetaSecondHalf
 
             mdblRho = -1.0 * pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(pTimeToExpiry / 365) * mobjFormula.StandardNormalCumulativeDistribution(-pDistribution2)
             ' Same scale as the call rho: divide by 100 for a one point rate move.
-            mdblRho = -1.0 * pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(-1 * (pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * mobjFormula.StandardNormalCumulativeDistribution(-pDistribution2) * Math.Exp(-1 * (pDividendYield / 100) * (pTimeToExpiry / 365))
+            mdblRho = -1.0 * pStrikePrice * (pTimeToExpiry / 365) * Math.Exp(-1 * (pRiskFreeInterest / 100) * (pTimeToExpiry / 365)) * mobjFormula.StandardNormalCumulativeDistribution(-pDistribution2)
 
         End If
 
