@@ -6,9 +6,11 @@ Public Class CertificateHelper
     ''' An empty array gives an empty string.
     ''' </summary>
     Public Shared Function GetBytesString(ByVal pBytes As Byte()) As String
-        Infrastructure.Logger.WriteLog(CType(pBytes.Length, String))
+        If pBytes IsNot Nothing Then
+            Infrastructure.Logger.WriteLog(CType(pBytes.Length, String))
+        End If
 
-        Dim sbBytes As New StringBuilder(pBytes.Length)
+        Dim sbBytes As New StringBuilder(If(pBytes Is Nothing, 0, pBytes.Length))
 
         If pBytes IsNot Nothing AndAlso pBytes.Length > 0 Then
             For i As Integer = 0 To pBytes.Length - 1
@@ -45,7 +47,7 @@ Public Class CertificateHelper
     End Function
 
     Public Shared Function GetDate(ByVal pDate As String) As String
-        Return Date.Parse(pDate).ToString("dd MMM yyyy hh:mm:ss")
+        Return Date.Parse(pDate).ToString("dd MMM yyyy HH:mm:ss")
     End Function
 
     Public Shared Function GetShortDate(ByVal pDate As String) As String
