@@ -299,11 +299,19 @@ Public Class ClientMastersController
                 If Not pstrUSstatus Is Nothing AndAlso pstrUSstatus.Trim.Length > 0 Then
                     ' The status name given by the caller is turned back into its stored code
                     ' before matching.
-                    objQuery.Append(" AND " & UserBean.f_Status & " LIKE '" & GetUSstatusValue(pstrUSstatus) & "%' ")
+                    If GetUSstatusValue(pstrUSstatus).Length = 0 Then
+                        objQuery.Append(" AND 1 = 0 ")
+                    Else
+                        objQuery.Append(" AND " & UserBean.f_Status & " LIKE '" & GetUSstatusValue(pstrUSstatus) & "%' ")
+                    End If
                 End If
 
                 If Not pstrUSType Is Nothing AndAlso pstrUSType.Trim.Length > 0 Then
-                    objQuery.Append(" AND " & UserBean.f_Type & " LIKE '" & GetUSTypeValue(pstrUSType) & "%' ")
+                    If GetUSTypeValue(pstrUSType).Length = 0 Then
+                        objQuery.Append(" AND 1 = 0 ")
+                    Else
+                        objQuery.Append(" AND " & UserBean.f_Type & " LIKE '" & GetUSTypeValue(pstrUSType) & "%' ")
+                    End If
                 End If
                 If Not pstrUSCreatedAt Is Nothing AndAlso pstrUSCreatedAt.Trim.Length > 0 Then
                     objQuery.Append(" AND " & UserBean.f_CreatedAt & " LIKE '" & EscapeSqlLiteral(pstrUSCreatedAt) & "%' ")
@@ -371,6 +379,7 @@ Public Class ClientMastersController
 
         Catch ex As Exception
             Logger.WriteLog("Error in ClientMasterForm for Function SearchClientMaster: " & ex.Message)
+            objClientMastersCollection = Nothing
         Finally
             If oConnection IsNot Nothing Then
                 oConnection.Close()
