@@ -73,7 +73,7 @@ Public Class ConnectionSettings
             Dim lobjSocketCompressionTypes As SocketCompressionTypes() = SocketConnection.SocketHelper.GetCompressionTypes()
             For Each lobjSocketCompressionType As SocketCompressionTypes In lobjSocketCompressionTypes
                 If lobjSocketCompressionType.CompressionType = SocketCompressionType.Trim Then
-                    cboSocketCompression.SelectedText = lobjSocketCompressionType.CompressionTypeName
+                    cboSocketCompression.SelectedIndex = cboSocketCompression.FindStringExact(lobjSocketCompressionType.CompressionTypeName)
                     Exit For
                 End If
             Next
@@ -130,7 +130,7 @@ Public Class ConnectionSettings
         ' radio in the same group.
         If optLocalLAN.Checked OrElse optDialUp.Checked Then
             grpForLocalLAN.Enabled = True
-            optUDP.Visible = False
+            optUDP.Visible = optLocalLAN.Checked
         Else
             grpForLocalLAN.Enabled = False
             optUDP.Visible = True
@@ -150,9 +150,10 @@ Public Class ConnectionSettings
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' Called without the flag, so the profile file is not read again. The fields keep what is
-        ' on screen and are only locked.
-        InitializeConnectionParametes()
+        ' The current profile is read again, so the fields show the saved values before they are
+        ' locked.
+        cboConnType.Text = gstrCurrSettingsFile
+        cboConnType_SelectedIndexChanged(cboConnType, System.EventArgs.Empty)
         EnableDisableControl(False)
     End Sub
 
@@ -393,7 +394,7 @@ Public Class ConnectionSettings
                 If lstrTemp = "UDP" Then
                     optUDP.Checked = True
                 Else
-                    optMulticast.Checked = False
+                    optMulticast.Checked = True
                 End If
             End If
 
@@ -414,7 +415,6 @@ Public Class ConnectionSettings
         Try
 
             SaveSettings()
-            SaveToGlobalVars()
             EnableDisableControl(False)
             gstrCurrSettingsFile = cboConnType.Text
             setCurrSettingsFile()
@@ -815,10 +815,12 @@ Public Class ConnectionSettings
         ' there. This setting turns off the cross-thread check for every control in the process,
         ' not just this one.
         Control.CheckForIllegalCrossThreadCalls = False
+        ' This handler runs for each line the checker writes, often before the process has
+        ' exited. Only the final call, at the end of the output, waits for the exit and reads the
+        ' code.
+        If e.Data IsNot Nothing Then Return
         Try
-            ' This handler runs for each line the checker writes, often before the process has
-            ' exited. ExitCode then throws InvalidOperationException, which the empty Catch below
-            ' swallows. Only an event raised after exit can read the code.
+            DirectCast(sender, Process).WaitForExit(Integer.MaxValue)
             If DirectCast(sender, Process).ExitCode = CInt(ExitCodeBow.FileGenerated) Then
                 ' New String(3) {} gives four slots, indexes 0 to 3. Only slot 0 is filled for the
                 ' request.
@@ -849,14 +851,17 @@ Public Class ConnectionSettings
         Catch invalidCast As InvalidOperationException
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show("There Some problem While Gnerating a File" + ex.Message, gstrMyTitle, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Finally
+            DirectCast(sender, Process).Dispose()
         End Try
 
     End Sub
 
     Private Sub btnMulticastSettnings_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnMulticastSettnings.Click
         Try
-            Dim lobjMulticastSetting As New frmMulticastSettings()
-            lobjMulticastSetting.ShowDialog()
+            Using lobjMulticastSetting As New frmMulticastSettings()
+                lobjMulticastSetting.ShowDialog()
+            End Using
         Catch ex As Exception
             Logger.WriteLog("Error in opening MulticastSettings")
         End Try
