@@ -193,8 +193,8 @@ Public Class CoxRubinstien
                         ' equals its saved value has not been replaced yet and is widened;
                         ' otherwise it is restored.
                         If TempX2 = X2 Then
-                            TempX2 = X2
                             X2 = X2 / 2
+                            TempX2 = X2
                         Else
                             X2 = TempX2
                         End If
@@ -233,8 +233,8 @@ Public Class CoxRubinstien
                         X2 = X1
                         Fx2 = Fx1
                         If X1 = TempX1 Then
-                            TempX1 = X1
                             X1 = X1 * 2
+                            TempX1 = X1
                         Else
                             X1 = TempX1
                         End If
