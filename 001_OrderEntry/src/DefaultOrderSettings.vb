@@ -154,8 +154,7 @@ Public Class DefaultOrderSettings
             End If
             Exit Sub
         Catch ex As Exception
-
-            ' Errors are dropped without logging.
+            Logger.WriteLog("Error In saveOrderSettings : " & ex.Message)
             Exit Sub
         Finally
             If lobjDbCmd IsNot Nothing Then lobjDbCmd.Dispose()
@@ -307,7 +306,7 @@ Public Class DefaultOrderSettings
     ''' values, so a reload does not refresh them, and the first of several duplicate rows wins.
     ''' </summary>
     Public Shared Sub readScripWiseOrdSetttings(ByRef pobjConnection As SqlClient.SqlConnection, ByVal plngUserIdForConnection As Long)
-        Dim lobjSqlCmd As SqlClient.SqlCommand
+        Dim lobjSqlCmd As SqlClient.SqlCommand = Nothing
         Dim lobjDbReader As SqlClient.SqlDataReader = Nothing
         Dim lstucOrdVal As DefaultOrderSettings.structOrdValues
         Try
@@ -341,6 +340,7 @@ Public Class DefaultOrderSettings
             If lobjDbReader IsNot Nothing Then
                 lobjDbReader.Close()
             End If
+            If lobjSqlCmd IsNot Nothing Then lobjSqlCmd.Dispose()
         End Try
     End Sub
 #End Region
