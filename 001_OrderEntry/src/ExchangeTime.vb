@@ -57,10 +57,11 @@ Public Class ExchangeTime
             Dim k As Integer = 0
             gStartTime = pStartTime
             Dim tempPnl As New Panel
-            ' The first start time for an exchange is only recorded. The Tag moves only when a
+            ' The first start time for an exchange is recorded and shown. The Tag moves only when a
             ' later time arrives for a known exchange, so the clock never steps back here.
             If gExchange.ContainsKey((pExchange)) = False Then
                 gExchange.Add((pExchange), pStartTime)
+                lblTime.Tag = pStartTime
             Else
                 If CDate(gExchange(pExchange)) < pStartTime Then
                     gExchange(pExchange) = pStartTime
