@@ -107,7 +107,7 @@ Public Class FrmMTMBlockedUser
                 CommonDialog.MyMessage.Show(rec.getField(0, 1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.MyError)
             End If
         Catch ex As Exception
-            Exit Try
+            Logger.WriteLog("FrmMTMBlockedUser RefreshForm Exception = " & ex.Message)
 
         End Try
 
@@ -299,7 +299,7 @@ Public Class FrmMTMBlockedUser
                 mintSquareOff += 1
 
                 lstrNameParameters(i + mintSquareOff) = "OEUSID" & i
-                lstrValueParameters(i + mintSquareOff) = lstrSymbol
+                lstrValueParameters(i + mintSquareOff) = strUsid
                 mintSquareOff += 1
 
                 lstrNameParameters(i + mintSquareOff) = "OEADMINUSID" & i
