@@ -528,7 +528,7 @@ Public Class FrmOddLot
             mobjCashOrderInfo.UserId = ctlBackOfficeIdoddlot.SubSelectedUserID
             mobjCashOrderInfo.AdminUsId = gobjUtilityLoginDetails.UserId
 
-            If PRO_CLIENT_INDICATOR AndAlso cboClientTypeOddLot.Text = General.OWN Then
+            If PRO_CLIENT_INDICATOR AndAlso mobjCashOrderInfo.InstitutionalClient = General.OWN Then
                 mobjCashOrderInfo.ProClientIndicator = True
             Else
                 mobjCashOrderInfo.ProClientIndicator = False
@@ -876,7 +876,7 @@ Public Class FrmOddLot
     End Sub
     Private Sub btnView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnView.Click
         If Me.Visible = False Then Exit Sub
-        If cboScripCode.Text.Trim.Length() > 0 Then
+        If cboScripCode.Text.Trim.Length() > 0 AndAlso (Not mobjCashOrderInfo.SecurityInfo Is Nothing) Then
             GetDataFromServer("ViewOddLotQuery", GetNamesCash(), GetValuesCash(General.BUY_VALUE), False, mobjMessageViewDelegate, False, "")
         Else
             MessageBox_Show(Me, "Please Select proper Scrip.", gstrMyTitle, "", MessageBoxIcon.Exclamation)
@@ -914,7 +914,7 @@ Public Class FrmOddLot
         txtNoOfSelectedorder.Text = ""
 
         If Not OrderEntry.BuySellControl.RETAIN_CLIENT Then
-            ctlBackOfficeIdoddlot.SetTxtBackOfficeId = ""
+            ctlBackOfficeIdGrab.SetTxtBackOfficeId = ""
             cboClientTypeGrab.Text = Constants.General.CLIENT
         End If
 
@@ -988,7 +988,7 @@ Public Class FrmOddLot
                     txtoddLotQty.Text = qty
                 End If
             End If
-        ElseIf e.KeyCode = Keys.Up Then
+        ElseIf e.KeyCode = Keys.Up AndAlso txtoddLotQty.Text.Trim.Length > 0 Then
             txtoddLotQty.Text = CInt(txtoddLotQty.Text) + qty
         End If
     End Sub
