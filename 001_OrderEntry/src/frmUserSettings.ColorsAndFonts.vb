@@ -60,6 +60,7 @@ Partial Public Class frmUserSettings
         ElseIf cboArbitrageOrderVolume.Text = Constants.General.ARBITRAGE_ORDERVOLUME_TYPE_MINOFBUYSELL Then
             lblArbitrageOrderFixedOrder.Visible = False
             txtArbitrageOrderFixedVolumeValue.Text = ""
+            txtArbitrageOrderFixedVolumeValue.Enabled = False
         End If
     End Sub
 
