@@ -123,6 +123,7 @@ Public Class IndexInfoControl
             ' The tile is removed before the lookup, so it disappears even when the index is
             ' unknown or sending fails. Any exception here is swallowed.
             Me.Parent.Controls.Remove(Me)
+            RemoveHandler FontChanged, AddressOf MyFontChanged
 
             If IndiceNameTag Is Nothing Then Return
             If gobjUtilityScript.gobjIndicesByName(IndiceNameTag.Trim().ToUpper()) Is Nothing Then
@@ -211,6 +212,7 @@ Public Class IndexInfoControl
             gobjfrmIndicesChart.WindowState = FormWindowState.Normal
             gobjfrmIndicesChart.Indice = objIndices
             gobjfrmIndicesChart.ShowDialog()
+            gobjfrmIndicesChart.Dispose()
         Catch ex As Exception
             Logger.WriteLog("Error in Refreshing Indices Form." & ex.Message)
             Logger.WriteLog("Error in Refreshing Indices Form." & ex.StackTrace)
@@ -413,11 +415,11 @@ Public Class IndexInfoControl
                             ' percentage, only the trailing space.
                             If CDbl(objIndice.Id) <> 100 AndAlso CDbl(objIndice.Id) <> 101 Then
                                 mobjStringBuilder.Append(" [")
-                                ' The divisor is ChangeValue plus Value. For example, a change of
-                                ' 10 on a value of 190 gives 10 / 200 * 100 = 5, and the result is
-                                ' then cut to two places. A change equal to minus the value
+                                ' The divisor is Value minus ChangeValue. For example, a change of
+                                ' 10 on a value of 210 gives 10 / 200 * 100 = 5, and the result is
+                                ' then cut to two places. A change equal to the value
                                 ' divides by zero, which lands in the Catch below.
-                                linChangePer = CStr(CDec(objIndice.ChangeValue) / (CDec(objIndice.ChangeValue) + CDec(objIndice.Value)) * 100)
+                                linChangePer = CStr(CDec(objIndice.ChangeValue) / (CDec(objIndice.Value) - CDec(objIndice.ChangeValue)) * 100)
                                 mobjStringBuilder.Append(Utilities.UtilityValidateChar.GetExactPrecisionWithoutRounding(linChangePer, 2))
                                 mobjStringBuilder.Append("%] ")
                             Else
@@ -425,7 +427,7 @@ Public Class IndexInfoControl
                             End If
                         Else
                             mobjStringBuilder.Append(" [")
-                            linChangePer = CStr(CDec(objIndice.ChangeValue) / (CDec(objIndice.ChangeValue) + CDec(objIndice.Value)) * 100)
+                            linChangePer = CStr(CDec(objIndice.ChangeValue) / (CDec(objIndice.Value) - CDec(objIndice.ChangeValue)) * 100)
                             mobjStringBuilder.Append(Utilities.UtilityValidateChar.GetExactPrecisionWithoutRounding(linChangePer, 2))
                             mobjStringBuilder.Append("%] ")
                         End If
@@ -440,7 +442,9 @@ Public Class IndexInfoControl
                 End Try
                 ' A change of exactly zero counts as up and shows dark green. The value panel
                 ' behind the label is coloured to match.
-                If CDbl(objIndice.ChangeValue()) >= 0 Then
+                Dim dblChangeValue As Double
+                Double.TryParse(objIndice.ChangeValue(), dblChangeValue)
+                If dblChangeValue >= 0 Then
                     lblIndexValue.BackColor = Color.DarkGreen
                     SplitContainer1.Panel2.BackColor = Color.DarkGreen
                 Else

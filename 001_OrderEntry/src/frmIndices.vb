@@ -453,6 +453,7 @@ Public Class frmIndices
                         gobjfrmIndicesChart.Indice = objIndice
                         ' Modal, so this handler waits until the chart window is closed.
                         gobjfrmIndicesChart.ShowDialog()
+                        gobjfrmIndicesChart.Dispose()
                     Catch ex As Exception
                         Logger.WriteLog("Error in Refreshing Indices Form." & ex.Message)
                         Logger.WriteLog("Error in Refreshing Indices Form." & ex.StackTrace)
