@@ -945,6 +945,7 @@ Namespace LocalDb
                             End While
                         End If
                     Catch exRead As Exception
+                        Logger.WriteLog("Error in GetDataString() while reading screen data : " & exRead.Message)
                     Finally
                         If Not lobjDBReader Is Nothing Then
                             lobjDBReader.Close()
@@ -989,7 +990,7 @@ Namespace LocalDb
                         ' Field3 "2". The change is made on the shared ScreenField, so it holds
                         ' for the formatting of this row, later rows and later calls, until the
                         ' user fields are reloaded.
-                        If CStr(lDRow.Item(lintSegmenIndex)) <> Constants.General.SGT_FUTURES_VALUE Then
+                        If Convert.ToString(lDRow.Item(lintSegmenIndex)) <> Constants.General.SGT_FUTURES_VALUE Then
                             For lintLoop = 0 To lintUserScreenFieldConnt
                                 If Not larrBenchMarkColumns Is Nothing Then
                                     If larrBenchMarkColumns.Contains(lintLoop) Then
@@ -1062,7 +1063,7 @@ Namespace LocalDb
 
                                             ' counter for avg
                                             If lstrFunctionType = "AVG" OrElse lobjScreenField.Name.Trim.ToUpper = "$AVGPRICE$" Then
-                                                larrAvg(lintLoop) = lintLoop
+                                                larrAvg(lintLoop) = 1
 
                                                 If llngHolder <> 0 Then
                                                     larrAvgInstanceCount(lintLoop) += 1
@@ -1093,7 +1094,7 @@ Namespace LocalDb
 
                                     ' Adds data to the local db
                                     If lobjScreenField.SCRID = CInt(Constants.General.VIEW_VVNETPOSITON_ID) Then
-                                        If UCase(lobjScreenField.DisplayName) = "EXCH" OrElse UCase(lobjScreenField.DisplayName) = "USERID" OrElse UCase(lobjScreenField.DisplayName) = "SELECT" OrElse UCase(lobjScreenField.DisplayName) = "SELRANEX" Then
+                                        If UCase(lobjScreenField.DisplayName) = "EXCH" OrElse UCase(lobjScreenField.DisplayName) = "USERID" OrElse UCase(lobjScreenField.DisplayName) = "SELECT" OrElse UCase(lobjScreenField.DisplayName) = "SELRANEX" OrElse UCase(lobjScreenField.DisplayName) = "DEALER ID" Then
                                             lhash.Add(UCase(lobjScreenField.DisplayName), lDRow.Item(lintLoop))
                                         End If
                                     End If
@@ -1120,7 +1121,7 @@ Namespace LocalDb
                             ' quantity, buy amount, sell amount and sell quantity, which is the
                             ' order of the query. CLng throws on DBNull, and the outer Catch then
                             ' ends the whole call with "".
-                            LDB.StartOfDayPositions.storeSDBSQtyNAmnt(CStr(lhash.Item("USERID")), CStr(lhash.Item("EXCH")), CStr(lhash.Item("SELRANEX")), CStr(lhash.Item("SELECT")), (CLng(lDRow.ItemArray(lintrecordLength - 4))), (CLng(lDRow.ItemArray(lintrecordLength - 3))), (CLng(lDRow.ItemArray(lintrecordLength - 2))), (CLng(lDRow.ItemArray(lintrecordLength - 1))), CStr(lhash.Item("Dealer Id")))
+                            LDB.StartOfDayPositions.storeSDBSQtyNAmnt(CStr(lhash.Item("USERID")), CStr(lhash.Item("EXCH")), CStr(lhash.Item("SELRANEX")), CStr(lhash.Item("SELECT")), (CLng(lDRow.ItemArray(lintrecordLength - 4))), (CLng(lDRow.ItemArray(lintrecordLength - 3))), (CLng(lDRow.ItemArray(lintrecordLength - 2))), (CLng(lDRow.ItemArray(lintrecordLength - 1))), CStr(lhash.Item("DEALER ID")))
                             lhash.Clear()
 
                         End If
@@ -1866,13 +1867,10 @@ Namespace LocalDb
 
                 mobjUserScreenFieldsConn.BeginTransaction()
 
-                ' The delete is committed on its own. A failing insert below rolls back only the
-                ' inserts and leaves the screen with no rows, and the next load then seeds the
-                ' default fields again.
+                ' The delete and the inserts below share one transaction, so a failing insert
+                ' rolls back the delete as well and the previous rows stay.
                 lobjCommand.CommandText = " DELETE FROM " & Constants.General.TABLE_USER_SCREEN_FIELDS & " WHERE " & Constants.UserScreenFieldBean.f_ScrId & " = " & mintScreenId
                 lobjCommand.ExecuteNonQuery()
-
-                lobjCommand.Transaction.Commit()
 
                 lobjMaxId = Nothing
                 Try
@@ -1890,9 +1888,6 @@ Namespace LocalDb
 
                 Catch ex As Exception
                 End Try
-
-                mobjUserScreenFieldsConn.BeginTransaction()
-
 
                 For lintCount = 1 To lintTotalLines
                     lstrRecord = lrecUSFs.getRecord(lintCount)
@@ -1920,9 +1915,11 @@ Namespace LocalDb
                 End If
 
             Catch ex As Exception
+                Logger.WriteLog("Error in SetPreEditUserScreenFields() : " & ex.Message)
                 If ((Not lobjCommand Is Nothing) AndAlso (Not lobjCommand.Transaction Is Nothing)) Then
                     lobjCommand.Transaction.Rollback()
                 End If
+                Throw
             End Try
         End Sub
 
