@@ -974,7 +974,7 @@ Namespace LocalDb
                             lobjScreenField = CType(mobjUserScreenFieldsColl.Item(lintLoop), ScreenField)
                             If lobjScreenField IsNot Nothing Then
                                 If lobjScreenField.SCRID = Constants.ScreenConstants.SCREEN_LIST_ORDER OrElse lobjScreenField.SCRID = Constants.ScreenConstants.SCREEN_LIST_TRADES OrElse lobjScreenField.SCRID = Constants.ScreenConstants.SCREEN_LIST_NETPOSITION Then
-                                    If lobjScreenField.Field3 = "4" Then
+                                    If lobjScreenField.Field3 = "4" AndAlso Not larrBenchMarkColumns.Contains(lintLoop) Then
                                         larrBenchMarkColumns.Add(lintLoop)
                                     End If
                                 End If
@@ -987,9 +987,8 @@ Namespace LocalDb
                             End If
                         Next
                         ' A row whose segment is not futures switches the benchmark columns to
-                        ' Field3 "2". The change is made on the shared ScreenField, so it holds
-                        ' for the formatting of this row, later rows and later calls, until the
-                        ' user fields are reloaded.
+                        ' Field3 "2" for the formatting of this row. It is set back to "4" once
+                        ' the row is done.
                         If Convert.ToString(lDRow.Item(lintSegmenIndex)) <> Constants.General.SGT_FUTURES_VALUE Then
                             For lintLoop = 0 To lintUserScreenFieldConnt
                                 If Not larrBenchMarkColumns Is Nothing Then
@@ -1109,6 +1108,10 @@ Namespace LocalDb
                         Next
 
                         mintDataRows += 1
+
+                        For Each lintBenchMark As Integer In larrBenchMarkColumns
+                            CType(mobjUserScreenFieldsColl.Item(lintBenchMark), ScreenField).Field3 = "4"
+                        Next
 
                         ' lobjScreenField is the last user field from the loop above. Every user
                         ' field carries the screen id it was loaded for, so any one of them can be

@@ -389,6 +389,9 @@ Public Class ScreenSQL
                                 mobjDtResult.Rows.Add(lobjRow)
                             Loop
                         End If
+                    Else
+                        mobjDtResult.Rows.Clear()
+                        Throw
                     End If
 
                 Finally
@@ -415,7 +418,7 @@ Public Class ScreenSQL
 
                         If Not lobjUserScreenField Is Nothing Then
                             If lobjUserScreenField.SCRID = Constants.ScreenConstants.SCREEN_LIST_ORDER OrElse lobjUserScreenField.SCRID = Constants.ScreenConstants.SCREEN_LIST_TRADES OrElse lobjUserScreenField.SCRID = Constants.ScreenConstants.SCREEN_LIST_NETPOSITION OrElse lobjUserScreenField.SCRID = Constants.ScreenConstants.SCREEN_ORDER_TRADE_SUMMARY Then
-                                If lobjUserScreenField.Field3 = "4" Then
+                                If lobjUserScreenField.Field3 = "4" AndAlso Not lobjAvgValIndx.Contains(lintIndex) Then
                                     lobjAvgValIndx.Add(lintIndex)
                                 End If
                             End If
@@ -488,7 +491,7 @@ Public Class ScreenSQL
                                         lobjUserScreenField.Value = ldblCurrent
 
                                         If lstrFunctionType = "AVG" OrElse lobjUserScreenField.Name.Trim.ToUpper = "$AVGPRICE$" Then
-                                            lintCurrPrice_Index(lintIndex) = lintIndex
+                                            lintCurrPrice_Index(lintIndex) = lintIndex + 1
                                             If ldblCurrent <> 0 Then
                                                 lintCountArray(lintIndex) += 1
                                             End If
@@ -510,7 +513,7 @@ Public Class ScreenSQL
                                 End If
 
                                 If lobjUserScreenField.SCRID = CInt(Constants.General.VIEW_VVNETPOSITON_ID) Then
-                                    If UCase(lobjUserScreenField.DisplayName) = "EXCH" OrElse UCase(lobjUserScreenField.DisplayName) = "USERID" OrElse UCase(lobjUserScreenField.DisplayName) = "SELECT" OrElse UCase(lobjUserScreenField.DisplayName) = "SELRANEX" Then
+                                    If UCase(lobjUserScreenField.DisplayName) = "EXCH" OrElse UCase(lobjUserScreenField.DisplayName) = "USERID" OrElse UCase(lobjUserScreenField.DisplayName) = "SELECT" OrElse UCase(lobjUserScreenField.DisplayName) = "SELRANEX" OrElse UCase(lobjUserScreenField.DisplayName) = "DEALER ID" Then
                                         lobjPrev_VVListVars.Add(UCase(lobjUserScreenField.DisplayName), lobjRow(lintIndex))
                                     End If
                                 End If
@@ -526,9 +529,14 @@ Public Class ScreenSQL
 
                     mintDataRows = mintDataRows + 1
 
+                    For Each lintAvgIndex As Integer In lobjAvgValIndx
+                        Dim lobjAvgField As ScreenSQL.ScreenField = CType(mobjUserScreenFieldsColl(lintAvgIndex), ScreenSQL.ScreenField)
+                        lobjAvgField.Field3 = "4"
+                    Next
+
                     If lobjUserScreenField.SCRID = CInt(Constants.General.VIEW_VVNETPOSITON_ID) Then
                         lintNewMarketId = lobjRow.ItemArray.Length
-                        LDB.StartOfDayPositions.storeSDBSQtyNAmnt(CType(lobjPrev_VVListVars.Item("USERID"), String), CType(lobjPrev_VVListVars.Item("EXCH"), String), CType(lobjPrev_VVListVars.Item("SELRANEX"), String), CType(lobjPrev_VVListVars.Item("SELECT"), String), CType(lobjRow.ItemArray.GetValue(lintNewMarketId - 4), Long), CType(lobjRow.ItemArray.GetValue(lintNewMarketId - 3), Long), CType(lobjRow.ItemArray.GetValue(lintNewMarketId - 2), Long), CType(lobjRow.ItemArray.GetValue(lintNewMarketId - 1), Long), CType(lobjPrev_VVListVars.Item("Dealer Id"), String))
+                        LDB.StartOfDayPositions.storeSDBSQtyNAmnt(CType(lobjPrev_VVListVars.Item("USERID"), String), CType(lobjPrev_VVListVars.Item("EXCH"), String), CType(lobjPrev_VVListVars.Item("SELRANEX"), String), CType(lobjPrev_VVListVars.Item("SELECT"), String), CType(lobjRow.ItemArray.GetValue(lintNewMarketId - 4), Long), CType(lobjRow.ItemArray.GetValue(lintNewMarketId - 3), Long), CType(lobjRow.ItemArray.GetValue(lintNewMarketId - 2), Long), CType(lobjRow.ItemArray.GetValue(lintNewMarketId - 1), Long), CType(lobjPrev_VVListVars.Item("DEALER ID"), String))
                         lobjPrev_VVListVars.Clear()
                     End If
 
@@ -954,7 +962,7 @@ Public Class ScreenSQL
                                 lstrValue = CType((llngBookTradedValue * CType(lobjScript, ContractBase).BoardLotQuantity) / lintMultiplicationFactor, String)
                                 lstrValue = CStr(CDbl(lstrValue) / 100)
                             End If
-                        ElseIf lintMarketId = Constants.General.SELRANEX_EQUITY_VALUE AndAlso lintMarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
+                        ElseIf lintMarketId = Constants.General.SELRANEX_EQUITY_VALUE OrElse lintMarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
                             lstrValue = CType(llngBookTradedValue / lintMultiplicationFactor, String)
                         End If
 
@@ -1097,7 +1105,7 @@ Public Class ScreenSQL
                                 lstrValue = CType(((llngBoardLotQuantity * llngNumerator * llngOriginalContractNumber) / (llngDenominator * lintDivisionFactor)) + llngBookProfitOrLoss2, String)
                             End If
                         Else
-                            llngBoardLotQuantity = CType((llngBoardLotQuantity * llngNumerator) / llngDenominator + llngBookProfitOrLoss2, Long)
+                            llngBoardLotQuantity = CType((llngBoardLotQuantity * llngNumerator) / llngDenominator, Long)
                             lstrValue = CType((llngOriginalContractNumber - (lintQuantity * llngLTP * llngBoardLotQuantity) + llngBookProfitOrLoss2) / lintMultiplicationFactor, String)
                         End If
                     ElseIf lintExchangeId = Constants.General.EX_NCDEX_VALUE Then
@@ -1329,13 +1337,11 @@ Public Class ScreenSQL
 
             lobjCommand.ExecuteNonQuery()
 
-            lobjCommand.Transaction.Commit()
             lintMaxId = Nothing
 
             Try
                 Dim lstrQuery1 As String
                 lstrQuery1 = " SELECT Max(" & Constants.UserScreenFieldBean.f_Id & ") FROM " & Constants.General.TABLE_USER_SCREEN_FIELDS
-                lobjCommand = mobjUserScreenFieldsConn.CreateCommand()
                 lobjCommand.CommandText = lstrQuery1
                 lintMaxId = lobjCommand.ExecuteScalar()
                 If lintMaxId Is DBNull.Value Then
@@ -1343,8 +1349,6 @@ Public Class ScreenSQL
                 End If
             Catch ex As Exception
             End Try
-
-            lobjCommand.Transaction = mobjUserScreenFieldsConn.BeginTransaction()
 
 
             For lintIndex As Integer = 1 To lintEditCount
@@ -1384,6 +1388,8 @@ Public Class ScreenSQL
                     lobjCommand.Transaction.Rollback()
                 End If
             End If
+            Logger.WriteLog("Error in SetPreEditUserScreenFields() : " & ex.Message)
+            Throw
 
         End Try
 
