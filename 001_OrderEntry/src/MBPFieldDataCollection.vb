@@ -37,12 +37,17 @@ Public Class MBPFieldDataCollection
     End Property
     Public Overloads Sub Add(ByVal pintKeyAsBroadcastPosition As Integer, ByVal value As MBPFieldData)
         '// Key : Broadcast Position
-        If value.ActualPosition < mintMinActualPosition Then mintMinActualPosition = value.ActualPosition
-        If value.ActualPosition > mintMaxActualPosition Then mintMaxActualPosition = value.ActualPosition
         ' Hashtable.Add throws on a duplicate key, so no two fields may share an actual position
         ' or a broadcast position.
-        mobjDataInActualPosition.Add(value.ActualPosition, value)
         MyBase.Add(pintKeyAsBroadcastPosition, value)
+        Try
+            mobjDataInActualPosition.Add(value.ActualPosition, value)
+        Catch
+            MyBase.Remove(pintKeyAsBroadcastPosition)
+            Throw
+        End Try
+        If value.ActualPosition < mintMinActualPosition Then mintMinActualPosition = value.ActualPosition
+        If value.ActualPosition > mintMaxActualPosition Then mintMaxActualPosition = value.ActualPosition
     End Sub
 
     Public Overloads Property Item(ByVal pintKeyAsBroadcastPosition As Integer) As MBPFieldData
@@ -50,6 +55,13 @@ Public Class MBPFieldDataCollection
             Return CType(MyBase.Item(pintKeyAsBroadcastPosition), MBPFieldData)
         End Get
         Set(ByVal Value As MBPFieldData)
+            Dim objOld As MBPFieldData = CType(MyBase.Item(pintKeyAsBroadcastPosition), MBPFieldData)
+            If Not objOld Is Nothing Then mobjDataInActualPosition.Remove(objOld.ActualPosition)
+            If Not Value Is Nothing Then
+                mobjDataInActualPosition.Item(Value.ActualPosition) = Value
+                If Value.ActualPosition < mintMinActualPosition Then mintMinActualPosition = Value.ActualPosition
+                If Value.ActualPosition > mintMaxActualPosition Then mintMaxActualPosition = Value.ActualPosition
+            End If
             MyBase.Item(pintKeyAsBroadcastPosition) = Value
         End Set
     End Property
@@ -60,13 +72,18 @@ Public Class MBPFieldDataCollection
 
     Public Overloads ReadOnly Property Values() As MBPFieldDataCollection
         Get
-            Return CType(MyBase.Values, MBPFieldDataCollection)
+            Dim objValues As New MBPFieldDataCollection(mintExchangeId, mintMarketId)
+            For Each objEntry As DictionaryEntry In Me
+                objValues.Add(CInt(objEntry.Key), CType(objEntry.Value, MBPFieldData))
+            Next
+            Return objValues
         End Get
     End Property
 
     Public Overloads Sub Remove(ByVal pintKeyAsBroadcastPosition As Integer)
         ' Reads the field first to get its actual-position key, so it leaves both indexes.
-        mobjDataInActualPosition.Remove(CType(MyBase.Item(pintKeyAsBroadcastPosition), MBPFieldData).ActualPosition)
+        Dim objField As MBPFieldData = CType(MyBase.Item(pintKeyAsBroadcastPosition), MBPFieldData)
+        If Not objField Is Nothing Then mobjDataInActualPosition.Remove(objField.ActualPosition)
         MyBase.Remove(pintKeyAsBroadcastPosition)
     End Sub
 
