@@ -347,9 +347,9 @@ Public Class MWBroadcastMsgColl
 
                 If Me.GetBroadcastMessages(pstrKey, objBroadcastMessages) Then
                     If objBroadcastMessages IsNot Nothing AndAlso objBroadcastMessages.Count > 0 Then
-                        ' ReDim takes an upper bound, so the array has one slot more than there
-                        ' are messages, and the last slot stays Nothing.
-                        ReDim pstrReturnValues(objBroadcastMessages.Count)
+                        ' ReDim takes an upper bound, so Count - 1 gives one slot per
+                        ' message.
+                        ReDim pstrReturnValues(objBroadcastMessages.Count - 1)
                         ' The order follows Hashtable enumeration, not insertion or exchange.
                         For Each objMWBroadcastMsg As MWBroadcastMsg In objBroadcastMessages.Values
                             pstrReturnValues(intIndex) = objMWBroadcastMsg.BroadcastMessageString()
