@@ -54,7 +54,7 @@ Public Class MenuDataAccess
             ' Cleared because the same table is reused across calls; a caller's earlier result is
             ' emptied and refilled too.
             mobjMenuColl.Clear()
-            Dim pobjSQLiteCommand As SQLiteCommand = mobjKeyMapConn.CreateCommand()
+            Using pobjSQLiteCommand As SQLiteCommand = mobjKeyMapConn.CreateCommand()
             pobjSQLiteCommand.CommandType = CommandType.Text
 
             pobjSQLiteCommand.Connection = mobjKeyMapConn
@@ -63,7 +63,7 @@ Public Class MenuDataAccess
                     & "MYMenuItem left outer join FormKeyMappings on ID=Menuid where keydata <> 0 " _
                     & "order by parentId, displayorder, FormId"
             'Get the data into Reader
-            Dim pobjSQLiteDataReader As SQLiteDataReader = pobjSQLiteCommand.ExecuteReader
+            Using pobjSQLiteDataReader As SQLiteDataReader = pobjSQLiteCommand.ExecuteReader
             'While data is returned
             While pobjSQLiteDataReader.Read
                 ' Rows with a null or empty Id are skipped because Id is the table key.
@@ -75,6 +75,8 @@ Public Class MenuDataAccess
                     End If
                 End If
             End While
+            End Using
+            End Using
             Return mobjMenuColl
         Catch ex As Exception
             ' Any failure returns what was collected so far, possibly nothing, instead of raising.
