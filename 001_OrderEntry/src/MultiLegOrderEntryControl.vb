@@ -262,7 +262,7 @@ Partial Public Class MultiLegOrderEntryControl
     Private Sub TextBox_Numeric_KeyPress_withMinusPlus(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtrate.KeyPress
         ' The spread rule adds "-" to the characters a price may take. Every other market accepts
         ' only digits, ".", "/", backspace and tab.
-        If ((ScriptDetail.ExchangeId = (General.EX_USE_VALUE) OrElse ScriptDetail.ExchangeId = (General.EX_ZALVITRO_VALUE)) AndAlso (ScriptDetail.ExchangeId = (General.SELRANEX_CURRENCY_VALUE) AndAlso DirectCast(ScriptDetail, ContractBase).IsSpreadContract)) _
+        If ((ScriptDetail.ExchangeId = (General.EX_USE_VALUE) OrElse ScriptDetail.ExchangeId = (General.EX_ZALVITRO_VALUE)) AndAlso (ScriptDetail.MarketId = (General.SELRANEX_CURRENCY_VALUE) AndAlso DirectCast(ScriptDetail, ContractBase).IsSpreadContract)) _
         OrElse ((ScriptDetail.ExchangeId = (General.EX_ZALVITRO_VALUE)) AndAlso (ScriptDetail.MarketId = (General.SELRANEX_DERIVATIVE_VALUE)) AndAlso (txtScriptID.Text.Trim.ToUpper.EndsWith("S") OrElse DirectCast(ScriptDetail, ContractBase).IsSpreadContract)) Then
             ' SPREADs
             If Not e.Handled Then
@@ -390,8 +390,8 @@ Partial Public Class MultiLegOrderEntryControl
 
                 ElseIf e.KeyCode = System.Windows.Forms.Keys.Down Then
                     'When we use DownArrow key Price will be certain value (TickSize) but will not go negative in any case
-                    If (ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE) AndAlso (ScriptDetail.MarketId = Constants.General.EX_ZALVITRO_VALUE) AndAlso (txtScriptID.Text.Trim.Substring(txtScriptID.Text.Trim.Length - 3) = "CFS") Then
-                        If CDbl(txtScriptID.Text) > 6 Then
+                    If (ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE) AndAlso (ScriptDetail.ExchangeId = Constants.General.EX_ZALVITRO_VALUE) AndAlso (txtScriptID.Text.Trim.Substring(txtScriptID.Text.Trim.Length - 3) = "CFS") Then
+                        If txtScriptID.Text.Length > 6 Then
                             oText.Text = CStr(dblCurrentPrice - dblTickOrder) ' can go below ZERO
                         End If
                     ElseIf (ScriptDetail.MarketId = General.SELRANEX_CURRENCY_VALUE) AndAlso (ScriptDetail.ExchangeId = General.EX_ZALVITRO_VALUE) Then
