@@ -298,10 +298,9 @@ Public Class FrmOddLot
                         objRecordHelper = New RecordSplitter.RecordHelper(strResponse)
                         If objRecordHelper.getField(0, 0) <> General.SUCCESS_FLAG Then
                             strReason = objRecordHelper.getField(0, 1)
-                            ' The second argument is 1 only when "BUY" occurs after the first
-                            ' character of the reason. A reason that starts with "BUY", or lacks
-                            ' it, gives 2.
-                            If strReason.Trim.ToUpper.IndexOf("BUY") > 0 Then
+                            ' The second argument is 1 only when "BUY" occurs in the reason. A
+                            ' reason that lacks it gives 2.
+                            If strReason.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 1)
                             Else
                                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 2)
@@ -334,7 +333,7 @@ Public Class FrmOddLot
                         objRecordHelperSell = New RecordSplitter.RecordHelper(strResponseSell)
                         If objRecordHelperSell.getField(0, 0) <> General.SUCCESS_FLAG Then
                             strReasonSell = objRecordHelperSell.getField(0, 1)
-                            If strReasonSell.Trim.ToUpper.IndexOf("BUY") > 0 Then
+                            If strReasonSell.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                                 RaiseEvent OrderSent(objRecordHelperSell.getField(0, 1), 1)
                             Else
                                 RaiseEvent OrderSent(objRecordHelperSell.getField(0, 1), 2)
@@ -471,7 +470,7 @@ Public Class FrmOddLot
         Dim strReason As String
         If objRecordHelper.getField(0, 0) <> General.SUCCESS_FLAG Then
             strReason = objRecordHelper.getField(0, 1)
-            If strReason.Trim.ToUpper.IndexOf("BUY") > 0 Then
+            If strReason.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 1)
             Else
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 2)
@@ -1093,7 +1092,7 @@ last1:
         Dim strReason As String
         If objRecordHelper.getField(0, 0) <> General.SUCCESS_FLAG Then
             strReason = objRecordHelper.getField(0, 1)
-            If strReason.Trim.ToUpper.IndexOf("BUY") > 0 Then
+            If strReason.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 1)
             Else
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 2)
@@ -1118,7 +1117,7 @@ last1:
             Dim strReason As String
             If objRecordHelper.getField(0, 0) <> General.SUCCESS_FLAG Then
                 strReason = objRecordHelper.getField(0, 1)
-                If strReason.Trim.ToUpper.IndexOf("BUY") > 0 Then
+                If strReason.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                     RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 1)
                 Else
                     RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 2)

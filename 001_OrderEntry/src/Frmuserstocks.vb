@@ -470,10 +470,10 @@ Public Class frmUserStocks
     Private Sub OrderResponseArrived(ByVal pstrResponse As String)
         Dim objRecord As New RecordSplitter.RecordHelper(pstrResponse)
 
-        ' Only failures raise OrderSent. "BUY" must appear after the first character of the
-        ' trimmed text to pick "1"; at position 0 it falls to "2".
+        ' Only failures raise OrderSent. "BUY" must appear in the
+        ' trimmed text to pick "1".
         If objRecord.getField(0, 0) <> SUCCESS_FLAG Then
-            If objRecord.getField(0, 1).Trim.ToUpper.IndexOf("BUY") > 0 Then
+            If objRecord.getField(0, 1).Trim.ToUpper.IndexOf("BUY") >= 0 Then
                 RaiseEvent OrderSent(objRecord.getField(0, 1), CStr(1))
             Else
                 RaiseEvent OrderSent(objRecord.getField(0, 1), CStr(2))

@@ -367,9 +367,9 @@ Partial Public Class frmDepmineLixtryPanel
         Dim objRecordHelper As New RecordSplitter.RecordHelper(pstrResponse)
         If objRecordHelper.getField(0, 0) <> SUCCESS_FLAG Then
 
-            ' Side "1" is reported when "BUY" appears after the first character of the upper-cased
+            ' Side "1" is reported when "BUY" appears in the upper-cased
             ' message. Otherwise side "2" is reported.
-            If objRecordHelper.getField(0, 1).Trim().ToUpper().IndexOf("BUY") > 0 Then
+            If objRecordHelper.getField(0, 1).Trim().ToUpper().IndexOf("BUY") >= 0 Then
                 RaiseEvent ForceFullOrderSent(objRecordHelper.getField(0, 1), CStr(1))
             Else
                 RaiseEvent ForceFullOrderSent(objRecordHelper.getField(0, 1), CStr(2))

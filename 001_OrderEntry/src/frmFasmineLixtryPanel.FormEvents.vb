@@ -165,18 +165,18 @@ Partial Public Class frmFasmineLixtryPanel
         If dblLTPforProtPercn > 0 Then
             ' The band is a percentage of the last traded price: an LTP of 200 and a prot % of 5
             ' give 10. A buy at 210 or more fails, and a sell at 190 or less fails, with equality
-            ' counting as a breach. When the LTP is zero or below, the band stays zero.
+            ' counting as a breach. When the LTP is zero or below, every price passes.
             dblLTPPlusOrMinusProtPercn = (dblLTPforProtPercn / 100) * plngProtper
         End If
 
 
         ' Any indicator other than BUY is checked as a sell.
-        If mobjDerOrderInfo.BuySellIndicator = BUY Then
+        If dblLTPforProtPercn > 0 AndAlso mobjDerOrderInfo.BuySellIndicator = BUY Then
             If CDbl(mobjDerOrderInfo.Price) >= dblLTPforProtPercn + dblLTPPlusOrMinusProtPercn Then
                 pstrError = "Buy Price is greater than set limit of prot %"
                 validateForProtPercentage = False
             End If
-        Else
+        ElseIf dblLTPforProtPercn > 0 Then
             If CDbl(mobjDerOrderInfo.Price) <= dblLTPforProtPercn - dblLTPPlusOrMinusProtPercn Then
                 pstrError = "Sell Price is less than set limit of prot %"
                 validateForProtPercentage = False
@@ -187,10 +187,10 @@ Partial Public Class frmFasmineLixtryPanel
     Private Sub OrderResponseArrived(ByVal pstrResponse As String)
 
         Dim objRecordHelper As New RecordHelper(pstrResponse)
-        ' Only non-success responses raise OrderSent. "1" is passed when "BUY" appears after the
-        ' start of the message text, so a message that begins with "BUY" gets "2".
+        ' Only non-success responses raise OrderSent. "1" is passed when "BUY" appears in the
+        ' message text, otherwise "2".
         If objRecordHelper.getField(0, 0) <> SUCCESS_FLAG Then
-            If objRecordHelper.getField(0, 1).Trim.ToUpper.IndexOf("BUY") > 0 Then
+            If objRecordHelper.getField(0, 1).Trim.ToUpper.IndexOf("BUY") >= 0 Then
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(1))
             Else
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(2))

@@ -1406,7 +1406,7 @@ L1:
     Private Sub OrderResponseArrived(ByVal pstrResponse As String)
         Dim lresponse As New RecordSplitter.RecordHelper(pstrResponse)
         If Not lresponse.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
-            If lresponse.getField(0, 1).Trim.ToUpper.IndexOf("BUY") > 0 Then
+            If lresponse.getField(0, 1).Trim.ToUpper.IndexOf("BUY") >= 0 Then
                 RaiseEvent OrderSent(lresponse.getField(0, 1), 1)
             Else
                 RaiseEvent OrderSent(lresponse.getField(0, 1), 2)

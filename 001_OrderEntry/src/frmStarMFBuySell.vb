@@ -459,11 +459,11 @@ Public Class frmStarMFBuySell
     Private Sub OrderResponseArrived(ByVal pstrResponse As String)
         Dim objRecordShortListener As New RecordHelper(pstrResponse)
 
-        ' Success replies raise no event. A failure whose text has "BUY" after its first character
-        ' is passed on with "1" and no dialog. Any other failure, including one starting with
-        ' "BUY", shows a dialog and is passed on with "2".
+        ' Success replies raise no event. A failure whose text has "BUY"
+        ' is passed on with "1" and no dialog. Any other failure
+        ' shows a dialog and is passed on with "2".
         If objRecordShortListener.getField(0, 0) <> General.SUCCESS_FLAG Then
-            If objRecordShortListener.getField(0, 1).Trim.ToUpper().IndexOf("BUY") > 0 Then
+            If objRecordShortListener.getField(0, 1).Trim.ToUpper().IndexOf("BUY") >= 0 Then
                 RaiseEvent OrderSent(objRecordShortListener.getField(0, 1), CStr(1))
             Else
                 MyMessage.Show(pstrResponse, gstrMyTitle, Me.Text, CustomDialogIcons.Error)

@@ -796,8 +796,7 @@ Namespace OrderEntry
         ''' <summary>
         ''' Rejects prices at or beyond LTP plus or minus plngProtper percent, the bound itself
         ''' included. Example: an LTP of 200 at 5% gives 10, so a buy at 210 or more and a sell at
-        ''' 190 or less fail. With an LTP of 0 the band is zero, so every positive buy price fails
-        ''' and no positive sell price does.
+        ''' 190 or less fail. With an LTP of 0 there is no reference price, so every price passes.
         ''' </summary>
         Public Function validateForProtPercentage(ByVal plngProtper As Double, ByRef pstrError As String) As Boolean
             Dim lngCorrectPrice As Double
@@ -808,12 +807,12 @@ Namespace OrderEntry
             If lngLTP > 0 Then
                 lngCorrectPrice = (lngLTP / 100) * plngProtper
             End If
-            If (Me.BuySellIndicator = General.BUY) Then
+            If lngLTP > 0 AndAlso (Me.BuySellIndicator = General.BUY) Then
                 If CDbl(Me.Price) >= lngLTP + lngCorrectPrice Then
                     pstrError = "Buy Price is greater than set limit of prot %"
                     blnIsPriceOK = False
                 End If
-            Else
+            ElseIf lngLTP > 0 Then
                 If CDbl(Me.Price) <= lngLTP - lngCorrectPrice Then
                     pstrError = "Sell Price is less than set limit of prot %"
                     blnIsPriceOK = False
@@ -925,8 +924,7 @@ Namespace OrderEntry
                     End If
                     ' True here means the HTTP request was issued, not that the order was
                     ' accepted; rejections arrive later through OrderSent. After a socket send the
-                    ' method falls through to blnReturn, which is True only when validation ran in
-                    ' this same call.
+                    ' method falls through to the final return, which then reports True.
                     If blnIsOrderSentOverIT = False Then
                         If Me.Mode = MODES.Add OrElse Me.Mode = MODES.Arbitrage OrElse Me.Mode = MODES.Edit Then
                             If gblnShowOrderSent Then
@@ -946,20 +944,19 @@ Namespace OrderEntry
                 End If
             End If
 
-            Return blnReturn
+            Return blnReturn OrElse blnIsOrderSentOverIT
 
         End Function
 
         ''' <summary>
         ''' Only replies whose first field is not SUCCESS_FLAG are raised. The side depends on
-        ''' whether "BUY" occurs in the message after its first character, so a message starting
-        ''' with BUY is raised as "2".
+        ''' whether "BUY" occurs anywhere in the message.
         ''' </summary>
         Private Sub OrderResponseArrived(ByVal pstrResponse As String)
             Dim objRecordSplitter As New RecordSplitter.RecordHelper(pstrResponse)
 
             If objRecordSplitter.getField(0, 0) <> General.SUCCESS_FLAG Then
-                If objRecordSplitter.getField(0, 1).Trim.ToUpper.IndexOf("BUY") > 0 Then
+                If objRecordSplitter.getField(0, 1).Trim.ToUpper.IndexOf("BUY") >= 0 Then
                     RaiseEvent OrderSent(objRecordSplitter.getField(0, 1), "1")
                 Else
                     RaiseEvent OrderSent(objRecordSplitter.getField(0, 1), "2")
