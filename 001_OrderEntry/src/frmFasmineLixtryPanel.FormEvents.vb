@@ -613,7 +613,7 @@ Partial Public Class frmFasmineLixtryPanel
                     Dim lngVolume As Long = CLng(txtVolume.Text.Trim)
                     ' The disclosed quantity is rounded up: 155 at 10% gives 15.5, which becomes
                     ' 16. It is not touched when the quantity is zero or not numeric.
-                    Me.txtDisclosedVolume.Text = Math.Ceiling(lngVolume * (glngDQPercentage / 100))
+                    Me.txtDisclosedVolume.Text = Math.Ceiling((lngVolume * glngDQPercentage) / 100)
                 End If
             End If
         End If

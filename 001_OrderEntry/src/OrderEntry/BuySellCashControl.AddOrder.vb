@@ -252,7 +252,7 @@ Partial Public Class BuySellCashControl
                         ' example, with quantity 155 at 10% the value is 15.5, which becomes 16.
                         ' This runs after the default quantity is set, so it uses that quantity,
                         ' and it overrides the default DQ from above.
-                        txtDisclosedVolume.Text = Math.Ceiling(lngQty * (glngDQPercentage / 100))
+                        txtDisclosedVolume.Text = Math.Ceiling((lngQty * glngDQPercentage) / 100)
                     End If
                 End If
             Else
@@ -458,11 +458,11 @@ Partial Public Class BuySellCashControl
                 CashOrderEntry.CONTROL_ON_ORDER_ENTRY = CONTROL_ON_ORDER_ENTRY
                 RemoveHandler mobjOrderEntry.OrderSent, AddressOf OrderSentToServer
                 AddHandler mobjOrderEntry.OrderSent, AddressOf OrderSentToServer
-                PopulateControls(True, False)
                 ' EnableDisableControls(True) enables chkDelivery and cboBookType. Calling it
-                ' after PopulateControls re-enables anything that PopulateControls disabled.
-                ' AddOrder calls it in the opposite order.
+                ' before PopulateControls keeps anything that PopulateControls disables disabled.
+                ' AddOrder calls it in the same order.
                 EnableDisableControls(True)
+                PopulateControls(True, False)
                 Return True
             End If
         Catch ex As Exception

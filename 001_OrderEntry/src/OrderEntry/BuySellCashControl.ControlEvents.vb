@@ -273,7 +273,7 @@ Partial Public Class BuySellCashControl
 
                 ' Rounds up, so a nonzero quantity never gives a zero disclosed quantity. For
                 ' example, 15 at 10% gives 1.5, which becomes 2, and 1000 at 10% gives 100.
-                txtDisclosedVolume.Text = Math.Ceiling(lngTotalVolume * (glngDQPercentage / 100))
+                txtDisclosedVolume.Text = Math.Ceiling((lngTotalVolume * glngDQPercentage) / 100)
 
             End If
 

@@ -234,7 +234,7 @@ Partial Public Class BuySellFuturesControl
                                     Dim dblTemp As Double
                                     lngVolume = CLng(txtVolume.Text.Trim())
                                     If lngVolume > 0 Then
-                                        dblTemp = lngVolume * (glngDQPercentage / 100)
+                                        dblTemp = (lngVolume * glngDQPercentage) / 100
                                         txtDisclosedVolume.Text = CStr(Math.Ceiling(dblTemp))
                                     End If
                                 End If

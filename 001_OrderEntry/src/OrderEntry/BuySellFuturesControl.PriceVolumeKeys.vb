@@ -339,7 +339,7 @@ Partial Public Class BuySellFuturesControl
             ' Rounds up. At 10%, 1000 gives 100 and 15 gives 2. It runs on every key up in the
             ' quantity box, so it overwrites a disclosed quantity typed earlier. Quantities set
             ' through ReceiveQuantityChange are not recomputed.
-            Me.txtDisclosedVolume.Text = CStr(Math.Ceiling(volume * (glngDQPercentage / 100)))
+            Me.txtDisclosedVolume.Text = CStr(Math.Ceiling((volume * glngDQPercentage) / 100))
         End If
     End Sub
 
