@@ -123,7 +123,7 @@ Partial Public Class BuySellCashControl
                 If dblPrice <> dblTickSize Then
                     txtPrice.Text = dblPrice - dblTickSize
                 End If
-                If dblPrice <= 0 Then
+                If CDbl(txtPrice.Text) <= 0 Then
                     txtPrice.Text = "0"
                 End If
             ElseIf dblTickSize > 0 AndAlso e.KeyCode = Keys.Up Then
@@ -139,7 +139,8 @@ Partial Public Class BuySellCashControl
 
                         If txtPrice.Text.IndexOf(".") > 0 Then
                             'This is the Fix for .50 behavior replacing with 1.5
-                            txtPrice.Text = Math.Round(Math.Round(CDbl(txtPrice.Text) / dblTickSize, MidpointRounding.AwayFromZero) * dblTickSize, 2)
+                            If dblTickSize > 0 Then txtPrice.Text = Math.Round(Math.Round(CDbl(txtPrice.Text) / dblTickSize, MidpointRounding.AwayFromZero) * dblTickSize, 2)
+                            If txtPrice.Text.IndexOf(".") < 0 Then txtPrice.Text = txtPrice.Text & "."
 
                             ' Pads to two decimals so "101.5" shows as "101.50".
                             If txtPrice.Text.Trim.Split(".")(1).Length = 1 Then
@@ -179,7 +180,7 @@ Partial Public Class BuySellCashControl
                     dblTickSize = Double.Parse(mobjOrderEntry.SecurityInfo.TickSize.ToString()) / 100
                 End If
             End If
-            If txtTriggerPrice.Text.Trim = "/" Then
+            If txtTriggerPrice.Text.Trim.Length = 0 OrElse txtTriggerPrice.Text.Trim = "/" Then
                 dblTriggerPrice = 0
             Else
                 dblTriggerPrice = CDbl(txtTriggerPrice.Text)
@@ -188,7 +189,7 @@ Partial Public Class BuySellCashControl
                 If dblTriggerPrice <> dblTickSize Then
                     txtTriggerPrice.Text = dblTriggerPrice - dblTickSize
                 End If
-                If dblTriggerPrice < 0 Then
+                If CDbl(txtTriggerPrice.Text) < 0 Then
                     txtTriggerPrice.Text = 0
                 End If
             ElseIf dblTickSize > 0 AndAlso e.KeyCode = Keys.Up Then
@@ -203,7 +204,8 @@ Partial Public Class BuySellCashControl
                         If txtTriggerPrice.Text.IndexOf(".") > 0 Then
                             ' Snaps the trigger to a whole number of ticks at 2 decimals, in the
                             ' same way as txtPrice.
-                            txtTriggerPrice.Text = Math.Round(Math.Round(CDbl(txtTriggerPrice.Text) / dblTickSize, MidpointRounding.AwayFromZero) * dblTickSize, 2)
+                            If dblTickSize > 0 Then txtTriggerPrice.Text = Math.Round(Math.Round(CDbl(txtTriggerPrice.Text) / dblTickSize, MidpointRounding.AwayFromZero) * dblTickSize, 2)
+                            If txtTriggerPrice.Text.IndexOf(".") < 0 Then txtTriggerPrice.Text = txtTriggerPrice.Text & "."
                             If txtTriggerPrice.Text.Trim.Split(".")(1).Length = 1 Then
                                 txtTriggerPrice.Text = txtTriggerPrice.Text & "0"
                             End If
