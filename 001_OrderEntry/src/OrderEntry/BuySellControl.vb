@@ -374,6 +374,7 @@ Partial Public Class BuySellControl
                     Else
                         lobjCash.AddOrder(CType(lobjOrdDtls, CashOrderInfo), "", False)
                     End If
+                    lobjCash.Tag = "Y"
                     ' The loop has to stop here because disposing and adding have just changed the
                     ' collection being enumerated.
                     Exit For
@@ -388,6 +389,7 @@ Partial Public Class BuySellControl
                     Else
                         lobjDerivatives.AddOrder(CType(lobjOrdDtls, DerivativesOrderInfo), "", False)
                     End If
+                    lobjDerivatives.Tag = "Y"
                     Exit For
                 End If
             Next
@@ -501,7 +503,6 @@ Partial Public Class BuySellControl
             Else
                 ' With zero or several rows, everything is removed and one new row is built for
                 ' the order being edited.
-                Me.Controls.Clear()
                 Dim lintControlorderInfoCounter As Integer
                 For lintControlorderInfoCounter = 0 To Me.Controls.Count - 1
                     If lintControlorderInfoCounter > Me.Controls.Count - 1 Then
@@ -513,6 +514,7 @@ Partial Public Class BuySellControl
                     End Try
                     If Me.Controls.Count = 0 Then Exit For
                 Next
+                Me.Controls.Clear()
 
                 lintTotalExisitngControls = Me.Controls.Count
                 Try
@@ -582,7 +584,7 @@ Partial Public Class BuySellControl
 
     Public Sub ClearControls()
 
-        For Each lobjControl As Control In Controls
+        For Each lobjControl As Control In New ArrayList(Controls)
             lobjControl.Dispose()
         Next
 
@@ -906,7 +908,7 @@ Partial Public Class BuySellControl
             End If
         Next
 
-        For Each lctrControl As Control In Controls
+        For Each lctrControl As Control In New ArrayList(Controls)
             ' Two rows before this removal means one will be left, so every row goes back to
             ' normal mode and stops reporting arbitrage saves.
             If lintControlsCount = 2 Then
