@@ -318,7 +318,7 @@ Namespace OrderEntry
                                 End If
                             End If
 
-                            If txtPrice.Text.Trim().Length = 0 OrElse txtPrice.Text.Trim() = "/" OrElse (txtPrice.Text.Trim.Length > 0 OrElse (CInt(txtPrice.Text)) = 0) Then
+                            If txtPrice.Text.Trim().Length = 0 OrElse txtPrice.Text.Trim() = "/" OrElse (txtPrice.Text.Trim.Length > 0 AndAlso (CInt(txtPrice.Text)) = 0) Then
                                 ' SLBINS instruments keep their current label.
                                 If Not ctlContractSelector.InstrumentName.Contains("SLBINS") Then
                                     If cboBookType.Text = Constants.General.ORDER_TYPE_STOPLOSS_NONCONV OrElse cboBookType.Text = Constants.General.ORDER_TYPE_SL Then
@@ -586,7 +586,7 @@ Namespace OrderEntry
         Private Sub txtQtyMCX_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtQtyMCX.KeyUp
             Try
                 If e.KeyCode = Keys.Return Then
-                    txtQtyMCX.Text = CInt(txtPrice.Text.Trim() * mobjOrderEntry.ContractInfo.BoardLotQuantity)
+                    txtQtyMCX.Text = CInt(txtVolume.Text.Trim() * mobjOrderEntry.ContractInfo.BoardLotQuantity)
                 End If
 
             Catch ex As Exception
