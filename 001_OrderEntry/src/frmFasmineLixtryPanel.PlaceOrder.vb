@@ -336,7 +336,7 @@ Partial Public Class frmFasmineLixtryPanel
                 ' For ZALVITRO commodities, a price with no decimal point after its first character is
                 ' padded to DecimalLocator places. For example, 250 with locator 2 becomes 250.00.
                 ' A locator outside 1 to 4 leaves the price box unset here.
-                If mobjDerOrderInfo.Price.IndexOf(".") < 1 Then
+                If mobjDerOrderInfo.Price.Trim <> "" AndAlso mobjDerOrderInfo.Price.IndexOf(".") < 1 Then
 
                     If mobjDerOrderInfo.ContractInfo.DecimalLocator = 1 Then
                         txtPrice.Text = mobjDerOrderInfo.Price & ".0"

@@ -78,7 +78,7 @@ Partial Public Class BuySellFuturesControl
                         ' places, e.g. "125" with DecimalLocator 2 becomes "125.00". A
                         ' DecimalLocator outside 1 to 4, or no ContractInfo, leaves txtPrice as it
                         ' was.
-                        If mobjOrderEntry.Price.IndexOf(".") < 1 Then
+                        If mobjOrderEntry.Price.Trim <> "" AndAlso mobjOrderEntry.Price.IndexOf(".") < 1 Then
                             If Not mobjOrderEntry.ContractInfo Is Nothing Then
                                 If mobjOrderEntry.ContractInfo.DecimalLocator = 1 Then
                                     txtPrice.Text = mobjOrderEntry.Price + ".0"

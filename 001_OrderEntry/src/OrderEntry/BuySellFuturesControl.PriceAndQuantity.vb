@@ -92,7 +92,7 @@ Partial Public Class BuySellFuturesControl
                 End If
             Else
                 If (mobjOrderEntry.ExchangeID = EX_ZALVITRO_VALUE OrElse mobjOrderEntry.ExchangeID = EX_NSE_VALUE) AndAlso mobjOrderEntry.MarketID = SELRANEX_COMMODITIES_VALUE Then
-                    If mobjOrderEntry.Price.IndexOf(".") < 1 Then
+                    If mobjOrderEntry.Price.Trim <> "" AndAlso mobjOrderEntry.Price.IndexOf(".") < 1 Then
                         If mobjOrderEntry.ContractInfo.DecimalLocator() = 1 Then
                             txtPrice.Text = mobjOrderEntry.Price & ".0"
                         ElseIf mobjOrderEntry.ContractInfo.DecimalLocator() = 2 Then
