@@ -288,6 +288,7 @@ Partial Public Class BuySellFuturesControl
                 End If
             End If
         Catch objException As Exception
+            Throw
         End Try
     End Sub
 
@@ -463,6 +464,7 @@ Partial Public Class BuySellFuturesControl
         Else
             SetValuesToControl(False)
         End If
+        Return True
     End Function
 
 #End Region
@@ -488,10 +490,10 @@ Partial Public Class BuySellFuturesControl
         End If
         ctlContractSelector.SetExchangeMarket(strExchangeId, strMarketId)
         ' Expiry dates come from gobjUtilitySQLScript when either LDB flag is set, otherwise from
-        ' the business logic's script details.
+        ' the business logic's script details when they are on hand.
         If gblnLDBSelf = True OrElse gblnLDBAll = True Then
             ctlContractSelector.ExpiryDates = gobjUtilitySQLScript.FetchScriptExpiryDates(strExchangeId, strMarketId)
-        Else
+        ElseIf Not mobjBusinessLogic Is Nothing AndAlso Not mobjBusinessLogic.ScriptDetails Is Nothing Then
             ctlContractSelector.ExpiryDates = mobjBusinessLogic.ScriptDetails.FetchScriptExpiryDates(strExchangeId, strMarketId)
         End If
 
