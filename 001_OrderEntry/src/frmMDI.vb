@@ -839,7 +839,8 @@ Public Class frmMDI
     ''' <summary>
     ''' The order of the contract named by the key ("token^exchangeId^marketId"): a cash order for
     ''' the equity market, a derivatives order otherwise; pintTransaction 1 is buy, 2 sell.
-    ''' Returns an empty list when the contract isn't in the masters.
+    ''' Returns an empty list when the contract isn't in the masters. The futures row's expiry
+    ''' change passes its key again in place of a back-office id; that sets none.
     ''' </summary>
     Public Function GetCurrentlySelectedScript(ByVal pstrKey As String, ByVal pintTransaction As Integer, ByVal plngVolume As Long, ByVal pblnCash As Boolean, ByVal pstrBackOfficeId As String, ByVal pblnSquareOff As Boolean) As ArrayList
         Dim lobjOrders As New ArrayList
@@ -873,7 +874,7 @@ Public Class frmMDI
                 lobjOrder.Token = llngToken
                 lobjOrder.BuySellIndicator = lstrBuySell
                 If plngVolume > 0 Then lobjOrder.Volume = CStr(plngVolume)
-                If pstrBackOfficeId.Length > 0 Then lobjOrder.BackOfficeId = pstrBackOfficeId
+                If pstrBackOfficeId.Length > 0 AndAlso pstrBackOfficeId <> pstrKey Then lobjOrder.BackOfficeId = pstrBackOfficeId
                 lobjOrders.Add(lobjOrder)
             End If
         Catch ex As Exception

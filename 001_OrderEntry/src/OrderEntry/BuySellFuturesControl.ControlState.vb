@@ -145,7 +145,7 @@ VenusCorp:
             ' Every exception is swallowed, so a failed lookup or cast leaves the panel partly
             ' updated with no message.
             Try
-                Dim objStackTrace As New StackTrace
+                Dim objStackTrace As New StackTrace(1)
                 'Avoid Recursion Call 
                 If Not objStackTrace.ToString.IndexOf("BuySellFuturesControl.ExpDateChanged") <> -1 Then
                     ' Bulk-order windows keep their contract when the expiry changes.
@@ -229,7 +229,7 @@ VenusCorp:
                 txtVolume.SelectAll()
                 txtVolume.Focus()
             ElseIf gstrSetFocusOnControl.Trim.ToUpper = "PRICE" Then
-                If mobjOrderEntry.Market = SELRANEX_CURRENCY_VALUE Then
+                If mobjOrderEntry.MarketID = SELRANEX_CURRENCY_VALUE Then
                     ' This selects the last gintHighlightedDecInMBPMW characters: "74.1250" with 2
                     ' gives Select(5, 2), which highlights "50". Texts of five characters or
                     ' fewer, or values below that count, only get focus.
@@ -238,8 +238,8 @@ VenusCorp:
                     Else
                         txtPrice.Focus()
                     End If
-                ElseIf mobjOrderEntry.Exchange = EX_ZALVITRO_VALUE OrElse mobjOrderEntry.Exchange = EX_NSE_VALUE Then
-                    If mobjOrderEntry.Market = SELRANEX_COMMODITIES_VALUE Then
+                ElseIf mobjOrderEntry.ExchangeID = EX_ZALVITRO_VALUE OrElse mobjOrderEntry.ExchangeID = EX_NSE_VALUE Then
+                    If mobjOrderEntry.MarketID = SELRANEX_COMMODITIES_VALUE Then
                         If Not (String.IsNullOrEmpty(txtPrice.Text.Trim)) Then
                             ' CInt rounds, so "0.4" counts as zero and the whole text is selected.
                             If CInt(txtPrice.Text.Trim) > 0 Then
