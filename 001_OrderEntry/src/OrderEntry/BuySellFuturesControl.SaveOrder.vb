@@ -348,9 +348,11 @@ Namespace OrderEntry
 
             End Select
 
-            ' NCDEX, ZALVITRO and USE are excluded here, so MCX, DGCX and others on the currency market
+            ' NCDEX, MCX, DGCX, ZALVITRO and USE are excluded here, so other exchanges on the currency market
             ' get GOOD_TILL_CANCEL added at this point.
             If lstrExchangeId <> Constants.General.EX_NCDEX_VALUE AndAlso
+               lstrExchangeId <> Constants.General.EX_MCX_VALUE AndAlso
+               lstrExchangeId <> Constants.General.EX_DGCX_VALUE AndAlso
                lstrExchangeId <> Constants.General.EX_ZALVITRO_VALUE AndAlso
                lstrExchangeId <> gobjUtilityEMS.GetExchangeId(Constants.General.EX_USE) AndAlso
                lstrMarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
