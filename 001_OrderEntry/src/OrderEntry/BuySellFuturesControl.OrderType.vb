@@ -41,7 +41,7 @@ Partial Public Class BuySellFuturesControl
                     If txtPrice.Text.Trim = "/" Then
                         GoTo BSEPROTPERCENT
                     End If
-                    If txtPrice.Text.Trim.Length <= 0 AndAlso CInt(txtPrice.Text) <> 0 Then
+                    If txtPrice.Text.Trim.Length <= 0 OrElse CInt(txtPrice.Text) <> 0 Then
                         GoTo SETPROTPERCENT
                     End If
                 End If
