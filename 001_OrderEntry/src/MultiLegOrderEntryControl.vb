@@ -216,13 +216,13 @@ Partial Public Class MultiLegOrderEntryControl
                 If oTxt.Text.Trim.Length Then
                     If CType(oTxt.Text, Integer) <> mlngBoardLotQuantity Then
                         ' Steps down to the next lower multiple of the board lot. For example,
-                        ' with a lot of 50, a quantity of 120 gives 120/50-1 = 1.4, CInt makes
-                        ' that 1, so the result is 50. A quantity equal to one lot is left as it
+                        ' with a lot of 50, a quantity of 120 gives Ceiling(120/50)-1 = 2,
+                        ' so the result is 100. A quantity equal to one lot is left as it
                         ' is.
-                        oTxt.Text = CStr(CInt(CType(oTxt.Text, Integer) / mlngBoardLotQuantity - 1) * mlngBoardLotQuantity)
+                        oTxt.Text = CStr(CInt(Math.Ceiling(CType(oTxt.Text, Integer) / mlngBoardLotQuantity) - 1) * mlngBoardLotQuantity)
                     End If
-                    ' A blank or zero quantity gives -1 lots, which this check resets to one lot.
-                    If CType(oTxt.Text, Integer) < 0 Then
+                    ' A result below one lot is reset to one lot.
+                    If CType(oTxt.Text, Integer) < mlngBoardLotQuantity Then
 
                         oTxt.Text = CStr(mlngBoardLotQuantity)
                     End If
@@ -230,10 +230,9 @@ Partial Public Class MultiLegOrderEntryControl
 
             ElseIf e.KeyCode = Keys.Up Then
                 mlngBoardLotQuantity = ScriptDetail.BoardLotQuantity
-                ' Steps up and snaps to a lot multiple. With a lot of 50, 120 gives 2.4+1 = 3.4,
-                ' CInt makes that 3, so the result is 150. CInt rounds halves to even, so 125
-                ' gives 3.5, which rounds to 4, giving 200.
-                oTxt.Text = CStr(CInt(CType(oTxt.Text, Integer) / mlngBoardLotQuantity + 1) * mlngBoardLotQuantity)
+                ' Steps up to the next lot multiple. With a lot of 50, 120 gives Floor(2.4)+1 = 3,
+                ' so the result is 150, and 125 gives 150 too.
+                oTxt.Text = CStr(CInt(Math.Floor(CType(oTxt.Text, Integer) / mlngBoardLotQuantity) + 1) * mlngBoardLotQuantity)
 
             End If
 

@@ -581,24 +581,24 @@ Partial Public Class frmFasmineLixtryPanel
             If e.KeyCode = Keys.Down Then
                 If oTextBoxBuySell.Text.Trim.Length > 0 Then
                     If CInt(oTextBoxBuySell.Text) <> mlngBoardLotQuantity Then
-                        ' Steps down one board lot, rounding to a whole lot first: 80 with a lot
-                        ' of 25 gives 80/25 - 1 = 2.2, which rounds to 2, so the result is 50. A
+                        ' Steps down to the lot multiple below: 80 with a lot of 25 gives
+                        ' Ceiling(80/25) - 1 = 3, so the result is 75. A
                         ' value equal to one lot is left alone, so Down never goes below one lot
                         ' from there.
-                        oTextBoxBuySell.Text = CInt(CInt(oTextBoxBuySell.Text) / CDbl(mlngBoardLotQuantity) - 1) * mlngBoardLotQuantity
+                        oTextBoxBuySell.Text = CInt(Math.Ceiling(CInt(oTextBoxBuySell.Text) / CDbl(mlngBoardLotQuantity)) - 1) * mlngBoardLotQuantity
                     End If
-                    ' A quantity of 0 steps to -25 with a lot of 25, so any negative result is
-                    ' reset to one board lot.
-                    If CInt(oTextBoxBuySell.Text) < 0 Then
+                    ' A quantity of 0 steps to -25 with a lot of 25, so any result below one
+                    ' lot is reset to one board lot.
+                    If CInt(oTextBoxBuySell.Text) < mlngBoardLotQuantity Then
                         oTextBoxBuySell.Text = CStr(mlngBoardLotQuantity)
                     End If
                     Exit Sub
                 End If
             ElseIf e.KeyCode = Keys.Up Then
-                ' Steps up one lot, with the same rounding, so 90 with a lot of 25 gives 3.6 + 1 =
-                ' 4.6, which rounds to 5, giving 125. An empty box makes CInt throw; the error is
+                ' Steps up to the lot multiple above, so 90 with a lot of 25 gives Floor(3.6) + 1 =
+                ' 4, giving 100. An empty box makes CInt throw; the error is
                 ' logged and the text is left unchanged.
-                oTextBoxBuySell.Text = CInt(CInt(oTextBoxBuySell.Text) / CDbl(mlngBoardLotQuantity) + 1) * mlngBoardLotQuantity
+                oTextBoxBuySell.Text = CInt(Math.Floor(CInt(oTextBoxBuySell.Text) / CDbl(mlngBoardLotQuantity)) + 1) * mlngBoardLotQuantity
             End If
 
         Catch ex As Exception

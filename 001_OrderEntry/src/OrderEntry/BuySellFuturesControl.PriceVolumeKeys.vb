@@ -169,7 +169,7 @@ Partial Public Class BuySellFuturesControl
                         txtControlletPrice.Text = txtControlletPrice.Text & ".0000"
                     End If
 
-                ElseIf CDbl(txtControlletPrice.Text.Trim) <> 0 AndAlso blnPriceChanged AndAlso (mobjBusinessLogic.EMS.GetExchangeId(mobjOrderEntry.Exchange) = Constants.General.EX_ZALVITRO_VALUE OrElse mobjBusinessLogic.EMS.GetExchangeId(mobjOrderEntry.Exchange) = Constants.General.EX_NSE_VALUE AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjOrderEntry.Market) = Constants.General.SELRANEX_COMMODITIES_VALUE) Then
+                ElseIf CDbl(txtControlletPrice.Text.Trim) <> 0 AndAlso blnPriceChanged AndAlso ((mobjBusinessLogic.EMS.GetExchangeId(mobjOrderEntry.Exchange) = Constants.General.EX_ZALVITRO_VALUE OrElse mobjBusinessLogic.EMS.GetExchangeId(mobjOrderEntry.Exchange) = Constants.General.EX_NSE_VALUE) AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjOrderEntry.Market) = Constants.General.SELRANEX_COMMODITIES_VALUE) Then
                     If txtControlletPrice.Text.IndexOf(".") > 0 Then
                         If txtControlletPrice.Text.Trim.Split(".")(1).Length = 1 Then
                             If mobjOrderEntry.ContractInfo.DecimalLocator = 2 Then
@@ -310,13 +310,13 @@ Partial Public Class BuySellFuturesControl
                 If txtControlletQty.Text.Trim.Length > 0 Then
                     ' A quantity of exactly one lot is left as it is on Down.
                     If CInt(txtControlletQty.Text) <> lngLotQty Then
-                        ' VB "/" gives a Double and CInt rounds halves to even. With a lot of 50,
-                        ' 175 gives 175/50 - 1 = 2.5, which becomes 2, so the result is 100. A lot
+                        ' VB "/" gives a Double, which is rounded up before one lot is taken off.
+                        ' With a lot of 50, 175 gives Ceiling(175/50) - 1 = 3, so the result is 150. A lot
                         ' of 0 makes CInt overflow, and the catch leaves the text unchanged.
-                        txtControlletQty.Text = CInt(CInt(txtControlletQty.Text) / lngLotQty - 1) * lngLotQty
+                        txtControlletQty.Text = CInt(Math.Ceiling(CInt(txtControlletQty.Text) / lngLotQty) - 1) * lngLotQty
                     End If
-                    ' A negative result becomes one lot.
-                    If CInt(txtControlletQty.Text) < 0 Then
+                    ' A result below one lot becomes one lot.
+                    If CInt(txtControlletQty.Text) < lngLotQty Then
                         txtControlletQty.Text = lngLotQty
                     End If
                 End If
@@ -324,9 +324,9 @@ Partial Public Class BuySellFuturesControl
 
                 If CStr(lblQuantity.Text) = "Lot" Then
                 End If
-                ' Snaps to the next lot above. With a lot of 50, 120 gives 120/50 + 1 = 3.4, which
-                ' becomes 3, so the result is 150. Empty text throws here, so Up does nothing.
-                txtControlletQty.Text = CInt(CInt(txtControlletQty.Text) / lngLotQty + 1) * lngLotQty
+                ' Snaps to the next lot above. With a lot of 50, 120 gives Floor(120/50) + 1 = 3,
+                ' so the result is 150. Empty text throws here, so Up does nothing.
+                txtControlletQty.Text = CInt(Math.Floor(CInt(txtControlletQty.Text) / lngLotQty) + 1) * lngLotQty
             End If
         Catch ex As Exception
 

@@ -559,16 +559,16 @@ Namespace OrderEntry
                 If e.KeyCode = Keys.Down Then
                     If txt.Text.Trim.Length > 0 Then
                         If Not CInt(txt.Text) = llngBoardlot Then
-                            ' Steps down one board lot and snaps to a multiple of it. With a board
-                            ' lot of 50, 150 becomes CInt(150 / 50 - 1) * 50 = 100. A value
+                            ' Steps down to the board lot multiple below. With a board lot of 50,
+                            ' 160 becomes (Ceiling(160 / 50) - 1) * 50 = 150. A value
                             ' already equal to one board lot is left as it is. A zero board lot
                             ' gives an infinite quotient, so CInt throws and the catch shows the
                             ' message.
-                            txt.Text = CInt(CInt(txt.Text) / llngBoardlot - 1) * llngBoardlot
+                            txt.Text = CInt(Math.Ceiling(CInt(txt.Text) / llngBoardlot) - 1) * llngBoardlot
                         End If
 
-                        ' A step that lands below zero resets to one board lot.
-                        If (CInt(txt.Text) < 0) Then
+                        ' A step that lands below one board lot resets to one board lot.
+                        If (CInt(txt.Text) < llngBoardlot) Then
                             txt.Text = llngBoardlot
                         End If
 
