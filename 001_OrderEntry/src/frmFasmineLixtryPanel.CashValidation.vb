@@ -56,7 +56,7 @@ Partial Public Class frmFasmineLixtryPanel
         ' details from another scrip do not trigger a warning.
         If gblnPromptIf_T_GroupScrip AndAlso mintExchangeId = EX_ZALVITRO_VALUE AndAlso Not mobjCashOrderInfo.SecurityInfo Is Nothing AndAlso CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Symbol.Trim() = mobjCashOrderInfo.Symbol Then
 
-            If Not CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message.Trim() Is Nothing AndAlso CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message.Trim() <> "" Then
+            If Not CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message Is Nothing AndAlso CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message.Trim() <> "" Then
                 strValidateText = "Please note that : " & vbCrLf
                 strValidateText &= CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message.Trim()
                 ' Declining the prompt cancels the order with no error text.

@@ -657,7 +657,7 @@ Namespace OrderEntry
                         ' current Symbol and has a message.
                         If Not SecurityInfo Is Nothing _
                                 AndAlso CType(SecurityInfo, ZALVITROSecurity).Symbol.Trim() = Symbol Then
-                            If Not CType(SecurityInfo, ZALVITROSecurity).Message.Trim Is Nothing _
+                            If Not CType(SecurityInfo, ZALVITROSecurity).Message Is Nothing _
                                     AndAlso Not CType(SecurityInfo, ZALVITROSecurity).Message.Trim = "" Then
 
                                 strError = "Please note that : " & vbNewLine
@@ -673,7 +673,7 @@ Namespace OrderEntry
                         ' prompt. NSE_GSM_STAGE0 gives GSM, 1 to 6 give a GSM stage, "9" gives ASM
                         ' and "10" gives the insolvency text. Any other non-numeric code makes
                         ' Convert.ToInt32 throw, which returns False.
-                        If SecurityInfo.Series.Trim.ToUpper = "BE" Then
+                        If Not SecurityInfo Is Nothing AndAlso SecurityInfo.Series.Trim.ToUpper = "BE" Then
                             If Not (CType(SecurityInfo, NSESecurity).NSCIssueRate Is Nothing) Then
                                 If CType(SecurityInfo, NSESecurity).NSCIssueRate.Trim.ToUpper = Constants.General.NSE_GSM_NA OrElse CType(SecurityInfo, NSESecurity).NSCIssueRate.Trim.ToUpper = "" Then
                                     strError = "Do you want to place an Order in ""BE"" Group Scrip."
@@ -908,7 +908,7 @@ Namespace OrderEntry
         Private Sub OrderResponseArrived(ByVal pstrResponse As String)
             Dim objRecordHelper As New RecordHelper(pstrResponse)
             If objRecordHelper.getField(0, 0) <> Constants.General.SUCCESS_FLAG Then
-                If objRecordHelper.getField(0, 1).Trim.ToUpper.IndexOf("BUY") > 0 Then
+                If objRecordHelper.getField(0, 1).Trim.ToUpper.IndexOf("BUY") >= 0 Then
                     RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(OrderSide.Buy))
                 Else
                     RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(OrderSide.Sell))
