@@ -136,7 +136,7 @@ Namespace OrderEntry
                         ' 13). Shorter rows fall back to the global pro setting, where only a
                         ' client of "BROKER" counts as pro.
                         If pstrParameters.Length > ADDOrder_Positions.IsProOrClient Then
-                            If pstrParameters.Length <= ADDOrder_Positions.IsProOrClient AndAlso String.IsNullOrEmpty(pstrParameters(ADDOrder_Positions.IsProOrClient)) Then
+                            If String.IsNullOrEmpty(pstrParameters(ADDOrder_Positions.IsProOrClient)) Then
                                 gfrmMDIMain.AddMessageToMessageBoard("Excel OrderEntry : Client Or Pro Flag Not Found")
                             Else
                                 If pstrParameters(ADDOrder_Positions.IsProOrClient).Trim.ToUpper = "TRUE" Then
@@ -482,15 +482,15 @@ Namespace OrderEntry
             If Not gdctIsctiptExcelColl Is Nothing AndAlso plngToken > 0 Then
                 If (gdctIsctiptExcelColl.ContainsKey(plngToken & "^" & pintExchangeId & "^" & pintMarketId)) Then
                     lobjScript = gdctIsctiptExcelColl(plngToken & "^" & pintExchangeId & "^" & pintMarketId)
-                    If (lobjScript Is Nothing) Then
-                        lobjScript = gobjUtilityScript.GetScript(pintExchangeId, plngToken, pintMarketId)
-                        If lobjScript Is Nothing Then
-                            lobjScript = gobjUtilityScript.GetScript(pintExchangeId, pintMarketId, _
-                                                                     pstrSymbol, pstrInstrumentName, pstrExpiryDate, _
-                                                                     pstrStrikePrice, pstrOptionType, pstrSeries)
-                        End If
-                        gdctIsctiptExcelColl.Add(plngToken & "^" & pintExchangeId & "^" & pintMarketId, lobjScript)
+                End If
+                If (lobjScript Is Nothing) Then
+                    lobjScript = gobjUtilityScript.GetScript(pintExchangeId, plngToken, pintMarketId)
+                    If lobjScript Is Nothing Then
+                        lobjScript = gobjUtilityScript.GetScript(pintExchangeId, pintMarketId, _
+                                                                 pstrSymbol, pstrInstrumentName, pstrExpiryDate, _
+                                                                 pstrStrikePrice, pstrOptionType, pstrSeries)
                     End If
+                    gdctIsctiptExcelColl(plngToken & "^" & pintExchangeId & "^" & pintMarketId) = lobjScript
                 End If
             Else
                 lobjScript = gobjUtilityScript.GetScript(pintExchangeId, plngToken, pintMarketId)
@@ -581,7 +581,9 @@ Namespace OrderEntry
 
             pobjCashOrderEntry.OrderType = General.ORDER_TYPE_RL
             pobjCashOrderEntry.BookType = General.ORDER_TYPE_RL
-            pobjCashOrderEntry.OrderRetentionStatus = mstrGoodTillDate
+            If pobjCashOrderEntry.Mode = 2 Then
+                pobjCashOrderEntry.OrderRetentionStatus = mstrGoodTillDate
+            End If
             pobjCashOrderEntry.ProClientIndicator = mblnIsProClient
             ' A modification needs transaction code 2040 plus the stored row state, order id and
             ' order number, all taken from the order image in EditOrder.
