@@ -453,6 +453,7 @@ Public Class OrderInfo
             ' Modal, so the call blocks until the lock form closes. The result then depends only
             ' on whether the form filled gstrTransactionPwd.
             objForm.ShowDialog()
+            objForm.Dispose()
 
             objForm = Nothing
         End If
