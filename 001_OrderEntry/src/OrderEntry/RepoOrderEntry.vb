@@ -302,7 +302,7 @@ Public Class RepoOrderEntry
             End If
         End If
 
-        Return blnReturnValue
+        Return blnReturnValue OrElse blnReturn
     End Function
 
 
@@ -414,8 +414,9 @@ Public Class RepoOrderEntry
         ' Each later check runs only while strReturn is still "Success", so the first failure's
         ' message is the one returned.
         If (strReturn.Trim.ToUpper = "Success".Trim.ToUpper) And pstrValue.Trim.Length > 0 Then
-            lngValue = System.Convert.ToInt64(pstrValue)
-            If lngValue < plngMinValue OrElse lngValue > plngMaxValue Then
+            If Not Long.TryParse(pstrValue, lngValue) Then
+                strReturn = "Please enter a valid numeric value."
+            ElseIf lngValue < plngMinValue OrElse lngValue > plngMaxValue Then
                 strReturn = "Maximum Amount Should be greater than or equal " & plngMinValue
             End If
         End If
