@@ -159,7 +159,7 @@ Public Class ScriptAddControl
     ''' </summary>
     Public Property SetnFixVELRORENMarket() As String
         Get
-            Return cboMarket.SelectedText
+            Return cboMarket.Text
         End Get
         Set(ByVal pstrMarket As String)
 
@@ -495,7 +495,7 @@ Public Class ScriptAddControl
 
                 Else
                     If intExchangeId = Constants.General.EX_ZALVITRO_VALUE _
-                        AndAlso cboMarket.Text = Constants.General.SELRANEX_VELROREN_VALUE Then
+                        AndAlso intMarketId = Constants.General.SELRANEX_VELROREN_VALUE Then
                         pnlVELROREN.Visible = True
 
                         Fill_MCFMNF()
@@ -855,7 +855,7 @@ Public Class ScriptAddControl
         mstrMarket = cboMarket.Text
 
         ' Set other controls
-        If mstrMarket.Trim.ToUpper = Constants.General.SELRANEX_EQUITY.ToUpper OrElse mstrMarket = Constants.General.SELRANEX_DEBT.ToUpper Then
+        If mstrMarket.Trim.ToUpper = Constants.General.SELRANEX_EQUITY.ToUpper OrElse mstrMarket.Trim.ToUpper = Constants.General.SELRANEX_DEBT.ToUpper Then
             ' The symbol is read from whichever box is visible. The ZALVITRO and NSE boxes are never
             ' shown together.
             mstrSymbol = IIf(txtSymbol.Visible, txtSymbol.Text, txtSymbolNSE.Text)
