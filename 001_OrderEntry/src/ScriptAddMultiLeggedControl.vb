@@ -195,7 +195,7 @@ Public Class ScriptAddMultiLeggedControl
                     If mstrMarketList(intCount) = SELRANEX_EQUITY_VALUE Then
                         objScriptAddControl.SymbolVisible = True
                         ' Symbol choices are loaded only when the leg has a preset exchange.
-                        If mstrExchangeList(intCount) <> "" Then
+                        If mstrExchangeList IsNot Nothing AndAlso mstrExchangeList.Count > 0 AndAlso mstrExchangeList(intCount) <> "" Then
                             'Start: Change for LDB
                             'Added if-else condition which decides whether the query gets executed in LDB or ZALVITRO
 
@@ -478,9 +478,13 @@ Public Class ScriptAddMultiLeggedControl
         arrValues.Insert(4, objScriptAddControl.Symbol.ToString)
         If objScriptAddControl.Series IsNot Nothing Then
             arrValues.Insert(5, objScriptAddControl.Series.ToString)
+        Else
+            arrValues.Insert(5, "")
         End If
         If objScriptAddControl.InstrumentName IsNot Nothing Then
             arrValues.Insert(6, objScriptAddControl.InstrumentName.ToString)
+        Else
+            arrValues.Insert(6, "")
         End If
 
         ' With LDB enabled, expiry and strike conversion use the local SQL helpers; otherwise they
@@ -488,23 +492,33 @@ Public Class ScriptAddMultiLeggedControl
         If gblnLDBAll OrElse gblnLDBSelf Then
             If objScriptAddControl.ExipiryDate IsNot Nothing Then
                 arrValues.Insert(7, gobjUtilitySQLScript.GetLongExpiryDateForScript(CInt(mobjBusinessLogic.EMS.GetExchangeId(objScriptAddControl.Exchange.ToString)), objScriptAddControl.ExipiryDate.ToString, mobjBusinessLogic.EMS.GetMarketId(objScriptAddControl.Market.ToString)))
+            Else
+                arrValues.Insert(7, "")
             End If
             If objScriptAddControl.StrikePrice IsNot Nothing Then
                 arrValues.Insert(8, UtilitiesHelper.UtilityScritSql.GetActualStrikePrice(objScriptAddControl.StrikePrice.ToString, CInt(mobjBusinessLogic.EMS.GetMarketId(objScriptAddControl.Market.ToString))))
+            Else
+                arrValues.Insert(8, "")
             End If
 
         Else
             If objScriptAddControl.ExipiryDate IsNot Nothing Then
                 arrValues.Insert(7, mobjBusinessLogic.ScriptDetails.GetLongExpiryDateForScript(CInt(mobjBusinessLogic.EMS.GetExchangeId(objScriptAddControl.Exchange.ToString)), objScriptAddControl.ExipiryDate.ToString, mobjBusinessLogic.EMS.GetMarketId(objScriptAddControl.Market.ToString)))
+            Else
+                arrValues.Insert(7, "")
             End If
             If objScriptAddControl.StrikePrice IsNot Nothing Then
                 arrValues.Insert(8, UtilitiesHelper.UtilityScript.GetActualStrikePrice(objScriptAddControl.StrikePrice.ToString, CInt(mobjBusinessLogic.EMS.GetMarketId(objScriptAddControl.Market.ToString))))
+            Else
+                arrValues.Insert(8, "")
             End If
 
 
         End If
         If objScriptAddControl.OptionType IsNot Nothing Then
             arrValues.Insert(9, objScriptAddControl.OptionType.ToString)
+        Else
+            arrValues.Insert(9, "")
         End If
         arrValues.Insert(10, mintRowNo.ToString)
         arrValues.Insert(11, objScriptAddControl.LegID.ToString)
