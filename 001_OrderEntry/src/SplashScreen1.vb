@@ -19,6 +19,10 @@ Public NotInheritable Class SplashScreen1
     End Sub
 
     Private Sub objTimer_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim objTimer As Timer = DirectCast(sender, Timer)
+        objTimer.Stop()
+        RemoveHandler objTimer.Tick, AddressOf objTimer_Tick
+        objTimer.Dispose()
         Me.Close()
     End Sub
 
