@@ -22,6 +22,7 @@ Public Class Strategy
     Private mlngDuration As Double
     Private mblnStop As Boolean
     Private mblnPaused As Boolean
+    Private mblnSuspending As Boolean
     Private mintPoolFrequency As Integer = 50
     Private mblnStartegyStarted As Boolean = False
     Private mstrToken_Key, mstrExchageId, mstrMarketId, mstrToken As String
@@ -328,11 +329,22 @@ Public Class Strategy
     End Sub
 
     Public Sub ResumeThread()
+        Dim lobjThread As System.Threading.Thread = mobjThread
+        Dim lblnSuspending As Boolean
         Try
-            mblnPaused = False
-            ' If the thread has not yet reached its suspend point, Resume throws
-            ' ThreadStateException, which is logged.
-            mobjThread.Resume()
+            SyncLock mobjLockObject
+                mblnPaused = False
+                lblnSuspending = mblnSuspending
+                mblnSuspending = False
+            End SyncLock
+            ' Resume is called only once the thread has committed to suspending itself, and
+            ' waits until it is actually suspended.
+            If lblnSuspending AndAlso lobjThread IsNot Nothing Then
+                Do While lobjThread.IsAlive AndAlso (lobjThread.ThreadState And System.Threading.ThreadState.Suspended) = 0
+                    Thread.Sleep(1)
+                Loop
+                If lobjThread.IsAlive Then lobjThread.Resume()
+            End If
         Catch ex As Exception
             Logger.WriteLog("Error while resuming a thread in AutoQuoteEntry ." & ex.Message)
         End Try
@@ -359,6 +371,7 @@ Public Class Strategy
     Public Sub StopThread()
         Try
             mblnStop = True
+            ResumeThread()
         Catch ex As Exception
         End Try
         ' Clearing the reference makes the next CheckThread return False, makes ThreadState report
@@ -404,11 +417,17 @@ Public Class Strategy
 
     Private Function CheckThread() As Boolean
         Dim lblnOK As Boolean = True
+        Dim lblnSuspend As Boolean
         If mblnPaused Then
             If Not mobjThread Is Nothing Then
                 ' Suspends this strategy's own thread, which blocks here until ResumeThread calls
-                ' Resume; the pass then returns True and the loop carries on.
-                mobjThread.Suspend()
+                ' Resume; the pass then returns True and the loop carries on unless it was stopped.
+                SyncLock mobjLockObject
+                    mblnSuspending = mblnPaused
+                    lblnSuspend = mblnSuspending
+                End SyncLock
+                If lblnSuspend Then mobjThread.Suspend()
+                If mblnStop Then lblnOK = False
             Else
                 lblnOK = False
             End If
@@ -488,7 +507,7 @@ Public Class Strategy
         pblnFirstTime = False
     End Sub
 
-    Private Sub SendOrder(ByVal pstrValidationMessage As String, Optional ByVal pstrBuySellIndicator As String = "")
+    Private Sub SendOrder(ByRef pstrValidationMessage As String, Optional ByVal pstrBuySellIndicator As String = "")
         Dim lintOrderIndex As Integer
         For lintOrderIndex = 0 To mobjOrderEntry.Count - 1
             ' Any entry that is not a CashOrderEntry is cast to DerivativesOrderEntry, so the list
