@@ -46,6 +46,7 @@ Public Class TemporaryMW
     ''' </summary>
     Public Sub New(ByVal pstrMarketWatchName As String, ByVal e As Search.ISearchEventArgs, Optional ByVal pstrMarketWatchType As String = "Default", Optional ByVal IsBasedOnStrikePrice As Boolean = False, Optional ByVal pblnOnlyCreateNSaveMW As Boolean = False, Optional ByVal pblnMultiLegMW As Boolean = True)
         _IsBasedOnStrikePrice = IsBasedOnStrikePrice
+        Dim blnTransactionDone As Boolean = False
         Try
             If Not LocalDbUtility.OpenUserSpecificDatabase(modMDI.gobjSQLLiteUserScreenFieldsCon, modMDI.gobjUtilityLoginDetails.UserId, Constants.General.DATABASE_USER_SCREEN_FIELDS, False) Then
                 Logger.WriteLog("Could not open the user specific database.")
@@ -79,16 +80,15 @@ Public Class TemporaryMW
 
             mobjReader = mobjCommand.ExecuteReader()
 
-            If Not mobjReader Is Nothing Then
-                mobjReader.Read()
+            If Not mobjReader Is Nothing AndAlso mobjReader.Read() Then
 
                 ' A failed copy ends with the error dialog; the window is built only after a
                 ' successful copy and when more than the save was asked for.
-                If Me.CreateNSaveMarketWatch(mobjReader, pstrMarketWatchName) AndAlso Not pblnOnlyCreateNSaveMW Then
+                If Me.CreateNSaveMarketWatch(mobjReader, pstrMarketWatchName) Then
 
-                    If (pblnMultiLegMW) Then
-                        ' A failure here rolls back the copied rows; this catch neither logs nor
-                        ' tells the user.
+                    If (pblnMultiLegMW AndAlso Not pblnOnlyCreateNSaveMW) Then
+                        ' A failure here rolls back the copied rows if not yet committed, closes
+                        ' the window, logs and tells the user.
                         Try
                             mobjMarketWatch = New frmMultiLegMW
 
@@ -103,6 +103,7 @@ Public Class TemporaryMW
                             mobjMarketWatch.LoadMultiLegMW(mintNewMWId)
                             ' Committed after the window has loaded the new id and before scrips
                             ' are added to it.
+                            blnTransactionDone = True
                             mobjCommand.Transaction.Commit()
                             If pstrMarketWatchType = "OPTIONCHAIN" Then
                                 mobjMarketWatch.AddScriptsToOptionChain(e, Nothing, False)
@@ -115,9 +116,16 @@ Public Class TemporaryMW
 
                             mobjMarketWatch.Activate()
                         Catch ex As Exception
-                            mobjCommand.Transaction.Rollback()
+                            Logger.WriteLog("Error in TemporaryMW window setup ." & ex.Message)
+                            If Not blnTransactionDone Then
+                                blnTransactionDone = True
+                                mobjCommand.Transaction.Rollback()
+                            End If
+                            If mobjMarketWatch IsNot Nothing Then mobjMarketWatch.Close()
+                            CommonDialog.MyMessage.Show("There was an error while creating the MarketWatch", gstrMyTitle, "Temporary MarketWatch", CommonDialog.CustomDialogIcons.cdiError)
                         End Try
                     Else
+                        blnTransactionDone = True
                         mobjCommand.Transaction.Commit()
                     End If
 
@@ -135,9 +143,9 @@ Public Class TemporaryMW
         Catch ex As Exception
             Logger.WriteLog("Error in TemporaryMW ." & ex.Message)
         Finally
-            If mobjCommand IsNot Nothing AndAlso mobjCommand.Transaction IsNot Nothing Then
+            If mobjCommand IsNot Nothing AndAlso mobjCommand.Transaction IsNot Nothing AndAlso Not blnTransactionDone Then
                 If mobjCommand.Connection.State = ConnectionState.Open OrElse mobjCommand.Connection.State = ConnectionState.Executing Then
-                    mobjCommand.Connection.Close()
+                    If mobjReader IsNot Nothing Then mobjReader.Close()
                     If mobjCommand.Transaction IsNot Nothing Then mobjCommand.Transaction.Rollback()
                 End If
             End If
