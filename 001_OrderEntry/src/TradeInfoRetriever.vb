@@ -175,8 +175,8 @@ Public Class TradeInfoRetriever
             If lobjReader.Read Then
                 Console.WriteLine("Found Order " & plngOrderNumber & " in LDB")
                 ' Slot 0 stays empty: column k-1 goes to slot k, so GetFieldValue(12) is column
-                ' 11. A null or non-string column makes GetString throw; CurrentOrder keeps the
-                ' slots filled so far.
+                ' 11. A null or non-string column makes GetString throw; the slots filled so far
+                ' are then cleared.
                 ReDim CurrentOrder(79)
                 For k As Integer = 1 To NUMBER_OF_COLUMNS
                     CurrentOrder(k) = LocalDbUtility.GetStringValue(lobjReader.GetString(k - 1))
@@ -196,6 +196,9 @@ Public Class TradeInfoRetriever
             End If
             lobjReader = Nothing
         Catch ex As Exception
+            If CurrentOrder IsNot Nothing Then
+                Array.Clear(CurrentOrder, 0, CurrentOrder.Length)
+            End If
             If lobjReader IsNot Nothing AndAlso lobjReader.IsClosed = False Then
                 Do Until Not lobjReader.Read
                 Loop
