@@ -179,9 +179,9 @@ Public Class UserAlertThread
                                     ' Field 3 is divided by the sum of fields 3 and 2. For
                                     ' example, 50 and 950 give 50 / 1000 * 100 = 5.
                                     lstrIndiceCHGPER = CDec(mobjRecordHelper.getField(0, 3) / (CDec(mobjRecordHelper.getField(0, 3)) + CDec(mobjRecordHelper.getField(0, 2)))) * 100
-                                    ' The percentage is cut to 2 decimals and scaled here, and
-                                    ' CompareValues scales the calculated value again.
-                                    CompareValues(3, lobjUserAlertDetails, Utilities.UtilityValidateChar.GetExactPrecisionWithoutRounding(lstrIndiceCHGPER, 2) * mintMultiplyingFactor)
+                                    ' The percentage is cut to 2 decimals here, and
+                                    ' CompareValues scales the calculated value.
+                                    CompareValues(3, lobjUserAlertDetails, Utilities.UtilityValidateChar.GetExactPrecisionWithoutRounding(lstrIndiceCHGPER, 2))
                                 End If
 
                             End If
@@ -202,15 +202,15 @@ Public Class UserAlertThread
     ''' </summary>
     ''' <param name="pobjUserAlertDetails">User alert details to check</param>
     ''' <remarks></remarks>
-    Private Sub CompareValues(ByVal pintPositionInMessage As Integer, ByVal pobjUserAlertDetails As UserAlertDetails, Optional ByVal plngCalculatedValue As Long = -1)
+    Private Sub CompareValues(ByVal pintPositionInMessage As Integer, ByVal pobjUserAlertDetails As UserAlertDetails, Optional ByVal pdecCalculatedValue As Decimal = Long.MinValue)
         Dim llngValueCount As Long
         Try
-            If plngCalculatedValue = -1 Then
+            If pdecCalculatedValue = Long.MinValue Then
                 ' The raw field is converted and scaled to a Long here. A field that cannot be
                 ' converted throws, and the error is logged without counting a hit.
                 llngValueCount = mobjRecordHelper.getField(0, pintPositionInMessage) * mintMultiplyingFactor
             Else
-                llngValueCount = plngCalculatedValue * mintMultiplyingFactor
+                llngValueCount = pdecCalculatedValue * mintMultiplyingFactor
             End If
             If pobjUserAlertDetails.Type = Constants.UserAlertDetailBean.TYPE_EQUAL_VALUE Then
                 ' Equality is tested on scaled whole numbers, so the value must match the stored
