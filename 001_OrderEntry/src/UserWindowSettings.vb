@@ -220,6 +220,7 @@ Public Class UserWindowSettings
                 objReader = Nothing
             End If
             If objSqliteCommand IsNot Nothing Then
+                objSqliteCommand.Dispose()
                 objSqliteCommand = Nothing
             End If
         End Try
@@ -275,12 +276,13 @@ Public Class UserWindowSettings
                 objReader = Nothing
             End If
             If objSqliteCommand IsNot Nothing Then
+                objSqliteCommand.Dispose()
                 objSqliteCommand = Nothing
             End If
         End Try
     End Function
     Public Shared Sub SaveWindowsLocationAndSize(ByRef pobjConnection As Finisar.SQLite.SQLiteConnection, ByRef pobjWindowLocationAndSize As Hashtable, Optional ByVal pblnCalledForAllForms As Boolean = False)
-        Dim objSqliteCommand As Finisar.SQLite.SQLiteCommand
+        Dim objSqliteCommand As Finisar.SQLite.SQLiteCommand = Nothing
         Dim strQuery As String
         Try
             If pobjWindowLocationAndSize IsNot Nothing AndAlso pobjWindowLocationAndSize.Count > 0 Then
@@ -334,6 +336,11 @@ Public Class UserWindowSettings
                         End If
                     Catch ex As Exception
                         Logger.WriteLog("Error in SaveWindowsLoctionAndSize Loop : " & ex.Message)
+                    Finally
+                        If objSqliteCommand IsNot Nothing Then
+                            objSqliteCommand.Dispose()
+                            objSqliteCommand = Nothing
+                        End If
                     End Try
                 Next
             End If
