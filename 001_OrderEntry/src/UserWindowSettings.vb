@@ -240,9 +240,8 @@ Public Class UserWindowSettings
 
             OpenTable(pobjConnection, plngUserIdForConnection)
             objSqliteCommand = pobjConnection.CreateCommand
-            ' LIKE is used without wildcards. A "%" or "_" inside the name would still act as a
-            ' pattern.
-            objSqliteCommand.CommandText = "SELECT * FROM UserWindowSettings Where WindowName like '" & pstrScreenName.Replace("'", "''") & "'"
+            ' Matched by equality, so a "%" or "_" inside the name is a literal character.
+            objSqliteCommand.CommandText = "SELECT * FROM UserWindowSettings Where WindowName = '" & pstrScreenName.Replace("'", "''") & "'"
             objReader = objSqliteCommand.ExecuteReader
             If objReader IsNot Nothing Then
                 htWindowLocationAndSize = New Hashtable

@@ -296,8 +296,8 @@ Public Class UserWindowSettingsSQL
 
     End Function
     ''' <summary>
-    ''' Looks up one window by name. The name is trimmed, upper-cased and matched with LIKE, so % or
-    ''' _ in it act as wildcards. Only the first matching row is read, so the result holds at most
+    ''' Looks up one window by name. The name is trimmed, upper-cased and matched by equality, so % or
+    ''' _ in it are literal characters. Only the first matching row is read, so the result holds at most
     ''' one entry, or is Nothing.
     ''' </summary>
     Public Shared Function GetWindowsLocationAndSize(ByRef pobjConnection As SqlConnection, _
@@ -317,7 +317,7 @@ Public Class UserWindowSettingsSQL
             objCommand = pobjConnection.CreateCommand
             ' The table name is written out here instead of taken from TABLE_NAME, so both must
             ' change together.
-            objCommand.CommandText = "SELECT * FROM " + "UserWindowSettings Where WindowName like @ScreenName"
+            objCommand.CommandText = "SELECT * FROM " + "UserWindowSettings Where WindowName = @ScreenName"
             objCommand.Parameters.AddWithValue("@ScreenName", pstrScreenName)
             objReader = objCommand.ExecuteReader
 
