@@ -25,7 +25,7 @@ Public Class WaitThreadUntillNotification
         ' in case the worker calls SleepThread at once.
         Me.mobjLockObject = New Object
         Me.mobjManualResetEvent = New ManualResetEvent(False)
-        Me.mobjThread = New Threading.Thread(pobjThreadStart)
+        Me.mobjThread = New Threading.Thread(New Threading.ParameterizedThreadStart(Sub(pobjArg As Object) pobjThreadStart.Invoke()))
         Me.mobjThread.Priority = pobjPriority
         Me.mobjThread.Name = pstrThreadName
         If Not pobjParameter Is Nothing Then
