@@ -44,6 +44,7 @@ Public Class frmAddDMatAccountNumber
             strResponse = GetDataFromServer("GetDmatDetails", mobjPararmeterNames, objParameterValues, False, Nothing, False, "")
         Catch ex As Exception
             MyMessage.Show(ex.Message, gstrMyTitle, Me.MyText, CustomDialogIcons.ERR)
+            Exit Sub
         End Try
 
         'Checks for fail or success
@@ -112,6 +113,7 @@ Public Class frmAddDMatAccountNumber
                 objRecordHelper = New RecordSplitter.RecordHelper(strResponse)
             Catch ex As Exception
                 MyMessage.Show(ex.Message, gstrMyTitle, Me.MyText, CustomDialogIcons.ERR)
+                Exit Sub
             End Try
 
             ' The first field of the first record is the status flag, and the second field carries
@@ -152,6 +154,7 @@ Public Class frmAddDMatAccountNumber
             objRecordHelper = New RecordSplitter.RecordHelper(strResponse)
         Catch ex As Exception
             MyMessage.Show(ex.Message, gstrMyTitle, Me.MyText, CustomDialogIcons.ERR)
+            Exit Sub
         End Try
 
         If objRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
@@ -180,6 +183,10 @@ Public Class frmAddDMatAccountNumber
         objParameterValues(Parameters.NewDMatAccNo) = txtAccountNumber.Text
         ' The id is read when Save is pressed, so it comes from whichever row is checked first at
         ' that moment.
+        If lstListView.CheckedItems.Count = 0 Then
+            MyMessage.Show("Please select an Account Number to Edit", gstrMyTitle, Me.MyText, CustomDialogIcons.MSG)
+            Exit Sub
+        End If
         objParameterValues(Parameters.EditId) = lstListView.CheckedItems(0).SubItems(0).Text
         Try
             'Sends Data to server and receives the response
@@ -188,6 +195,7 @@ Public Class frmAddDMatAccountNumber
             objRecordHelper = New RecordSplitter.RecordHelper(strResponse)
         Catch ex As Exception
             MyMessage.Show(ex.Message, gstrMyTitle, Me.MyText, CustomDialogIcons.ERR)
+            Exit Sub
         End Try
 
         If objRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
