@@ -106,7 +106,7 @@ Public Class frmAddEditUserBankDetails
             CommonDialog.MyMessage.Show("Please enter an AccountNo for the user. ", gstrMyTitle, Me.Text, CustomDialogIcons.X)
             Return
         End If
-        If cboBankName.SelectedItem Is Nothing Then
+        If cboBankName.SelectedItem Is Nothing OrElse CStr(cboBankName.SelectedItem).Trim.Length = 0 Then
             CommonDialog.MyMessage.Show("Please select a Bank ", gstrMyTitle, Me.Text, CustomDialogIcons.X)
             Return
         End If
@@ -153,12 +153,15 @@ Public Class frmAddEditUserBankDetails
             mobjRecordHelper = New RecordSplitter.RecordHelper(strResult)
             If mobjRecordHelper.getField(0, 0) <> Constants.General.SUCCESS_FLAG Then
                 CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.X)
+                Return
             Else
                 CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.I)
             End If
 
         Catch ex As Exception
             Logger.WriteLog(" Error while saving UserBankDetails ")
+            CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.X)
+            Return
         End Try
         Me.Close()
     End Sub
