@@ -80,7 +80,7 @@ Partial Public Class frmAddUserBankDetails
             mstrBankTransValues(ParametersNames.Field1) = strAccNo
 
             mstrBankTransParameters(ParametersNames.Field2) = AddUserBankTransaction.f_Field2
-            mstrBankTransValues(ParametersNames.Field2) = strBackOfficeID
+            mstrBankTransValues(ParametersNames.Field2) = txtBranchId.Text.Trim
 
             ' Both response branches restore the default cursor.
             Cursor = Cursors.WaitCursor
@@ -104,6 +104,7 @@ Partial Public Class frmAddUserBankDetails
             End If
 
         Catch ex As Exception
+            Cursor = Cursors.Default
             CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Exclamation)
         End Try
     End Sub
