@@ -85,6 +85,7 @@ Public Class frmAdminMarginSummary
     Private mblnAutoRefresh As Boolean
     Private mobjLoadOptimizer As System.Threading.Timer
     Private mobjCachedTradeClients As List(Of String)
+    Private ReadOnly mobjTradeClientsLock As New Object
     Private mobjDelegate As HTTPRequestHelper.HTTPHelper.ResponseReturned = New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshBook)
     ''' <summary>
     ''' This is the filter snapshot written by SetFilters and read by checkForFilter.
@@ -266,7 +267,7 @@ Public Class frmAdminMarginSummary
                 Exit Sub
             End If
 
-            If (Integer.Parse(txtMinRange.Text) >= Integer.Parse(txtMaxRange.Text)) Then
+            If (Decimal.Parse(txtMinRange.Text) >= Decimal.Parse(txtMaxRange.Text)) Then
                 MessageBox_Show(Me, "From value must be greater than To Value.", gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 txtMaxRange.Focus()
                 Exit Sub
@@ -324,6 +325,7 @@ Public Class frmAdminMarginSummary
             EnabledDisable(True)
             Cursor = Cursors.Default
         End If
+        Cursor = Cursors.Default
 
     End Sub
 
@@ -690,7 +692,7 @@ Public Class frmAdminMarginSummary
                         End If
                         Dim lobjAddEditUseDeposit As New frmUserDeposit
                         lobjAddEditUseDeposit.BackOfficeId = UserDepositBean.f_Id
-                        lobjAddEditUseDeposit.Id = ctlInheritedList.GetSelectedValue("ID")
+                        lobjAddEditUseDeposit.Id = lblnAddMode
                         lobjAddEditUseDeposit.ShowDialog()
                     End If
                 Catch ex As Exception
@@ -724,6 +726,7 @@ Public Class frmAdminMarginSummary
                     lstrTradeClientID = pobjTradeRecordHelper.getField(0, 32).Trim.ToUpper
                 End If
                 If mblnAutoRefresh AndAlso checkForFilter(pobjTradeRecordHelper, lstrTradeClientID) Then
+                    SyncLock mobjTradeClientsLock
                     If mobjLoadOptimizer Is Nothing Then
                         mobjCachedTradeClients = New List(Of String)
                         ' A due time of 2000 with a period of 0 fires once, 2 seconds after the
@@ -737,6 +740,7 @@ Public Class frmAdminMarginSummary
                     Catch ex As NullReferenceException
                         AutoRefresh(pobjTradeRecordHelper)
                     End Try
+                    End SyncLock
 
                 End If
             Catch ex As Exception
@@ -753,6 +757,7 @@ Public Class frmAdminMarginSummary
     ''' </summary>
     Private Sub MarginSummaryLoadOptimizer()
         Try
+            SyncLock mobjTradeClientsLock
             If Not mobjCachedTradeClients Is Nothing Then
                 If mobjCachedTradeClients.Count <= 2 Then
                     For lintCount As Integer = 0 To mobjCachedTradeClients.Count - 1
@@ -764,6 +769,7 @@ Public Class frmAdminMarginSummary
                 mobjCachedTradeClients = Nothing
             End If
             mobjLoadOptimizer = Nothing
+            End SyncLock
         Catch ex As Exception
             Logger.WriteLog("Error in MarginSummaryLoadOptimizer . " + ex.Message)
         End Try
@@ -771,7 +777,7 @@ Public Class frmAdminMarginSummary
 
     ''' <summary>
     ''' Runs on the UI thread because it reads the filter controls. Calls from the timer thread are
-    ''' reposted through BeginInvoke using the shared mobjParameters array. Synchronous calls send
+    ''' reposted through BeginInvoke, each with its own argument array. Synchronous calls send
     ''' the reply to RefreshBook, which replaces the whole list. Other calls send it to
     ''' HandleAsynchronousResponse, which updates matching rows.
     ''' </summary>
@@ -780,9 +786,8 @@ Public Class frmAdminMarginSummary
             If mobjRefreshDelegate Is Nothing Then
                 mobjRefreshDelegate = New RefreshDelegate(AddressOf FetchDataFromServer)
             End If
-            mobjParameters(0) = pstrLoginId
-            mobjParameters(1) = pblnCalled_Synchronously
-            Me.BeginInvoke(mobjRefreshDelegate, mobjParameters)
+            Dim lobjParameters() As Object = {pstrLoginId, pblnCalled_Synchronously}
+            Me.BeginInvoke(mobjRefreshDelegate, lobjParameters)
         Else
             Try
                 ' The same id is sent as both login id and back-office id. An empty id sends no
@@ -928,9 +933,8 @@ Public Class frmAdminMarginSummary
     End Sub
 
     ''' <summary>
-    ''' Applies a background refresh in place instead of reloading the list. Only list rows whose
-    ''' Key equals the Key of the first data record (record 5) are searched, so records for any
-    ''' other key in the same response are never applied. A row is updated only when exchange,
+    ''' Applies a background refresh in place instead of reloading the list. For each data record,
+    ''' only list rows whose Key equals that record's Key are searched. A row is updated only when exchange,
     ''' market and segment also match, compared trimmed and case-insensitively.
     ''' </summary>
     Public Sub HandleAsynchronousResponse(ByVal pstrResult As String)
@@ -960,18 +964,20 @@ Public Class frmAdminMarginSummary
                         lintExchangeIndex = ctlInheritedList.GetColumnIndex("Exchange")
                         lintMarketIndex = ctlInheritedList.GetColumnIndex("Market")
                         lintSegmentIndex = ctlInheritedList.GetColumnIndex("Segment")
-                        lintItemsFound = ctlInheritedList.FindTextMatchsInRange(lobjRecordHelper.getFieldByName(5, "Key", 1), _
-                                                                           0, _
-                                                                           lintBackOfficeIdIndex)
 
                         ' Field 2 of the header record holds the number of data records, and data
                         ' records start at index 5. For example, a count of 3 reads records 5, 6
                         ' and 7.
                         For lintRecordCount As Integer = 0 To lobjRecordHelper.getField(0, 2) - 1
+                            lintItemsFound = ctlInheritedList.FindTextMatchsInRange(lobjRecordHelper.getFieldByName(5 + lintRecordCount, "Key", 1), _
+                                                                               0, _
+                                                                               lintBackOfficeIdIndex)
                             For lintIndex As Integer = 0 To lintItemsFound.Length - 1
                                 If (lobjRecordHelper.getFieldByName(5 + lintRecordCount, "Exchange", 1).Trim.ToUpper = ctlInheritedList.GetItemAt(lintItemsFound(lintIndex), lintExchangeIndex).Trim.ToUpper) AndAlso _
                                     (lobjRecordHelper.getFieldByName(5 + lintRecordCount, "Market", 1).Trim.ToUpper = ctlInheritedList.GetItemAt(lintItemsFound(lintIndex), lintMarketIndex).Trim.ToUpper) AndAlso _
                                    (lobjRecordHelper.getFieldByName(5 + lintRecordCount, "Segment", 1).Trim.ToUpper = ctlInheritedList.GetItemAt(lintItemsFound(lintIndex), lintSegmentIndex).Trim.ToUpper) Then
+                                    ' SetModifiedValueToRecord reads record 5, so this record is put there first.
+                                    lobjRecordHelper.records(5) = lobjRecordHelper.records(5 + lintRecordCount)
                                     ctlInheritedList.SetModifiedValueToRecord(lobjRecordHelper, lintItemsFound(lintIndex))
                                     ctlInheritedList.RefreshRow(lintItemsFound(lintIndex))
                                     ctlInheritedList.SetFocusNSelection(lintItemsFound(lintIndex), True)
@@ -1045,7 +1051,7 @@ Public Class frmAdminMarginSummary
             End If
 
             ' Commodity-market trades pass only for the All, User or Commodity categories. All
-            ' other trades pass only for All, User or Security. The category is compared as combo
+            ' other trades pass only for All, User or Securities. The category is compared as combo
             ' display text, with case and spelling significant.
             If Not mstrFilterParam(2) Is Nothing AndAlso mstrFilterParam(2).Trim.Length > 0 Then
                 If lstrMarketStr = General.SELRANEX_COMMODITIES_VALUE Then
@@ -1061,7 +1067,7 @@ Public Class frmAdminMarginSummary
                 If lstrMarketStr <> General.SELRANEX_COMMODITIES_VALUE Then
                     If mstrFilterParam(2).Trim <> "All" AndAlso _
                         mstrFilterParam(2).Trim <> "User" AndAlso _
-                       mstrFilterParam(2).Trim <> "Security" Then
+                       mstrFilterParam(2).Trim <> "Securities" Then
                         lblnRet = False
                     End If
                 End If
