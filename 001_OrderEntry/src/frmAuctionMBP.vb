@@ -246,6 +246,7 @@ Public Class frmAuctionMBP
         CloseZALVITROAuctionMessage(mstrTokenString)
 
         mstrTokenString = String.Empty
+        grpZALVITRO.Tag = ""
         UpdateZALVITRODataWithZeros()
         Me.MyText = ""
         mblnIsZalvitroUpdated = False
