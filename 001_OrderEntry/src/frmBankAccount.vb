@@ -61,8 +61,8 @@ Public Class frmBankAccount
                 Dim intRecordCount As Integer = CType(objRecord.getField(0, 2), Integer)
                 mobjBankDetails = New Hashtable
                 For intIndex As Integer = 1 To intRecordCount
-                    ' Hashtable.Add throws on a duplicate bank ID; the Catch then logs it and only
-                    ' the banks read before the duplicate are kept.
+                    ' Hashtable.Add throws on a duplicate bank ID; the Catch then logs and reports it,
+                    ' and only the banks read before the duplicate are kept.
                     mobjBankDetails.Add(objRecord.getField(intIndex, 0), objRecord.getField(intIndex, 1))
                 Next
             Else
@@ -70,6 +70,7 @@ Public Class frmBankAccount
             End If
         Catch ex As Exception
             Logger.WriteLog("Exception in BankAccount : GetBankDetails() > " & ex.Message)
+            MyMessage.Show("Unable to load the bank list", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
         End Try
     End Sub
 
@@ -94,8 +95,8 @@ Public Class frmBankAccount
             Dim Value(4) As String
             Dim strResponse As String
             Key(0) = Constants.UserBankBean.f_BnkId
-            ' With an empty bank list SelectedItem is Nothing, so .ID throws and the Catch only
-            ' logs it.
+            ' With an empty bank list SelectedItem is Nothing, so .ID throws and the Catch
+            ' reports it.
             Value(0) = CType(cmbBanks.SelectedItem, BankInfo).ID
             Key(1) = Constants.UserBean.f_BackOfficeId
             Value(1) = txtBackOfficeId.Text.Trim()
@@ -113,6 +114,9 @@ Public Class frmBankAccount
             End If
         Catch ex As Exception
             Logger.WriteLog(ex.Message)
+            MyMessage.Show("Unable to fetch the account number", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
+            btnAction.Text = ADD_TEXT
+            txtBankAccountNumber.Text = ""
         End Try
     End Sub
 
@@ -124,8 +128,9 @@ Public Class frmBankAccount
             User = Users.Item(1)
             txtBackOfficeId.Text = User.BackOfficeId
         End If
-        ' Clears the number shown for the previous client.
+        ' Clears the number and mode shown for the previous client.
         txtBankAccountNumber.Text = ""
+        btnAction.Text = ADD_TEXT
         sender.Hide()
         Me.Visible = True
     End Sub
@@ -155,6 +160,11 @@ Public Class frmBankAccount
             Exit Sub
         End If
 
+        If cmbBanks.SelectedItem Is Nothing Then
+            MyMessage.Show("Select a bank", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
+            Exit Sub
+        End If
+
         astrKey(0) = Constants.UserBankBean.f_BnkId
         strValue(0) = CType(cmbBanks.SelectedItem, BankInfo).ID
         astrKey(1) = Constants.UserBean.f_BackOfficeId
@@ -180,6 +190,7 @@ Public Class frmBankAccount
             End If
         Catch ex As Exception
             Logger.WriteLog(ex.Message)
+            MyMessage.Show("Unable to save the account number", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
         End Try
         EnableControls()
     End Sub
