@@ -224,7 +224,7 @@ Public Class frmBasketTradeDetail
                     ' Scripts are looked up with exchange id 1, which is the same id
                     ' PlaceBasketOrder passes when it builds the names and values.
                     lobjBasketOrderInfo.lobjIScript = gobjUtilityScript.GetScriptByToken(1, ltokr, 1, True)
-                    If Not (lobjBasketOrderInfo Is Nothing) Then
+                    If Not (lobjBasketOrderInfo.lobjIScript Is Nothing) Then
                         ' The key is the token plus a fixed suffix, so a token that appears twice
                         ' in the list stops the whole basket. The user then sees the same "script
                         ' not found" message as for a missing script.
@@ -399,8 +399,8 @@ Public Class frmBasketTradeDetail
                 If llngIdx = 0 Then
 
                     larrstrValues(FNOBuySellParameters.Token) = Larrstrvalues1.Value.lobjIScript.Id
-                    ' The cast throws if the script is not a ZALVITROSecurity. The Catch below only
-                    ' logs it, so the rest of the array is returned unfilled.
+                    ' The cast throws if the script is not a ZALVITROSecurity. The Catch below logs
+                    ' it and throws it on, so no array is returned.
                     larrstrValues(FNOBuySellParameters.ZalvitroToken) = CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Token
 
                     larrstrValues(FNOBuySellParameters.NseToken) = "-1"
@@ -422,7 +422,7 @@ Public Class frmBasketTradeDetail
                     If Flag = frmAddBasketOrders.TradeType.CancelOrder Then
                         ' BasketRefNo must contain "=" here. Only the text between the first and
                         ' second "=" is sent, so "Ref=123" sends "123". Without an "=", index 1 is
-                        ' out of range and the Catch below skips every field set after this point.
+                        ' out of range and the Catch below throws it on, so no order is sent.
                         Dim strBsketref() As String = BasketRefNo.Split(CType("=", Char))
                         larrstrValues(FNOBuySellParameters.BasketRefNo) = strBsketref(1)
                     End If
@@ -481,6 +481,7 @@ Public Class frmBasketTradeDetail
             larrstrValues(FNOBuySellParameters.BasketName) = ""
         Catch ex As Exception
             Logger.WriteLog("Multileg OrderEntry GetValuesDerivative" & ex.Message)
+            Throw
         End Try
         Return larrstrValues
     End Function
