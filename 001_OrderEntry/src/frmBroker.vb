@@ -140,6 +140,7 @@ Public Class frmBroker
                 strResult = GetDataFromServer(Brokers.SERVLET_NAME_PREEDIT_BROKERS, strColumnNames, strColumnValues, False, Nothing, False, "")
             Catch ex As Exception
                 MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.cdiError)
+                Return
             End Try
             mobjRecordHelper = New RecordHelper(strResult)
             FillControlsWithValues()
@@ -168,6 +169,7 @@ Public Class frmBroker
 
         Catch ex As Exception
             ExceptionHandler(Text, "btnSave_Click", ex)
+            Return
         End Try
         Me.Cursor = Cursors.Default
         ' Upper bound becomes Length + 2, so three empty slots are appended: 10 names become
