@@ -47,6 +47,7 @@ Partial Public Class frmCMExchangeLimit
         mobjRefreshTimer = New System.Timers.Timer
         ' Five seconds pass between a query reply and the query buttons being re-enabled.
         mobjRefreshTimer.Interval = 5000
+        mobjRefreshTimer.SynchronizingObject = Me
         AddHandler mobjRefreshTimer.Elapsed, AddressOf onElapsed
         AddHandler txtLimit.KeyPress, AddressOf Utilities.UtilityKeyEvents.TextBox_Numeric_KeyPress
         ' Member type "C" keeps the member, collateral, MTM and upload tabs and loads the first
@@ -383,7 +384,7 @@ Partial Public Class frmCMExchangeLimit
     End Sub
 
     Private Sub btnSelectFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectFile.Click
-        ofdUpdFile.Filter = "Comma Seperated file (*.csv)|*.csv|All files (*.*)|"
+        ofdUpdFile.Filter = "Comma Seperated file (*.csv)|*.csv|All files (*.*)|*.*"
         If ofdUpdFile.ShowDialog = DialogResult.OK Then
             lblFile.Text = ofdUpdFile.FileName
         End If
@@ -485,7 +486,7 @@ Partial Public Class frmCMExchangeLimit
         'Value opens in lakh or rupees
         If lblFile.Text.Trim.Length > 0 Then
             Dim blnEror As Boolean
-            Dim lobjStreamReader As IO.StreamReader
+            Dim lobjStreamReader As IO.StreamReader = Nothing
             Dim larrData() As String
             Dim lstrData As String
             Try
@@ -513,6 +514,10 @@ Partial Public Class frmCMExchangeLimit
                 Loop
                 btnPreview.Visible = True
             Catch ex As Exception
+            Finally
+                If lobjStreamReader IsNot Nothing Then
+                    lobjStreamReader.Close()
+                End If
 
             End Try
         Else
@@ -562,8 +567,8 @@ Partial Public Class frmCMExchangeLimit
             Dim mstrMsg As String
             mstrMsg = "Released"
             mblnQueryToExchange = False
-            ' Every row is sent, checked or not, and the single message below is shown whatever
-            ' the replies hold.
+            ' Every row is sent, checked or not, and the single message below reports whether any
+            ' reply held an error status.
             For Each litem As ListViewItem In ctlPreview.Items
 
                 ReDim mstrLimitNameParam(9)
@@ -581,6 +586,9 @@ Partial Public Class frmCMExchangeLimit
                 mstrResponse = GetDataFromServer("/AddExchangeLimits", mstrLimitNameParam, mstrLimitValueParam, False, Nothing, False, "")
                 Dim recHelper As New RecordSplitter.RecordHelper(mstrResponse)
                 Me.Cursor = Cursors.Default
+                If Not IsNumeric(recHelper.getField(0, 0)) OrElse CInt(recHelper.getField(0, 0)) > 0 Then
+                    mstrMsg = "Not all limits were released"
+                End If
 
             Next
             MyMessage.Show(mstrMsg, gstrMyTitle, Me.Text, CustomDialogIcons.ICON_INFORMATION)
@@ -711,9 +719,10 @@ Partial Public Class frmCMExchangeLimit
             End If
             ' The timer starts on any reply, error or not, so the query buttons come back five
             ' seconds after the exchange answers.
+        Catch ex As Exception
+        Finally
             mobjRefreshTimer.Enabled = True
             mobjRefreshTimer.Start()
-        Catch ex As Exception
 
         End Try
     End Sub
