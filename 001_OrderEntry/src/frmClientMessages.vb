@@ -163,18 +163,18 @@ Public Class frmClientMessages
 
             lstrLine = lstClientMessages.Lines(mintPrintStartLine)
 
-            ' In VB, comparing a string with Nothing treats Nothing as an empty string, so a blank
-            ' log line also ends the page.
-            While lintCount < lsngLinesPerPage And Nothing <> lstrLine
+            ' The page ends when it is full or when the log has no more lines; blank log lines
+            ' are printed like any other line.
+            While lintCount < lsngLinesPerPage And mintPrintStartLine + lintCount < lstClientMessages.Lines.Length
+                lstrLine = lstClientMessages.Lines(mintPrintStartLine + lintCount)
                 lsngYPos = lsngTopMargin + (lintCount * lfntMyFont.GetHeight(e.Graphics))
                 e.Graphics.DrawString(lstrLine, lfntMyFont, lbkgbrsh, lsngLeftMargin, lsngYPos, New StringFormat())
                 lintCount += 1
-                lstrLine = lstClientMessages.Lines(mintPrintStartLine + lintCount)
             End While
 
-            ' Another page is requested only when the next line has non-blank text. The start line
+            ' Another page is requested only while log lines remain. The start line
             ' then advances by the number of lines just printed.
-            If Not lstrLine Is Nothing AndAlso lstrLine.Trim.Length > 0 Then
+            If mintPrintStartLine + lintCount < lstClientMessages.Lines.Length Then
                 e.HasMorePages = True
                 mintPrintStartLine += lintCount
             Else
