@@ -73,6 +73,7 @@ Public Class frmCorporateAnalysis
 
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Try
         Finally
             btnFetch.Enabled = True
