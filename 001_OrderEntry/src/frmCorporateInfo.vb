@@ -51,6 +51,10 @@ Partial Public Class frmCorporateInfo
             Exit Sub
         End If
         objScript = gobjUtilityScript.GetScript(intExchangeID, General.SELRANEX_EQUITY_VALUE, Me.ctlSymbols.Text, "EQ")
+        If objScript Is Nothing Then
+            CommonDialog.MyMessage.Show("Please Select a valid Symbol", gstrMyTitle, Me.Text, CustomDialogIcons.OkOnly Or CustomDialogIcons.WarningIcon)
+            Exit Sub
+        End If
         strScripSymbol = Me.ctlSymbols.Text
         ' ZALVITRO pages take the scrip token, while NSE pages take the symbol as typed.
         If intExchangeID = General.EX_ZALVITRO_VALUE Then
