@@ -192,6 +192,7 @@ Public Class frmDPAccount
         ' Cleared even when no user was picked, so a number from the previous client is never
         ' shown against a new one.
         Me.txtDPAccountNumber.Text = ""
+        Me.btnAction.Text = ADD_TEXT
 
         'Hide the search form 
         sender.Hide()
