@@ -61,7 +61,8 @@ Partial Public Class frmDepmineLixtryPanel
         RaiseEvent OrderSent(True)
 
         Me.Hide()
-        e.Cancel = True
+        Me.ResumeLayout()
+        e.Cancel = (e.CloseReason = CloseReason.UserClosing)
     End Sub
 
     Private Sub frmDepthOrderEntryPanel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -242,6 +243,9 @@ Partial Public Class frmDepmineLixtryPanel
                 dteMaturityDate = dteMaturityDate.AddMinutes(Me.mobjDepmineLixtry.DeptContract.LongExpiryDate)
 
                 Dim lintDiffLastTrade_Maturity As Int32 = DateDiff(DateInterval.Day, Now.AddDays(1), dteMaturityDate, FirstDayOfWeek.Sunday)
+                If lintDiffLastTrade_Maturity = 0 Then
+                    lintDiffLastTrade_Maturity = 1
+                End If
 
                 Dim lngNumberOfYears As Decimal = lintDiffLastTrade_Maturity / 365
                 If Me.mobjDepmineLixtry.DeptContract.Segment = "I" Then
@@ -266,7 +270,7 @@ Partial Public Class frmDepmineLixtryPanel
     ''' </summary>
     Private Sub txtVolume_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.LostFocus, txtVolume.TextChanged
         If Me.mblnLoadingComplete AndAlso Not String.IsNullOrWhiteSpace(Me.txtPrice.Text) Then
-            If Not String.IsNullOrWhiteSpace(Me.txtVolume.Text) Then
+            If Not String.IsNullOrWhiteSpace(Me.txtVolume.Text) AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
                 ' Accrued_Interest is applied per unit of volume.
                 Me.txtAccruedInterest.Text = CDec(Me.txtVolume.Text) * Me.mobjDepmineLixtry.DeptContract.Accrued_Interest
                 If Me.mobjDepmineLixtry.DeptContract.Segment = "R" AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
