@@ -114,9 +114,9 @@ Partial Public Class frmDepmineLixtryPanel
         cboGoodTillCancel.Text = mobjDepmineLixtry.OrderRetentionStatus
         SetOrderRetention(cboGoodTillCancel.Text)
         If mobjDepmineLixtry.OrderRetentionStatus = GOOD_TILL_DATE Then
-            dtpGoodTillDate.Value = New Date(mobjDepmineLixtry.GoodTillDate)
+            dtpGoodTillDate.Value = DateAdd(DateInterval.Second, mobjDepmineLixtry.GoodTillDate, CDate("1970-01-01"))
         ElseIf mobjDepmineLixtry.OrderRetentionStatus = GOOD_TILL_TIME Then
-            dtpGoodTillDate.Value = New Date(mobjDepmineLixtry.GoodTillDate)
+            dtpGoodTillDate.Value = DateAdd(DateInterval.Second, mobjDepmineLixtry.GoodTillDate, CDate("1970-01-01"))
         End If
         ' Called directly to rerun the volume box's recalculation for the loaded values. Sender
         ' and e are Nothing here.
