@@ -53,6 +53,10 @@ Public Class frmDownloadClientMaster
 
     End Sub
 
+    Private Sub ShowCriticalError(ByVal pstrMessage As String, ByVal pstrTitle As String)
+        MyMessage.Show(pstrMessage, pstrTitle, Me.Text, CustomDialogIcons.CriticalError)
+    End Sub
+
     Private Sub btnFetch_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFetch.Click
         ' Disabled so RunWorkerAsync is not called again while the worker is busy.
         btnFetch.Enabled = False
@@ -74,7 +78,11 @@ Public Class frmDownloadClientMaster
 
     Private Sub gobjScriptMasterBW_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
 
-        MyMessage.Show(mintCount & " Users Successfully Downloaded", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+        If e.Error IsNot Nothing Then
+            MyMessage.Show(e.Error.Message, gstrMyTitle, Me.Text, CustomDialogIcons.CriticalError)
+        Else
+            MyMessage.Show(mintCount & " Users Successfully Downloaded", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+        End If
         btnFetch.Enabled = True
         Me.Close()
     End Sub
@@ -83,9 +91,7 @@ Public Class frmDownloadClientMaster
         Dim lstrResponse As String = ""
         Try
             mintCount = 0
-            ' The error message below reads Me.Text from the worker thread. This turns off the
-            ' check that would throw there.
-            Control.CheckForIllegalCrossThreadCalls = False
+            ' The error messages below are shown on the UI thread through Invoke.
             Dim lobjTradingClientConfig As StreamWriter = Nothing
             Dim lobjUsersConfig As StreamWriter = Nothing
             Dim lstrParameters(3), lstrValues(3) As String
@@ -124,10 +130,10 @@ Public Class frmDownloadClientMaster
                     lobjUsersConfig.Close()
                     InitializeAdminJunior()
                     ' Set only after both files are written and InitializeAdminJunior returns, so
-                    ' any failure reports 0 users.
+                    ' any failure leaves the count at 0.
                     mintCount = lintTotalUsers
                 Catch ex As Exception
-
+                    Throw
                 Finally
                     If lobjUsersConfig IsNot Nothing Then
                         lobjUsersConfig.Close()
@@ -140,12 +146,14 @@ Public Class frmDownloadClientMaster
                 End Try
 
             Else
-                MyMessage.Show(lstrResponse.Substring(2, lstrResponse.IndexOf("|", 2) - 2), gstrMyTitle, Me.Text, CustomDialogIcons.CriticalError)
+                Me.Invoke(New Action(Of String, String)(AddressOf ShowCriticalError), lstrResponse.Substring(2, lstrResponse.IndexOf("|", 2) - 2), gstrMyTitle)
             End If
         Catch e1 As Exception
-            ' Only out-of-memory is reported, as low disk space. Other errors show nothing.
+            ' Out-of-memory is reported as low disk space. Other errors go to the completion handler.
             If e1.Message.Contains("Exception of type 'System.OutOfMemoryException' was thrown.") Then
-                MyMessage.Show("Low disk space", ProductName, Me.Text, CustomDialogIcons.CriticalError)
+                Me.Invoke(New Action(Of String, String)(AddressOf ShowCriticalError), "Low disk space", ProductName)
+            Else
+                Throw
             End If
         End Try
     End Sub
