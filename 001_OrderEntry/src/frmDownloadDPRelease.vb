@@ -101,8 +101,8 @@ Public Class frmDownloadDPRelease
         End If
 
         If dtpDateTime.Checked = False Then
-            ' OK goes ahead with an empty date. Only Cancel stops the download.
-            If MyMessage.Show("Do you want to specify date?", gstrMyTitle, Me.Text, CustomDialogButtons.OKCancel, CustomDialogIcons.Question) = CustomDialogResults.Cancel Then
+            ' OK stops the download so a date can be chosen. Cancel goes ahead with an empty date.
+            If MyMessage.Show("Do you want to specify date?", gstrMyTitle, Me.Text, CustomDialogButtons.OKCancel, CustomDialogIcons.Question) = CustomDialogResults.OK Then
                 Exit Sub
             End If
         End If
@@ -168,6 +168,12 @@ Public Class frmDownloadDPRelease
 
                             Catch ex As Exception
                                 Logger.WriteLog("Error in DownloadDepositTransaction : " + ex.Message)
+                                If Not lpStream Is Nothing Then
+                                    Try
+                                        lpStream.Close()
+                                    Catch
+                                    End Try
+                                End If
                                 lpStream = Nothing
                             End Try
 

@@ -34,10 +34,10 @@ Public Class frmDownloadPaymentRelease
         End If
 
 
-        ' Answering No cancels the download. Answering Yes carries on with the box still
-        ' unchecked, so DATE goes out empty.
+        ' Answering Yes stops the download so a date can be chosen. Answering No carries on
+        ' with the box still unchecked, so DATE goes out empty.
         If Me.dtpDateTime.Checked = False Then
-            If MyMessage.Show("Do you want to specify date?", gstrMyTitle, Me.Text, CommonDialog.CustomDialogButtons.YesNo, CommonDialog.CustomDialogIcons.Question) = CustomDialogResults.No Then
+            If MyMessage.Show("Do you want to specify date?", gstrMyTitle, Me.Text, CommonDialog.CustomDialogButtons.YesNo, CommonDialog.CustomDialogIcons.Question) = CustomDialogResults.Yes Then
                 Exit Sub
             End If
         End If
