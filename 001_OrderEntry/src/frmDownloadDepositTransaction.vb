@@ -109,6 +109,12 @@ Partial Public Class frmDownloadDepositTransaction
                                 strDepTransactionFileName = ""
                             Catch ex As Exception
                                 Infrastructure.Logger.WriteLog("Error in DownloadDepositTransaction : " & ex.Message)
+                                If objStreamWriter IsNot Nothing Then
+                                    Try
+                                        objStreamWriter.Close()
+                                    Catch
+                                    End Try
+                                End If
                                 objStreamWriter = Nothing
                             End Try
                         End If
