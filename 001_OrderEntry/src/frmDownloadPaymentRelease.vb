@@ -88,6 +88,12 @@ Public Class frmDownloadPaymentRelease
 
                             Catch ex As Exception
                                 Logger.WriteLog("Error in DownloadPaymentRelease : " & ex.Message)
+                                If objFile IsNot Nothing Then
+                                    Try
+                                        objFile.Close()
+                                    Catch
+                                    End Try
+                                End If
                                 objFile = Nothing
                             End Try
                         End If
