@@ -52,6 +52,9 @@ Public Class frmDownloadTrades
                     mstrListTradeParameters(3) = OrderConstants.PARAMDWDNEWTRADEFILEFORMAT
                     mstrListTradeValues(3) = "0"
                 End If
+            Else
+                mstrListTradeParameters(3) = Nothing
+                mstrListTradeValues(3) = Nothing
             End If
             Me.Cursor = Cursors.WaitCursor
             strReply = GetDataFromServer("DownloadTradeFileNew", mstrListTradeParameters, _
@@ -102,6 +105,7 @@ Public Class frmDownloadTrades
                                         strFinalStringToBeDownloaded = strFinalStringToBeDownloaded & SaveDownLoadTrade.FileName & vbCrLf
                                     End If
                                 Else
+                                    Me.Cursor = Cursors.Default
                                     Exit Sub
                                 End If
                             End If
