@@ -334,6 +334,8 @@ Public Class frmEarlyRecallReturn
                 CType(lobjOrderInfo, DerivativesOrderInfo).StrikePrice = CType(lobjOrderInfo, DerivativesOrderInfo).ContractInfo.StrikePrice
                 CType(lobjOrderInfo, DerivativesOrderInfo).OptionType = CType(lobjOrderInfo, DerivativesOrderInfo).ContractInfo.OptionType
                 CType(lobjOrderInfo, DerivativesOrderInfo).Token = CType(lobjOrderInfo, DerivativesOrderInfo).ContractInfo.Id
+            Else
+                Return objCurrentlyTradedScript
             End If
             lobjOrderInfo.LoginId = pstrBackOfficeId
             lobjOrderInfo.BackOfficeId = pstrBackOfficeId
@@ -360,8 +362,8 @@ Public Class frmEarlyRecallReturn
     End Sub
 
     ''' <summary>
-    ''' The checks run in order, and the empty-text tests must come before CLng and CDec, which
-    ''' throw on an empty string. The accepted quantity range is 1 to mintQty.
+    ''' The checks run in order, and the empty-text tests must come before CLng, which
+    ''' throws on an empty string. The accepted quantity range is 1 to mintQty.
     ''' </summary>
     Private Function ValidateParameter() As Boolean
         If txtQuantity.Text.Trim.Length = 0 Then
@@ -382,7 +384,8 @@ Public Class frmEarlyRecallReturn
             txtAmount.Focus()
             Return False
         ElseIf txtAmount.Text.Trim.Length <> 0 Then
-            If CDec(txtAmount.Text.Trim) = 0 Then
+            Dim ldecAmount As Decimal
+            If Not Decimal.TryParse(txtAmount.Text.Trim, ldecAmount) OrElse ldecAmount = 0 Then
                 MyMessage.Show("LIMIT PRICE BEYOND CIRCUIT LIMIT", gstrMyTitle, Text, CustomDialogIcons.WARNING_ICON)
                 txtAmount.Focus()
                 Return False
