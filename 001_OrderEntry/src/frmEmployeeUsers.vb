@@ -154,6 +154,9 @@ Public Class frmEmployeeUsers
 
 
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            ExceptionHandler(Me.Text, "btnEmployeeFind_Click", ex)
+            Exit Sub
         End Try
         lobjListRec = New RecordSplitter.RecordHelper(lstrResponseEmployee)
         'If Record found ,fill the listbox
@@ -571,6 +574,7 @@ Public Class frmEmployeeUsers
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
                 ExceptionHandler(Me.Text, "btnSave_Click", ex)
+                Exit Sub
             End Try
             Me.Cursor = Cursors.Default
         End If
@@ -596,12 +600,14 @@ Public Class frmEmployeeUsers
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
                 ExceptionHandler(Me.Text, "btnSave_Click", ex)
+                lstrAddUser.Items.Clear()
+                Exit Sub
             End Try
             Me.Cursor = Cursors.Default
         End If
 
-        ' Both pending lists are cleared and the message is shown after both calls, because errors
-        ' inside each call are handled in place.
+        ' Both pending lists are cleared and the message is shown only after both calls succeed;
+        ' a failed call exits earlier.
         lstRemoveSubUsers.Items.Clear()
         lstrAddUser.Items.Clear()
         CommonDialog.MyMessage.Show("Record Updated successfully", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
