@@ -216,7 +216,7 @@ Public Class frmExchTrdMemLimtMod
 
 
         Catch ex As Exception
-
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.cdiWarning)
         Finally
             btnNewLimit.Enabled = True
         End Try
@@ -265,13 +265,13 @@ Public Class frmExchTrdMemLimtMod
             lbllacs3.Visible = True
             lbllacs4.Visible = True
             If txtTotalLimit.Text.Trim.Length > 0 AndAlso CDbl(txtTotalLimit.Text.Trim) > 0 Then
-                ' Only positive values are divided. For example, 2500000 becomes 25.
+                ' Total and used are divided only when positive. For example, 2500000 becomes 25.
                 txtTotalLimit.Text = CDec(txtTotalLimit.Text.Trim) / 100000
             End If
             If txtUsedLimit.Text.Trim.Length > 0 AndAlso CDbl(txtUsedLimit.Text.Trim) > 0 Then
                 txtUsedLimit.Text = CDec(txtUsedLimit.Text.Trim) / 100000
             End If
-            If txtRemLimt.Text.Trim.Length > 0 AndAlso CDbl(txtRemLimt.Text.Trim) > 0 Then
+            If txtRemLimt.Text.Trim.Length > 0 AndAlso CDbl(txtRemLimt.Text.Trim) <> 0 Then
                 txtRemLimt.Text = CDec(txtRemLimt.Text.Trim) / 100000
             End If
         Else
