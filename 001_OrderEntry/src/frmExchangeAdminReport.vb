@@ -59,6 +59,7 @@ Public Class frmExchangeAdminReport
                 mstrReportUrl += gobjUtilityLoginDetails.UserLoginId
             End If
         Catch ex As Exception
+            Logger.WriteLog("There was some error generating the report URL from frmExchangeAdminReport" + ex.Message)
             Me.Cursor = Cursors.Default
         End Try
     End Sub
