@@ -187,17 +187,20 @@ Public Class frmExchangeAdminReportUSE
 
 
         Catch ex As Exception
-
+            Logger.WriteLog("There was some error sending the request from frmExchangeAdminReportUSE" & ex.Message)
+            Me.Cursor = Cursors.Default
+            btnFind.Enabled = True
             Return False
         End Try
 
     End Function
 
     Private Sub RefreshForm(ByVal pstrResult As String)
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshForm), New Object() {pstrResult})
+            Return
+        End If
         Try
-            ' This is a shared setting, so it turns off the cross-thread check for every control
-            ' in the process, not just this form.
-            Control.CheckForIllegalCrossThreadCalls = False
             Dim lobjHelper As New RecordSplitter.RecordHelper(pstrResult)
             Const PARAM_MSGCODE As Byte = 0
             Const PARAM_MSGDESC As Byte = 1
@@ -223,7 +226,8 @@ Public Class frmExchangeAdminReportUSE
                 CommonDialog.MyMessage.Show(lobjHelper.getField(PARAM_MSGCODE, PARAM_MSGDESC), gstrMyTitle, Text, CustomDialogIcons.Information)
             End If
         Catch ex As Exception
-
+            Logger.WriteLog("There was some error reading the server reply in frmExchangeAdminReportUSE" & ex.Message)
+            CommonDialog.MyMessage.Show("There was some error reading the server reply", gstrMyTitle, Text, CustomDialogIcons.Information)
         End Try
         ' These run after the Try block, so the cursor and the Find button are restored even when
         ' parsing the reply throws.
@@ -296,7 +300,7 @@ Public Class frmExchangeAdminReportUSE
 
         Else
             OrderID = ctlInheritedListNetPosition.GetColumnIndex("PositionId")
-            If ctlInheritedListOrder.CheckBoxes = True Then
+            If ctlInheritedListNetPosition.CheckBoxes = True Then
                 intCount = ctlInheritedListNetPosition.CheckedItems.Count
                 objCollctions = ctlInheritedListNetPosition.CheckedItems
             Else
