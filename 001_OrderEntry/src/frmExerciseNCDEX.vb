@@ -258,8 +258,8 @@ Public Class frmExerciseNCDEX
 
             lobjContract = gobjUtilityScript.GetScript(Integer.Parse(Constants.General.EX_NCDEX_VALUE), mlngToken, Integer.Parse(Constants.General.SELRANEX_COMMODITIES_VALUE))
 
-            ' The exercise type defaults to the first entry, "Do".
-            cboEXExerciseType.SelectedIndex = 0
+            ' A new request's exercise type defaults to the first entry, "Do".
+            If Not mblnModify Then cboEXExerciseType.SelectedIndex = 0
             mstrParameterNames(EXERCISE.EXToken) = Constants.ExerciseBean.f_Token
             mstrParameterNames(EXERCISE.EXNSEToken) = Constants.ExerciseBean.f_NseToken
             mstrParameterNames(EXERCISE.EXBSEToken) = Constants.ExerciseBean.f_ZalvitroToken
