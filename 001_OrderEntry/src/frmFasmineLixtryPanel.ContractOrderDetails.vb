@@ -28,7 +28,7 @@ Partial Public Class frmFasmineLixtryPanel
             If (mintExchangeId = EX_ZALVITRO_VALUE) OrElse (mintExchangeId = gobjUtilityEMS.GetExchangeId(EX_USE)) Then
                 ' An empty price, "/" or a zero price is treated as having no limit price, so the
                 ' protection field is offered instead.
-                If (txtPrice.Text.Trim.Length = 0) OrElse (txtPrice.Text.Trim = "/") OrElse ((txtPrice.Text.Trim.Length > 0) AndAlso (CInt(txtPrice.Text) = 0)) Then
+                If (txtPrice.Text.Trim.Length = 0) OrElse (txtPrice.Text.Trim = "/") OrElse ((txtPrice.Text.Trim.Length > 0) AndAlso (CDbl(txtPrice.Text) = 0)) Then
                     If mintMarketId = SELRANEX_VELROREN_VALUE Then
                         txtTriggerPrice.Enabled = False
                     Else
@@ -92,7 +92,7 @@ Partial Public Class frmFasmineLixtryPanel
         ElseIf cboBookType.Text.Trim.ToUpper = ORDER_TYPE_RL.ToUpper Then
             lblTriggerPrice.Text = "Prot %"
             txtTriggerPrice.Text = ""
-            If (txtPrice.Text.Trim.Length = 0) OrElse (txtPrice.Text.Trim = "/") OrElse ((txtPrice.Text.Trim.Length > 0) AndAlso (CInt(txtPrice.Text) = 0)) Then
+            If (txtPrice.Text.Trim.Length = 0) OrElse (txtPrice.Text.Trim = "/") OrElse ((txtPrice.Text.Trim.Length > 0) AndAlso (CDbl(txtPrice.Text) = 0)) Then
                 lblTriggerPrice.Visible = True
                 txtTriggerPrice.Visible = True
                 txtTriggerPrice.Enabled = True

@@ -41,7 +41,7 @@ Partial Public Class BuySellFuturesControl
                     If txtPrice.Text.Trim = "/" Then
                         GoTo BSEPROTPERCENT
                     End If
-                    If txtPrice.Text.Trim.Length <= 0 OrElse CInt(txtPrice.Text) <> 0 Then
+                    If txtPrice.Text.Trim.Length <= 0 OrElse CDbl(txtPrice.Text) <> 0 Then
                         GoTo SETPROTPERCENT
                     End If
                 End If
@@ -78,7 +78,7 @@ SETPROTPERCENT:
                     If txtPrice.Text.Trim = "/" Then
                         GoTo CURRENCYPROT
                     End If
-                    If txtPrice.Text.Trim.Length <= 0 OrElse CInt(txtPrice.Text) <> 0 Then
+                    If txtPrice.Text.Trim.Length <= 0 OrElse CDbl(txtPrice.Text) <> 0 Then
                         GoTo NSECURRENCY
                     End If
                 End If

@@ -155,8 +155,8 @@ EndOfControlCollection:                           'Label to determine start of c
                         HandlePriceChangeForProtectionPrice(Nothing, Nothing)
                         If lblTriggerPrice.Text = "Prot %" Then
                             ' Protection defaults apply only when there is no usable price: blank,
-                            ' "/", or a price that converts to integer zero.
-                            If txtPrice.Text.Trim().Length = 0 OrElse txtPrice.Text.Trim() = "/" OrElse (txtPrice.Text.Trim.Length > 0 AndAlso CInt(txtPrice.Text) = 0) Then
+                            ' "/", or a zero price.
+                            If txtPrice.Text.Trim().Length = 0 OrElse txtPrice.Text.Trim() = "/" OrElse (txtPrice.Text.Trim.Length > 0 AndAlso CDbl(txtPrice.Text) = 0) Then
                                 ' The contract's own default protection percentage runs second, so
                                 ' when it is numeric and non-zero it wins over the global default.
                                 If gblnUseDefaultProtectionPercentage = True Then

@@ -318,7 +318,7 @@ Namespace OrderEntry
                                 End If
                             End If
 
-                            If txtPrice.Text.Trim().Length = 0 OrElse txtPrice.Text.Trim() = "/" OrElse (txtPrice.Text.Trim.Length > 0 AndAlso (CInt(txtPrice.Text)) = 0) Then
+                            If txtPrice.Text.Trim().Length = 0 OrElse txtPrice.Text.Trim() = "/" OrElse (txtPrice.Text.Trim.Length > 0 AndAlso (CDbl(txtPrice.Text)) = 0) Then
                                 ' SLBINS instruments keep their current label.
                                 If Not ctlContractSelector.InstrumentName.Contains("SLBINS") Then
                                     If cboBookType.Text = Constants.General.ORDER_TYPE_STOPLOSS_NONCONV OrElse cboBookType.Text = Constants.General.ORDER_TYPE_SL Then
