@@ -295,6 +295,7 @@ Partial Public Class frmFasmineLixtryPanel
                 Return False
             End If
         Catch ex As Exception
+            Infrastructure.Logger.WriteLog("SetValuesForOrderDtlsCash : " & ex.ToString())
             Return False
         End Try
     End Function
