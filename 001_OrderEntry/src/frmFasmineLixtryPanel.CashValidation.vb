@@ -258,9 +258,9 @@ Partial Public Class frmFasmineLixtryPanel
                     ' rounded when stored in a Long.
                     lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjCashOrderInfo.Price, 4)) * Long.Parse(mobjCashOrderInfo.Volume) * mobjCashOrderInfo.SecurityInfo.BoardLotQuantity) / 100
                 Else
-                    ' Other currency orders scale the price to four decimals, so 74.1234 counts as
-                    ' 741234 per unit of quantity.
-                    lngValue = Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjCashOrderInfo.Price, 4)) * Long.Parse(mobjCashOrderInfo.Volume)
+                    ' Other currency orders scale the price to four decimals and divide by 100 to
+                    ' match the limit's hundredths, rounded when stored in a Long.
+                    lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjCashOrderInfo.Price, 4)) * Long.Parse(mobjCashOrderInfo.Volume)) / 100
                 End If
             Else
                 lngValue = Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjCashOrderInfo.Price, 2)) * Long.Parse(mobjCashOrderInfo.Volume)

@@ -201,7 +201,7 @@ Partial Public Class frmFasmineLixtryPanel
                     ' 1000 gives 745000 × 2 × 1000 / 100 = 14900000.
                     lngValue = CLng((Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume)) * mobjDerOrderInfo.ContractInfo.BoardLotQuantity / 100)
                 Else
-                    lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume))
+                    lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume)) / 100
                 End If
             Else
                 ' The maximum value is held in hundredths, since the message divides it by 100 to

@@ -699,14 +699,14 @@ Public Class frmMultilegOrderEntryPanel
                     ' Order value is the rate in hundredths times the quantity, in the same units
                     ' as gstrMaxOrderValue, which the message divides by 100. For example, rate
                     ' 250.50 and quantity 40 give 25050 × 40 = 1002000, which is over a limit of
-                    ' 1000000. Currency uses the rate to 4 decimal places. On USE it is also
-                    ' multiplied by the board lot and divided by 100.
+                    ' 1000000. Currency uses the rate to 4 decimal places divided by 100. On USE
+                    ' it is also multiplied by the board lot.
                     If lmnuSelectedItem.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
                         If mintExchangeId = Constants.General.EX_USE_VALUE Then
                             llngValue = CLng((Long.Parse(Utilities.UtilityValidateChar.ShiftDecimalInText(lmnuSelectedItem.txtrate.Text, 4)) * Long.Parse(lmnuSelectedItem.txtqty.Text) * lobjContractInfo.BoardLotQuantity) / 100)
                         Else
 
-                            llngValue = (Long.Parse(Utilities.UtilityValidateChar.ShiftDecimalInText(lmnuSelectedItem.txtrate.Text, 4)) * Long.Parse(lmnuSelectedItem.txtqty.Text))
+                            llngValue = (Long.Parse(Utilities.UtilityValidateChar.ShiftDecimalInText(lmnuSelectedItem.txtrate.Text, 4)) * Long.Parse(lmnuSelectedItem.txtqty.Text)) / 100
                         End If
 
                     Else

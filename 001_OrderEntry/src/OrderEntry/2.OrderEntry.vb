@@ -540,10 +540,10 @@ Namespace OrderEntry
                     End If
                 End If
 
-                ' The value is the price, shifted 2 decimal places (4 for currency), times
-                ' quantity, compared with gstrMaxOrderValue in the same units; the message divides
-                ' by 100 for display. Example: 123.45 at quantity 10 gives 12345 × 10 = 123450.
-                ' USE currency also multiplies by the board lot and divides by 100.
+                ' The value is the price, shifted 2 decimal places (4 for currency, then divided
+                ' by 100), times quantity, compared with gstrMaxOrderValue in the same units; the
+                ' message divides by 100 for display. Example: 123.45 at quantity 10 gives 12345 ×
+                ' 10 = 123450. USE currency also multiplies by the board lot.
                 ' pblnAllowValueAboveMaxValue lets a larger value through.
                 Dim cLngValue As Int64 = 0
                 If IsNumeric(gstrMaxOrderValue) Then
@@ -551,7 +551,7 @@ Namespace OrderEntry
                         If intExchange = General.EX_USE_VALUE Then
                             cLngValue = CLng(Long.Parse(UtilityValidateChar.ShiftDecimalInText(Me.Price, 4)) * Long.Parse(Me.Volume) * objContract.BoardLotQuantity / 100)
                         Else
-                            cLngValue = Long.Parse(UtilityValidateChar.ShiftDecimalInText(Me.Price, 4)) * Long.Parse(Me.Volume)
+                            cLngValue = Long.Parse(UtilityValidateChar.ShiftDecimalInText(Me.Price, 4)) * Long.Parse(Me.Volume) / 100
                         End If
                     Else
                         cLngValue = Long.Parse(UtilityValidateChar.ShiftDecimalInText(Me.Price, 2)) * Long.Parse(Me.Volume)
