@@ -32,7 +32,7 @@ Partial Public Class frmFasmineLixtryPanel
             ' already been closed.
             If blnSentOverTCP = False Then
                 If (gblnSendOrderOverInteractiveIP = True) Then
-                    GetDataFromInteractiveServer(OrderConstants.URL_ADD_ORDER, GetNamesCash(), GetValuesCash(), False, mobjMessageArrivedDelegate, False, "")
+                    GetDataFromInteractiveServer(If(Mode = BuySellCashControl.MODES.Edit, OrderConstants.URL_EDIT_ORDER, OrderConstants.URL_ADD_ORDER), GetNamesCash(), GetValuesCash(), False, mobjMessageArrivedDelegate, False, "")
                     Me.Close()
                 Else
                     ' Modes other than Add and Edit send nothing here, and the form stays open.
