@@ -379,7 +379,7 @@ Partial Public Class frmFasmineLixtryPanel
                 ' In mode 2 validity is always a day order, whatever the book type.
                 mobjDerOrderInfo.GoodTillCancel = GOOD_FOR_A_DAY
 
-                If mobjDerOrderInfo.Exchange = EX_ZALVITRO_VALUE AndAlso cboBookType.Text = ORDER_TYPE_PF_KILL Then
+                If mobjDerOrderInfo.Exchange = EX_ZALVITRO AndAlso cboBookType.Text = ORDER_TYPE_PF_KILL Then
                     mobjDerOrderInfo.ImmediateOrCancel = True
                 Else
                     mobjDerOrderInfo.OrderType = GetOrderTypeIdContract(cboBookType.Text.Trim())
