@@ -478,10 +478,10 @@ Partial Public Class frmFasmineLixtryPanel
             End If
 
             If lblnDone = False Then
-                ' This path uses the add-order URL whatever Mode is, and it is checked before
-                ' Mode.
+                ' This path uses the edit-order URL in Edit mode and the add-order URL otherwise,
+                ' and it is checked before the Mode branches below.
                 If gblnSendOrderOverInteractiveIP = True Then
-                    GetDataFromInteractiveServer(Constants.OrderConstants.URL_ADD_ORDER, GetNamesContract, GetValuesContract(), False, mobjMessageArrivedDelegate, False, "")
+                    GetDataFromInteractiveServer(If(Mode = OrderEntry.BuySellCashControl.MODES.Edit, Constants.OrderConstants.URL_EDIT_ORDER, Constants.OrderConstants.URL_ADD_ORDER), GetNamesContract, GetValuesContract(), False, mobjMessageArrivedDelegate, False, "")
                     Me.Close()
                 ElseIf Mode = OrderEntry.BuySellCashControl.MODES.Add Then
 
