@@ -74,11 +74,11 @@ Partial Public Class frmFasmineLixtryPanel
                 If Not String.IsNullOrEmpty(txtPrice.Text.Trim) Then
                     If CInt(txtPrice.Text.Trim) > 0 Then
                         If gintBSECOMMDecInMBPMW > 0 Then
-                            ' AndAlso binds tighter than OrElse, so this reads as tick below
-                            ' 10000, or tick above 10000 with a "." in the text. A tick of exactly
-                            ' 10000 takes the other branch.
+                            ' A tick under one unit (TickSize below 10000), or a whole-number
+                            ' price, selects trailing characters. A tick of one unit or more with a
+                            ' "." selects the digits just before the point.
                             If mobjDerOrderInfo.ContractInfo.TickSize / 10000 < 1 OrElse _
-                               mobjDerOrderInfo.ContractInfo.TickSize / 10000 > 1 AndAlso txtPrice.Text.IndexOf(".") > 0 Then
+                               mobjDerOrderInfo.ContractInfo.TickSize / 10000 >= 1 AndAlso txtPrice.Text.IndexOf(".") <= 0 Then
 
                                 ' The selection width is the smaller of the configured highlight
                                 ' digits and the contract's DecimalLocator.
@@ -481,7 +481,7 @@ Partial Public Class frmFasmineLixtryPanel
     End Sub
 
     Private Sub txtPrice_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.Leave
-        If txtPrice.Text.Trim.Length = 0 OrElse txtPrice.Text.Trim = "/" OrElse txtPrice.Text.Trim.Length > 0 AndAlso CInt(txtPrice.Text) = 0 Then
+        If txtPrice.Text.Trim.Length = 0 OrElse txtPrice.Text.Trim = "/" OrElse txtPrice.Text.Trim.Length > 0 AndAlso CDbl(txtPrice.Text) = 0 Then
             ' A blank, "/" or zero price on an RL order needs a trigger price, so that panel is
             ' shown.
             If cboBookType.Text = ORDER_TYPE_RL Then
@@ -537,7 +537,7 @@ Partial Public Class frmFasmineLixtryPanel
                     End If
                 End If
             End If
-            If txtPrice.Text.Trim.Length = 0 OrElse txtPrice.Text.Trim = "/" OrElse txtPrice.Text.Trim.Length > 0 OrElse CInt(txtPrice.Text) = 0 Then
+            If txtPrice.Text.Trim.Length = 0 OrElse txtPrice.Text.Trim = "/" OrElse txtPrice.Text.Trim.Length > 0 AndAlso CDbl(txtPrice.Text) = 0 Then
                 ' The same field serves as trigger price, stop price or protection percent,
                 ' depending on the book type.
                 If cboBookType.Text = ORDER_TYPE_STOPLOSS_NONCONV OrElse cboBookType.Text = ORDER_TYPE_SL Then
