@@ -81,7 +81,7 @@ Partial Public Class frmFasmineLixtryPanel
                         ' A tick under one unit (TickSize below 10000) selects trailing
                         ' characters. A larger tick with a "." selects the digits just before the
                         ' point.
-                        If ((mobjDerOrderInfo.ContractInfo.TickSize / 10000 < 1) OrElse ((mobjDerOrderInfo.ContractInfo.TickSize / 10000 > 1) AndAlso (txtPrice.Text.IndexOf(".") > 0))) Then
+                        If ((mobjDerOrderInfo.ContractInfo.TickSize / 10000 < 1) OrElse ((mobjDerOrderInfo.ContractInfo.TickSize / 10000 >= 1) AndAlso (txtPrice.Text.IndexOf(".") <= 0))) Then
                             ' The highlight length is the smaller of the global setting and the
                             ' contract's DecimalLocator. For example, setting 3 with locator 2 on
                             ' "2450.50" selects "50".
@@ -463,7 +463,7 @@ NextLine:
     ''' <remarks></remarks>
     Private Sub txtTriggerPrice_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
 
-        If ((mintExchangeId = EX_USE_VALUE OrElse mintExchangeId = EX_ZALVITRO_VALUE) AndAlso mintExchangeId = SELRANEX_CURRENCY_VALUE) OrElse (mintExchangeId = EX_ZALVITRO_VALUE AndAlso mintMarketId = SELRANEX_DERIVATIVE_VALUE AndAlso IsSpreadContract = True) Then
+        If ((mintExchangeId = EX_USE_VALUE OrElse mintExchangeId = EX_ZALVITRO_VALUE) AndAlso mintMarketId = SELRANEX_CURRENCY_VALUE) OrElse (mintExchangeId = EX_ZALVITRO_VALUE AndAlso mintMarketId = SELRANEX_DERIVATIVE_VALUE AndAlso IsSpreadContract = True) Then
             If Not e.Handled Then
                 ' Every character starts suppressed and is let through only if it is in the
                 ' allowed set.
