@@ -176,7 +176,7 @@ Public Class frmFloatingOrder
             ctlBuySellControl.Visible = True
             ctlBuySellControl.AddOrder(pobjOrdersDetails)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ctlBuySellControl.ResumeLayout()
         ctlBuySellControl.SetFocusOnControl()
@@ -214,6 +214,7 @@ Public Class frmFloatingOrder
             ctlBuySellControl.Visible = True
             ctlBuySellControl.EditOrder(pobjOrderInfo)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -233,6 +234,7 @@ Public Class frmFloatingOrder
         ' close.
         ctlBuySellControl.BeginInvoke(New MethodInvoker(Sub()
                                                             Me.Visible = False
+                                                            Me.ResumeLayout()
                                                         End Sub))
 
         ShiftBetweenPopupWindowsOnEscape(True)
