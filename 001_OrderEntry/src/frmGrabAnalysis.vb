@@ -178,7 +178,7 @@ Public Class frmGrabAnalysis
         ' An empty, non-numeric or zero quantity skips the calculation and leaves the last figures
         ' on screen.
         If txtQty.Text.Trim <> "" Then
-            If IsNumeric(txtQty.Text) Then
+            If IsQtyInRange(txtQty.Text) Then
                 ' Implicit conversion: a decimal entry is rounded to an Integer.
                 mintQty = txtQty.Text
                 If mintQty <> 0 Then
@@ -386,7 +386,7 @@ Public Class frmGrabAnalysis
     ''' <remarks></remarks>
     Private Sub txtQty_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtQty.KeyDown
         If e.KeyCode = Keys.Enter AndAlso txtQty.Text.Trim <> "" Then
-            mintQty = txtQty.Text.Trim
+            If IsQtyInRange(txtQty.Text.Trim) Then mintQty = txtQty.Text.Trim
             CalculateValues()
 
         End If
@@ -430,7 +430,13 @@ Public Class frmGrabAnalysis
         txtBuyLimitPrc.Text = "0"
         txtSellAvgPrc.Text = "0"
         txtSellLimitPrc.Text = "0"
+        mintAvlBuyQty = 0
+        mintAvlSellQty = 0
     End Sub
+
+    Private Function IsQtyInRange(ByVal pstrQty As String) As Boolean
+        Return IsNumeric(pstrQty) AndAlso CDbl(pstrQty) >= Integer.MinValue AndAlso CDbl(pstrQty) <= Integer.MaxValue
+    End Function
     ''' <summary>
     ''' Paint event handle if any Fraction Part is withing Quantity Enabling Highlighter
     ''' </summary>
@@ -503,12 +509,15 @@ Public Class frmGrabAnalysis
 
                 Finally
                     If lsbrushBackColor IsNot Nothing Then
+                        lsbrushBackColor.Dispose()
                         lsbrushBackColor = Nothing
                     End If
                     If lsbrushForeColor IsNot Nothing Then
+                        lsbrushForeColor.Dispose()
                         lsbrushForeColor = Nothing
                     End If
                     If lfontHighlighted IsNot Nothing Then
+                        lfontHighlighted.Dispose()
                         lfontHighlighted = Nothing
                     End If
 
