@@ -116,6 +116,10 @@ Public Class frmGroupUsers
         If Me.lstGroups.SelectedItems.Count > 0 Then
             Dim lobjGroups As Groups
             lobjGroups = CType(Me.lstGroups.SelectedItems(0), Groups)
+            If lobjGroups.Id <> mlngGroupId Then
+                MyMessage.Show("The pending changes belong to another Group. Please select that Group before saving.", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+                Exit Sub
+            End If
             lstrGroupId = CStr(lobjGroups.Id)
         End If
         lstrServers(0) = "GRID"
@@ -160,6 +164,7 @@ Public Class frmGroupUsers
             End If
         Catch ex As Exception
             Me.Cursor = Cursors.Default
+            ExceptionHandler(Me.Text, "btnSave_Click", ex)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
@@ -329,6 +334,7 @@ Public Class frmGroupUsers
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
                 ExceptionHandler(Me.Text, "btnFindUser_Click", ex)
+                Exit Sub
             End Try
             Me.Cursor = Cursors.Default
             lobjRecordHelper = New RecordHelper(lstrBuffer)
