@@ -496,7 +496,7 @@ Public Class frmIndices
         Dim strIndiceName As String = ctlIndices.GetCellData(ctlIndices.CurRow, ctlIndices.GetColumnIndexFromName("Name"))
         If strIndiceName IsNot Nothing AndAlso strIndiceName.Length > 0 Then
             For Each objMW As MarketWatch In gobjIndexMarketWatchColl
-                If objMW.Name.Trim.ToUpper = strIndiceName Then
+                If objMW.Name.Trim.ToUpper = strIndiceName.Trim.ToUpper Then
                     MarketWatchID = objMW.Id
                     Exit For
                 End If
