@@ -473,7 +473,9 @@ Partial Public Class frmInstitutionalClients
                                         Me.ctlInheritedList.Items(lintIndex).Selected = True
                                     End If
                                 Catch ex As Exception
-
+                                    Me.ctlInheritedList.ItemToFreeze = Nothing
+                                    Me.ctlInheritedList.stopFlicker = False
+                                    Logger.WriteLog("Error in AddTrdEntry" & ex.Message)
                                 End Try
 
 
@@ -943,6 +945,10 @@ Partial Public Class frmInstitutionalClients
             ' In auto-refresh mode the reply is one trade that is merged into the existing rows.
             ' Otherwise the reply replaces the whole list.
             If mblnisAutoRefresh Then
+                If Me.InvokeRequired Then
+                    Me.BeginInvoke(New Action(Of String)(AddressOf RefreshForm), pstrResult)
+                    Exit Sub
+                End If
                 Me.addTrdEntry(pstrResult)
                 Cursor = Cursors.Default
                 EnabledDisableButton(True)
@@ -1303,6 +1309,9 @@ Partial Public Class frmInstitutionalClients
 
         End Try
     End Sub
+    Private Sub frmInstitutionalClients_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+        RemoveHandler gfrmMDIMain.RefreshTradeBookAfterPartialDownload, AddressOf Me.HandleTradeBookRefreshAfterPartialDownload
+    End Sub
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Me.ctlInheritedList.SaveToTextFile(False)
     End Sub
@@ -1555,7 +1564,7 @@ Partial Public Class frmInstitutionalClients
         'Added for Single Trades Search Panel to work end of day
         SetTradeBookValues(pstrBackOfficeId, pstrExchangeId, pstrMarketId, pstrSegmentId, pstrToken, pstrSymbol, pstrSeries, pstrInstrumentType, pstrExpiryDate, pstrStrikePrice, pstrOptionType, pstrBuySellIndicator, pstrIntraDay, pstrGroup, pstrBookType, pstrAggregate, pstrStatus, Me.ctlSearchControl.SelectedLongExpiryDate, Nothing, "", "", "")
         ' pblnSetPrefix is False so the account chosen above is kept.
-        Me.FindTrades(True, False)
+        Me.FindTrades(False, False)
     End Sub
 
     Private Sub HandleTradeBookRefreshAfterPartialDownload()
@@ -1960,7 +1969,7 @@ Partial Public Class frmInstitutionalClients
         lstrNameParameters(4) = "PERMISSION"
 
         lstrValueParameters(0) = gobjUtilityEMS.GetExchangeId(Me.ctlSearchControl.selectedExchange)
-        lstrValueParameters(1) = gobjUtilityEMS.GetExchangeId(Me.ctlSearchControl.selectedMarket)
+        lstrValueParameters(1) = Me.ctlSearchControl.SelectedMarketId
         lstrValueParameters(2) = gobjUtilityEMS.GetExchangeId(Me.ctlSearchControl.SelectedAccount)
         lstrValueParameters(3) = gstrExchLimitMemType
         If cboPermission.Text.Trim = "Pending Approval" Then
@@ -2004,13 +2013,20 @@ Partial Public Class frmInstitutionalClients
                                     If lstrData IsNot Nothing AndAlso lstrData.Trim <> "" Then
                                         ' StreamWriter with a path replaces any existing file.
                                         ' WriteLine adds a line break after the content.
-                                        lobjFile = New IO.StreamWriter(SaveDownLoadTrade.FileName)
-                                        lobjFile.WriteLine(lstrData)
-                                        lobjFile.Flush()
-                                        lobjFile.Close()
-                                        lobjFile = Nothing
-                                        lblnDownloadSuccess = True
-                                        lstrDownloadedFile = lstrDownloadedFile & SaveDownLoadTrade.FileName & vbCrLf
+                                        Try
+                                            lobjFile = New IO.StreamWriter(SaveDownLoadTrade.FileName)
+                                            Try
+                                                lobjFile.WriteLine(lstrData)
+                                                lobjFile.Flush()
+                                            Finally
+                                                lobjFile.Close()
+                                            End Try
+                                            lobjFile = Nothing
+                                            lblnDownloadSuccess = True
+                                            lstrDownloadedFile = lstrDownloadedFile & SaveDownLoadTrade.FileName & vbCrLf
+                                        Catch ex As Exception
+                                            Logger.WriteLog("Error in btnDownloadTrades_Click " & ex.Message)
+                                        End Try
                                     End If
                                 End If
                             End If
