@@ -173,6 +173,7 @@ Public Class frmListActivityLog
             GetDataFromServer(OrderConstants.URL_LIST_ACTIVITYLOG, mstrParameterNames, mstrParameterValues, False, delgate, False, "")
             Return True
         Catch ex As Exception
+            mblnManualRefreshing = False
             Logger.WriteLog("frmListActivityLog GetDataByCallingServlet Exception " + ex.Message)
             Return False
         End Try
@@ -229,20 +230,7 @@ Public Class frmListActivityLog
                                 End While
                                 ctlInheritedList.EndInvoke(result)
                             End If
-                            If ctlInheritedList.GetItemCount > 0 AndAlso gblnUSEColorReports Then
-                                Dim columnIndex As Short = ctlInheritedList.GetColumnIndex("Activity")
-                                ' -999 is the value this code treats as "column not present".
-                                If columnIndex <> -999 Then
-                                    For rowIndex As Integer = 0 To ctlInheritedList.GetItemCount - 1
-                                        ' Rows whose Activity text, upper-cased, equals "CNXL
-                                        ' CONF." are forced to black, overriding the report
-                                        ' colours.
-                                        If UCase(ctlInheritedList.GetItemAt(rowIndex, columnIndex)).ToString = "CNXL CONF." Then
-                                            ctlInheritedList.Items(rowIndex).ForeColor = Color.Black
-                                        End If
-                                    Next
-                                End If
-                            End If
+                            ctlInheritedList.Invoke(New Windows.Forms.MethodInvoker(AddressOf ApplyActivityColours))
                         End If
                         lobjDel = Nothing
                     Catch ex As Exception
@@ -262,6 +250,23 @@ Public Class frmListActivityLog
     ''' </summary>
     Private Sub ClearList(ByVal pobjDumpVariable As RecordHelper)
         ctlInheritedList.Items.Clear()
+    End Sub
+
+    Private Sub ApplyActivityColours()
+        If ctlInheritedList.GetItemCount > 0 AndAlso gblnUSEColorReports Then
+            Dim columnIndex As Short = ctlInheritedList.GetColumnIndex("Activity")
+            ' -999 is the value this code treats as "column not present".
+            If columnIndex <> -999 Then
+                For rowIndex As Integer = 0 To ctlInheritedList.GetItemCount - 1
+                    ' Rows whose Activity text, upper-cased, equals "CNXL
+                    ' CONF." are forced to black, overriding the report
+                    ' colours.
+                    If UCase(ctlInheritedList.GetItemAt(rowIndex, columnIndex)).ToString = "CNXL CONF." Then
+                        ctlInheritedList.Items(rowIndex).ForeColor = Color.Black
+                    End If
+                Next
+            End If
+        End If
     End Sub
 
     Private Sub frmListActivityLog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -396,10 +401,11 @@ Public Class frmListActivityLog
 
                         Try
                             ' Synchronous call with no callback; the response string is returned
-                            ' directly. A failure leaves the value as Nothing, and anything that
-                            ' throws after that is logged by the outer Catch.
+                            ' directly. A failure is logged and no window is opened.
                             lstrReturnedValue = GetDataFromServer(UserDepositBean.SERVLET_NAME_LIST_USER_DEPOSIT, strParamNames, strParamValues, False, Nothing, False, "")
                         Catch ex As Exception
+                            Logger.WriteLog("Error in OpenAppropriateWindowToTakeAction : " + ex.Message)
+                            Exit Sub
                         End Try
 
                         objRecordHelper = New RecordSplitter.RecordHelper(lstrReturnedValue)
@@ -513,8 +519,8 @@ Public Class frmListActivityLog
     End Sub
 
     ''' <summary>
-    ''' Same as the order map, but for trade stream records. The key here is OPTIONTYPE without a
-    ''' space, so it matches only a header spelled that way.
+    ''' Same as the order map, but for trade stream records. The keys use the same header text as
+    ''' the order map.
     ''' </summary>
     Private Sub PopulateTradeNameLocationMapColl()
         Me.mobjTradeNameLocationMap = New Hashtable
@@ -538,7 +544,7 @@ Public Class frmListActivityLog
         Me.mobjTradeNameLocationMap.Add("Instrument Name".ToUpper, 35)
         Me.mobjTradeNameLocationMap.Add("Expiry Date".ToUpper, 38)
         Me.mobjTradeNameLocationMap.Add("Strike Price".ToUpper, 39)
-        Me.mobjTradeNameLocationMap.Add("OptionType".ToUpper, 40)
+        Me.mobjTradeNameLocationMap.Add("Option Type".ToUpper, 40)
     End Sub
 
     Public ReadOnly Property RejectedOrdersOnly() As Boolean
@@ -640,8 +646,8 @@ Public Class frmListActivityLog
                             lstrResultArrayList.Add("")
                         End If
                     Else
-                        ' An activity code not listed here adds no cell, so the row is one cell
-                        ' short and later cells move left by one.
+                        ' An activity code not listed here adds an empty cell, so later cells
+                        ' keep their columns.
                         If lstrActivityDetails = StockConstants.ORDER_ENTRY_REJECTION Then
                             lstrResultArrayList.Add(" Ord.Rej. ")
                         ElseIf lstrActivityDetails = StockConstants.ORDER_ENTRY_CONFIRMATION Then
@@ -656,6 +662,8 @@ Public Class frmListActivityLog
                             lstrResultArrayList.Add(" Ord.Canc. Conf.")
                         ElseIf lstrActivityDetails = StockConstants.ORDER_PRICE_CONFIRMATION Then
                             lstrResultArrayList.Add(" Ord.Prc.Conf.")
+                        Else
+                            lstrResultArrayList.Add("")
                         End If
                     End If
                 Next
@@ -686,6 +694,8 @@ Public Class frmListActivityLog
                             lstrResultArrayList.Add(" Trd.Intr.ToDel. ")
                         ElseIf lstrActivityDetails = StockConstants.ON_STOP_NOTIFICATION Then
                             lstrResultArrayList.Add(" STLossNoti. ")
+                        Else
+                            lstrResultArrayList.Add("")
                         End If
                     End If
                 Next
@@ -727,7 +737,7 @@ Public Class frmListActivityLog
                 lblnFlag = False
             End If
 
-            If (Not mstrFilterParam(5) Is Nothing) AndAlso (mstrFilterParam(5).Trim.Length > 0) AndAlso (Not UCase(mstrFilterParam(5)) = "ALL") AndAlso (pobjRecordHelper.getField(0, 4).Trim.ToUpper.StartsWith(mstrFilterParam(5).Trim.ToUpper)) Then
+            If (Not mstrFilterParam(5) Is Nothing) AndAlso (mstrFilterParam(5).Trim.Length > 0) AndAlso (Not UCase(mstrFilterParam(5)) = "ALL") AndAlso (Not pobjRecordHelper.getField(0, 4).Trim.ToUpper.StartsWith(mstrFilterParam(5).Trim.ToUpper)) Then
                 lblnFlag = False
             End If
             ' Strike is checked only when the record's strike is numeric and above zero, so blank
@@ -780,7 +790,7 @@ EndExceptionHandler:
                 lblnFlag = False
             End If
 
-            If (Not mstrFilterParam(5) Is Nothing) AndAlso (mstrFilterParam(5).Trim.Length > 0) AndAlso (Not UCase(mstrFilterParam(5)) = "ALL") AndAlso (pobjRecordHelper.getField(0, 4).Trim.ToUpper.StartsWith(mstrFilterParam(5).Trim.ToUpper)) Then
+            If (Not mstrFilterParam(5) Is Nothing) AndAlso (mstrFilterParam(5).Trim.Length > 0) AndAlso (Not UCase(mstrFilterParam(5)) = "ALL") AndAlso (Not pobjRecordHelper.getField(0, 4).Trim.ToUpper.StartsWith(mstrFilterParam(5).Trim.ToUpper)) Then
                 lblnFlag = False
             End If
 
