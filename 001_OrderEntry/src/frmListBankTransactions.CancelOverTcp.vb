@@ -161,11 +161,10 @@ Partial Public Class frmListBankTransactions
                     lobjStr.Append(mstrValue08)
                     lobjStr.Append(mstrValue925)
                     Dim lstrtemp As String = SelectedRemarksNodes(False)
-                    ' The remarks cell text goes through CBool. Text that is not a number or
-                    ' True/False throws, the Catch returns False, and rows after this one are not
-                    ' sent. IIf evaluates both branches. lstrtemp comes from the current single
+                    ' The remarks cell text is checked for being empty; an empty cell gives "0".
+                    ' IIf evaluates both branches. lstrtemp comes from the current single
                     ' selection, not from this row.
-                    lobjStr.Append(IIf(CBool(ctlInheritedList.GetItemAt(lintCounter1, lintColRemarksIDIndex)), "0", lstrtemp) & mstrValue2629)
+                    lobjStr.Append(IIf(String.IsNullOrEmpty(ctlInheritedList.GetItemAt(lintCounter1, lintColRemarksIDIndex)), "0", lstrtemp) & mstrValue2629)
                     lobjStr.Append(mstrValue3045)
                     lobjStr.Append(gobjUtilityLoginDetails.UserId & "|")
                     lobjStr.Append(mstrValue4760)
@@ -415,7 +414,7 @@ Partial Public Class frmListBankTransactions
                     lLstrFieldValues(1) = "2"
                     lstrMessage = GetDataFromServer("ApproveNego", lLstrFieldNames, lLstrFieldValues, False, Nothing, False, "")
                     If lstrMessage.StartsWith("0") Then
-                        ctlInheritedList.SetModifiedValueToRecord("Approved", llngSelectedRow(0), lintColApproveRejectIndex, False)
+                        ctlInheritedList.SetModifiedValueToRecord("Rejected", llngSelectedRow(0), lintColApproveRejectIndex, False)
                         ctlInheritedList.RefreshRow(llngSelectedRow(0))
                     Else
                         MessageBox_Show(CType(Me, System.Windows.Forms.Form), lstrMessage, gstrMyTitle, "Negotiating Orders", MessageBoxButtons.OK, MessageBoxIcon.Information)

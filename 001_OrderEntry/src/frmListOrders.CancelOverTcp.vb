@@ -470,7 +470,7 @@ Partial Public Class frmListOrders
 
                     lstrRemarks = SelectedRemarksNodes(False)
 
-                    lStringBuilderOrders.Append(IIf(ctlInheritedList.GetItemAt(lintIndex, CInt(lints16RefIndxInd)), "0", lstrRemarks) & mstrValue2629)
+                    lStringBuilderOrders.Append(IIf(String.IsNullOrEmpty(ctlInheritedList.GetItemAt(lintIndex, CInt(lints16RefIndxInd))), "0", lstrRemarks) & mstrValue2629)
 
                     lStringBuilderOrders.Append(mstrValue3045)
 

@@ -344,7 +344,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                     mstrbderOrderUpdateCnl.Append(mstrValue08)
                     mstrbderOrderUpdateCnl.Append(mstrValue925)
                     Dim remarksNodes As String = SelectedRemarksNodes(False)
-                    mstrbderOrderUpdateCnl.Append(IIf(ctlInheritedList.GetItemAt(count, shrInternalRefNOCol), "0", remarksNodes) & mstrValue2629)
+                    mstrbderOrderUpdateCnl.Append(IIf(String.IsNullOrEmpty(ctlInheritedList.GetItemAt(count, shrInternalRefNOCol)), "0", remarksNodes) & mstrValue2629)
 
                     mstrbderOrderUpdateCnl.Append(mstrValue3045)
                     mstrbderOrderUpdateCnl.Append(gobjUtilityLoginDetails.UserId & "|")
