@@ -116,7 +116,11 @@ Partial Public Class frmListBankTransactions
         Else
             If Not mstrValueParameters(8) Is Nothing Then
                 If (mstrValueParameters(8).Length = 0) Then
-                    mstrValueParameters(8) = pstrBackOfficeId
+                    If pstrBackOfficeId = "OWN" Then
+                        mstrValueParameters(8) = gobjUtilityLoginDetails.UserLoginId
+                    Else
+                        mstrValueParameters(8) = pstrBackOfficeId
+                    End If
                 End If
             Else
                 ' The account "OWN" is replaced by the login id. Any other value is stored as
@@ -251,7 +255,7 @@ Partial Public Class frmListBankTransactions
         ' not it was already in it.
         If Not gfrmSwitchPopupWinColl Is Nothing AndAlso Not gfrmSwitchPopupWinColl.Contains(Me) Then
             gfrmSwitchPopupWinColl.Add(Me)
-        Else
+        ElseIf Not gfrmSwitchPopupWinColl Is Nothing Then
             gfrmSwitchPopupWinColl.Remove(Me)
             gfrmSwitchPopupWinColl.Add(Me)
         End If
@@ -354,7 +358,7 @@ Partial Public Class frmListBankTransactions
             Me.Activate()
             If Not gfrmSwitchPopupWinColl Is Nothing AndAlso Not gfrmSwitchPopupWinColl.Contains(Me) Then
                 gfrmSwitchPopupWinColl.Add(Me)
-            Else
+            ElseIf Not gfrmSwitchPopupWinColl Is Nothing Then
                 gfrmSwitchPopupWinColl.Remove(Me)
                 gfrmSwitchPopupWinColl.Add(Me)
             End If
@@ -422,7 +426,7 @@ Partial Public Class frmListBankTransactions
                 If (mstrFilterParam(4) IsNot Nothing AndAlso mstrFilterParam(4).Trim.Length > 0) AndAlso IsNumeric(mstrFilterParam(4)) Then
                     ' DisplayStrikePrice is compared with the filter converted to Decimal, so the
                     ' test is numeric: "100.50" and "100.5" count as equal. A non-numeric strike
-                    ' on the contract throws, which lands in the Catch below and reports no
+                    ' on the contract throws, which lands in the Catch below and reports a
                     ' change.
                     If lobjContract.DisplayStrikePrice.ToString().Trim.ToUpper() <> CType(mstrFilterParam(4).Trim.ToUpper, Decimal) Then
                         lblnIsScripSelChanged = True
@@ -436,9 +440,8 @@ Partial Public Class frmListBankTransactions
             End If
         Catch ex As Exception
             Logger.WriteLog("Error in HasScripSelectionChanged in OrderBook " & ex.Message)
-            ' Any exception here reports "unchanged", so the caller only brings the form forward
-            ' and the list shown before stays as it is.
-            Return False
+            ' Any exception here reports "changed", so the caller rebuilds the list.
+            Return True
         End Try
         Return lblnIsScripSelChanged
     End Function
