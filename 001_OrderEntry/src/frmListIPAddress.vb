@@ -102,10 +102,14 @@ Public Class frmListIPAddress : Inherits GUI.cmpForm
     End Property
 
     ''' <summary>
-    ''' Closing is always cancelled and the form only hidden, so the same instance and its selected
-    ''' login survive; RefreshList makes it visible again.
+    ''' A user close is cancelled and the form only hidden, so the same instance and its selected
+    ''' login survive; RefreshList makes it visible again. Other close reasons proceed.
     ''' </summary>
     Private Sub frmListIPAddress_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        Dim objClosingArgs As System.Windows.Forms.FormClosingEventArgs = TryCast(e, System.Windows.Forms.FormClosingEventArgs)
+        If objClosingArgs IsNot Nothing AndAlso objClosingArgs.CloseReason <> System.Windows.Forms.CloseReason.UserClosing Then
+            Return
+        End If
         Me.Hide()
         e.Cancel = True
     End Sub
