@@ -274,7 +274,7 @@ Partial Public Class frmListMarketByMovement
     End Sub
     Public Sub ResetControls()
 
-        cboExchange.SelectedValue = ctlContractSelector
+        Call ResetControls(Me.Controls)
 
     End Sub
 
@@ -359,6 +359,7 @@ Partial Public Class frmListMarketByMovement
 
 
                 lobjinStream = New IO.StreamReader(lstrInputFile)
+                Try
 
                 'Read first line
                 lstrLine = lobjinStream.ReadLine()
@@ -373,6 +374,7 @@ Partial Public Class frmListMarketByMovement
                         Dim larrColSelected As New ArrayList
 
                         Me.ctlInheritedList.BeginUpdate()
+                        Try
                         For Each lstrLine In lstrColList
                             lstrVals = lstrLine.Split(",")
                             If lstrVals.Length >= 4 Then
@@ -405,7 +407,9 @@ Partial Public Class frmListMarketByMovement
                             End If
 
                         Next
-                        Me.ctlInheritedList.EndUpdate()
+                        Finally
+                            Me.ctlInheritedList.EndUpdate()
+                        End Try
                         ' This is set whenever the first line is non-empty. If no header matched,
                         ' the result is an empty array rather than Nothing.
                         mobjActiveVolumePosColHeaders = larrColSelected.ToArray(GetType(String))
@@ -414,7 +418,9 @@ Partial Public Class frmListMarketByMovement
 
 
                 End If
-                lobjinStream.Close()
+                Finally
+                    lobjinStream.Close()
+                End Try
                 lobjinStream = Nothing
             Else
                 ' When the user has no file yet, the default from the application folder is copied

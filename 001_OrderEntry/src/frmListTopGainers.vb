@@ -218,6 +218,7 @@ Public Class frmListTopGainers
             If File.Exists(strFilePath) Then
 
                 Dim rdReader As New StreamReader(strFilePath)
+                Try
 
                 Dim strColList As String = rdReader.ReadLine
                 If Not strColList Is Nothing AndAlso strColList.Trim <> "" Then
@@ -228,6 +229,7 @@ Public Class frmListTopGainers
                     If arColList.Length > 0 Then
                         Dim objColList As New ArrayList
                         ctlInheritedList.BeginUpdate()
+                        Try
                         For Each strColProp As String In arColList
                             Dim strColDet As String()
                             strColDet = strColProp.Split(",")
@@ -262,12 +264,16 @@ Public Class frmListTopGainers
                                 Next
                             End If
                         Next
-                        ctlInheritedList.EndUpdate()
+                        Finally
+                            ctlInheritedList.EndUpdate()
+                        End Try
                         ' Records the headers in file order, only for columns that matched.
                         mobjTopGainerPosColHeaders = CType(objColList.ToArray(GetType(String)), String())
                     End If
                 End If
-                rdReader.Close()
+                Finally
+                    rdReader.Close()
+                End Try
                 rdReader = Nothing
             Else
                 File.Copy(Application.StartupPath & "\" & "ListTopGainercollist.txt", strFilePath)

@@ -257,6 +257,7 @@ Public Class frmListTopLosers
                 Dim oReader As StreamReader
 
                 oReader = New StreamReader(strHeaderFileName)
+                Try
                 Dim strLine As String
                 strLine = oReader.ReadLine()
                 If strLine Is Nothing = False AndAlso strLine.Trim <> "" Then
@@ -267,6 +268,7 @@ Public Class frmListTopLosers
                         Dim arrTopLosersCollist As New ArrayList
                         Dim objLVColumn As LV_COLUMN
                         ctlInheritedList.BeginUpdate()
+                        Try
                         For Each strCol As String In arrCol
                             arrColDtl = strCol.Split(","c)
                             ' Each "|"-separated entry is read as "name,order,width,..." and needs
@@ -298,13 +300,17 @@ Public Class frmListTopLosers
                                 Next
                             End If
                         Next
-                        ctlInheritedList.EndUpdate()
+                        Finally
+                            ctlInheritedList.EndUpdate()
+                        End Try
                         ' Only headers found in both the file and the list are recorded, in the
                         ' order they appear in the file.
                         mobjTopLosersPosColHeaders = CType(arrTopLosersCollist.ToArray(GetType(String)), String())
                     End If
                 End If
-                oReader.Close()
+                Finally
+                    oReader.Close()
+                End Try
                 oReader = Nothing
             Else
                 ' On first use the per-user file is copied from the template in the startup

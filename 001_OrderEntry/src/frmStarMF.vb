@@ -270,6 +270,7 @@ Public Class frmStarMF
 
             If IO.File.Exists(lstrFile) Then
                 Dim lobjStreamReader As New IO.StreamReader(lstrFile)
+                Try
                 Dim lstrdata As String
 
                 ' Only the first line is read. It holds "|" separated entries of the form
@@ -284,6 +285,7 @@ Public Class frmStarMF
                             Dim larrColHead As New ArrayList()
                             Dim larrData As String()
                             InheritedVirtualList1.BeginUpdate()
+                            Try
                             For Each strColData As String In larrColList
                                 larrData = strColData.Split(","c)
                                 If larrData.Length >= 4 Then
@@ -316,14 +318,18 @@ Public Class frmStarMF
                                     Next
                                 End If
                             Next
-                            InheritedVirtualList1.EndUpdate()
+                            Finally
+                                InheritedVirtualList1.EndUpdate()
+                            End Try
                             ' The result lists only the matched columns, in the order they appear
                             ' in the file.
                             mobjStarMFPosColHeaders = CType(larrColHead.ToArray(GetType(String)), String())
                         End If
                     End If
                 End If
-                lobjStreamReader.Close()
+                Finally
+                    lobjStreamReader.Close()
+                End Try
                 lobjStreamReader = Nothing
             Else
                 'File copied if no file in the position of user.
