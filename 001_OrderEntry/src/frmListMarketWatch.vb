@@ -232,7 +232,7 @@ Public Class frmListMarketWatch
         Dim count As Integer
         Dim objRecordHelper As RecordHelper
         Dim objCBItem As ComboBoxItem = CType(cmbMarketWatch.SelectedItem, ComboBoxItem)
-        If objCBItem.MarketWatchId >= 0 Then
+        If objCBItem IsNot Nothing AndAlso objCBItem.MarketWatchId >= 0 Then
             If (cmpMessageBox.MyMessage.Show("Are you sure you want to delete MarketWatch " & objCBItem.MarketWatchName, gstrMyTitle, Me.Text, cmpMessageBox.CustomDialogButtons.YesNo, CustomDialogIcons.Question) = CustomDialogResults.Yes) Then
                 If (gblnMarketWatchLocal) Then
                     mobjMWController.DeleteMarketWatch(CInt(objCBItem.MarketWatchId))
@@ -262,14 +262,14 @@ Public Class frmListMarketWatch
                     lstrUserSaveParameters(SaveParameters.BackOfficeId) = Constants.MarketWatchBean.f_Id
                     lstrUserSaveParameterValue(SaveParameters.BackOfficeId) = objCBItem.MarketWatchId
                     Dim strResponse As String = GetDataFromServer(Constants.MarketwatchConstants.URL_DELETE_MARKET_WATCH, lstrUserSaveParameters, lstrUserSaveParameterValue)
-                    If gobjUtilityLoginDetails.DefaultMWID = objCBItem.MarketWatchId Then
-                        ' This runs before the reply is checked, so the default is cleared
-                        ' whatever the delete result.
-                        SetDefaultMW(cmbMarketWatch, 0)
-                        gobjUtilityLoginDetails.DefaultMWID = 0
-                    End If
                     objRecordHelper = New RecordHelper(strResponse)
                     If objRecordHelper.getField(0, RecordIndex.ResponseCode) = 0 Then
+                        If gobjUtilityLoginDetails.DefaultMWID = objCBItem.MarketWatchId Then
+                            ' This runs only after the delete succeeds, so the default is
+                            ' cleared only for a deleted market watch.
+                            SetDefaultMW(cmbMarketWatch, 0)
+                            gobjUtilityLoginDetails.DefaultMWID = 0
+                        End If
                         cmpMessageBox.MyMessage.Show("MarketWatch is successfully deleted", gstrMyTitle, Me.Text)
                         For count = 0 To gfrmMarketWatch.Count - 1
                             If Not (gfrmMarketWatch(count) Is Nothing) Then
@@ -710,6 +710,7 @@ CloseMW:
                     Me.Close()
                     Exit Sub
                 Else
+                    Me.Cursor = Cursors.Default
                     cmpMessageBox.MyMessage.Show("Unable to open MarketWatch", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
                     Exit Sub
                 End If
@@ -968,7 +969,13 @@ CloseMW:
             Dim xlsdoc As Xml.XmlDocument = Nothing
             xlsdoc = New System.Xml.XmlDocument
             xlsdoc.XmlResolver = Nothing
-            xlsdoc.Load(filename)
+            Try
+                xlsdoc.Load(filename)
+            Catch ex As Xml.XmlException
+                Logger.WriteLog("Error while loading MarketWatch file : " & ex.Message)
+                cmpMessageBox.MyMessage.Show("The selected file is not a valid MarketWatch file", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
+                Exit Sub
+            End Try
             Dim MWNodes As Xml.XmlNodeList
 
 ' A rename retry jumps back here and rebuilds both parameter lists from the same loaded document,
@@ -1030,6 +1037,8 @@ NEW_ID:
                 Next
             Catch ex As Exception
                 Logger.WriteLog(ex.ToString)
+                cmpMessageBox.MyMessage.Show("Unable to read the MarketWatch details from the selected file", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
+                Exit Sub
             End Try
 
 
@@ -1054,6 +1063,7 @@ NEW_ID:
                     If objMarketWatch.Id = objRecordHelper.getField(1, 0) Then
                         FoundMW = True
                         objMarketWatch.Name = objRecordHelper.getField(1, 2)
+                        lngId = objRecordHelper.getField(1, 0)
                         Exit For
                     End If
                 Next
@@ -1117,6 +1127,8 @@ NEW_ID:
                     Next
                 Catch ex As Exception
                     Logger.WriteLog("Error in Generating Token Collection : " & ex.Message)
+                    cmpMessageBox.MyMessage.Show("Unable to read the MarketWatch tokens from the selected file", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
+                    Exit Sub
                 End Try
 
                 strMarketWatchTokenParameterList.Add("")
