@@ -224,12 +224,14 @@ Public Class frmListMostActiveByValue
             lstrList = System.Windows.Forms.Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId & "\ListActiveByValuecollist.txt"
             If File.Exists(lstrList) Then
                 lobjStream = New StreamReader(lstrList)
+                Try
                 lColList = lobjStream.ReadLine
                 If Not lColList Is Nothing AndAlso lColList.Trim <> "" Then
                     lstrColHeaders = lColList.Split("|"c)
                     If lstrColHeaders.Length > 0 Then
                         larrToBeSaved = New ArrayList
                         Me.ctlInheritedList.BeginUpdate()
+                        Try
                         For Each lstrColDtls As String In lstrColHeaders
                             largColDtls = lstrColDtls.Split(","c)
                             If largColDtls.Length >= 4 Then
@@ -256,12 +258,16 @@ Public Class frmListMostActiveByValue
                                 Next
                             End If
                         Next
+                        Finally
                         Me.ctlInheritedList.EndUpdate()
+                        End Try
                         ' Holds only the columns found in the file, in file order.
                         mobjActiveVolumePosColHeaders = larrToBeSaved.ToArray(GetType(String))
                     End If
                 End If
+                Finally
                 lobjStream.Close()
+                End Try
                 lobjStream = Nothing
             Else
                 'If File Does Not Exist then Copy the File and do the Same process again
@@ -442,8 +448,7 @@ Public Class frmListMostActiveByValue
         End If
         Dim lobjRecordHelper As RecordSplitter.RecordHelper
 
-        ' This lets the response callback update the list without Invoke when it runs off the UI
-        ' thread.
+        ' A response callback that runs off the UI thread is passed to the UI thread above.
         CheckForIllegalCrossThreadCalls = False
         Me.ctlInheritedList.ClearObjects()
 
