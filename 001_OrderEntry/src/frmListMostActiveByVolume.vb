@@ -350,6 +350,7 @@ Public Class frmListMostActiveByVolume
             Dim strFileName As String = Application.StartupPath & "\" & CStr(gobjUtilityLoginDetails.UserId) & "\ListActiveByVolumecollist.txt"
             If File.Exists(strFileName) Then
                 Dim lobjFileReader As StreamReader = New StreamReader(strFileName)
+                Try
                 Dim lstrTmp As String = lobjFileReader.ReadLine
                 ' The file holds one line of "|" separated entries, each with at least four comma
                 ' fields: header text, display order, width. Example "Volume,1,100,x" puts Volume
@@ -364,6 +365,7 @@ Public Class frmListMostActiveByVolume
                         Dim lobjTempVisibleColHeaders As New ArrayList
                         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
                         Me.ctlInheritedList.BeginUpdate()
+                        Try
                         For Each lstrValueItem As String In larrColInfoStr
                             larrColInfo = lstrValueItem.Split(","c)
 
@@ -388,7 +390,9 @@ Public Class frmListMostActiveByVolume
                                 Next
                             End If
                         Next
-                        Me.ctlInheritedList.EndUpdate()
+                        Finally
+                            Me.ctlInheritedList.EndUpdate()
+                        End Try
                         ' The saved headers are replaced by only the columns found in the file, in
                         ' file order.
                         mobjActiveVolumePosColHeaders = CType(lobjTempVisibleColHeaders.ToArray(GetType(String)), String())
@@ -396,6 +400,9 @@ Public Class frmListMostActiveByVolume
                 End If
                 lobjFileReader.Close()
                 lobjFileReader = Nothing
+                Finally
+                    If lobjFileReader IsNot Nothing Then lobjFileReader.Close()
+                End Try
             Else
                 ' When the user has no layout file, the default from the startup folder is copied
                 ' in and the method runs again to read it. A failing copy ends in the empty Catch.
@@ -431,7 +438,7 @@ Public Class frmListMostActiveByVolume
                     If lstrValue <> lstrTickSize Then
                         Me.tbhigh.Text = CStr(lstrValue - lstrTickSize)
                     End If
-                    If lstrValue < CDbl(0) Then Me.tbhigh.Text = "0"
+                    If lstrValue - lstrTickSize < CDbl(0) Then Me.tbhigh.Text = "0"
                 ElseIf lstrTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Up Then
                     Me.tbhigh.Text = CStr(lstrValue + lstrTickSize)
                 ElseIf e.KeyCode = Keys.Delete Then
@@ -459,7 +466,7 @@ Public Class frmListMostActiveByVolume
                     If lstrValue <> lstrTickSize Then
                         Me.tbLow.Text = CStr(lstrValue - lstrTickSize)
                     End If
-                    If lstrValue < CDbl(0) Then Me.tbLow.Text = "0"
+                    If lstrValue - lstrTickSize < CDbl(0) Then Me.tbLow.Text = "0"
                 ElseIf lstrTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Up Then
                     Me.tbLow.Text = CStr(lstrValue + lstrTickSize)
                 ElseIf e.KeyCode = Keys.Delete Then
