@@ -475,6 +475,7 @@ Partial Public Class frmListNetPosition
                                     intArrCount = intArrCount + 1
                                     strOEKeyArr(intRowIndex + intArrCount) = "OETransactionCode" & 0
                                     strOEValueArr(intRowIndex + intArrCount) = "2000"
+                                    intArrCount = intArrCount + 1
                                     strMessage = strScripCode & "|" & strToken & "|" & strSelranexPriceFlag
                                     strPartialSquareoffBook = strMessage & "~" & strPartialSquareoffBook
                                     intCtr = intCtr + 1
