@@ -387,6 +387,7 @@ Partial Public Class frmListNetPosition
         Dim strSplitLineData As String()
         Dim objSelColHeader As ColumnHeader
         Dim lvcolumndet As LV_COLUMN
+        Dim blnInUpdate As Boolean = False
 
         Try
             ' The layout file is per user. Its first line holds "|"-separated entries of
@@ -404,6 +405,7 @@ Partial Public Class frmListNetPosition
 
                         strColDtls = New ArrayList()
                         ctlInheritedList.BeginUpdate()
+                        blnInUpdate = True
                         For Each strLineData In strData
                             strSplitLineData = strLineData.Split(","c)
                             If strSplitLineData.Length >= 4 Then
@@ -437,6 +439,7 @@ Partial Public Class frmListNetPosition
                             End If
 
                         Next
+                        blnInUpdate = False
                         ctlInheritedList.EndUpdate()
                         ctlInheritedList.Refresh()
 
@@ -452,13 +455,17 @@ Partial Public Class frmListNetPosition
 
                 ' A missing user file is seeded from the default in the startup folder, then read
                 ' again. This recurses once, because the file exists after the copy. If the
-                ' default or the user folder is missing, Copy throws and the empty Catch hides it.
+                ' default or the user folder is missing, Copy throws and the Catch logs it.
                 File.Copy(Application.StartupPath & "\netpositioncollist.txt", strFilePath)
                 SetColumnDtlsFrmFile()
 
             End If
 
         Catch ex As Exception
+            Logger.WriteLog("Error in SetColumnDtlsFrmFile : " & ex.Message)
+        Finally
+            If blnInUpdate Then ctlInheritedList.EndUpdate()
+            If strReader IsNot Nothing Then strReader.Close()
         End Try
     End Sub
 
