@@ -201,14 +201,14 @@ Partial Public Class frmListNetPosition
                 If strWhereClause.Length > 0 Then
                     strWhereClause.Append(" AND ")
                 End If
-                ' Slot 3 holds the URL-encoded symbol, so the prefix match runs on the encoded
-                ' text. For example, a space arrives here as "+".
+                ' Slot 3 holds the URL-encoded symbol, so it is decoded before the prefix match.
+                ' For example, a "+" is matched as a space.
                 strWhereClause.Append("( " & Constants.SearchConstants.PARAMSYMBOL)
                 strWhereClause.Append(" LIKE ")
-                strWhereClause.Append("'" & mstrValueParameters(3).Trim.ToUpper.Replace("'", "''") & "%'")
+                strWhereClause.Append("'" & UrlDecode(mstrValueParameters(3)).Trim.ToUpper.Replace("'", "''") & "%'")
                 strWhereClause.Append(" OR " & Constants.MarginPositionBean.f_Identifier)
                 strWhereClause.Append(" LIKE ")
-                strWhereClause.Append("'" & mstrValueParameters(3).Trim.ToUpper.Replace("'", "''") & "%'")
+                strWhereClause.Append("'" & UrlDecode(mstrValueParameters(3)).Trim.ToUpper.Replace("'", "''") & "%'")
                 strWhereClause.Append(")")
 
             End If
@@ -330,8 +330,9 @@ Partial Public Class frmListNetPosition
                 ' With pstrUsID given, the result is narrowed to one user, one exchange and one
                 ' token.
                 If strWhereClause.Length > 0 Then
-                    strWhereClause.Append(" AND " & Constants.SearchConstants.PARAMUSERID & " = " & ToSqlNumericLiteral(pstrUsID))
+                    strWhereClause.Append(" AND ")
                 End If
+                strWhereClause.Append(Constants.SearchConstants.PARAMUSERID & " = " & ToSqlNumericLiteral(pstrUsID))
 
                 strWhereClause.Append(" AND " & Constants.SearchConstants.PARAMEXCHANGE & " = " & ToSqlNumericLiteral(pstrExch))
 
@@ -377,6 +378,7 @@ Partial Public Class frmListNetPosition
             Return True
 
         Catch ex As Exception
+            EnableDisableButtons(True)
             MessageBox_Show(Me, ex.Message, gstrMyTitle, Me.Text, MessageBoxIcon.Exclamation)
             Return False
         End Try
@@ -430,8 +432,9 @@ Partial Public Class frmListNetPosition
             End Try
 
         Catch ex As Exception
-            ' On failure the result stays "" and is still passed to the conversion below.
-            Infrastructure.Logger.WriteLog("Err While Calling servlet Sync in NetPosition " & Date.Now)
+            ' On failure the details are logged and "" is returned without conversion.
+            Infrastructure.Logger.WriteLog("Err While Calling servlet Sync in NetPosition " & Date.Now & " : " & ex.Message)
+            Return ""
         End Try
 
         'using new ConvertResponseAsPerLocalSetting function to convert response
