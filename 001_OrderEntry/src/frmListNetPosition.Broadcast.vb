@@ -489,8 +489,13 @@ Partial Public Class frmListNetPosition
                             ' without ending the thread.
                             For lintIndex As Integer = 0 To lstrUniqueKeys.Length - 1
                                 If Not String.IsNullOrEmpty(lstrUniqueKeys(lintIndex)) Then
-                                    RefreshMTM(mobjUniqueCMP_MTM(lstrUniqueKeys(lintIndex)))
-                                    mobjUniqueCMP_MTM.Remove(lstrUniqueKeys(lintIndex))
+                                    Dim lobjData As Object = mobjUniqueCMP_MTM(lstrUniqueKeys(lintIndex))
+                                    RefreshMTM(lobjData)
+                                    SyncLock mobjUniqueCMP_MTM
+                                        If Object.Equals(mobjUniqueCMP_MTM(lstrUniqueKeys(lintIndex)), lobjData) Then
+                                            mobjUniqueCMP_MTM.Remove(lstrUniqueKeys(lintIndex))
+                                        End If
+                                    End SyncLock
                                 End If
                             Next
 
