@@ -181,7 +181,7 @@ Partial Public Class frmListNetPosition
         Return False
     End Function
     Private Sub UpdateColumnValuesForMBPData(ByVal pstrLTP As String, ByVal pintSearchedIndex As Integer, ByVal pstrMarketLot As String, ByVal pstrMarketID As String, ByVal pstrKey As String, ByVal pdblMultiplier As Double)
-        ' Any failure here is discarded without logging, so a row can be left with CMP updated but
+        ' Any failure here is logged and not rethrown, so a row can be left with CMP updated but
         ' MTM unchanged.
         Try
             Dim ldblMTM As Double = 0.0
@@ -261,7 +261,7 @@ Partial Public Class frmListNetPosition
 
             objvListfast = Nothing
         Catch ex As Exception
-
+            Logger.WriteLog("Error While updating MTM for row in netposition " & ex.Message.ToString)
         End Try
     End Sub
     ''' <summary>
@@ -442,6 +442,7 @@ Partial Public Class frmListNetPosition
                             Me.ctlInheritedList.stopFlicker = False
                         End Try
                         Me.ctlInheritedList.EndUpdate()
+                        Me.ctlInheritedList.ResumeLayout()
 
                     End If
 
