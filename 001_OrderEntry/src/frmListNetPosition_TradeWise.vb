@@ -745,8 +745,9 @@ Public Class frmListNetPosition_TradeWise
             ' A user id narrows the clause to that user, exchange and token.
             If pstrUsID.Length > 0 Then
                 If lstrWhereString.Length > 0 Then
-                    lstrWhereString.Append(" AND " & SearchConstants.PARAMUSERID & " = " & pstrUsID)
+                    lstrWhereString.Append(" AND ")
                 End If
+                lstrWhereString.Append(SearchConstants.PARAMUSERID & " = " & pstrUsID)
                 lstrWhereString.Append(" AND " & SearchConstants.PARAMEXCHANGE & " = " & pstrExch)
                 lstrWhereString.Append(" AND " & SearchConstants.PARAMTOKEN & " = " & pstrToken)
             End If
@@ -768,14 +769,16 @@ Public Class frmListNetPosition_TradeWise
             mblnAggregateData = (cboReportType.SelectedIndex > 0)
 
             Dim lobjResponseReturned As New HTTPRequestHelper.HTTPHelper.ResponseReturnedForOrder(AddressOf RefreshForm)
-            ' The buttons stay disabled until RefreshForm runs, so a second request cannot be
-            ' started.
+            ' The buttons stay disabled until RefreshForm runs, or until the request fails, so a
+            ' second request cannot be started.
             EnableDisableButtons(False)
             Call GetDataFromServer("ListTradeNetPosition", mstrNameParameters, mstrValueParameters, False, lobjResponseReturned, True, pstrKey)
 
             Return True
         Catch ex As Exception
             Me.Cursor = Cursors.Default
+            EnableDisableButtons(True)
+            mblnIsServletRefresh = False
             MessageBox_Show(Me, ex.Message, gstrMyTitle, Me.Text, MessageBoxIcon.Exclamation)
             Return False
         End Try
@@ -1717,9 +1720,12 @@ Public Class frmListNetPosition_TradeWise
                 End If
             End If
 
-            ' Day net average = net value / net quantity, e.g. 3000 / 30 = 100.00, and a new row
-            ' takes the trade price. The sign is dropped when the column is written.
-            If lblnIsRemoved Then
+            ' Day net average = net value / net quantity, e.g. 3000 / 30 = 100.00, a flat quantity
+            ' gives 0, and a new row takes the trade price. The sign is dropped when the column is
+            ' written.
+            If lblnIsRemoved AndAlso lintTotalTrdQty = 0 Then
+                ldblLtp = 0
+            ElseIf lblnIsRemoved Then
                 If lstrMarketID = Constants.General.SELRANEX_CURRENCY_VALUE Then
                     ldblLtp = FormatNumber(ldblTotalAmount / lintTotalTrdQty, 4)
                 Else
@@ -1735,15 +1741,9 @@ Public Class frmListNetPosition_TradeWise
             llngSOBLongValue = objSOB.SDSellAmount - objSOB.SDBuyAmount
             llngSOBLongQty = objSOB.SDBuyQuantity - objSOB.SDSellQuantity
             ' Only a long start-of-day quantity gets a B/F price; otherwise it stays 0. E.g. value
-            ' -5000 and quantity 50: -5000 x 50 = -250000, x 100 = -25000000, / 50 = -500000,
-            ' absolute 500000. The quantity cancels out, so the result is |value| x 100, or
-            ' |value| in the currency market.
+            ' -5000 and quantity 50: |-5000 / 50| = 100.
             If llngSOBLongQty > 0 Then
-                ldblBFPrice = llngSOBLongValue * llngSOBLongQty
-                If lstrMarketID <> Constants.General.SELRANEX_CURRENCY_VALUE Then
-                    ldblBFPrice = ldblBFPrice * 100
-                End If
-                ldblBFPrice = Math.Abs(ldblBFPrice / llngSOBLongQty)
+                ldblBFPrice = Math.Abs(llngSOBLongValue / llngSOBLongQty)
             End If
             ' A new row starts its carried-forward figures from the start-of-day position. An
             ' existing row continues from its current C/F cells.
@@ -2204,8 +2204,8 @@ Public Class frmListNetPosition_TradeWise
     ''' </summary>
     Private Sub UpdateUniqueCMP_MTM()
         Try
-            ' This is a static switch, so it turns off the cross-thread check for every control,
-            ' because RefreshMTM updates list cells from this thread.
+            ' This is a static switch, so it turns off the cross-thread check for every control.
+            ' RefreshMTM itself is run on the UI thread.
             Control.CheckForIllegalCrossThreadCalls = False
             Dim lstrTemp() As String
 
@@ -2227,8 +2227,12 @@ Public Class frmListNetPosition_TradeWise
                         End SyncLock
                         For lintIndex As Integer = 0 To lstrTemp.Length - 1
                             If Not String.IsNullOrEmpty(lstrTemp(lintIndex)) Then
-                                RefreshMTM(mobjUniqueCMP_MTM.Item(lstrTemp(lintIndex)))
-                                mobjUniqueCMP_MTM.Remove(lstrTemp(lintIndex))
+                                Dim lstrMessage As String
+                                SyncLock mobjUniqueCMP_MTM
+                                    lstrMessage = CStr(mobjUniqueCMP_MTM.Item(lstrTemp(lintIndex)))
+                                    mobjUniqueCMP_MTM.Remove(lstrTemp(lintIndex))
+                                End SyncLock
+                                Me.Invoke(New DataUpdate(AddressOf RefreshMTM), lstrMessage)
                             End If
                         Next
                     End If
@@ -2244,7 +2248,8 @@ Public Class frmListNetPosition_TradeWise
 
     ''' <summary>
     ''' Applies one market price to every row of that scrip and moves the totals row by the change.
-    ''' Runs on the worker thread under a lock on the form, the same lock the reload paths take.
+    ''' Runs on the UI thread, posted by the worker, under a lock on the form, the same lock the
+    ''' reload paths take.
     ''' </summary>
     Private Sub RefreshMTM(ByVal pstrBroadCastMsg As String)
         If String.IsNullOrWhiteSpace(pstrBroadCastMsg) Then
@@ -2725,7 +2730,8 @@ Public Class frmListNetPosition_TradeWise
 
     ''' <summary>
     ''' M2M = (LTP - price) x |quantity|, e.g. (105 - 100) x 10 = 50, and a zero quantity gives 0.
-    ''' Only the currency market reverses it for a short: (price - LTP) x |quantity|.
+    ''' A short reverses it: (price - LTP) x |quantity|. Outside the currency and derivative
+    ''' markets the market lot is also applied.
     ''' </summary>
     Private Function GetM2M(ByVal pstrExchangeID As Integer, ByVal pstrMarketID As String, ByVal pdblLTP As Double, ByVal pintQTY As Integer, ByVal pdblPrice As Double, ByVal plngMarketLot As Long) As Double
         Dim ldblM2M As Double = 0
@@ -2742,15 +2748,19 @@ Public Class frmListNetPosition_TradeWise
                     ldblM2M = 0
                 End If
             Else
-                If pstrExchangeID = Constants.General.EX_NSE_VALUE AndAlso pstrMarketID = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
-                    If pintQTY <> 0 Then
+                If pstrMarketID = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
+                    If pintQTY > 0 Then
                         ldblM2M = ((pdblLTP - pdblPrice) * Math.Abs(pintQTY))
+                    ElseIf pintQTY < 0 Then
+                        ldblM2M = ((pdblPrice - pdblLTP) * Math.Abs(pintQTY))
                     Else
                         ldblM2M = 0
                     End If
                 Else
-                    If pintQTY <> 0 Then
-                        ldblM2M = ((pdblLTP - pdblPrice) * Math.Abs(pintQTY))
+                    If pintQTY > 0 Then
+                        ldblM2M = ((pdblLTP - pdblPrice) * Math.Abs(pintQTY) * plngMarketLot)
+                    ElseIf pintQTY < 0 Then
+                        ldblM2M = ((pdblPrice - pdblLTP) * Math.Abs(pintQTY) * plngMarketLot)
                     Else
                         ldblM2M = 0
                     End If
@@ -2845,23 +2855,25 @@ Public Class frmListNetPosition_TradeWise
 
             ' Old figures are read from the row itself, so this must run before
             ' SetModifiedValueToRecord overwrites that row; addUpdEntry keeps that order.
-            lintOldBFQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintBFQtyColIndex))
-            ldblOldBFValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintBFValueColIndex))
+            If plngItemFoundAT > -1 Then
+                lintOldBFQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintBFQtyColIndex))
+                ldblOldBFValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintBFValueColIndex))
 
-            lintOldBuyQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintBuyQtyColIndex))
-            ldblOldBuyValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintBuyValueColIndex))
+                lintOldBuyQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintBuyQtyColIndex))
+                ldblOldBuyValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintBuyValueColIndex))
 
-            lintOldSellQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintSellQtyColIndex))
-            ldblOldSellValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintSellValueColIndex))
+                lintOldSellQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintSellQtyColIndex))
+                ldblOldSellValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintSellValueColIndex))
 
-            lintOldDayNetQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintDayNetQtyColIndex))
-            ldblOldDayNetValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintDayNetValueColIndex))
+                lintOldDayNetQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintDayNetQtyColIndex))
+                ldblOldDayNetValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintDayNetValueColIndex))
 
-            lintOldCFQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintCFQtyColIndex))
-            ldblOldCFValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintCFValueColIndex))
+                lintOldCFQty = CLng(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintCFQtyColIndex))
+                ldblOldCFValue = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintCFValueColIndex))
 
-            ldblOldDayM2M = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintDayM2MColIndex))
-            ldblOldM2M = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintM2MColIndex))
+                ldblOldDayM2M = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintDayM2MColIndex))
+                ldblOldM2M = CDbl(ctlInheritedList.GetItemAt(CInt(plngItemFoundAT), mintM2MColIndex))
+            End If
 
             lintFinalBfQty = CLng(ctlInheritedList.GetItemAt(llngItemCount, mintBFQtyColIndex))
             ldblFinalBfValue = CDbl(ctlInheritedList.GetItemAt(llngItemCount, mintBFValueColIndex))
@@ -2961,13 +2973,16 @@ Public Class frmListNetPosition_TradeWise
     ''' <summary>
     ''' Visibility changes raised from frmMasters.pnlNet_Resize are ignored, found by searching the
     ''' call-stack text. Otherwise the worker starts when the form is visible and no thread is
-    ''' running; in every other case the stop flag is raised and the worker ends on its next pass.
+    ''' alive, a pending stop is withdrawn when it is still alive, and a hidden form raises the
+    ''' stop flag so the worker ends on its next pass.
     ''' </summary>
     Private Sub frmListNetPosition_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         Dim lobjStackTrace As New System.Diagnostics.StackTrace
         If lobjStackTrace.ToString.IndexOf("frmMasters.pnlNet_Resize(Object sender, EventArgs e)") < 0 Then
-            If Me.Visible = True AndAlso (mobjCMPThread Is Nothing OrElse mobjCMPThread.ThreadState <> Threading.ThreadState.Running) Then
+            If Me.Visible = True AndAlso (mobjCMPThread Is Nothing OrElse Not mobjCMPThread.IsAlive) Then
                 InitializeCMP_AsynchOperation()
+            ElseIf Me.Visible = True Then
+                mblnStopThread = False
             Else
                 mblnStopThread = True
             End If
