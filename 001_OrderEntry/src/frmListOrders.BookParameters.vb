@@ -458,12 +458,12 @@ Partial Public Class frmListOrders
                 End If
             End If
         Else
-            If mstrValueParameters(8) IsNot Nothing Then
+            If pstrBackOfficeId IsNot Nothing AndAlso pstrBackOfficeId.Trim.Length > 0 AndAlso pstrBackOfficeId = "OWN" Then
+                mstrValueParameters(8) = gobjUtilityLoginDetails.UserLoginId
+            ElseIf mstrValueParameters(8) IsNot Nothing Then
                 If mstrValueParameters(8).Length = 0 Then
                     mstrValueParameters(8) = pstrBackOfficeId
                 End If
-            ElseIf pstrBackOfficeId IsNot Nothing AndAlso pstrBackOfficeId.Trim.Length > 0 AndAlso pstrBackOfficeId = "OWN" Then
-                mstrValueParameters(8) = gobjUtilityLoginDetails.UserLoginId
             Else
                 mstrValueParameters(8) = pstrBackOfficeId
             End If

@@ -431,16 +431,14 @@ Partial Public Class frmOFSBulkOrderModificationBook
         Else
             '' for non-LDB users
 
-            If Not mstrValueParameters(8) Is Nothing Then
+            If pstrBackOfficeId IsNot Nothing AndAlso pstrBackOfficeId.Trim.Length > 0 AndAlso pstrBackOfficeId = "OWN" Then
+                mstrValueParameters(8) = gobjUtilityLoginDetails.UserLoginId
+            ElseIf Not mstrValueParameters(8) Is Nothing Then
                 If mstrValueParameters(8).Length = 0 Then
                     mstrValueParameters(8) = pstrBackOfficeId
                 End If
             Else
-                If pstrBackOfficeId IsNot Nothing AndAlso pstrBackOfficeId.Trim.Length > 0 AndAlso pstrBackOfficeId = "OWN" Then
-                    mstrValueParameters(8) = gobjUtilityLoginDetails.UserLoginId
-                Else
-                    mstrValueParameters(8) = pstrBackOfficeId
-                End If
+                mstrValueParameters(8) = pstrBackOfficeId
             End If
         End If
 
