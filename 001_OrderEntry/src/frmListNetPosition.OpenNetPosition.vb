@@ -348,7 +348,7 @@ Partial Public Class frmListNetPosition
     ''' <summary>
     ''' Returns True when the given contract falls outside the current filter, so the list must be
     ''' rebuilt. Filter indexes as used here: 0 exchange, 2 symbol, 3 expiry, 4 strike, 5 segment, 6
-    ''' market, 7 option type. Any exception, including mstrFilterParam not yet set, returns False.
+    ''' market, 7 option type. Any exception, including mstrFilterParam not yet set, returns True.
     ''' </summary>
     Private Function HasScripSelectionChanged(ByRef pobjIScrip As Utilities.IScript) As Boolean
         Dim blnReturn As Boolean = False
@@ -417,8 +417,8 @@ Partial Public Class frmListNetPosition
             HasScripSelectionChanged = blnReturn
         Catch ex As Exception
             WriteLog("Error in HasScripSelectionChanged in OrderBook " & ex.Message)
-            ' On error the existing list is kept rather than rebuilt.
-            Return False
+            ' On error the list is rebuilt for the selected contract.
+            Return True
         End Try
     End Function
 

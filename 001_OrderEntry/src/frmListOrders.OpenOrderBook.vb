@@ -437,10 +437,9 @@ Partial Public Class frmListOrders
             Infrastructure.Logger.WriteLog("Error in HasScripSelectionChanged in OrderBook " & ex.Message)
         End Try
         ' Any exception lands here, including indexing an unfilled mstrFilterParam or a failed
-        ' contract cast, and means "not changed". OpenOrderBook then only re-shows the window and
-        ' keeps the list it has.
-        Return False        ' if by chance any exception occurred i will treat as No Scrip changes. So by this time user simply click the search order button, no need to query anymore, no need to
-        ' blow up his mind.
+        ' contract cast, and means "changed". OpenOrderBook then reloads the list for the new
+        ' contract.
+        Return True        ' if by chance any exception occurred i will treat as Scrip changed, so the list is queried again for the selected contract.
 
     End Function
 

@@ -164,7 +164,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
     ''' Returns True when the current filter would not show this script, so the book must be
     ''' reloaded for it. Filter slots read here: 0 exchange, 2 symbol, 3 expiry, 4 strike, 5
     ''' segment, 6 market, 7 option type. Any exception, including an unset filter array, is logged
-    ''' and returns False, which leaves the book as it is.
+    ''' and returns True, so the book is reloaded.
     ''' </summary>
     Private Function HasScripSelectionChanged(ByRef pobjIScrip As Utilities.IScript) As Boolean
         Dim lblnChanged As Boolean = False
@@ -217,7 +217,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
             End If
         Catch ex As Exception
             WriteLog("Error in HasScripSelectionChanged in OrderBook " & ex.Message)
-            Exit Function
+            Return True
         End Try
         Return lblnChanged
     End Function
