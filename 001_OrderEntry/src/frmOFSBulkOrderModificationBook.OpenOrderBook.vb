@@ -391,7 +391,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 End If
 
                 ctlInheritedList.DecrementRecordCount()
-                ctlInheritedList.RemoveObjectAt(Me.ctlInheritedList.SelectedIndices(0))
+                ctlInheritedList.RemoveObjectAt(objcurrentItem.Index)
             Catch ex As Exception
                 WriteLog("Exception " & ex.Message)
             End Try
