@@ -21,12 +21,12 @@ Partial Public Class frmListOrders
     Dim mintValueColumnIndex As Int16
 
     ''' <summary>
-    ''' Shared, so every open order book window reads and writes the same running totals.
+    ''' Per window, so every open order book window keeps its own running totals.
     ''' </summary>
-    Private Shared mlngTotalQty As Int64
-    Private Shared mlngTotalPendingQty As Int64
-    Private Shared mdmlTotalOrderValue As Decimal
-    Private Shared mdmlTotalTradeValue As Decimal
+    Private mlngTotalQty As Int64
+    Private mlngTotalPendingQty As Int64
+    Private mdmlTotalOrderValue As Decimal
+    Private mdmlTotalTradeValue As Decimal
 
 #End Region
 
@@ -120,15 +120,19 @@ Partial Public Class frmListOrders
                         If (Not objDelegate Is Nothing) Then
                             Dim myDelegate As SetDelegatedMessage = DirectCast(objDelegate, SetDelegatedMessage)
                             Dim objAsyncResult As IAsyncResult = Me.BeginInvoke(myDelegate, New Object() {objRh})
-                            While Not objAsyncResult.IsCompleted
-                                Thread.Sleep(5)
-                            End While
+                            WaitOutsideFormLock(objAsyncResult)
                             Me.EndInvoke(objAsyncResult)
                         End If
                     Else
                         ' On a successful cancel-all, the order list is reloaded from scratch
-                        ' instead of being adjusted row by row.
-                        ListOrder(True, True, "", "", "", "", "", "", Nothing)
+                        ' instead of being adjusted row by row. ListOrder waits for the UI
+                        ' thread, so the form lock is released meanwhile.
+                        Monitor.Exit(Me)
+                        Try
+                            ListOrder(True, True, "", "", "", "", "", "", Nothing)
+                        Finally
+                            Monitor.Enter(Me)
+                        End Try
                     End If
                     objDelegate = Nothing
                 Catch oOuterEx As Exception
@@ -146,9 +150,7 @@ Partial Public Class frmListOrders
                     If (Not objDelegate Is Nothing) Then
                         myDelegate = DirectCast(objDelegate, SetDelegatedMessage)
                         Dim objAsyncResult As IAsyncResult = Me.BeginInvoke(myDelegate, New Object() {objRh})
-                        While Not objAsyncResult.IsCompleted
-                            Thread.Sleep(5)
-                        End While
+                        WaitOutsideFormLock(objAsyncResult)
                         Me.EndInvoke(objAsyncResult)
                     End If
                 Catch oOuterEx As Exception
@@ -161,6 +163,21 @@ Partial Public Class frmListOrders
 #End Region
 
 #Region "Private Methods "
+
+    ''' <summary>
+    ''' Waits for a call marshalled to the UI thread with the form lock released, so the UI thread
+    ''' can take it meanwhile.
+    ''' </summary>
+    Private Sub WaitOutsideFormLock(ByVal pobjAsyncResult As IAsyncResult)
+        Monitor.Exit(Me)
+        Try
+            While Not pobjAsyncResult.IsCompleted
+                Thread.Sleep(5)
+            End While
+        Finally
+            Monitor.Enter(Me)
+        End Try
+    End Sub
 
     Private Sub ClearOrderStatusStrip()
         sbpPendingQty.Text = ""
@@ -230,10 +247,9 @@ Partial Public Class frmListOrders
         Dim decPendingQty As Decimal = 0.0
         Dim dblValue As Double = 0.0
         Dim dblTotals As Double = 0.0
-        ' These are Int32, so a shared total above Int32.MaxValue throws here. The exception is
-        ' logged and the totals are left unchanged.
-        Dim lngOldTotalQty As Int32 = 0
-        Dim lngOldTotalPendingQty As Int32 = 0
+        ' These are Int64, matching the running totals they copy.
+        Dim lngOldTotalQty As Int64 = 0
+        Dim lngOldTotalPendingQty As Int64 = 0
         Dim dblOldTotalValue As Double = 0.0
         Dim dblOldTotals As Double = 0.0
 
@@ -601,9 +617,9 @@ Partial Public Class frmListOrders
             End If
         End If
 
-        ' Once any row has gone over TCP, the server reply for left-over rows is not parsed or
-        ' shown here.
-        If blnSentViaTCP = False Then
+        ' Once any row has gone over TCP, a server reply is parsed and shown here only when
+        ' left-over rows were sent to the server.
+        If blnSentViaTCP = False OrElse Not (strResult Is Nothing) Then
 
             Dim objRhAlert As New RecordHelper(strResult)
 
