@@ -66,9 +66,6 @@ Public Class frmListTopGainers
 
     Private Sub frmListTopGainers_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_TOPGAINERS
-        ' The first fetch runs before Top defaults to 20 and the price band is cleared, so it
-        ' carries whatever the controls hold at that moment.
-        FillListView()
 
 
         lblGroupSeries.Visible = False
@@ -80,6 +77,8 @@ Public Class frmListTopGainers
 
         tbhigh.Text = ""
         tbLow.Text = ""
+        ' The first fetch runs after Top defaults to 20 and the price band is cleared.
+        FillListView()
     End Sub
 
     Private Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
@@ -313,9 +312,8 @@ Public Class frmListTopGainers
                     If (dblHigh <> dblTickSize) Then
                         tbhigh.Text = dblHigh - dblTickSize
                     End If
-                    ' This checks the value before the step, so only an already negative entry is
-                    ' reset to 0.
-                    If (dblHigh < 0) Then
+                    ' This checks the value after the step, so any result below 0 is reset to 0.
+                    If (dblHigh - dblTickSize < 0) Then
                         tbhigh.Text = "0"
                     End If
                 ElseIf (dblTickSize > 0 AndAlso e.KeyCode = Keys.Up) Then
@@ -349,9 +347,8 @@ Public Class frmListTopGainers
                     If (dblLow <> dblTickSize) Then
                         tbLow.Text = dblLow - dblTickSize
                     End If
-                    ' This checks the value before the step, so only an already negative entry is
-                    ' reset to 0.
-                    If (dblLow < 0) Then
+                    ' This checks the value after the step, so any result below 0 is reset to 0.
+                    If (dblLow - dblTickSize < 0) Then
                         tbLow.Text = "0"
                     End If
                 ElseIf (dblTickSize > 0 AndAlso e.KeyCode = Keys.Up) Then

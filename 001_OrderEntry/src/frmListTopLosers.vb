@@ -96,7 +96,6 @@ Public Class frmListTopLosers
 #Region "IBaseForm Implementation"
     Private Sub frmListTopLosers_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.ctlInheritedList.ScreenId = ScreenConstants.SCREEN_LIST_TOPLOSERS
-        FillListView()
         Me.lblGroupSeries.Visible = False
         Me.cboGroupSeries.Visible = False
         ' Top defaults to 20 rows.
@@ -107,6 +106,7 @@ Public Class frmListTopLosers
         Me.cboGroupSeries.SelectedValue = 0
         Me.tbhigh.Text = ""
         Me.tbLow.Text = ""
+        FillListView()
     End Sub
 
 #End Region
