@@ -68,6 +68,20 @@ Public Class MultiLegTests
     End Sub
 
     <Fact>
+    Public Sub GreeksWithADividendYieldKeepParity()
+        ' With q = 5%, call delta - put delta = e^-qT = 0.9512 and call rho - put rho = K T e^-rT = 90.4837.
+        Dim lobjCalculator As New OptionCalculator
+        lobjCalculator.SpotPrice = 100
+        lobjCalculator.StrikePrice = 100
+        lobjCalculator.IntrestRate = 10
+        lobjCalculator.DividentYield = 5
+        lobjCalculator.Volatility = 20
+        lobjCalculator.TimeToExpiry = 365
+        Assert.Equal(0.9512, CallDelta(lobjCalculator) - PutDelta(lobjCalculator), 3)
+        Assert.Equal(90.4837, CallRho(lobjCalculator) - PutRho(lobjCalculator), 3)
+    End Sub
+
+    <Fact>
     Public Sub ColumnRecordAndColoursAreRead()
         Dim lobjColumn As New MWColumn("5|9|1|3|Spread|0.LastTradePrice - 1.LastTradePrice|80|2|0|3||1|0|0".Split("|"c), New ArrayList)
         Assert.Equal(3, lobjColumn.Position)
