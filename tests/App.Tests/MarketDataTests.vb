@@ -357,4 +357,17 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>An alert on an index's change percentage equal to 5.25 is hit by an index message whose change (105 on 1895) is 5.25%.</summary>
+    <Fact>
+    Public Sub IndexChangePercentageAlertIsHitAtItsPercentage()
+        Dim lobjAlert As New UserAlert With {.Count = 1}
+        lobjAlert.UserAlertDetails.Add(New UserAlertDetails With {.PriceType = Constants.UserAlertDetailBean.PRICETYPE_INDEXCHANGE_PERCENTAGE_VALUE,
+                                                                  .Type = Constants.UserAlertDetailBean.TYPE_EQUAL_VALUE, .Value = 525})
+        Dim lobjThread As New UserAlertThread(lobjAlert)
+        Dim lstrHit As String = Nothing
+        AddHandler lobjThread.AlertHit, Sub(a, pt, t, vt, v, pstrValueHit, c, n, l, r, k, s) lstrHit = pstrValueHit
+        lobjThread.CheckValues("", Constants.MessageIdentifiers.MESSAGE_Concise_Index & "|NIFTY 50|1895|105")
+        Assert.Equal("525", lstrHit)
+    End Sub
+
 End Class
