@@ -351,4 +351,16 @@ Public Class ToolsTests
             End Sub)
     End Sub
 
+    ''' <summary>Printing the messages log goes on past a blank line to the lines after it.</summary>
+    <Fact>
+    Public Sub PrintingMessagesGoesOnPastABlankLine()
+        Using lfrmMessages As New frmClientMessages, lbmpPage As New Bitmap(400, 400), lgrPage As Graphics = Graphics.FromImage(lbmpPage)
+            lfrmMessages.lstClientMessages.Text = "first" & vbLf & vbLf & "third"
+            Dim lintHeight As Integer = CInt(lfrmMessages.lstClientMessages.Font.GetHeight(lgrPage) * 1.5)
+            Dim lobjPage As New Printing.PrintPageEventArgs(lgrPage, New Rectangle(0, 0, 400, lintHeight), New Rectangle(0, 0, 400, 400), Nothing)
+            GetType(frmClientMessages).GetMethod("mobjPrintDocument_PrintPage", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lfrmMessages, {Nothing, lobjPage})
+            Assert.True(lobjPage.HasMorePages)
+        End Using
+    End Sub
+
 End Class
