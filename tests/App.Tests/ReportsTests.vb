@@ -99,6 +99,15 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>A short equity position of 10 bought back at 100 loses 50 when the price is 105: its M2M is negative.</summary>
+    <Fact>
+    Public Sub TradeNetPositionM2MOfAShortIsALossWhenThePriceRises()
+        Dim lfrmPosition As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmListNetPosition_TradeWise))
+        GC.SuppressFinalize(lfrmPosition)
+        Dim lobjM2M As Object = GetType(frmListNetPosition_TradeWise).GetMethod("GetM2M", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lfrmPosition, {1, "1", 105.0R, -10, 100.0R, 1L})
+        Assert.Equal(-50.0R, CDbl(lobjM2M))
+    End Sub
+
     ''' <summary>Activity Log, opened from the menu, lists the user's order events: the entry and the trade of a crossing order.</summary>
     <Fact>
     Public Sub ActivityLogListsTheOrderEvents()
