@@ -296,4 +296,34 @@ Public Class OrderEntryTests
             End Sub)
     End Sub
 
+    ''' <summary>A buy on a contract with no last traded price yet passes the protection check (every buy failed it).</summary>
+    <Fact>
+    Public Sub ProtectionCheckWithoutALastTradedPriceLetsABuyThrough()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lobjOrder As New OrderEntry.DerivativesOrderEntry(New OrderEntry.DerivativesOrderInfo With {.BuySellIndicator = Constants.General.BUY, .Price = "100"})
+                Dim lstrError As String = ""
+                Assert.True(lobjOrder.validateForProtPercentage(5, lstrError), lstrError)
+            End Sub)
+    End Sub
+
+    ''' <summary>A default quantity of 100 at a default disclosed 7% shows a disclosed quantity of 7 (it showed 8).</summary>
+    <Fact>
+    Public Sub DefaultDisclosedPercentOfTheDefaultQuantityIsExact()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Try
+                    modMDI.gblnUseDefaultQuantity = True : modMDI.glngDefaultQuantity = 100
+                    modMDI.gblnUseDefaultDQPercent = True : modMDI.glngDQPercentage = 7
+                    modMDI.gintCurrentSegment = 0 : modMDI.glngCMToken = 0 : modMDI.glngFNOToken = 0
+                    ClickMenu(lfrmMain, "BuyOrderCM")
+                    Assert.Equal("7", OrderRow(Of OrderEntry.BuySellCashControl)().txtDisclosedVolume.Text)
+                Finally
+                    modMDI.gblnUseDefaultQuantity = False : modMDI.glngDefaultQuantity = 0
+                    modMDI.gblnUseDefaultDQPercent = False : modMDI.glngDQPercentage = 0
+                    If modMDI.gfrmFloatingOrder IsNot Nothing Then modMDI.gfrmFloatingOrder.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
 End Class
