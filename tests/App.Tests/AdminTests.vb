@@ -99,6 +99,36 @@ Public Class AdminTests
         End Using
     End Sub
 
+    ''' <summary>A member staged for one group is not saved into another group selected with a single click before Save.</summary>
+    <Fact>
+    Public Sub GroupScreenKeepsStagedMembersOutOfAnotherGroup()
+        LoginAsAdmin()
+        Using lfrmGroups As New frmGroupUsers
+            lfrmGroups.Show()
+            lfrmGroups.radCreateGroups.Checked = True
+            For Each lstrName As String In {"StageA", "StageB"}
+                lfrmGroups.txtGroup.Text = lstrName
+                OrderEntryTests.Answered(Sub() lfrmGroups.btnSaveNewGroup.PerformClick())
+            Next
+            lfrmGroups.radSearchGroups.Checked = True
+            lfrmGroups.txtGroup.Text = "Stage"
+            lfrmGroups.btnGroupFind.PerformClick()
+            Dim SelectGroup As Action(Of String) = Sub(n) lfrmGroups.lstGroups.SelectedItem = lfrmGroups.lstGroups.Items.Cast(Of Groups).Single(Function(g) g.Text = n)
+            SelectGroup("StageA")
+            lfrmGroups.rbUserLoginID.Checked = True
+            lfrmGroups.txtUser.Text = "trader2"
+            lfrmGroups.btnUserFind.PerformClick()
+            lfrmGroups.lstUsers.SelectedIndex = 0
+            lfrmGroups.btnAdd.PerformClick()
+            SelectGroup("StageB")
+            OrderEntryTests.Answered(Sub() lfrmGroups.btnSave.PerformClick())
+
+            ' trader2 is still outside StageB.
+            OrderEntryTests.Answered(Sub() lfrmGroups.btnUserFind.PerformClick())
+            Assert.Equal({"trader2"}, lfrmGroups.lstUsers.Items.Cast(Of EmployeeItem).Select(Function(u) u.LoginId).ToArray)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub ProfileScreenStoresAProfileAndLoadsItBack()
         LoginAsAdmin()
