@@ -83,4 +83,18 @@ Public Class OddLotTests
         End Try
     End Sub
 
+    ''' <summary>A word pasted into the grab analysis' quantity and Enter leave the window working (the key handler threw).</summary>
+    <Fact>
+    Public Sub GrabAnalysisTakesEnterAfterAPastedWord()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Using lfrmGrab As New frmGrabAnalysis
+                    lfrmGrab.Show()
+                    lfrmGrab.txtQty.Text = "ten"
+                    GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lfrmGrab.txtQty, {New KeyEventArgs(Keys.Enter)})
+                    Assert.Equal("0", lfrmGrab.txtBuyAvlQty.Text)
+                End Using
+            End Sub)
+    End Sub
+
 End Class
