@@ -84,4 +84,16 @@ Public Class CreateMarketWatchTests
             End Sub)
     End Sub
 
+    ''' <summary>File > Market Watch, Delete with no market watch chosen asks for one (the handler read the id of no item).</summary>
+    <Fact>
+    Public Sub MarketWatchDeleteWithNoneChosenAsksForOne()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                OrderEntryTests.ClickMenu(lfrmMain, "MyMarketWatch")
+                Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
+                lfrmList.cmbMarketWatch.SelectedIndex = -1
+                Assert.Contains("Please select the MarketWatch to Delete.", OrderEntryTests.Answered(Sub() lfrmList.cmdDelete.PerformClick()))
+            End Sub)
+    End Sub
+
 End Class
