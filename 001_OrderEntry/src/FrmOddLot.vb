@@ -298,10 +298,9 @@ Public Class FrmOddLot
                         objRecordHelper = New RecordSplitter.RecordHelper(strResponse)
                         If objRecordHelper.getField(0, 0) <> General.SUCCESS_FLAG Then
                             strReason = objRecordHelper.getField(0, 1)
-                            ' The second argument is 1 only when "BUY" occurs after the first
-                            ' character of the reason. A reason that starts with "BUY", or lacks
-                            ' it, gives 2.
-                            If strReason.Trim.ToUpper.IndexOf("BUY") > 0 Then
+                            ' The second argument is 1 only when "BUY" occurs in the reason. A
+                            ' reason that lacks it gives 2.
+                            If strReason.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 1)
                             Else
                                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 2)
@@ -334,7 +333,7 @@ Public Class FrmOddLot
                         objRecordHelperSell = New RecordSplitter.RecordHelper(strResponseSell)
                         If objRecordHelperSell.getField(0, 0) <> General.SUCCESS_FLAG Then
                             strReasonSell = objRecordHelperSell.getField(0, 1)
-                            If strReasonSell.Trim.ToUpper.IndexOf("BUY") > 0 Then
+                            If strReasonSell.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                                 RaiseEvent OrderSent(objRecordHelperSell.getField(0, 1), 1)
                             Else
                                 RaiseEvent OrderSent(objRecordHelperSell.getField(0, 1), 2)
@@ -471,7 +470,7 @@ Public Class FrmOddLot
         Dim strReason As String
         If objRecordHelper.getField(0, 0) <> General.SUCCESS_FLAG Then
             strReason = objRecordHelper.getField(0, 1)
-            If strReason.Trim.ToUpper.IndexOf("BUY") > 0 Then
+            If strReason.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 1)
             Else
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 2)
@@ -528,7 +527,7 @@ Public Class FrmOddLot
             mobjCashOrderInfo.UserId = ctlBackOfficeIdoddlot.SubSelectedUserID
             mobjCashOrderInfo.AdminUsId = gobjUtilityLoginDetails.UserId
 
-            If PRO_CLIENT_INDICATOR AndAlso cboClientTypeOddLot.Text = General.OWN Then
+            If PRO_CLIENT_INDICATOR AndAlso mobjCashOrderInfo.InstitutionalClient = General.OWN Then
                 mobjCashOrderInfo.ProClientIndicator = True
             Else
                 mobjCashOrderInfo.ProClientIndicator = False
@@ -876,7 +875,7 @@ Public Class FrmOddLot
     End Sub
     Private Sub btnView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnView.Click
         If Me.Visible = False Then Exit Sub
-        If cboScripCode.Text.Trim.Length() > 0 Then
+        If cboScripCode.Text.Trim.Length() > 0 AndAlso (Not mobjCashOrderInfo.SecurityInfo Is Nothing) Then
             GetDataFromServer("ViewOddLotQuery", GetNamesCash(), GetValuesCash(General.BUY_VALUE), False, mobjMessageViewDelegate, False, "")
         Else
             MessageBox_Show(Me, "Please Select proper Scrip.", gstrMyTitle, "", MessageBoxIcon.Exclamation)
@@ -914,7 +913,7 @@ Public Class FrmOddLot
         txtNoOfSelectedorder.Text = ""
 
         If Not OrderEntry.BuySellControl.RETAIN_CLIENT Then
-            ctlBackOfficeIdoddlot.SetTxtBackOfficeId = ""
+            ctlBackOfficeIdGrab.SetTxtBackOfficeId = ""
             cboClientTypeGrab.Text = Constants.General.CLIENT
         End If
 
@@ -988,7 +987,7 @@ Public Class FrmOddLot
                     txtoddLotQty.Text = qty
                 End If
             End If
-        ElseIf e.KeyCode = Keys.Up Then
+        ElseIf e.KeyCode = Keys.Up AndAlso txtoddLotQty.Text.Trim.Length > 0 Then
             txtoddLotQty.Text = CInt(txtoddLotQty.Text) + qty
         End If
     End Sub
@@ -1093,7 +1092,7 @@ last1:
         Dim strReason As String
         If objRecordHelper.getField(0, 0) <> General.SUCCESS_FLAG Then
             strReason = objRecordHelper.getField(0, 1)
-            If strReason.Trim.ToUpper.IndexOf("BUY") > 0 Then
+            If strReason.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 1)
             Else
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 2)
@@ -1118,7 +1117,7 @@ last1:
             Dim strReason As String
             If objRecordHelper.getField(0, 0) <> General.SUCCESS_FLAG Then
                 strReason = objRecordHelper.getField(0, 1)
-                If strReason.Trim.ToUpper.IndexOf("BUY") > 0 Then
+                If strReason.Trim.ToUpper.IndexOf("BUY") >= 0 Then
                     RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 1)
                 Else
                     RaiseEvent OrderSent(objRecordHelper.getField(0, 1), 2)

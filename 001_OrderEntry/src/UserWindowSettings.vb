@@ -220,6 +220,7 @@ Public Class UserWindowSettings
                 objReader = Nothing
             End If
             If objSqliteCommand IsNot Nothing Then
+                objSqliteCommand.Dispose()
                 objSqliteCommand = Nothing
             End If
         End Try
@@ -239,9 +240,8 @@ Public Class UserWindowSettings
 
             OpenTable(pobjConnection, plngUserIdForConnection)
             objSqliteCommand = pobjConnection.CreateCommand
-            ' LIKE is used without wildcards. A "%" or "_" inside the name would still act as a
-            ' pattern.
-            objSqliteCommand.CommandText = "SELECT * FROM UserWindowSettings Where WindowName like '" & pstrScreenName.Replace("'", "''") & "'"
+            ' Matched by equality, so a "%" or "_" inside the name is a literal character.
+            objSqliteCommand.CommandText = "SELECT * FROM UserWindowSettings Where WindowName = '" & pstrScreenName.Replace("'", "''") & "'"
             objReader = objSqliteCommand.ExecuteReader
             If objReader IsNot Nothing Then
                 htWindowLocationAndSize = New Hashtable
@@ -275,12 +275,13 @@ Public Class UserWindowSettings
                 objReader = Nothing
             End If
             If objSqliteCommand IsNot Nothing Then
+                objSqliteCommand.Dispose()
                 objSqliteCommand = Nothing
             End If
         End Try
     End Function
     Public Shared Sub SaveWindowsLocationAndSize(ByRef pobjConnection As Finisar.SQLite.SQLiteConnection, ByRef pobjWindowLocationAndSize As Hashtable, Optional ByVal pblnCalledForAllForms As Boolean = False)
-        Dim objSqliteCommand As Finisar.SQLite.SQLiteCommand
+        Dim objSqliteCommand As Finisar.SQLite.SQLiteCommand = Nothing
         Dim strQuery As String
         Try
             If pobjWindowLocationAndSize IsNot Nothing AndAlso pobjWindowLocationAndSize.Count > 0 Then
@@ -334,6 +335,11 @@ Public Class UserWindowSettings
                         End If
                     Catch ex As Exception
                         Logger.WriteLog("Error in SaveWindowsLoctionAndSize Loop : " & ex.Message)
+                    Finally
+                        If objSqliteCommand IsNot Nothing Then
+                            objSqliteCommand.Dispose()
+                            objSqliteCommand = Nothing
+                        End If
                     End Try
                 Next
             End If

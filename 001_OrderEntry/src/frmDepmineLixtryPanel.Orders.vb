@@ -114,9 +114,9 @@ Partial Public Class frmDepmineLixtryPanel
         cboGoodTillCancel.Text = mobjDepmineLixtry.OrderRetentionStatus
         SetOrderRetention(cboGoodTillCancel.Text)
         If mobjDepmineLixtry.OrderRetentionStatus = GOOD_TILL_DATE Then
-            dtpGoodTillDate.Value = New Date(mobjDepmineLixtry.GoodTillDate)
+            dtpGoodTillDate.Value = DateAdd(DateInterval.Second, mobjDepmineLixtry.GoodTillDate, CDate("1970-01-01"))
         ElseIf mobjDepmineLixtry.OrderRetentionStatus = GOOD_TILL_TIME Then
-            dtpGoodTillDate.Value = New Date(mobjDepmineLixtry.GoodTillDate)
+            dtpGoodTillDate.Value = DateAdd(DateInterval.Second, mobjDepmineLixtry.GoodTillDate, CDate("1970-01-01"))
         End If
         ' Called directly to rerun the volume box's recalculation for the loaded values. Sender
         ' and e are Nothing here.
@@ -367,9 +367,9 @@ Partial Public Class frmDepmineLixtryPanel
         Dim objRecordHelper As New RecordSplitter.RecordHelper(pstrResponse)
         If objRecordHelper.getField(0, 0) <> SUCCESS_FLAG Then
 
-            ' Side "1" is reported when "BUY" appears after the first character of the upper-cased
+            ' Side "1" is reported when "BUY" appears in the upper-cased
             ' message. Otherwise side "2" is reported.
-            If objRecordHelper.getField(0, 1).Trim().ToUpper().IndexOf("BUY") > 0 Then
+            If objRecordHelper.getField(0, 1).Trim().ToUpper().IndexOf("BUY") >= 0 Then
                 RaiseEvent ForceFullOrderSent(objRecordHelper.getField(0, 1), CStr(1))
             Else
                 RaiseEvent ForceFullOrderSent(objRecordHelper.getField(0, 1), CStr(2))

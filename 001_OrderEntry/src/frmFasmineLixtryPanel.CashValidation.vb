@@ -56,7 +56,7 @@ Partial Public Class frmFasmineLixtryPanel
         ' details from another scrip do not trigger a warning.
         If gblnPromptIf_T_GroupScrip AndAlso mintExchangeId = EX_ZALVITRO_VALUE AndAlso Not mobjCashOrderInfo.SecurityInfo Is Nothing AndAlso CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Symbol.Trim() = mobjCashOrderInfo.Symbol Then
 
-            If Not CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message.Trim() Is Nothing AndAlso CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message.Trim() <> "" Then
+            If Not CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message Is Nothing AndAlso CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message.Trim() <> "" Then
                 strValidateText = "Please note that : " & vbCrLf
                 strValidateText &= CType(mobjCashOrderInfo.SecurityInfo, ZALVITROSecurity).Message.Trim()
                 ' Declining the prompt cancels the order with no error text.
@@ -258,9 +258,9 @@ Partial Public Class frmFasmineLixtryPanel
                     ' rounded when stored in a Long.
                     lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjCashOrderInfo.Price, 4)) * Long.Parse(mobjCashOrderInfo.Volume) * mobjCashOrderInfo.SecurityInfo.BoardLotQuantity) / 100
                 Else
-                    ' Other currency orders scale the price to four decimals, so 74.1234 counts as
-                    ' 741234 per unit of quantity.
-                    lngValue = Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjCashOrderInfo.Price, 4)) * Long.Parse(mobjCashOrderInfo.Volume)
+                    ' Other currency orders scale the price to four decimals and divide by 100 to
+                    ' match the limit's hundredths, rounded when stored in a Long.
+                    lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjCashOrderInfo.Price, 4)) * Long.Parse(mobjCashOrderInfo.Volume)) / 100
                 End If
             Else
                 lngValue = Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjCashOrderInfo.Price, 2)) * Long.Parse(mobjCashOrderInfo.Volume)

@@ -201,7 +201,7 @@ Partial Public Class frmFasmineLixtryPanel
                     ' 1000 gives 745000 × 2 × 1000 / 100 = 14900000.
                     lngValue = CLng((Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume)) * mobjDerOrderInfo.ContractInfo.BoardLotQuantity / 100)
                 Else
-                    lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume))
+                    lngValue = (Long.Parse(UtilityValidateChar.ShiftDecimalInText(mobjDerOrderInfo.Price, 4))) * (Long.Parse(mobjDerOrderInfo.Volume)) / 100
                 End If
             Else
                 ' The maximum value is held in hundredths, since the message divides it by 100 to
@@ -478,10 +478,10 @@ Partial Public Class frmFasmineLixtryPanel
             End If
 
             If lblnDone = False Then
-                ' This path uses the add-order URL whatever Mode is, and it is checked before
-                ' Mode.
+                ' This path uses the edit-order URL in Edit mode and the add-order URL otherwise,
+                ' and it is checked before the Mode branches below.
                 If gblnSendOrderOverInteractiveIP = True Then
-                    GetDataFromInteractiveServer(Constants.OrderConstants.URL_ADD_ORDER, GetNamesContract, GetValuesContract(), False, mobjMessageArrivedDelegate, False, "")
+                    GetDataFromInteractiveServer(If(Mode = OrderEntry.BuySellCashControl.MODES.Edit, Constants.OrderConstants.URL_EDIT_ORDER, Constants.OrderConstants.URL_ADD_ORDER), GetNamesContract, GetValuesContract(), False, mobjMessageArrivedDelegate, False, "")
                     Me.Close()
                 ElseIf Mode = OrderEntry.BuySellCashControl.MODES.Add Then
 

@@ -74,11 +74,11 @@ Partial Public Class frmFasmineLixtryPanel
                 If Not String.IsNullOrEmpty(txtPrice.Text.Trim) Then
                     If CInt(txtPrice.Text.Trim) > 0 Then
                         If gintBSECOMMDecInMBPMW > 0 Then
-                            ' AndAlso binds tighter than OrElse, so this reads as tick below
-                            ' 10000, or tick above 10000 with a "." in the text. A tick of exactly
-                            ' 10000 takes the other branch.
+                            ' A tick under one unit (TickSize below 10000), or a whole-number
+                            ' price, selects trailing characters. A tick of one unit or more with a
+                            ' "." selects the digits just before the point.
                             If mobjDerOrderInfo.ContractInfo.TickSize / 10000 < 1 OrElse _
-                               mobjDerOrderInfo.ContractInfo.TickSize / 10000 > 1 AndAlso txtPrice.Text.IndexOf(".") > 0 Then
+                               mobjDerOrderInfo.ContractInfo.TickSize / 10000 >= 1 AndAlso txtPrice.Text.IndexOf(".") <= 0 Then
 
                                 ' The selection width is the smaller of the configured highlight
                                 ' digits and the contract's DecimalLocator.
@@ -165,18 +165,18 @@ Partial Public Class frmFasmineLixtryPanel
         If dblLTPforProtPercn > 0 Then
             ' The band is a percentage of the last traded price: an LTP of 200 and a prot % of 5
             ' give 10. A buy at 210 or more fails, and a sell at 190 or less fails, with equality
-            ' counting as a breach. When the LTP is zero or below, the band stays zero.
+            ' counting as a breach. When the LTP is zero or below, every price passes.
             dblLTPPlusOrMinusProtPercn = (dblLTPforProtPercn / 100) * plngProtper
         End If
 
 
         ' Any indicator other than BUY is checked as a sell.
-        If mobjDerOrderInfo.BuySellIndicator = BUY Then
+        If dblLTPforProtPercn > 0 AndAlso mobjDerOrderInfo.BuySellIndicator = BUY Then
             If CDbl(mobjDerOrderInfo.Price) >= dblLTPforProtPercn + dblLTPPlusOrMinusProtPercn Then
                 pstrError = "Buy Price is greater than set limit of prot %"
                 validateForProtPercentage = False
             End If
-        Else
+        ElseIf dblLTPforProtPercn > 0 Then
             If CDbl(mobjDerOrderInfo.Price) <= dblLTPforProtPercn - dblLTPPlusOrMinusProtPercn Then
                 pstrError = "Sell Price is less than set limit of prot %"
                 validateForProtPercentage = False
@@ -187,10 +187,10 @@ Partial Public Class frmFasmineLixtryPanel
     Private Sub OrderResponseArrived(ByVal pstrResponse As String)
 
         Dim objRecordHelper As New RecordHelper(pstrResponse)
-        ' Only non-success responses raise OrderSent. "1" is passed when "BUY" appears after the
-        ' start of the message text, so a message that begins with "BUY" gets "2".
+        ' Only non-success responses raise OrderSent. "1" is passed when "BUY" appears in the
+        ' message text, otherwise "2".
         If objRecordHelper.getField(0, 0) <> SUCCESS_FLAG Then
-            If objRecordHelper.getField(0, 1).Trim.ToUpper.IndexOf("BUY") > 0 Then
+            If objRecordHelper.getField(0, 1).Trim.ToUpper.IndexOf("BUY") >= 0 Then
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(1))
             Else
                 RaiseEvent OrderSent(objRecordHelper.getField(0, 1), CStr(2))
@@ -481,7 +481,7 @@ Partial Public Class frmFasmineLixtryPanel
     End Sub
 
     Private Sub txtPrice_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.Leave
-        If txtPrice.Text.Trim.Length = 0 OrElse txtPrice.Text.Trim = "/" OrElse txtPrice.Text.Trim.Length > 0 AndAlso CInt(txtPrice.Text) = 0 Then
+        If txtPrice.Text.Trim.Length = 0 OrElse txtPrice.Text.Trim = "/" OrElse txtPrice.Text.Trim.Length > 0 AndAlso CDbl(txtPrice.Text) = 0 Then
             ' A blank, "/" or zero price on an RL order needs a trigger price, so that panel is
             ' shown.
             If cboBookType.Text = ORDER_TYPE_RL Then
@@ -537,7 +537,7 @@ Partial Public Class frmFasmineLixtryPanel
                     End If
                 End If
             End If
-            If txtPrice.Text.Trim.Length = 0 OrElse txtPrice.Text.Trim = "/" OrElse txtPrice.Text.Trim.Length > 0 OrElse CInt(txtPrice.Text) = 0 Then
+            If txtPrice.Text.Trim.Length = 0 OrElse txtPrice.Text.Trim = "/" OrElse txtPrice.Text.Trim.Length > 0 AndAlso CDbl(txtPrice.Text) = 0 Then
                 ' The same field serves as trigger price, stop price or protection percent,
                 ' depending on the book type.
                 If cboBookType.Text = ORDER_TYPE_STOPLOSS_NONCONV OrElse cboBookType.Text = ORDER_TYPE_SL Then
@@ -581,24 +581,24 @@ Partial Public Class frmFasmineLixtryPanel
             If e.KeyCode = Keys.Down Then
                 If oTextBoxBuySell.Text.Trim.Length > 0 Then
                     If CInt(oTextBoxBuySell.Text) <> mlngBoardLotQuantity Then
-                        ' Steps down one board lot, rounding to a whole lot first: 80 with a lot
-                        ' of 25 gives 80/25 - 1 = 2.2, which rounds to 2, so the result is 50. A
+                        ' Steps down to the lot multiple below: 80 with a lot of 25 gives
+                        ' Ceiling(80/25) - 1 = 3, so the result is 75. A
                         ' value equal to one lot is left alone, so Down never goes below one lot
                         ' from there.
-                        oTextBoxBuySell.Text = CInt(CInt(oTextBoxBuySell.Text) / CDbl(mlngBoardLotQuantity) - 1) * mlngBoardLotQuantity
+                        oTextBoxBuySell.Text = CInt(Math.Ceiling(CInt(oTextBoxBuySell.Text) / CDbl(mlngBoardLotQuantity)) - 1) * mlngBoardLotQuantity
                     End If
-                    ' A quantity of 0 steps to -25 with a lot of 25, so any negative result is
-                    ' reset to one board lot.
-                    If CInt(oTextBoxBuySell.Text) < 0 Then
+                    ' A quantity of 0 steps to -25 with a lot of 25, so any result below one
+                    ' lot is reset to one board lot.
+                    If CInt(oTextBoxBuySell.Text) < mlngBoardLotQuantity Then
                         oTextBoxBuySell.Text = CStr(mlngBoardLotQuantity)
                     End If
                     Exit Sub
                 End If
             ElseIf e.KeyCode = Keys.Up Then
-                ' Steps up one lot, with the same rounding, so 90 with a lot of 25 gives 3.6 + 1 =
-                ' 4.6, which rounds to 5, giving 125. An empty box makes CInt throw; the error is
+                ' Steps up to the lot multiple above, so 90 with a lot of 25 gives Floor(3.6) + 1 =
+                ' 4, giving 100. An empty box makes CInt throw; the error is
                 ' logged and the text is left unchanged.
-                oTextBoxBuySell.Text = CInt(CInt(oTextBoxBuySell.Text) / CDbl(mlngBoardLotQuantity) + 1) * mlngBoardLotQuantity
+                oTextBoxBuySell.Text = CInt(Math.Floor(CInt(oTextBoxBuySell.Text) / CDbl(mlngBoardLotQuantity)) + 1) * mlngBoardLotQuantity
             End If
 
         Catch ex As Exception
@@ -613,7 +613,7 @@ Partial Public Class frmFasmineLixtryPanel
                     Dim lngVolume As Long = CLng(txtVolume.Text.Trim)
                     ' The disclosed quantity is rounded up: 155 at 10% gives 15.5, which becomes
                     ' 16. It is not touched when the quantity is zero or not numeric.
-                    Me.txtDisclosedVolume.Text = Math.Ceiling(lngVolume * (glngDQPercentage / 100))
+                    Me.txtDisclosedVolume.Text = Math.Ceiling((lngVolume * glngDQPercentage) / 100)
                 End If
             End If
         End If

@@ -66,9 +66,6 @@ Public Class frmListTopGainers
 
     Private Sub frmListTopGainers_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ctlInheritedList.ScreenId = Constants.ScreenConstants.SCREEN_LIST_TOPGAINERS
-        ' The first fetch runs before Top defaults to 20 and the price band is cleared, so it
-        ' carries whatever the controls hold at that moment.
-        FillListView()
 
 
         lblGroupSeries.Visible = False
@@ -80,6 +77,8 @@ Public Class frmListTopGainers
 
         tbhigh.Text = ""
         tbLow.Text = ""
+        ' The first fetch runs after Top defaults to 20 and the price band is cleared.
+        FillListView()
     End Sub
 
     Private Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
@@ -218,6 +217,7 @@ Public Class frmListTopGainers
             If File.Exists(strFilePath) Then
 
                 Dim rdReader As New StreamReader(strFilePath)
+                Try
 
                 Dim strColList As String = rdReader.ReadLine
                 If Not strColList Is Nothing AndAlso strColList.Trim <> "" Then
@@ -228,6 +228,7 @@ Public Class frmListTopGainers
                     If arColList.Length > 0 Then
                         Dim objColList As New ArrayList
                         ctlInheritedList.BeginUpdate()
+                        Try
                         For Each strColProp As String In arColList
                             Dim strColDet As String()
                             strColDet = strColProp.Split(",")
@@ -262,12 +263,16 @@ Public Class frmListTopGainers
                                 Next
                             End If
                         Next
-                        ctlInheritedList.EndUpdate()
+                        Finally
+                            ctlInheritedList.EndUpdate()
+                        End Try
                         ' Records the headers in file order, only for columns that matched.
                         mobjTopGainerPosColHeaders = CType(objColList.ToArray(GetType(String)), String())
                     End If
                 End If
-                rdReader.Close()
+                Finally
+                    rdReader.Close()
+                End Try
                 rdReader = Nothing
             Else
                 File.Copy(Application.StartupPath & "\" & "ListTopGainercollist.txt", strFilePath)
@@ -307,9 +312,8 @@ Public Class frmListTopGainers
                     If (dblHigh <> dblTickSize) Then
                         tbhigh.Text = dblHigh - dblTickSize
                     End If
-                    ' This checks the value before the step, so only an already negative entry is
-                    ' reset to 0.
-                    If (dblHigh < 0) Then
+                    ' This checks the value after the step, so any result below 0 is reset to 0.
+                    If (dblHigh - dblTickSize < 0) Then
                         tbhigh.Text = "0"
                     End If
                 ElseIf (dblTickSize > 0 AndAlso e.KeyCode = Keys.Up) Then
@@ -343,9 +347,8 @@ Public Class frmListTopGainers
                     If (dblLow <> dblTickSize) Then
                         tbLow.Text = dblLow - dblTickSize
                     End If
-                    ' This checks the value before the step, so only an already negative entry is
-                    ' reset to 0.
-                    If (dblLow < 0) Then
+                    ' This checks the value after the step, so any result below 0 is reset to 0.
+                    If (dblLow - dblTickSize < 0) Then
                         tbLow.Text = "0"
                     End If
                 ElseIf (dblTickSize > 0 AndAlso e.KeyCode = Keys.Up) Then

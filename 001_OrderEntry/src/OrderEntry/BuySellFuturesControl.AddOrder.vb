@@ -78,7 +78,7 @@ Partial Public Class BuySellFuturesControl
                         ' places, e.g. "125" with DecimalLocator 2 becomes "125.00". A
                         ' DecimalLocator outside 1 to 4, or no ContractInfo, leaves txtPrice as it
                         ' was.
-                        If mobjOrderEntry.Price.IndexOf(".") < 1 Then
+                        If mobjOrderEntry.Price.Trim <> "" AndAlso mobjOrderEntry.Price.IndexOf(".") < 1 Then
                             If Not mobjOrderEntry.ContractInfo Is Nothing Then
                                 If mobjOrderEntry.ContractInfo.DecimalLocator = 1 Then
                                     txtPrice.Text = mobjOrderEntry.Price + ".0"
@@ -234,7 +234,7 @@ Partial Public Class BuySellFuturesControl
                                     Dim dblTemp As Double
                                     lngVolume = CLng(txtVolume.Text.Trim())
                                     If lngVolume > 0 Then
-                                        dblTemp = lngVolume * (glngDQPercentage / 100)
+                                        dblTemp = (lngVolume * glngDQPercentage) / 100
                                         txtDisclosedVolume.Text = CStr(Math.Ceiling(dblTemp))
                                     End If
                                 End If
@@ -288,6 +288,7 @@ Partial Public Class BuySellFuturesControl
                 End If
             End If
         Catch objException As Exception
+            Throw
         End Try
     End Sub
 
@@ -463,6 +464,7 @@ Partial Public Class BuySellFuturesControl
         Else
             SetValuesToControl(False)
         End If
+        Return True
     End Function
 
 #End Region
@@ -488,10 +490,10 @@ Partial Public Class BuySellFuturesControl
         End If
         ctlContractSelector.SetExchangeMarket(strExchangeId, strMarketId)
         ' Expiry dates come from gobjUtilitySQLScript when either LDB flag is set, otherwise from
-        ' the business logic's script details.
+        ' the business logic's script details when they are on hand.
         If gblnLDBSelf = True OrElse gblnLDBAll = True Then
             ctlContractSelector.ExpiryDates = gobjUtilitySQLScript.FetchScriptExpiryDates(strExchangeId, strMarketId)
-        Else
+        ElseIf Not mobjBusinessLogic Is Nothing AndAlso Not mobjBusinessLogic.ScriptDetails Is Nothing Then
             ctlContractSelector.ExpiryDates = mobjBusinessLogic.ScriptDetails.FetchScriptExpiryDates(strExchangeId, strMarketId)
         End If
 

@@ -318,7 +318,7 @@ Namespace OrderEntry
                                 End If
                             End If
 
-                            If txtPrice.Text.Trim().Length = 0 OrElse txtPrice.Text.Trim() = "/" OrElse (txtPrice.Text.Trim.Length > 0 OrElse (CInt(txtPrice.Text)) = 0) Then
+                            If txtPrice.Text.Trim().Length = 0 OrElse txtPrice.Text.Trim() = "/" OrElse (txtPrice.Text.Trim.Length > 0 AndAlso (CDbl(txtPrice.Text)) = 0) Then
                                 ' SLBINS instruments keep their current label.
                                 If Not ctlContractSelector.InstrumentName.Contains("SLBINS") Then
                                     If cboBookType.Text = Constants.General.ORDER_TYPE_STOPLOSS_NONCONV OrElse cboBookType.Text = Constants.General.ORDER_TYPE_SL Then
@@ -559,16 +559,16 @@ Namespace OrderEntry
                 If e.KeyCode = Keys.Down Then
                     If txt.Text.Trim.Length > 0 Then
                         If Not CInt(txt.Text) = llngBoardlot Then
-                            ' Steps down one board lot and snaps to a multiple of it. With a board
-                            ' lot of 50, 150 becomes CInt(150 / 50 - 1) * 50 = 100. A value
+                            ' Steps down to the board lot multiple below. With a board lot of 50,
+                            ' 160 becomes (Ceiling(160 / 50) - 1) * 50 = 150. A value
                             ' already equal to one board lot is left as it is. A zero board lot
                             ' gives an infinite quotient, so CInt throws and the catch shows the
                             ' message.
-                            txt.Text = CInt(CInt(txt.Text) / llngBoardlot - 1) * llngBoardlot
+                            txt.Text = CInt(Math.Ceiling(CInt(txt.Text) / llngBoardlot) - 1) * llngBoardlot
                         End If
 
-                        ' A step that lands below zero resets to one board lot.
-                        If (CInt(txt.Text) < 0) Then
+                        ' A step that lands below one board lot resets to one board lot.
+                        If (CInt(txt.Text) < llngBoardlot) Then
                             txt.Text = llngBoardlot
                         End If
 
@@ -586,7 +586,7 @@ Namespace OrderEntry
         Private Sub txtQtyMCX_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtQtyMCX.KeyUp
             Try
                 If e.KeyCode = Keys.Return Then
-                    txtQtyMCX.Text = CInt(txtPrice.Text.Trim() * mobjOrderEntry.ContractInfo.BoardLotQuantity)
+                    txtQtyMCX.Text = CInt(txtVolume.Text.Trim() * mobjOrderEntry.ContractInfo.BoardLotQuantity)
                 End If
 
             Catch ex As Exception
