@@ -2737,7 +2737,7 @@ Public Class frmListNetPosition_TradeWise
         Dim ldblM2M As Double = 0
         Try
 
-            If pstrMarketID = Constants.General.SELRANEX_CURRENCY_VALUE Then
+            If pstrMarketID = Constants.General.SELRANEX_CURRENCY_VALUE OrElse pstrMarketID = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
                 If pintQTY <> 0 Then
                     If pintQTY > 0 Then
                         ldblM2M = ((pdblLTP - pdblPrice) * Math.Abs(pintQTY))
@@ -2748,22 +2748,12 @@ Public Class frmListNetPosition_TradeWise
                     ldblM2M = 0
                 End If
             Else
-                If pstrMarketID = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
-                    If pintQTY > 0 Then
-                        ldblM2M = ((pdblLTP - pdblPrice) * Math.Abs(pintQTY))
-                    ElseIf pintQTY < 0 Then
-                        ldblM2M = ((pdblPrice - pdblLTP) * Math.Abs(pintQTY))
-                    Else
-                        ldblM2M = 0
-                    End If
+                If pintQTY > 0 Then
+                    ldblM2M = ((pdblLTP - pdblPrice) * Math.Abs(pintQTY) * plngMarketLot)
+                ElseIf pintQTY < 0 Then
+                    ldblM2M = ((pdblPrice - pdblLTP) * Math.Abs(pintQTY) * plngMarketLot)
                 Else
-                    If pintQTY > 0 Then
-                        ldblM2M = ((pdblLTP - pdblPrice) * Math.Abs(pintQTY) * plngMarketLot)
-                    ElseIf pintQTY < 0 Then
-                        ldblM2M = ((pdblPrice - pdblLTP) * Math.Abs(pintQTY) * plngMarketLot)
-                    Else
-                        ldblM2M = 0
-                    End If
+                    ldblM2M = 0
                 End If
 
             End If
