@@ -285,10 +285,14 @@ Partial Public Class frmListTrades
 
         For llngcolumns As Integer = 0 To lstrListViewHeaders.Length - 1
             'the multiple fields concept as sub columns will not be applicable for list trades.
-            lintColumnSequence = CType(mobjTradeNameLocationMap(lstrListViewHeaders(llngcolumns).Trim.ToUpper), Int32)
+            If mobjTradeNameLocationMap.ContainsKey(lstrListViewHeaders(llngcolumns).Trim.ToUpper) Then
+                lintColumnSequence = CType(mobjTradeNameLocationMap(lstrListViewHeaders(llngcolumns).Trim.ToUpper), Int32)
+            Else
+                lintColumnSequence = -1
+            End If
             ' A -1 entry in the map produces an empty cell, but the separator is still added, so
             ' the field count stays equal to the header count.
-            If lintColumnSequence = -1 Then 'NOT A HELPER FIELD OR NOT PRESENT IN MAP
+            If lintColumnSequence = -1 AndAlso lstrListViewHeaders(llngcolumns).Trim.ToUpper() <> "Unique Identifier".ToUpper Then 'NOT A HELPER FIELD OR NOT PRESENT IN MAP
                 lobjStrBuilder.Append("")
             ElseIf lintColumnSequence = 4 AndAlso lstrListViewHeaders(llngcolumns).Trim.ToUpper() <> "SEGMENT" Then 'MARKET COLUMN
                 Try
@@ -566,9 +570,10 @@ Partial Public Class frmListTrades
                     lstrTRID = pobjRecordHelper.getField(0, 2)
                     lstrOrdNumber = pobjRecordHelper.getField(0, 11).Trim 'formated Order Number
                     lstrOrdNoFromEMS = pobjRecordHelper.getField(0, 27).Trim
-                    ' This drops the first character. An empty field 27 makes Remove throw, and
-                    ' the outer Catch then drops the whole update without any trace.
-                    lstrOrdNoFromEMS = lstrOrdNoFromEMS.Remove(0, 1).Trim
+                    ' This drops the first character. An empty field 27 is left empty.
+                    If lstrOrdNoFromEMS.Length > 0 Then
+                        lstrOrdNoFromEMS = lstrOrdNoFromEMS.Remove(0, 1).Trim
+                    End If
 
                     lstrIntraDay = pobjRecordHelper.getField(0, 42)
 
