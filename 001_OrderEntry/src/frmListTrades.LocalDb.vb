@@ -78,8 +78,8 @@ Partial Public Class frmListTrades
                 dbltotalValue = CDbl(pobjRecordHelper.getField(5, mintValueIndex))
 
                 strMarketLot = pobjRecordHelper.getField(5, mintMarketLotIndex)
-                strTotalMarkerLot = pobjRecordHelper.getField(5, mintQtyIndex)
-                strTotalValues = pobjRecordHelper.getField(5, mintValueIndex)
+                strTotalMarkerLot = If(ctlInheritedList.IsTotalIncluded, ctlInheritedList.Items(intRow).SubItems(mintQtyIndex).Text, String.Empty)
+                strTotalValues = If(ctlInheritedList.IsTotalIncluded, ctlInheritedList.Items(intRow).SubItems(mintValueIndex).Text, String.Empty)
                 strSymb = pobjRecordHelper.getField(5, mintInstrumentIndex)
 
                 strExch = pobjRecordHelper.getField(5, mintExchIndex)
