@@ -47,7 +47,7 @@ Partial Public Class frmListTrades
                             strMarketLot = 1
                         End If
                         mlngTotalBMarketLot = 0
-                        mlngTotalBMarketLot = 0
+                        mlngTotalSMarketLot = 0
                         strExchange = ctlInheritedList.GetItemAt(sliCount, mintExchIndex)
                         strMarket = ctlInheritedList.GetItemAt(sliCount, mintMarketIndex)
                         ' For ZALVITRO and NSE derivatives and NCDEX commodities the lot becomes 1, so
@@ -106,9 +106,9 @@ Partial Public Class frmListTrades
                                 ' over 2 lots of 1000 gives 7500 / 2000 = 3.7500.
                                 sbpBuyAvgPrc.Text += FormatNumber(dblTotalBuyValue / lngTotalBuyMQty, 4)
                             ElseIf strInstrument.Trim.Length > 0 AndAlso strInstrument.ToUpper.IndexOf("COM") > 0 Then
-                                ' This uses the last row's lot for every row. For example, 3 lots
+                                ' This uses each row's own lot. For example, 3 lots
                                 ' with a lot of 10 and value 1500 give 1500 / 30 = 50.00.
-                                sbpBuyAvgPrc.Text += FormatNumber(dblTotalBuyValue / (lngTotalBuyQty * CInt(strMarketLot)), 2)
+                                sbpBuyAvgPrc.Text += FormatNumber(dblTotalBuyValue / lngTotalBuyMQty, 2)
                             Else
                                 sbpBuyAvgPrc.Text += FormatNumber(dblTotalBuyValue / lngTotalBuyMQty, 2)
                             End If
@@ -119,7 +119,7 @@ Partial Public Class frmListTrades
                             If strInstrument.Trim.Length > 0 AndAlso strInstrument.ToUpper.IndexOf("CUR") > 0 Then
                                 sbpSellAvgPrc.Text += FormatNumber(dblTotalSellValue / lngTotalSellMQty, 4)
                             ElseIf strInstrument.Trim.Length > 0 AndAlso strInstrument.ToUpper.IndexOf("COM") > 0 Then
-                                sbpSellAvgPrc.Text += FormatNumber(dblTotalSellValue / (lngTotalSellQty * CInt(strMarketLot)), 2)
+                                sbpSellAvgPrc.Text += FormatNumber(dblTotalSellValue / lngTotalSellMQty, 2)
                             Else
                                 sbpSellAvgPrc.Text += FormatNumber(dblTotalSellValue / lngTotalSellMQty, 2)
                             End If
@@ -434,6 +434,7 @@ Partial Public Class frmListTrades
 
         Catch ex As Exception
             Logger.WriteLog("btnMarkForDelivery_Click Exception = " & ex.Message)
+            MessageBox_Show(CType(Me, Form), "Unable to update the selected trades. Please try again.", gstrMyTitle, Me.Text, MessageBoxIcon.Warning)
         Finally
             ' Buttons are re-enabled even when the server call or response parsing throws.
             EnabledDisableButton(True)
