@@ -46,7 +46,7 @@ Partial Public Class frmListVELRORENTrades
     Private mblnDockpnlstate As Boolean
     Private mstrFormattedtFortime As String = ""
     ''' <summary>
-    ''' True from the start of a server fetch until RefreshForm finishes a full reload. AutoRefresh
+    ''' True from the start of a server fetch until RefreshForm handles the reply. AutoRefresh
     ''' does nothing while it is set.
     ''' </summary>
     Private mblnManualRefreshing As Boolean
@@ -417,7 +417,7 @@ Partial Public Class frmListVELRORENTrades
                 lobjListViewRecord.Append("^")
                 lobjListViewRecord.Append(New RecordSplitter.RecordHelper(pobjRecordHelper.GetActualData()).getField(0, 4))
                 lobjListViewRecord.Append("^")
-                lobjListViewRecord.Append(New RecordSplitter.RecordHelper(pobjRecordHelper.GetActualData()).getField(0, mobjTradeNameLocationMap.Item("BUY/SELL")))
+                lobjListViewRecord.Append(New RecordSplitter.RecordHelper(pobjRecordHelper.GetActualData()).getField(0, mobjTradeNameLocationMap.Item("Borrow/Lend".ToUpper())))
             Else
                 lobjListViewRecord.Append(pobjRecordHelper.getField(0, lintKey))
             End If
@@ -626,6 +626,9 @@ Partial Public Class frmListVELRORENTrades
                                         lobjNewRecord.setField(6, mintValueIndex, lobjNewRecord.getField(5, mintValueIndex))
                                         ctlInheritedList.SetMessage(lobjNewRecord)
                                         InitializeColumnIndexes()
+                                    Else
+                                        ctlInheritedList.SetMessage(lobjNewRecord)
+                                        InitializeColumnIndexes()
                                     End If
 
 
@@ -711,9 +714,10 @@ Partial Public Class frmListVELRORENTrades
                     Dim lStrBuySell As String = pobjRecordHelper.getField(0, 2)
                     Dim lStrRecordOrdNum As String = pobjRecordHelper.getField(0, 11).Trim
                     Dim lStrRemark As String = pobjRecordHelper.getField(0, 27).Trim
-                    ' Drops the first character of the remark. An empty field makes Remove throw,
-                    ' and the outer Catch then drops the whole update silently.
-                    lStrRemark = lStrRemark.Remove(0, 1).Trim
+                    ' Drops the first character of the remark. An empty field is left as it is.
+                    If lStrRemark.Length > 0 Then
+                        lStrRemark = lStrRemark.Remove(0, 1).Trim
+                    End If
                     Dim lStrIntraDayDeliveryIndicator As String = pobjRecordHelper.getField(0, 42)
                     Dim lintTempVariable As Integer
                     ' The same trade number can appear on several rows. The order number must also
@@ -721,7 +725,7 @@ Partial Public Class frmListVELRORENTrades
                     ' For.
                     Dim lintNumArr() As Integer = ctlInheritedList.FindTextMatchsInRange(lStrTrNum, 0, mintTraderNumberIndex)
                     For lintTempVariable = 0 To lintNumArr.Length - 1
-                        If lStrRecordOrdNum = ctlInheritedList.GetItemAt(lintNumArr(lintTempVariable), mintOrdNoColIndex) AndAlso mintClientIdIndex Then
+                        If lStrRecordOrdNum = ctlInheritedList.GetItemAt(lintNumArr(lintTempVariable), mintOrdNoColIndex) Then
                             Try
                                 If pobjRecordHelper.getField(0, 1) = TRADE_MODIFICATION_CONFIRMATION Then
                                     ctlInheritedList.SetModifiedValueToRecord(lStrClientId, lintNumArr(lintTempVariable), mintClientIdIndex, False)
@@ -845,7 +849,11 @@ Partial Public Class frmListVELRORENTrades
                         If strMarketLot IsNot Nothing AndAlso strMarketLot.Trim.Length > 0 AndAlso IsNumeric(strMarketLot) Then
                             ' Worked example: a total value of 150000000 over 150 quantity with
                             ' lot 1 gives (150000000 / 150 * 1) / 1000000 = 1.0000.
-                            dblAveragePrice = FormatNumber(((dblTotalValue / (lintTotalQty)) * CType(strMarketLot, Integer)) / 1000000, 4)
+                            If mintInstrumentIndex > -1 AndAlso .GetItemAt(pintRowNum, mintInstrumentIndex).ToUpper.IndexOf("CUR") > 0 Then
+                                dblAveragePrice = FormatNumber(((dblTotalValue / (lintTotalQty)) * CType(strMarketLot, Integer)) / 1000000, 4)
+                            Else
+                                dblAveragePrice = FormatNumber(((dblTotalValue / (lintTotalQty)) * CType(strMarketLot, Integer)) / 10000, 2)
+                            End If
                         Else
                             dblAveragePrice = FormatNumber((dblTotalValue / (lintTotalQty)) / 1000000, 2)
                         End If
@@ -884,7 +892,11 @@ Partial Public Class frmListVELRORENTrades
 
                     If lstrSellAvgPrc IsNot Nothing AndAlso lstrSellAvgPrc.Trim.Length > 0 Then
                         If strMarketLot IsNot Nothing AndAlso strMarketLot.Trim.Length > 0 AndAlso IsNumeric(strMarketLot) Then
-                            dblAveragePrice = FormatNumber(((dblTotalValue / (lintTotalQty)) * CType(strMarketLot, Integer)) / 1000000, 4)
+                            If mintInstrumentIndex > -1 AndAlso .GetItemAt(pintRowNum, mintInstrumentIndex).ToUpper.IndexOf("CUR") > 0 Then
+                                dblAveragePrice = FormatNumber(((dblTotalValue / (lintTotalQty)) * CType(strMarketLot, Integer)) / 1000000, 4)
+                            Else
+                                dblAveragePrice = FormatNumber(((dblTotalValue / (lintTotalQty)) * CType(strMarketLot, Integer)) / 10000, 2)
+                            End If
                         Else
                             dblAveragePrice = FormatNumber((dblTotalValue / (lintTotalQty)) / 1000000, 2)
                         End If
@@ -1139,7 +1151,7 @@ Partial Public Class frmListVELRORENTrades
     End Sub
 
     ''' <summary>
-    ''' Buttons stay disabled until RefreshForm re-enables them. True only means the request was
+    ''' On success, buttons stay disabled until RefreshForm re-enables them. True only means the request was
     ''' issued, not that data arrived.
     ''' </summary>
     Private Function GetDataByCallingServlet() As Boolean
@@ -1150,6 +1162,8 @@ Partial Public Class frmListVELRORENTrades
             Return True
         Catch lobjException As Exception
             Logger.WriteLog("frmListVELRORENTrades GetDataByCallingServlet Exception" & lobjException.Message)
+            mblnManualRefreshing = False
+            EnabledDisableButton(True)
             Return False
         End Try
     End Function
@@ -1170,6 +1184,7 @@ Partial Public Class frmListVELRORENTrades
             Else
                 If mblnisAutoRefresh Then
                     addTrdEntry(pstrResult)
+                    mblnManualRefreshing = False
                     EnabledDisableButton(True)
                 Else
                     SyncLock Me
