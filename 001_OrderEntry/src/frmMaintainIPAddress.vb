@@ -359,9 +359,9 @@ Public Class frmMaintainIPAddress
         pstrIPSegment = pstrIPSegment.Trim
         If pstrIPSegment.Length <= 3 Then
             If IsNumeric(pstrIPSegment) Then
-                ' Each segment must be 1 to 255. An empty segment fails IsNumeric, so all four
+                ' Each segment must be 0 to 255. An empty segment fails IsNumeric, so all four
                 ' boxes must be filled.
-                If Convert.ToInt16(pstrIPSegment) <= 255 And Convert.ToInt16(pstrIPSegment) > 0 Then
+                If Convert.ToInt16(pstrIPSegment) <= 255 And Convert.ToInt16(pstrIPSegment) >= 0 Then
                     lblnValid = True
                 End If
             End If
