@@ -361,7 +361,11 @@ Partial Public Class frmQuoteOrderEntry
 						strID = txtUserID.Text & "^" & mintExchangeId & "^" & mintMarketId & "^" & mlngToken
 						lobjStrategy = CType(gobjActiveStrategyCache(strID), Strategy)
 
-						frmChildHandle.OpenOrderBook(ctlUserControl.Text, mintExchangeId, mintMarketId, "", "", mstrSymbol, mstrSeries, mstrInstrumentName, mstrStringExpiryDate, mstrStrikePrice, mstrOptionType, "", "", "", "", "", "", lobjStrategy.StartTime, lobjStrategy.EndTime)
+						If lobjStrategy Is Nothing Then
+							frmChildHandle.OpenOrderBook(ctlUserControl.Text, mintExchangeId, mintMarketId, "", "", mstrSymbol, mstrSeries, mstrInstrumentName, mstrStringExpiryDate, mstrStrikePrice, mstrOptionType, "", "", "", "", "", "")
+						Else
+							frmChildHandle.OpenOrderBook(ctlUserControl.Text, mintExchangeId, mintMarketId, "", "", mstrSymbol, mstrSeries, mstrInstrumentName, mstrStringExpiryDate, mstrStrikePrice, mstrOptionType, "", "", "", "", "", "", lobjStrategy.StartTime, lobjStrategy.EndTime)
+						End If
 					Else
 						frmChildHandle.OpenOrderBook(ctlUserControl.Text, mintExchangeId, mintMarketId, "", "", mstrSymbol, mstrSeries, mstrInstrumentName, mstrStringExpiryDate, mstrStrikePrice, mstrOptionType, "", "", "", "", "", "")
 					End If
