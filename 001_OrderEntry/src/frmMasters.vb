@@ -312,7 +312,7 @@ Public Class frmMasters
     ''' or falls back to DEFAULTFORMSEQ, then builds the layout. Entries 0 to 3 go to pnlNet,
     ''' pnlTrd, pnlOrd and pnlDP, stacked top to bottom in pnl2. Entry 4 goes to pnlMargin under the
     ''' Market Watch. A blank entry hides that panel. The line must hold at least five entries; a
-    ''' shorter one throws at the missing index, and the empty Catch leaves the layout half built.
+    ''' shorter one throws at the missing index, and the Catch logs it and leaves the layout half built.
     ''' </summary>
     Private Sub OpenForms()
 
@@ -364,6 +364,7 @@ Public Class frmMasters
 
             If Not mobjfrmNet Is Nothing Then
                 mobjfrmNet.Close()
+                mobjfrmNet = Nothing
             End If
 
             If Not mobjfrmTrd Is Nothing Then
@@ -402,7 +403,7 @@ Public Class frmMasters
                     SplitterPnl21.Visible = True
                     ' Each non-blank entry must be one of the names ShowFormInPnl knows. An
                     ' unknown name adds no map entry, so the Dispose of that entry when the next
-                    ' panel is filled throws, and the empty Catch stops the rest of the layout.
+                    ' panel is filled throws, and the Catch logs it and stops the rest of the layout.
                     ShowFormInPnl(mstrFormSeqArr(0), pnlNet)
                     blnIsOpen = True
                 Else
@@ -621,7 +622,7 @@ Public Class frmMasters
             End If
 
         Catch ex As Exception
-
+            Logger.WriteLog("Error:While building My HomePage layout " & ex.Message.ToString)
         End Try
     End Sub
 
