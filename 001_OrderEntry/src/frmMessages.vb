@@ -97,6 +97,7 @@ Partial Public Class frmMessages
                 .Filter = "Text files (*.txt)|*.txt|All files (*.*)|*.*"
                 .InitialDirectory = Application.StartupPath
                 If lfileSaveRFQTickDialog.ShowDialog <> DialogResult.OK Then
+                    lfileSaveRFQTickDialog.Dispose()
                     Return
                 End If
             End With
@@ -136,6 +137,7 @@ Partial Public Class frmMessages
             CommonDialog.MyMessage.Show("Some Error Occured While Saving the File " & ControlChars.CrLf & exSQLError.Message, gstrMyTitle, Text, CommonDialog.CustomDialogIcons.cdiEXCLAMATION)
         End Try
         Cursor = Cursors.Default
+        lfileSaveRFQTickDialog.Dispose()
     End Sub
 
     Private Sub mntCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mntCopy.Click
