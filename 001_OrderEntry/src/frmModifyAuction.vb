@@ -70,6 +70,7 @@ Public Class frmModifyAuction
     Public Sub Clear_TextFields()
         lblExchvalue.Text = ""
         lblSymbolDisplay.Text = ""
+        lblSeriesDisplay.Text = ""
         lblAuctionNoDisplay.Text = ""
     End Sub
 
@@ -157,11 +158,14 @@ Public Class frmModifyAuction
             ' A positive code in field 0 of record 0 marks a server error; field 1 holds its text.
             If objRecordHelper.getField(0, 0) > 0 Then     'error has occured at the server
                 MyMessage.Show(objRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+                Cursor = Cursors.Default
+                Exit Sub
             Else
                 strMessage = objRecordHelper.getField(0, 1)
                 If strMessage.Trim.Length <= 0 Then strMessage = "Order Added Successfully"
+                MyMessage.Show(strMessage, gstrMyTitle, Me.Text)
             End If
-            ' The form clears and closes whether or not the server reported an error.
+            ' The form clears and closes once the server has accepted the order.
             Clear_TextFields()
             Me.Close()
             Cursor = Cursors.Default

@@ -18,7 +18,7 @@ Public Class OrderJobsTests
             Assert.Equal({"ZALVITRO", "RELIANCE", "8101"}, {lfrmOrder.lblExchvalue.Text, lfrmOrder.lblSymbolDisplay.Text, lfrmOrder.lblAuctionNoDisplay.Text})
             lfrmOrder.txtQtyDisplay.Text = "7"
             lfrmOrder.txtPriceDisplay.Text = "2470"
-            lfrmOrder.btnSave.PerformClick()
+            Assert.Contains("Order placed successfully", OrderEntryTests.Answered(Sub() lfrmOrder.btnSave.PerformClick()))
             Assert.Contains("SELL|7|2470.00|ZALVITRO", ATSJobsTests.ListedOrders("RELIANCE"))
         Finally
             StartTests.CloseMainWindow(lfrmMain)
