@@ -95,6 +95,8 @@ Partial Public Class frmModifyTrade
 
         Catch ex As Exception
             Logger.WriteLog(ex.Message)
+            Me.Cursor = Cursors.Default
+            Return ex.Message
         End Try
         objExchangeRecHelper = New RecordHelper(strDataReceived)
 
@@ -158,7 +160,9 @@ Partial Public Class frmModifyTrade
 
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
             MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
+            Return ex.Message
         End Try
         Return ""
     End Function
@@ -217,7 +221,9 @@ Partial Public Class frmModifyTrade
             ' message. CInt throws on a non-numeric status; the Catch below shows that text and
             ' leaves the form open.
             If CInt(objExchangeRecHelper.getField(0, 0)) > 0 Then
+                Me.Cursor = Cursors.Default
                 MyMessage.Show(objExchangeRecHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Error)
+                Exit Sub
             Else
                 ' The success message appears only when the form was built with the flag set true.
                 If mblnIsOpenFromTrades = True Then
@@ -225,12 +231,13 @@ Partial Public Class frmModifyTrade
                 End If
             End If
 
-            ' Reached whether or not the server accepted the change, so an error reply still
-            ' clears and closes the form.
+            ' Reached only when the server accepted the change; an error reply leaves the form
+            ' open for another try.
             Clear_TextFields()
             Me.Close()
             Me.Cursor = Cursors.Default
         Catch objExp As Exception
+            Me.Cursor = Cursors.Default
             MyMessage.Show(objExp.Message, Me.Text, CStr(0))
         End Try
 
