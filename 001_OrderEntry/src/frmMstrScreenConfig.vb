@@ -16,6 +16,7 @@ Public Class frmMstrScreenConfig
     Private mstrPnl4Form As String
     Private mstrPnl5Form As String
     Private Const FORMSSEQFILE As String = "MyHomePageFormsSeq.txt"
+    Private mblnSaveFailed As Boolean
 
     Public Property Pnl1Form() As String
         Get
@@ -94,6 +95,7 @@ Public Class frmMstrScreenConfig
 
         If MyMessage.Show("Do You Want Save Configuration? ", gstrMyTitle, Me.Text, CustomDialogButtons.cdbYesNo, CustomDialogIcons.cdiQuestion) = CustomDialogResults.cdrYes Then
             SaveFormsSeqSettings()
+            If mblnSaveFailed Then Exit Sub
         End If
 
         ' Setting DialogResult closes a modal dialog. It is Yes even when the user answered No to
@@ -106,9 +108,11 @@ Public Class frmMstrScreenConfig
     ''' </summary>
     Private Sub SaveFormsSeqSettings()
         ' Path is StartupPath\UserId\MyHomePageFormsSeq.txt. FileStream does not create the user
-        ' folder, so a missing folder fails here.
+        ' folder, so it is created here when missing.
         Dim strFileName As String = Application.StartupPath & "\" & CStr(gobjUtilityLoginDetails.UserId) & "\" & FORMSSEQFILE
+        mblnSaveFailed = False
         Try
+            System.IO.Directory.CreateDirectory(Path.GetDirectoryName(strFileName))
             ' Deleting first makes the Append stream start from an empty file, so it holds only
             ' this save.
             If System.IO.File.Exists(strFileName) = True Then
@@ -127,8 +131,10 @@ Public Class frmMstrScreenConfig
             objFS = Nothing
 
         Catch ex As Exception
-            ' Failures are only logged, and the dialog still closes with Yes.
+            ' Failures are logged and shown, and the dialog stays open.
             Logger.WriteLog("Error while creating MyHomePageFormsSeq.txt file: " & ex.Message.ToString)
+            mblnSaveFailed = True
+            MyMessage.Show("Unable to save configuration.", gstrMyTitle, Me.Text, CustomDialogIcons.cdiWarning)
         End Try
 
     End Sub
