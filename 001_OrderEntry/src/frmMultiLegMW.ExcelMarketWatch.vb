@@ -530,9 +530,8 @@ Partial Public Class frmMultiLegMW
                     ' Application object.
                     Me.mobjMarketWatchHelper.setExcelWorkSheet(objMyActiveSheet)
                     Me.mobjMarketWatchHelper.setExcelApplication(objWorkSheet)
-                    ' This copies gblnIsAtsMarketWatchOpen before the add-in block below sets it,
-                    ' so the control receives the value left by the previous call, not the one
-                    ' this call settles on.
+                    ' This copies gblnIsAtsMarketWatchOpen before the add-in block below sets it.
+                    ' The control gets the value this call settles on once that block has run.
                     ctlMarketWatchControl.mblnIsAutoMarketWatch = gblnIsAtsMarketWatchOpen
                     ctlMarketWatchControl.setExcelWorkSheet(Me.mobjMarketWatchHelper.getExcelWorkSheet)
                     ctlMarketWatchControl.setExcelApplication(Me.mobjMarketWatchHelper.getExcelApplication)
@@ -561,6 +560,7 @@ Partial Public Class frmMultiLegMW
                     Catch ex As Exception
                         MyMessage.Show("Error In Register Excel AddIns : " & ex.Message, gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.DialogError)
                     End Try
+                    ctlMarketWatchControl.mblnIsAutoMarketWatch = gblnIsAtsMarketWatchOpen
                     If gblnIsAtsMarketWatchOpen Then
                         ' An existing order collection is kept across calls. A new one is created
                         ' only when none exists.
