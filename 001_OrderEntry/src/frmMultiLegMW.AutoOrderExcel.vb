@@ -58,15 +58,15 @@ Partial Public Class frmMultiLegMW
                         Else
                             Continue For
                         End If
-                        xlsObject.Worksheets(objSheet.Name.ToString.Trim).Cells.Clear()
+                        If xlsObject.Sheets(1).Name.ToString.Contains("Market Watch - " & mstrMarketWatchName) Then xlsObject.Worksheets(objSheet.Name.ToString.Trim).Cells.Clear()
 
 
                     Next
                     xlsObject1 = xlsObject.Sheets(1)
                     xlsObject1.select()
                     ' The first sheet must be named "Market Watch - " followed by this window's
-                    ' name, or the workbook is rejected. The book sheets have already been cleared
-                    ' before this check runs.
+                    ' name, or the workbook is rejected. The book sheets are cleared only when the
+                    ' first sheet passes this check.
                     If xlsObject1.Name.ToString.Contains("Market Watch - " & mstrMarketWatchName) Then
                         objWorkBook.AddIns.Add(FileName:=System.Windows.Forms.Application.StartupPath + "\FasTradeAddIn.xla")
 
@@ -114,6 +114,8 @@ Partial Public Class frmMultiLegMW
                     Else
                         MyMessage.Show("Please Select Valid Excel File..", gstrMyTitle, Me.Text, CustomDialogIcons.cdiError)
                         If Not IsNothing(objWorkBook) Then
+                            xlsObject.Close(False)
+                            objWorkBook.Quit()
                             System.Runtime.InteropServices.Marshal.ReleaseComObject(objWorkBook)
                         End If
                         objWorkBook = Nothing
