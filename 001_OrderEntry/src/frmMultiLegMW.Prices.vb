@@ -300,23 +300,21 @@ Partial Public Class frmMultiLegMW
         Open_BroadcastControllerTimer.Stop()
 
         gfrmActiveMarketWatch.SendOpenBroadcastMsg()
-        gfrmActiveMarketWatch.SendOpenBroadcastMsg()
     End Sub
 
     Private Shared Sub Close_BroadcastControllerHandler(ByVal sender As Object, ByVal e As ElapsedEventArgs)
         Close_BroadcastControllerTimer.Stop()
-        HandleCloseOfActiveMW()
+        gfrmActiveMarketWatch.BeginInvoke(New MethodInvoker(AddressOf HandleCloseOfActiveMW))
     End Sub
 
     ''' <summary>
     ''' Every entry in gfrmMarketWatch must be a frmMultiLegMW, or the CType casts throw. Windows
     ''' whose IsActive is True are skipped. Windows with no rows are left untouched. Every other
     ''' window gets a close broadcast and, if hosted in a NestedMDIChild, that wrapper is closed.
-    ''' Parallel.For handles the windows concurrently.
+    ''' The windows are handled one at a time on the UI thread.
     ''' </summary>
     Private Shared Sub HandleCloseOfActiveMW()
-        Parallel.For(0, gfrmMarketWatch.Count,
-             Sub(i As Integer)
+        For i As Integer = gfrmMarketWatch.Count - 1 To 0 Step -1
                  With (gfrmMarketWatch(i))
                      If (CType(gfrmMarketWatch(i), frmMultiLegMW)).ctlMarketWatchControl.IsActive = True Then
                      Else
@@ -328,7 +326,7 @@ Partial Public Class frmMultiLegMW
                          End If
                      End If
                  End With
-             End Sub)
+        Next
     End Sub
 
 
