@@ -251,6 +251,7 @@ Partial Public Class frmMultiLegMW
             If Not frmMWColumns.mLoaded Then
                 frmMWColumns.Close()
             End If
+            frmMWColumns.Dispose()
         Catch exp As Exception
             MyMessage.Show(exp.Message, gstrMyTitle, Me.Text, CustomDialogIcons.vbExclamation)
         End Try
@@ -262,13 +263,17 @@ Partial Public Class frmMultiLegMW
     End Sub
     Private Sub mntSaveSymbolSettings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mntSaveSymbolSettings.Click
         SaveSymbolSettings()
-        ' The flag is cleared when the save is queued, not when it finishes.
+        ' The flag is cleared when the save is queued; a failed save sets it again.
         mblnHasRowsAddedMoved = False
     End Sub
 
     Private Sub SaveSymbolSettings(Optional ByVal pblnShowMessage As Boolean = True)
         ' Returns as soon as the work is queued. Callers cannot assume the store is updated when
         ' this method returns.
+        Dim arrRows As MWRow() = Me.ctlMarketWatchControl.MW_Rows_Array
+        If arrRows IsNot Nothing Then
+            arrRows = CType(arrRows.Clone(), MWRow())
+        End If
         Task.Factory().StartNew(Function() As String
                                     Dim objModifyMWController As New LDB.LocalMarketWatch.MarketWatchController
                                     Dim lngcount As Int64 = 0
@@ -278,9 +283,14 @@ Partial Public Class frmMultiLegMW
                                     ' is packed into one string as "saved~rows~showFlag", e.g.
                                     ' "6~3~True", because the continuation receives a single
                                     ' value.
-                                    Return MarketWatchController.SaveArbitrageTokens(Me.MarketWatchId, Me.ctlMarketWatchControl.MW_Rows_Array) & "~" & Me.ctlMarketWatchControl.MW_Rows_Array.Length & "~" & pblnShowMessage
+                                    Return MarketWatchController.SaveArbitrageTokens(Me.MarketWatchId, arrRows) & "~" & arrRows.Length & "~" & pblnShowMessage
                                 End Function).ContinueWith(Sub(pTask)
                                                                Dim iint As Integer
+                                                               If pTask.IsFaulted Then
+                                                                   mblnHasRowsAddedMoved = True
+                                                                   CommonDialog.MyMessage.Show(pTask.Exception.GetBaseException().Message, gstrMyTitle, "Symbol Settings", CustomDialogIcons.vbExclamation)
+                                                                   Exit Sub
+                                                               End If
                                                                ' Field 0 is the saved count and field 2 is the show
                                                                ' flag. Field 1 is not read here.
                                                                iint = Convert.ToInt32(pTask.Result.ToString().Split("~")(0))
@@ -366,7 +376,7 @@ Partial Public Class frmMultiLegMW
 
     Private Sub mntAddReutersFeed_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mntAddReutersFeed.Click
         Try
-            ' Any failure while fetching or adding contracts is silently ignored.
+            ' Any failure while fetching or adding contracts is reported to the user.
             Dim objScripCol As ScriptCollection = gobjBusinessLogic.ScriptDetails.GetContracts(gobjUtilityEMS.GetExchangeId(EX_USE), SELRANEX_CURRENCY_VALUE, "31 Dec 1969", 10000000)
 
             If Not objScripCol Is Nothing Then
@@ -381,7 +391,7 @@ Partial Public Class frmMultiLegMW
             End If
 
         Catch ex As Exception
-
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.vbExclamation)
         End Try
     End Sub
 
@@ -547,7 +557,7 @@ Partial Public Class frmMultiLegMW
 
         Me.Cursor = Cursors.WaitCursor
         Try
-            ' Same routing as the order book, but errors here are swallowed without logging.
+            ' Same routing as the order book; errors here are logged and reported.
             If IsNothing(SetMultiFrmOnwer) OrElse SetMultiFrmOnwer.GetType Is GetType(frmMultipleMW) Then
                 Dim lFrm As frmListTrades
 
@@ -580,6 +590,8 @@ Partial Public Class frmMultiLegMW
                 frmMasters.OpenTrd("frmListTrades", gstrCMSymbol, gstrCMSeries, gstrFNOSymbol, gstrFNOInstrumentName)
             End If
         Catch ex As Exception
+            Infrastructure.Logger.WriteLog("Error: while opening trade book from MW " & ex.Message.ToString)
+            MyMessage.Show("Unable to open Trade Book window.", gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
         End Try
         Me.Cursor = Cursors.Default
     End Sub
