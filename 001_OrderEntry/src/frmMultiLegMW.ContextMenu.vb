@@ -46,8 +46,10 @@ Partial Public Class frmMultiLegMW
                 frmMasters.OpenNet("frmListNetPosition", gstrCMSymbol, gstrCMSeries, gstrFNOSymbol, gstrFNOInstrumentName)
             End If
         Catch ex As Exception
+            WriteLog("Error in mntViewNetPosition_Click : " & ex.Message)
+            CommonDialog.MyMessage.Show("Unable to open Net Position window.", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
         End Try
-        ' Exceptions above are discarded without logging, so the cursor is reset on every path.
+        ' Exceptions above are logged and reported, so the cursor is reset on every path.
         Me.Cursor = Cursors.Default
     End Sub
 
@@ -189,6 +191,7 @@ Partial Public Class frmMultiLegMW
         Dim lstrLocalMarketwatchPath As String
         Dim lstrFilePathDataFile As String
         Dim lobjFormulaCollection As Hashtable
+        Dim lblnWriteFailed As Boolean = False
         lstrLocalMarketwatchPath = Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId & "\"
         lobjFormulaCollection = New Hashtable
 
@@ -240,6 +243,7 @@ Partial Public Class frmMultiLegMW
                     'End of write marketwatchInfo : 
                 Catch ex As Exception
                     WriteLog("Error while generating marketwatchInfo : " & ex.Message)
+                    lblnWriteFailed = True
                 End Try
 
                 'start of  write marketwatchColumnInfo : 
@@ -287,6 +291,7 @@ Partial Public Class frmMultiLegMW
                     'End of write marketwatchColumnInfo : 
                 Catch ex As Exception
                     WriteLog("Error while generating marketwatchColumnInfo : " & ex.Message)
+                    lblnWriteFailed = True
                 End Try
 
 
@@ -316,6 +321,7 @@ Partial Public Class frmMultiLegMW
                     'End of write marketwatchRowInfo : 
                 Catch ex As Exception
                     WriteLog("Error while generating marketwatchRowInfo : " & ex.Message)
+                    lblnWriteFailed = True
                 End Try
                 'End write MarketWatch XML.
                 writer.WriteEndElement()
@@ -323,7 +329,11 @@ Partial Public Class frmMultiLegMW
             End Using
         Catch ex As Exception
             WriteLog("Error in File Create and write : " & ex.Message)
+            lblnWriteFailed = True
         End Try
+        If lblnWriteFailed Then
+            CommonDialog.MyMessage.Show("Export of Market Watch failed or is incomplete.", gstrMyTitle, Me.Text, CommonDialog.CustomDialogIcons.Warning)
+        End If
     End Sub
 
     Sub mntExportAsCSV_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mntExportAsCSV.Click
@@ -503,6 +513,7 @@ Partial Public Class frmMultiLegMW
                 End If
                 ' Next-month contracts are never offered for equity rows.
                 mntAddNextMonthScript.Visible = False
+                SetTextForToolStripMenuItems(gstrCMSymbol, gstrCMExchange)
             Else
                 glngFNOToken = lstrToken
                 gstrFNOExchange = gobjUtilityEMS.GetExchangeString(lstrExchangeId)
