@@ -244,7 +244,7 @@ Partial Public Class frmMultiLegMW
         Dim lintNoOfLegs As Integer
         Dim lintNoOfRows As Integer
         Dim objMWTokensRowWise As LDB.LocalMarketWatch.MarketWatchToken()() = Nothing
-        ' Errors are swallowed and the caller gets whatever was appended before the failure.
+        ' Errors are passed on to the caller, so no partial message is returned.
         Try
             If pobjMWTokensRowWise Is Nothing Then
                 objMWTokensRowWise = pobjMarketWatchController.MWTokensRowWise
@@ -296,7 +296,7 @@ Partial Public Class frmMultiLegMW
             sb.Append("|")
             ' The array is sized from ScreenFieldsHash but filled from ScreenFieldsArray. After
             ' sorting, its last element is the highest screen position, which goes into the 61
-            ' header. An empty hash makes the index -1 and ends the build through the catch.
+            ' header. An empty hash makes the index -1 and passes the error to the caller.
             Dim objPoistions(pobjMarketWatchController.ScreenFieldsHash.Count - 1) As Integer
             For i As Integer = 0 To pobjMarketWatchController.ScreenFieldsArray.Count - 1
                 objPoistions(i) = CType(pobjMarketWatchController.ScreenFieldsArray(i), LDB.LocalDb.Screen.ScreenField).Position
@@ -335,6 +335,7 @@ Partial Public Class frmMultiLegMW
                 sb.Append("~")
             Next
         Catch ex As Exception
+            Throw
 
         End Try
         Return sb.ToString
@@ -445,6 +446,7 @@ Partial Public Class frmMultiLegMW
                 End If
             Next
         Catch ex As Exception
+            Throw
 
         End Try
         Return sb.ToString
@@ -521,6 +523,7 @@ Partial Public Class frmMultiLegMW
             arrData(13) = pobjMWField.RowState
             Return String.Join("|", arrData)
         Catch ex As Exception
+            Throw
         End Try
         Return ""
     End Function
