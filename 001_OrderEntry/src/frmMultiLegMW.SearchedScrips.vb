@@ -86,16 +86,16 @@ Partial Public Class frmMultiLegMW
                         pstrTick47Info(57) = lobjSTock.Id & "^" & lobjSTock.ExchangeId & "^" & lobjSTock.MarketId
                     End If
                 End If
-                ' This is an exact runtime type comparison. An object of a type derived from
-                ' SecurityBase or ContractBase matches neither branch and gets none of fields 38
+                ' This is a type-compatibility test, so an object of a type derived from
+                ' SecurityBase or ContractBase also takes the matching branch for fields 38
                 ' to 53.
-                If lobjSTock.GetType() Is GetType(Utilities.SecurityBase) Then
+                If TypeOf lobjSTock Is Utilities.SecurityBase Then
                     Dim pobjSecurityBase As Utilities.SecurityBase
                     pobjSecurityBase = DirectCast(lobjSTock, Utilities.SecurityBase)
                     If lintMaxUsedFieldPosition >= 38 Then
                         pstrTick47Info(38) = pobjSecurityBase.Series
                     End If
-                    If pobjMWToken.ExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
+                    If pobjMWToken.ExchangeId = Constants.General.EX_ZALVITRO_VALUE AndAlso TypeOf pobjSecurityBase Is Utilities.ZALVITROSecurity Then
                         If lintMaxUsedFieldPosition >= 44 Then
                             pstrTick47Info(44) = DirectCast(pobjSecurityBase, Utilities.ZALVITROSecurity).Group
                         End If
@@ -108,7 +108,7 @@ Partial Public Class frmMultiLegMW
                         pstrTick47Info(45) = pobjSecurityBase.Name
                     End If
 
-                ElseIf lobjSTock.GetType() Is GetType(Utilities.ContractBase) Then
+                ElseIf TypeOf lobjSTock Is Utilities.ContractBase Then
                     Dim pobjContractBase As Utilities.ContractBase
                     pobjContractBase = lobjSTock
                     If lintMaxUsedFieldPosition >= 39 Then
@@ -421,6 +421,7 @@ Partial Public Class frmMultiLegMW
         Dim larrName As New ArrayList()
         Dim larrValue As New ArrayList()
         Dim lstrAddRowReturnInfo As String
+        Dim lintAddedCount As Integer = 0
         Dim lobjMWTokenCollection As New LDB.LocalMarketWatch.MarketWatchTokensCollection
         Dim lobjContracts As Utilities.ScriptCollection
         If Not pobjContracts Is Nothing Then
@@ -476,11 +477,12 @@ Partial Public Class frmMultiLegMW
                         larrValue.AddRange(GetValueArray(0, False, lintRowNo))
                         lintIDCnt = lintIDCnt + 1
                     End If
-                    ' Contracts are taken in pairs. Items 0 and 1 share one row, 2 and 3 share the
-                    ' next, so the row number steps only after an odd index. Five contracts fill
-                    ' rows N, N, N+1, N+1 and N+2 and send rowcount 2. The step follows index
-                    ' parity, so a skipped item still counts toward its pair.
-                    If lintCount Mod 2 <> 0 Then
+                    ' Contracts are taken in pairs. The first and second added share one row, the
+                    ' third and fourth share the next, so the row number steps after every second
+                    ' added contract. Five contracts fill rows N, N, N+1, N+1 and N+2 and send
+                    ' rowcount 3. Skipped items do not count toward a pair.
+                    lintAddedCount = lintAddedCount + 1
+                    If lintAddedCount Mod 2 = 0 Then
                         lintRowNo = lintRowNo + 1
                         mintMaxRowEver = mintMaxRowEver + 1
                         lintRowCount = lintRowCount + 1
@@ -488,6 +490,11 @@ Partial Public Class frmMultiLegMW
                 End If
                 mobjSearchedScript = Nothing
             Next
+            If lintAddedCount Mod 2 <> 0 Then
+                lintRowNo = lintRowNo + 1
+                mintMaxRowEver = mintMaxRowEver + 1
+                lintRowCount = lintRowCount + 1
+            End If
             If gblnMarketWatchLocal OrElse mblnIsTemporaryMarketWatch Then
                 mobjMarketWatchController.MarketWatchTokens.Add(lobjMWTokenCollection)
                 mobjMarketWatchController.SaveMarketWatchTokens()
