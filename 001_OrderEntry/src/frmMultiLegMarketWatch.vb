@@ -272,6 +272,7 @@ Public Class MessageConverter
     Private mstrMessage As String = ""
     Public Shared mstrCurrentMsgStructure As String = ""
     Private Shared mobjMessageStructureQueue As New Queue
+    Private Shared ReadOnly mobjCurrentMsgStructureLock As New Object
 
     Public Shared ReadOnly Property CURRENT_MSG_STRUCTURE() As String
         Get
@@ -365,7 +366,7 @@ Public Class MessageConverter
         If mstrCurrentMsgStructure.Trim.Length = 0 Then
             'means initial message structure
             If mstrMessage.Trim.Length > 0 Then
-                SyncLock mstrCurrentMsgStructure
+                SyncLock mobjCurrentMsgStructureLock
                     mstrCurrentMsgStructure = mstrMessage
                 End SyncLock
             End If
@@ -387,8 +388,9 @@ Public Class MessageConverter
     Public Shared Sub SetNew61MsgStructureAsCurrent(ByVal pstrNew61MsgStruct As String)
         If Not mobjMessageStructureQueue Is Nothing Then
             SyncLock mobjMessageStructureQueue
-                Dim lstrNext As String = CStr(mobjMessageStructureQueue.Peek)
-                SyncLock mstrCurrentMsgStructure
+                Dim lstrNext As String = Nothing
+                If mobjMessageStructureQueue.Count > 0 Then lstrNext = CStr(mobjMessageStructureQueue.Peek)
+                SyncLock mobjCurrentMsgStructureLock
                     If Not pstrNew61MsgStruct.Trim.Equals(lstrNext) Then
                         'handle the case if we have popped an incorrect message when another response  was awaited
                         mstrCurrentMsgStructure = pstrNew61MsgStruct
