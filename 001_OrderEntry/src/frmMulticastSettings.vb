@@ -36,6 +36,7 @@ Public Class frmMulticastSettings
             ' Keys are matched after trimming and without regard to case. A key missing from the
             ' file leaves its default of "", 0 or False.
             For Each node As XmlNode In nodes
+                If node.Attributes Is Nothing OrElse node.Attributes("key") Is Nothing Then Continue For
                 If node.Attributes("key").Value.Trim.ToUpper() = "BSEEQMultiCastIP".ToUpper Then
                     EQMulticastIP = node.Attributes("value").Value
                 ElseIf node.Attributes("key").Value.Trim.ToUpper() = "ZALVITRODerivativeMultiCastIP".ToUpper Then
@@ -207,13 +208,13 @@ Public Class frmMulticastSettings
                 ErrorString = "Enter valid Currency MulticastAddress!"
             ElseIf (ckbCommodityMulticast.Checked = True) AndAlso (IsValidIPAddress(txtCommMulticastIP.Text) = False) Then
                 ErrorString = "Enter valid Commodity MulticastAddress!"
-            ElseIf (ckbEQMulticast.Checked = True) AndAlso (IsNumeric(txtEQMulticastPort.Text) = False) Then
+            ElseIf (ckbEQMulticast.Checked = True) AndAlso (IsValidPort(txtEQMulticastPort.Text) = False) Then
                 ErrorString = "Enter valid Equity MulticastPort!"
-            ElseIf (ckbDerivativeMulticast.Checked = True) AndAlso (IsNumeric(txtDerMulticastPort.Text) = False) Then
+            ElseIf (ckbDerivativeMulticast.Checked = True) AndAlso (IsValidPort(txtDerMulticastPort.Text) = False) Then
                 ErrorString = "Enter valid Derivative MulticastPort!"
-            ElseIf (ckbCurrencyMulticast.Checked = True) AndAlso (IsNumeric(txtCurrMulticastPort.Text) = False) Then
+            ElseIf (ckbCurrencyMulticast.Checked = True) AndAlso (IsValidPort(txtCurrMulticastPort.Text) = False) Then
                 ErrorString = "Enter valid Currency MulticastPort!"
-            ElseIf (ckbCommodityMulticast.Checked = True) AndAlso (IsNumeric(txtCommMulticastPort.Text) = False) Then
+            ElseIf (ckbCommodityMulticast.Checked = True) AndAlso (IsValidPort(txtCommMulticastPort.Text) = False) Then
                 ErrorString = "Enter valid Commodity MulticastPort!"
             ElseIf (ckbEQMulticast.Checked = True) AndAlso (cboEQInterfaceIP.SelectedItem IsNot Nothing) AndAlso (IsValidIPAddress(cboEQInterfaceIP.SelectedItem.ToString()) = False) Then
                 ErrorString = "Enter valid Equity InterfaceAddress!"
@@ -225,7 +226,7 @@ Public Class frmMulticastSettings
                 ErrorString = "Enter valid Commodity InterfaceAddress!"
             ElseIf (IsValidIPAddress(txtClientListenIP.Text) = False) Then
                 ErrorString = "Enter valid Client Listen Address!"
-            ElseIf (IsNumeric(txtClientListenPort.Text) = False) Then
+            ElseIf (IsValidPort(txtClientListenPort.Text) = False) Then
                 ErrorString = "Enter valid Client ListenPort!"
             End If
 
@@ -257,6 +258,7 @@ Public Class frmMulticastSettings
                 ' Only keys already present in appSettings are updated. A key missing from the
                 ' file is not added, so its value is not saved.
                 For Each node As XmlNode In nodes
+                    If node.Attributes Is Nothing OrElse node.Attributes("key") Is Nothing Then Continue For
                     If node.Attributes("key").Value.Trim.ToUpper() = "BSEEQMultiCastIP".ToUpper Then
                         node.Attributes("value").Value = EQMulticastIP
                     ElseIf node.Attributes("key").Value.Trim.ToUpper() = "ZALVITRODerivativeMultiCastIP".ToUpper Then
@@ -343,6 +345,11 @@ Public Class frmMulticastSettings
             IsValidIPAddress = (IpCount = 4)
         End If
 L0:
+    End Function
+
+    Private Function IsValidPort(strPort As String) As Boolean
+        Dim port As Integer
+        Return Integer.TryParse(strPort, port) AndAlso port >= IPEndPoint.MinPort AndAlso port <= IPEndPoint.MaxPort
     End Function
 
     ''' <summary>
