@@ -66,7 +66,7 @@ Public Class frmMutualFundPlatformLeaseLine
             End If
 
             If WEB_MFLL_PLATFORM_REPORT_PARAM3.Trim <> "" Then
-                mstrReportUrl = mstrReportUrl & WEB_HISTORY_REPORT_PARAM3
+                mstrReportUrl = mstrReportUrl & WEB_MFLL_PLATFORM_REPORT_PARAM3
             End If
         Else
             ' With no base address, mstrReportUrl stays unset.
