@@ -646,10 +646,10 @@ Public Class frmMypf
     Function IsPositiveNumber(ByVal strNumber As String) As Boolean
         Dim objNotNumberPattern As Regex = New Regex("[^0-9.]")
         ' Together with the character check, "12.5" and ".5" pass, while "5.", "-1" and "" fail.
-        Dim objNumberPattern As Regex = New Regex("^[.][0-9]+$|[0-9]*[.]*[0-9]+$")
+        Dim objNumberPattern As Regex = New Regex("^[.][0-9]+$|^[0-9]*[.]*[0-9]+$")
         Dim objTwoDotPattern As Regex = New Regex("[0-9]*[.][0-9]*[.][0-9]*")
 
-        If objNotNumberPattern.IsMatch(strNumber) OrElse Not objNumberPattern.IsMatch(strNumber) Then
+        If objNotNumberPattern.IsMatch(strNumber) OrElse Not objNumberPattern.IsMatch(strNumber) OrElse objTwoDotPattern.IsMatch(strNumber) Then
             Return False
         Else
             Return True
@@ -1103,6 +1103,11 @@ Public Class frmMypf
     Private Sub btnScrpitmodify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnScrpitmodify.Click
         btnDisable()
         ctlInheritedList.Columns(0).Width = 20
+
+        If ctlInheritedList.CheckedItems.Count = 0 Then
+            MyMessage.Show("Please select proper Symbol!!", gstrMyTitle, Text, CustomDialogIcons.btiExclamation)
+            Exit Sub
+        End If
 
         If ctlInheritedList.CheckedItems.Item(0).SubItems(1).Text = "Total" Then
             MyMessage.Show("Please select proper Symbol!!", gstrMyTitle, Text, CustomDialogIcons.btiExclamation)
