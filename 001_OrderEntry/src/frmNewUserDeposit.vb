@@ -891,7 +891,7 @@ Public Class frmNewUserDeposit
         End If
 
         If mlngId <> Constants.General.ADD_MODE Then
-            lintPreviousDepositCount = mobjPreviousRH.numberOfRecords - Constants.General.ROW_DATA_START - 1
+            lintPreviousDepositCount = mobjPreviousRH.numberOfRecords - Constants.General.ROW_DATA_START
             lstrUserId = mobjPreviousRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserDepositBean.f_UsId)
         End If
 
