@@ -167,12 +167,10 @@ Partial Public Class frmOFSBulkOrderModificationBook
                     objDeligate = [Delegate].CreateDelegate(GetType(SetDelegatedMessage), Me, "ClearList")
                     If objDeligate IsNot Nothing Then
                         Dim objMsgD As SetDelegatedMessage = DirectCast(objDeligate, SetDelegatedMessage)
-                        ' Runs ClearList on the UI thread and waits until it has finished, while
-                        ' this thread still holds the lock.
+                        ' Runs ClearList on the UI thread and waits until it has finished. The
+                        ' lock is released during the wait and taken again afterwards.
                         Dim objAsyncR As IAsyncResult = Me.BeginInvoke(objMsgD, New Object(0) {objRelatedRecords})
-                        While objAsyncR.IsCompleted = False
-                            Thread.Sleep(5)
-                        End While
+                        WaitOutsideFormLock(objAsyncR)
                         Me.EndInvoke(objAsyncR)
                     End If
                 Else
@@ -191,9 +189,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 If objDeligate IsNot Nothing Then
                     Dim objMsgD As SetDelegatedMessage = DirectCast(objDeligate, SetDelegatedMessage)
                     Dim objAsyncR As IAsyncResult = Me.BeginInvoke(objMsgD, New Object(0) {objRelatedRecords})
-                    While objAsyncR.IsCompleted = False
-                        Thread.Sleep(5)
-                    End While
+                    WaitOutsideFormLock(objAsyncR)
                     Me.EndInvoke(objAsyncR)
                 End If
 
@@ -203,6 +199,21 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
         End SyncLock
 
+    End Sub
+
+    ''' <summary>
+    ''' Waits for a call handed to the UI thread with the form's lock let go, so the UI thread can
+    ''' take the lock meanwhile, then takes it again.
+    ''' </summary>
+    Private Sub WaitOutsideFormLock(ByVal pobjAsyncResult As IAsyncResult)
+        Monitor.Exit(Me)
+        Try
+            While Not pobjAsyncResult.IsCompleted
+                Thread.Sleep(5)
+            End While
+        Finally
+            Monitor.Enter(Me)
+        End Try
     End Sub
 
 #Region " status strip clear "
@@ -703,9 +714,9 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
         End If
 
-        ' Once any order went over TCP, the reply to the fallback request above is not examined,
-        ' and the list is not reloaded here.
-        If (blnCancelInitiatedOverTCP = False) Then
+        ' The reply to the server request above is examined whenever that request was sent, even
+        ' when some orders went over TCP.
+        If (blnCancelInitiatedOverTCP = False OrElse strResults IsNot Nothing) Then
             Dim objMyOrdersResults As New RecordSplitter.RecordHelper(strResults)
             If objMyOrdersResults.getField(0, 0) = "0" Then
 
