@@ -165,6 +165,10 @@ Partial Public Class frmOptionAid
         Dim objThreadCallDelta As Threading.Thread
         Dim objThreadCallFairvalue As Threading.Thread
 
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf MessageArrived), pstrMessage)
+            Return
+        End If
         ' Turns off the Windows Forms cross-thread check, so the control writes below do not throw
         ' when this is called off the UI thread.
         CheckForIllegalCrossThreadCalls = False
@@ -185,12 +189,12 @@ Partial Public Class frmOptionAid
             ' and cash tokens below.
             lstrTempStore = lstrArrMsgsTemp(4) + "^" + lstrArrMsgsTemp(2) + "^" + lstrArrMsgsTemp(3)
 
-            If Not String.IsNullOrEmpty(CurrentFAOTokenString) AndAlso CurrentFAOTokenString.Contains(lstrTempStore) _
+            If Not String.IsNullOrEmpty(CurrentFAOTokenString) AndAlso CurrentFAOTokenString = lstrTempStore _
                 AndAlso lstrArrMsgsTemp(8).ToString <> "" Then
                 ' Field 8 is the last traded price for option, future and cash alike.
                 UpdateRuntimeLabelValue(lblDispFuturePrice, CType(lstrArrMsgsTemp(8), Decimal))
             End If
-            If Not String.IsNullOrEmpty(CurrentEQTokenString) AndAlso CurrentEQTokenString.Contains(lstrTempStore) _
+            If Not String.IsNullOrEmpty(CurrentEQTokenString) AndAlso CurrentEQTokenString = lstrTempStore _
                 AndAlso lstrArrMsgsTemp(8).ToString <> "" Then
                 UpdateRuntimeLabelValue(lblDispCashPrice, CType(lstrArrMsgsTemp(8), Decimal))
             End If
@@ -208,7 +212,7 @@ Partial Public Class frmOptionAid
             ' Bid, ask and last price are taken only from ticks of the option itself. They are
             ' kept in fields, so a tick for the underlying, or one with an empty field,
             ' recalculates below with the option prices already stored.
-            If Not String.IsNullOrEmpty(CurrentTokenString) AndAlso CurrentTokenString.Contains(lstrTempStore) Then
+            If Not String.IsNullOrEmpty(CurrentTokenString) AndAlso CurrentTokenString = lstrTempStore Then
                 If lstrArrMsgsTemp(16).ToString <> "" Then
                     ldblBidPrice = CDbl(lstrArrMsgsTemp(16).ToString)
                 End If
@@ -300,6 +304,7 @@ Partial Public Class frmOptionAid
             UpdateRuntimeLabelValue(txtCallRho, CType(CallRho(lobjOptionCalculator).ToString("0.0000"), Decimal))
             UpdateRuntimeLabelValue(txtPutRho, CType(PutRho(lobjOptionCalculator).ToString("0.0000"), Decimal))
         Catch ex As Exception
+            Logger.WriteLog("Error While CalculateOutPutValuesAndDisplay : " + ex.Message)
         End Try
     End Sub
 
@@ -349,6 +354,7 @@ Partial Public Class frmOptionAid
             lblDispCallBidAsk.Text = lblDispCallBidAsk.Text & CallPrice(lobjOptionCalculator).ToString("0.00")
             lblDispPutBidAsk.Text = lblDispPutBidAsk.Text & PutPrice(lobjOptionCalculator).ToString("0.00")
         Catch ex As Exception
+            Logger.WriteLog("Error While CalculateAskBidPriceAndDisplay : " + ex.Message)
         End Try
     End Sub
 
@@ -411,7 +417,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tkbAssetPrice_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles tkbAssetPrice.ValueChanged
-        nudAssetPrice.Value = tkbAssetPrice.Value
+        If CInt(nudAssetPrice.Value) <> tkbAssetPrice.Value Then
+            nudAssetPrice.Value = tkbAssetPrice.Value
+        End If
     End Sub
 
 
@@ -422,7 +430,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tbkVolatility_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles tkbVolatility.ValueChanged
-        nudVolatility.Value = tkbVolatility.Value
+        If CInt(nudVolatility.Value) <> tkbVolatility.Value Then
+            nudVolatility.Value = tkbVolatility.Value
+        End If
     End Sub
 
     ''' <summary>

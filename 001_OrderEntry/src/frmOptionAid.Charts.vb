@@ -633,15 +633,17 @@ Partial Public Class frmOptionAid
 #End Region
 
     Private Sub nudExpPrice_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudExpPrice.ValueChanged
-        ' CInt rounds to the nearest integer, with .5 going to the even one. If that changes the
-        ' track bar, its handler writes the whole number back into nudExpPrice.
+        ' CInt rounds to the nearest integer, with .5 going to the even one. The track bar's
+        ' handler writes back only a whole number that differs, so a fraction is kept.
         tkbExpPrice.Value = CInt(nudExpPrice.Value)
     End Sub
 
     Private Sub tkbExpPrice_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tkbExpPrice.ValueChanged
         ' Setting a control to the value it already holds raises no ValueChanged event, so the two
         ' handlers stop after one round trip.
-        nudExpPrice.Value = CDec(tkbExpPrice.Value)
+        If CInt(nudExpPrice.Value) <> tkbExpPrice.Value Then
+            nudExpPrice.Value = CDec(tkbExpPrice.Value)
+        End If
     End Sub
 
 End Class

@@ -46,7 +46,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tkbExpVolatility_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tkbExpVolatility.ValueChanged
 
-        nudExpVolatility.Value = tkbExpVolatility.Value
+        If Convert.ToInt32(nudExpVolatility.Value) <> tkbExpVolatility.Value Then
+            nudExpVolatility.Value = tkbExpVolatility.Value
+        End If
 
     End Sub
 
