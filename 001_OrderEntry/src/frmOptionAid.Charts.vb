@@ -487,6 +487,11 @@ Partial Public Class frmOptionAid
             ElseIf nudExpSecondTarget.Value <= 0 Then
                 strAlertMessage = "Invalid SecondTarget Value Enter Valid Price! "
             End If
+            If strAlertMessage <> "" Then
+                ' Opening the tab calculates with no sender; only the button shows the alert.
+                If sender IsNot Nothing Then MsgBox("Error while calculate : " & strAlertMessage)
+                Exit Sub
+            End If
 
             Try
                 Dim ldblAssestPrice As Double = CDbl(nudExpPrice.Value)
@@ -566,10 +571,12 @@ Partial Public Class frmOptionAid
                 End Try
                 ShowNormalDistributoinChart(larrdblMiuPlus2SDValue, larrdblMiuLess2SDValue, larrdblZValue, larrdblMiuLess1SDValue, larrdblMiu0SDValue, larrdblMiuPlus1SDValue)
             Catch ex As Exception
-
+                Logger.WriteLog("Error While Calculate Distribution : " & ex.Message)
+                Logger.WriteLog("Error While Calculate Distribution : " & ex.StackTrace)
             End Try
         Catch ex As Exception
-
+            Logger.WriteLog("Error While Calculate Expiry : " & ex.Message)
+            Logger.WriteLog("Error While Calculate Expiry : " & ex.StackTrace)
         End Try
     End Sub
 
@@ -620,12 +627,12 @@ Partial Public Class frmOptionAid
     Private Sub SetTargetValueBasedOnVolChange()
         Try
             Dim ldblSD As Double
-            ' The base here is nudExpOptionPrice, not nudExpPrice. VB "/" is floating-point
+            ' The base here is nudExpPrice, the underlying expiry price. VB "/" is floating-point
             ' division, so 30/365 is not truncated to 0. Day text that is not a whole number makes
             ' Convert.ToInt32 throw, and the exception is discarded.
-            ldblSD = CDbl(nudExpOptionPrice.Value * (nudExpVolatility.Value / 100)) * Math.Sqrt(Convert.ToInt32(txtExpDayToExpire.Text) / 365)
-            nudExpFirstTarget.Value = CDbl(nudExpOptionPrice.Value) - ldblSD
-            nudExpSecondTarget.Value = CDbl(nudExpOptionPrice.Value) + ldblSD
+            ldblSD = CDbl(nudExpPrice.Value * (nudExpVolatility.Value / 100)) * Math.Sqrt(Convert.ToInt32(txtExpDayToExpire.Text) / 365)
+            nudExpFirstTarget.Value = CDbl(nudExpPrice.Value) - ldblSD
+            nudExpSecondTarget.Value = CDbl(nudExpPrice.Value) + ldblSD
         Catch ex As Exception
 
         End Try
