@@ -113,6 +113,7 @@ Public Class frmOrdSettingsForScrips
                 End If
             End If
         Catch ex As Exception
+            MyMessage.Show("Unable to load order settings. " & ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.CDIcon_Information)
 
         End Try
     End Sub
@@ -438,6 +439,7 @@ Public Class frmOrdSettingsForScrips
 
             lvwSearchedContracts.EndUpdate()
         Catch ex As Exception
+            MyMessage.Show("Unable to save order settings. " & ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.CDIcon_Information)
 
         End Try
     End Sub
@@ -772,7 +774,7 @@ Public Class frmOrdSettingsForScrips
         intExchangeId = gobjUtilityEMS.GetExchangeId(cboExchange.Text)
         intMarketId = gobjUtilityEMS.GetMarketId(cboMarket.Text)
 
-        If gblnLDBAll = False OrElse gblnLDBSelf = False Then
+        If gblnLDBAll = False AndAlso gblnLDBSelf = False Then
             lstrSymbols = _
                 gobjUtilityScript.GetScriptSymbols _
                         (gobjUtilityEMS.GetExchangeId(cboExchange.Text), gobjUtilityEMS.GetMarketId(cboMarket.Text), "", txtCompanyName.Text, False, False, "", "")
@@ -816,7 +818,7 @@ Public Class frmOrdSettingsForScrips
         intExchangeId = gobjUtilityEMS.GetExchangeId(cboExchange.Text)
         intMarketId = gobjUtilityEMS.GetMarketId(cboMarket.Text)
 
-        If gblnLDBAll = False OrElse gblnLDBSelf = False Then
+        If gblnLDBAll = False AndAlso gblnLDBSelf = False Then
             lstrCompanyNames = _
                 gobjUtilityScript.GetScriptCompanyName _
                         (intExchangeId, intMarketId, txtSymbol.Text)
