@@ -412,6 +412,8 @@ Partial Public Class frmProfile
 
         End If
 
+        If (Not flgAdd And Not flgEdit) Then Return
+
         Cursor = Cursors.WaitCursor
 
         If (flgAdd) Then
@@ -871,8 +873,8 @@ Partial Public Class frmProfile
     ''' <param name="e"> Contains the event data. </param>
     Private Sub lstProfiles_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstProfiles.KeyDown
 
-        ' Fires for every key, including arrow keys, so each key press with a selection loads the
-        ' details again from the server.
+        ' Only the Enter key loads the details of the selected profile from the server.
+        If e.KeyCode <> Keys.Enter Then Exit Sub
         If lstProfiles.SelectedItems.Count = 0 Then Exit Sub
 
         btnGetProfileDetails.PerformClick()
