@@ -256,7 +256,7 @@ Public Class frmUserStocks
             End With
 
             Dim objScript As Utilities.SecurityBase
-            If gblnLDBSelf OrElse gblnLDBSelf Then
+            If gblnLDBAll OrElse gblnLDBSelf Then
                 objScript = gobjUtilitySQLScript.GetScript(Integer.Parse(pstrExchangeId), CLng(pstrToken), Integer.Parse(pstrMarketId))
             Else
                 objScript = gobjBusinessLogic.ScriptDetails.GetScript(Integer.Parse(pstrExchangeId), CLng(pstrToken), Integer.Parse(pstrMarketId))
@@ -1004,7 +1004,7 @@ Public Class frmUserStocks
         objScriptInfo.LoginId = pstrBackOfficeId
         objScriptInfo.BackOfficeId = pstrBackOfficeId
         Dim objScript As Utilities.SecurityBase
-        If gblnLDBSelf OrElse gblnLDBSelf Then
+        If gblnLDBAll OrElse gblnLDBSelf Then
             objScript = gobjUtilitySQLScript.GetScript(Integer.Parse(pstrExchangeId), CLng(pstrToken), Integer.Parse(pstrMarketId))
         Else
             objScript = gobjBusinessLogic.ScriptDetails.GetScript(Integer.Parse(pstrExchangeId), CLng(pstrToken), Integer.Parse(pstrMarketId))

@@ -507,8 +507,8 @@ Partial Public Class frmMultiLegMW
 
                     ' Keys that do not split into exactly three parts are skipped.
                     If arrSplitKeys.Length = 3 Then
-                        ' When gblnLDBSelf is set, scripts come from the SQL script store.
-                        If gblnLDBSelf OrElse gblnLDBSelf Then
+                        ' When gblnLDBAll or gblnLDBSelf is set, scripts come from the SQL script store.
+                        If gblnLDBAll OrElse gblnLDBSelf Then
                             objScript = gobjUtilitySQLScript.GetScript(CInt(arrSplitKeys(1)), CLng(arrSplitKeys(0)), CInt(arrSplitKeys(2)))
                         Else
                             objScript = gobjUtilityScript.GetScript(CInt(arrSplitKeys(1)), CLng(arrSplitKeys(0)), CInt(arrSplitKeys(2)))

@@ -350,7 +350,7 @@ Partial Public Class frmOrderSlicing
             ' With a blank symbol no lookup runs. Any existing mobjScrip is still used below for
             ' the tick and the lot.
             If mstrSymbol.Trim.Length > 0 Then
-                If (gblnLDBSelf OrElse gblnLDBSelf) Then
+                If (gblnLDBAll OrElse gblnLDBSelf) Then
                     mobjScrip = gobjUtilitySQLScript.GetScript(mintExchangeId, mintMarketId, mstrSymbol, mstrInstrumentName, mstrExpiryDate, mstrStrikePrice, mstrOptionType, mstrSeries)
                 Else
                     mobjScrip = gobjUtilityScript.GetScript(mintExchangeId, mintMarketId, mstrSymbol, mstrInstrumentName, mstrExpiryDate, mstrStrikePrice, mstrOptionType, mstrSeries)

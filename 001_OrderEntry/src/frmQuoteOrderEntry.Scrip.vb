@@ -18,8 +18,8 @@ Partial Public Class frmQuoteOrderEntry
         End Get
         Set(ByVal pblnValue As Boolean)
             mblnIsManualEntry = pblnValue
-            ' Manual entry fixes the strategy name and hides the scheme, summary and buttons. Each
-            ' time it is set to True, the form shrinks again.
+            ' Manual entry fixes the strategy name and hides the scheme, summary and buttons. The
+            ' form shrinks once when it is set to True and grows back when it is set to False.
             If mblnIsManualEntry Then
                 txtStrategyName.Text = "Manual Entry"
                 txtStrategyName.Enabled = False
@@ -132,14 +132,22 @@ Partial Public Class frmQuoteOrderEntry
         Return dblTickSize
     End Function
 
+    Private mblnControlsHidden As Boolean
+
     Private Sub AdujstControls(ByVal pblnVisible As Boolean)
         pnlScheme.Visible = pblnVisible
         pnlButtons.Visible = pblnVisible
         pnlSummary.Visible = pblnVisible
         If pblnVisible = False Then
-            ' Only the hide path resizes. The three panel heights plus 15 pixels are taken off the
-            ' form, and the show path leaves the height as it is.
-            Me.Height = Me.Height - (pnlSummary.Height + pnlScheme.Height + pnlButtons.Height) - 15
+            ' The hide path takes the three panel heights plus 15 pixels off the form once, and
+            ' the show path gives them back.
+            If Not mblnControlsHidden Then
+                Me.Height = Me.Height - (pnlSummary.Height + pnlScheme.Height + pnlButtons.Height) - 15
+                mblnControlsHidden = True
+            End If
+        ElseIf mblnControlsHidden Then
+            Me.Height = Me.Height + (pnlSummary.Height + pnlScheme.Height + pnlButtons.Height) + 15
+            mblnControlsHidden = False
         End If
         pnlName.Visible = pblnVisible
         btnPause.Visible = pblnVisible
@@ -210,13 +218,17 @@ Partial Public Class frmQuoteOrderEntry
         ' cboMarket_SelectedIndexChanged. That handler reads mintExchangeId to pick the symbol
         ' list and configure the contract selector.
         cboMarket.SelectedIndex = 0
+        cboMarket_SelectedIndexChanged(cboMarket, System.EventArgs.Empty)
     End Sub
+
+    Private mintListExchangeId As Integer
 
     Private Sub cboMarket_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
         Dim pintMarketId As Integer = gobjUtilityEMS.GetMarketId(cboMarket)
-        ' The cached market id starts at 0. It is compared so that re-selecting the same market
-        ' does not reload the symbol list or reset the contract selector.
-        If pintMarketId <> mintMarketId Then
+        ' The cached market id starts at 0. The cached market and exchange are compared so that
+        ' re-selecting the same market on the same exchange does not reload the symbol list or
+        ' reset the contract selector.
+        If pintMarketId <> mintMarketId OrElse mintExchangeId <> mintListExchangeId Then
             If pintMarketId = Constants.General.SELRANEX_EQUITY_VALUE Then
                 pnlSecuritySearch.Visible = True
                 pnlContractSearch.Visible = False
@@ -235,6 +247,7 @@ Partial Public Class frmQuoteOrderEntry
             ' The cache is updated only after the panels are switched, so the comparison above
             ' sees the old market.
             mintMarketId = gobjUtilityEMS.GetMarketId(cboMarket)
+            mintListExchangeId = mintExchangeId
         End If
     End Sub
 
@@ -354,7 +367,7 @@ Partial Public Class frmQuoteOrderEntry
         ' when no scrip was found or its exchange or market differs from the current selection.
         If mobjScrip Is Nothing OrElse mobjScrip.ExchangeId <> mintExchangeId OrElse mobjScrip.MarketId <> mintMarketId OrElse mobjScrip.Id <> mlngToken Then
             If mstrSymbol.Trim.Length > 0 Then
-                If gblnLDBSelf OrElse gblnLDBSelf Then
+                If gblnLDBAll OrElse gblnLDBSelf Then
                     mobjScrip = gobjUtilitySQLScript.GetScript(mintExchangeId, mintMarketId, mstrSymbol, mstrInstrumentName, mstrExpiryDate, mstrStrikePrice, mstrOptionType, mstrSeries)
                 Else
                     mobjScrip = gobjUtilityScript.GetScript(mintExchangeId, mintMarketId, mstrSymbol, mstrInstrumentName, mstrExpiryDate, mstrStrikePrice, mstrOptionType, mstrSeries)
@@ -395,7 +408,7 @@ Partial Public Class frmQuoteOrderEntry
             ' A blank symbol skips the lookup. mobjScrip then keeps its previous value and the
             ' token below is taken from it.
             If Not mstrSymbol Is Nothing AndAlso mstrSymbol.Trim.Length > 0 Then
-                If gblnLDBSelf OrElse gblnLDBSelf Then
+                If gblnLDBAll OrElse gblnLDBSelf Then
                     mobjScrip = gobjUtilitySQLScript.GetScript(mintExchangeId, mintMarketId, mstrSymbol, mstrInstrumentName, mstrExpiryDate, mstrStrikePrice, mstrOptionType, mstrSeries)
                 Else
                     mobjScrip = gobjUtilityScript.GetScript(mintExchangeId, mintMarketId, mstrSymbol, mstrInstrumentName, mstrExpiryDate, mstrStrikePrice, mstrOptionType, mstrSeries)
@@ -460,9 +473,10 @@ Partial Public Class frmQuoteOrderEntry
         pobjStrategyDetails.Qty = txtQuantity.Text.Trim
         pobjStrategyDetails.Frequency = GetFrequecyId(cboFrequency.Text.Trim)
 
-        ' CLng throws on empty or non-numeric text. The rounds box must therefore hold a number
-        ' even when the frequency is not "Limited Rounds" and the box is disabled.
-        pobjStrategyDetails.No_of_Rounds = CLng(txtRounds.Text)
+        ' CLng throws on non-numeric text. An empty rounds box leaves No_of_Rounds as it is.
+        If txtRounds.Text.Trim.Length > 0 Then
+            pobjStrategyDetails.No_of_Rounds = CLng(txtRounds.Text)
+        End If
         pobjStrategyDetails.IsAutoUpdateQuote = chkAutoUpgradeQuote.Checked
     End Sub
 

@@ -324,9 +324,9 @@ Partial Public Class BuySellFuturesControl
     Private Function PopulateOrderEntrObjWithStaticData() As Boolean
         Try
             Dim pobjInfoStatic As Utilities.ContractBase
-            ' Static data comes from the local script source when gblnLDBSelf is set, and
-            ' otherwise from the business logic's script details.
-            If gblnLDBSelf OrElse gblnLDBSelf Then
+            ' Static data comes from the local script source when gblnLDBAll or gblnLDBSelf is
+            ' set, and otherwise from the business logic's script details.
+            If gblnLDBAll OrElse gblnLDBSelf Then
                 pobjInfoStatic = gobjUtilitySQLScript.GetScript(CInt(gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange)), CType(mobjOrderEntry.Token, String), CInt(gobjUtilityEMS.GetMarketId(mobjOrderEntry.Market)))
             Else
                 pobjInfoStatic = gobjBusinessLogic.ScriptDetails.GetScript(CInt(gobjUtilityEMS.GetExchangeId(mobjOrderEntry.Exchange)), CType(mobjOrderEntry.Token, String), CInt(gobjUtilityEMS.GetMarketId(mobjOrderEntry.Market)))
