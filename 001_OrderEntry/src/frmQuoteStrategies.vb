@@ -143,6 +143,7 @@ Partial Class frmQuoteStrategies
                     lobjOrderEntry.IsManulaEntry = False
                     lobjOrderEntry.Mode = 3 ' View
                     lobjOrderEntry.StrategyDetails = lobjStrategyDetails
+                    RemoveHandler lobjOrderEntry.ForceFullOrderSent, AddressOf OrderSent
                     AddHandler lobjOrderEntry.ForceFullOrderSent, AddressOf OrderSent
                     Try
                         lobjOrderEntry.ShowDialog()
@@ -659,13 +660,13 @@ Partial Class frmQuoteStrategies
 
 #Region "Methods to be called on order entry form events"
     Private Sub SaveStrategyToDatabase(ByRef pobjStrategyDetails As LDB.StrategyDetails, ByRef pstrErrorMessage As String, ByVal plngStrategyId As Long)
-        ' Locks the shared connection so writes through it run one at a time. Errors are
-        ' swallowed, so pstrErrorMessage comes back unchanged when the call throws.
+        ' Locks the shared connection so writes through it run one at a time. When the call
+        ' throws, the error text is returned in pstrErrorMessage.
         SyncLock gobjQuoteEntryConn
             Try
                 LDB.AutoQuoteOrder.SaveStrategyToDatabase(gobjQuoteEntryConn, gobjUtilityLoginDetails.UserId, pobjStrategyDetails, pstrErrorMessage, plngStrategyId)
             Catch ex As Exception
-
+                pstrErrorMessage = ex.Message
             End Try
         End SyncLock
     End Sub
