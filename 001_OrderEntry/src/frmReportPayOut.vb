@@ -71,12 +71,12 @@ Public Class frmReportPayOut
             mstrReportUrl &= gobjUtilityLoginDetails.LoginKeyValue
         End If
 
-        If WEB_PORTFOLIO_REPORT_PARAM3.Trim <> "" Then
+        If WEB_PAYOUT_REPORT_PARAM3.Trim <> "" Then
             mstrReportUrl &= WEB_PAYOUT_REPORT_PARAM3
             mstrReportUrl &= CStr(gobjUtilityLoginDetails.UserId)
         End If
 
-        If WEB_DAILY_REPORT_PARAM4.Trim <> "" Then
+        If WEB_PAYOUT_REPORT_PARAM4.Trim <> "" Then
             mstrReportUrl &= WEB_PAYOUT_REPORT_PARAM4
             mstrReportUrl &= gobjUtilityLoginDetails.UserBackOfficeId
         End If
