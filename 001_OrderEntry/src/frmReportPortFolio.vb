@@ -47,11 +47,11 @@ Public Class frmReportPortFolio
 
     Private Sub GenerateUrl()
         ' A configured address is used as given and must include its own scheme. The fallback
-        ' always uses http, whatever gblnSecureConnection says.
+        ' uses https when gblnSecureConnection is set, else http.
         If (WEB_PORTFOLIO_REPORT.Trim.Length > 0) Then
             mstrReportUrl = WEB_PORTFOLIO_REPORT
         Else
-            mstrReportUrl = "http://" & HTTPRequestHelper.HTTPHelper.ServerCurrent
+            mstrReportUrl = If(gblnSecureConnection, "https://", "http://") & HTTPRequestHelper.HTTPHelper.ServerCurrent
         End If
 
         ' These fixed values always come before the per-user pairs.
