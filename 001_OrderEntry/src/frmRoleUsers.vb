@@ -200,8 +200,8 @@ Public Class frmRoleUsers
     End Sub
 
     ''' <summary>
-    ''' Both No and Cancel take the Else branch, so any answer other than Yes discards the pending
-    ''' edits. Yes saves against the role held in mobjSearchedRole from the last lookup, not the
+    ''' Cancel keeps the pending edits, while No takes the Else branch and discards them.
+    ''' Yes saves against the role held in mobjSearchedRole from the last lookup, not the
     ''' role just clicked.
     ''' </summary>
     Private Sub lvwSelectedRoles_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lvwSelectedRoles.Click
@@ -211,7 +211,11 @@ Public Class frmRoleUsers
             If lintAnswer = CustomDialogResults.Yes Then
                 '**** If Wants To Save The Modifications 
                 SaveRolesAndUsers()
+                '**** A Save That Did Not Complete Leaves The Users In The List
+                If lvwAssociatedUsers.Items.Count > 0 Then Exit Sub
                 lvwAssociatedUsers.Items.Clear()
+            ElseIf lintAnswer = CustomDialogResults.Cancel Then
+                Exit Sub
             Else
                 '**** Clear The Role UserFind Results And Clear The lvwAssociated Users
                 Me.txtSearchUserForSelectedRole.Clear()
@@ -242,7 +246,7 @@ Public Class frmRoleUsers
 
     ''' <summary>
     ''' Clears only the in-memory list and tracking and sends nothing to the server. The collections
-    ''' are now Nothing, so editing needs a new role lookup.
+    ''' are now Nothing until an add, a user search or a role lookup creates them again.
     ''' </summary>
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
@@ -260,7 +264,8 @@ Public Class frmRoleUsers
 
     ''' <summary>
     ''' Moves every associated user out of the role after confirmation. The added and removed
-    ''' collections must exist, and only btnFindUserForRole and btnSearchUsersForEdit create them.
+    ''' collections must exist, and only btnFindUserForRole, btnSearchUsersForEdit and the add
+    ''' buttons create them.
     ''' Load, cancel and save set them to Nothing.
     ''' </summary>
     Private Sub btnRemoveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveAll.Click
@@ -400,6 +405,9 @@ Public Class frmRoleUsers
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         Cursor.Current = Cursors.WaitCursor
 
+        If mobjAddedUsersCollection Is Nothing Then mobjAddedUsersCollection = New Hashtable
+        If mobjRemovedUsersCollection Is Nothing Then mobjRemovedUsersCollection = New Hashtable
+
         If btnSave.Enabled = False Then
             btnSave.Enabled = True
         End If
@@ -469,6 +477,9 @@ Public Class frmRoleUsers
     ''' </summary>
     Private Sub btnAddAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddAll.Click
         Cursor.Current = Cursors.WaitCursor
+
+        If mobjAddedUsersCollection Is Nothing Then mobjAddedUsersCollection = New Hashtable
+        If mobjRemovedUsersCollection Is Nothing Then mobjRemovedUsersCollection = New Hashtable
 
         If btnSave.Enabled = False Then
             btnSave.Enabled = True
@@ -555,11 +566,11 @@ Public Class frmRoleUsers
         EnableAddUserButtons()
 
         mobjRecordHelper = Nothing
-        ' New collections restart tracking here. Removals recorded earlier are dropped, while rows
-        ' already in the associated list with row state "Null" remain and are still sent as
+        ' Collections are created here only when missing, so removals recorded earlier are kept,
+        ' and rows already in the associated list with row state "Null" are still sent as
         ' additions at save.
-        mobjAddedUsersCollection = New Hashtable
-        mobjRemovedUsersCollection = New Hashtable
+        If mobjAddedUsersCollection Is Nothing Then mobjAddedUsersCollection = New Hashtable
+        If mobjRemovedUsersCollection Is Nothing Then mobjRemovedUsersCollection = New Hashtable
 
         Try
             Dim lstrSearchCriteria As String
@@ -655,7 +666,7 @@ Public Class frmRoleUsers
 
         Me.btnFindUserForRole.Enabled = False
         Me.txtSearchUserForSelectedRole.Enabled = False
-        ' These stay Nothing until a role lookup or a user search creates them; the add and remove
+        ' These stay Nothing until a role lookup, a user search or an add creates them; the remove
         ' handlers need them.
         mobjAddedUsersCollection = Nothing
         mobjRemovedUsersCollection = Nothing
@@ -988,8 +999,7 @@ Public Class frmRoleUsers
 
             End While
 
-            ' Requires a role taken by btnFindUserForRole. mobjSearchedRole is set back to Nothing
-            ' at the end of every save.
+            ' Requires a role taken by btnFindUserForRole. mobjSearchedRole stays set after a save.
             strParameterNames(0) = "ROID"
             strParameterValues(0) = mobjSearchedRole.SearchedRoleId
 
@@ -1001,15 +1011,22 @@ Public Class frmRoleUsers
 
             lstrResult = GetDataFromServer(Constants.UserRoleBean.SERVLET_SAVE_ROLE_USERS, strParameterNames, strParameterValues, False, Nothing, False, "")
 
-            ' Success is reported whenever the call returns without an exception.
+            mobjRecordHelper = New RecordSplitter.RecordHelper(lstrResult)
+            If mobjRecordHelper.getField(0, 0) <> 0 Then
+                MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString(), gstrMyTitle, Me.Text, CustomDialogIcons.Error)
+                Exit Sub
+            End If
+
+            ' Success is reported only when the server returns a zero status.
             MyMessage.Show("Changes has been Saved SuccessFully", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
             lvwAssociatedUsers.Items.Clear()
         Catch ex As Exception
             MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
+            Exit Sub
         End Try
 
-        ' These resets run after a failed save as well. Either way the tracking collections and
-        ' the role are gone, and a new role lookup is needed before further edits.
+        ' These resets run only after a successful save. The tracking collections are then gone
+        ' until an add, a user search or a role lookup creates them again.
         btnSave.Enabled = False
         btnCancel.Enabled = False
         btnRemoveAll.Enabled = True
@@ -1018,7 +1035,6 @@ Public Class frmRoleUsers
         mobjAddedUsersCollection = Nothing
         mobjRemovedUsersCollection = Nothing
         mobjRecordHelper = Nothing
-        mobjSearchedRole = Nothing
 
 
     End Sub
