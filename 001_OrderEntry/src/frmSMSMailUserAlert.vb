@@ -135,11 +135,11 @@ Public Class frmSMSMailUserAlert
                 strData(2) = 0
             End If
 
-            ' This encodes the SMS boxes back into the 0 to 3 code. Any other mix, such as order
-            ' and trade without every, matches no branch and leaves strData(3) unset.
+            ' This encodes the SMS boxes back into the 0 to 3 code. Any mix with every ticked, or
+            ' with order and trade both ticked, is sent as 1.
             If chkEveryTransactionSMS.Checked = False AndAlso chkOrderTransactionSMS.Checked = False AndAlso chkTraderTransactionSMS.Checked = False Then
                 strData(3) = 0
-            ElseIf chkEveryTransactionSMS.Checked = True AndAlso chkTraderTransactionSMS.Checked = True AndAlso chkOrderTransactionSMS.Checked = True Then
+            ElseIf chkEveryTransactionSMS.Checked = True OrElse (chkTraderTransactionSMS.Checked = True AndAlso chkOrderTransactionSMS.Checked = True) Then
                 strData(3) = 1
             ElseIf chkOrderTransactionSMS.Checked = True AndAlso chkEveryTransactionSMS.Checked = False AndAlso chkTraderTransactionSMS.Checked = False Then
                 strData(3) = 2
@@ -147,10 +147,10 @@ Public Class frmSMSMailUserAlert
                 strData(3) = 3
             End If
 
-            ' Same encoding for the mail boxes, with the same result for unmatched mixes.
+            ' Same encoding for the mail boxes, with the same handling of mixed boxes.
             If chkEveryTransactionMail.Checked = False AndAlso chkTradeTransactionMail.Checked = False AndAlso chkOrderTransactionMail.Checked = False Then
                 strData(4) = 0
-            ElseIf chkEveryTransactionMail.Checked = True AndAlso chkTradeTransactionMail.Checked = True AndAlso chkOrderTransactionMail.Checked = True Then
+            ElseIf chkEveryTransactionMail.Checked = True OrElse (chkTradeTransactionMail.Checked = True AndAlso chkOrderTransactionMail.Checked = True) Then
                 strData(4) = 1
             ElseIf chkEveryTransactionMail.Checked = False AndAlso chkTradeTransactionMail.Checked = False AndAlso chkOrderTransactionMail.Checked = True Then
                 strData(4) = 2
