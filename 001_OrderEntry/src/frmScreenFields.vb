@@ -52,6 +52,7 @@ Public Class frmScreenFields
 
     Private mobjGetDataForStocks As GetDataForStocks
     Private mobjScreens As LocalDb.Screen
+    Private mlngScreensScreenId As Long
     Private mlngUserId As Long
     Private mblnFetchNSaveToLDB As Boolean
     Private mobjSQLLiteScreensCon As SQLiteConnection
@@ -217,9 +218,10 @@ Public Class frmScreenFields
             mstrFetchParameterValues(2) = CStr(Me.mlngScreenId)
 
             If FetchNSaveToLDB Then
-                ' Created once; later loads reuse the user and screen id it was built with.
-                If mobjScreens Is Nothing Then
+                ' Created once per screen; later loads of the same screen reuse the user id it was built with.
+                If mobjScreens Is Nothing OrElse mlngScreensScreenId <> mlngScreenId Then
                     mobjScreens = New LocalDb.Screen(mlngUserId, CInt(mlngScreenId), mobjSQLLiteScreensCon, mobjSQLLiteUserScreenFieldsCon)
+                    mlngScreensScreenId = mlngScreenId
                 End If
                 lstrData = mobjScreens.GetPreEditUserScreenFields
             Else
@@ -470,7 +472,7 @@ Public Class frmScreenFields
         Dim lintCounter As Integer
 
 
-        For lintCounter = 2 To mintNumberOfRecords - 1
+        For lintCounter = 1 To mintNumberOfRecords
 
             If mobjRecordHelper.getField(lintCounter, UserScreenFields.USFSFID) = pstrFieldId Then
                 If mobjRecordHelper.getField(lintCounter, 16) = "Y" Then
@@ -490,7 +492,7 @@ Public Class frmScreenFields
     ''' </summary>
     Private Function GetWidth(ByVal pstrFieldId As String) As Integer
         Dim lintCounter As Integer
-        For lintCounter = 1 To mintNumberOfRecords - 1
+        For lintCounter = 1 To mintNumberOfRecords
 
             If mobjRecordHelper.getField(lintCounter, UserScreenFields.USFSFID) = pstrFieldId Then
                 Return CInt(mobjRecordHelper.getField(lintCounter, UserScreenFields.USFFIELD3))
