@@ -131,7 +131,9 @@ Public Class frmScreenFieldsSQL
         ' must be at least 14.
         ReDim mstrSaveParameterNames(Constants.UserScreenFieldBean.NUMBER_OF_USERSCREENFIELD_PARAMETERS)
 
-        ReadScreenNames()
+        If cboScreenName.Items.Count = 0 Then
+            ReadScreenNames()
+        End If
         mstrFetchParameterNames(0) = Constants.UserScreenFieldBean.f_UsId
         mstrFetchParameterNames(1) = Constants.UserScreenFieldBean.f_ModeId
         mstrFetchParameterNames(2) = Constants.UserScreenFieldBean.f_ScrId
@@ -459,7 +461,7 @@ Public Class frmScreenFieldsSQL
         Dim intCtr As Int32
 
         ' A field id that is not found returns False, so an unknown field cannot be unchecked.
-        For intCtr = 2 To mintNumberOfRecords - 1
+        For intCtr = 1 To mintNumberOfRecords
             If mobjRecordHelper.getField(intCtr, UserScreenFields.USFSFID) = pstrFieldId Then
                 If mobjRecordHelper.getField(intCtr, 16) = "Y" Then
                     Return True
@@ -475,7 +477,7 @@ Public Class frmScreenFieldsSQL
     Private Function GetWidth(ByVal pstrFieldId As String) As Int32
         Dim intCtr As Int32
         ' Returns 0 when the field id is not found. CInt throws on a width that is not numeric.
-        For intCtr = 1 To mintNumberOfRecords - 1
+        For intCtr = 1 To mintNumberOfRecords
             If mobjRecordHelper.getField(intCtr, UserScreenFields.USFSFID) = pstrFieldId Then
                 Return CInt(mobjRecordHelper.getField(intCtr, UserScreenFields.USFFIELD3))
             End If
