@@ -377,8 +377,8 @@ Public Class frmSetConnection
             ' pstrNumericString is passed ByVal, so trimming does not change the caller's text.
             pstrNumericString = pstrNumericString.Trim()
 
-            If IsNumeric(pstrNumericString) Then
-                Dim lngTempValueL As Long
+            Dim lngTempValueL As Long
+            If IsNumeric(pstrNumericString) AndAlso Long.TryParse(pstrNumericString, lngTempValueL) Then
                 lngTempValueL = Convert.ToInt64(pstrNumericString)
                 If lngTempValueL < plngMinimum Then
                     ' If number is below the minimum value allowed
