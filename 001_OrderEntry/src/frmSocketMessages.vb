@@ -57,6 +57,17 @@ Partial Public Class frmSocketMessages
 #Region " Selected Listview "
     Sub SelectedListview()
         Dim lobjListview As ListView = Nothing
+        Dim lobjctrl, lobjctrl1 As Control
+        '---Find the Listview Control Of the selected TabPage
+        For Each lobjctrl In pnlTabs.Controls
+            If TypeOf lobjctrl Is TabControl AndAlso CType(lobjctrl, TabControl).SelectedTab IsNot Nothing Then
+                For Each lobjctrl1 In CType(lobjctrl, TabControl).SelectedTab.Controls
+                    If TypeOf lobjctrl1 Is ListView Then
+                        lobjListview = CType(lobjctrl1, ListView)
+                    End If
+                Next
+            End If
+        Next
         MyMessage.Show(lobjListview.Name.ToString, gstrMyTitle, Me.Text, CustomDialogIcons.Information)
     End Sub
 #End Region
@@ -67,9 +78,13 @@ Partial Public Class frmSocketMessages
 
         '---Clear the Previous TabControl if it Contains Any Before Adding a new one
         If pnlTabs.Controls.Count > 0 Then
-            ' Removes the previous tab control so each load shows only the codes that have
-            ' currently arrived.
+            ' Removes and releases the previous tab control so each load shows only the codes
+            ' that have currently arrived.
+            Dim lobjOldControls As New ArrayList(pnlTabs.Controls)
             pnlTabs.Controls.Clear()
+            For Each lobjOldControl As Control In lobjOldControls
+                lobjOldControl.Dispose()
+            Next
         End If
         '---Add the newly created TabControl
         pnlTabs.Controls.Add(lobjTabControl)
@@ -211,7 +226,7 @@ Partial Public Class frmSocketMessages
 
 #Region " Initialize Listview Column Headers "
     ''' <summary>
-    ''' When the column table has no entries at all, no columns are added, not even generic ones.
+    ''' When the column table has no entries at all, generic columns are added as described below.
     ''' When it lacks this code, one generic column is added per '|' field of the first entry, e.g.
     ''' "105|A|B" gives COLUMN1 to COLUMN3.
     ''' </summary>
@@ -222,8 +237,8 @@ Partial Public Class frmSocketMessages
         Dim larrstrHeaders As String()
         Dim lstrMessage As String
 
-        '----Check if the Column hashtable is Empty or not
-        If mobjColumnHeaderHash.Count > 0 Then
+        '----Check if there is a Column hashtable entry or a first message to build columns from
+        If mobjColumnHeaderHash.Count > 0 OrElse pobjArrayList.Count > 0 Then
             '--- check if the Column hash table contains the requested message code
             If mobjColumnHeaderHash.ContainsKey(pintMessageCode) = True Then
                 '--- If it contains the message then take its column names
@@ -467,9 +482,8 @@ Partial Public Class frmSocketMessages
                 If TypeOf lobjCtrl Is ListView Then
                     lobjListview = CType(lobjCtrl, ListView)
                     ' Recovers the message code from the tab page name set in GenerateTabPage,
-                    ' e.g. "tpg105" gives 105. Convert.ToInt16 throws for any code outside -32768
-                    ' to 32767, although the key is an Integer everywhere else.
-                    lintKey = Convert.ToInt16(pobjctrlTabPage.Name.ToString.Replace("tpg", ""))
+                    ' e.g. "tpg105" gives 105, read as an Integer like the key everywhere else.
+                    lintKey = Convert.ToInt32(pobjctrlTabPage.Name.ToString.Replace("tpg", ""))
                     lobjArrayList = CType(mobjSocketHash.Item(lintKey), ArrayList)
                     If Not lobjArrayList Is Nothing Then
                         For lintCounter = 0 To lobjArrayList.Count - 1
@@ -479,11 +493,12 @@ Partial Public Class frmSocketMessages
                             If lintCounter = 0 Then
                                 '-- Split the first message 
                                 larrstrMessage = lstrMessage.Split("|")
-                                ' The first entry of each list is used only to build the columns
-                                ' and is never added as a row. Its first field is read as the
+                                ' The first entry of each list builds the columns and is then
+                                ' added as a row. Its first field is read as the
                                 ' message code for the header lookup, and CInt throws if that
                                 ' field is not a number.
                                 Call InitializeListviewHeaders(lobjListview, CInt(larrstrMessage(0)), lobjArrayList)
+                                SplitMessage(lobjListview, lstrMessage)
                             Else
                                 SplitMessage(lobjListview, lstrMessage)
                             End If
