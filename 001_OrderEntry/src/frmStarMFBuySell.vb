@@ -109,6 +109,13 @@ Public Class frmStarMFBuySell
             Me.txtAmountorQty.Text = CStr(Decimal.Parse(pstrAmountOrQty) / 10000)
             Me.btnPlaceOrder.Text = "Modify"
             SetValuesWhileEditOrder(strFolio, strKYC, strTranMode, strTransType, strBackOfficeId, strRemarks, strSubBrokerCode, strEUINs, blnMinRedemtion)
+            ' CoverUnCover is where GetValues stores the EUIN declaration as "Y" or "N".
+            Dim strEUINDecl As String = Me.lobjRecordHelper.getFieldByName(General.ROW_DATA_START, OrderBean.f_CoverUnCover).Trim.ToUpper
+            If strEUINDecl = "Y" Then
+                Me.cboEUINDecl.SelectedIndex = 0
+            ElseIf strEUINDecl = "N" Then
+                Me.cboEUINDecl.SelectedIndex = 1
+            End If
         End If
 
         ' The contract details must be loaded before EnableDisableControl runs. That method builds
@@ -129,6 +136,7 @@ Public Class frmStarMFBuySell
             Me.mstrUniqueNo = Me.mobjStraMFContractDetailArray(0)
         Else
             MyMessage.Show(strContracts, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
+            Return
         End If
 
         Me.EnableDisableControl(Me.mblnIsPurchase, False)
@@ -199,6 +207,7 @@ Public Class frmStarMFBuySell
             Me.txtAmountorQty.Text = ""
             Me.txtFolio.Text = ""
         Else
+            Me.btnPlaceOrder.Text = "Modify"
             Me.cmbSchemeCode.Enabled = False
             Me.txtAmountorQty.Enabled = True
             Me.BackOffice1.Enabled = False
@@ -517,9 +526,9 @@ Public Class frmStarMFBuySell
                 End If
             End If
         Else
-            ' The units and the minimum go through CLng, so fractions are rounded before the
-            ' comparison; 9.6 units counts as 10.
-            If CLng(Me.txtAmountorQty.Text) < CLng((Me.mobjStraMFContractDetailArray(14))) Then
+            ' The units and the minimum are compared as decimals, so fractions are kept in the
+            ' comparison.
+            If CDec(Me.txtAmountorQty.Text) < CDec((Me.mobjStraMFContractDetailArray(14))) Then
                 MyMessage.Show("Redeemption Qty must be >=" & (Me.mobjStraMFContractDetailArray(14)), gstrMyTitle, Me.Text, CustomDialogIcons.Error)
                 Me.txtAmountorQty.Focus()
                 Return False
@@ -585,8 +594,8 @@ Public Class frmStarMFBuySell
         Me.txtSubBrCode.Text = pstrSubBrokerCode
         Me.txtEUINs.Text = pstrEUINs
 
-        ' The declaration is taken from whether EUINs were stored, not from the flag GetValues
-        ' writes at position 43.
+        ' The declaration is guessed from whether EUINs were stored; the edit path then sets it
+        ' from the flag GetValues writes at position 43 when the order holds one.
         If pstrEUINs.Length > 0 Then
             Me.cboEUINDecl.SelectedIndex = 0
         Else

@@ -66,7 +66,7 @@ Public Class MutualFundTests
                                               Return True
                                           End Function, lstrMessage)
             lfrmOrder = Application.OpenForms.OfType(Of frmStarMFBuySell).LastOrDefault(Function(f) f.Visible)
-            Assert.True(lfrmOrder IsNot Nothing AndAlso lfrmOrder.btnPlaceOrder.Text = "Purchase", lstrMessage)
+            Assert.True(lfrmOrder IsNot Nothing AndAlso lfrmOrder.btnPlaceOrder.Text = "Modify", lstrMessage)
             Assert.Equal(6000D, CDec(lfrmOrder.txtAmountorQty.Text))
             Assert.False(lfrmOrder.cmbSchemeCode.Enabled)
             Place(lfrmOrder, "7000")
