@@ -58,7 +58,9 @@ Public Class frmStatus
         End If
 
         MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, gstrMyTitle, Me.Text, CustomDialogIcons.INF)
-        FillListview()
+        ' Saved from the check prompt, the list is not reloaded under the check in progress; the
+        ' row already shows the saved status.
+        If Not mblnItemChecked Then FillListview()
         btnEdit.Enabled = False
         btnRefresh.Enabled = True
     End Sub
@@ -71,6 +73,7 @@ Public Class frmStatus
         Catch ex As Exception
             MyMessage.Show(ex.Message, Me.Text, CStr(0))
             Cursor = Cursors.Default
+            Exit Sub
         End Try
 
         Cursor = Cursors.Default
@@ -102,8 +105,12 @@ Public Class frmStatus
                     e.NewValue = CheckState.Unchecked
                     ctlInheritedList.Items(e.Index).Checked = False
                     Exit Sub
+                ElseIf objResponse = CustomDialogResults.Yes Then
+                    mblnItemChecked = True
+                    btnEdit_Click(sender, EventArgs.Empty)
+                    mblnItemChecked = False
                 Else
-                    ' On any answer other than Cancel, the checked row's status text goes back to
+                    ' On No, the checked row's status text goes back to
                     ' the value captured when it was checked.
                     For i As Integer = 0 To ctlInheritedList.Items.Count - 1
                         If ctlInheritedList.Items(i).Checked Then
@@ -128,8 +135,8 @@ Public Class frmStatus
         ' from lbxStatus.
         mstrPreviousStatus = ctlInheritedList.Items(e.Index).SubItems(INDEX.STATUS).Text
         mstrCurrentStatus = mstrPreviousStatus
-        btnEdit.Enabled = True
-        btnRefresh.Enabled = False
+        btnEdit.Enabled = (e.NewValue = CheckState.Checked)
+        btnRefresh.Enabled = Not btnEdit.Enabled
     End Sub
 
     Private Sub DesignStatusListBox()
@@ -193,11 +200,14 @@ Public Class frmStatus
             intYStart = objitem.Bounds.Top 'Top = Y Start...
             intYEnd = objitem.Bounds.Bottom 'Bottom = Y End...
 
-            ' The status column's left edge is the sum of the first three column widths, e.g. 20 +
-            ' 100 + 120 gives x = 240. This relies on the status column being shown fourth.
-            intRightXStart = ctlInheritedList.Columns(0).Width + _
-                        ctlInheritedList.Columns(1).Width + _
-                        ctlInheritedList.Columns(2).Width
+            ' The status column's left edge is the sum of the widths of the columns shown before
+            ' it, e.g. 20 + 100 + 120 gives x = 240.
+            intRightXStart = 0
+            For Each objColumn As ColumnHeader In ctlInheritedList.Columns
+                If objColumn.DisplayIndex < ctlInheritedList.Columns(3).DisplayIndex Then
+                    intRightXStart += objColumn.Width
+                End If
+            Next
 
             intRightXEnd = intRightXStart + _
                         ctlInheritedList.Columns(3).Width
@@ -216,6 +226,7 @@ Public Class frmStatus
               e.Y > intYStart And _
               e.Y < intYEnd Then
                 lbxStatus.Visible = True
+                RemoveHandler lbxStatus.SelectedIndexChanged, AddressOf SetSelectedStatus
                 AddHandler lbxStatus.SelectedIndexChanged, AddressOf SetSelectedStatus
             Else
                 lbxStatus.Visible = False
