@@ -51,6 +51,12 @@ Public Class frmTradeModificationNetPosition
             Exit Sub
         End If
 
+        Dim lintQty As Integer
+        If Not Integer.TryParse(Me.txtQty.Text.Trim, lintQty) OrElse lintQty <= 0 OrElse lintQty > mintMaxQty Then
+            MyMessage.Show("Please Enter Valid Quantity.", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
+            Exit Sub
+        End If
+
         Me.Close()
     End Sub
 
