@@ -128,6 +128,7 @@ Public Class frmTransferDeposit
             ' Closes after any server reply, success or not. On an exception the form stays open.
             Me.Close()
         Catch ex As Exception
+            btnTransfer.Enabled = True
             CommonDialog.MyMessage.Show(ex.Message, modMDI.gstrMyTitle, Me.Text)
         End Try
 
