@@ -314,9 +314,9 @@ Partial Public Class frmUser
                             lobjControl.Text = lobjControl.Text.Split("-")(0)
                         End If
                     Else
-                        ' With no dash in the loaded value the trade code box is hidden, so
+                        ' With no dash in the loaded login id the trade code box is hidden, so
                         ' nothing is appended on save.
-                        Me.txtTrdCode.Visible = False
+                        If lobjControl.Name = "txtUSLOGINID" Then Me.txtTrdCode.Visible = False
                     End If
                 Else
                     lobjControl.Text = mobjRecordHelper.getFieldByName(pintRecordNumber, lobjControl.Name.Substring(3), pintNameRow)
@@ -673,7 +673,7 @@ Partial Public Class frmUser
                 Else
                     lstrFieldData = GetMarginTypeId(CType(lobjControl, ComboBox))
                 End If
-                mobjRecordHelper.setFieldByName(pintRecordNumber, lobjControl.Name.Substring(3, lobjControl.Name.Substring(3).Length - pintLengthToRemove), lstrFieldData, pintNameRow)
+                pobjRecordHelper.setFieldByName(pintRecordNumber, lobjControl.Name.Substring(3, lobjControl.Name.Substring(3).Length - pintLengthToRemove), lstrFieldData, pintNameRow)
             End If
         Next
     End Sub
