@@ -281,7 +281,6 @@ Partial Public Class frmUser
 
 #Region "add entity address button click"
     Private Sub btnAddUserAddress1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAddUserAddress1.Click
-        EnableDisableControls(tapAddress.Controls, True)
         If txtUSID.Text.Trim <> "" Then
             If Not IsDataPresentInControls(tapAddress1.Controls) Then
                 ResetControls(tapAddress1.Controls)
@@ -321,7 +320,7 @@ Partial Public Class frmUser
                 EnableDisableControls(tapAddress1.Controls, True)
                 txtADEntityId1.Enabled = False
                 cboADEntityType1.Enabled = False
-                cboADType.Enabled = False
+                cboADType1.Enabled = False
                 btnSearchUser.Enabled = True
                 flgEditUserAddress1 = True
                 btnEditUserAddress1.Enabled = False
