@@ -357,10 +357,9 @@ Partial Public Class frmUser
 
             'Profile Name has been modified.
             astrKeys(lintOffset + 14) = UserProfileBean.f_ProfileName + lstrIndex
-            ' The edited name is written back into the records first, so the payload and the
-            ' cached records agree on it.
-            mobjUserProfileRecords.setField(lintLoopIndex + 1, 14, mtxtProfileName(lintLoopIndex).Text)
-            astrValues(lintOffset + 14) = mobjUserProfileRecords.getField(lintLoopIndex + 1, 14)
+            ' The edited name is sent as typed; the cached records keep the saved name until the
+            ' server reports success.
+            astrValues(lintOffset + 14) = mtxtProfileName(lintLoopIndex).Text
 
             astrKeys(lintOffset + 15) = UserBean.f_LoginId + lstrIndex
             astrValues(lintOffset + 15) = mstrUSLOGINID
@@ -502,7 +501,7 @@ Partial Public Class frmUser
         If chkEnableLDB.Enabled = True And chkEnableLDB.Checked = False Then
             If (chkAllowFetchFromServer.Checked Or chkSendAllData.Checked) And chkLoginThickClient.Checked = True Then
                 Dim lintMsg As CustomDialogResults = MyMessage.Show("Disabling Local Database  Will  Remove Send All Data And Allow Fetch From Server.Do You Want To Continue?", gstrMyTitle, Me.Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question)
-                If lintMsg = CustomDialogResults.No Then
+                If lintMsg = CustomDialogResults.Yes Then
                     chkAllowFetchFromServer.Checked = False
                     chkSendAllData.Checked = False
                 Else
@@ -545,7 +544,7 @@ Partial Public Class frmUser
         If chkLoginThickClient.Enabled = True And chkLoginThickClient.Checked = False Then
             If (chkEnableLDB.Checked Or chkAllowFetchFromServer.Checked Or chkSendAllData.Checked) = True Then
                 Dim lintMsg As CustomDialogResults = MyMessage.Show("Disabling Thick CLient Login Will Remove Permissions For LDB,Send All Data,Fetch From Server.Do Want To Continue?", gstrMyTitle, Me.Text, CustomDialogButtons.YesNo, CustomDialogIcons.Question)
-                If lintMsg = CustomDialogResults.No Then
+                If lintMsg = CustomDialogResults.Yes Then
                     chkEnableLDB.Checked = False
                     chkSendAllData.Checked = False
                     chkAllowFetchFromServer.Checked = False
