@@ -61,10 +61,10 @@ Partial Public Class frmUser
 
 
     Private Function ValidatePanCard(ByVal pstrpan As String) As Boolean
-        ' The pattern has no ^ or $ anchors, so IsMatch accepts any string that contains such a
-        ' run, e.g. "xxABCDE1234Fyy". Matching is case-sensitive, so "abcde1234f" fails.
+        ' The pattern is anchored with ^ and $, so IsMatch accepts only a string that is exactly
+        ' such a run. Matching is case-sensitive, so "abcde1234f" fails.
         ' Regex.IsMatch throws ArgumentNullException on Nothing.
-        Dim objvalid As New Regex("[A-Z]{5}\d{4}[A-Z]{1}")
+        Dim objvalid As New Regex("^[A-Z]{5}\d{4}[A-Z]{1}$")
         Dim bAadhar As Boolean
 
 
@@ -162,11 +162,9 @@ Partial Public Class frmUser
                 End If
                 ctlListMarkToMarket.LoginId = mstrUSLOGINID
                 ctlListMarkToMarket.BackofficeId = mstrUSBackofficeId
-                ' Unlike the other tabs, the accept button is set only on the first visit after
-                ' the flag is raised. On later visits AcceptButton keeps whatever the previously
-                ' selected tab set.
-                AcceptButton = ctlListMarkToMarket.GetAcceptButton
+                ' As with the other tabs, the accept button is set on every visit.
             End If
+            AcceptButton = ctlListMarkToMarket.GetAcceptButton
             mblnMarkToMarket = False
         ElseIf tabUserDetails.SelectedTab Is tapUserProfiles Then
             ' And binds tighter than Or, so this reads as flgAdd Or (both ids Nothing). Otherwise
@@ -246,6 +244,7 @@ Partial Public Class frmUser
                 ' MTM admin value.
                 txtMTMUser.Text = strMTMAdmin
                 lstUsersfrMTM.Items.Add(New UserItem(strClientId, strClientName, strLastName, strStatus, strLoginId, strBackofficeId, strMTMAdmin))
+                lstUsers.Items.Add(New UserItem(strClientId, strClientName, strLastName, strStatus, strLoginId, strBackofficeId, strMTMAdmin))
             Next intRowCount
         End If
     End Sub
@@ -308,6 +307,8 @@ Partial Public Class frmUser
 
         Catch ex As Exception
             MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, icon:=CustomDialogIcons.Error)
+        Finally
+            Me.Cursor = Cursors.Default
         End Try
 
     End Sub
@@ -315,9 +316,9 @@ Partial Public Class frmUser
 
         Dim blnFirstTimeLogin As Boolean = False
         Dim lngResponseCode As Long
-        ' String.Trim returns an empty string rather than Nothing, so a blank box also passes both
-        ' checks and reaches SetMTMAdmin.
-        If Not txtMTMUser.Text.Trim Is Nothing Then
+        ' String.Trim returns an empty string rather than Nothing, so a blank box is caught by the
+        ' empty check and does not reach SetMTMAdmin.
+        If Not String.IsNullOrEmpty(txtMTMUser.Text.Trim) Then
             MTMUSID = txtMTMUser.Text.Trim()
             If Not MTMUSID Is Nothing Then
                 SetMTMAdmin()
