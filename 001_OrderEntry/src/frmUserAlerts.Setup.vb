@@ -291,9 +291,12 @@ CheckValue:
         Catch ex As Exception
             Me.Cursor = Cursors.Default
         End Try
-        ' This runs even when the block above failed, so the search window is always hidden and
-        ' this form brought back.
+        ' This runs even when the block above failed, so the search window is hidden and this form
+        ' brought back, unless the result was raised for a different caller form.
         Try
+            If Not e Is Nothing AndAlso Not e.Caller Is Nothing AndAlso Not e.Caller Is Me Then
+                Exit Sub
+            End If
             If Not sender Is Nothing Then
                 sender.Hide()
             End If
