@@ -94,7 +94,7 @@ Partial Public Class frmUserAlerts
                 If chkTradeValue.Checked = False Then Return ""
                 lintType = GetTypeId(cboTradeValue.Text)
                 lintValueType = Constants.UserAlertDetailBean.VALUE_TYPE_AMOUNT
-                lstrValue = txtTradeVolume.Text
+                lstrValue = txtTradeValue.Text
         End Select
 
         ' For inserts this returns only "PriceType,Type,ValueType,Value". It goes between
@@ -117,7 +117,7 @@ Partial Public Class frmUserAlerts
             lstrResult.Append(", UADValueType  = " & lintValueType)
             lstrResult.Append(", UADValue  = " & CDbl(lstrValue) * CLng(Constants.General.AMOUNT_FACTOR))
             lstrResult.Append(", UADLastUpdatedBy  =  " & gobjUtilityLoginDetails.UserId)
-            lstrResult.Append(", UADLastUpdatedAt  = '" & System.DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") & "'")
+            lstrResult.Append(", UADLastUpdatedAt  = '" & System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "'")
             ' Incremented on every update. Inserted rows start at 1.
             lstrResult.Append(", UADROWSTATE  = UADROWSTATE + 1")
             ' When no row matches this alert and price type, the update affects zero rows and
@@ -150,7 +150,7 @@ Partial Public Class frmUserAlerts
         lstrResult.Append(",")
         lstrResult.Append(gobjUtilityLoginDetails.UserId)
         lstrResult.Append(",")
-        lstrResult.Append("'" & System.DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") & "'")
+        lstrResult.Append("'" & System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "'")
         lstrResult.Append(",")
         ' Closes the VALUES list. UADROWSTATE starts at 1.
         lstrResult.Append("1)")
@@ -182,8 +182,8 @@ Partial Public Class frmUserAlerts
                 ' 1 to 14.
                 For i As Integer = 1 To 14
                     lstrQuery = GetMiddlePartForSelectedTypes(i, True)
-                    ' Unchecked types give an empty string and are skipped. Nothing in this loop
-                    ' removes the detail row of a type that was unchecked.
+                    ' Unchecked types give an empty string, and the detail row of such a type is
+                    ' removed.
                     If String.IsNullOrWhiteSpace(lstrQuery) = False Then
                         ' A command that fails for one type is logged, and the loop goes on to the
                         ' next type. A non-numeric value throws while the query is built above,
@@ -209,16 +209,37 @@ Partial Public Class frmUserAlerts
                             Logger.WriteLog("Query " & lstrQuery)
                             Logger.WriteLog("Error while inserting UserDetail." & ex.Message)
                         End Try
+                    Else
+                        ' The row is removed as the alert list removes rows, by setting its row state to 0.
+                        lstrQuery = "UPDATE UserAlertDetail SET UADROWSTATE = 0 WHERE UADUAID = @AlertId and UADPriceType = @PriceType"
+                        Try
+                            Using lobjDeleteCommand As SQLiteCommand = gobjUserAlertConnection.CreateCommand()
+                                lobjDeleteCommand.CommandText = lstrQuery
+                                AddParameter(lobjDeleteCommand, "@AlertId", mlngId)
+                                AddParameter(lobjDeleteCommand, "@PriceType", i)
+                                lobjDeleteCommand.ExecuteNonQuery()
+                            End Using
+                        Catch ex As Exception
+                            Logger.WriteLog("Query " & lstrQuery)
+                            Logger.WriteLog("Error while deleting UserDetail." & ex.Message)
+                        End Try
                     End If
                 Next
             Catch ex As Exception
                 Logger.WriteLog("Error in AddNewAlert." & ex.Message)
             Finally
                 If Not lobjCommand Is Nothing Then
+                    lobjCommand.Dispose()
                     lobjCommand = Nothing
                 End If
             End Try
         End SyncLock
+    End Sub
+    Private Shared Sub AddParameter(ByVal pobjCommand As SQLiteCommand, ByVal pstrName As String, ByVal pobjValue As Object)
+        Dim lobjParameter As System.Data.Common.DbParameter = pobjCommand.CreateParameter()
+        lobjParameter.ParameterName = pstrName
+        lobjParameter.Value = pobjValue
+        pobjCommand.Parameters.Add(lobjParameter)
     End Sub
     'To get the Query to update alert
     Private Function GetAlertUpdateQuery() As String
@@ -228,12 +249,12 @@ Partial Public Class frmUserAlerts
         ' CLng throws on empty or non-numeric text, which stops the whole edit. It rounds half to
         ' even: "2.5" becomes 2 and "3.5" becomes 4.
         lstrQuery.Append(",UACount = " & CLng(txtUACount.Text))
-        lstrQuery.Append(",UAValidUpto = " & gobjUserAlertController.ConvertDateTime("'" & dtpUAValidUpto.Value.ToString("yyyy-MM-dd hh:mm:ss") & "'"))
+        lstrQuery.Append(",UAValidUpto = " & gobjUserAlertController.ConvertDateTime("'" & dtpUAValidUpto.Value.ToString("yyyy-MM-dd HH:mm:ss") & "'"))
         lstrQuery.Append(",UAInterval = " & IntervalItems.GetTime(cboUAInterval.Text))
         ' Doubling single quotes keeps the remarks inside the SQL literal: it's becomes 'it''s'.
         lstrQuery.Append(",UAREMARKS = '" & txtUAREMARKS.Text.Replace("'", "''") & "'")
         lstrQuery.Append(",UALastUpdatedBy = " & gobjUtilityLoginDetails.UserId)
-        lstrQuery.Append(",UALastUpdatedAt = '" & System.DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") & "'")
+        lstrQuery.Append(",UALastUpdatedAt = '" & System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "'")
         lstrQuery.Append(",UAROWSTATE = UAROWSTATE +1")
         lstrQuery.Append(" WHERE UAID = " & mlngId)
         Return lstrQuery.ToString
@@ -376,6 +397,7 @@ Partial Public Class frmUserAlerts
             End If
 
             If lobjControl.GetType.ToString = TYPE_COMBO_BOX Then
+                lstrValue = lobjControl.Text.Trim
                 If lobjControl.Name.ToString = "cboUASegmentId" Then
                     lstrValue = gobjUtilityEMS.GetMarketId(cboUASegmentId)
                 End If
