@@ -169,6 +169,7 @@ Partial Public Class frmUserDeposit
             mchkUserAddAdhoc(lintcount).TabIndex = lintcount + 10
             mchkUserAddAdhoc(lintcount).Visible = True
 
+            RemoveHandler mchkUserAddAdhoc(lintcount).CheckedChanged, AddressOf ComputeUserDepositAmount
             AddHandler mchkUserAddAdhoc(lintcount).CheckedChanged, AddressOf ComputeUserDepositAmount
 
             If mtxtUserAdhocDeposit(lintcount) Is Nothing Then
@@ -262,6 +263,7 @@ Partial Public Class frmUserDeposit
             mchkUserAddAdhocToMTM(lintcount).TabIndex = lintcount + 10
             mchkUserAddAdhocToMTM(lintcount).Visible = True
 
+            RemoveHandler mchkUserAddAdhocToMTM(lintcount).CheckedChanged, AddressOf ComputeUserDepositAmount
             AddHandler mchkUserAddAdhocToMTM(lintcount).CheckedChanged, AddressOf ComputeUserDepositAmount
 
             If mtxtUserMTMFactor(lintcount) Is Nothing Then
@@ -396,6 +398,20 @@ Partial Public Class frmUserDeposit
 
             End If
 
+        Next
+
+        ' Rows left over from a larger earlier build are hidden.
+        For lintcount = mintDepositCount To mlblUserDepositType.Length - 1
+            If mlblUserDepositType(lintcount) IsNot Nothing Then mlblUserDepositType(lintcount).Visible = False
+            If mtxtUserActualDepositAmount(lintcount) IsNot Nothing Then mtxtUserActualDepositAmount(lintcount).Visible = False
+            If mchkUserAddAdhoc(lintcount) IsNot Nothing Then mchkUserAddAdhoc(lintcount).Visible = False
+            If mtxtUserAdhocDeposit(lintcount) IsNot Nothing Then mtxtUserAdhocDeposit(lintcount).Visible = False
+            If mtxtUserMultiplicationFactor(lintcount) IsNot Nothing Then mtxtUserMultiplicationFactor(lintcount).Visible = False
+            If mtxtUserDepositAmount(lintcount) IsNot Nothing Then mtxtUserDepositAmount(lintcount).Visible = False
+            If mchkUserAddAdhocToMTM(lintcount) IsNot Nothing Then mchkUserAddAdhocToMTM(lintcount).Visible = False
+            If mtxtUserMTMFactor(lintcount) IsNot Nothing Then mtxtUserMTMFactor(lintcount).Visible = False
+            If mtxtUserMTMEffAmt(lintcount) IsNot Nothing Then mtxtUserMTMEffAmt(lintcount).Visible = False
+            If mchkUserDelete(lintcount) IsNot Nothing Then mchkUserDelete(lintcount).Visible = False
         Next
 
     End Sub
