@@ -56,10 +56,11 @@ Partial Public Class frmUserDeposit
         If (pintSecurityDepositLevel = mintSecurityDepositLevel) And (pintCommodityDepositLevel = mintCommodityDepositLevel) Then Exit Sub
         mblnComputeDeposits = True
 
-        ' Hides every row of the previous layout before the new rows are shown again. The block is
-        ' skipped when the array holds a single row.
-        If (Not mlblDepositType Is Nothing) AndAlso (mlblDepositType.Length > 1) Then
+        ' Hides every row of the previous layout before the new rows are shown again. A slot
+        ' that holds no row yet is skipped.
+        If (Not mlblDepositType Is Nothing) AndAlso (mlblDepositType.Length > 0) Then
             For i = 0 To mlblDepositType.Length - 1
+                If mlblDepositType(i) Is Nothing Then Continue For
                 mtxtDepositAmount(i).Visible = False
                 mlblDepositType(i).Visible = False
                 mtxtMultiplicationFactor(i).Visible = False
@@ -187,6 +188,7 @@ Partial Public Class frmUserDeposit
                 mtxtActualDepositAmount(n).TabIndex = n + 10
                 mtxtActualDepositAmount(n).Text = ""
                 mtxtActualDepositAmount(n).Visible = True
+                mtxtActualDepositAmount(n).Enabled = True
 
                 If mchkAddAdhoc(n) Is Nothing Then
                     mchkAddAdhoc(n) = New cmpCheckbox(components)
@@ -248,6 +250,7 @@ Partial Public Class frmUserDeposit
                 mtxtMultiplicationFactor(n).Name = "txtFactor1_" & CStr(n)
                 mtxtMultiplicationFactor(n).TabIndex = n + 10
                 mtxtMultiplicationFactor(n).Visible = True
+                mtxtMultiplicationFactor(n).Enabled = True
                 mtxtMultiplicationFactor(n).Text = ""
 
                 If mtxtDepositAmount(n) Is Nothing Then
@@ -271,6 +274,7 @@ Partial Public Class frmUserDeposit
                 mtxtDepositAmount(n).Name = "txtUserDepositAmount1_" & CStr(n)
                 mtxtDepositAmount(n).TabIndex = n + 10
                 mtxtDepositAmount(n).Visible = True
+                mtxtDepositAmount(n).Enabled = True
                 mtxtDepositAmount(n).Text = ""
 
                 If mchkAddAdhocToMTM(n) Is Nothing Then
