@@ -117,7 +117,8 @@ Partial Public Class frmUserDeposit
                 End If
 
                 ' Any row state above zero marks the row for deletion.
-                If Convert.ToInt16(mobjPreviousRH.getFieldByName(lintRowCounter, UserDepositBean.f_RowState)) > 0 Then
+                lstrField = mobjPreviousRH.getFieldByName(lintRowCounter, UserDepositBean.f_RowState)
+                If lstrField <> "" AndAlso Convert.ToInt16(lstrField) > 0 Then
                     mchkUserDelete(lintDepositLevelCounter).Checked = True
                 Else
                     mchkUserDelete(lintDepositLevelCounter).Checked = False
@@ -223,10 +224,9 @@ Partial Public Class frmUserDeposit
                     End If
 
                 End If
-                ' AndAlso binds tighter than Or, so the deposit-level match guards only the
-                ' combined exchange-and-category label. A row whose exchange text or category text
-                ' equals a label fills that label whatever its deposit level.
-                If lstrExchange.Trim = mlblDepositType(lintDepositLevelCounter).Text.Trim Or lstrCategoryString.Trim = mlblDepositType(lintDepositLevelCounter).Text.Trim Or lstrCategoryExchangeString.Trim = mlblDepositType(lintDepositLevelCounter).Text.Trim _
+                ' The deposit-level match guards all three label comparisons, so a row fills a
+                ' label only when its deposit level equals the requested one.
+                If (lstrExchange.Trim = mlblDepositType(lintDepositLevelCounter).Text.Trim Or lstrCategoryString.Trim = mlblDepositType(lintDepositLevelCounter).Text.Trim Or lstrCategoryExchangeString.Trim = mlblDepositType(lintDepositLevelCounter).Text.Trim) _
                   AndAlso lintDepositLevel = mobjPreviousRH.getFieldByName(lintRowCounter, UserDepositBean.f_DepositLevel) Then
                     mtxtDepositAmount(lintDepositLevelCounter).Text = CDbl((mobjPreviousRH.getFieldByName(lintRowCounter, UserDepositBean.f_Deposit))) / AMOUNT_FACTOR
 
