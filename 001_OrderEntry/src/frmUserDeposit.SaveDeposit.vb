@@ -136,10 +136,11 @@ Partial Public Class frmUserDeposit
         ' Order types are read once and sent on every row.
         lstrOrderType = GetOrderTypes(lbxOrderType)
 
-        ' The upper bound is 30 slots per row plus 6, giving 30*n + 7 elements. When no level rows
-        ' follow, this length is kept as it is.
-        ReDim lstrParameterNamesAr(llngRowCount * lintUserRowCountOfPreviousDetails + 6)
-        ReDim lstrParameterValuesAr(llngRowCount * lintUserRowCountOfPreviousDetails + 6)
+        ' The upper bound is 30 slots per row plus 6, giving 30*n + 7 elements, and never fewer
+        ' than the 30 slots of the user-level row. When no level rows follow, this length is kept
+        ' as it is.
+        ReDim lstrParameterNamesAr(Math.Max(llngRowCount * lintUserRowCountOfPreviousDetails + 6, llngRowCount - 1))
+        ReDim lstrParameterValuesAr(Math.Max(llngRowCount * lintUserRowCountOfPreviousDetails + 6, llngRowCount - 1))
 
         intParameterCount = 0
         HTTPParameterValue = 0
