@@ -403,14 +403,14 @@ Public Class frmUserExchangeIdentifier
             Else
                 If cmbExchange.Text = Constants.General.EX_NCDEX Then
                     ' NCDEX offsets: vendor 0-2, branch 3-5, terminal 6-8. The pin is read as 6
-                    ' characters starting at offset 9.
+                    ' characters starting at offset 10, after the space.
                     sBrCodeLength = FIELDLENGTHS.BRCODE - 1
                     sVenderCodeLength = (pstrDataForControls.Length) - (FIELDLENGTHS.PINCODE + sBrCodeLength + FIELDLENGTHS.TERMINALID + 1)
                     txtVenderCode.Text = pstrDataForControls.Substring(0, FIELDLENGTHS.VENDERCODE)
                     txtBrCode.Text = pstrDataForControls.Substring(FIELDLENGTHS.VENDERCODE, sBrCodeLength)
                     txtTerminalID.Text = pstrDataForControls.Substring(FIELDLENGTHS.VENDERCODE + sBrCodeLength, FIELDLENGTHS.TERMINALID)
                     txtPrgCode.Text = ""
-                    txtPincode.Text = pstrDataForControls.Substring(FIELDLENGTHS.VENDERCODE + sBrCodeLength + FIELDLENGTHS.TERMINALID, FIELDLENGTHS.PINCODE)
+                    txtPincode.Text = pstrDataForControls.Substring(FIELDLENGTHS.VENDERCODE + sBrCodeLength + FIELDLENGTHS.TERMINALID + 1, FIELDLENGTHS.PINCODE)
                 ElseIf cmbExchange.Text = Constants.General.EX_ZALVITRO OrElse cmbExchange.Text = Constants.General.EX_USE Then
                     ' ZALVITRO/USE offsets: pin 0-5, branch 6-9, terminal 10-12, program 13. The vendor
                     ' is everything from 14 on, so a 17-character value gives a 3-character
@@ -499,6 +499,8 @@ Public Class frmUserExchangeIdentifier
                 End If
                 Me.Cursor = Cursors.Default
             Catch exc As Exception
+                Me.Cursor = Cursors.Default
+                MyMessage.Show(exc.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
                 mobjEditRH = Nothing
                 ToggleButtonVisibility(False)
             End Try
@@ -576,9 +578,9 @@ Public Class frmUserExchangeIdentifier
             txtPrgCode.Text = Constants.General.PROGRAM_CODE_ZERO
         End If
         ' The branch code is cleared on every exchange change. Its MaxLength becomes 4 for ZALVITRO and
-        ' 3 for all other exchanges.
+        ' USE and 3 for all other exchanges.
         txtBrCode.Text = ""
-        If cmbExchange.Text = Constants.General.EX_ZALVITRO Then
+        If cmbExchange.Text = Constants.General.EX_ZALVITRO OrElse cmbExchange.Text = Constants.General.EX_USE Then
             txtBrCode.MaxLength = 4
         Else
             txtBrCode.MaxLength = 3
