@@ -154,7 +154,7 @@ Partial Public Class frmUserMarginDetail
                 lstrDepositDetailsData = pstrResult.Split("~")
                 If lstrDepositDetailsData.Length > 0 Then
                     lstrArrayheaderDetails = lstrDepositDetailsData(0).Split("|")
-                    If lstrArrayheaderDetails.Length >= 2 Then
+                    If lstrArrayheaderDetails.Length >= 3 Then
                         ' The deposit row count is read from the third "|" field of the first
                         ' record. If that record has fewer fields, the count stays 0.
                         mintrowsCount = CInt(lstrArrayheaderDetails(2))
@@ -202,7 +202,7 @@ Partial Public Class frmUserMarginDetail
         Dim strBuilder As New StringBuilder()
         ' If the end index is past the array, this returns an empty string. The separator is added
         ' only once the builder has text, so leading empty items leave no separator behind.
-        If pstrArray.Length >= pintEndIndex Then
+        If pstrArray.Length > pintEndIndex Then
             ' Travel from start index upto end index and append the array items to string.
             For count As Integer = pintStartIndex To pintEndIndex
                 If strBuilder.Length > 0 Then
