@@ -164,10 +164,12 @@ Partial Public Class frmUserRoles
         lstActions.Columns.Add("ACTIONS", 200, HorizontalAlignment.Center)
 
         'Fill list with resoures
-        For Each objActionTarget In mobjActionCollection
-            objActionSource = New Action(objActionTarget.ActionId, objActionTarget.Text)
-            lstActions.Items.Add(objActionSource)
-        Next
+        If mobjActionCollection IsNot Nothing Then
+            For Each objActionTarget In mobjActionCollection
+                objActionSource = New Action(objActionTarget.ActionId, objActionTarget.Text)
+                lstActions.Items.Add(objActionSource)
+            Next
+        End If
 
     End Sub
 
@@ -637,8 +639,8 @@ nxt:
         End If
         lstRoles.SelectedItems.Clear()
 
-        ' Edit is enabled on both the success and the error path.
-        btnEditRole.Enabled = True
+        ' Edit is enabled only when the role details loaded.
+        btnEditRole.Enabled = (mobjRecordHelper.getField(0, 0) = 0)
         Cursor = Cursors.Default
     End Sub
 #End Region
