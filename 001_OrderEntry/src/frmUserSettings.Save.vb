@@ -171,14 +171,14 @@ Partial Public Class frmUserSettings
                 Exit Sub
             End If
             strPriceError = UtilityValidateChar.ValidatePrice(True, CDbl(txtIntrestRate.Text), 0, 100, False)
-            If strNumberError <> "" AndAlso strNumberError.Trim.ToUpper <> "TRUE" Then
-                MessageBox_Show(Me, strNumberError, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
+            If strPriceError <> "" AndAlso strPriceError.Trim.ToUpper <> "TRUE" Then
+                MessageBox_Show(Me, strPriceError, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 txtIntrestRate.Focus()
                 Exit Sub
             End If
             strPriceError = UtilityValidateChar.ValidatePrice(True, CDbl(txtDividentRate.Text), 0, 100, False)
-            If strNumberError <> "" AndAlso strNumberError.Trim.ToUpper <> "TRUE" Then
-                MessageBox_Show(Me, strNumberError, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
+            If strPriceError <> "" AndAlso strPriceError.Trim.ToUpper <> "TRUE" Then
+                MessageBox_Show(Me, strPriceError, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 txtDividentRate.Focus()
                 Exit Sub
             End If
@@ -441,6 +441,7 @@ Partial Public Class frmUserSettings
             MessageBox_Show(Me, "Successfully saved the record", gstrMyTitle, gstrMyTitle, MessageBoxIcon.Information)
             Me.Close()
         Catch ex As Exception
+            MessageBox_Show(Me, ex.Message, gstrMyTitle, Me.Text, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
