@@ -123,10 +123,12 @@ Partial Module modMDI
 
         Try
 
-            ' A new bar is built on every call; the previous one is only detached from the MDI
-            ' owner before the global is replaced.
+            ' A new bar is built on every call; the previous one is detached from the MDI
+            ' owner, closed and disposed before the global is replaced.
             If Not gfrmScripAdd Is Nothing Then
                 gfrmMDIMain.RemoveOwnedForm(gfrmScripAdd)
+                gfrmScripAdd.Close()
+                gfrmScripAdd.Dispose()
             End If
 
             gfrmScripAdd = New frmScripAdd
@@ -153,11 +155,11 @@ Partial Module modMDI
 
 
             Catch ex As Exception
-
+                Logger.WriteLog("Error in ShowScripAddControl : " & ex.Message)
             End Try
             gfrmScripAdd.ResumeLayout()
         Catch ex As Exception
-
+            Logger.WriteLog("Error in ShowScripAddControl : " & ex.Message)
         End Try
     End Sub
 
@@ -468,10 +470,13 @@ Partial Module modMDI
 
             strPorts = pstrIPPorts.Split(",")   '' Used to split IP:PORT and fetch PORT
             For intCnt = 0 To strPorts.Length - 1
-                If Not (strPortList Is Nothing) Then
-                    strPortList = strPortList & ","
+                Dim strParts() As String = strPorts(intCnt).Split(":"c)
+                If strParts.Length > 1 Then
+                    If Not (strPortList Is Nothing) Then
+                        strPortList = strPortList & ","
+                    End If
+                    strPortList = strPortList & strParts(1) '' if ':' is present in IP:PORT than set the PORT after ':'
                 End If
-                strPortList = strPortList & strPorts(intCnt).Split(":"c)(1) '' if ':' is present in IP:PORT than set the PORT after ':'
             Next
 
             If strPortList Is Nothing OrElse strPortList.Trim = "" Then
@@ -754,14 +759,16 @@ Partial Module modMDI
         Catch ex As Exception
 
             ' pobjCallerForm is Object, so Cursor and Text are resolved late-bound. A Nothing
-            ' caller throws here and again at the final cursor reset.
+            ' caller throws here.
             pobjCallerForm.Cursor = System.Windows.Forms.Cursors.Default
 
             CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, pobjCallerForm.Text, 5)
 
         End Try
 
-        pobjCallerForm.Cursor = System.Windows.Forms.Cursors.Default
+        If Not pobjCallerForm Is Nothing Then
+            pobjCallerForm.Cursor = System.Windows.Forms.Cursors.Default
+        End If
 
     End Sub
 
