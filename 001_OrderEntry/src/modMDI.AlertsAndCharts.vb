@@ -44,7 +44,7 @@ Partial Module modMDI
             ' Reuses the open picker only when exchange, market and caller all match. This path
             ' exits before AddHandler, so a reused form never gets a second SelectionFinished
             ' handler.
-            If objMarketStatistics IsNot Nothing AndAlso objMarketStatistics.ExchangeId = pintExchangeId AndAlso objMarketStatistics.MarketId = pintMarketId AndAlso objMarketStatistics.Caller Is pobjCallerForm Then
+            If objMarketStatistics IsNot Nothing AndAlso Not objMarketStatistics.IsDisposed AndAlso objMarketStatistics.ExchangeId = pintExchangeId AndAlso objMarketStatistics.MarketId = pintMarketId AndAlso objMarketStatistics.Caller Is pobjCallerForm Then
                 objMarketStatistics.ExchangeId = pintExchangeId
                 objMarketStatistics.MarketId = pintMarketId
                 objMarketStatistics.MultiSelect = pblnMultiSelect
@@ -70,6 +70,7 @@ Partial Module modMDI
             ' The statistics form reads the exchanges, markets and scrips through the shared business logic.
             Search.frmMarketStatistics.BusinessLogic = gobjBusinessLogic
             objMarketStatistics = New Search.frmMarketStatistics
+            pobjMarketStatisticsFormObject = objMarketStatistics
 
             If pobjMdiParent IsNot Nothing Then
                 objMarketStatistics.Owner = pobjMdiParent
