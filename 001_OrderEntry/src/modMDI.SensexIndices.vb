@@ -185,8 +185,8 @@ Partial Module modMDI
                 alstValues.Add(PROXY_STRING)
             End If
             alstKeys.Add(gobjUtilityConnParameters.LoginKeyName)
-            alstKeys.Add(gobjUtilityConnParameters.LoginKeyValue)
-            alstValues.Add(gobjUtilityConnParameters.ThickClientParameter)
+            alstValues.Add(gobjUtilityConnParameters.LoginKeyValue)
+            alstKeys.Add(gobjUtilityConnParameters.ThickClientParameter)
             alstValues.Add(gobjUtilityConnParameters.ThickClientValue)
             Dim strResponse As String = GetDataFromServer(Constants.MarketwatchConstants.URL_LIST_ARBITRAGE_MARKET_WATCH, CType(alstKeys.ToArray(GetType(String)), String()), CType(alstValues.ToArray(GetType(String)), String()), False, Nothing, False, "")
             Dim pobjRecordHelper As New RecordHelper(strResponse)
@@ -411,7 +411,7 @@ Partial Module modMDI
     End Function
 
     ''' <summary>
-    ''' Writes the first address of this host into all four ZALVITRO multicast interface settings of the
+    ''' Writes the first IPv4 address of this host into all four ZALVITRO multicast interface settings of the
     ''' broadcast process config. Any failure is swallowed, leaving the file unchanged.
     ''' </summary>
     Public Sub SaveMulticastSettings()
@@ -429,10 +429,12 @@ Partial Module modMDI
             Dim ad As IPHostEntry = Dns.GetHostEntry(Dns.GetHostName())
 
 
-            ZALVITROInterface = ad.AddressList(0).ToString
-            ZALVITRODerivativeInterface = ad.AddressList(0).ToString
-            ZALVITROCurrencyInterface = ad.AddressList(0).ToString
-            ZALVITROCommodityInterface = ad.AddressList(0).ToString
+            Dim ipInterface As IPAddress = Array.Find(ad.AddressList, Function(a) a.AddressFamily = System.Net.Sockets.AddressFamily.InterNetwork)
+            If ipInterface Is Nothing Then ipInterface = ad.AddressList(0)
+            ZALVITROInterface = ipInterface.ToString
+            ZALVITRODerivativeInterface = ipInterface.ToString
+            ZALVITROCurrencyInterface = ipInterface.ToString
+            ZALVITROCommodityInterface = ipInterface.ToString
             strFilePath = Application.StartupPath & "/" & "DirectController.exe.config"
             myconfigxmldoc = New ConfigXmlDocument()
             myconfigxmldoc.Load(Application.StartupPath & "\DirectController.exe.config")
