@@ -201,13 +201,13 @@ Partial Module modMDI
             Return True
 
         Catch objException As Exception
-            ' The trace is built from the current call stack at this point. objException itself is
-            ' not written to the log or the message.
+            ' The trace is built from the current call stack at this point. objException is
+            ' written to the log and the message alongside it.
             Dim trace As New StackTrace()
-            Logger.WriteLog("Error in SaveUserSettings " & trace.ToString)
+            Logger.WriteLog("Error in SaveUserSettings " & objException.ToString & vbNewLine & trace.ToString)
             ' The message box blocks until it is dismissed. After that, the function reaches its
             ' end and returns the Boolean default, False.
-            MessageBox.Show("Some Thing Nasty Happened " & vbNewLine & " Stack Trace : - " & trace.ToString)
+            MessageBox.Show("Some Thing Nasty Happened " & vbNewLine & objException.Message & vbNewLine & " Stack Trace : - " & trace.ToString)
         End Try
 
     End Function
