@@ -196,9 +196,9 @@ Partial Module modMDI
             If Not lobjHTTPResponseDelegate Is Nothing Then
                 AddHandler lobjDataForStocksHTTPHelper.OnHTTPResponseCompleted, CType(lobjHTTPResponseDelegate, HTTPHelper.ResponseReturned)
                 lobjDataForStocksHTTPHelper.sendThread()
+            Else
+                lobjDataForStocksHTTPHelper.send()
             End If
-
-            lobjDataForStocksHTTPHelper.send()
         Catch ex As Exception
             Logger.WriteLog("Error while sending Message Over Http." & ex.Message)
         End Try
@@ -597,6 +597,7 @@ Partial Module modMDI
                         lstrSecondDataTypeTokens = ""
                     End If
                 End If
+                lstrMessageString = lstrClosingMessageString & "~" & lstrSecondDataTypeTokens
 
             End If
 
