@@ -131,7 +131,7 @@ Partial Module modMDI
                 ' This block has no Try of its own. An exception here reaches the outer handler,
                 ' which discards every token collected and returns an empty string.
                 For lintCount As Integer = 0 To gobjUserAlertController.TokenColl().Count - 1
-                    If Not latTokens.Contains(CType(gobjUserAlertController.TokenColl()(lintCount), String)) Then
+                    If Not latTokens.Contains(CType(gobjUserAlertController.TokenColl()(lintCount), String).Trim.ToUpper) Then
                         latTokens.Add(CType(gobjUserAlertController.TokenColl()(lintCount), String).Trim.ToUpper)
                         latTokens.Add("~")
                     End If
@@ -647,7 +647,7 @@ Partial Module modMDI
                 ' Discarding the connection sends the retry through the OpenDatabase path.
                 If gobjSQLScreensConn.State <> ConnectionState.Open Then
                     gobjSQLScreensConn = Nothing
-                    ConnectToSQLExpressScreens()
+                    Return ConnectToSQLExpressScreens()
                 End If
             End If
             Return True
@@ -673,7 +673,7 @@ Partial Module modMDI
                 End If
                 If gobjSQLLiteScreensCon.State <> ConnectionState.Open Then
                     gobjSQLLiteScreensCon = Nothing
-                    ConnectToSQLLiteScreens()
+                    Return ConnectToSQLLiteScreens()
                 End If
             End If
             Return True
