@@ -88,10 +88,10 @@ Partial Module modMDI
                 Finally
                     If Not lobjSqliteReader Is Nothing Then
                         lobjSqliteReader.Close()
-                        If Not lcmdSqlite Is Nothing Then
-                            lcmdSqlite.Dispose()
-                        End If
                         lobjSqliteReader = Nothing
+                    End If
+                    If Not lcmdSqlite Is Nothing Then
+                        lcmdSqlite.Dispose()
                     End If
                     lcmdSqlite = Nothing
                 End Try
@@ -198,7 +198,7 @@ Partial Module modMDI
         For lintCntr As Integer = lintFillArrayLen To lintUpperIndex
             parrFillArray(lintCntr) = parrWithArray(lintCntr - lintFillArrayLen)
         Next
-        Return False
+        Return True
     End Function
 
     Public Function Putfocus(ByVal hwnd As IntPtr) As IntPtr
