@@ -231,11 +231,12 @@ Partial Module modMDI
                             CreateRequestMessageAsPerSpecificRestrictions(lstrMsgTokens(0).Trim.ToUpper(), mstrMBPKeys(i), mobjStringBuilder, lstrDirectBroadcastMessageOfToken)
                         End If
                     Next
-                    ' The direct builder always holds the header at this point, so this also runs
-                    ' when no key was routed direct. In that case it removes the header's last "|"
-                    ' rather than a "~".
-                    If lstrDirectBroadcastMessageOfToken.Length > 0 Then
+                    ' The direct builder always holds the header at this point. When no key was
+                    ' routed direct it holds only the header, and it is cleared.
+                    If lstrDirectBroadcastMessageOfToken.Length > mshortHeaderLength Then
                         lstrDirectBroadcastMessageOfToken.Remove(lstrDirectBroadcastMessageOfToken.Length - 1, 1) 'to delete last ~
+                    Else
+                        lstrDirectBroadcastMessageOfToken.Clear()
                     End If
                     ' For a header of "OPEN|r|c|x|" the length is 11. If every key went to the
                     ' direct feed, the standard builder is still 11 long, it is cleared, and
@@ -486,8 +487,8 @@ Partial Module modMDI
                 gobjServerSocket.Listen(gstrServerSocketIP, gstrServerSocketPort)
                 ' The pump thread must already be assigned. The queue and its synchronized wrapper
                 ' are created before Start so they exist when the thread runs. A Thread can be
-                ' started only once; a second Start throws and is logged by the catch below.
-                If gobjExcelAndChartMsgMessagePumpThread.ThreadState <> System.Threading.ThreadState.SuspendRequested Then
+                ' started only once, so this runs only while the thread is still unstarted.
+                If (gobjExcelAndChartMsgMessagePumpThread.ThreadState And System.Threading.ThreadState.Unstarted) <> 0 Then
                     mobjSocketExcelAndChartMsgQueue = New System.Collections.Queue
                     gobjSync_ExcelAndChartMsgQueue = System.Collections.Queue.Synchronized(mobjSocketExcelAndChartMsgQueue)
                     gobjExcelAndChartMsgMessagePumpThread.Start()
