@@ -51,10 +51,11 @@ Partial Module modMDI
             ' FileMode.Create overwrites any existing file. The whole gobjBusinessLogic object
             ' graph must be serializable. A failure is only logged, so the chart can start without
             ' this file.
-            Dim objChartBODataFile As New System.IO.FileStream(Application.StartupPath & CHART_EXE_BO_FILE_NAME, System.IO.FileMode.Create)
+            Using objChartBODataFile As New System.IO.FileStream(Application.StartupPath & CHART_EXE_BO_FILE_NAME, System.IO.FileMode.Create)
             objBFStream = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
             objBFStream.Serialize(objChartBODataFile, gobjBusinessLogic)
             objChartBODataFile.Close()
+            End Using
         Catch ex As Exception
             Logger.WriteLog("Error in SerializeBO " & ex.Message)
         End Try
