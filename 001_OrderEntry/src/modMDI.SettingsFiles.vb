@@ -157,10 +157,10 @@ Partial Module modMDI
         Dim objSW As StreamWriter
 
         Try
-            objSW = New StreamWriter(CURRENT_SETTINGS_FILE)
             If File.Exists(Application.StartupPath & "\" & CURRENT_SETTINGS_FILE) Then
                 File.SetAttributes(Application.StartupPath & "\" & CURRENT_SETTINGS_FILE, IO.FileAttributes.Normal)
             End If
+            objSW = New StreamWriter(CURRENT_SETTINGS_FILE)
             ' A single line is written, and getCurrSettingsFile reads back only the first line.
             objSW.WriteLine(gstrCurrSettingsFile)
             objSW.Flush()
@@ -218,12 +218,15 @@ Partial Module modMDI
 #Region "function will save file  index and name of last logged  in user and 2FA file name."
 
     Public Sub saveLastLoggedUser()
-        Dim objSW As StreamWriter
+        Dim objSW As StreamWriter = Nothing
 
         Try
             ' Nothing is written when the details exist but carry no login id, so the previously
             ' saved user is kept.
             If Not gobjUtilityLoginDetails Is Nothing AndAlso String.IsNullOrEmpty(gobjUtilityLoginDetails.UserLoginId) Then
+                Return
+            End If
+            If gobjUtilityLoginDetails Is Nothing AndAlso gblnRetainLastLoginInfo Then
                 Return
             End If
 
@@ -244,6 +247,10 @@ Partial Module modMDI
             objSW.Close()
 
         Catch
+        Finally
+            If objSW IsNot Nothing Then
+                objSW.Close()
+            End If
         End Try
     End Sub
 #End Region
