@@ -239,15 +239,17 @@ Partial Public Class frmContract
                 lstrResult = mobjGetDataForStock.GetDataFromServer(NSEContractBean.SERVLET_NAME_CONTRACTS_SEARCH, lstrParm, lstrParmValues, False, Nothing)
             Catch exp As Exception
                 Logger.WriteLog("Error in frmContract inside btnFind_Click" & exp.Message)
+                lstContract.Items.Clear()
+                MyMessage.Show(exp.Message, "", Me.Text, CustomDialogIcons.cdiError)
+                Exit Sub
 
             Finally
                 Me.Cursor = Cursors.Default
             End Try
 
-			' A leading "1" marks a server error, and "NULL" at positions 2–5 means no match. And
-			' evaluates both sides, so a reply shorter than six characters throws here. That
-			' includes the empty string left when GetDataFromServer failed.
-			If CType(lstrResult.Substring(0, 1), String) <> "1" And lstrResult.Substring(2, 4).ToUpper <> "NULL" Then
+			' A leading "1" marks a server error, and "NULL" at positions 2–5 means no match.
+			' AndAlso skips the second test for an error reply, so a short error reply is shown.
+			If CType(lstrResult.Substring(0, 1), String) <> "1" AndAlso lstrResult.Substring(2, 4).ToUpper <> "NULL" Then
 				' The search reply carries no column names, so a header of seven names is spliced
 				' in after its first "~" segment. This lets RecordHelper resolve fields by name.
 				' If the reply has no "~", IndexOf gives -1, Substring throws, and the outer Catch
@@ -332,8 +334,8 @@ Partial Public Class frmContract
 
             'Hide the contents as the Result needs to be shown on the search grid. For Ex: In order pad
             Me.dockmanger.HideAllContents()
-            ' btnFind_Click returns early when the symbol is empty, leaving the list as it was
-            ' before the call.
+            ' btnFind_Click returns early when the symbol is empty, leaving the list empty.
+            lstContract.Items.Clear()
             btnFind_Click(Me, System.EventArgs.Empty)
 
             ' The first match is selected and its details loaded automatically; with no match the
