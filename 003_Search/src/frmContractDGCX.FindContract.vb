@@ -105,6 +105,9 @@ Partial Public Class frmContractDGCX
 
         Catch ex As Exception
             Logger.WriteLog("Error in frmContrctDGCX while FetchAllData" & ex.Message)
+            Me.Cursor = Cursors.Default
+            ResetAllControls()
+            MyMessage.Show(ex.Message, "", Me.Text, CustomDialogIcons.CDIcxclamation)
             Return False
         End Try
 
@@ -229,6 +232,7 @@ Partial Public Class frmContractDGCX
 
             dockmanger.HideAllContents()
 
+            lstContract.Items.Clear()
             FillListView()
             ' The first match is loaded straight away; with no matches the detail tab is cleared
             ' so it shows no stale contract.
@@ -281,12 +285,14 @@ Partial Public Class frmContractDGCX
                 mstrResponse = mobjGetDataForStock.GetDataFromServer(DGCXContractBean.SERVLET_NAME_DGCX_CONTRACTS_SEARCH, mstrParams, mstrValues, False, Nothing)
             Catch ex As Exception
                 Logger.WriteLog("Error in FillListView in frmContractDGCX " & ex.Message)
+                Me.Cursor = Cursors.Default
+                MyMessage.Show(ex.Message, "", Me.Text, CustomDialogIcons.CDIcxclamation)
+                Exit Sub
             End Try
             Me.Cursor = Cursors.Default
             ' A leading "1" marks an error reply, and "NULL" at characters 2 to 5 means no
-            ' matches; either way the text from index 2 on is shown. If the server call threw,
-            ' mstrResponse is still "" and Substring throws into the outer Catch. Any reply
-            ' shorter than six characters that does not start with "1" also throws here.
+            ' matches; either way the text from index 2 on is shown. Any reply shorter than six
+            ' characters that does not start with "1" throws here.
             If Not mstrResponse.Substring(0, 1) = "1" AndAlso Not mstrResponse.Substring(2, 4).ToUpper = "NULL" Then
 
                 ' A column-name row declaring seven fields is spliced in after the text before the
