@@ -297,20 +297,23 @@ Public Class frmContractNSEComm
             lstrFetchParameters(FetchParameters.ContractID) = Constants.SearchConstants.PARAMCONTRACTID
             lstrFetchValues(FetchParameters.ContractID) = txtToken.Text
 
+            lstContract.Items.Clear()
+
             'Getting all the rows from the servlet
             Try
                 lstrError = mobjGetDataForStock.GetDataFromServer(Constants.NSECommContractBean.SERVLET_NAME_NSECOMM_CONTRACTS_SEARCH, lstrFetchParameters, lstrFetchValues, False, Nothing)
             Catch ex As Exception
                 Logger.WriteLog("Error in frmContractNSECOMM inside btnFind_Click" & ex.Message)
+                CommonDialog.MyMessage.Show(ex.Message, "", Me.Text, CommonDialog.CustomDialogIcons.Information)
+                Exit Sub
             Finally
                 Me.Cursor = Cursors.Default
             End Try
 
 
             ' A leading "1", or "NULL" at offset 2, means the search found nothing, and the text
-            ' from offset 2 is shown. If GetDataFromServer threw, lstrError is still "". A reply
-            ' shorter than six characters also fails here. Either way Substring throws, which is
-            ' logged and shows the user nothing.
+            ' from offset 2 is shown. A reply shorter than six characters fails here. Substring
+            ' then throws, which is logged and shows the user nothing.
             If lstrError.Substring(0, 1) = "1" OrElse lstrError.Substring(2, 4).ToUpper = "NULL" Then
                 CommonDialog.MyMessage.Show(lstrError.Substring(2), "", Me.Text, CommonDialog.CustomDialogIcons.Information)
             Else
