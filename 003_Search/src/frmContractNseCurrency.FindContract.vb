@@ -136,6 +136,8 @@ Partial Public Class frmContractNseCurrency
 
         Catch ex As Exception
             Logger.WriteLog("Error in frmContractNSECurrency inside  FetchAllData" & ex.Message)
+            ResetAllControls()
+            CommonDialog.MyMessage.Show(ex.Message, "", Me.Text, CommonDialog.CustomDialogIcons.Error)
             Return False
 
         Finally
@@ -230,8 +232,8 @@ Partial Public Class frmContractNseCurrency
                 'Fetch the contract related data using the contract id
                 'this data will be stored in a record helper object used by the filling routine
                 If FetchAllData() Then
-                    ' Fills only after a successful fetch, so a failed fetch leaves the previous
-                    ' values in the controls.
+                    ' Fills only after a successful fetch. An error reply leaves the previous
+                    ' values in the controls; a fetch that throws clears them.
                     FillConrolsWithValues(Me.tapNSEContract.Controls, ROW_DATA_START, ROW_COLUMN_NAME, mobjRecordHelper, Me)
                 End If
 
@@ -281,11 +283,12 @@ Partial Public Class frmContractNseCurrency
             lstrData(4) = txtToken.Text
 
             Try
-                ' If the call throws, pstrResult stays "", the Substring check below throws, and
-                ' the outer Catch only logs it, so no message is shown.
+                ' If the call throws, the error is logged and shown, and the search ends here.
                 pstrResult = mobjGetDataForStock.GetDataFromServer("NseCurrencyContractSearch", lstrFieldNames, lstrData, False, Nothing)
             Catch ex As Exception
                 Logger.WriteLog("Error in frmContractNSECurrency inside  btnFind_Click" & ex.Message)
+                CommonDialog.MyMessage.Show(ex.Message, "", Me.Text, CommonDialog.CustomDialogIcons.Error)
+                Exit Sub
             Finally
                 Me.Cursor = Cursors.Default
             End Try
@@ -378,6 +381,7 @@ Partial Public Class frmContractNseCurrency
             dockmanger.HideAllContents()
 
             ' This runs the search at once, so the list count below reflects this search.
+            lstContract.Items.Clear()
             btnFind.PerformClick()
             If lstContract.Items.Count > 0 Then
                 lstContract.Items(0).Selected = True
