@@ -274,6 +274,9 @@ Partial Public Class frmContractZALVITROComm
                                                                   lstrValues)
             Catch ex As Exception
                 Logger.WriteLog("Error in frmContractZALVITROComm inside btnFind_Click" + ex.Message)
+                Me.lstContract.Items.Clear()
+                MyMessage.Show(Text:=ex.Message, Title:=Me.Text, Icon:=CustomDialogIcons.ERR)
+                Exit Sub
             Finally
                 Me.Cursor = Cursors.Default
 
@@ -293,6 +296,7 @@ Partial Public Class frmContractZALVITROComm
                 Me.btnGetSelectedContract.Enabled = True
                 FillContractListBox(lobjRecordHelper)
             Else
+                Me.lstContract.Items.Clear()
                 MyMessage.Show(Text:=lstrContractsResult.Substring(2), Title:=Me.Text, Icon:=CustomDialogIcons.ERR)
             End If
 
