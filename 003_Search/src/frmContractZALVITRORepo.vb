@@ -196,7 +196,7 @@ Public Class frmContractZALVITRORepo
 
                     strBRCId = pobjRecordHelper.getFieldByName(intRow, ZALVITRORepoContractBean.f_Id)
                     strBRCToken = pobjRecordHelper.getFieldByName(intRow, ZALVITRORepoContractBean.f_Token)
-                    strBRCTransferable = pobjRecordHelper.getFieldByName(intRow, ZALVITRORepoContractBean.f_Symbol)
+                    strBRCTransferable = pobjRecordHelper.getFieldByName(intRow, "BRCTransferable")
                     strBRCSymbol = pobjRecordHelper.getFieldByName(intRow, ZALVITRORepoContractBean.f_Symbol)
                     strBRCMaturityDate = pobjRecordHelper.getFieldByName(intRow, ZALVITRORepoContractBean.f_MaturityDate)
                     Me.lstContract.Items.Add(New ContractItem(strBRCId, strBRCSymbol, strBRCTransferable, strBRCMaturityDate, strStrikePrice, strOptionType, strBRCToken))
@@ -417,7 +417,7 @@ Public Class frmContractZALVITRORepo
         ' Guards against LostFocus firing before Load has set mobjUtilityScrip.
         If mobjUtilityScrip Is Nothing = False Then
 
-            ctlExpiryDate.ExpiryDates = mobjUtilityScrip.GetExpiryDates(General.EX_ZALVITRO_VALUE, General.SELRANEX_DERIVATIVE_VALUE, txtSymbol.Text, txtInstrumentName.Text, False, False)
+            ctlExpiryDate.ExpiryDates = mobjUtilityScrip.GetExpiryDates(General.EX_ZALVITRO_VALUE, General.SELRANEX_REPO_VALUE, txtSymbol.Text, txtInstrumentName.Text, False, False)
 
         End If
 
