@@ -185,13 +185,15 @@ Public Class frmMarketStatistics
     End Sub
 
     ''' <summary>
-    ''' Closing is always cancelled and routed through the Close button, so the form is only hidden
-    ''' and this instance is reused. Me.Close elsewhere therefore also raises the empty close
+    ''' Closing is routed through the Close button. A user close is cancelled, so the form is only
+    ''' hidden and this instance is reused. Me.Close elsewhere therefore also raises the empty close
     ''' notification and hides the form.
     ''' </summary>
-    Private Sub frmMarketStatistics_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmMarketStatistics_Closing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         btnClose.PerformClick()
-        e.Cancel = True
+        If e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub FillControlsOnMarketChange(ByVal pintExchangeId As Integer, ByVal pintMarketId As Integer)
