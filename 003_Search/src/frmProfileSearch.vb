@@ -90,7 +90,10 @@ Public Class frmProfileSearch
     Private Sub cmdDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDone.Click
 
         ' Only single-select mode copies the list selection into mobjProfiles here.
-        If Not mblnMultiSelect Then AddToSelectedProfiles()
+        If Not mblnMultiSelect Then
+            mobjProfiles = New Microsoft.VisualBasic.Collection
+            AddToSelectedProfiles()
+        End If
         If mobjProfiles.Count > 0 Then
             Dim objProfileEventArgs As New ProfileSearchEventArgs(mobjProfiles)
             RaiseEvent SelectionFinished(Me, objProfileEventArgs)
