@@ -107,8 +107,10 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
         PopulateGroupNames()
 
         ' Replaces the worker created at the field. Handlers go only to this instance, attached by
-        ' AddHandler because the field is not WithEvents.
+        ' AddHandler because the field is not WithEvents. A search started before Load ran on the
+        ' old worker, whose completion never reaches this form, so the busy flag is cleared here.
         mobjScriptMasterBW = New BackgroundWorker
+        mblnsearchincomplete = False
         mobjScriptMasterBW.WorkerReportsProgress = True
         AddHandler mobjScriptMasterBW.DoWork, AddressOf mobjScriptMasterBW_dowork
         AddHandler mobjScriptMasterBW.ProgressChanged, AddressOf mobjScriptMasterBW_ProgressChanged
@@ -439,6 +441,9 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
                 End If
             End If
         Catch lobjException As Exception
+            Me.Cursor = Cursors.Default
+            mblnsearchincomplete = mobjScriptMasterBW.IsBusy
+            MyMessage.Show(lobjException.Message, "", MY_TITLE, CustomDialogIcons.Error)
         End Try
     End Sub
 
@@ -473,7 +478,9 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
                 End If
             End If
         Catch ex As Exception
-
+            Me.Cursor = Cursors.Default
+            mblnsearchincomplete = mobjScriptMasterBW.IsBusy
+            MyMessage.Show(ex.Message, "", MY_TITLE, CustomDialogIcons.Error)
         End Try
     End Sub
 
@@ -483,8 +490,8 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
         If Not pobjScripCollection Is Nothing AndAlso pobjScripCollection.Count > 0 Then
             For lintcount = 0 To pobjScripCollection.Count - 1
                 lobjFutOption = CType(pobjScripCollection.Item(lintcount), ContractBase)
-                ' Fields follow the VELROREN header order: Id, Token, Instrument Type, Symbol, Name,
-                ' Expiry, Strike, Option Type, Group, MCF/MNF. Blank or whitespace values become
+                ' Fields follow the header order: Id, Token, Instrument Type, Symbol, Name,
+                ' Expiry, Strike, Option Type, Group, then MCF/MNF for VELROREN only. Blank or whitespace values become
                 ' empty fields, so the count per row stays fixed.
                 With lobjFutOption
                     mstrStringBuilder.Append(.Id) 'Id 0
@@ -538,11 +545,13 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
                     Else
                         mstrStringBuilder.Append("")
                     End If
-                    mstrStringBuilder.Append("|")
-                    If Not String.IsNullOrWhiteSpace(.SCFIELD3) Then  'MCFMNF
-                        mstrStringBuilder.Append(.SCFIELD3)
-                    Else
-                        mstrStringBuilder.Append("")
+                    If pintMarketId = Constants.General.SELRANEX_VELROREN_VALUE Then
+                        mstrStringBuilder.Append("|")
+                        If Not String.IsNullOrWhiteSpace(.SCFIELD3) Then  'MCFMNF
+                            mstrStringBuilder.Append(.SCFIELD3)
+                        Else
+                            mstrStringBuilder.Append("")
+                        End If
                     End If
                     mstrStringBuilder.Append("~")
 
@@ -1077,10 +1086,10 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
         Dim lintMarketID As Integer
         Dim lobjLVI As ListViewItem
 
-        ' Exchange and market are read from the combos as they stand when Add is pressed, not from
-        ' the values used for the last search.
-        lintExchangeID = mobjBusinessLogic.EMS.GetExchangeId(cboExchange.Text)
-        lintMarketID = mobjBusinessLogic.EMS.GetMarketId(cboMarket.Text)
+        ' Exchange and market are those used for the last search, not the combos as they stand
+        ' when Add is pressed.
+        lintExchangeID = mintExchangeID
+        lintMarketID = mintMarketID
         mobjSearchedScrips = New ScriptCollection
 
         For Each lobjLVI In lvwSearchedContracts.SelectedItems
@@ -1146,12 +1155,6 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
                                        txtname.Text, _
                                        cbocapacityGroup.Text, cboMCFMNF.Text, lstrTemp)
             End If
-            ' When rows are present, Enter is switched to Add. The list's LostFocus switches it
-            ' back to Refresh.
-            If lvwSearchedContracts.Items.Count > 0 Then
-                lvwSearchedContracts.Items.Item(0).Selected = True
-                Me.AcceptButton = btnAdd
-            End If
         Catch ex As Exception
             MyMessage.Show(ex.Message, "", MY_TITLE, CustomDialogIcons.Error)
         End Try
@@ -1195,11 +1198,20 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
         End If
         ' Searches directly, without going through RefreshForm.
         If pblnAutoRefresh Then
+            If mblnsearchincomplete Then
+                Exit Sub
+            End If
+            mblnsearchincomplete = True
             If mintMarketID = Constants.General.SELRANEX_EQUITY_VALUE Then
-                SearchSecurities(mintExchangeID, mintMarketID, pstrSymbol, "", pstrSeries, "")
+                If mintExchangeID = Constants.General.EX_ZALVITRO_VALUE Then
+                    SearchSecurities(mintExchangeID, mintMarketID, pstrSymbol, "", pstrSeries, "")
+                Else
+                    SearchSecurities(mintExchangeID, mintMarketID, pstrSymbol, pstrSeries, "", "")
+                End If
             Else
                 SearchContract(mintExchangeID, mintMarketID, pstrInstrumentName, pstrOptionType, pstrExpiryDate, pstrSymbol, Nothing, Nothing, Nothing, Nothing)
             End If
+            mblnsearchincomplete = mobjScriptMasterBW.IsBusy
         End If
     End Sub
 
@@ -1529,6 +1541,12 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
     End Sub
 
     Private Sub mobjScriptMasterBW_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing Then
+            Me.Cursor = Cursors.Default
+            mblnsearchincomplete = False
+            MyMessage.Show(e.Error.Message, "", MY_TITLE, CustomDialogIcons.Error)
+            Exit Sub
+        End If
         lvwSearchedContracts.BeginUpdate()
         lvwSearchedContracts.ColumnsChanged = True
         ' Every header block and every row ends with "~", so the text always ends with one. This
@@ -1540,12 +1558,18 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
 
         lvwSearchedContracts.SetMessage(lobjHelper)
         lvwSearchedContracts.EndUpdate()
+        ' When rows are present, Enter is switched to Add. The list's LostFocus switches it
+        ' back to Refresh.
+        If lvwSearchedContracts.Items.Count > 0 Then
+            lvwSearchedContracts.Items.Item(0).Selected = True
+            Me.AcceptButton = btnAdd
+        End If
         Me.Cursor = Cursors.Default
         lvwSearchedContracts.Select()
         mobjScriptMasterBW.Dispose()
-        ' Cleared only here, after the list has received the new data. RefreshForm will not start
-        ' a search while this is True, so RunWorkerAsync is not called on a busy worker from that
-        ' path; on a busy worker that call throws InvalidOperationException.
+        ' Cleared here once the worker has finished. RefreshForm and FindScrip will not start
+        ' a search while this is True, so RunWorkerAsync is not called on a busy worker from those
+        ' paths; on a busy worker that call throws InvalidOperationException.
         mblnsearchincomplete = False
     End Sub
 

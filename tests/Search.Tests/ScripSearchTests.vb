@@ -48,6 +48,8 @@ Public Class ScripSearchTests
             Assert.Equal(New String() {"11", "12"}, Listed(lfrmSearch).ToArray())
 
             Dim lobjList As ListView = Masters.Find(Of ListView)(lfrmSearch, "lvwSearchedContracts")
+            ' The first row comes selected; a click on the second replaces that selection.
+            lobjList.SelectedItems.Clear()
             lobjList.Items(1).Selected = True
             Masters.Find(Of Button)(lfrmSearch, "btnAdd").PerformClick()
 
