@@ -205,7 +205,7 @@ Partial Public Class frmSecurity
             Dim objCallBack As HTTPHelper.ResponseReturned
             objCallBack = New HTTPHelper.ResponseReturned(AddressOf RefreshFormWithDetails)
             ' The call passes a callback; the reply is handled in RefreshFormWithDetails. The
-            ' cursor returns to default there only when the reply reports success.
+            ' cursor returns to default there once the reply has been handled.
             mobjGetDataForStock.GetDataFromServer(SERVLET_NAME_GET_SECURITY_DETAIL, pstrName, pstrValue, False, objCallBack)
         Catch ex As Exception
 
@@ -219,6 +219,10 @@ Partial Public Class frmSecurity
 
     Private Sub RefreshFormWithDetails(ByVal pstrResult As String)
         Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(New Action(Of String)(AddressOf UpdateControlsWithDetailValues), pstrResult)
+            Return
+        End If
         UpdateControlsWithDetailValues(pstrResult)
     End Sub
     Private Sub UpdateControlsWithDetailValues(ByVal pstrResult As String)
@@ -229,7 +233,7 @@ Partial Public Class frmSecurity
             ' Response layout as read here: row 0 holds the status (field 0) and the message
             ' (field 1). Rows 2/3 are the security's field names and values, 4/5 are NSE and 6/7
             ' are ZALVITRO. Any exception in this block, such as Integer.Parse on an empty permission
-            ' field, is only logged.
+            ' field, is logged, the controls are cleared and the user is told.
             If (mobjRecordHelper.getField(0, 0) = SUCCESS_FLAG) Then
 
                 FillConrolsWithValues(tapSecurity.Controls, 3, 2)
@@ -270,6 +274,7 @@ Partial Public Class frmSecurity
 
             Else
 
+                Me.Cursor = Cursors.Default
                 MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, "", Me.Text, CustomDialogButtons.OK, CustomDialogIcons.sdiInfomation)
 
             End If
@@ -278,6 +283,9 @@ Partial Public Class frmSecurity
         Catch ex As Exception
 
             WriteLog("Error : " & ex.Message)
+            Me.Cursor = Cursors.Default
+            ResetAllControls()
+            MyMessage.Show(ex.Message, "", Me.Text, CustomDialogIcons.sdiError)
 
         End Try
 
