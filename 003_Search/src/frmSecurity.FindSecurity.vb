@@ -64,12 +64,12 @@ Partial Public Class frmSecurity
 
         PopulateSymbols()
         If mintExchangeID = EX_NSE_VALUE Then
-            If tabSecurity.Contains(tapZALVITROSecurity) Then
-                tabSecurity.SelectedTab = tapZALVITROSecurity
-            Else
+            If tabSecurity.Contains(tapNSESecurity) Then
                 tabSecurity.SelectedTab = tapNSESecurity
+            Else
+                tabSecurity.SelectedTab = tapZALVITROSecurity
             End If
-            EnableDisableControls(tapZALVITROSecurity.Controls, True)
+            EnableDisableControls(tapNSESecurity.Controls, True)
         Else
             tapZALVITROSecurity.BringToFront()
             tabSecurity.SelectedTab = tapZALVITROSecurity
@@ -225,6 +225,7 @@ Partial Public Class frmSecurity
             End If
             Cursor = Cursors.Default
         Catch ex As Exception
+            Cursor = Cursors.Default
             MyMessage.Show(ex.Message, "", Me.Text, CustomDialogIcons.Error)
         End Try
 
@@ -244,6 +245,7 @@ Partial Public Class frmSecurity
 
         If txtSymbol.Text = "" Then
             MyMessage.Show("Please enter the Symbol", "", Me.Text, CustomDialogIcons.Information)
+            Cursor = Cursors.Default
             Exit Sub
         Else
             lstrseperators(0) = PARAMSYMBOL
@@ -482,7 +484,7 @@ Partial Public Class frmSecurity
     End Sub
     ''' <summary>
     ''' This opens the screen preset to a symbol and exchange. The text boxes are filled first
-    ''' because FetchAschData reads them. BeginInvoke runs the lookup on a pool thread and returns
+    ''' because FetchAschData reads them. BeginInvoke posts the lookup to the form's thread and returns
     ''' at once. del_RefreshForm is reused only because it has the same one-string signature.
     ''' </summary>
     Public Sub ShowSecurityDetails(ByVal pstrSymbol As String, ByVal pstrSeries As String, ByVal pstrExchange As String)
@@ -502,7 +504,11 @@ Partial Public Class frmSecurity
         End If
 
         lDelegate = New del_RefreshForm(AddressOf FetchAschData)
-        lDelegate.BeginInvoke(lstrExchange, Nothing, Nothing)
+        If Me.IsHandleCreated Then
+            Me.BeginInvoke(lDelegate, lstrExchange)
+        Else
+            FetchAschData(lstrExchange)
+        End If
 
     End Sub
     ''' <summary>
@@ -513,6 +519,7 @@ Partial Public Class frmSecurity
         Dim lobjSecurity As Utilities.SecurityBase
 
         lobjSecurity = mobjUtilityScrip.GetScript(CInt(pstrExchangeID), CInt(SELRANEX_EQUITY_VALUE), txtSymbol.Text, txtSeries.Text)
+        If lobjSecurity Is Nothing Then Exit Sub
         txtCompanyName.Text = lobjSecurity.CompanyName
         mlngSecurityId = lobjSecurity.Id
         mintExchangeID = lobjSecurity.ExchangeId
