@@ -89,6 +89,7 @@ Public Class frmSecurityGroupDetails
         ' This also empties the assigned list, so a new group search discards any unsaved
         ' assignments.
         ClearControls()
+        mobjSecurityContractCollection = Nothing
         EnableDisableSelectionButtons(False)
         txtSGName.Enabled = False
 
@@ -419,6 +420,9 @@ Public Class frmSecurityGroupDetails
                 Next
             End If
 
+        Else
+            CommonDialog.MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString, "", Text, CommonDialog.CustomDialogIcons.Critical)
+            btnEditSecurityGroup.Enabled = False
         End If
         Me.Cursor = Cursors.Default
 
@@ -992,16 +996,16 @@ Public Class frmSecurityGroupDetails
     End Sub
 
     ''' <summary>
-    ''' True when an item with the same Id is already in the assigned list.
+    ''' True when an item with the same Id and market is already in the assigned list.
     ''' </summary>
     Public Function IsSecurityAssigned(ByVal pobjSecurity As SecurityContractItem) As Boolean
         Dim objSecurityContractItem As SecurityContractItem
         IsSecurityAssigned = False
         For intListCounter As Integer = 0 To lbxAssignedSecurities.Items.Count - 1
             objSecurityContractItem = CType(lbxAssignedSecurities.Items(intListCounter), SecurityContractItem)
-            ' This check matches on Id alone, without MarketId. Any already-listed item with the
-            ' same Id stops the new one from being assigned.
-            If objSecurityContractItem.Id = pobjSecurity.Id Then
+            ' This check matches on Id and MarketId together. Any already-listed item with the
+            ' same Id and market stops the new one from being assigned.
+            If objSecurityContractItem.Id = pobjSecurity.Id And objSecurityContractItem.MarketId = pobjSecurity.MarketId Then
                 IsSecurityAssigned = True
                 Exit For
             End If
