@@ -692,6 +692,10 @@ Public Class BackOffice
             ResetControlDisplay = True
         End If
     End Sub
+    Private Sub BackOffice_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+        RemoveHandler User.LoginDetailsChanged, AddressOf HandleLoginDetailsChanged
+        RemoveHandler IVRS_UserChanged, AddressOf IVRSUserChanged
+    End Sub
 #End Region
 #Region "cboBackOffice"
 
