@@ -12,6 +12,7 @@ Public Class FetchUsers
     Dim mobjUsersList As ArrayList
     Private mobjUsers As UserDetails()
     Private mobjThread As Thread
+    Private ReadOnly mobjReaderLock As New Object
     Private mobjMyConnection As OleDbConnection
     Dim mobjDataAdapter As OleDbDataAdapter
     Dim mobjCommand As OleDbCommand
@@ -27,9 +28,11 @@ Public Class FetchUsers
         mblnCancel = True
         If Not mobjMyConnection Is Nothing Then
             Try
-                If Not mobjReader Is Nothing Then
-                    mobjReader.Close()
-                End If
+                SyncLock mobjReaderLock
+                    If Not mobjReader Is Nothing Then
+                        mobjReader.Close()
+                    End If
+                End SyncLock
                 mobjThread.Abort()
             Catch ex As Exception
                 If Not ex.Message.ToString = "Thread was being aborted" Then
@@ -99,14 +102,16 @@ Public Class FetchUsers
                 Loop
             End If
         Catch ex As Exception
-            If Not TypeOf ex Is ThreadAbortException Then
+            If Not TypeOf ex Is ThreadAbortException AndAlso Not mblnCancel Then
                 Infrastructure.Logger.WriteLog("Error while fetching users from the textfile.. " + ex.Message)
             End If
         Finally
-            If Not mobjReader Is Nothing Then
-                mobjReader.Close()
-                mobjReader = Nothing
-            End If
+            SyncLock mobjReaderLock
+                If Not mobjReader Is Nothing Then
+                    mobjReader.Close()
+                    mobjReader = Nothing
+                End If
+            End SyncLock
             If Not mobjMyConnection Is Nothing Then
                 mobjMyConnection.Close()
             End If
@@ -119,7 +124,8 @@ Public Class FetchUsers
         ' The event is raised on the worker thread, so UI handlers must marshal to their own
         ' thread.
         If Not mblnCancel Then
-            RaiseEvent UsersSelectionFinished(mobjUsersList.ToArray(GetType(UserDetails)))
+            mobjUsers = DirectCast(mobjUsersList.ToArray(GetType(UserDetails)), UserDetails())
+            RaiseEvent UsersSelectionFinished(mobjUsers)
         End If
     End Sub
 End Class
