@@ -265,6 +265,7 @@ Public Class User
             ' Data Source is the folder and the file name acts as the table. HDR=YES treats the
             ' first line as column names.
             objConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mstrFilePath & "\;Extended Properties=""text;HDR=YES;FMT=Delimited""")
+            objConnection.Open()
             lcmd = objConnection.CreateCommand()
             lcmd.CommandText = "Delete from Users.txt"
             lcmd.ExecuteNonQuery()
@@ -775,8 +776,8 @@ Public Class User
 
         If UserCollection IsNot Nothing AndAlso UserCollection.Count > 0 Then
 
-            ' Only the typed text is uppercased. StartsWith is case-sensitive, so stored values
-            ' match only if they are already uppercase.
+            ' The typed text is uppercased, and StartsWith ignores case, so stored values
+            ' match in any case.
             pstrCharactersPressed = pstrCharactersPressed.ToUpper
 
             Dim lobjUserArray
@@ -787,26 +788,26 @@ Public Class User
                     ' the SQL search. AsParallel without AsOrdered does not promise that the
                     ' result keeps the list order.
                     lobjUserArray = (From lobjUserDetail As UserDetails In UserCollection _
-                                     Where (lobjUserDetail.LoginId.StartsWith(pstrCharactersPressed) OrElse lobjUserDetail.FirstName.StartsWith(pstrCharactersPressed) OrElse lobjUserDetail.LastName.StartsWith(pstrCharactersPressed)) _
+                                     Where (lobjUserDetail.LoginId.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase) OrElse lobjUserDetail.FirstName.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase) OrElse lobjUserDetail.LastName.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase)) _
                                      Select lobjUserDetail).Take(UserCollection.Count).AsParallel.ToArray
                 Else
 
                     If pblnSearch_InstitutionalClients Then
 
                         lobjUserArray = (From lobjUserDetail As UserDetails In UserCollection _
-                                         Where (lobjUserDetail.Is_InstitutionClient AndAlso (lobjUserDetail.LoginId.StartsWith(pstrCharactersPressed) OrElse lobjUserDetail.FirstName.StartsWith(pstrCharactersPressed) OrElse lobjUserDetail.LastName.StartsWith(pstrCharactersPressed))) _
+                                         Where (lobjUserDetail.Is_InstitutionClient AndAlso (lobjUserDetail.LoginId.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase) OrElse lobjUserDetail.FirstName.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase) OrElse lobjUserDetail.LastName.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase))) _
                                          Select lobjUserDetail).Take(UserCollection.Count).AsParallel.ToArray
                     Else
                         'Is_InstitutionClient is false 
                         lobjUserArray = (From lobjUserDetail As UserDetails In UserCollection _
-                                         Where (Not lobjUserDetail.Is_InstitutionClient) AndAlso (lobjUserDetail.LoginId.StartsWith(pstrCharactersPressed) OrElse lobjUserDetail.FirstName.StartsWith(pstrCharactersPressed) OrElse lobjUserDetail.LastName.StartsWith(pstrCharactersPressed)) _
+                                         Where (Not lobjUserDetail.Is_InstitutionClient) AndAlso (lobjUserDetail.LoginId.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase) OrElse lobjUserDetail.FirstName.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase) OrElse lobjUserDetail.LastName.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase)) _
                                          Select lobjUserDetail).Take(UserCollection.Count).AsParallel.ToArray
                     End If
                 End If
             Else
                 ' We are in DMA Block with Multiple DMA_Brokers
                 lobjUserArray = (From lobjUserDetail As UserDetails In UserCollection _
-                                         Where (lobjUserDetail.Is_InstitutionClient AndAlso lobjUserDetail.LoginId.EndsWith("-T" + Me.CurrentDMA_Broker) AndAlso (lobjUserDetail.LoginId.StartsWith(pstrCharactersPressed) OrElse lobjUserDetail.FirstName.StartsWith(pstrCharactersPressed) OrElse lobjUserDetail.LastName.StartsWith(pstrCharactersPressed))) _
+                                         Where (lobjUserDetail.Is_InstitutionClient AndAlso lobjUserDetail.LoginId.EndsWith("-T" + Me.CurrentDMA_Broker) AndAlso (lobjUserDetail.LoginId.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase) OrElse lobjUserDetail.FirstName.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase) OrElse lobjUserDetail.LastName.StartsWith(pstrCharactersPressed, StringComparison.OrdinalIgnoreCase))) _
                                          Select lobjUserDetail).Take(UserCollection.Count).AsParallel.ToArray
 
             End If
