@@ -69,6 +69,8 @@ Public Class AutoQuoteOrder
 
                 End If
 
+                Return False
+
             End If
 
             Return True
@@ -536,6 +538,7 @@ Public Class AutoQuoteOrder
                                 End If
                             Else
                                 pstrErrorMessage = "Failed to update QuoteTransaction."
+                                pobjStrategyDetails.Strategy_Id = 0
                             End If
                         Else
                             pstrErrorMessage = "Strategy for the user already exists."
