@@ -108,7 +108,7 @@ Public Class BroadcastMessage
             strValuesForSaving(13) = LocalDbUtilitySQL.GetSQLNumericValue(CurrentBroadcastMessage(13))
             strValuesForSaving(14) = LocalDbUtilitySQL.GetSQLStringValue(CurrentBroadcastMessage(14))
             strValuesForSaving(15) = LocalDbUtilitySQL.GetSQLITEDateValue(CurrentBroadcastMessage(15))
-            strValuesForSaving(16) = LocalDbUtilitySQL.GetSQLDateValue(CurrentBroadcastMessage(16))
+            strValuesForSaving(16) = LocalDbUtilitySQL.GetSQLNumericValue(CurrentBroadcastMessage(16))
             strValuesForSaving(17) = LocalDbUtilitySQL.GetSQLITEDateValue(CurrentBroadcastMessage(17))
             strValuesForSaving(18) = LocalDbUtilitySQL.GetSQLStringValue(CurrentBroadcastMessage(18))
             strValuesForSaving(19) = LocalDbUtilitySQL.GetSQLStringValue(CurrentBroadcastMessage(19))
