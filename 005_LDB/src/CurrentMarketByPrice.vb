@@ -198,7 +198,8 @@ Public Class CurrentMarketByPrice
             End If
 
         Catch ex As Exception
-            GoTo Exit_Point
+            Infrastructure.Logger.WriteLog("Error in GetSaveStatement : " & ex.Message)
+            Throw
         End Try
 Exit_Point:
         Return strUpdateStatement
