@@ -214,12 +214,13 @@ Public Class EndOfDay
 
         Catch ex As Exception
             mstrErrorMessage = mstrErrorMessage + vbNewLine + "ACTION DONE: " + ex.Message
+            ActionDone = True
         Finally
             strQuery = Nothing
         End Try
         ' The result is inverted: True means a row already exists for this action and day. If the
-        ' query throws, ActionDone keeps its default False, so the result is True and the caller
-        ' skips the step.
+        ' query throws, ActionDone is set to True, so the result is False and the caller
+        ' attempts the step.
         Return Not (ActionDone)
     End Function
 
@@ -386,6 +387,8 @@ Public Class EndOfDay
                             arrParamValues(0) = objStartOfDayPositions.SDId
                             'so there is still more information to be gotten from server, call the advice again
                         End If
+                    Else
+                        completedone = True
                     End If
                     '======================================================================================
                 Catch ex As Exception
@@ -457,6 +460,8 @@ Public Class EndOfDay
                             arrParamValues(0) = objUserDeposit.UDSequenceId
                             'so there is still more information to be gotten from server, call the advice again
                         End If
+                    Else
+                        completedone = True
                     End If
                 Catch ex As Exception
                     trys -= 1
@@ -529,6 +534,8 @@ Public Class EndOfDay
                             arrParamValues(0) = objMarginPosition.MPSequenceId
                             'so there is still more information to be gotten from server, call the advice again
                         End If
+                    Else
+                        completedone = True
                     End If
                     '======================================================================================
                 Catch ex As Exception
