@@ -76,7 +76,7 @@ Public Class FormulaLocal
                 lstrValues(6) = ""
                 lstrValues(2) = GetSQLStringValue(lobjFormulaData.BackOfficeId)
                 ' Each edit raises the revision count by one. If the lookup fails, GetRowState
-                ' gives -1 and the stored value becomes 0.
+                ' raises and the edit returns False.
                 lstrValues(7) = GetRowState(pobjConnection, lobjFormulaData.Id) + 1
 
                 lstrQuery = GetUpdateQuery("FormulaMaster", lstrColumns, lstrValues, 1, 7, True)
@@ -164,7 +164,7 @@ Public Class FormulaLocal
                 lstrValues(7) = GetSQLDateValue(Date.Now)
                 lstrValues(2) = GetSQLStringValue(lobjFormulaData.BackOfficeId)
                 ' A new formula starts at revision 1, which passes the row state > 0 filter used
-                ' by GetFormulas and MaxId.
+                ' by GetFormulas.
                 lstrValues(8) = 1
 
                 lstrQuery = GetInsertQuery("FormulaMaster", lstrColumns, lstrValues, 8, True)
@@ -284,8 +284,8 @@ Public Class FormulaLocal
                     End If
 
                 Catch ex As Exception
-                    ' A failed lookup or read gives -1 instead of raising.
-                    GetRowState = -1
+                    ' A failed lookup or read is raised to the caller.
+                    Throw
                 End Try
             Finally
 
@@ -302,10 +302,10 @@ Public Class FormulaLocal
     End Function
 
     ''' <summary>
-    ''' Returns the highest active Id, or 0 when there is none or the query fails.
+    ''' Returns the highest Id, or 0 when there is none or the query fails.
     ''' </summary>
     Private Shared Function MaxId(ByRef pobjConnection As Finisar.SQLite.SQLiteConnection) As Integer
-        Dim lrdrSQL As Finisar.SQLite.SQLiteDataReader
+        Dim lrdrSQL As Finisar.SQLite.SQLiteDataReader = Nothing
         Dim lcmdSub As Finisar.SQLite.SQLiteCommand
         Dim lstrQuery As String
 
@@ -314,9 +314,9 @@ Public Class FormulaLocal
             Try
 
                 lcmdSub = pobjConnection.CreateCommand
-                ' Only rows with a row state above 0 count, so the new Id is one above the highest
-                ' active Id. Example: active Ids 3 and 7 give 8.
-                lstrQuery = "Select  MAX(" & Constants.Formula.f_Id & ") from FormulaMaster where " & Constants.Formula.f_RowState & " > 0;"
+                ' Every row counts, whatever its row state, so the new Id is one above the highest
+                ' Id in the table. Example: Ids 3 and 7 give 8.
+                lstrQuery = "Select  MAX(" & Constants.Formula.f_Id & ") from FormulaMaster;"
                 lcmdSub.CommandText = lstrQuery
 
                 lrdrSQL = lcmdSub.ExecuteReader
@@ -334,6 +334,10 @@ Public Class FormulaLocal
                 MaxId = 0
             End Try
         Finally
+            If lrdrSQL IsNot Nothing Then
+                lrdrSQL.Close()
+            End If
+            lrdrSQL = Nothing
             lcmdSub = Nothing
         End Try
 
