@@ -93,6 +93,7 @@ Public Class FrmServerMWtoLDBMW
                 Else
                     If CommonDialog.MyMessage.Show("Market Watch With Same Id Is Present in Local DataBase Do you want to overwrite it", "", 4) = 6 Then
                         mobjServerMWToLDBMWController.DeleteEntryFromLDBMW(intItemID)
+                        mintNoOfCreatableLocalMW -= 1
                         If Not mobjServerMWToLDBMWController.AddServerMWToLDBMW(intItemID, mobjGetDataForStocks) Then Exit Sub
                         mintNoOfCreatableLocalMW += 1
                         Me.mintNoOfCreatableLocalMW = mintNoOfCreatableLocalMW
