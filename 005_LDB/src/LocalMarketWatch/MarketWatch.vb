@@ -576,6 +576,7 @@ FuncReturn:
                 Exit Function
 
             Catch excp As Exception
+                objMarketWatch = Nothing
 
             Finally
 
@@ -733,7 +734,7 @@ FuncReturn:
         End Function
 
         Public Function Add(ByVal pobjMarketWatch As MarketWatch) As Boolean
-            Return (List.Add(pobjMarketWatch) <> 0)
+            Return (List.Add(pobjMarketWatch) >= 0)
         End Function
 
         ''' <summary>
