@@ -21,8 +21,8 @@ Namespace LocalMarketWatch
         Private mobjMWFields As MarketWatchFieldsCollection
         Private mobjMWTokens As MarketWatchTokensCollection
         ''' <summary>
-        ''' Starts as one row whose leg array is Nothing. FillRowWiseTokens replaces it only when at
-        ''' least one row exists, and DeleteMarketWatch can set it to Nothing.
+        ''' Starts as one row whose leg array is Nothing. FillRowWiseTokens goes back to that state
+        ''' when no row exists, and DeleteMarketWatch can set it to Nothing.
         ''' </summary>
         Private mobjMWTokensRowWise(0)() As MarketWatchToken
         Private mobjScreens As Screen
@@ -198,10 +198,19 @@ Namespace LocalMarketWatch
         Private Sub ADDFormulaANDFields()
             If Not mobjMWSelectedFormulas Is Nothing AndAlso mobjMWSelectedFormulas.Count > 0 Then
                 For i As Integer = 0 To mobjMWSelectedFormulas.Count - 1
-                    mobjMWFields.Add(mobjMWSelectedFormulas.Item(i))
+                    If Not FieldAlreadyAdded(mobjMWSelectedFormulas.Item(i)) Then
+                        mobjMWFields.Add(mobjMWSelectedFormulas.Item(i))
+                    End If
                 Next
             End If
         End Sub
+
+        Private Function FieldAlreadyAdded(ByVal pobjField As Object) As Boolean
+            For Each lobjField As Object In mobjMWFields
+                If lobjField Is pobjField Then Return True
+            Next
+            Return False
+        End Function
 
         Public Function EditMarketWatch() As Boolean
             ' Only a controller built with a list id can edit it.
@@ -280,7 +289,7 @@ Namespace LocalMarketWatch
                     MarketWatchField.DeleteFields(mobjConnection, pintMW_ID)
                     MarketWatch.DeleteMarketWatch(mobjConnection, pintMW_ID)
                     ' reset everything
-                    If mintMarketWatchId > 0 Then
+                    If mintMarketWatchId > 0 AndAlso pintMW_ID = mintMarketWatchId Then
                         mobjMWTokens = Nothing
                         mobjMWTokensRowWise = Nothing
                         mobjMWActualFields = Nothing
@@ -483,16 +492,20 @@ Namespace LocalMarketWatch
 
             If Not mobjMWTokens Is Nothing AndAlso Not mobjMarketWatch Is Nothing Then
 
-                ' The slash is floating division and CInt rounds half to even, so 7 tokens over 2
-                ' legs give 4 rows and 5 over 2 give 2. This line is outside the Try, so a
-                ' NoOfLegs of 0 makes CInt throw here.
-                Dim lintNoOfRows As Integer = CInt(mobjMWTokens.Count / mobjMarketWatch.NoOfLegs)
+                ' The row count is the highest row number plus one, so short or missing rows
+                ' still leave room for every token.
+                Dim lintNoOfRows As Integer = 0
+                For Each token As MarketWatchToken In mobjMWTokens
+                    If CInt(token.RowNumber) + 1 > lintNoOfRows Then lintNoOfRows = CInt(token.RowNumber) + 1
+                Next
 
                 Try
 
-                    ' With no rows, the grid from an earlier fill is kept as it was.
+                    ' With no rows, the grid goes back to one row whose leg array is Nothing.
                     If lintNoOfRows > 0 Then
                         ReDim mobjMWTokensRowWise(lintNoOfRows - 1)
+                    Else
+                        ReDim mobjMWTokensRowWise(0)
                     End If
 
                     For i As Integer = 0 To lintNoOfRows - 1
