@@ -356,6 +356,7 @@ Namespace LocalMarketWatch
                     ' New fields go after the highest stored position. For example, stored
                     ' positions 3 and 7 give the added fields 8, 9 and so on.
                     intPos += 1S
+                    Dim lblnAllAdded As Boolean = True
                     For Each mobjMWField In pobjMWFields
                         ' When this is True, every field in the collection is renumbered, whatever
                         ' its Selected or Id. When False, each field keeps its own Position.
@@ -364,11 +365,13 @@ Namespace LocalMarketWatch
                         End If
                         ' Every field in the collection is inserted, whether selected or not. A
                         ' failed insert returns False from AddField but does not stop the loop, so
-                        ' True here only means the loop finished.
-                        AddField(pobjConnection, mobjMWField)
+                        ' True here means every insert succeeded.
+                        If Not AddField(pobjConnection, mobjMWField) Then
+                            lblnAllAdded = False
+                        End If
                         intPos += 1S
                     Next
-                    Return True
+                    Return lblnAllAdded
                 Catch ex As Exception
                     Return False
                 Finally
@@ -475,8 +478,8 @@ Namespace LocalMarketWatch
                         End If
                     Next
                     intPos += 1
-                    ' An exception here stops the loop but is only logged, and True is still
-                    ' returned. Rows already inserted, updated or deleted before the failure stay
+                    ' A failed insert, update or delete stops the loop and False is returned.
+                    ' Rows already inserted, updated or deleted before the failure stay
                     ' as written.
                     Try
                         For Each mobjMWField In pobjMWFields
@@ -485,20 +488,21 @@ Namespace LocalMarketWatch
                             ' free position. Not selected and stored: deleted. Not selected and
                             ' new: ignored.
                             If mobjMWField.Selected AndAlso mobjMWField.Id > 0 Then
-                                EditField(pobjConnection, mobjMWField)
+                                If Not EditField(pobjConnection, mobjMWField) Then Return False
                             ElseIf mobjMWField.Selected AndAlso mobjMWField.Id <= 0 Then
                                 ' This sets the position directly. AddField keeps it except for
                                 ' field id 2287.
                                 mobjMWField.mintPosition = intPos
-                                AddField(pobjConnection, mobjMWField)
+                                If Not AddField(pobjConnection, mobjMWField) Then Return False
                                 intPos += 1
                             ElseIf Not mobjMWField.Selected AndAlso mobjMWField.Id > 0 Then
-                                DeleteField(pobjConnection, mobjMWField.Id)
+                                If Not DeleteField(pobjConnection, mobjMWField.Id) Then Return False
                             End If
                         Next
                     Catch ex As Exception
                         Logger.WriteLog("Fata rai baaba " + ex.Message)
                         Logger.WriteLog("Fata rai baaba " + ex.StackTrace)
+                        Return False
                     End Try
 
                     Return True
