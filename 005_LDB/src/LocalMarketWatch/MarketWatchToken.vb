@@ -260,11 +260,9 @@ Public Class MarketWatchToken
                 lintNewId = GetMaxId(pobjConnection, "MarketWatchTokens", MarketWatchTokenBean.f_Id)
                 lintNewId = lintNewId + 1
 
-                ' The Id is set before the insert runs, so the caller's object keeps it even if
-                ' ExecuteNonQuery then fails.
-                pobjToken.Id = lintNewId
-
-                lstrValues(MWTAdd.MWTID) = GetSQLNumericValue(pobjToken.Id)
+                ' The Id is set on the caller's object only after the insert has run, so a failed
+                ' ExecuteNonQuery leaves the object unsaved.
+                lstrValues(MWTAdd.MWTID) = GetSQLNumericValue(lintNewId)
                 lstrValues(MWTAdd.MWTMWID) = GetSQLNumericValue(pobjToken.mintMarketWatchId)
                 lstrValues(MWTAdd.MWTRowNo) = GetSQLNumericValue(pobjToken.mintRowNumber)
                 lstrValues(MWTAdd.MWTLegId) = GetSQLNumericValue(pobjToken.LegId)
@@ -286,6 +284,7 @@ Public Class MarketWatchToken
                 lstrQuery = GetInsertQuery("MarketWatchTokens", lstrColumns, lstrValues, MWTAdd.SIZE, True)
                 lobjCommand.CommandText = lstrQuery
                 lobjCommand.ExecuteNonQuery()
+                pobjToken.Id = lintNewId
 
                 Return True
             Catch ex As Exception
