@@ -195,11 +195,11 @@ Public Class MarketWatchTokensCollection
     ''' Adds marketwatchtoken to the collection
     ''' </summary>
     ''' <param name="pobjMarketWatchToken">MarketWatchToken</param>
-    ''' <returns>True when the token was added at a non-zero index</returns>
+    ''' <returns>True when the token was added</returns>
     ''' <remarks></remarks>
     Public Function Add(ByVal pobjMarketWatchToken As MarketWatchToken) As Boolean
-        'add the token and return whether its index is non-zero
-        Return MyBase.List.Add(pobjMarketWatchToken)
+        'add the token and return whether it was added
+        Return MyBase.List.Add(pobjMarketWatchToken) >= 0
     End Function
 
     ''' <summary>
