@@ -238,8 +238,8 @@ Public Class MarginPosition
     Public Shared Function CreateTable(ByRef pobjConnection As SqlConnection, ByVal plngUserId As Long) As Boolean
         Dim lstrQuery(NUMBER_OF_COLUMNS) As String
         Dim pStrSQL As New StringBuilder
-        ' Column order here fixes the ordinals GetMarginPositions reads with SELECT *, where
-        ' ordinal n - 1 goes to slot n. MPID is the clustered primary key that
+        ' GetMarginPositions reads the columns by name, so their order here does not fix the
+        ' slots. MPID is the clustered primary key that
         ' InsertValuesToDB relies on to choose between update and insert.
         pStrSQL.Append("CREATE TABLE MarginPositions ( MPID bigint  NOT NULL, MPSEQUENCEID bigint NOT NULL, MPEXID bigint NOT NULL, ")
         pStrSQL.Append(" MPUSID bigint NOT NULL, MPUSBackOfficeId varchar(30) NOT NULL, MPSCID bigint NOT NULL, MPMarketID bigint NOT NULL, ")
@@ -718,7 +718,7 @@ Public Class MarginPosition
                     CurrentMarginPosition(68) = objRecordHelper.getField(0, 44)
                     CurrentMarginPosition(69) = objRecordHelper.getField(0, 45)
                     CurrentMarginPosition(70) = objRecordHelper.getField(0, 46)
-                    CurrentMarginPosition(71) = objRecordHelper.getField(0, 49)
+                    CurrentMarginPosition(71) = objRecordHelper.getField(0, 47)
                     ' Admin id and admin login are kept only when the admin id is present;
                     ' otherwise both are written as NULL.
                     If (Not String.IsNullOrWhiteSpace(objRecordHelper.getField(0, 58))) Then
@@ -1079,10 +1079,9 @@ Public Class MarginPosition
                 Try
                     lstrResponse = pobjGetDataForStocks.GetDataFromServer(Constants.RmsConstants.URL_DELTA_DOWNLOAD_MARGIN_POSITIONS, lstrKeys, lstrInputs, False, Nothing)
                     objRecordHelper = New RecordSplitter.RecordHelper(lstrResponse)
-                    ' The retry budget is reset on every successful fetch, so only
-                    ' gintDeltaMaxTries consecutive failures end the loop. A failed fetch
-                    ' retries the same batch at once, with no pause.
-                    lintTry = modGlobal.gintDeltaMaxTries
+                    ' The retry budget is reset once a batch is stored and its row count
+                    ' read, so only gintDeltaMaxTries consecutive failures end the loop. A
+                    ' failed fetch retries the same batch at once, with no pause.
                     If objRecordHelper.getField(0, 0).Equals("0") Then
                         SetMarginPosition(pobjConnection, plngUserId, lstrResponse, plngCount)
                         lblnSuccess = True
@@ -1098,6 +1097,7 @@ Public Class MarginPosition
                             ' SetMarginPosition parsed. A row that comes back again is updated
                             ' by the MPID upsert.
                             lstrInputs(0) = CurrentMarginPosition(2)
+                            lintTry = modGlobal.gintDeltaMaxTries
                         End If
                     Else
                         lblnSuccess = False
@@ -1151,6 +1151,7 @@ Public Class MarginPosition
         Dim lstrMarginPosition() As String
         Dim lintCount As Integer
         Dim lobjMarginPositions As ArrayList
+        Dim lstrNames() As String = GetNames()
         lobjMarginPositions = New ArrayList
         Try
             lobjCommand = pobjConnection.CreateCommand
@@ -1158,10 +1159,10 @@ Public Class MarginPosition
             lobjDataReader = lobjCommand.ExecuteReader
             While lobjDataReader.Read
                 ReDim lstrMarginPosition(NUMBER_OF_COLUMNS)
-                ' Columns are read by ordinal, not by name, so the CREATE TABLE column order
-                ' decides which slot each value lands in.
+                ' Columns are read by the names GetNames gives each slot, so the CREATE TABLE
+                ' column order does not decide which slot each value lands in.
                 For lintCount = 1 To NUMBER_OF_COLUMNS
-                    lstrMarginPosition(lintCount) = LocalDbUtilitySQL.GetStringValue(lobjDataReader.GetString(lintCount - 1))
+                    lstrMarginPosition(lintCount) = LocalDbUtilitySQL.GetStringValue(Convert.ToString(lobjDataReader(lstrNames(lintCount))))
                 Next
                 Try
                     lobjMarginPositions.Add(lstrMarginPosition)
