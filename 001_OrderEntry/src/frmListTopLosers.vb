@@ -362,7 +362,7 @@ Public Class frmListTopLosers
                 If dblAmount <> dblTickSize Then
                     tbhigh.Text = dblAmount - dblTickSize
                 End If
-                If dblAmount - dblTickSize < 0.0 Then
+                If dblAmount - dblTickSize <= 0.0 Then
                     tbhigh.Text = "0"
                 End If
             ElseIf dblTickSize > 0 AndAlso e.KeyCode = Keys.Up Then
@@ -394,7 +394,7 @@ Public Class frmListTopLosers
                 If dblAmount <> dblTickSize Then
                     tbLow.Text = dblAmount - dblTickSize
                 End If
-                If dblAmount - dblTickSize < 0.0 Then
+                If dblAmount - dblTickSize <= 0.0 Then
                     tbLow.Text = "0"
                 End If
             ElseIf dblTickSize > 0 AndAlso e.KeyCode = Keys.Up Then
