@@ -393,13 +393,11 @@ Partial Public Class frmListVELRORENTrades
         lobjListViewRecord.Append("~")
 
         For lintCounter = 0 To lstrColumnHeaders.Length - 1
-            ' A header missing from the map yields Nothing from the Hashtable, which converts to
-            ' 0, so its cell shows field 0 of the broadcast.
             lintKey = mobjTradeNameLocationMap.Item(lstrColumnHeaders(lintCounter).Trim().ToUpper())
 
-            ' A map entry of -1 marks a column with no source field in the broadcast, and its cell
-            ' is left empty.
-            If lintKey = -1 Then
+            ' A map entry of -1, or a header missing from the map (other than Unique Identifier),
+            ' marks a column with no source field in the broadcast, and its cell is left empty.
+            If lintKey = -1 OrElse (Not mobjTradeNameLocationMap.ContainsKey(lstrColumnHeaders(lintCounter).Trim().ToUpper()) AndAlso lstrColumnHeaders(lintCounter).Trim().ToUpper() <> "Unique Identifier".ToUpper) Then
                 lobjListViewRecord.Append("")
             ElseIf lintKey = 4 AndAlso lstrColumnHeaders(lintCounter).Trim().ToUpper() <> "SEGMENT" Then
                 Try
