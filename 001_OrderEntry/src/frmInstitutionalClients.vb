@@ -226,9 +226,9 @@ Partial Public Class frmInstitutionalClients
             ' Headers are looked up upper-cased and trimmed, which is why every key in
             ' mobjTradeNameLocationMap is upper-case.
             lintIndexOfData = mobjTradeNameLocationMap(lstrColumnHeaders(lintI).Trim.ToUpper)
-            ' -1 marks a column with no source field in the broadcast record, so its cell is left
-            ' empty.
-            If lintIndexOfData = -1 Then
+            ' -1, or a header missing from the map, marks a column with no source field in the
+            ' broadcast record, so its cell is left empty.
+            If lintIndexOfData = -1 OrElse Not mobjTradeNameLocationMap.ContainsKey(lstrColumnHeaders(lintI).Trim.ToUpper) Then
                 lobjStringBuilder.Append("")
             Else
                 lobjStringBuilder.Append(pobjRecordHelper.getField(0, lintIndexOfData))
