@@ -581,7 +581,7 @@ Partial Public Class frmListTrades
                     lintOldTradeIndeces = ctlInheritedList.FindTextMatchsInRange(lstrTrdNum, 0, mintTraderNumberIndex)
                     For lintTemp = 0 To lintOldTradeIndeces.Length - 1
                         'Order Changes
-                        If lstrOrdNumber = ctlInheritedList.GetItemAt(lintOldTradeIndeces(lintTemp), CInt(mintOrdNoColIndex)) AndAlso mintClientIdIndex <> 0 Then
+                        If lstrOrdNumber = ctlInheritedList.GetItemAt(lintOldTradeIndeces(lintTemp), CInt(mintOrdNoColIndex)) Then
                             Try
                                 ' A modification writes the new client id. Intraday-to-delivery
                                 ' writes field 27 into Remarks and field 42 into Intra/CNC. In
