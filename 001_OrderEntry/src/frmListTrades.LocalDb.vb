@@ -516,6 +516,8 @@ Partial Public Class frmListTrades
             Return True
         Catch ex As Exception
             Logger.WriteLog("frmListTrades GetDataByCallingServlet Exception" & ex.Message)
+            mblnManualRefreshing = False
+            EnabledDisableButton(True)
             Return False
         Finally
         End Try
@@ -545,11 +547,10 @@ Partial Public Class frmListTrades
 
 
         Logger.WriteLog("Inside TradeBook RefreshForm : " & DateTime.Now.ToString("hh:mm:ss fff"))
-        ' Automatic refreshes pass the raw response to addTrdEntry and never take the lock or
-        ' touch mblnManualRefreshing.
+        ' Automatic refreshes pass the raw response to addTrdEntry without taking the lock.
         If mblnisAutoRefresh Then
             addTrdEntry(pstrResult, Nothing)
-
+            mblnManualRefreshing = False
             EnabledDisableButton(True)
         Else
             SyncLock Me
