@@ -167,6 +167,20 @@ Public Class AdminMenuTests
             End Sub)
     End Sub
 
+    ''' <summary>IP Address: a range with 0 segments (10.0.0.1 to 10.0.0.9), loaded by Edit, is saved again.</summary>
+    <Fact>
+    Public Sub IPAddressSavesARangeWithZeroSegments()
+        InMainWindow(
+            Sub(lfrmMain)
+                Assert.StartsWith("0|", Send(Constants.UserConstants.URL_ADD_I_P_ADDRESS, {"IPId", "IPBrId", "IPUsId", "IPAddressFrom", "IPAddressTo", "IPAllow"}, {"", "1", "3", "10.0.0.1", "10.0.0.9", "1"}))
+                Dim lfrmList As frmListIPAddress = Menu(Of frmListIPAddress)(lfrmMain, "IPAddress")
+                lfrmList.ctlInheritedList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(3).Text = "10.0.0.1").Selected = True
+                lfrmList.cmdEdit.PerformClick()
+                Dim lfrmRange As frmMaintainIPAddress = Shown(Of frmMaintainIPAddress)()
+                Assert.Contains("Saved successfully.", OrderEntryTests.Answered(Sub() lfrmRange.cmdSave.PerformClick()))
+            End Sub)
+    End Sub
+
     ''' <summary>NNF Location ID finds a user's location id and Edit loads it.</summary>
     <Fact>
     Public Sub NnfLocationIdEditLoadsTheSavedIdentifier()
