@@ -308,12 +308,12 @@ Public Class frmListTopGainers
                     dblHigh = Convert.ToDouble(tbhigh.Text)
                 End If
                 If (dblTickSize > 0 AndAlso e.KeyCode = Keys.Down) Then
-                    ' At exactly 0.05, Down leaves the value unchanged.
                     If (dblHigh <> dblTickSize) Then
                         tbhigh.Text = dblHigh - dblTickSize
                     End If
-                    ' This checks the value after the step, so any result below 0 is reset to 0.
-                    If (dblHigh - dblTickSize < 0) Then
+                    ' This checks the value after the step, so a result of 0 or below (Down at
+                    ' exactly 0.05 too) is set to 0.
+                    If (dblHigh - dblTickSize <= 0) Then
                         tbhigh.Text = "0"
                     End If
                 ElseIf (dblTickSize > 0 AndAlso e.KeyCode = Keys.Up) Then
@@ -343,12 +343,12 @@ Public Class frmListTopGainers
                     dblLow = Convert.ToDouble(tbLow.Text)
                 End If
                 If (dblTickSize > 0 AndAlso e.KeyCode = Keys.Down) Then
-                    ' At exactly 0.05, Down leaves the value unchanged.
                     If (dblLow <> dblTickSize) Then
                         tbLow.Text = dblLow - dblTickSize
                     End If
-                    ' This checks the value after the step, so any result below 0 is reset to 0.
-                    If (dblLow - dblTickSize < 0) Then
+                    ' This checks the value after the step, so a result of 0 or below (Down at
+                    ' exactly 0.05 too) is set to 0.
+                    If (dblLow - dblTickSize <= 0) Then
                         tbLow.Text = "0"
                     End If
                 ElseIf (dblTickSize > 0 AndAlso e.KeyCode = Keys.Up) Then
