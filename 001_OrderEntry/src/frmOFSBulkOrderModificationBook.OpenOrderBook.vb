@@ -390,8 +390,21 @@ Partial Public Class frmOFSBulkOrderModificationBook
                     Exit Try
                 End If
 
-                ctlInheritedList.DecrementRecordCount()
-                ctlInheritedList.RemoveObjectAt(objcurrentItem.Index)
+                Dim lintIndices As New System.Collections.Generic.List(Of Integer)
+                If ctlInheritedList.CheckBoxes = True Then
+                    For Each lintIndex As Integer In ctlInheritedList.CheckedIndices
+                        lintIndices.Add(lintIndex)
+                    Next
+                Else
+                    For Each lintIndex As Integer In ctlInheritedList.SelectedIndices
+                        lintIndices.Add(lintIndex)
+                    Next
+                End If
+                lintIndices.Sort()
+                For lintPos As Integer = lintIndices.Count - 1 To 0 Step -1
+                    ctlInheritedList.DecrementRecordCount()
+                    ctlInheritedList.RemoveObjectAt(lintIndices(lintPos))
+                Next
             Catch ex As Exception
                 WriteLog("Exception " & ex.Message)
             End Try
@@ -400,6 +413,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
             Me.Cursor = Cursors.Default
 
         End If
+        Me.Cursor = Cursors.Default
     End Sub
 
     Private Sub btnReleaseAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -433,6 +447,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
             Me.EnabledDisable(True)
             Me.Cursor = Cursors.Default
         End If
+        Me.Cursor = Cursors.Default
     End Sub
 
 
