@@ -174,6 +174,31 @@ Public Class AdminTests
     End Sub
 
     <Fact>
+    Public Sub RoleUsersScreenSavesASecondEditOfTheSameRole()
+        LoginAsAdmin()
+        Assert.StartsWith("0|", modMDI.GetDataFromServer("AddRole", {"RLName", "ROWCOUNT", Nothing}, {"Checker", "0", Nothing}))
+        Using lfrmRoleUsers As New frmRoleUsers
+            lfrmRoleUsers.Show()
+            lfrmRoleUsers.txtFindRoles.Text = "Checker"
+            lfrmRoleUsers.btnFindRoles.PerformClick()
+            lfrmRoleUsers.lvwSelectedRoles.Items(0).Selected = True
+            OrderEntryTests.Answered(Sub() lfrmRoleUsers.btnFindUserForRole.PerformClick())
+            lfrmRoleUsers.radUserLoginID.Checked = True
+            For Each lstrLogin As String In {"trader1", "trader2"}
+                lfrmRoleUsers.txtSearchUsersForEdit.Text = lstrLogin
+                lfrmRoleUsers.btnSearchUsersForEdit.PerformClick()
+                lfrmRoleUsers.lvwSelectedUsers.Items(0).Selected = True
+                OrderEntryTests.Answered(Sub() lfrmRoleUsers.btnAdd.PerformClick())
+                OrderEntryTests.Answered(Sub() lfrmRoleUsers.btnSave.PerformClick())
+            Next
+
+            lfrmRoleUsers.lvwSelectedRoles.Items(0).Selected = True
+            lfrmRoleUsers.btnFindUserForRole.PerformClick()
+            Assert.Equal({"trader1", "trader2"}, lfrmRoleUsers.lvwAssociatedUsers.Items.Cast(Of ListViewItem).Select(Function(u) u.Text).OrderBy(Function(u) u).ToArray)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub BankAccountScreenStoresAUsersAccountAndFetchesItBack()
         LoginAsAdmin()
         Using lfrmBank As New frmBankAccount
