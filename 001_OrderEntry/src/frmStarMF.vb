@@ -112,7 +112,7 @@ Public Class frmStarMF
         ' replaces it with the result, so this must run before RunWorkerAsync.
         FillListViewHeaders()
         Me.Invalidate()
-        mobjScriptMasterBW.RunWorkerAsync()
+        mobjScriptMasterBW.RunWorkerAsync(New String() {txtSearchSchemeCode.Text, cmbSerachAmcCode.Text, CmbSearchSchemeName.Text})
         InheritedVirtualList1.GridLines = False      'Fast line no gridlines. 
     End Sub
 
@@ -221,10 +221,18 @@ Public Class frmStarMF
     ''' <remarks></remarks>
     Private Sub mobjScriptMasterBW_dowork(ByVal sender As Object, ByVal e As DoWorkEventArgs)
         ' The scheme type box is not passed, so it does not narrow the search.
-        lstrStringBuilder = gobjUtilityScript.GetStraMFContracts(lstrStringBuilder, txtSearchSchemeCode.Text, cmbSerachAmcCode.Text, CmbSearchSchemeName.Text, String.Empty)
+        Dim larrArgs As String() = CType(e.Argument, String())
+        lstrStringBuilder = gobjUtilityScript.GetStraMFContracts(lstrStringBuilder, larrArgs(0), larrArgs(1), larrArgs(2), String.Empty)
     End Sub
 
     Private Sub mobjScriptMasterBW_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+        If e.Error IsNot Nothing Then
+            Infrastructure.Logger.WriteLog("Error in frmStarMF search : " + e.Error.Message)
+            MessageBox.Show(e.Error.Message)
+            Me.Cursor = Cursors.Default
+            mblnsearchincomplete = False
+            Return
+        End If
         InheritedVirtualList1.BeginUpdate()
         'Fast now new static very good initialization of listview
         InheritedVirtualList1.ColumnsChanged = True
@@ -337,7 +345,7 @@ Public Class frmStarMF
                 SetColumnDtlsFrmFile() 'call itsef
             End If
         Catch ex As Exception
-
+            Infrastructure.Logger.WriteLog("Error in frmStarMF.SetColumnDtlsFrmFile : " + ex.Message)
         End Try
     End Sub
 
