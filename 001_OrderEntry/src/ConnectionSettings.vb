@@ -721,7 +721,7 @@ Public Class ConnectionSettings
         pstrNumericString = pstrNumericString.Trim
 
         ' Test for non-numeric string. */
-        If IsNumeric(pstrNumericString) Then
+        If IsNumeric(pstrNumericString) AndAlso Long.TryParse(pstrNumericString, llngNumericString) Then
             ' Convert to a number and test range. */
 
             llngNumericString = Convert.ToInt64(pstrNumericString)
