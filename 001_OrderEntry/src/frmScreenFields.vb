@@ -126,7 +126,9 @@ Public Class frmScreenFields
     End Sub
     Private Sub LoadScreenFields()
         ReDim mstrSaveParameterNames(Constants.UserScreenFieldBean.NUMBER_OF_USERSCREENFIELD_PARAMETERS)
-        ReadScreenNames()
+        If cboScreenName.Items.Count = 0 Then
+            ReadScreenNames()
+        End If
         mstrFetchParameterNames(0) = Constants.UserScreenFieldBean.f_UsId
         mstrFetchParameterNames(1) = Constants.UserScreenFieldBean.f_ModeId
         mstrFetchParameterNames(2) = Constants.UserScreenFieldBean.f_ScrId
