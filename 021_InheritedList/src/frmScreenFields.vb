@@ -116,13 +116,14 @@ Public Class frmScreenFields
     ''' <summary>
     ''' Fills the combo from ScreenId.txt in the start-up folder, one "id,name" per line. Read
     ''' errors are swallowed, so a missing file leaves the combo empty. A line without a comma
-    ''' throws on index 1 and ends reading, so later lines are lost. Items are appended without
-    ''' clearing the combo first.
+    ''' throws on index 1 and ends reading, so later lines are lost. A combo already filled is
+    ''' left as it is.
     ''' </summary>
     Private Sub ReadScreenNames()
         Dim lstrScreenIds As String = ""
         Dim lstrSplitLine As String = ","
         Dim lobjStreamReader As StreamReader = Nothing
+        If cboScreenName.Items.Count > 0 Then Exit Sub
         Try
             lobjStreamReader = New StreamReader(Application.StartupPath + "\ScreenId.txt")
             ' IsDBNull is never true for a String, so the loop only ends through the Nothing check
