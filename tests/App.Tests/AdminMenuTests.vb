@@ -232,6 +232,32 @@ Public Class AdminMenuTests
             End Sub)
     End Sub
 
+    ''' <summary>Status: a status picked for the checked row is stored when the user checks another row and answers Yes to the save prompt.</summary>
+    <Fact>
+    Public Sub StatusChangeIsSavedWhenYesIsAnsweredOnCheckingAnotherRow()
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmStatus As frmStatus = Menu(Of frmStatus)(lfrmMain, "Status")
+                Dim lctlList As ListView = lfrmStatus.ctlInheritedList
+                Dim lobjFirst As ListViewItem = lctlList.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(2).Text <> "VELROREN")
+                Dim lstrKey As String = lobjFirst.SubItems(1).Text & lobjFirst.SubItems(2).Text
+                Dim lRow As Func(Of ListViewItem) = Function() lfrmStatus.ctlInheritedList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text & i.SubItems(2).Text = lstrKey)
+                lRow().Checked = True
+                Dim lintX As Integer = lctlList.Columns(0).Width + lctlList.Columns(1).Width + lctlList.Columns(2).Width + lctlList.Columns(3).Width \ 2
+                GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lctlList, {New MouseEventArgs(MouseButtons.Left, 1, lintX, lRow().Bounds.Top + lRow().Bounds.Height \ 2, 0)})
+                OrderEntryTests.Named(Of ListBox)(lfrmStatus, "lbxStatus").SelectedItem = Constants.General.STATUS_PREOPEN
+                Dim lstrMessage As String = Nothing
+                StartTests.RunAnsweringDialog(Function()
+                                                  lctlList.Items.Cast(Of ListViewItem).First(Function(i) i IsNot lRow()).Checked = True
+                                                  Return StartTests.WaitFor(Function() False, 300)
+                                              End Function, lstrMessage, "Yes")
+                Assert.Contains("Status set to PRE OPEN", lstrMessage)
+                lfrmStatus.Close()
+                lfrmStatus = Menu(Of frmStatus)(lfrmMain, "Status")
+                Assert.Equal(Constants.General.STATUS_PREOPEN, lRow().SubItems(3).Text)
+            End Sub)
+    End Sub
+
     ''' <summary>Limits Summary shows a client's traded and outstanding values.</summary>
     <Fact>
     Public Sub LimitsSummaryShowsTheClientsTradesAndOrders()
