@@ -157,7 +157,7 @@ Partial Public Class frmMultiLegMW
                 ' A non-numeric id throws here and is shown to the user by the Catch.
                 lintExchangeId = CInt(pstrExchangeId)
                 lintMarketId = CInt(pstrMarketId)
-                ShowMarketStatistics(lintExchangeId, lintMarketId, CObj(mobjMarketStatistics), Me, Me.ParentForm, "ReceiveSelectedScript", "", "", "", "", False, True)
+                ShowMarketStatistics(lintExchangeId, lintMarketId, mobjMarketStatistics, Me, Me.ParentForm, "ReceiveSelectedScript", "", "", "", "", False, True)
             Catch ex As Exception
                 Me.Cursor = Cursors.Default
                 MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.cdiError)
