@@ -480,7 +480,7 @@ Partial Public Class frmMDI
     End Sub
 
     Private Sub OpenMarketStatistics()
-        Dim lobjStatistics As Object = Nothing
+        Static lobjStatistics As Object = Nothing
         Dim lstrExchange As String = If(gobjUtilityEMS IsNot Nothing, CStr(gobjUtilityEMS.GetExchangeId(gstrDefaultExchange)), EX_NSE_VALUE)
         ShowMarketStatistics(CInt(lstrExchange), CInt(SELRANEX_EQUITY_VALUE), lobjStatistics, Me, Me, "")
     End Sub
