@@ -76,7 +76,7 @@ Public Class UserAlertsController
                 objCmd.CommandText = " SELECT UAID,UAUSID,UAEXID,UASegmentId,UASymbol,UAToken,UANSEToken,UABSEToken,UAIndexName,UACount,UAValidUpto,UAInterval,UAREMARKS  " & _
                                      ",UADPriceType,UADType,UADValueType,UADValue,UADCount  " & _
                                      "FROM UserAlerts Join UserAlertDetail ON UAID = UADUAID  " & _
-                                     "Where UAActive = 1 and UAValidUpto >= '" & System.DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") & "'  and UAROWSTATE >0 AND UADROWSTATE > 0"
+                                     "Where UAActive = 1 and UAValidUpto >= '" & System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "'  and UAROWSTATE >0 AND UADROWSTATE > 0"
 
 
                 objDataAdapter = New SQLite.SQLiteDataAdapter(objCmd)
@@ -141,8 +141,8 @@ Public Class UserAlertsController
             Try
                 objCmd.CommandType = CommandType.Text
 
-                objCmd.CommandText = " Update UserAlerts Set UAActive = 0, UALastUpdatedAt = '" & System.DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") & "',UALastUpdatedBy = " & gobjUtilityLoginDetails.UserId & _
-                                     " Where UAValidUpto < '" & System.DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") & "'"
+                objCmd.CommandText = " Update UserAlerts Set UAActive = 0, UALastUpdatedAt = '" & System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "',UALastUpdatedBy = " & gobjUtilityLoginDetails.UserId & _
+                                     " Where UAValidUpto < '" & System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "'"
                 objCmd.ExecuteNonQuery()
             Catch ex As Exception
                 Logger.WriteLog("Error in DeactiveElapsedAlerts." & ex.Message)
@@ -588,7 +588,7 @@ Public Class UserAlertsController
                 objCmd.CommandText = " SELECT UAID,UAUSID,UAEXID,UASegmentId,UASYMBOL,UAToken,UANSEToken,UABSEToken,UAIndexName,UACount,UAValidUpto,UAInterval,UAREMARKS  " & _
                                      ",UADPriceType,UADType,UADValueType,UADValue ,UADCount  " & _
                                      "FROM UserAlerts Join UserAlertDetail ON UAID = UADUAID  " & _
-                                     "Where UAID = " & plngAlertId & " and  UAActive = 1 and UAValidUpto >= '" & System.DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") & "'  AND UAROWSTATE >0 AND UADROWSTATE > 0"
+                                     "Where UAID = " & plngAlertId & " and  UAActive = 1 and UAValidUpto >= '" & System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "'  AND UAROWSTATE >0 AND UADROWSTATE > 0"
                 objDataAdapter = New SQLite.SQLiteDataAdapter(objCmd)
                 objDataAdapter.Fill(objDataSet)
                 For intRecordsCount As Integer = 0 To objDataSet.Tables(0).Rows.Count - 1
@@ -700,7 +700,7 @@ Public Class UserAlertsController
                 objCmd.CommandText = " SELECT UAID,UAUSID,UAEXID,UASegmentId,UASYMBOL,UAToken,UANSEToken,UABSEToken,UAIndexName,UACount,UAValidUpto,UAInterval,UAREMARKS  " & _
                                      ",UADPriceType,UADType,UADValueType,UADValue,UADCount  " & _
                                      "FROM UserAlerts Join UserAlertDetail ON UAID = UADUAID  " & _
-                                     "Where UAID = " & plngAlertId & " and  UAActive = 1 and UAValidUpto >= '" & System.DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") & "' AND UADCOUNT < UACOUNT  AND UAROWSTATE >0 AND UADROWSTATE > 0"
+                                     "Where UAID = " & plngAlertId & " and  UAActive = 1 and UAValidUpto >= '" & System.DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") & "' AND UADCOUNT < UACOUNT  AND UAROWSTATE >0 AND UADROWSTATE > 0"
                 objDataAdapter = New SQLite.SQLiteDataAdapter(objCmd)
                 objDataAdapter.Fill(objDataSet)
                 For intRecordsCount As Integer = 0 To objDataSet.Tables(0).Rows.Count - 1
