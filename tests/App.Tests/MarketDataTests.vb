@@ -308,6 +308,47 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>File > New Alert on the trade value alone (at least 5000): it is saved with that value.</summary>
+    <Fact>
+    Public Sub TradeValueAlertIsSavedWithItsValue()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "NewAlert")
+        Try
+            Dim lfrmAlert As frmUserAlerts = Application.OpenForms.OfType(Of frmUserAlerts).First
+            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboUAEXID").Text = "NSE"
+            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboUASegmentId").Text = "Equity"
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASymbol").Text = "RELIANCE"
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASeries").Text = "EQ"
+            OrderEntryTests.Named(Of CheckBox)(lfrmAlert, "chkTradeValue").Checked = True
+            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboTradeValue").Text = ">="
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtTradeValue").Text = "5000"
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUACount").Text = "1"
+            Dim lbtnSave As Button = OrderEntryTests.Named(Of Button)(lfrmAlert, "btnSave")
+            StartTests.RunAnsweringDialog(Function()
+                                              lbtnSave.PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Assert.True(lfrmAlert.IsDisposed, lstrMessage)
+            SyncLock modMDI.gobjUserAlertConnection
+                Using lobjCommand As Finisar.SQLite.SQLiteCommand = modMDI.gobjUserAlertConnection.CreateCommand()
+                    lobjCommand.CommandText = "SELECT UADVALUE FROM UserAlertDetail WHERE UADPriceType = " & Constants.UserAlertDetailBean.PRICETYPE_TRADEVOLUMEVALUE_VALUE & " AND UADROWSTATE > 0"
+                    Assert.Equal(5000 * CLng(Constants.General.AMOUNT_FACTOR), CLng(lobjCommand.ExecuteScalar()))
+                End Using
+            End SyncLock
+        Finally
+            ' The alert is deleted as the alert list deletes one, so later tests don't see it.
+            If modMDI.gobjUserAlertConnection IsNot Nothing Then
+                SyncLock modMDI.gobjUserAlertConnection
+                    Using lobjCommand As Finisar.SQLite.SQLiteCommand = modMDI.gobjUserAlertConnection.CreateCommand()
+                        lobjCommand.CommandText = "UPDATE UserAlerts SET UAROWSTATE = 0"
+                        lobjCommand.ExecuteNonQuery()
+                    End Using
+                End SyncLock
+            End If
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>A user with no saved default indices gets a tile for each of the masters' indices under the menu, and the broadcast's NIFTY 50 value reaches its tile.</summary>
     <Fact>
     Public Sub IndicesStripShowsTheIndices()
