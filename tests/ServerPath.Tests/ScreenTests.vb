@@ -113,6 +113,37 @@ Public Class ScreenTests
         End Try
     End Sub
 
+    ''' <summary>A group found again, reselected and saved unchanged keeps its members.</summary>
+    <Fact>
+    Public Sub GroupSavedUnchangedAfterANewSearchKeepsItsMembers()
+        Login("admin", "admin123")
+        Assert.Equal("0", Send(Constants.SecurityGroupDetailBean.SERVLET_ADD_SECURITYGROUPDETAILS, {Constants.SecurityGroupBean.f_Name, Constants.SecurityGroupBean.f_Purpose, Constants.SecuritiesConstants.PARAMADDSECURITIES, Constants.SecuritiesConstants.PARAMADDCONTRACTS}, {"Metals", "limits", "2", "4"}).getField(0, 0))
+        Dim lintMarkets(2, 2) As Integer
+        lintMarkets(2, 1) = 1 : lintMarkets(2, 2) = 2
+        UtilityEMS.GetInstance.InitializeEMS({0, 1, 2}, lintMarkets, New Integer(2, 2, 2) {}, 2, 2)
+        Dim lfrmGroups As New Search.frmSecurityGroupDetails
+        lfrmGroups.Show()
+        ' Answers the message box that Save opens.
+        Dim lobjTimer As New Timer() With {.Interval = 100}
+        AddHandler lobjTimer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList.ForEach(Sub(f) f.Close())
+        lobjTimer.Start()
+        Try
+            Dim lobjGroups As ListView = Find(Of ListView)(lfrmGroups, "lvwSecurityGroup")
+            Find(Of TextBox)(lfrmGroups, "txtSecurityGroupName").Text = "Metals"
+            Find(Of Button)(lfrmGroups, "btnFindSecurityGroups").PerformClick()
+            lobjGroups.Items(0).Selected = True
+            Find(Of Button)(lfrmGroups, "btnGetSecurityGroupDetails").PerformClick()
+            Find(Of Button)(lfrmGroups, "btnFindSecurityGroups").PerformClick()
+            lobjGroups.Items(0).Selected = True
+            Find(Of Button)(lfrmGroups, "btnEditSecurityGroup").PerformClick()
+            Find(Of Button)(lfrmGroups, "btnSaveSecurityGroupDetails").PerformClick()
+            Assert.Equal(2, Find(Of ListBox)(lfrmGroups, "lbxAssignedSecurities").Items.Count)
+        Finally
+            lobjTimer.Dispose()
+            lfrmGroups.Dispose()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub UploadedOrderFileIsPlacedOrderByOrder()
         Login("trader2", "trade456")
