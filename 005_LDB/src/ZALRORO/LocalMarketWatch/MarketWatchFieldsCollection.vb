@@ -85,7 +85,7 @@ Namespace LocalMarketWatch
         End Function
 
         Public Function Add(ByVal pobjMarketWatchField As MarketWatchField) As Boolean
-            Return (Me.List.Add(pobjMarketWatchField))
+            Return (Me.List.Add(pobjMarketWatchField) >= 0)
         End Function
         Public Sub Remove(ByVal pobjMarketWatchField As MarketWatchField)
             Me.List.Remove(pobjMarketWatchField)
