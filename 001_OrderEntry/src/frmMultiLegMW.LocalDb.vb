@@ -248,11 +248,9 @@ Partial Public Class frmMultiLegMW
         Try
             If pobjMWTokensRowWise Is Nothing Then
                 objMWTokensRowWise = pobjMarketWatchController.MWTokensRowWise
-                ' Row count is the token count divided by NoOfLegs. "/" yields a Double, which
-                ' Option Strict Off rounds to even on assignment, so 10 tokens over 4 legs give 2
-                ' rows and 14 over 4 give 4. The token count is expected to be a multiple of the
-                ' legs.
-                lintNoOfRows = pobjMarketWatchController.MarketWatchTokens.Count / pobjMarketWatchController.MarketWatch.NoOfLegs
+                ' Row count is the length of the controller's filled grid, so a short last row
+                ' or a gap in the row numbers loses no token. With no tokens there are no rows.
+                lintNoOfRows = If(pobjMarketWatchController.MarketWatchTokens.Count > 0, objMWTokensRowWise.Length, 0)
             Else
                 objMWTokensRowWise = pobjMWTokensRowWise
                 lintNoOfRows = pobjMWTokensRowWise.Length
