@@ -377,7 +377,7 @@ Partial Public Class frmListOrders
                             ' The record count is decremented before the row is removed so the
                             ' list's count matches the remaining rows.
                             ctlInheritedList.DecrementRecordCount()
-                            ctlInheritedList.RemoveObjectAt(lstBooking.Index)
+                            ctlInheritedList.RemoveObjectAt(If(ctlInheritedList.CheckBoxes, ctlInheritedList.CheckedIndices(0), ctlInheritedList.SelectedIndices(0)))
 
                         End If
                     Else
