@@ -1100,11 +1100,11 @@ L1:
                                     ' becomes 250000000. The contract's own default settings take
                                     ' precedence over glngDefaultProtectionPercentage.
                                     If lobjContractInfoInfo.IsDefaultOrdSettings AndAlso IsNumeric(lobjContractInfoInfo.defaultProtPer) AndAlso CType(lobjContractInfoInfo.defaultProtPer, Double) > 0 Then
-                                        lstrParameters(36) = CType(lobjContractInfoInfo.defaultProtPer, Double) * 100000000
+                                        lstrParameters(16) = CType(lobjContractInfoInfo.defaultProtPer, Double) * 100000000
                                         Continue For
                                     Else
                                         If glngDefaultProtectionPercentage > 0 Then
-                                            lstrParameters(36) = glngDefaultProtectionPercentage * 100000000
+                                            lstrParameters(16) = glngDefaultProtectionPercentage * 100000000
                                             Continue For
                                         Else
                                             lstrParameters(16) = ""
@@ -1169,8 +1169,8 @@ L1:
                 lstrParameters(FNOBuySellParameters.BackOfficeId) = "BROKER"
                 lstrParameters(FNOBuySellParameters.ClientType) = "PRO"
             Else
-                lstrParameters(FNOBuySellParameters.IOC) = "1"
-                lstrParameters(FNOBuySellParameters.Source) = cboClientType.Text.Trim()
+                lstrParameters(FNOBuySellParameters.ProClientIndicator) = "1"
+                lstrParameters(FNOBuySellParameters.ClientType) = cboClientType.Text.Trim()
                 If (ctlbackofficeid.SubUserDetail = ctlbackofficeid.MyTextData) Then
                     Dim lstrBackOfficeId As String = ctlbackofficeid.SubUserBackOfficeId
                     lstrParameters(FNOBuySellParameters.BackOfficeId) = lstrBackOfficeId
