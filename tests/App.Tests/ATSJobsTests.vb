@@ -135,6 +135,26 @@ Public Class ATSJobsTests
         End Try
     End Sub
 
+    ''' <summary>ATS > Portfolio: Add with a price typed with two decimal points asks for a number instead of sending it.</summary>
+    <Fact>
+    Public Sub PortfolioAddRefusesAPriceWithTwoDecimalPoints()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader1", "trade123")
+        Try
+            OrderEntryTests.ClickMenu(lfrmMain, "Portfolio")
+            Dim lfrmHoldings As frmMypf = OpenForm(Of frmMypf)()
+            lfrmHoldings.cmbExchange.SelectedIndex = 1
+            lfrmHoldings.btnAdd.PerformClick()
+            lfrmHoldings.txtSymbol.Text = "ACC"
+            lfrmHoldings.txtQty.Text = "12"
+            lfrmHoldings.txtPrice.Text = "1700..50"
+            Dim lstrMessage As String = Nothing
+            StartTests.RunAnsweringDialog(Function() Click(lfrmHoldings.btnScriptadd), lstrMessage)
+            Assert.Contains("Please Enter Numbers OR Decimal Numbers!!", lstrMessage)
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>Order slicing stopped while it waits between slices sends no further slice.</summary>
     <Fact>
     Public Sub OrderSlicingSendsNoSliceAfterStop()
