@@ -78,8 +78,8 @@ Partial Public Class frmListTrades
                 dbltotalValue = CDbl(pobjRecordHelper.getField(5, mintValueIndex))
 
                 strMarketLot = pobjRecordHelper.getField(5, mintMarketLotIndex)
-                strTotalMarkerLot = pobjRecordHelper.getField(5, mintQtyIndex)
-                strTotalValues = pobjRecordHelper.getField(5, mintValueIndex)
+                strTotalMarkerLot = If(ctlInheritedList.IsTotalIncluded, ctlInheritedList.Items(intRow).SubItems(mintQtyIndex).Text, String.Empty)
+                strTotalValues = If(ctlInheritedList.IsTotalIncluded, ctlInheritedList.Items(intRow).SubItems(mintValueIndex).Text, String.Empty)
                 strSymb = pobjRecordHelper.getField(5, mintInstrumentIndex)
 
                 strExch = pobjRecordHelper.getField(5, mintExchIndex)
@@ -516,6 +516,8 @@ Partial Public Class frmListTrades
             Return True
         Catch ex As Exception
             Logger.WriteLog("frmListTrades GetDataByCallingServlet Exception" & ex.Message)
+            mblnManualRefreshing = False
+            EnabledDisableButton(True)
             Return False
         Finally
         End Try
@@ -545,11 +547,10 @@ Partial Public Class frmListTrades
 
 
         Logger.WriteLog("Inside TradeBook RefreshForm : " & DateTime.Now.ToString("hh:mm:ss fff"))
-        ' Automatic refreshes pass the raw response to addTrdEntry and never take the lock or
-        ' touch mblnManualRefreshing.
+        ' Automatic refreshes pass the raw response to addTrdEntry without taking the lock.
         If mblnisAutoRefresh Then
             addTrdEntry(pstrResult, Nothing)
-
+            mblnManualRefreshing = False
             EnabledDisableButton(True)
         Else
             SyncLock Me

@@ -244,15 +244,13 @@ Partial Public Class frmMultiLegMW
         Dim lintNoOfLegs As Integer
         Dim lintNoOfRows As Integer
         Dim objMWTokensRowWise As LDB.LocalMarketWatch.MarketWatchToken()() = Nothing
-        ' Errors are swallowed and the caller gets whatever was appended before the failure.
+        ' Errors are passed on to the caller, so no partial message is returned.
         Try
             If pobjMWTokensRowWise Is Nothing Then
                 objMWTokensRowWise = pobjMarketWatchController.MWTokensRowWise
-                ' Row count is the token count divided by NoOfLegs. "/" yields a Double, which
-                ' Option Strict Off rounds to even on assignment, so 10 tokens over 4 legs give 2
-                ' rows and 14 over 4 give 4. The token count is expected to be a multiple of the
-                ' legs.
-                lintNoOfRows = pobjMarketWatchController.MarketWatchTokens.Count / pobjMarketWatchController.MarketWatch.NoOfLegs
+                ' Row count is the length of the controller's filled grid, so a short last row
+                ' or a gap in the row numbers loses no token. With no tokens there are no rows.
+                lintNoOfRows = If(pobjMarketWatchController.MarketWatchTokens.Count > 0, objMWTokensRowWise.Length, 0)
             Else
                 objMWTokensRowWise = pobjMWTokensRowWise
                 lintNoOfRows = pobjMWTokensRowWise.Length
@@ -296,7 +294,7 @@ Partial Public Class frmMultiLegMW
             sb.Append("|")
             ' The array is sized from ScreenFieldsHash but filled from ScreenFieldsArray. After
             ' sorting, its last element is the highest screen position, which goes into the 61
-            ' header. An empty hash makes the index -1 and ends the build through the catch.
+            ' header. An empty hash makes the index -1 and passes the error to the caller.
             Dim objPoistions(pobjMarketWatchController.ScreenFieldsHash.Count - 1) As Integer
             For i As Integer = 0 To pobjMarketWatchController.ScreenFieldsArray.Count - 1
                 objPoistions(i) = CType(pobjMarketWatchController.ScreenFieldsArray(i), LDB.LocalDb.Screen.ScreenField).Position
@@ -335,6 +333,7 @@ Partial Public Class frmMultiLegMW
                 sb.Append("~")
             Next
         Catch ex As Exception
+            Throw
 
         End Try
         Return sb.ToString
@@ -445,6 +444,7 @@ Partial Public Class frmMultiLegMW
                 End If
             Next
         Catch ex As Exception
+            Throw
 
         End Try
         Return sb.ToString
@@ -521,6 +521,7 @@ Partial Public Class frmMultiLegMW
             arrData(13) = pobjMWField.RowState
             Return String.Join("|", arrData)
         Catch ex As Exception
+            Throw
         End Try
         Return ""
     End Function

@@ -167,6 +167,20 @@ Public Class AdminMenuTests
             End Sub)
     End Sub
 
+    ''' <summary>IP Address: a range with 0 segments (10.0.0.1 to 10.0.0.9), loaded by Edit, is saved again.</summary>
+    <Fact>
+    Public Sub IPAddressSavesARangeWithZeroSegments()
+        InMainWindow(
+            Sub(lfrmMain)
+                Assert.StartsWith("0|", Send(Constants.UserConstants.URL_ADD_I_P_ADDRESS, {"IPId", "IPBrId", "IPUsId", "IPAddressFrom", "IPAddressTo", "IPAllow"}, {"", "1", "3", "10.0.0.1", "10.0.0.9", "1"}))
+                Dim lfrmList As frmListIPAddress = Menu(Of frmListIPAddress)(lfrmMain, "IPAddress")
+                lfrmList.ctlInheritedList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(3).Text = "10.0.0.1").Selected = True
+                lfrmList.cmdEdit.PerformClick()
+                Dim lfrmRange As frmMaintainIPAddress = Shown(Of frmMaintainIPAddress)()
+                Assert.Contains("Saved successfully.", OrderEntryTests.Answered(Sub() lfrmRange.cmdSave.PerformClick()))
+            End Sub)
+    End Sub
+
     ''' <summary>NNF Location ID finds a user's location id and Edit loads it.</summary>
     <Fact>
     Public Sub NnfLocationIdEditLoadsTheSavedIdentifier()
@@ -215,6 +229,32 @@ Public Class AdminMenuTests
                 Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
                 Assert.Contains("Status set to CLOSE", OrderEntryTests.Answered(Sub() lfrmStatus.btnEdit.PerformClick()))
                 Assert.Equal(Constants.General.STATUS_CLOSE, lRow().SubItems(3).Text)
+            End Sub)
+    End Sub
+
+    ''' <summary>Status: a status picked for the checked row is stored when the user checks another row and answers Yes to the save prompt.</summary>
+    <Fact>
+    Public Sub StatusChangeIsSavedWhenYesIsAnsweredOnCheckingAnotherRow()
+        InMainWindow(
+            Sub(lfrmMain)
+                Dim lfrmStatus As frmStatus = Menu(Of frmStatus)(lfrmMain, "Status")
+                Dim lctlList As ListView = lfrmStatus.ctlInheritedList
+                Dim lobjFirst As ListViewItem = lctlList.Items.Cast(Of ListViewItem).First(Function(i) i.SubItems(2).Text <> "VELROREN")
+                Dim lstrKey As String = lobjFirst.SubItems(1).Text & lobjFirst.SubItems(2).Text
+                Dim lRow As Func(Of ListViewItem) = Function() lfrmStatus.ctlInheritedList.Items.Cast(Of ListViewItem).Single(Function(i) i.SubItems(1).Text & i.SubItems(2).Text = lstrKey)
+                lRow().Checked = True
+                Dim lintX As Integer = lctlList.Columns(0).Width + lctlList.Columns(1).Width + lctlList.Columns(2).Width + lctlList.Columns(3).Width \ 2
+                GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lctlList, {New MouseEventArgs(MouseButtons.Left, 1, lintX, lRow().Bounds.Top + lRow().Bounds.Height \ 2, 0)})
+                OrderEntryTests.Named(Of ListBox)(lfrmStatus, "lbxStatus").SelectedItem = Constants.General.STATUS_PREOPEN
+                Dim lstrMessage As String = Nothing
+                StartTests.RunAnsweringDialog(Function()
+                                                  lctlList.Items.Cast(Of ListViewItem).First(Function(i) i IsNot lRow()).Checked = True
+                                                  Return StartTests.WaitFor(Function() False, 300)
+                                              End Function, lstrMessage, "Yes")
+                Assert.Contains("Status set to PRE OPEN", lstrMessage)
+                lfrmStatus.Close()
+                lfrmStatus = Menu(Of frmStatus)(lfrmMain, "Status")
+                Assert.Equal(Constants.General.STATUS_PREOPEN, lRow().SubItems(3).Text)
             End Sub)
     End Sub
 
