@@ -84,7 +84,7 @@ Public Class frmListUserAlerts
         End Try
     End Sub
 
-    Private Shared Sub AddParameter(ByVal pobjCommand As SQLiteCommand, ByVal pstrName As String, ByVal pobjValue As Object)
+    Friend Shared Sub AddParameter(ByVal pobjCommand As SQLiteCommand, ByVal pstrName As String, ByVal pobjValue As Object)
         Dim lobjParameter As System.Data.Common.DbParameter = pobjCommand.CreateParameter()
         lobjParameter.ParameterName = pstrName
         lobjParameter.Value = pobjValue

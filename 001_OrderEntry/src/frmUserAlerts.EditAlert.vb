@@ -215,8 +215,8 @@ Partial Public Class frmUserAlerts
                         Try
                             Using lobjDeleteCommand As SQLiteCommand = gobjUserAlertConnection.CreateCommand()
                                 lobjDeleteCommand.CommandText = lstrQuery
-                                AddParameter(lobjDeleteCommand, "@AlertId", mlngId)
-                                AddParameter(lobjDeleteCommand, "@PriceType", i)
+                                frmListUserAlerts.AddParameter(lobjDeleteCommand, "@AlertId", mlngId)
+                                frmListUserAlerts.AddParameter(lobjDeleteCommand, "@PriceType", i)
                                 lobjDeleteCommand.ExecuteNonQuery()
                             End Using
                         Catch ex As Exception
@@ -234,12 +234,6 @@ Partial Public Class frmUserAlerts
                 End If
             End Try
         End SyncLock
-    End Sub
-    Private Shared Sub AddParameter(ByVal pobjCommand As SQLiteCommand, ByVal pstrName As String, ByVal pobjValue As Object)
-        Dim lobjParameter As System.Data.Common.DbParameter = pobjCommand.CreateParameter()
-        lobjParameter.ParameterName = pstrName
-        lobjParameter.Value = pobjValue
-        pobjCommand.Parameters.Add(lobjParameter)
     End Sub
     'To get the Query to update alert
     Private Function GetAlertUpdateQuery() As String

@@ -68,6 +68,8 @@ Public Class BookWindowsTests
                 Assert.Contains(BooksTests.ListedRows("frmListOrders", "|1510"), Function(r) r.Contains("|ACC|") AndAlso r.Contains("|1500"))
                 Dim lfrmBook As frmListOrders = Application.OpenForms.OfType(Of frmListOrders)().First()
                 Dim lstrMessage As String = Nothing
+                ' The book's buttons come back once its load has finished; a click before that does nothing.
+                StartTests.WaitFor(Function() lfrmBook.btnDeleteAll.Enabled, 5000)
                 Assert.True(StartTests.RunAnsweringDialog(Function()
                                                               lfrmBook.btnDeleteAll.PerformClick()
                                                               Return StartTests.WaitFor(Function() lfrmBook.ctlInheritedList.Items.Count = 0, 5000)
