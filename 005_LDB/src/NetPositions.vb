@@ -61,10 +61,10 @@ Public Class NetPositions
                         intCount = intCount + 1
                     End If
                     ' Every branch adds one, so with a connection the count is always 3. Under
-                    ' record type 0, the individual CreateView results are not part of the return
-                    ' value.
+                    ' record type 0, all three views must exist afterwards for the return value
+                    ' to be True.
                     If intCount = 3 Then
-                        Return True
+                        Return pintRecordType <> 0 OrElse (Utilities.LocalDbUtilitySQL.DoesViewExist(General.VIEW_VVNETPOSITON, pobjConnection) AndAlso Utilities.LocalDbUtilitySQL.DoesViewExist(General.VIEW_VVSCRIPTWISENETPOSITION, pobjConnection) AndAlso Utilities.LocalDbUtilitySQL.DoesViewExist(General.VIEW_VVCLIENTWISENETPOSITION, pobjConnection))
                     End If
                 End If
                 ' Reached only when no connection could be opened.
@@ -90,8 +90,8 @@ labelForReturnTrueCondition:
         Dim objCommand As SqlCommand = Nothing
         Select Case pstrViewName.Trim.ToUpper
             Case General.VIEW_VVNETPOSITON.ToUpper
-                ' Five SELECTs joined by UNION, one per segment group and column set. UNION drops
-                ' rows that are identical across branches. Segment 1 rows can come from a deposit
+                ' Five SELECTs joined by UNION ALL, one per segment group and column set. UNION ALL
+                ' keeps rows that are identical across branches. Segment 1 rows can come from a deposit
                 ' branch marked 'Y' and a trading-limit branch marked 'N'. Segment 4 rows can come
                 ' from a deposit branch and a trading-limit branch, both marked 'N'.
                 strQuery = "CREATE view VVNetPosition as " & _
@@ -128,7 +128,7 @@ labelForReturnTrueCondition:
                            " WHERE(MPCNID = 1) " & _
                            " And (MPBuyDepositQuantity > 0 or MPSellDepositQuantity > 0 or sdbuyquantity > 0 or sdsellquantity > 0 )  " & _
                            " AND MPROWSTATE > 0 " & _
-                           " UNION " & _
+                           " UNION ALL " & _
                            " SELECT MPUSID AS UserId,MPUSBackOfficeId as USERBackOfficeId,Identifier, MPEXID AS Exchange, MPMarketId AS Market, MPCNID AS Segment, " & _
                            " MPSCID AS Token, MPINSTRUMENTNAME AS InstrumentName, MPSYMBOL AS Symbol, " & _
                            " MPSERIES AS Series, " & _
@@ -162,7 +162,7 @@ labelForReturnTrueCondition:
                            " WHERE(MPCNID = 3) " & _
                            " And (MPBuyDepositQuantity > 0 or MPSellDepositQuantity > 0 or sdbuyquantity > 0 or sdsellquantity > 0 ) " & _
                            " AND MPROWSTATE > 0  " & _
-                           " UNION " & _
+                           " UNION ALL " & _
                            " SELECT MPUSID AS UserId,MPUSBackOfficeId as USERBackOfficeId,Identifier, MPEXID AS Exchange, MPMarketId AS Market, MPCNID AS Segment, " & _
                            " MPSCID AS Token, MPINSTRUMENTNAME AS InstrumentName, MPSYMBOL AS Symbol, " & _
                            " MPSERIES AS Series,  MPExpiryDate AS ExpiryDate,  " & _
@@ -195,7 +195,7 @@ labelForReturnTrueCondition:
                            " WHERE(MPCNID = 4 Or MPCNID = 6) " & _
                            " And (MPBuyDepositQuantity > 0 or MPSellDepositQuantity > 0) " & _
                            " AND MPROWSTATE > 0 " & _
-                           " UNION " & _
+                           " UNION ALL " & _
                            " SELECT MPUSID AS UserId,MPUSBackOfficeId as USERBackOfficeId,Identifier, MPEXID AS Exchange, MPMarketId AS Market, MPCNID AS Segment, " & _
                            " MPSCID AS Token, MPINSTRUMENTNAME AS InstrumentName, MPSYMBOL AS Symbol, " & _
                            " MPSERIES AS Series, " & _
@@ -208,12 +208,12 @@ labelForReturnTrueCondition:
                            " MPBuyTradingLimitAmount - ISNULL(StartOfDayPositions.SDBuyAmount, 0) AS BuyAmount, " & _
                            " MPSellTradingLimitQuantity - ISNULL(StartOfDayPositions.SDSellQuantity, 0) AS SellQuantity, " & _
                            " MPSellTradingLimitAmount - ISNULL(StartOfDayPositions.SDSellAmount, 0) AS SellAmount, " & _
-                           " MPBuyTradingLimitQuantity - MPSellTradingLimitQuantity - ISNULL(SDNetQuantity, 0) AS NetQuantity, " & _
+                           " MPBuyTradingLimitQuantity - MPSellTradingLimitQuantity + ISNULL(SDNetQuantity, 0) AS NetQuantity, " & _
                            " MPSellTradingLimitAmount - MPBuyTradingLimitAmount + ISNULL(SDNetAmount, 0) AS NetAmount, " & _
                            " MPSellTradingLimitAmount - MPBuyTradingLimitAmount - MPProfitLoss AS MTMAmt, " & _
                            " MPSellTradingLimitQuantity - MPBuyTradingLimitQuantity AS MTMQty, " & _
                            " MPBuyTradingLimitQuantity - MPSellTradingLimitQuantity AS TotalNetQuantity, " & _
-                           " abs(MPSellTradingLimitAmount - MPBuyTradingLimitAmount) AS TotalNetAmount, " & _
+                           " MPSellTradingLimitAmount - MPBuyTradingLimitAmount AS TotalNetAmount, " & _
                            " case when MPSellTradingLimitQuantity - MPBuyTradingLimitQuantity <> 0 then ((MPSellTradingLimitAmount - MPBuyTradingLimitAmount) - ( MPSellTradingLimitQuantity - MPBuyTradingLimitQuantity)*(case when MPEXID = 7 and MPMARKETID = 4 then CMBPLastTradePrice/100 else CMBPLastTradePrice end) - MPPROFITLOSS ) else 0 end MTM, " & _
                            " CMBPLastTradePrice CurrentMarketPrice, " & _
                            " MPProfitLoss AS  ProfitLoss, " & _
@@ -228,7 +228,7 @@ labelForReturnTrueCondition:
                            " LEFT OUTER JOIN currentmarketbyprice  on MPEXID = cmbpExchange  AND MPSCID = cmbptoken  AND cmbpSegment = MPCNID " & _
                            " WHERE(MPCNID = 2 Or MPCNID = 5) and dbo.fn_IsUSESpreadSymbol(MPEXID,mpcnid,mpscid,mpsymbol) = 0 And (MPBuyTradingLimitQuantity > 0 or MPSellTradingLimitQuantity > 0) " & _
                            " AND MPROWSTATE > 0 " & _
-                           " UNION " & _
+                           " UNION ALL " & _
                            " SELECT MPUSID AS UserId,MPUSBackOfficeId as USERBackOfficeId,Identifier, MPEXID AS Exchange, MPMarketId AS Market, MPCNID AS Segment, " & _
                            " MPSCID AS Token, MPINSTRUMENTNAME AS InstrumentName, MPSYMBOL AS Symbol, " & _
                            " MPSERIES AS Series, " & _
