@@ -189,6 +189,8 @@ Public Class OrderTradeMessage
                 FillFromOrder(pstrCurrentOrderTrade)
             ElseIf strMsgIdentifierForActualMsg = Constants.MessageIdentifiers.MESSAGE_TRADE_STREAM OrElse strMsgIdentifierForActualMsg = "51" Then
                 FillFromTrade(pstrCurrentOrderTrade)
+            Else
+                Return False
             End If
 
             ' Set after the Fill call because FillFromOrder and FillFromTrade ReDim the array,
@@ -252,8 +254,8 @@ Public Class OrderTradeMessage
     End Function
 
     ''' <summary>
-    ''' Returns the largest stored id, or 0 for an empty table (MAX gives DBNull) or any error, so
-    ''' numbering starts at 1. The column name is written out here and must name the same column as
+    ''' Returns the largest stored id, or 0 for an empty table (MAX gives DBNull), so numbering
+    ''' starts at 1. Errors are passed to the caller. The column name is written out here and must name the same column as
     ''' f_OTMID.
     ''' </summary>
     Private Shared Function GetMaxOTMId(ByRef pobjConnection As SqlClient.SqlConnection) As Long
@@ -271,7 +273,7 @@ Public Class OrderTradeMessage
                 Return CLng(llngOTMId)
             End If
         Catch lGenExp As Exception
-            Return 0
+            Throw
         Finally
             If lobjCommand IsNot Nothing Then
                 lobjCommand.Dispose()
