@@ -95,8 +95,8 @@ Public Class ServerMWToLDBMWController
         lstrMarketwatchParamStr.Add(gobjLDBUtilityConnParameters.LoginKeyName)
         ' The parameter and value lists are matched by index, so each name must be added in the
         ' same order as its value.
-        lstrMarketwatchParamStr.Add(gobjLDBUtilityConnParameters.LoginKeyValue)
-        lstrMarketwatchValueStr.Add(gobjLDBUtilityConnParameters.ThickClientParameter)
+        lstrMarketwatchValueStr.Add(gobjLDBUtilityConnParameters.LoginKeyValue)
+        lstrMarketwatchParamStr.Add(gobjLDBUtilityConnParameters.ThickClientParameter)
         lstrMarketwatchValueStr.Add(gobjLDBUtilityConnParameters.ThickClientValue)
 
         'Pass the parameter string array and get the response from sever.
