@@ -114,6 +114,7 @@ Public Class TradeMessageProcessor
             End If
             mstrOrderNo = LocalDbUtilitySQL.GetStringValue(pstrTradeMsgArr(27))
             mstrOrderTime = LocalDbUtilitySQL.GetStringValue(pstrTradeMsgArr(35))
+            mstrTradeTime = mstrOrderTime
 
             mstrErrorMsg = LocalDbUtilitySQL.GetStringValue(pstrTradeMsgArr(51))
 
