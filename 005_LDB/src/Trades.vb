@@ -1286,6 +1286,10 @@ Public Class Trade
                                 ' token to Integer, so a token above Int32 range throws
                                 ' OverflowException and ends the message.
                                 Dim lstrOldTrade As String = GetTrade(pobjConnection, plngUserIdForConnection, CLng(lobjRecordHelper.getField(lintCount, 8)), CLng(lobjRecordHelper.getField(lintCount, 11)), CInt(lobjRecordHelper.getField(lintCount, 3)), CInt(lobjRecordHelper.getField(lintCount, 4)), CInt(lobjRecordHelper.getField(lintCount, 5)), "2222")
+                                If lstrOldTrade.Trim.Length > 0 Then
+                                    Logger.WriteLog("For TransactionCode 5445, TRId = " & lobjRecordHelper.getField(lintCount, 2) & "  Not found ")
+                                    Continue For
+                                End If
                                 ' The old participant code and back office id are saved before
                                 ' fields 34 and 32 replace them.
                                 CurrentTrade(TRADES.TROldParticipantCode) = CurrentTrade(TRADES.TRParticipantCode)
@@ -1310,8 +1314,8 @@ Public Class Trade
                                     End If
                                 End If
                             ElseIf lobjRecordHelper.getField(lintCount, 1) = TRADE_MODIFICATION_CONFIRMATION Then
-                                ' GetTrade returns an empty string when it loaded the old trade,
-                                ' and also when it threw; otherwise it returns the not-found text.
+                                ' GetTrade returns an empty string only when it loaded the old
+                                ' trade; otherwise it returns the not-found or error text.
                                 lstrTemp = GetTrade(pobjConnection, plngUserIdForConnection, CLng(lobjRecordHelper.getField(lintCount, 8)), CLng(lobjRecordHelper.getField(lintCount, 11)), CInt(lobjRecordHelper.getField(lintCount, 3)), CInt(lobjRecordHelper.getField(lintCount, 4)), CInt(lobjRecordHelper.getField(lintCount, 5)), "2222")
                                 If lstrTemp Is Nothing OrElse lstrTemp.Trim.Length = 0 Then
                                     ' CurrentTrade still holds the old trade's TRID here. That
@@ -1620,7 +1624,7 @@ Public Class Trade
         Dim lintTries As Integer
         lblnResult = False
         lblncompleted = False
-        ' Retry budget: every failure decrements it and every successful fetch resets it.
+        ' Retry budget: every failure decrements it and every successfully stored batch resets it.
         lintTries = gintDeltaMaxTries
         mstrErrorMessage = Nothing
         Try
@@ -1637,22 +1641,25 @@ Public Class Trade
             While Not lblncompleted
                 Try
                     lstrData = pobjGetDataForStocks.GetDataFromServer(OrderConstants.URL_DELTA_DOWNLOAD_TRADES, lstrParameters, lstrValues, False, Nothing)
-                    lintTries = gintDeltaMaxTries
                     Dim lobjRecordHelper As New RecordSplitter.RecordHelper(lstrData)
                     ' Status "0" means data follows, and SetTrade removes that status record
                     ' itself. Any other status ends the download.
                     If lobjRecordHelper.getField(0, 0).Equals("0") Then
-                        SetTrade(pobjConnection, plngUserId, lstrData, plngCount)
+                        If SetTrade(pobjConnection, plngUserId, lstrData, plngCount) Then
+                            lintTries = gintDeltaMaxTries
+                        Else
+                            lintTries -= 1
+                        End If
                         lblnResult = True
                         ' Field 2 of the status record is this batch's row count. Fewer rows than
                         ' the batch size (e.g. 120 of 500) ends the loop, and a batch size of 0
-                        ' means a single request. lintTries was just reset, so it is 0 here only
-                        ' when gintDeltaMaxTries is 0.
+                        ' means a single request. lintTries is 0 here when failed stores spent
+                        ' the budget, or when gintDeltaMaxTries is 0.
                         If gintDeltaBatchSize = 0 Or Integer.Parse(lobjRecordHelper.getField(0, 2)) < gintDeltaBatchSize Or lintTries = 0 Then
                             lblncompleted = True
                         Else
                             ' A full batch continues from the last TRID that SetTrade left in
-                            ' CurrentTrade. SetTrade's own result is not checked.
+                            ' CurrentTrade. A failed store costs one try.
                             lstrValues(0) = CurrentTrade(TRADES.TRID)
                         End If
                     Else
@@ -1702,8 +1709,8 @@ Public Class Trade
     ''' <summary>
     ''' Loads the highest TRID among live rows (TRROWSTATE &gt; 0) for the order, exchange, market
     ''' and token, also filtering on transaction code when it is above 0. Returns an empty string
-    ''' when a row was loaded and the not-found text otherwise. An exception is swallowed and also
-    ''' yields an empty string.
+    ''' when a row was loaded and the not-found text otherwise. An exception is logged and yields
+    ''' an error text.
     ''' </summary>
     Private Function GetTrade(ByRef pobjConnection As SqlClient.SqlConnection, ByVal plngUserIdForConnection As Long, ByVal plngTRNumber As Long, ByVal plngTROrderNumber As Long, ByVal pintExchangeId As Integer, _
                              ByVal pintMarketId As Integer, ByVal plngToken As Integer, Optional ByVal plngTransactionCode As Long = 0) As String
@@ -1731,6 +1738,8 @@ Public Class Trade
             End If
             Return ""
         Catch ex As Exception
+            Logger.WriteLog("Error in GetTrade : " & ex.Message)
+            Return "1|" & ex.Message & "|"
         Finally
             If lobjReader IsNot Nothing AndAlso lobjReader.IsClosed = False Then
                 lobjReader.Close()
@@ -1740,7 +1749,8 @@ Public Class Trade
         Return ""
     End Function
     ''' <summary>
-    ''' Same return rules as the order-based overload, keyed on TRID alone.
+    ''' Same return rules as the order-based overload, keyed on TRID alone, except that an
+    ''' exception yields an empty string.
     ''' </summary>
     Private Function GetTrade(ByRef pobjConnection As SqlClient.SqlConnection, ByVal plngUserIdForConnection As Long, ByVal plngTRID As Long) As String
         Dim lobjCommand As SqlClient.SqlCommand
