@@ -293,6 +293,7 @@ Public Class User
                 ' the table name. HDR=YES makes the first line the column names.
                 mConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mstrFilePath & "\" & ";Extended Properties=""text;HDR=YES;FMT=Delimited""")
 
+                mConnection.Open()
                 mcmdUser = mConnection.CreateCommand()
                 mcmdUser.CommandText = "Delete from Users.txt"
                 mcmdUser.ExecuteNonQuery()
@@ -835,7 +836,7 @@ Public Class User
     Public Function FetchUsersForLinq(ByVal pstrCharactersPressed As String, Optional ByVal pblnSearch_InstitutionalClients As Boolean = False, Optional ByVal pblnCheckInstitutionalFlag As Boolean = False) As Utilities.UserDetails()
 
         If dctUserColl IsNot Nothing Then
-            Dim larrUsersAfterLINQ As ArrayList = CType((From lcls In dctUserColl Where (lcls.Value.LoginId Like "'" & pstrCharactersPressed & "%'" Or lcls.Value.FirstName Like "'" & pstrCharactersPressed & "%'" Or lcls.Value.LastName Like "'" & pstrCharactersPressed & "%'") Select lcls.Value), ArrayList)
+            Dim larrUsersAfterLINQ As ArrayList = New ArrayList((From lcls In dctUserColl Where (lcls.Value.LoginId Like pstrCharactersPressed & "*" Or lcls.Value.FirstName Like pstrCharactersPressed & "*" Or lcls.Value.LastName Like pstrCharactersPressed & "*") Select lcls.Value).ToList())
 
             If larrUsersAfterLINQ.Count > 0 Then
                 Return CType(larrUsersAfterLINQ.ToArray(GetType(UserDetails)), UserDetails())
