@@ -339,6 +339,7 @@ Public Class UserDeposit
                     ' inserted.
                     strCheckQuery = "SELECT " & UserDepositBean.f_Id & " FROM " & General.TABLE_USER_DEPOSITS & " WHERE " & UserDepositBean.f_Id & " = @Id"
                     objCmd = pobjConnection.CreateCommand()
+                    objCmd.Transaction = objTransaction
                     objCmd.CommandText = strCheckQuery.ToString()
                     objCmd.Parameters.AddWithValue("@Id", CurrentUserDeposit(UserDeposit.d.UDID))
                     objReader = objCmd.ExecuteReader()
@@ -356,7 +357,10 @@ Public Class UserDeposit
                     End If
 
                     If strQuery <> "" Then
-                        ExecuteInsertQuery(pobjConnection, strQuery)
+                        ' The insert runs on the check's command, which carries the pending
+                        ' transaction.
+                        objCmd.Parameters.Clear()
+                        ExecuteInsertQuery(pobjConnection, strQuery, objCmd)
                         plngCount = plngCount + 1
                     Else
                         Console.WriteLine("Unable to save data to DB Insert/Update query not formed.")
@@ -538,14 +542,13 @@ Public Class UserDeposit
                     intTries = gintDeltaMaxTries
                     objRecordHelper = New RecordSplitter.RecordHelper(strStreamFromServer)
                     If objRecordHelper.getField(0, 0).Equals("0") Then
-                        SetUserDeposit(pobjConnection, plngUserId, strStreamFromServer, plngCount, "")
-                        blnReturn = True
+                        blnReturn = SetUserDeposit(pobjConnection, plngUserId, strStreamFromServer, plngCount, "")
 
                         ' Field 2 of the header is compared to the batch size; a short batch means
                         ' the server has no more rows. Batch size 0 means a single request.
                         ' intTries was just reset, so that test ends the loop only when
                         ' gintDeltaMaxTries is 0.
-                        If gintDeltaBatchSize = 0 Or Integer.Parse(objRecordHelper.getField(0, 2)) < gintDeltaBatchSize Or intTries = 0 Then
+                        If Not blnReturn Or gintDeltaBatchSize = 0 Or Integer.Parse(objRecordHelper.getField(0, 2)) < gintDeltaBatchSize Or intTries = 0 Then
                             blnFinished = True
                         Else
                             ' The next batch starts from the sequence ID of the last row stored
