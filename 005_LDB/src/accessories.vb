@@ -440,10 +440,15 @@ Public Class StrategyDetails
             mstrStrategy_Name = pobjctlInheritedListView.CheckedItems(0).SubItems(1).Text
             mstrUser_For_Strategy = pobjctlInheritedListView.CheckedItems(0).SubItems(3).Text
             mlngUserId = pobjctlInheritedListView.CheckedItems(0).SubItems(4).Text
-            ' The text is converted to Boolean before the call. "True" or "False" work, and
-            ' numeric text counts as True unless it is zero. Any other text throws. The result is
-            ' 2 for True and 1 for False.
-            mintPro_Cli = GetProClientIndicator(pobjctlInheritedListView.CheckedItems(0).SubItems(5).Text)
+            ' The stored codes 1 and 2 are taken as they are. Other text is converted to Boolean
+            ' before the call. "True" or "False" work, and numeric text counts as True unless it
+            ' is zero. Any other text throws. The result is 2 for True and 1 for False.
+            Dim strProCli As String = pobjctlInheritedListView.CheckedItems(0).SubItems(5).Text.Trim
+            If strProCli = "1" OrElse strProCli = "2" Then
+                mintPro_Cli = CShort(strProCli)
+            Else
+                mintPro_Cli = GetProClientIndicator(pobjctlInheritedListView.CheckedItems(0).SubItems(5).Text)
+            End If
 
 
             mstrExchangeString = pobjctlInheritedListView.CheckedItems(0).SubItems(6).Text
@@ -468,8 +473,14 @@ Public Class StrategyDetails
             ' Columns 21 to 31 are optional. A blank cell leaves the current value unchanged,
             ' which is 0 on a new object.
             If pobjctlInheritedListView.CheckedItems(0).SubItems(21).Text.Trim.Length > 0 Then
-                ' Text that is not one of the known frequency labels becomes 0.
-                mlngFrequency = GetFrequecyId(pobjctlInheritedListView.CheckedItems(0).SubItems(21).Text)
+                ' Numeric text is taken as the frequency code. Other text that is not one of the
+                ' known frequency labels becomes 0.
+                Dim shtFrequency As Short
+                If Short.TryParse(pobjctlInheritedListView.CheckedItems(0).SubItems(21).Text.Trim, shtFrequency) Then
+                    mlngFrequency = shtFrequency
+                Else
+                    mlngFrequency = GetFrequecyId(pobjctlInheritedListView.CheckedItems(0).SubItems(21).Text)
+                End If
             End If
             If pobjctlInheritedListView.CheckedItems(0).SubItems(22).Text.Trim.Length > 0 Then
                 mlngNo_of_Rounds = pobjctlInheritedListView.CheckedItems(0).SubItems(22).Text
@@ -531,9 +542,8 @@ Public Class StrategyDetails
             ' is only complete if every Add succeeds; otherwise the partial row stays in the list
             ' and the error is only logged.
             Dim lvUserDetail As ListViewItem = pobjctlInheritedListView.Items.Insert(0, mlngStrategy_Id)
-            lvUserDetail.SubItems.Add(mlngStrategy_Id)
-            lvUserDetail.SubItems.Add(mstrStatus)
             lvUserDetail.SubItems.Add(mstrStrategy_Name)
+            lvUserDetail.SubItems.Add(mstrStatus)
             lvUserDetail.SubItems.Add(mstrUser_For_Strategy)
             lvUserDetail.SubItems.Add(mlngUserId)
             ' Writes the stored code (1 or 2), not a checkbox value.
