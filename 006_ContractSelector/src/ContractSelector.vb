@@ -103,7 +103,7 @@ Public Class ContractSelector
                 ' A futures instrument is rejected when its option type is anything but "XX" or
                 ' blank.
                 If cmbInstrumentName.SelectedItem.StartsWith("FUT") Then
-                    If cmbOptionType.SelectedItem <> "XX" And cmbOptionType.SelectedValue <> "" Then
+                    If cmbOptionType.SelectedItem <> "XX" And cmbOptionType.SelectedItem <> "" Then
                         Return "Invalid Contract"
                     End If
                 End If
