@@ -246,8 +246,8 @@ Public Class REPOContractSelector
 #End Region
 
     ''' <summary>
-    ''' A non-numeric id makes CInt throw after Clear has run. The list stays empty and no error is
-    ''' reported.
+    ''' A non-numeric id makes CInt throw after Clear has run. The list stays empty and the error is
+    ''' logged.
     ''' </summary>
     Private Sub InitializeCustomComponet()
 
@@ -257,6 +257,7 @@ Public Class REPOContractSelector
                 Me.cboSecurityType.Items.AddRange(mobjUtilityScip.GetDistinctRepoSecurityType(CInt(mstrExchangeId), CInt(mstrMarketId)))
             End If
         Catch ex As Exception
+            Logger.WriteLog("Error in REPOContractSelector.InitializeCustomComponet : " & ex.Message)
         End Try
 
 
@@ -312,7 +313,7 @@ Public Class REPOContractSelector
 
     ''' <summary>
     ''' Settlement, repo type and tenor are not checked and may be passed empty. On an exception the
-    ''' previous token is kept and the error is only logged.
+    ''' token is reset to zero and the error is logged.
     ''' </summary>
     Public Sub PopulateCurrentToken()
         Try
@@ -328,6 +329,7 @@ Public Class REPOContractSelector
                 mintToken = 0
             End If
         Catch ex As Exception
+            mintToken = 0
             Logger.WriteLog("Error in Current RepoToken" & ex.Message)
         End Try
     End Sub
@@ -341,6 +343,7 @@ Public Class REPOContractSelector
 
         If (Not blnIsSearchContracts) Then
             Me.txtSymbol.Text = ""
+            mstrOldSymbol = ""
 
 
             'populates the symbol based on the selection of security type
