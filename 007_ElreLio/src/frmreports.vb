@@ -98,8 +98,8 @@ Public Class frmreports
 
             strRecord = mobjGetDataForStocks.GetDataFromServer("UserPinDetails", strNS, strValue, False, Nothing)
             rhHeader = New RecordSplitter.RecordHelper(strRecord)
-            ' Rows are cleared only after the server call returns, so if that call throws, the
-            ' previous results stay in the table and are shown again.
+            ' Rows are cleared after the server call returns. If that call or the parsing
+            ' throws, the catch below clears the table instead.
             dt.Rows.Clear()
             ' Record 0 is a status header and "0" means success. Any other value leaves the table
             ' empty, and the report then renders with no rows.
@@ -148,6 +148,8 @@ Public Class frmreports
             End If
         Catch ex As Exception
             Trace.WriteLine("Error in Cmpbtnview_Click of Pin mailer : " & ex.Message)
+            dt.Rows.Clear()
+            MessageBox.Show("Unable to retrieve pin details: " & ex.Message, "Pin mailer", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This runs even after a failure, so the viewer always shows whatever the table currently
         ' holds.
