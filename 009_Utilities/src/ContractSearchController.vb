@@ -315,6 +315,9 @@ Public Class ContractSearchController
             ' whether the view was created.
             Trace.WriteLine("Error while Creating the MyContracts View" & ex.Message)
         Finally
+            If lSqlCommand IsNot Nothing Then
+                lSqlCommand.Dispose()
+            End If
             lSqlCommand = Nothing
         End Try
 
