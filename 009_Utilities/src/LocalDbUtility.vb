@@ -10,7 +10,7 @@ Imports Constants
 <Serializable()> _
 Public Class LocalDbUtility
 
-    Private Const DATE_FORMAT As String = "yyyy-MM-dd hh:mm:ss"
+    Private Const DATE_FORMAT As String = "yyyy-MM-dd HH:mm:ss"
 
     ''' <summary>
     ''' This function accepts the value of the parameter and returns the value based on the
@@ -68,14 +68,14 @@ Public Class LocalDbUtility
         If pstrValue.Trim() = "" Then
             Return " Null "
         Else
-            ' Text is written unquoted only when IsNumeric accepts it. Any other text is sent as a
-            ' quoted string.
+            ' Text is written unquoted only when IsNumeric accepts it and it holds no comma. Any
+            ' other text is sent as a quoted string.
             Return ToNumericLiteral(pstrValue)
         End If
     End Function
 
     Private Shared Function ToNumericLiteral(ByVal pstrValue As String) As String
-        If IsNumeric(pstrValue) Then
+        If IsNumeric(pstrValue) AndAlso pstrValue.IndexOf(","c) = -1 Then
             Return pstrValue
         End If
         Return "'" & pstrValue.Replace("'", "''") & "'"
@@ -175,7 +175,7 @@ Public Class LocalDbUtility
                 If Not CType(strReturnValue, Double) = 0 Then
                     ' Stored decimals are scaled integers. The divisor is 1 followed by
                     ' pintPresion zeros, so with precision 2 the value 12345 becomes 123.45.
-                    Dim lngDivisor As Integer = Convert.ToInt16("1" & StrDup(pintPresion, "0"))
+                    Dim lngDivisor As Double = Math.Pow(10, pintPresion)
                     strReturnValue = Double.Parse(Convert.ToDouble(strReturnValue) / lngDivisor)
                     Dim intDosition As Integer = strReturnValue.IndexOf(".")
                     If (intDosition = -1) Then
@@ -187,7 +187,7 @@ Public Class LocalDbUtility
                     ' block and stays "0".
                     strReturnValue = strReturnValue.PadRight(intDosition + pintPresion + 1, "0"c)
                 End If
-            Else
+            ElseIf IsNumeric(pobjValue) Then
                 strReturnValue = CType(pobjValue, String)
             End If
             ' When pstrField3 holds a number, it sets the decimal places for FormatNumber and is
@@ -294,6 +294,8 @@ Public Class LocalDbUtility
                 Return pobjValue
             ElseIf (pobjValue.[GetType]() Is GetType(Date)) Then
                 Return pobjValue
+            ElseIf (pobjValue.[GetType]() Is GetType(Double) Or pobjValue.[GetType]() Is GetType(Single) Or pobjValue.[GetType]() Is GetType(Decimal)) Then
+                Return Convert.ToString(pobjValue, System.Globalization.CultureInfo.InvariantCulture)
             ElseIf (pobjValue.[GetType]() Is GetType(Boolean)) Then
                 If Boolean.Parse(CStr(pobjValue)) Then
                     Return "1"
@@ -387,7 +389,7 @@ Public Class LocalDbUtility
             cmdSQLite.CommandText = "SELECT name,sql,type FROM sqlite_master  where upper(name) <> upper('sysinfo')"
             dtrSQLite = cmdSQLite.ExecuteReader()
             While (dtrSQLite.Read())
-                arlstDBDetails.Add(dtrSQLite.GetString(0) & "-" & dtrSQLite.GetString(1) & "-" & dtrSQLite.GetString(2))
+                arlstDBDetails.Add(dtrSQLite.GetString(0) & "-" & If(dtrSQLite.IsDBNull(1), "", dtrSQLite.GetString(1)) & "-" & dtrSQLite.GetString(2))
             End While
         Catch ex As Exception
             Trace.WriteLine("Error while fetching Master Database Details " & ex.Message)
@@ -700,6 +702,9 @@ Public Class LocalDbUtility
                     End If
                 End If
             Next
+            If sb.ToString().EndsWith(", ") Then
+                sb.Remove(sb.Length - 2, 2)
+            End If
             sb.Append(" ) ")
             Return sb.ToString
         Catch ex As Exception
@@ -770,6 +775,9 @@ Public Class LocalDbUtility
                     End If
                 End If
             Next
+            If sb.ToString().EndsWith(", ") Then
+                sb.Remove(sb.Length - 2, 2)
+            End If
             sb.Append(" WHERE " & pstrNames(pintUpdateKeyIndex) & "=" & pstrValues(pintUpdateKeyIndex))
             sb.Append(";")
             Return sb.ToString()
@@ -809,6 +817,9 @@ Public Class LocalDbUtility
                     End If
                 End If
             Next
+            If sb.ToString().EndsWith(", ") Then
+                sb.Remove(sb.Length - 2, 2)
+            End If
             sb.Append(" WHERE ")
             ' Every key column is matched, and the conditions are joined with AND.
             For intCount = 0 To pintUpdateKeyIndex.Length - 1
@@ -903,7 +914,13 @@ Public Class LocalDbUtility
                 End If
                 objCommand.CommandText = pstrInsertQuery
 
-                objCommand.ExecuteNonQuery()
+                Try
+                    objCommand.ExecuteNonQuery()
+                Finally
+                    If pobjCommand Is Nothing Then
+                        objCommand.Dispose()
+                    End If
+                End Try
             End SyncLock
             Return True
         Catch ex As Exception
