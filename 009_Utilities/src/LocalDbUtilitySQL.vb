@@ -428,10 +428,11 @@ Imports System.Text
         Dim lintLoopIndex As Integer
         Try
             lstrQuery.Append(" CREATE TABLE " & pstrTableName & " ( ")
+            Dim lintColumnsStart As Integer = lstrQuery.Length
             For lintLoopIndex = 1 To pintNumberOfColumns
                 If (pstrNames(lintLoopIndex) <> "") Then
+                    If lstrQuery.Length > lintColumnsStart Then lstrQuery.Append(", ")
                     lstrQuery.Append(pstrNames(lintLoopIndex))
-                    If lintLoopIndex <> pintNumberOfColumns Then lstrQuery.Append(", ")
                 End If
             Next lintLoopIndex
             lstrQuery.Append(" ) ")
@@ -491,11 +492,12 @@ Imports System.Text
                 pintNumberOfColumns -= 1
             End If
             lstrQuery.Append("UPDATE " & pstrTableName & " SET ")
+            Dim lintSetStart As Integer = lstrQuery.Length
             For lintLoopIndex = lintStart To pintNumberOfColumns
                 ' The key column is left out of SET and used only in the WHERE clause.
                 If pintUpdateKeyIndex <> lintLoopIndex Then
+                    If lstrQuery.Length > lintSetStart Then lstrQuery.Append(", ")
                     lstrQuery.Append(pstrNames(lintLoopIndex) & "=" & pstrValues(lintLoopIndex))
-                    If lintLoopIndex <> pintNumberOfColumns Then lstrQuery.Append(", ")
                 End If
             Next lintLoopIndex
             lstrQuery.Append(" WHERE " & pstrNames(pintUpdateKeyIndex) & "=" & pstrValues(pintUpdateKeyIndex))
@@ -525,10 +527,11 @@ Imports System.Text
                 objHashTable.Add(Integer.Parse(pintUpdateKeyIndex(lintLoopIndex)), pintUpdateKeyIndex(lintLoopIndex))
             Next
             lstrQuery.Append("UPDATE " & pstrTableName & " SET ")
+            Dim lintSetStart As Integer = lstrQuery.Length
             For lintLoopIndex = lintStart To pintNumberOfColumns
                 If Not objHashTable.Contains(lintLoopIndex) Then
+                    If lstrQuery.Length > lintSetStart Then lstrQuery.Append(", ")
                     lstrQuery.Append(pstrNames(lintLoopIndex) & "=" & pstrValues(lintLoopIndex))
-                    If lintLoopIndex <> pintNumberOfColumns Then lstrQuery.Append(", ")
                 End If
             Next lintLoopIndex
             lstrQuery.Append(" WHERE ")
@@ -595,8 +598,9 @@ Imports System.Text
                         End Try
                         checkNCreateDataBase = CreateDataBase(objsqlcon, objQryCmd, strDatabasename, sbDBPath.ToString, pblnIncreasedDataBaseSize)
                         pblnIs_DataBaseCreated = True
+                    Else
+                        checkNCreateDataBase = True
                     End If
-                    checkNCreateDataBase = True
                 Else
                     checkNCreateDataBase = CreateDataBase(objsqlcon, objQryCmd, strDatabasename, sbDBPath.ToString, pblnIncreasedDataBaseSize)
                     pblnIs_DataBaseCreated = True
