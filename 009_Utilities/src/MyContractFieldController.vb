@@ -33,7 +33,7 @@ Imports Finisar.SQLite
         ' This runs even when the connection is Nothing; the private GetValues then does
         ' nothing and the controller starts with an empty collection. The table must be
         ' ensured first. Otherwise, on a new database the select fails, the error is
-        ' swallowed, and nothing loads.
+        ' traced, and nothing loads.
         Me.GetValues(pobjConnection)
     End Sub
 
@@ -127,7 +127,7 @@ Imports Finisar.SQLite
                         ' regardless of case. For example, CommonName 'TableName' becomes
                         ' TABLENAME. ActualName is kept exactly as stored, trailing spaces
                         ' included. A second row with the same CommonName for this pair makes
-                        ' Hashtable.Add throw. The outer Catch swallows that, so the whole
+                        ' Hashtable.Add throw. The outer Catch traces that, so the whole
                         ' pair comes back as Nothing and is not loaded.
                         pobjHashTable.Add(pobjReader("CommonName").ToString.Trim().ToUpper(), pobjReader("ActualName").ToString())
                         boolFound = True
@@ -163,7 +163,7 @@ Imports Finisar.SQLite
                 End If
             End If
         Catch ex As Exception
-
+            Trace.WriteLine("Error in GetValues : " & ex.Message)
         Finally
             ' Runs on every path, including the Return above, so the reader is closed before
             ' the method exits.
@@ -191,14 +191,14 @@ Imports Finisar.SQLite
                 pobjSqlLiteCommand = pobjConnection.CreateCommand
                 pobjSqlLiteCommand.CommandText = commandText
                 ' Unlike the keyed overload, this does not open the connection first. It
-                ' relies on the connection already being usable. Any failure is swallowed and
+                ' relies on the connection already being usable. Any failure is traced and
                 ' leaves the collection empty or partly filled.
                 pobjReader = pobjSqlLiteCommand.ExecuteReader()
                 If pobjReader Is Nothing = False Then
                     Do While (pobjReader.Read)
                         ' The column value is turned into a String and then parsed. A NULL,
                         ' non-numeric or out-of-range value throws here. The Catch below then
-                        ' ends the whole loop silently, so pairs read before it stay loaded
+                        ' ends the whole loop and traces the error, so pairs read before it stay loaded
                         ' and later ones are lost.
                         Dim pintExchangeId As Integer = Integer.Parse(CType(pobjReader.Item("ExchangeId"), String))
                         Dim pintMarketId As Integer = Integer.Parse(CType(pobjReader.Item("MarketId"), String))
@@ -212,7 +212,7 @@ Imports Finisar.SQLite
                 End If
             End If
         Catch ex As Exception
-
+            Trace.WriteLine("Error in GetValues : " & ex.Message)
         Finally
             If pobjReader Is Nothing = False Then
                 pobjReader.Close()
