@@ -23,9 +23,11 @@ End Class
             If objLongExpiryDates.Contains(pobjMyExpiryDates.LongExpiryDate) = False Then
                 objLongExpiryDates.Add(pobjMyExpiryDates.LongExpiryDate, pobjMyExpiryDates)
                 Dim objStringExpiryDates As Hashtable = mobjStringExpiryDates(pstrExchangeId & "|" & pstrMarketId)
-                ' Only upper-cased, not trimmed, while GetLongExpiryDate trims before looking up.
-                ' Text with surrounding spaces stored here will not be found.
-                objStringExpiryDates.Add(pobjMyExpiryDates.StringExpiryDate.ToUpper, pobjMyExpiryDates)
+                ' Upper-cased and trimmed, as GetLongExpiryDate trims before looking up.
+                ' Text with surrounding spaces stored here will still be found.
+                If objStringExpiryDates IsNot Nothing Then
+                    objStringExpiryDates.Add(pobjMyExpiryDates.StringExpiryDate.Trim.ToUpper, pobjMyExpiryDates)
+                End If
             End If
         End If
 
