@@ -70,7 +70,7 @@ Namespace UtilitiesHelper
                 ' The text table for the same key must exist by this point too. The upper-cased
                 ' key makes text lookups ignore case.
                 lhstbStringDates = CType(mobjStringExpiryDates(pstrExchangeId & "|" & pstrMarketId), Hashtable)
-                lhstbStringDates.Add(pobjMyExpiryDatesSQL.StringExpiryDate.ToUpper, pobjMyExpiryDatesSQL)
+                lhstbStringDates.Add(pobjMyExpiryDatesSQL.StringExpiryDate.Trim.ToUpper, pobjMyExpiryDatesSQL)
             End If
         End Sub
 
