@@ -1432,7 +1432,7 @@ Public Class UtilityEMS
                     If Not pobjCategory Is Nothing AndAlso pobjCategory.Text <> "" AndAlso pobjCategory.Text <> "ALL" Then
                         ' Table cells hold market ids, and those ids are used as positions in
                         ' MARKETS. A zero cell therefore gives MARKETS(0), the "All" entry.
-                        If ValidCategoryEMSCombination(pobjCategory.Text, pcboExchange.Text, "", MARKETS(mArrMarketsID(intExchangeIndex, intMarketIndex))) = "" Then
+                        If ValidCategoryEMSCombination(pobjCategory.Text, pcboExchange.Text.ToUpper, "", MARKETS(mArrMarketsID(intExchangeIndex, intMarketIndex))) = "" Then
                             If Not pcboMarket.Items.Contains(MARKETS(mArrMarketsID(intExchangeIndex, intMarketIndex))) Then
                                 ' With pblnAllFlag set, a zero cell adds the "All" entry. Without
                                 ' it, only cells holding a real id are added.
@@ -1447,7 +1447,7 @@ Public Class UtilityEMS
 
                             If Not pcboSegment Is Nothing Then
                                 For intSegmentIndex = 0 To SEGMENTS.Length - 1
-                                    If ValidCategoryEMSCombination(pobjCategory.Text, pcboExchange.Text, SEGMENTS(mArrSegmentsID(intExchangeIndex, intMarketIndex, intSegmentIndex)), MARKETS(mArrMarketsID(intExchangeIndex, intMarketIndex))) = "" Then
+                                    If ValidCategoryEMSCombination(pobjCategory.Text, pcboExchange.Text.ToUpper, SEGMENTS(mArrSegmentsID(intExchangeIndex, intMarketIndex, intSegmentIndex)), MARKETS(mArrMarketsID(intExchangeIndex, intMarketIndex))) = "" Then
                                         If Not pcboSegment.Items.Contains(SEGMENTS(mArrSegmentsID(intExchangeIndex, intMarketIndex, intSegmentIndex))) Then
                                             If pblnAllFlag Then
                                                 pcboSegment.Items.Add(SEGMENTS(mArrSegmentsID(intExchangeIndex, intMarketIndex, intSegmentIndex)))
