@@ -9,7 +9,7 @@ Namespace UtilitiesHelper
     ''' Singleton that reads the masters database. The connection and the lookup caches are Shared,
     ''' so every caller works on the same connection and the same cached lists. Most lookups take
     ''' the mobjSharedObj lock so that queries on that one connection run one at a time.
-    ''' GetDistinctSeries, GetDistinctGroup and GetNextMonthScript run without it.
+    ''' GetDistinctSeries, GetDistinctGroup and GetNextMonthScript take it as well.
     ''' </summary>
     <Serializable()> _
     Public Class UtilityScritSql
@@ -29,7 +29,7 @@ Namespace UtilitiesHelper
         Private Shared mobjSharedObj As New Object
         ''' <summary>
         ''' Expiry dates are cached per exchange and market. GetExpiryDates fills this cache only
-        ''' when no symbol filter was given.
+        ''' when neither a symbol nor an instrument type filter was given.
         ''' </summary>
         Private Shared mobjMyExpiryDatesSQL As New MyExpiryDatesSQLHash()
         ''' <summary>
@@ -58,9 +58,11 @@ Namespace UtilitiesHelper
         ''' </summary>
         Public Shared ReadOnly Property GetInstance() As UtilityScritSql
             Get
-                If (mobjInstance Is Nothing) Then
-                    mobjInstance = New UtilityScritSql()
-                End If
+                SyncLock mobjSharedObj
+                    If (mobjInstance Is Nothing) Then
+                        mobjInstance = New UtilityScritSql()
+                    End If
+                End SyncLock
                 Return mobjInstance
             End Get
         End Property
@@ -239,6 +241,7 @@ Namespace UtilitiesHelper
 
         Public Function DisConnectSQLLiteMasters() As Boolean
             Dim blnRetVal As Boolean
+            SyncLock mobjSharedObj
             Try
 
                 If Not mobjSQLMastersCon Is Nothing Then
@@ -253,6 +256,7 @@ Namespace UtilitiesHelper
             Catch ex As Exception
                 blnRetVal = False
             End Try
+            End SyncLock
             Return blnRetVal
         End Function
         ''' <summary>
@@ -739,7 +743,7 @@ Namespace UtilitiesHelper
                                 ' A "0" mapping or a DB null value gives TradingUnit "0". OrElse
                                 ' stops before the reader is indexed, so a "0" mapping never reads
                                 ' a column of that name.
-                                If (lobjMyContractFieldInfoName.TradingUnit.Trim = "0" OrElse lobjRdr(lobjMyContractFieldInfoName.TradingUnit) Is DBNull.Value) Then
+                                If (lobjMyContractFieldInfoName.TradingUnit.Trim = "0" OrElse (lobjMyContractFieldInfoName.TradingUnit.Trim.Length > 0 AndAlso lobjRdr(lobjMyContractFieldInfoName.TradingUnit) Is DBNull.Value)) Then
                                     lobjScript.TradingUnit = CStr(0)
                                 ElseIf ((lobjMyContractFieldInfoName.TradingUnit.Trim.Length > 0) AndAlso (lobjMyContractFieldInfoName.TradingUnit <> "0")) Then
                                     lobjScript.TradingUnit = CType(lobjRdr(lobjMyContractFieldInfoName.TradingUnit), String)
@@ -939,6 +943,7 @@ Namespace UtilitiesHelper
             Dim lobjRdr As SqlDataReader = Nothing
             Dim scripts As New ScriptCollection
             Dim lstrQry As New StringBuilder()
+            SyncLock mobjSharedObj
             Try
                 If ConnectToSQLLiteMasters() Then
                     lstrQry.Append("SELECT DISTINCT SCSeries FROM Securities")
@@ -969,6 +974,7 @@ Namespace UtilitiesHelper
                 End If
                 lobjCmd = Nothing
             End Try
+            End SyncLock
 
             Return objList.ToArray(GetType(String))
         End Function
@@ -982,6 +988,7 @@ Namespace UtilitiesHelper
             Dim lobjRdr As SqlDataReader = Nothing
             Dim scripts As New ScriptCollection
             Dim lstrQry As New StringBuilder()
+            SyncLock mobjSharedObj
             Try
                 If ConnectToSQLLiteMasters() Then
                     lstrQry.Append("SELECT DISTINCT BSCGroupName FROM Securities")
@@ -1011,6 +1018,7 @@ Namespace UtilitiesHelper
                 End If
                 lobjCmd = Nothing
             End Try
+            End SyncLock
 
             Return objList.ToArray(GetType(String))
         End Function
@@ -1125,6 +1133,7 @@ Namespace UtilitiesHelper
             Dim lobjRdr As SqlDataReader = Nothing
 
             Dim lstrQry As New StringBuilder()
+            SyncLock mobjSharedObj
             Try
                 Dim lobjMyContractFieldInfoName As MyContractFieldName
                 If ConnectToSQLLiteMasters() Then
@@ -1193,7 +1202,7 @@ Namespace UtilitiesHelper
                             lobjScript.PQFactor = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.PQFactor))
                         End If
 
-                        If Not lobjScript.TradingUnit Is Nothing AndAlso lobjScript.TradingUnit.Trim.Length > 0 AndAlso (lobjScript.TradingUnit <> "0") Then
+                        If Not lobjMyContractFieldInfoName.TradingUnit Is Nothing AndAlso lobjMyContractFieldInfoName.TradingUnit.Trim.Length > 0 AndAlso (lobjMyContractFieldInfoName.TradingUnit <> "0") Then
                             lobjScript.TradingUnit = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.TradingUnit))
                         End If
                         lobjScript.ExchangeId = pintExchangeId
@@ -1210,6 +1219,7 @@ Namespace UtilitiesHelper
                 End If
                 lobjCmd = Nothing
             End Try
+            End SyncLock
             Return lobjScripts
         End Function
         ''' <summary>
@@ -1441,21 +1451,21 @@ Namespace UtilitiesHelper
                                 ' The joined text is split back into arrays. With no rows both
                                 ' lists stay Nothing, and Nothing is returned.
                                 lintLongValueList = lstrLongExpiryList.ToString().Split("|"c)
-                                ' Only lists not narrowed by symbol go into the cache, because the
-                                ' cache is keyed by exchange and market alone.
-                                If pstrSymbol.Trim().Length = 0 Then
+                                ' Only lists not narrowed by symbol or instrument type go into the
+                                ' cache, because the cache is keyed by exchange and market alone.
+                                If pstrSymbol.Trim().Length = 0 AndAlso pstrInstType.Trim().Length = 0 Then
                                     mobjMyExpiryDatesSQL.AddLongExpiryList(lintLongValueList, pintExchangeId, pintMarketId)
                                 End If
                             End If
 
                             If (Not lstrStringExpiryList Is Nothing) Then
                                 lintStringValueList = lstrStringExpiryList.ToString().Split("|"c)
-                                If pstrSymbol.Trim().Length = 0 Then
+                                If pstrSymbol.Trim().Length = 0 AndAlso pstrInstType.Trim().Length = 0 Then
                                     mobjMyExpiryDatesSQL.AddStringExpiryList(lintStringValueList, pintExchangeId, pintMarketId)
                                 End If
                             End If
 
-                            If pstrSymbol.Trim().Length = 0 Then
+                            If pstrSymbol.Trim().Length = 0 AndAlso pstrInstType.Trim().Length = 0 Then
                                 mobjMyExpiryDatesSQL.AddExpiryList(lintLongValueList, lintStringValueList, pintExchangeId, pintMarketId)
                             End If
                             If pblnGetLongExpiryDates Then
@@ -1591,7 +1601,7 @@ Namespace UtilitiesHelper
                                 End If
                                 ' The company name is a prefix: "ABC" is searched as LIKE 'ABC%'.
                                 If pstrCompanyName <> "" Then
-                                    lstrQry = lstrQry + " AND sccompanyname like @CompanyName"
+                                    lstrQry = lstrQry + If(lstrQry.Contains(" WHERE "), " AND ", " WHERE ") + "sccompanyname like @CompanyName"
                                 End If
                                 lstrQry = lstrQry + " ORDER BY " + SecurityBean.f_Symbol + " asc"
                                 lblnQuerySet = True
@@ -1629,8 +1639,9 @@ Namespace UtilitiesHelper
                             Loop
                             lstrResult = CType(objArray.ToArray(GetType(String)), String())
                         End If
-                        ' Results are cached under the exchange and market, empty arrays included.
-                        If Not lstrResult Is Nothing Then
+                        ' Results without an instrument filter are cached under the exchange and
+                        ' market, empty arrays included.
+                        If Not lstrResult Is Nothing AndAlso If(pstrInstrumentName, "").Trim.Length = 0 Then
                             mobjMySymbolsSQL.Add(lstrResult, pintExchangeId, pintMarketId)
                         End If
                     End If
@@ -1675,7 +1686,7 @@ Namespace UtilitiesHelper
                             ' exactly and the caller supplies % for a pattern. A Nothing symbol
                             ' throws on Trim and gives Nothing.
                             If pstrSymbol.Trim.Length > 0 Then
-                                lstrQry = lstrQry & " AND " & SecurityBean.f_Symbol & " Like @Symbol"
+                                lstrQry = lstrQry & If(lstrQry.Contains(" WHERE "), " AND ", " WHERE ") & SecurityBean.f_Symbol & " Like @Symbol"
                             End If
 
 
@@ -2174,9 +2185,10 @@ Namespace UtilitiesHelper
 #End Region
 
         ''' <summary>
-        ''' Distinct strike prices for a symbol and instrument, divided by 100 for display, in
-        ''' stored strike order. The expiry filter applies only when plngExpiryDate is above 0.
-        ''' Returns an empty array when nothing matches and Nothing on error.
+        ''' Distinct strike prices for a symbol and instrument, divided by 100 for display (by
+        ''' 10000 on the currency market), in stored strike order. The expiry filter applies only
+        ''' when plngExpiryDate is above 0. Returns an empty array when nothing matches and Nothing
+        ''' on error.
         ''' </summary>
         Public Function GetStrikePrices(ByVal pintExchangeId As String, ByVal pstrSymbol As String, ByVal pstrInstrumentName As String, ByVal plngExpiryDate As Long, ByVal pstrMarketId As String) As String()
             Dim lobjCmd As SqlCommand
@@ -2197,11 +2209,11 @@ Namespace UtilitiesHelper
                         objMyContractFieldInfoName = _
                                     mobjMyContractFieldController.GetMyContractFieldNames(CInt(pintExchangeId), CInt(pstrMarketId))
 
-                        ' This division reverses GetActualStrikePrice for non-currency markets. A
+                        ' This division reverses GetActualStrikePrice: 10000 on currency, else 100. A
                         ' stored 1250 shows as 12.5 when the column is not an integer type. On an
                         ' integer column SQL Server's integer division drops the remainder, so
                         ' 1250 gives 12.
-                        lstrQry = "SELECT DISTINCT ( " + objMyContractFieldInfoName.StrikePrice + " / 100 ) FROM " + objMyContractFieldInfoName.TableName
+                        lstrQry = "SELECT DISTINCT ( " + objMyContractFieldInfoName.StrikePrice + If(CInt(pstrMarketId) = SELRANEX_CURRENCY_VALUE, " / 10000 ) FROM ", " / 100 ) FROM ") + objMyContractFieldInfoName.TableName
                         lstrQry = lstrQry & " WHERE " & objMyContractFieldInfoName.InstrumentName & " = @InstrumentName "
                         lstrQry = lstrQry & " AND " & objMyContractFieldInfoName.Symbol & " = @Symbol "
 
