@@ -85,19 +85,19 @@ Imports System.Text
         ' skips the check.
         Select Case (pintCheckSign)
             Case 1
-                If (CDec(pstrStringToCheck) > 0) Then
+                If (pstrStringToCheck.Trim.Length > 0 AndAlso CDec(pstrStringToCheck) > 0) Then
                     Return " Must be less than or equal to Zero"
                 End If
             Case 2
-                If (CDec(pstrStringToCheck) >= 0) Then
+                If (pstrStringToCheck.Trim.Length > 0 AndAlso CDec(pstrStringToCheck) >= 0) Then
                     Return "  Must be less than Zero"
                 End If
             Case 3
-                If (CDec(pstrStringToCheck) < 0) Then
+                If (pstrStringToCheck.Trim.Length > 0 AndAlso CDec(pstrStringToCheck) < 0) Then
                     Return " Must be greater than or equal to Zero"
                 End If
             Case 4
-                If (CDec(pstrStringToCheck) <= 0) Then
+                If (pstrStringToCheck.Trim.Length > 0 AndAlso CDec(pstrStringToCheck) <= 0) Then
                     Return " Must be greater than Zero"
                 End If
             Case 0
@@ -375,9 +375,11 @@ Imports System.Text
 
         'Check if value is between minvalue and maxvalue...
         If lstrMsg.Trim.ToUpper = "Success".Trim.ToUpper And pstrValue.Trim.Length > 0 Then
-            llngQty = Convert.ToInt64(pstrValue)
-            ' The range is inclusive at both ends.
-            If llngQty < plngMinValue OrElse llngQty > plngMaxValue Then
+            ' The range is inclusive at both ends. Text that passes IsNumeric but is no plain
+            ' whole number, such as "1,000", gets the numeric message.
+            If Not Long.TryParse(pstrValue, llngQty) Then
+                lstrMsg = "Please enter a valid numeric value."
+            ElseIf llngQty < plngMinValue OrElse llngQty > plngMaxValue Then
                 lstrMsg = "Maximum Qty Should be greater than or equal " & plngMinValue
             End If
         End If
@@ -450,7 +452,7 @@ Imports System.Text
                 Next
                 ' When there are too few digits to place the point, this pads with leading zeros
                 ' and a "0." prefix, so "5" by -3 gives "0.005".
-                If lintDecimalShiftedByCount < plngShiftBy Then
+                If lintDecimalShiftedByCount <= plngShiftBy Then
                     For lindex As Integer = lintDecimalShiftedByCount To CInt(plngShiftBy - 1)
                         lstrShiftedDecimal = "0" & lstrShiftedDecimal
                     Next
@@ -480,10 +482,10 @@ Imports System.Text
                 Dim lsbNumber As New StringBuilder
                 ' Formats to two extra places with digit grouping off, so no separators move the
                 ' point from its original index. The extra digits are then cut, not rounded.
+                pstrNumber = pstrNumber.Substring(0, Math.Min(pstrNumber.Length, lintIndexOfdecimalPoint + pintPricision + 1))
                 pstrNumber = FormatNumber(pstrNumber, pintPricision + 2, TriState.True, TriState.UseDefault, TriState.False)
                 lsbNumber.Append(pstrNumber.Substring(0, lintIndexOfdecimalPoint))
-                ' Keeps the point plus pintPricision digits: "3.14159" at 2 formats to "3.1416"
-                ' and returns "3.14".
+                ' Keeps the point plus pintPricision digits: "3.14159" at 2 returns "3.14".
                 lsbNumber.Append(pstrNumber.Substring(lintIndexOfdecimalPoint, pintPricision + 1))
                 lstrReturnValue = lsbNumber.ToString
             Else
