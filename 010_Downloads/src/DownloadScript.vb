@@ -667,7 +667,7 @@ Friend Class DownloadScript
         lstrinsertData.Append("MCExpiryDate  =" & SqlNumber(lstrQueryValues(MCXContracts.ExpiryDate)) & ", ")
         lstrinsertData.Append("MCDisplayExpiryDate  = '" & SqlText(lstrQueryValues(MCXContracts.DisplayExpiryDate).Trim) & "' , ")
         lstrinsertData.Append("MCContractDescription  = '" & SqlText(lstrQueryValues(MCXContracts.ContractDescription).Trim) & "' , ")
-        lstrinsertData.Append("MCQuotationUnit  = ' " & SqlText(lstrQueryValues(MCXContracts.QuotationUnit).Trim) & "' , ")
+        lstrinsertData.Append("MCQuotationUnit  = '" & SqlText(lstrQueryValues(MCXContracts.QuotationUnit).Trim) & "' , ")
         lstrinsertData.Append("MCQuotationMetric  = '" & SqlText(lstrQueryValues(MCXContracts.QuotationMetric).Trim) & "' , ")
         lstrinsertData.Append("MCBoardLot  =" & SqlNumber(lstrQueryValues(MCXContracts.BoardLot)) & ", ")
         lstrinsertData.Append("MCPriceTick  =" & SqlNumber(lstrQueryValues(MCXContracts.PriceTick)) & ", ")
@@ -738,7 +738,7 @@ Friend Class DownloadScript
         Dim lstrinsertData As New System.Text.StringBuilder
         lstrinsertData.Append("UPDATE ZALVITROContracts set ")
         lstrinsertData.Append("BCNToken  =" & SqlNumber(lstrQueryValues(BSEFO.Token)) & ", ")
-        lstrinsertData.Append("BCNInstrumentName  = '" & SqlText(lstrQueryValues(BSEFO.InstrumentType).Trim) & "' , ")
+        lstrinsertData.Append("BCNInstrumentType  = '" & SqlText(lstrQueryValues(BSEFO.InstrumentType).Trim) & "' , ")
         lstrinsertData.Append("BCNProductType  = '" & SqlText(lstrQueryValues(BSEFO.ProductType).Trim) & "' , ")
         lstrinsertData.Append("BCNAssetCode  = '" & SqlText(lstrQueryValues(BSEFO.AssetCode).Trim) & "' , ")
         lstrinsertData.Append("BCNExpiryDate  =" & SqlNumber(lstrQueryValues(BSEFO.ExpiryDate)) & ", ")
@@ -1210,7 +1210,7 @@ Friend Class DownloadScript
         lstrinsertData.Append("MCCBoardLot  =" & SqlNumber(lstrQueryValues(MCXCurrency.BoardLot)) & ", ")
         lstrinsertData.Append("MCCPriceTick  =" & SqlNumber(lstrQueryValues(MCXCurrency.PriceTick)) & ", ")
         lstrinsertData.Append("MCCPQFactor  = '" & SqlText(lstrQueryValues(MCXCurrency.PQFactor).Trim) & "' , ")
-        lstrinsertData.Append("MCSequenceId  =" & SqlNumber(lstrQueryValues(MCXCurrency.SequenceId)) & " ")
+        lstrinsertData.Append("MCCSequenceId  =" & SqlNumber(lstrQueryValues(MCXCurrency.SequenceId)) & " ")
         lstrinsertData.Append(" WHERE MCCID = " & SqlNumber(lstrQueryValues(MCXCurrency.ID)))
         Return lstrinsertData.ToString()
     End Function
@@ -1405,7 +1405,6 @@ Friend Class DownloadScript
                                 lintRowsAffected += lobjCmd.ExecuteNonQuery
                             Catch ex As Exception
                             End Try
-                            lobjCmd.ExecuteNonQuery()
                             ' Contracts use a batch of 10000 affected rows instead of 100.
                             If lintRowsAffected Mod 10000 = 0 Then
                                 lobjCmd.Transaction.Commit()
@@ -1458,7 +1457,6 @@ Friend Class DownloadScript
                                 lintRowsAffected += lobjCmd.ExecuteNonQuery
                             Catch ex As Exception
                             End Try
-                            lobjCmd.ExecuteNonQuery
                             'Commit Only after completion of 100 records
                             If lintRowsAffected Mod 100 = 0 Then
                                 lobjCmd.Transaction.Commit()
@@ -1510,7 +1508,6 @@ Friend Class DownloadScript
                                 lintRowsAffected += lobjCmd.ExecuteNonQuery
                             Catch ex As Exception
                             End Try
-                            lobjCmd.ExecuteNonQuery
                             If lintRowsAffected Mod 100 = 0 Then
                                 lobjCmd.Transaction.Commit()
                                 mobjSQLLiteMastersCon.BeginTransaction()
@@ -1556,7 +1553,6 @@ Friend Class DownloadScript
                                 lintRowsAffected += lobjCmd.ExecuteNonQuery
                             Catch ex As Exception
                             End Try
-                            lobjCmd.ExecuteNonQuery
                             If lintRowsAffected Mod 100 = 0 Then
                                 lobjCmd.Transaction.Commit()
                                 mobjSQLLiteMastersCon.BeginTransaction()
@@ -1655,7 +1651,6 @@ Friend Class DownloadScript
                                 lintRowsAffected += lobjCmd.ExecuteNonQuery
                             Catch ex As Exception
                             End Try
-                            lobjCmd.ExecuteNonQuery
                             'Update only for every 100 records
                             If lintRowsAffected Mod 100 = 0 Then
                                 lobjCmd.Transaction.Commit()
@@ -1709,7 +1704,6 @@ Friend Class DownloadScript
                                 lintRowsAffected += lobjCmd.ExecuteNonQuery
                             Catch ex As Exception
                             End Try
-                            lobjCmd.ExecuteNonQuery
                             If lintRowsAffected Mod 100 = 0 Then
                                 lobjCmd.Transaction.Commit()
                                 mobjSQLLiteMastersCon.BeginTransaction()
@@ -1759,7 +1753,6 @@ Friend Class DownloadScript
                                 lintRowsAffected += lobjCmd.ExecuteNonQuery
                             Catch ex As Exception
                             End Try
-                            lobjCmd.ExecuteNonQuery
                             If lintRowsAffected Mod 100 = 0 Then
                                 lobjCmd.Transaction.Commit()
                                 mobjSQLLiteMastersCon.BeginTransaction()
@@ -1808,7 +1801,6 @@ Friend Class DownloadScript
                                 lintRowsAffected += lobjCmd.ExecuteNonQuery
                             Catch ex As Exception
                             End Try
-                            lobjCmd.ExecuteNonQuery
                             If lintRowsAffected Mod 100 = 0 Then
                                 lobjCmd.Transaction.Commit()
                                 mobjSQLLiteMastersCon.BeginTransaction()
@@ -1854,7 +1846,6 @@ Friend Class DownloadScript
                             Catch ex As Exception
 
                             End Try
-                            lobjCmd.ExecuteNonQuery
                             If lintRowsAffected Mod 100 = 0 Then
                                 lobjCmd.Transaction.Commit()
                                 mobjSQLLiteMastersCon.BeginTransaction()
