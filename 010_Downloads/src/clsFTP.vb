@@ -300,7 +300,7 @@ Public Class clsFTP
 #Region " FTP Subs  "
 
     Public Sub downloadFileTroughFtp()
-        Dim contentLen As Int32, memStream As MemoryStream, downStream As Stream
+        Dim contentLen As Int32, memStream As MemoryStream, downStream As Stream = Nothing, ftpResponse As FtpWebResponse = Nothing
 
         ' Reset first so a failed transfer never saves data left from an earlier call.
         downloadedData = New Byte() {}
@@ -316,10 +316,13 @@ Public Class clsFTP
             ' request that follows opens its own connection.
             reqFTP.Method = "SIZE"
             reqFTP.Credentials = New NetworkCredential(Me.RemoteUser, Me.RemotePassword)
+            reqFTP.EnableSsl = mblnUseSecureFTP
             reqFTP.UsePassive = True
             reqFTP.UseBinary = True
             reqFTP.KeepAlive = True
-            contentLen = CInt(reqFTP.GetResponse().ContentLength)
+            Using sizeResponse As WebResponse = reqFTP.GetResponse()
+                contentLen = CInt(sizeResponse.ContentLength)
+            End Using
             RaiseEvent EInitialize(Me.RemoteFileName)
 
             Dim downloaded As Integer = 0
@@ -327,13 +330,14 @@ Public Class clsFTP
             reqFTP = TryCast(WebRequest.Create(Me.RemoteHostFTPServer & "/" & Me.RemoteFileName), FtpWebRequest)
             reqFTP.Method = "RETR"
             reqFTP.Credentials = New NetworkCredential(Me.RemoteUser, Me.RemotePassword)
+            reqFTP.EnableSsl = mblnUseSecureFTP
             ' The transfer uses active mode, so the server must be able to open the data
             ' connection back to this machine.
             reqFTP.UsePassive = False
             reqFTP.UseBinary = True
             reqFTP.KeepAlive = False
 
-            Dim ftpResponse As FtpWebResponse = TryCast(reqFTP.GetResponse(), FtpWebResponse)
+            ftpResponse = TryCast(reqFTP.GetResponse(), FtpWebResponse)
             downStream = ftpResponse.GetResponseStream()
 
 
@@ -360,7 +364,7 @@ Public Class clsFTP
                 downloaded += bytesRead
                 ' The "/" operator divides as Double and CInt rounds to the nearest whole number.
                 ' For example, 1024 of 4096 bytes gives 25.
-                DownloadRate = CInt(downloaded * 100 / contentLen)
+                DownloadRate = CInt(CLng(downloaded) * 100 / contentLen)
                 RaiseEvent EShowDownLoadRate(DownloadRate, String.Empty, Me.RemoteFileName)
             End While
 
@@ -372,6 +376,9 @@ Public Class clsFTP
             SaveDownloadedData(Me.RemoteFileName)
         Catch ex As Exception
             RaiseEvent EShowDownLoadStatus(False, "Error While Downloading ", Me.RemoteFileName)
+        Finally
+            If Not downStream Is Nothing Then downStream.Close()
+            If Not ftpResponse Is Nothing Then ftpResponse.Close()
         End Try
     End Sub
 
@@ -401,7 +408,9 @@ Public Class clsFTP
             reqFTP.UsePassive = True
             reqFTP.UseBinary = True
             reqFTP.KeepAlive = True
-            contentLen = CInt(reqFTP.GetResponse().ContentLength)
+            Using sizeResponse As WebResponse = reqFTP.GetResponse()
+                contentLen = CInt(sizeResponse.ContentLength)
+            End Using
 
             Dim downloaded As Integer = 0
 
@@ -435,7 +444,7 @@ Public Class clsFTP
                 memStream.Write(buffer, 0, bytesRead)
                 downloaded += bytesRead
                 ' The same rounding as the other overload: 512 of 2048 bytes reports 25.
-                DownloadRate = CInt(downloaded * 100 / contentLen)
+                DownloadRate = CInt(CLng(downloaded) * 100 / contentLen)
                 RaiseEvent EShowDownLoadRate(DownloadRate, "", "")
                 If Not worker Is Nothing Then worker.ReportProgress(DownloadRate)
             End While
@@ -467,9 +476,10 @@ Public Class clsFTP
             System.Windows.Forms.Application.DoEvents()
             ' A name without a folder is resolved against the process current directory, not the
             ' application folder. FileMode.Create overwrites any existing file.
-            Dim downloadedFile As New FileStream(sFilename, FileMode.Create)
-            downloadedFile.Write(downloadedData, 0, downloadedData.Length)
-            downloadedFile.Close()
+            Using downloadedFile As New FileStream(sFilename, FileMode.Create)
+                downloadedFile.Write(downloadedData, 0, downloadedData.Length)
+                downloadedFile.Close()
+            End Using
 
             Me.UnZip(sFilename, "", 1024)
         Else
@@ -517,7 +527,13 @@ Public Class clsFTP
                     ' Every entry goes under the application startup folder, whatever the folder
                     ' of SrcFile or the DstFile argument. A rejected entry path throws here and
                     ' ends the whole extraction.
-                    fsOut = New FileStream(GetExtractPath(System.Windows.Forms.Application.StartupPath, objZipEntry.Name), FileMode.Create, FileAccess.Write)
+                    Dim sOutPath As String = GetExtractPath(System.Windows.Forms.Application.StartupPath, objZipEntry.Name)
+                    Directory.CreateDirectory(Path.GetDirectoryName(sOutPath))
+                    If objZipEntry.IsDirectory Then
+                        objZipEntry = ZipStream.GetNextEntry()
+                        Continue While
+                    End If
+                    fsOut = New FileStream(sOutPath, FileMode.Create, FileAccess.Write)
                     Dim Read As Integer
                     Do
                         Read = ZipStream.Read(Buffer, 0, Buffer.Length)
