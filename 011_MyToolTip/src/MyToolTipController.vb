@@ -55,10 +55,10 @@ Public Class MyToolTipController
         lstrsql = "Select * from """ & mstrTableName.Replace("""", """""") & """;"
         lobjsqlcommand.Connection = mobjconnection
         lobjsqlcommand.CommandText = lstrsql
+        mHashControlHandles = New MyControlHandles
         lobjsqlrdr = lobjsqlcommand.ExecuteReader()
         GetClassTT(lobjsqlrdr)
 
-        mHashControlHandles = New MyControlHandles
     End Sub
     ''' <summary>
     ''' Call this once the form's controls exist, for example in Load, so that both the field lookup
@@ -165,7 +165,9 @@ Public Class MyToolTipController
             End If
         End While
 
+        pobjSqlReader.Close()
         pobjSqlReader = Nothing
+        mobjconnection.Close()
         mobjconnection = Nothing
 
     End Sub
