@@ -116,8 +116,8 @@ Public Class frmExport
             Loop
             Me.EndInvoke(lvoIAsync)
         Else
+            Dim objXL, objWB, objWS, objRange
             Try
-                Dim objXL, objWB, objWS, objRange
                 Dim ColumnArray As ArrayList = New ArrayList
                 Dim intStart As Short = 0
                 objXL = CreateObject("Excel.Application")
@@ -185,6 +185,22 @@ Public Class frmExport
                 objXL = Nothing : objWB = Nothing : objWS = Nothing
                 GC.Collect()
             Catch ex As Exception
+                If objXL IsNot Nothing Then
+                    Try
+                        objXL.DisplayAlerts = False
+                        objXL.Quit()
+                    Catch
+                    End Try
+                    Try
+                        If objRange IsNot Nothing Then ReleaseComObject(objRange)
+                        If objWS IsNot Nothing Then ReleaseComObject(objWS)
+                        If objWB IsNot Nothing Then ReleaseComObject(objWB)
+                        ReleaseComObject(objXL)
+                    Catch
+                    End Try
+                    objXL = Nothing : objWB = Nothing : objWS = Nothing : objRange = Nothing
+                    GC.Collect()
+                End If
                 Invoke(mEvtSuccessFailure, New Object() {"Excel"})
                 Logger.WriteLog("Error while exporting data for " & FormName & " " & ex.Message.ToString)
             Finally
@@ -271,14 +287,14 @@ Public Class frmExport
                 For j = 0 To ColumnCount - 1
                     ' Hidden (zero-width) columns and items without sub-items leave their cells
                     ' empty. Hidden columns are removed afterwards.
-                    If lvoLvwObj.Columns(j).Width > 0 AndAlso lvoLvwObj.Items(i).SubItems.Count > 1 Then
+                    If lvoLvwObj.Columns(j).Width > 0 AndAlso lvoLvwObj.Items(i).SubItems.Count > 1 AndAlso j < lvoLvwObj.Items(i).SubItems.Count Then
                         ColVal = lvoLvwObj.Items(i).SubItems(j).Text
                         pobjExcelSheet.Cells(RowIndex, j + 1).Value = ColVal
                         pobjExcelSheet.Rows(RowIndex).Font.Color = Drawing.ColorTranslator.ToOle(lvoLvwObj.Items(i).ForeColor)
 
-                        ' Column 1 of this row has already been written when j = 0. A row is
-                        ' bolded if any visible cell reads TOTAL or if its first cell is blank.
-                        If UCase(Trim(ColVal)) = "TOTAL" OrElse CStr(pobjExcelSheet.Cells(RowIndex, 1).value) = "" Then
+                        ' A row is bolded if any visible cell reads TOTAL or if its first
+                        ' sub-item is blank.
+                        If UCase(Trim(ColVal)) = "TOTAL" OrElse lvoLvwObj.Items(i).SubItems(0).Text = "" Then
                             pobjExcelSheet.Rows(RowIndex).Font.Bold = True
                         End If
 
@@ -289,7 +305,7 @@ Public Class frmExport
                                 ' Added for displaying the 4 digits after decimal while exporting excel
                                 pobjExcelSheet.Cells(RowIndex, j + 1).numberformat = "#.0000"
                             Else
-                                pobjExcelSheet.Cells(RowIndex, j + 1).numberformat = "##"
+                                pobjExcelSheet.Cells(RowIndex, j + 1).numberformat = "0"
                             End If
                         End If
                     End If
@@ -333,8 +349,8 @@ Public Class frmExport
             Loop
             Me.EndInvoke(lvoIAsync)
         Else
+            Dim objWD, objWDCtl1, objWDSelection
             Try
-                Dim objWD, objWDCtl1, objWDSelection
                 objWD = CreateObject("Word.Application")
                 objWD.Caption = FormName
                 objWDCtl1 = objWD.Documents.Add
@@ -359,6 +375,20 @@ Public Class frmExport
                 objWDSelection = Nothing : objWD = Nothing : objWDCtl1 = Nothing
                 GC.Collect()
             Catch ex As Exception
+                If objWD IsNot Nothing Then
+                    Try
+                        objWD.Quit(0)
+                    Catch
+                    End Try
+                    Try
+                        If objWDSelection IsNot Nothing Then ReleaseComObject(objWDSelection)
+                        If objWDCtl1 IsNot Nothing Then ReleaseComObject(objWDCtl1)
+                        ReleaseComObject(objWD)
+                    Catch
+                    End Try
+                    objWDSelection = Nothing : objWD = Nothing : objWDCtl1 = Nothing
+                    GC.Collect()
+                End If
                 Invoke(mEvtSuccessFailure, New Object() {"Word"})
                 Logger.WriteLog("Error while exporting data to Word " & FormName & " " & ex.Message.ToString)
             Finally
@@ -436,7 +466,7 @@ Public Class frmExport
                     .Rows(RowIndex).Range.Font.Name = "Tahoma"
                     .Rows(RowIndex).Range.Font.Size = 8
                     For k = 0 To ColumnsCount - 1
-                        If lvoLvwObj.Columns(k).Width > 0 AndAlso lvoLvwObj.Items(j).SubItems.Count > 1 Then
+                        If lvoLvwObj.Columns(k).Width > 0 AndAlso lvoLvwObj.Items(j).SubItems.Count > 1 AndAlso k < lvoLvwObj.Items(j).SubItems.Count Then
                             objTable.Cell(RowIndex, k + 1).Range.Text = lvoLvwObj.Items(j).SubItems(k).Text
                             objTable.Rows(RowIndex).Range.Font.Color = Drawing.ColorTranslator.ToOle(lvoLvwObj.Items(j).ForeColor)
                             ' Same bold rule as in Excel: a cell reading TOTAL, or a blank first
