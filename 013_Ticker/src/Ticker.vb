@@ -31,6 +31,7 @@ Public Class Ticker
     Dim mintTextTop As Integer = 0
     Dim mintTextBottom As Integer = Me.Height
     Dim mobjGraphics As Graphics
+    Private ReadOnly mobjGraphicsLock As New Object
 
     Dim mlngDelay As Long
     Dim mlngXDelta As Long
@@ -53,6 +54,7 @@ Public Class Ticker
         mblnMove = True
         If mobjMoveThread Is Nothing Then
             mobjMoveThread = New Thread(AddressOf MoveTicker)
+            mobjMoveThread.IsBackground = True
             mobjMoveThread.Start()
         End If
         If mobjMoveThread.ThreadState = ThreadState.Aborted _
@@ -63,6 +65,7 @@ Public Class Ticker
             Catch ex As Exception
                 mobjMoveThread = Nothing
                 mobjMoveThread = New Thread(AddressOf MoveTicker)
+                mobjMoveThread.IsBackground = True
                 mobjMoveThread.Start()
             End Try
         End If
@@ -107,6 +110,7 @@ Public Class Ticker
                     ' measured widths.
                     While Not (((-1 * mlngCurrentX) > intNextX) And mblnMove)
                         intNextX = 0
+                        SyncLock mobjGraphicsLock
                         For lintLoop = 0 To mclsData.Length - 1
                             lsngSymbolSize = mobjGraphics.MeasureString(mclsData(lintLoop).DisplaySymbol, mobjFont)
                             lsngLTPSize = mobjGraphics.MeasureString(mclsData(lintLoop).DisplayLTP, mobjFont)
@@ -125,6 +129,7 @@ Public Class Ticker
                             mobjGraphics.DrawString("| ", TextFont, GetScriptColor(lintLoop), mlngCurrentX + intNextX, 0)
                             intNextX += 8
                         Next
+                        End SyncLock
                         mlngCurrentX -= mlngXDelta
                         Thread.Sleep(mlngDelay)
                     End While
@@ -294,12 +299,15 @@ Public Class Ticker
 
     Private Sub Ticker_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' MoveTicker draws through whatever Graphics this field holds, so the new one takes effect
-        ' on its next draw call.
+        ' on its next frame.
+        SyncLock mobjGraphicsLock
+        If Not mobjGraphics Is Nothing Then mobjGraphics.Dispose()
         mobjGraphics = Nothing
         mobjGraphics = Me.CreateGraphics
         If Not bgColor Is Nothing Then
             mobjGraphics.FillRectangle(bgColor, 0, 0, Me.Width, Me.Height)
         End If
+        End SyncLock
 
     End Sub
 
