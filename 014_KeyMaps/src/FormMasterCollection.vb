@@ -5,14 +5,14 @@ Public Class FormMasterCollection
    Inherits Hashtable
 #Region ""
    Public Sub Add(ByVal pstrFormName As String, ByVal pobjFormMaster As FormMaster)
-     ' When the given name is already a key, the call does nothing instead of throwing.
-     If Not MyBase.Contains(pstrFormName) Then
+     ' When the form's name is already a key, the call does nothing instead of throwing.
+     If Not MyBase.Contains(pobjFormMaster.Name) Then
        MyBase.Add(pobjFormMaster.Name, pobjFormMaster)
      End If
    End Sub
    Public Sub Remove(ByVal pstrFormName As Integer)
-     If MyBase.Contains(pstrFormName) Then
-       MyBase.Remove(pstrFormName)
+     If Me(pstrFormName) IsNot Nothing Then
+       MyBase.Remove(Me(pstrFormName).Name)
      End If
    End Sub
    Public Overloads Function Contains(ByVal pstrFormName As String) As Boolean
