@@ -13,7 +13,7 @@ Public Class LocalDbUtility
         ElseIf pobjValue.GetType Is GetType(Short) Or pobjValue.GetType Is GetType(Integer) Or pobjValue.GetType Is GetType(Long) Then
             Return pobjValue
         ElseIf pobjValue.GetType Is GetType(DateTime) Then
-            Return " '" & pobjValue & "' "
+            Return " '" & CDate(pobjValue).ToString(DATE_FORMAT) & "' "
         End If
         Return " Null "
     End Function
@@ -79,10 +79,10 @@ Public Class LocalDbUtility
             End If
             If pintPresion > 0 Then
                 If CDbl(strReturnValue) <> 0 Then
-                    Dim intFactor As Integer = Convert.ToInt16("1" & StrDup(pintPresion, "0"))
+                    Dim intFactor As Double = Convert.ToDouble("1" & StrDup(pintPresion, "0"))
                     strReturnValue = Double.Parse(Convert.ToDouble(strReturnValue) / intFactor)
                 End If
-            Else
+            ElseIf IsNumeric(pobjValue) Then
                 strReturnValue = pobjValue
             End If
 
@@ -97,7 +97,7 @@ Public Class LocalDbUtility
         End If
 
         If pintDataType = DataType.DATA_TYPE_DATE Or pintDataType = DataType.DATA_TYPE_DATE_TIME Or pintDataType = DataType.DATA_TYPE_TIME Or pintDataType = DataType.DATA_TYPE_PURE_DATE Or pintDataType = DataType.DATA_TYPE_PURE_DATE_TIME Then
-            If pobjValue Is System.DBNull.Value Or pobjValue <= 0 Then
+            If pobjValue Is System.DBNull.Value OrElse pobjValue <= 0 Then
                 strReturnValue = ""
 
             Else
@@ -317,6 +317,7 @@ Public Class LocalDbUtility
                     strCreateQuery.Append(", ")
                 End If
             Next
+            If strCreateQuery.ToString.EndsWith(", ") Then strCreateQuery.Length -= 2
             strCreateQuery.Append(" ) ")
             Return strCreateQuery.ToString
         Catch ex As Exception
@@ -374,6 +375,7 @@ Public Class LocalDbUtility
                 End If
 
             Next
+            If strUpdate.ToString.EndsWith(", ") Then strUpdate.Length -= 2
             strUpdate.Append(" WHERE ")
             For intCount = 0 To pintUpdateKeyIndex.Length - 1
                 If intCount = 0 Then
@@ -406,6 +408,7 @@ Public Class LocalDbUtility
                 End If
 
             Next
+            If strUpdate.ToString.EndsWith(", ") Then strUpdate.Length -= 2
             strUpdate.Append(" WHERE " & pstrNames(pintUpdateKeyIndex) & "=" & pstrValues(pintUpdateKeyIndex))
             strUpdate.Append(" AND " & pstrNames(pintUpdateKeyIndex1) & "=" & pstrValues(pintUpdateKeyIndex1))
             Return strUpdate.ToString
@@ -447,7 +450,7 @@ Public Class LocalDbUtility
     End Sub
 
     Public Shared Function ExecuteInsertQuery(ByRef pobjConnection As SQLiteConnection, ByVal pstrInsertQuery As String, ByRef pobjCommand As SQLiteCommand) As Boolean
-        Dim objCommand As SQLiteCommand
+        Dim objCommand As SQLiteCommand = Nothing
         Try
             If pobjCommand Is Nothing Then
                 objCommand = pobjConnection.CreateCommand
@@ -461,6 +464,10 @@ Public Class LocalDbUtility
             Logger.WriteLog("Error in ExecuteInsertQuery : " & ex.Message)
             Logger.WriteLog("Error in ExecuteInsertQuery :  Query : " & pstrInsertQuery)
             Return False
+        Finally
+            If pobjCommand Is Nothing AndAlso objCommand Is Nothing = False Then
+                objCommand.Dispose()
+            End If
         End Try
     End Function
 
@@ -538,11 +545,12 @@ Public Class LocalDbUtility
     End Function
 
     Public Shared Function GetMaxId(ByRef pobjConnection As SQLiteConnection, ByVal pstrTableName As String, ByVal pstrColumnName As String) As Integer
+        Dim objCommand As SQLiteCommand = Nothing
         Try
-            Dim objCommand As SQLiteCommand = pobjConnection.CreateCommand()
+            objCommand = pobjConnection.CreateCommand()
             objCommand.CommandText = "SELECT Max(" & pstrColumnName & ") FROM " & pstrTableName
             Dim intId As Object = objCommand.ExecuteScalar()
-            If intId Is Nothing Then
+            If intId Is Nothing OrElse intId Is System.DBNull.Value Then
                 Return 0
             Else
                 Return CInt(intId)
@@ -551,6 +559,10 @@ Public Class LocalDbUtility
         Catch ex As Exception
             Logger.WriteLog("Error in GetMaxId : " & ex.Message)
             Return -1
+        Finally
+            If objCommand Is Nothing = False Then
+                objCommand.Dispose()
+            End If
         End Try
     End Function
 
