@@ -237,6 +237,7 @@ Public Class AlertWindow
     End Sub
 
     Private Sub storyboard_Completed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        RemoveHandler AlertWindow.AllFormClose, AddressOf Window1_AllFormClose
         AlertForms.Remove(Me)
         Me.Close()
     End Sub
