@@ -14,6 +14,7 @@ Public Class ColorController
     Private Shared mstrAppPath As String = ""
     Private Shared mobjConnection As SQLiteConnection
     Private Shared mobjSQLConnection As SqlConnection
+    Private Shared mobjStateHandler As StateChangeEventHandler
 
     Private mobjColorInfoCollection As ColorInfoCollection
     Private mobjFormMasterCollection As FormMasterCollection
@@ -37,8 +38,11 @@ Public Class ColorController
             ElseIf Not mobjSQLConnection Is Nothing AndAlso mobjSQLConnection.State <> ConnectionState.Open Then
                 mobjSQLConnection.Open()
             End If
-            RemoveHandler mobjSQLConnection.StateChange, AddressOf Connection_StateChanged
-            AddHandler mobjSQLConnection.StateChange, AddressOf Connection_StateChanged
+            If Not mobjSQLConnection Is Nothing Then
+                If Not mobjStateHandler Is Nothing Then RemoveHandler mobjSQLConnection.StateChange, mobjStateHandler
+                mobjStateHandler = AddressOf Connection_StateChanged
+                AddHandler mobjSQLConnection.StateChange, mobjStateHandler
+            End If
         End If
 
         ' Both collections are loaded at construction, so the form and color lookups work without
@@ -85,12 +89,15 @@ Public Class ColorController
             ' stored rows.
             If ColorInfo.EditInfo(mobjConnection, mobjColorInfoCollection) Then
                 mobjColorInfoCollection = ColorInfo.GetColorInfo(mobjConnection)
+                Return True
             End If
         Else
             If ColorInfo.EditInfo(mobjSQLConnection, mobjColorInfoCollection) Then
                 mobjColorInfoCollection = ColorInfo.GetColorInfo(mobjSQLConnection)
+                Return True
             End If
         End If
+        Return False
 
     End Function
 
@@ -187,7 +194,7 @@ Public Class ColorController
 
     End Sub
     ''' <summary>
-    ''' Unlike EditInfo, this returns the store result and does not reload the collection.
+    ''' Like EditInfo, this returns the store result, but unlike it does not reload the collection.
     ''' </summary>
     Public Function SaveInfo() As Boolean
 
