@@ -464,8 +464,7 @@ Public Class ColorInfo
 
                 Dim intID As Integer = 0
                 ' The new ID is Max(ID)+1, read in a separate statement before the insert. On an
-                ' empty table GetMaxID gives 0, so this method returns False and nothing is
-                ' inserted.
+                ' empty table GetMaxID gives 1, so the first row gets ID 1.
                 intID = GetMaxID(pobjConnection)
                 If intID <= 0 Then
                     Return False
@@ -534,8 +533,7 @@ Public Class ColorInfo
 
                 Dim intID As Integer = 0
                 ' The new ID comes from Max(ID)+1 read before the insert, as in the SQLite
-                ' overload. An empty table gives 0 here and the method returns False without
-                ' inserting.
+                ' overload. An empty table gives 1 here, so the first row gets ID 1.
                 intID = GetMaxID(pobjConnection)
                 If intID <= 0 Then
                     Return False
@@ -579,11 +577,12 @@ Public Class ColorInfo
             Try
                 objCommand = pobjConnection.CreateCommand()
                 ' With IDs 3 and 7 in the table this returns 8, so IDs freed by deletes are not
-                ' reused. On an empty table Max is NULL, the CInt conversion cannot produce a
-                ' number, and the method returns 0 after logging.
+                ' reused. On an empty table Max is NULL, which is counted as 0, so this returns 1.
                 strQuery = "SELECT Max(ID)+1 FROM COLORINFO"
                 objCommand.CommandText = strQuery
-                Return CInt(objCommand.ExecuteScalar())
+                Dim objMaxID As Object = objCommand.ExecuteScalar()
+                If IsDBNull(objMaxID) Then Return 1
+                Return CInt(objMaxID)
             Catch objException As Exception
                 Logger.WriteLog("Error in SQLGetcolorInfo " + objException.Message)
             Finally
@@ -601,10 +600,12 @@ Public Class ColorInfo
 			Try
 				objCommand = pobjConnection.CreateCommand()
                 ' Same rule as the SQL Server overload: IDs 3 and 7 give 8, and an empty table
-                ' gives 0.
+                ' gives 1.
                 strQuery = "SELECT Max(ID)+1 FROM COLORINFO" 
 				objCommand.CommandText = strQuery
-				Return CInt(objCommand.ExecuteScalar())
+				Dim objMaxID As Object = objCommand.ExecuteScalar()
+				If IsDBNull(objMaxID) Then Return 1
+				Return CInt(objMaxID)
 			Catch objException As Exception
 				Logger.WriteLog("Error in SQLGetcolorInfo " + objException.Message)
 			Finally
@@ -791,20 +792,11 @@ Public Class ColorInfo
 			' contains a comma gives more parts, and Nothing is returned.
 			If arrNewValue.Length = 3 Then
 				Dim objFontStyle As FontStyle = FontStyle.Regular
-				' Only the single flag values 1, 2, 4 and 8 change the style from Regular; any
-				' other number leaves it Regular. Style text that is not a number makes CDbl throw
-				' out of this function.
-				If CDbl(arrNewValue(2)) = 1 Then
-					objFontStyle += 1
-				ElseIf CDbl(arrNewValue(2)) = 2 Then
-					objFontStyle += 2
-				ElseIf CDbl(arrNewValue(2)) = 4 Then
-					objFontStyle += 4
-				ElseIf CDbl(arrNewValue(2)) = 8 Then
-					objFontStyle += 8
-				End If
-				' The stored size is read as pixels, and character set 0 is passed.
-				objFontInfo = New Font(arrNewValue(0), CSng(arrNewValue(1)), objFontStyle, GraphicsUnit.Pixel, CType(0, Byte))
+				' The stored number is the combined FontStyle flags and is used as is. Style text
+				' that is not a number makes CDbl throw out of this function.
+				objFontStyle = CType(CInt(CDbl(arrNewValue(2))), FontStyle)
+				' The stored size is read as points, and character set 0 is passed.
+				objFontInfo = New Font(arrNewValue(0), CSng(arrNewValue(1)), objFontStyle, GraphicsUnit.Point, CType(0, Byte))
 				Return objFontInfo
 			End If
 		End If
