@@ -117,7 +117,7 @@ Public Class ColorSettingInfo
 
         ' If the font cannot be built, a message is shown and the label keeps its previous font.
         Try
-            lblFont.Font = New System.Drawing.Font(pstrFont, CSng(pstrValue), lfontFontStyle, System.Drawing.GraphicsUnit.Pixel)
+            lblFont.Font = New System.Drawing.Font(pstrFont, CSng(pstrValue), lfontFontStyle, System.Drawing.GraphicsUnit.Point)
         Catch ex As Exception
             CommonDialog.MyMessage.Show(ex.Message, GUI.Constants.MY_TITLE, Me.Text, CommonDialog.CustomDialogIcons.ExclamationM)
         End Try
