@@ -199,9 +199,9 @@ Public Class ColorSettingInfoTemp
         End If
 
         Try
-            ' The size chosen in points is used here as a pixel count. The font dialog is seeded
+            ' The size chosen in points is used here as points. The font dialog is seeded
             ' by reading it back as points, so a chosen 12 stays 12 each time the dialog reopens.
-            lblFont.Font = New Font(pstrFont, CSng(pstrValue), lenmStyle, GraphicsUnit.Pixel)
+            lblFont.Font = New Font(pstrFont, CSng(pstrValue), lenmStyle, GraphicsUnit.Point)
         Catch ex As Exception
             ' An invalid name or size is reported, and the label keeps its previous font.
             MyMessage.Show(ex.Message, GUI.Constants.MY_TITLE, Me.Text, CustomDialogIcons.Error)
@@ -233,15 +233,18 @@ Public Class ColorSettingInfoTemp
 
     Private Sub SetValuesToControl()
         If mobjColorInfo IsNot Nothing Then
+            Dim lobjColorInfo As ColorInfo = mobjColorInfo
+            ' Changing the index raises SelectedIndexChanged. Its handler can replace
+            ' mobjColorInfo and the control values, so the index is set first and the assigned
+            ' rule is restored afterwards. A column not in the list gives IndexOf -1 and clears
+            ' the selection.
+            cboColumnIdentifier.SelectedIndex = cboColumnIdentifier.Items.IndexOf(lobjColorInfo.ColumnIdentifier)
+            mobjColorInfo = lobjColorInfo
             SetCompareCondition(mobjColorInfo.ComparisonCondition)
             SetPriority(mobjColorInfo.Priority)
             chkIsListView.Checked = mobjColorInfo.IsListView
             chkColumnId.Checked = mobjColorInfo.ColumnId
             txtDescription.Text = mobjColorInfo.Description
-            ' Changing the index raises SelectedIndexChanged. Its handler can replace
-            ' mobjColorInfo and the control values before the following lines run. A column not in
-            ' the list gives IndexOf -1 and clears the selection.
-            cboColumnIdentifier.SelectedIndex = cboColumnIdentifier.Items.IndexOf(mobjColorInfo.ColumnIdentifier)
             txtComparisonValue.Text = mobjColorInfo.CompareValue
             mobjForeColor = mobjColorInfo.ForeColor
             lblForeColor.BackColor = mobjForeColor
@@ -260,8 +263,9 @@ Public Class ColorSettingInfoTemp
     ''' </summary>
     Private Sub SetValuesToDropDown()
         If marrColumnColl IsNot Nothing AndAlso marrColumnColl.Length > 0 Then
+            cboColumnIdentifier.Items.Clear()
             For lintI As Integer = 0 To marrColumnColl.Length - 1
-                ' The combo is not cleared here, so items from earlier calls stay in the list.
+                ' The combo is cleared first, so items from earlier calls do not stay in the list.
                 cboColumnIdentifier.Items.Add(marrColumnColl(lintI).ToString)
             Next
             ' Selecting the first column raises SelectedIndexChanged. If ColorInfoCollection is
@@ -306,22 +310,21 @@ Public Class ColorSettingInfoTemp
 
         End If
         ' A rule with an ID above zero is kept and edited in place. Anything else is replaced by a
-        ' fresh ColorInfo, whose ID of 0 sends it to AddInfo below. When CalledFromUserSettings is
-        ' True, ColorInfo must already be set.
+        ' fresh ColorInfo, whose ID of 0 sends it to AddInfo below.
         If CalledFromUserSettings = False AndAlso mobjColorInfo Is Nothing Then
             mobjColorInfo = New ColorInfo
-        ElseIf mobjColorInfo.ID > 0 Then
+        ElseIf mobjColorInfo IsNot Nothing AndAlso mobjColorInfo.ID > 0 Then
             ' nothing to do 
 
         Else
             mobjColorInfo = New ColorInfo
         End If
         GetValuesFromControl()
-        ' Each stored rule whose priority is at or below the saved rule's priority is raised by
-        ' one, and rules above it keep theirs. ColorInfoCollection must be set before saving,
+        ' Each other stored rule whose priority number is at or above the saved rule's priority is
+        ' raised by one, and rules below it keep theirs. ColorInfoCollection must be set before saving,
         ' since For Each over Nothing throws.
         For Each objColorInfo As ColorInfo In mobjColorInfoCollection
-            If mobjColorInfo.Priority >= objColorInfo.Priority Then
+            If objColorInfo IsNot mobjColorInfo AndAlso objColorInfo.Priority >= mobjColorInfo.Priority Then
                 objColorInfo.Priority += 1
             End If
         Next
