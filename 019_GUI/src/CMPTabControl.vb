@@ -19,6 +19,8 @@ Public Class cmpTabControl
         Me.SetStyle(ControlStyles.UserPaint Or _
             ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw Or _
             ControlStyles.DoubleBuffer, True)
+
+        AddHandler MyBase.TabClosing, AddressOf BaseTabClosing
     End Sub
 
     Public Sub New(Container As System.ComponentModel.IContainer)
@@ -33,9 +35,7 @@ Public Class cmpTabControl
         ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw Or _
         ControlStyles.DoubleBuffer, True)
 
-        ' Only this constructor subscribes. An instance built with the parameterless constructor
-        ' never raises TabPageRemoved.
-        AddHandler MyBase.TabClosing, AddressOf BaseTabClosing
+        ' The TabClosing subscription is made once, by the parameterless constructor called above.
     End Sub
 
     ''' <summary>
@@ -43,8 +43,8 @@ Public Class cmpTabControl
     ''' stay HWND, idFrom, code.
     ''' </summary>
     Private Structure NMHDR    'This structure is used for retrieval of notifications from the base class.
-        Public HWND As Integer
-        Public idFrom As Integer
+        Public HWND As IntPtr
+        Public idFrom As IntPtr
         Public code As Integer
         Public Shadows Function ToString() As String
             Return String.Format("Hwnd: {0}, ControlID: {1}, Code: {2}", HWND, idFrom, code)

@@ -167,11 +167,11 @@ Namespace Vs2010TabControlLibrary.Controls
         ''' </summary>
         Protected Overrides Sub OnDeselecting(e As TabControlCancelEventArgs)
             If Environment.OSVersion.Platform <> PlatformID.Win32NT AndAlso Me.IsHandleCreated Then
-                Dim lobjHeader As IntPtr = Marshal.AllocHGlobal(12)
+                Dim lobjHeader As IntPtr = Marshal.AllocHGlobal(IntPtr.Size * 2 + 4)
                 Try
-                    Marshal.WriteInt32(lobjHeader, 0, 0)
-                    Marshal.WriteInt32(lobjHeader, 4, 0)
-                    Marshal.WriteInt32(lobjHeader, 8, TCN_SELCHANGING)
+                    Marshal.WriteIntPtr(lobjHeader, 0, IntPtr.Zero)
+                    Marshal.WriteIntPtr(lobjHeader, IntPtr.Size, IntPtr.Zero)
+                    Marshal.WriteInt32(lobjHeader, IntPtr.Size * 2, TCN_SELCHANGING)
                     Dim m As Message = Message.Create(Me.Handle, WM_REFLECT Or WM_NOTIFY, IntPtr.Zero, lobjHeader)
                     Me.WndProc(m)
                     If m.Result.ToInt64() = 1 Then e.Cancel = True
