@@ -101,7 +101,7 @@ Public Class AutoCompleteTextBox : Inherits cmpCombobox
             End If
 
             ' 48–57 are the digit keys, 65–90 the letter keys and 97–105 NumPad1 to NumPad9.
-            If (e.KeyValue >= 48 AndAlso e.KeyValue <= 57) OrElse (e.KeyValue >= 65 AndAlso e.KeyValue <= 90) OrElse (e.KeyValue >= 97 AndAlso e.KeyValue <= 105) OrElse e.KeyValue = 45 Then
+            If (e.KeyValue >= 48 AndAlso e.KeyValue <= 57) OrElse (e.KeyValue >= 65 AndAlso e.KeyValue <= 90) OrElse (e.KeyValue >= 97 AndAlso e.KeyValue <= 105) OrElse e.KeyValue = 45 OrElse e.KeyValue = 8 Then
                 If Not mstrSearchString.Equals(Me.Text.Trim.ToUpper) Then
                     Search(Me.Text.Trim.ToUpper, e)
                     mstrSearchString = Me.Text.Trim.ToUpper
