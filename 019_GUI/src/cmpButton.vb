@@ -154,8 +154,9 @@ Public Class cmpButton
     End Property
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        Dim dtLinearGrad As System.Drawing.Drawing2D.LinearGradientBrush
+        Dim dtLinearGrad As System.Drawing.Drawing2D.LinearGradientBrush = Nothing
         Dim brush As System.Drawing.SolidBrush = Nothing
+        Dim dttr As System.Drawing.StringFormat = Nothing
 
         'Call MyBase.OnPaint(e) Just in case PaintEventArgs changes.
         MyBase.OnPaint(e)
@@ -166,7 +167,7 @@ Public Class cmpButton
             If cmpButton.mblnShowBackCustomizedColor AndAlso Not mblnHovering Then
                 'Create a new LinearGraduantBrush(dtlineargrad).  A dt= 2 different colors that slide/stretch into each other
                 Dim rect As Rectangle = Me.ClientRectangle
-                Dim dttr As New System.Drawing.StringFormat
+                dttr = New System.Drawing.StringFormat
                 dttr.Alignment = StringAlignment.Center
                 dttr.LineAlignment = StringAlignment.Center
 
@@ -204,11 +205,14 @@ Public Class cmpButton
             If brush IsNot Nothing Then
                 brush.Dispose()
             End If
+            If dtLinearGrad IsNot Nothing Then dtLinearGrad.Dispose()
+            If dttr IsNot Nothing Then dttr.Dispose()
         End Try
     End Sub
 
     Protected Overrides Sub OnMouseHover(ByVal e As System.EventArgs)
         Dim brush As New System.Drawing.SolidBrush(MyBase.ForeColor)
+        Dim g As System.Drawing.Graphics = Nothing
         Try
             If cmpButton.mblnShowBackCustomizedColor Then
                 'Create a new LinearGraduantBrush(dtlineargrad).  A dt= 2 different colors that slide/stretch into each other
@@ -220,17 +224,18 @@ Public Class cmpButton
                 mblnHovering = True
 
                 'Set the background color for the button
-                Me.CreateGraphics.Clear(BackColor)
+                g = Me.CreateGraphics
+                g.Clear(BackColor)
                 'Turn anti-aliasing on
-                Me.CreateGraphics.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
+                g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias
                 'Create a point at the top left of the button (Start Point)
                 Dim pt1 As New System.Drawing.Point(0, 0)
                 'Create a point at the button's bottom left (End Point)
                 Dim pt2 As New System.Drawing.Point(0, rect.Height)
                 Dim dtLinearGrad As New System.Drawing.Drawing2D.LinearGradientBrush(pt1, pt2, mobjSelectedBackColorGrad1, mobjSelectedBackColorGrad2)
-                Me.CreateGraphics.FillRectangle(dtLinearGrad, rect)
-                System.Windows.Forms.ControlPaint.DrawBorder(Me.CreateGraphics, rect, mobjOnMouseBorderColor, System.Windows.Forms.ButtonBorderStyle.Solid)
-                Me.CreateGraphics.DrawString(Me.Text.Replace("&", ""), Me.Font, brush, CType(rect, System.Drawing.RectangleF), dttr)
+                g.FillRectangle(dtLinearGrad, rect)
+                System.Windows.Forms.ControlPaint.DrawBorder(g, rect, mobjOnMouseBorderColor, System.Windows.Forms.ButtonBorderStyle.Solid)
+                g.DrawString(Me.Text.Replace("&", ""), Me.Font, brush, CType(rect, System.Drawing.RectangleF), dttr)
                 mblnHovering = False
                 ' Clearing the focus flag hides the dashed border on later paints until focus is
                 ' gained again.
@@ -239,21 +244,25 @@ Public Class cmpButton
                 pt2 = New Point
                 dtLinearGrad.Dispose()
                 dtLinearGrad = Nothing
+                dttr.Dispose()
             End If
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("Error in OnMouseHover." + ex.Message)
         Finally
             brush.Dispose()
+            If g IsNot Nothing Then g.Dispose()
         End Try
     End Sub
 
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
-        ' Only records the state for OnPaint; the border shows on the next repaint.
+        ' Records the state for OnPaint; the border shows on the next repaint.
         mblnFocus = True
+        MyBase.OnGotFocus(e)
     End Sub
 
     Protected Overrides Sub OnLostFocus(ByVal e As System.EventArgs)
         mblnFocus = False
+        MyBase.OnLostFocus(e)
     End Sub
 
 #End Region
