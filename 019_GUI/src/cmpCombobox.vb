@@ -104,10 +104,19 @@ Public Class cmpCombobox
         MyBase.OnSelectionChangeCommitted(e)
     End Sub
 
+    Public Overrides Property SelectedIndex As Integer
+        Get
+            Return MyBase.SelectedIndex
+        End Get
+        Set(value As Integer)
+            _windows7CorrectedSelectedIndex = value
+            MyBase.SelectedIndex = value
+        End Set
+    End Property
+
     Protected Overrides Sub OnSelectedIndexChanged(e As System.EventArgs)
-        ' Programmatic changes also update the stored index, so the value restored on close is
-        ' always the latest change, whatever its source.
-        _windows7CorrectedSelectedIndex = SelectedIndex
+        ' Programmatic changes update the stored index through the SelectedIndex setter, so a
+        ' change made by the native control on its own does not replace the stored value.
         MyBase.OnSelectedIndexChanged(e)
     End Sub
 
