@@ -507,8 +507,8 @@ Public Class frmMDI
     End Function
 
     ''' <summary>
-    ''' The MDI area lays out a child that hides. A GUI.cmpForm raises VisibleChanged only when it saves its bounds (AllowWinStateSave),
-    ''' and an MDI child hiding without it raises no MdiChildActivate under Mono either (the user search): its tab goes here.
+    ''' The MDI area lays out a child that hides. An MDI child hiding raises no MdiChildActivate under Mono (the user search): its tab
+    ''' goes here, if VisibleChanged has not taken it already.
     ''' </summary>
     Private Sub MdiArea_Layout(ByVal sender As Object, ByVal e As LayoutEventArgs)
         If e.AffectedProperty = "Visible" AndAlso TypeOf e.AffectedComponent Is Form AndAlso Not CType(e.AffectedComponent, Form).Visible Then WindowTabScreen_Changed(e.AffectedComponent, e)

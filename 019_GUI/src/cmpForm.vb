@@ -328,7 +328,7 @@ Public Class cmpForm
                 MyBase.BackColor = Value
             End If
 
-            If lblnChanged Then
+            If lblnChanged AndAlso Not MyBase.BackColor.Equals(Value) Then
                 MyBase.OnBackColorChanged(EventArgs.Empty)
             End If
         End Set
@@ -508,8 +508,9 @@ Public Class cmpForm
     End Property
 
     ''' <summary>
-    ''' Bounds are keyed by the trimmed, upper-cased form Name. The first call for a name records
-    ''' the current bounds. Later calls restore them, but only when the window state is Normal.
+    ''' Bounds are keyed by the trimmed, upper-cased form Name. The first call for a name, while the
+    ''' form is not minimized, records the current bounds. Later calls restore them, but only when
+    ''' the window state is Normal.
     ''' </summary>
     Public Sub SetFormDetails()
         Try
@@ -529,7 +530,7 @@ Public Class cmpForm
                         Me.Size = lobjWindowLocationAndSize.Size
                         SizeNPositionSet = True
                     End If
-                Else
+                ElseIf WindowState <> FormWindowState.Minimized Then
                     Try
                         FormDetails.WindowsLocationAndSize.Add(lstrFormName, New WindowLocationAndSize(lstrFormName, Me.Location.X, Me.Location.Y, Me.Width, Me.Height))
                         SizeNPositionSet = True
@@ -573,8 +574,8 @@ Public Class cmpForm
 
     Private mblnSizeNPositionSet As Boolean
     ''' <summary>
-    ''' While AllowWinStateSave is False, which is the default, the base handler is not called, so
-    ''' VisibleChanged is not raised for this form. Hiding saves the bounds only once
+    ''' While AllowWinStateSave is False, which is the default, bounds are neither saved nor
+    ''' restored, but the base handler still runs. Hiding saves the bounds only once
     ''' SizeNPositionSet shows they were restored or recorded. Showing restores them.
     ''' </summary>
     Protected Overrides Sub OnVisibleChanged(ByVal e As System.EventArgs)
@@ -588,9 +589,9 @@ Public Class cmpForm
                 ' Without bound saving, forms open centred on the screen.
                 Me.StartPosition = FormStartPosition.CenterScreen
             End If
-
-            MyBase.OnVisibleChanged(e)
         End If
+
+        MyBase.OnVisibleChanged(e)
     End Sub
 
     Private Shared mobjFormsHash As Hashtable
@@ -884,7 +885,7 @@ Public Class cmpForm
 
     Protected Overrides Sub OnLoad(e As System.EventArgs)
         MyBase.OnLoad(e)
-        ' Designers end with ResumeLayout(False), and showing lays out a form and its panels in OnVisibleChanged, which is skipped here.
+        ' Designers end with ResumeLayout(False), so the form and its panels are laid out here once before they show.
         LayoutControls(Me)
     End Sub
 
@@ -1001,7 +1002,7 @@ Public Class cmpForm
             End If
 
         Catch ex As Exception
-
+            Logger.WriteLog("Error in ShowTab : " & ex.Message)
         End Try
     End Sub
 
