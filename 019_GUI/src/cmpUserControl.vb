@@ -50,7 +50,9 @@ Public Class cmpUserControl
       End Get
       Set(ByVal value As System.Drawing.Font)
 
-         If Me.Parent IsNot Nothing Then
+         If mblnSkipOverride Then
+            MyBase.Font = value
+         ElseIf Me.Parent IsNot Nothing Then
             MyBase.Font = New Font(Me.Parent.Font, FontStyle.Regular)
          End If
 
@@ -71,7 +73,11 @@ Public Class cmpUserControl
          If Me.Parent IsNot Nothing Then
             MyBase.BackColor = Me.Parent.BackColor
             MyBase.ForeColor = Me.Parent.ForeColor
-            MyBase.Font = New Font(Me.Parent.Font, FontStyle.Regular)
+            Try
+               MyBase.Font = New Font(Me.Parent.Font, FontStyle.Regular)
+            Catch ex As ArgumentException
+               MyBase.Font = Me.Parent.Font
+            End Try
          End If
       End If
 
@@ -104,12 +110,12 @@ Public Class cmpUserControl
          'do nothing
       Else
          ' Creating a regular-style font throws when the family has no regular style. The fallback
-         ' builds one from the family name and size alone.
+         ' uses the parent's font as it is.
          Try
             MyBase.Font = New Font(Me.Parent.Font, FontStyle.Regular)
 
          Catch ex As Exception
-            MyBase.Font = New Font(Me.Parent.Font.FontFamily.Name, Me.Parent.Font.Size)
+            MyBase.Font = Me.Parent.Font
          End Try
       End If
 
