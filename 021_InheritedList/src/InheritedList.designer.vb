@@ -29,7 +29,9 @@ Partial Class InheritedList
     Friend WithEvents mntToggleCheckBox As System.Windows.Forms.ToolStripMenuItem
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.cmPersistInfo = New Vs2010Renderers.Controls.Vs2010ContextMenu()
+        Me.components.Add(Me.cmPersistInfo)
         Me.mntCopy = New System.Windows.Forms.ToolStripMenuItem()
         Me.mntSaveSettings = New System.Windows.Forms.ToolStripMenuItem()
         Me.mntSelectColumns = New System.Windows.Forms.ToolStripMenuItem()
@@ -109,7 +111,7 @@ Partial Class InheritedList
         Me.BackColor = System.Drawing.Color.WhiteSmoke
         Me.ContextMenuStrip = Me.cmPersistInfo
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(0, Byte))
-        Me.ForeColor = System.Drawing.Color.White
+        Me.ForeColor = System.Drawing.Color.Black
         Me.FullRowSelect = True
         Me.HideSelection = False
         Me.DoubleBuffered = True
