@@ -309,11 +309,12 @@ Namespace LocalDb
                                         (lstrFunctionType.Trim.ToUpper() = "MIN") Or _
                                         (lstrFunctionType.Trim.ToUpper() = "MAX") Then
                                         ' AVG keeps a running sum like SUM; the totals row divides
-                                        ' it by lintNumberOfRowsForAvg. With one AVG column and
+                                        ' it by that column's row count, kept in
+                                        ' lintTotalRecordForWhichAverageNeedsToBeTaken. With one AVG column and
                                         ' values 2, 4, 6, 8 the slot holds 20, the count is 4 and
                                         ' the total shows 5.
                                         If lstrFunctionType = "AVG" Then
-                                            lintTotalRecordForWhichAverageNeedsToBeTaken(lintCounter) = lintCounter
+                                            lintTotalRecordForWhichAverageNeedsToBeTaken(lintCounter) = lintTotalRecordForWhichAverageNeedsToBeTaken(lintCounter) + 1
                                             lintNumberOfRowsForAvg = lintNumberOfRowsForAvg + 1
                                         End If
 
@@ -342,7 +343,11 @@ Namespace LocalDb
                                                 ldblPreviousValue = CDbl(lstrSumArray(lintCounter))
                                             End If
                                         Else
-                                            ldblPreviousValue = CDbl(lstrSumArray(lintCounter))
+                                            If lstrFunctionType = "MAX" AndAlso lstrSumArray(lintCounter) Is Nothing Then
+                                                ldblPreviousValue = ldblcurrentValue
+                                            Else
+                                                ldblPreviousValue = CDbl(lstrSumArray(lintCounter))
+                                            End If
                                         End If
                                         lstrColumnValue = GetAggregateValuesBasedOnFunctionType(lstrFunctionType, ldblcurrentValue, ldblPreviousValue)
                                         lstrSumArray(lintCounter) = lstrColumnValue
@@ -383,7 +388,7 @@ Namespace LocalDb
                                 If lintTotalRecordForWhichAverageNeedsToBeTaken(i) = 0 Then
                                     lstrSumDisplayArray = lstrSumDisplayArray + lstrSumArray(i)
                                 Else
-                                    lstrSumDisplayArray = lstrSumDisplayArray & Convert.ToDouble(CDbl(lstrSumArray(i)) / lintNumberOfRowsForAvg)
+                                    lstrSumDisplayArray = lstrSumDisplayArray & Convert.ToDouble(CDbl(lstrSumArray(i)) / lintTotalRecordForWhichAverageNeedsToBeTaken(i))
                                 End If
                             End If
                         Next
@@ -508,7 +513,8 @@ Namespace LocalDb
         ''' Returns "0||" &amp; count &amp; RECORDSEPARATOR &amp; records. Each selected row is
         ''' every column of the user row, each followed by COLUMNSEPARATOR, then the display name,
         ''' the removable flag and "Y". The caller edits this text and hands it back to
-        ''' SetPreEditUserScreenFields.
+        ''' SetPreEditUserScreenFields. On an error it returns "1|" and the message, a status record
+        ''' that callers read as an error.
         ''' </summary>
         Public Function GetPreEditUserScreenFields() As String
             Dim lobjDataReader As SQLiteDataReader = Nothing
@@ -634,7 +640,7 @@ Namespace LocalDb
 
             Catch ex As Exception
                 Logger.WriteLog("Error in GetPreEditUserScreenFields() : " & ex.Message)
-                Return False
+                Return "1" & COLUMNSEPARATOR & ex.Message
             Finally
                 If Not lobjDataReader Is Nothing Then
                     If Not lobjDataReader.IsClosed Then
@@ -851,7 +857,7 @@ Namespace LocalDb
                 If Not lobjDataReader Is Nothing Then
                     If lobjDataReader.Read Then
                         mstrSCRTable = lobjDataReader.Item(ScreenBean.f_Tables)
-                        mstrSCRWhereClause = lobjDataReader.Item(ScreenBean.f_WhereClause)
+                        mstrSCRWhereClause = GetStringValue(lobjDataReader.Item(ScreenBean.f_WhereClause))
 
                         ' SCRSUMMARYTYPE is optional in the schema. When it is absent,
                         ' mblnsummaryType keeps its current value, which the SummaryType property
