@@ -376,7 +376,7 @@ Public Class ScreenSQL
                         End While
                     End If
                 Catch ex As Exception
-
+                    Logger.WriteLog("Error in GetDataString() while reading screen data : " & ex.Message)
                 Finally
                     If lobjSqlReader IsNot Nothing Then
                         lobjSqlReader.Close()
@@ -401,6 +401,10 @@ Public Class ScreenSQL
                         lobjScreenField = mobjUserScreenFieldsColl(lintCntr)
                         If lobjScreenField IsNot Nothing Then
                             If (lobjScreenField.SCRID = Constants.ScreenConstants.SCREEN_LIST_ORDER OrElse lobjScreenField.SCRID = Constants.ScreenConstants.SCREEN_LIST_TRADES OrElse lobjScreenField.SCRID = Constants.ScreenConstants.SCREEN_LIST_NETPOSITION) Then
+                                Dim lobjBaseField As ScreenField = mobjScreenFieldsHashColl(lobjScreenField.SFId)
+                                If lobjBaseField IsNot Nothing AndAlso lobjBaseField.Field3 = "4" Then
+                                    lobjScreenField.Field3 = "4"
+                                End If
                                 If lobjScreenField.Field3 = "4" Then
                                     larrForTrades.Add(lintCntr)
                                 End If
@@ -475,7 +479,7 @@ Public Class ScreenSQL
                                         lobjScreenField.Value = ldblValue
 
                                         If (lstrFunctionType = "AVG" OrElse lobjScreenField.Name.Trim().ToUpper() = "$AVGPRICE$") Then  '表示因为价格均价需要计算不为零的个数来计算
-                                            larrAvg(lintCntr) = lintCntr
+                                            larrAvg(lintCntr) = 1
                                             If ldblValue <> 0.0 Then larrAvgCount(lintCntr) += 1
                                         End If
 
@@ -520,7 +524,7 @@ Public Class ScreenSQL
 
                     For lintCounterTotal = 0 To mobjUserScreenFieldsColl.Count - 1
 
-                        If lstrAggrVal IsNot Nothing Then
+                        If lstrAggrVal IsNot Nothing AndAlso lintCounterTotal > 0 Then
                             lstrAggrVal += "|"
                         Else
                             lstrAggrVal += ""
@@ -528,7 +532,7 @@ Public Class ScreenSQL
 
                         If larrPreviousValue(lintCounterTotal) Is Nothing Then
                             lstrAggrVal += ""
-                        ElseIf larrAvg(lintCounterTotal) Then
+                        ElseIf larrAvg(lintCounterTotal) <> 0 AndAlso larrAvgCount(lintCounterTotal) > 0 Then
                             lstrAggrVal &= System.Convert.ToDouble(FormatNumber(CDbl(larrPreviousValue(lintCounterTotal)) / larrAvgCount(lintCounterTotal), 4))
                         ElseIf larrPreviousValue(lintCounterTotal).ToString = "" OrElse larrPreviousValue(lintCounterTotal).ToString = "0" Then
                             lstrAggrVal += "0"
@@ -688,7 +692,7 @@ Public Class ScreenSQL
                     Exit Function
                 ElseIf pobjValue IsNot Nothing Then
                     larrArray = pobjValue.Split("^")
-                    If larrArray.Length >= 2 Then
+                    If larrArray.Length >= 3 Then
                         If larrArray(2) = Constants.General.SELRANEX_CURRENCY_VALUE Then
                             lstrBaseValue = Utilities.LocalDbUtilitySQL.GetFormattedValue((CDbl(GetValue(larrArray, True)) * 10000), pobjScreenField.DataType, 4, pobjScreenField.Field3)
                         Else
@@ -851,7 +855,7 @@ Public Class ScreenSQL
                                     lstrValue = (llngQuant * CType(lobjScript, Utilities.ContractBase).BoardLotQuantity) / lintValuePrecision
                                     lstrValue = CDbl(lstrValue) / 100
                                 End If
-                            ElseIf (lintSegmt_Id = Constants.General.SELRANEX_EQUITY_VALUE AndAlso lintSegmt_Id = Constants.General.SELRANEX_DERIVATIVE_VALUE) Then
+                            ElseIf (lintSegmt_Id = Constants.General.SELRANEX_EQUITY_VALUE OrElse lintSegmt_Id = Constants.General.SELRANEX_DERIVATIVE_VALUE) Then
                                 lstrValue = llngQuant / lintValuePrecision
                             End If
                         ElseIf lintExchId = Constants.General.EX_MCX_VALUE AndAlso lintSegmt_Id = Constants.General.SELRANEX_COMMODITIES_VALUE Then
@@ -1021,6 +1025,7 @@ Public Class ScreenSQL
         Dim lobjRecordSplitter As RecordSplitter.RecordHelper
         Dim larrFields() As String
         Dim lobjCounter As Object
+        Dim lobjTransaction As SqlClient.SqlTransaction = Nothing
 
         Try
             lobjRecordSplitter = New RecordSplitter.RecordHelper(pstrUSFRecords)
@@ -1030,7 +1035,9 @@ Public Class ScreenSQL
                 lintUpdateCntr = lobjRecordSplitter.getField(0, 2)
             End If
 
+            lobjTransaction = mobjUserScreenFieldsConn.BeginTransaction()
             lobjSqlCmd = mobjUserScreenFieldsConn.CreateCommand()
+            lobjSqlCmd.Transaction = lobjTransaction
             lobjSqlCmd.CommandText = " DELETE FROM " & Constants.General.TABLE_USER_SCREEN_FIELDS & _
                                      " WHERE " & Constants.UserScreenFieldBean.f_ScrId & " = " & mintScreenId & " and " & _
                                      Constants.UserScreenFieldBean.f_UsId & " = " & mlngUsId
@@ -1044,6 +1051,7 @@ Public Class ScreenSQL
                                     Constants.UserScreenFieldBean.f_Id & _
                                     ") FROM " & Constants.General.TABLE_USER_SCREEN_FIELDS
                 lobjSqlCmd = mobjUserScreenFieldsConn.CreateCommand()
+                lobjSqlCmd.Transaction = lobjTransaction
                 lobjSqlCmd.CommandText = lstrCounter
                 lobjCounter = lobjSqlCmd.ExecuteScalar()
                 If lobjCounter Is DBNull.Value Then lobjCounter = 0
@@ -1066,8 +1074,16 @@ Public Class ScreenSQL
                 lobjSqlCmd.CommandText = GetUserScreenFieldsQuery(larrFields)
                 lobjSqlCmd.ExecuteNonQuery()
             Next
+            lobjTransaction.Commit()
 
         Catch ex As Exception
+            Logger.WriteLog("Error in SetPreEditUserScreenFields() : " & ex.Message)
+            If lobjTransaction IsNot Nothing Then
+                Try
+                    lobjTransaction.Rollback()
+                Catch
+                End Try
+            End If
         End Try
 
     End Sub
