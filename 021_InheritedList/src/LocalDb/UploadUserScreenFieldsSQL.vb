@@ -66,8 +66,8 @@ Public Class UploadUserScreenFieldsSQL
     End Sub
 
     ''' <summary>
-    ''' Returns True whenever the local table was created, even if rows failed to insert. Row
-    ''' failures only show up in the summary message.
+    ''' Returns True when the local table was created and the upload ran, even if rows failed to
+    ''' insert. Row failures only show up in the summary message.
     ''' </summary>
     Public Function OnUploadUserScreenFields() As Boolean
         'CREATE LOCALDB
@@ -95,7 +95,7 @@ Public Class UploadUserScreenFieldsSQL
                 intNoError = intNoError + 1
                 RaiseEvent DisplayMessage(lstrError)
             End If
-            Return True
+            Return lstrError <> ""
 
         Else
             Return False
@@ -243,8 +243,9 @@ Public Class UploadUserScreenFieldsSQL
             If lobjCmd IsNot Nothing Then
                 lobjCmd = Nothing
             End If
-            ' On any failure an empty string is returned, so the caller raises no DisplayMessage
-            ' yet still returns True.
+            ' On any failure the error is shown and an empty string is returned, so the caller
+            ' returns False.
+            RaiseEvent DisplayMessage(objException.Message)
             Return ""
         End Try
 
@@ -395,7 +396,7 @@ Public Class UploadUserScreenFieldsSQL
             lobjDataReader = Nothing
 
             ' The header "0||" and the row count come before the records, so two rows give
-            ' "0||2~...~...". A failed query returns "" instead.
+            ' "0||2~...~...". A failed query throws to the caller instead.
             Return "0||" & lintRecordTotal & lobjStrBldr.ToString
 
         Catch objException As Exception
@@ -405,7 +406,7 @@ Public Class UploadUserScreenFieldsSQL
                 lobjDataReader = Nothing
             End If
 
-            Return ""
+            Throw
         End Try
 
     End Function
