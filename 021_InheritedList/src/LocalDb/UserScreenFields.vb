@@ -22,6 +22,7 @@ Public Class UploadUserScreenFields
     Public Sub New(ByVal plngUserId As Long, ByRef pobjUserScreenFieldsConn As SQLiteConnection, Optional ByVal pblnCreateNewScreensFile As Boolean = False)
         mlngUserId = plngUserId
         mobjUserScreenFieldsConn = pobjUserScreenFieldsConn
+        mblnCreateNewFile = pblnCreateNewScreensFile
     End Sub
 
     ''' <summary>
@@ -77,8 +78,8 @@ Public Class UploadUserScreenFields
         End If
 
 
-        ' True is returned even when the row load failed; only the table step can return False.
-        Return True
+        ' An empty result means the row load failed, and then False is returned.
+        Return Not lstrMessage = ""
 
     End Function
 
@@ -286,7 +287,8 @@ Public Class UploadUserScreenFields
                 lobjDataReader.Close()
                 lobjDataReader = Nothing
             End If
-            Return ""
+            RaiseEvent DisplayMessage(ex.Message)
+            Throw
         End Try
 
     End Function
