@@ -451,6 +451,11 @@ Public Class MarketWatchHelper
     ''' redraws.
     ''' </summary>
     Public Sub EditColumns()
+        mobjMarketWatchControl.MW_Rows_Array = Nothing
+        For Each lobjMWRef As MWRef In mDatahash.Values
+            lobjMWRef.Rows.Clear()
+            lobjMWRef.LegIDs.Clear()
+        Next
         Me.FillMarketWatchData()
         Me.SortOnColumn()
         Me.InitializeEvaluator()
@@ -508,7 +513,7 @@ Public Class MarketWatchHelper
             Me.FillMarketWatch(lintReocrdPointer)
             Me.FillColumns(lintReocrdPointer)
             If mobjRecordHelper.numberOfRecords > lintReocrdPointer Then
-                Me.FillDatahash_BC_And_Attribute(lintReocrdPointer)
+                If Me.FillDatahash_BC_And_Attribute(lintReocrdPointer) Is Nothing Then Throw New Exception("Broadcast section of the response could not be read")
             End If
             If mobjRecordHelper.numberOfRecords > lintReocrdPointer Then
                 Me.FillRows(lintReocrdPointer)
@@ -760,7 +765,6 @@ Public Class MarketWatchHelper
                         End SyncLock
                     End If
 
-                    pintReocrdPointer = pintReocrdPointer + 1
                     larrUniqueIDs.Add(lobjMWRef)
 
                     ' In load mode the keys collect in the ByRef argument, separated by "~".
@@ -771,6 +775,7 @@ Public Class MarketWatchHelper
                     End If
                     lstrKey = Nothing
                 End If
+                pintReocrdPointer = pintReocrdPointer + 1
             Next
 
             larrBroadCast = Nothing
@@ -816,10 +821,10 @@ Public Class MarketWatchHelper
                     Dim lstrIndex As String = lobjRow.KeysTEM(lintStockIndex)
 
                     lobjMWRef = mDatahash.Item(lstrIndex)
-                    Dim larrMWRefRows As ArrayList = lobjMWRef.Rows
-                    Dim larrLegIDs As ArrayList = lobjMWRef.LegIDs
 
                     If lobjMWRef Is Nothing = False Then
+                        Dim larrMWRefRows As ArrayList = lobjMWRef.Rows
+                        Dim larrLegIDs As ArrayList = lobjMWRef.LegIDs
 
                         ' A contract in a multi-leg row is registered once per row it appears in.
                         ' A single-leg row is only registered if the entry has no rows yet, so a
@@ -1147,7 +1152,7 @@ Public Class MarketWatchHelper
                                 ' keep the same length.
                                 lobjRow = CType(larrRows.Item(lintCount), MWRow)
                                 If lobjRow.PositionOnScreen = pintRowIndex Then
-                                    larrRows.Remove(lobjRow)
+                                    larrRows.RemoveAt(lintCount)
                                     larrLegIDs.RemoveAt(lintCount)
                                 End If
                             Next
@@ -1765,7 +1770,7 @@ Public Class MarketWatchHelper
     Public Function getPrice(ByVal PintExchange As Integer, ByVal PintMarket As Integer, ByVal PintToken As Integer, ByVal pblnIsBuy As Boolean) As Double
         Dim lstrKey As String
         Dim ldblPrice As Double = 0
-        lstrKey = PintExchange & "^" & PintMarket & "^" & PintToken
+        lstrKey = PintToken & "^" & PintExchange & "^" & PintMarket
         ldblPrice = getPrice(lstrKey, pblnIsBuy)
         Return ldblPrice
     End Function
@@ -1797,7 +1802,7 @@ Public Class MarketWatchHelper
     Public Function getQuantity(ByVal PintExchange As Integer, ByVal PintMarket As Integer, ByVal PintToken As Integer, ByVal pblnIsBuy As Boolean) As Integer
         Dim lstrKey As String
         Dim lintQuantity As Integer
-        lstrKey = PintExchange & "^" & PintMarket & "^" & PintToken
+        lstrKey = PintToken & "^" & PintExchange & "^" & PintMarket
         lintQuantity = 0
         lintQuantity = getQuantity(lstrKey, pblnIsBuy)
         Return lintQuantity
@@ -1891,7 +1896,7 @@ Public Class MarketWatchHelper
             larrFields = Split(larrKeys(lintIndex), "^")
             lintTokens(lintIndex) = CInt(larrFields(0))
         Next
-        Return larrFields
+        Return Array.ConvertAll(lintTokens, Function(t) CStr(t))
     End Function
 
     ''' <summary>
