@@ -437,9 +437,9 @@ Partial Public Class MainWindow
                     Exit Sub
                 End If
 
-                ' LoadSectorCombo rebinds the combo and loses the selection, so the index is saved
-                ' here and restored afterwards.
-                Dim lintLoadsectorSelectedIndex As Integer = cboLoadSector.SelectedIndex
+                ' LoadSectorCombo rebinds the combo and loses the selection, so the selected ID is
+                ' saved here and restored afterwards.
+                Dim lobjLoadsectorSelectedValue As Object = cboLoadSector.SelectedValue
 
                 Dim sectorName As New ArrayList
                 sectorName.Add("ID")
@@ -455,7 +455,7 @@ Partial Public Class MainWindow
                 txtSector.Visibility = Windows.Visibility.Hidden
                 MessageBox.Show("Sector Added Sucessfully", AppTitle, MessageBoxButton.OK, MessageBoxImage.Information)
                 LoadSectorCombo()
-                cboLoadSector.SelectedIndex = lintLoadsectorSelectedIndex
+                cboLoadSector.SelectedValue = lobjLoadsectorSelectedValue
 
             Catch ex As Exception
                 MessageBox.Show("Problem in add Sector", AppTitle, MessageBoxButton.OK, MessageBoxImage.Information)
@@ -832,8 +832,8 @@ Partial Public Class MainWindow
                             lobjSelectColumns.Add("LastUpdateTime")
 
                             lobjSelectValues.Clear()
-                            ' The ID is taken from ItemMaster's maximum, not WatchMaster's.
-                            lobjSelectValues.Add(RSSDataAccessLayer.SelectMaxID("ItemMaster", "ID") + 1)
+                            ' The ID is taken from WatchMaster's maximum.
+                            lobjSelectValues.Add(RSSDataAccessLayer.SelectMaxID("WatchMaster", "ID") + 1)
                             lobjSelectValues.Add(pstrSymbolList(lintCounter).ToString.Trim)
                             lobjSelectValues.Add(pstrComnyNmeList(lintCounter).ToString.Trim)
                             lobjSelectValues.Add(feed.Items(lintItemCount).Links(0).Uri.ToString.Trim)
