@@ -140,6 +140,7 @@ Public Class ArbitragePortfolio
         'this function is used to add the data into the database
         Try
             If mstrName.Trim <> "" Then
+                ClearParamerer()
                 mstrParamNames.Add(f_Name)
                 mstrParamValues.Add(mstrName)
 
@@ -163,6 +164,7 @@ Public Class ArbitragePortfolio
 
     Public Function Delete(ByRef pstrResponse As String) As Boolean
         Try
+            ClearParamerer()
             mstrParamNames.Add(f_Id)
             mstrParamValues.Add(mintID)
             mobjRecordHelper = getRecordHelper(URL_Delete_ArbitragePortfolio)
