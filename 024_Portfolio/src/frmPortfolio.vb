@@ -20,6 +20,7 @@ Public Class frmPortfolio
     ''' rowstate.
     ''' </summary>
     Private mobjArbitragePortfolioDetails As ArbitragePortfolioDetails
+    Private mblnDetailsSaved As Boolean
 #End Region
 
     Public Sub New(ByVal pobjGetDataForStocks As DataForStocks.GetDataForStocks)
@@ -150,12 +151,12 @@ Public Class frmPortfolio
     Private Sub SetRecord()
         If btnEditRecord.Text = "&Save" Then
             SavePortfolioDetails()
-            FillPortfolios(True)
+            If mblnDetailsSaved Then FillPortfolios(True)
         ElseIf btnEditRecord.Text = "&Edit" Then
             ' Must run before FillPortfolios(False), which reads mobjArbitragePortfolioDetails; if
             ' it throws, the mode stays unchanged.
             PreEditPortfolioDetails()
-            FillPortfolios(False)
+            If mobjArbitragePortfolioDetails IsNot Nothing Then FillPortfolios(False)
         End If
         txtSymbolIndex.Focus()
     End Sub
@@ -199,8 +200,6 @@ Public Class frmPortfolio
                 Finally
                     Me.Cursor = Cursors.Default
                 End Try
-            Else
-                Throw New Exception("Please Select Row for Edit")
             End If
         End If
     End Sub
@@ -224,6 +223,7 @@ Public Class frmPortfolio
                 mobjArbitragePortfolioDetails = objPortfolioDetails
                 cboPContract.SelectedIndex = Convert.ToInt16(objPortfolio.FutureLeg)
             Catch ex As Exception
+                mobjArbitragePortfolioDetails = Nothing
                 MyMessage.Show(ex.Message, , Me.Text, CustomDialogIcons.Critical)
             End Try
         Else
@@ -237,6 +237,7 @@ Public Class frmPortfolio
     ''' itself passes the limit check.
     ''' </summary>
     Private Sub SavePortfolioDetails()
+        mblnDetailsSaved = False
         ' Save Part
         If cboPortfolios.SelectedIndex = -1 Or _
            cboPContract.SelectedIndex = -1 Or _
@@ -303,6 +304,7 @@ Public Class frmPortfolio
                 lobjRecordHelper = objPortfolioDetails.Add
                 lstPortfolioDetails.AddListViewRows(lobjRecordHelper)
             End If
+            mblnDetailsSaved = True
         Catch ex As Exception
             MyMessage.Show(ex.Message, , Me.Text, CustomDialogIcons.Critical)
         End Try
@@ -403,7 +405,6 @@ Public Class frmPortfolio
     Private Sub cboPortfolios_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboPortfolios.SelectedIndexChanged
         Dim objPortfolio As ArbitragePortfolio = CType(cboPortfolios.SelectedItem, ArbitragePortfolio)
         If objPortfolio Is Nothing Then
-            MyMessage.Show("Please select portfolio to Delete", , Me.Text, CustomDialogIcons.Critical)
             Exit Sub
         Else
             cboPContract.SelectedIndex = objPortfolio.FutureLeg
@@ -427,7 +428,7 @@ Public Class frmPortfolio
 
     Private Sub txtName_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtName.KeyDown
         If e.KeyCode = Keys.Enter Then
-            FillPortfolioDetails(True)
+            btnSavePortfolio.PerformClick()
         End If
     End Sub
 
