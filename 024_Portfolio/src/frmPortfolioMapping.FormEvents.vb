@@ -174,11 +174,6 @@ Partial Public Class frmPortfolioMapping
             End If
             Dim item As ListViewItem
 
-            For rowCnt As Int16 = 0 To lstPortfolio2.Items.Count - 1
-                item = lstPortfolio2.Items.Item(rowCnt)
-                item.SubItems(8).Text = 0
-            Next
-
             If CheckSelectedRowIsTotalRow(lstPortfolio1) Then
                 ' Two decimals, e.g. 12.5 is stored as "12.50".
                 lstPortfolio1.SelectedItems(0).SubItems.Item(3).Text = Format(CDbl(txtWeightage1.Text), ".00")
@@ -186,6 +181,10 @@ Partial Public Class frmPortfolioMapping
                 RemoveTotal(lstPortfolio1)
                 ' Without an amount nothing is recalculated; only the cell is changed.
                 If txtAmount.Text.Trim <> "" Then
+                    For rowCnt As Int16 = 0 To lstPortfolio1.Items.Count - 1
+                        item = lstPortfolio1.Items.Item(rowCnt)
+                        item.SubItems(8).Text = 0
+                    Next
                     txtTotal1.Text = CalculatePortfolio(lstPortfolio1, -1).ToString
                 End If
             End If
