@@ -462,10 +462,10 @@ Partial Public Class frmPortfolioMapping
             Dim strFirstSideTrans, strSecondSideTrans As String
             Cursor = Cursors.WaitCursor
             If pblnIsBuy = True Then
-                ' On buy, pEnumPrice is not passed on: both portfolios are priced with code 0,
-                ' portfolio 1 on side "1" and portfolio 2 on side "2". On sell the sides swap and
-                ' only portfolio 2 uses pEnumPrice.
-                strFirstSideTrans = getListviewValues(Me.lstPortfolio1, "1", 0, Me.txtClientCode.Text)
+                ' On buy, portfolio 1 goes on side "1" priced with pEnumPrice and portfolio 2 on
+                ' side "2" with code 0. On sell the sides swap and only portfolio 2 uses
+                ' pEnumPrice.
+                strFirstSideTrans = getListviewValues(Me.lstPortfolio1, "1", pEnumPrice, Me.txtClientCode.Text)
                 strSecondSideTrans = getListviewValues(Me.lstPortfolio2, "2", 0, Me.txtClientCode.Text)
                 strSideFileName = "BuyOrders"
                 strOtherSideTrans = "SellOrders"
