@@ -22,8 +22,8 @@ Partial Public Class frmPortfolioMapping
             lstrResponse = mobjGetDataForStocks.GetDataFromServer(OrderConstants.URL_ADD_ORDER, GetNames(), GetValues(pstrBuySell, pstrInstrumentName, pstrSymbol, pstrExpiryDate, pstrPrice, pstrBoardlot, pintProclient, pstrClientCode, pstrstkprc, pstrOptType), False, Nothing)
             lobjOrderResponse = New RecordHelper(lstrResponse)
             ' A positive number in the first field of the reply marks a failure, and field (1,0)
-            ' carries its error text. A non-numeric first field makes CInt throw, which the empty
-            ' Catch absorbs.
+            ' carries its error text. A non-numeric first field makes CInt throw, which the Catch
+            ' reports to the user.
             If CInt(lobjOrderResponse.getField(0, 0)) > 0 Then
                 If mstrFileName.Trim = "" Then
                     Dim lstrLocation As String
@@ -32,7 +32,7 @@ Partial Public Class frmPortfolioMapping
                     ' Builds the file-name stamp from space-separated pieces of the current
                     ' culture's long date and short time. Indexes 1 to 3 must exist, and piece 3
                     ' needs at least four characters for Remove. Otherwise the exception ends up
-                    ' in the empty Catch and no log is written.
+                    ' in the Catch, which reports it, and no log is written.
                     lstrSplittedDate = (((Date.Now.ToLongDateString & "," & Date.Now.ToShortTimeString()).Split(" "c))) 'splitted
                     Dim lstrBuySell As String
 
@@ -50,22 +50,22 @@ Partial Public Class frmPortfolioMapping
                     ' This is plain concatenation, so the file lands inside the application folder
                     ' only when ApplicationBase ends with a path separator.
                     mstrFileName = lstrLocation + lstrBuySell + lstrFileDateTime + "_Err.txt"
-
-
-                    Dim lobjFileStream As StreamWriter
-                    ' This StreamWriter constructor overwrites any existing file with the same
-                    ' name.
-                    lobjFileStream = New StreamWriter(mstrFileName)
-                    ' "Error -" follows pstrAllValues with nothing in between, so any separator
-                    ' must already be in pstrAllValues.
-                    lobjFileStream.WriteLine(pstrAllValues + "Error -" & lobjOrderResponse.getField(1, 0))
-                    lobjFileStream.Close()
-                    lobjFileStream = Nothing
                 End If
+
+
+                Dim lobjFileStream As StreamWriter
+                ' This StreamWriter constructor appends to any existing file with the same
+                ' name.
+                lobjFileStream = New StreamWriter(mstrFileName, True)
+                ' "Error -" follows pstrAllValues with nothing in between, so any separator
+                ' must already be in pstrAllValues.
+                lobjFileStream.WriteLine(pstrAllValues + "Error -" & lobjOrderResponse.getField(1, 0))
+                lobjFileStream.Close()
+                lobjFileStream = Nothing
             End If
             lobjOrderResponse = Nothing
         Catch ex As Exception
-
+            CommonDialog.MyMessage.Show(ex.Message, "", Me.Text, CommonDialog.CustomDialogIcons.Error_Renamed)
         End Try
     End Sub
 
