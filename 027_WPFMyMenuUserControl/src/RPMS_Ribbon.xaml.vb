@@ -52,6 +52,7 @@ Partial Public Class UserControl1
                                     If MyMappingImages.Contains("ZALVITRO STAR MF") Then
                                         NavScreen.Children.Add(CType(OpenChildScreen("ZALVITRO STAR MF", strScreenName), System.Windows.UIElement))
                                         AddToNotePad("ZALVITRO STAR MF")
+                                        Exit For
                                     Else
                                         ' Declining leaves the screen closed. Accepting opens it
                                         ' once and leaves the loop.
@@ -133,6 +134,7 @@ Partial Public Class UserControl1
                                     If MyMappingImages.Contains("SIP") Then
                                         NavScreen.Children.Add(CType(OpenChildScreen("SIP", strScreenName), System.Windows.UIElement))
                                         AddToNotePad("SIP")
+                                        Exit For
                                     Else
                                         Dim Res As Boolean = confirmationMessage("RPMS")
                                         If Res = False Then
