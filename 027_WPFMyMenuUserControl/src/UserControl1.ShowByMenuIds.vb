@@ -40,10 +40,10 @@ Partial Public Class UserControl1
                 ' Same name mapping as the permitted branch, so a tab is hidden under the same
                 ' rule that shows it.
                 Dim strnametab As String = objmnt.Name.Replace("mnt", "tab")
-                ' An item with no Name gives an empty tab name and is skipped here. It keeps
-                ' whatever visibility it already had, unlike in the submenu loops.
+                objmnt.Visibility = Visibility.Collapsed
+                ' An item with no Name gives an empty tab name, so no ribbon tab is searched
+                ' for it; the item itself is still collapsed, as in the submenu loops.
                 If Not String.IsNullOrEmpty(strnametab.Trim()) Then
-                    objmnt.Visibility = Visibility.Collapsed
                     ' Only direct children of MyRibbon are searched. A tab nested deeper keeps its
                     ' visibility.
                     For intRrd As Integer = 0 To MyRibbon.Items.Count - 1 Step 1
@@ -85,7 +85,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimfile = 0 To rgFile.Items.Count - 1
                     Dim objrmi As Control = rgFile.Items(intRimfile)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -110,7 +110,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimfileAddScripContract = 0 To rgFile.Items.Count - 1
                     Dim objrmi As Control = rgFile.Items(intRimfileAddScripContract)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -135,7 +135,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimfileOrder = 0 To rgFile.Items.Count - 1
                     Dim objrmi As Control = rgFile.Items(intRimfileOrder)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -161,7 +161,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimView = 0 To rgView.Items.Count - 1
                     Dim objrmi As Control = rgView.Items(intRimView)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -187,7 +187,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimViewAuctionDetails = 0 To rgView.Items.Count - 1
                     Dim objrmi As Control = rgView.Items(intRimViewAuctionDetails)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -211,7 +211,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimViewMessagelog = 0 To rgView.Items.Count - 1
                     Dim objrmi As Control = rgView.Items(intRimViewMessagelog)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -237,7 +237,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimMarketEye = 0 To rgView.Items.Count - 1
                     Dim objrmi As Control = rgView.Items(intRimMarketEye)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -261,7 +261,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimViewWareHouseDetails = 0 To rgView.Items.Count - 1
                     Dim objrmi As Control = rgView.Items(intRimViewWareHouseDetails)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -286,7 +286,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimATS = 0 To rgAts.Items.Count - 1
                     Dim objrmi As Control = rgAts.Items(intRimATS)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
 
                         Exit For
@@ -312,7 +312,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimEmployee = 0 To rgEmployee.Items.Count - 1
                     Dim objrmi As Control = rgEmployee.Items(intRimEmployee)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -337,7 +337,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimAdmin = 0 To rgAdmin.Items.Count - 1
                     Dim objrmi As Control = rgAdmin.Items(intRimAdmin)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -361,7 +361,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimAdminSurveillance = 0 To rgAdmin.Items.Count - 1
                     Dim objrmi As Control = rgAdmin.Items(intRimAdminSurveillance)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -385,7 +385,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimAdminDownload = 0 To rgAdmin.Items.Count - 1
                     Dim objrmi As Control = rgAdmin.Items(intRimAdminDownload)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -410,7 +410,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimTools = 0 To rgTools.Items.Count - 1
                     Dim objrmi As Control = rgTools.Items(intRimTools)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -434,7 +434,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intRimToolsChangePassword = 0 To rgTools.Items.Count - 1
                     Dim objrmi As Control = rgTools.Items(intRimToolsChangePassword)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
@@ -458,7 +458,7 @@ Partial Public Class UserControl1
                 Dim strnameRmi As String = objmnt.Name.Replace("mnt", "rmi")
                 For intrgToolsDownload = 0 To rgTools.Items.Count - 1
                     Dim objrmi As Control = rgTools.Items(intrgToolsDownload)
-                    If objrmi.Name = strnameRmi Then
+                    If strnameRmi <> "" AndAlso objrmi.Name = strnameRmi Then
                         objrmi.Visibility = Visibility.Collapsed
                         Exit For
                     End If
