@@ -78,7 +78,7 @@ Partial Public Class UserControl1
 
     Public Sub AddOpenWindows(ByVal pstrWindowName As String, ByVal pstrHeader As String)
         ' A window name is added only once. Later calls with the same name do nothing, even if the
-        ' header differs.
+        ' header differs, until its entry is removed.
         If marraylist.Contains(pstrWindowName) Then Exit Sub
         marraylist.Add(pstrWindowName)
         Dim objMenu As New RibbonApplicationMenuItem()
@@ -111,6 +111,7 @@ Partial Public Class UserControl1
                 ' updates the check marks.
                 If parray.Contains(ObjMenu.Name & ",False") Then
                     mntWindow.Items.RemoveAt(intIndex)
+                    marraylist.Remove(ObjMenu.Name)
                 End If
             End If
 
@@ -135,6 +136,7 @@ Partial Public Class UserControl1
                 mntWindow.Items.Remove(arrayList(ctr))
             Next
         End If
+        marraylist.Remove(pstrWindowName)
     End Sub
     Public Sub setwidth(ByVal pintWidth As Integer)
         MyRibbon.Width = pintWidth + 80
