@@ -723,7 +723,7 @@ Partial Public Class UserControl1
             tabQuickAccess.IsSelected = True
             rgQuickAccess.Focus()
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 End Class
