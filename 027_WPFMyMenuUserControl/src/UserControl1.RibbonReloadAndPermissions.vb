@@ -196,6 +196,7 @@ Partial Public Class UserControl1
             Exit Sub
         End If
         Myreader = New StreamReader(pstrMenuName)
+        Try
         strline = Myreader.ReadLine
 
         Do While strline IsNot Nothing
@@ -288,7 +289,9 @@ Partial Public Class UserControl1
             End If
             strline = Myreader.ReadLine
         Loop
-        Myreader.Close()
+        Finally
+            Myreader.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Searches only the top two levels of mntFile for the item named by the second field.
@@ -318,14 +321,13 @@ Partial Public Class UserControl1
                     CType(mymenu, System.Windows.Controls.Control).Visibility = Windows.Visibility.Collapsed
                     Exit For
                 End If
-                For jLoop = 0 To mymenu.Items.Count - 1
+                For jLoop = 0 To If(mymenu.GetType Is GetType(Microsoft.Windows.Controls.Ribbon.RibbonSeparator), 0, mymenu.Items.Count) - 1
                     mysubmenu = mymenu.Items(jLoop)
 
-                    ' Every child of a top-level entry that is not a RibbonApplicationMenuItem
-                    ' must itself be a RibbonApplicationMenuItem, or this CType throws
-                    ' InvalidCastException.
-                    myappsubmenu = CType(mysubmenu, Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem)
-                    If (myappsubmenu.Name).Trim.ToUpper = CStr("mntFile".ToUpper & (pstrarray(1)).Trim.ToUpper) Then
+                    ' Children of a top-level entry that are not RibbonApplicationMenuItems
+                    ' are skipped.
+                    myappsubmenu = TryCast(mysubmenu, Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem)
+                    If myappsubmenu IsNot Nothing AndAlso (myappsubmenu.Name).Trim.ToUpper = CStr("mntFile".ToUpper & (pstrarray(1)).Trim.ToUpper) Then
                         myappsubmenu.Visibility = Windows.Visibility.Collapsed
                         ' Both this Exit Sub and the Exit For above stop at the first match, so
                         ' each line hides at most one item.
@@ -362,7 +364,7 @@ Partial Public Class UserControl1
                     CType(mymenu, System.Windows.Controls.Control).Visibility = Windows.Visibility.Collapsed
                     Exit For
                 End If
-                For jLoop = 0 To mymenu.Items.Count - 1
+                For jLoop = 0 To If(mymenu.GetType Is GetType(Microsoft.Windows.Controls.Ribbon.RibbonSeparator), 0, mymenu.Items.Count) - 1
                     mysubmenu = mymenu.Items(jLoop)
 
                     myappsubmenu = CType(mysubmenu, Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem)
@@ -401,7 +403,7 @@ Partial Public Class UserControl1
                     CType(mymenu, System.Windows.Controls.Control).Visibility = Windows.Visibility.Collapsed
                     Exit For
                 End If
-                For jLoop = 0 To mymenu.Items.Count - 1
+                For jLoop = 0 To If(mymenu.GetType Is GetType(Microsoft.Windows.Controls.Ribbon.RibbonSeparator), 0, mymenu.Items.Count) - 1
                     mysubmenu = mymenu.Items(jLoop)
 
                     myappsubmenu = CType(mysubmenu, Microsoft.Windows.Controls.Ribbon.RibbonApplicationMenuItem)
