@@ -500,6 +500,9 @@ Public Class ContractSearchController
         Catch ex As Exception
             Trace.WriteLine("Error while Creating the MyExpiryDates View" & ex.Message)
         Finally
+            If lSqlCommand IsNot Nothing Then
+                lSqlCommand.Dispose()
+            End If
             lSqlCommand = Nothing
         End Try
 
@@ -664,6 +667,9 @@ Public Class ContractSearchController
         Catch ex As Exception
             Trace.WriteLine("Error while Creating the MyContracts View" & ex.Message)
         Finally
+            If lSqlCommand IsNot Nothing Then
+                lSqlCommand.Dispose()
+            End If
             lSqlCommand = Nothing
         End Try
 
