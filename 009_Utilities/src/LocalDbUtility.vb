@@ -942,7 +942,13 @@ Public Class LocalDbUtility
                     objCommand = pobjCommand
                 End If
                 objCommand.CommandText = pstrUpdateQuery
-                objCommand.ExecuteNonQuery()
+                Try
+                    objCommand.ExecuteNonQuery()
+                Finally
+                    If pobjCommand Is Nothing Then
+                        objCommand.Dispose()
+                    End If
+                End Try
             End SyncLock
             Return True
         Catch ex As Exception
