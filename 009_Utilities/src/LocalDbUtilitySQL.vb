@@ -132,10 +132,8 @@ Imports System.Text
                 ' Zero stays as the plain text "0" with no decimal places. The string is compared
                 ' numerically here through late binding.
                 If lstrValue <> 0 Then
-                    ' The divisor is 1 followed by pintPresion zeros, built as an Int16. Precision
-                    ' must therefore be 1 to 4; at 5 the value 100000 overflows Int16, and the
-                    ' exception is not caught here.
-                    Dim intdec As Integer = Convert.ToInt16("1" & StrDup(pintPresion, "0"))
+                    ' The divisor is 1 followed by pintPresion zeros.
+                    Dim intdec As Double = Math.Pow(10, pintPresion)
                     lstrValue = (Convert.ToDouble(lstrValue)) / intdec
                     Dim intdecval As Integer = lstrValue.IndexOf(".")
                     ' A whole-number result has no point yet; one is appended so the padding below
@@ -148,7 +146,7 @@ Imports System.Text
                     ' truncated.
                     lstrValue = lstrValue.PadRight((intdecval + pintPresion + 1), "0"c)
                 End If
-            Else
+            ElseIf IsNumeric(pobjValue) Then
                 lstrValue = pobjValue
             End If
 
