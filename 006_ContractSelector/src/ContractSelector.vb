@@ -977,8 +977,8 @@ Public Class ContractSelector
     End Sub
 
     ''' <summary>
-    ''' Nothing happens before Load completes. On an exception the error is logged, and the token
-    ''' and contract keep their previous values.
+    ''' Nothing happens before Load completes. On an exception the error is logged, the token is
+    ''' reset to zero and the contract keeps its previous value.
     ''' </summary>
     Public Sub PopulateCurrentToken()
         If mblnLoadingComplete Then
@@ -998,6 +998,7 @@ Public Class ContractSelector
                     mintToken = 0
                 End If
             Catch ex As Exception
+                mintToken = 0
                 Logger.WriteLog("Error in Current Token" + ex.Message)
             End Try
         End If
