@@ -636,7 +636,7 @@ Public Class ContractSelector
                 cmbInstrumentName.Items.AddRange(mobjUtilityScip.FetchInstrumentNames(mstrExchangeId, mstrMarketId, 0))
             End If
         Catch ex As Exception
-
+            Logger.WriteLog("Error in ContractSelector.InitializeComponentCustom : " & ex.Message)
         End Try
 
         Me.cmbOptionType.Items.Clear()
