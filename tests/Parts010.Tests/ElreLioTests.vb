@@ -45,4 +45,36 @@ Public Class ElreLioTests
             End Using
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PinMailerReportEmptiesAndTellsTheUserWhenAReplyCannotBeRead()
+        Using lobjServer As New ReplyServer("0|1 user|1~AL|AL02|SECRET2|X|al@example.com|||||||",
+                                            "0|2 users|2~JO BO|JB01|SECRET1|X|jb@example.com|MAIN ST| |  |TOWN|STATE|INDIA|12345~AL|AL02")
+            Dim lobjData As DataForStocks.GetDataForStocks = lobjServer.Connect()
+
+            Using lobjForm As New ElreLio.frmreports(lobjData, Nothing)
+                lobjForm.Show()
+                Dim lobjView As Button = DirectCast(FindNamed(lobjForm, "Cmpbtnview"), Button)
+                Dim lobjViewer As ReportViewer = Find(Of ReportViewer)(lobjForm)
+                lobjView.PerformClick()
+
+                ' The second reply's last record is cut short, so reading it fails: no row of it,
+                ' nor of the search before, may stay in the report, and the user is told.
+                Dim lstrMessages As New List(Of String)
+                Using lobjCloser As New Timer With {.Interval = 100}
+                    AddHandler lobjCloser.Tick, Sub()
+                                                    For Each lobjBox As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot lobjForm AndAlso f.Modal).ToArray()
+                                                        lstrMessages.Add(lobjBox.Text)
+                                                        lobjBox.Close()
+                                                    Next
+                                                End Sub
+                    lobjCloser.Start()
+                    lobjView.PerformClick()
+                End Using
+
+                Assert.Equal(0, DirectCast(lobjViewer.LocalReport.DataSources.Single().Value, DataTable).Rows.Count)
+                Assert.Single(lstrMessages)
+            End Using
+        End Using
+    End Sub
 End Class
