@@ -67,10 +67,12 @@ Namespace UtilitiesHelper
             lhstbLongExpiryDates = CType(mobjLongExpiryDates(pstrExchangeId & "|" & pstrMarketId), Hashtable)
             If Not lhstbLongExpiryDates Is Nothing AndAlso Not lhstbLongExpiryDates.Contains(pobjMyExpiryDatesSQL.LongExpiryDate) Then
                 lhstbLongExpiryDates.Add(pobjMyExpiryDatesSQL.LongExpiryDate, pobjMyExpiryDatesSQL)
-                ' The text table for the same key must exist by this point too. The upper-cased
-                ' key makes text lookups ignore case.
+                ' The text table is filled only when AddStringExpiryList has created it. The
+                ' upper-cased key makes text lookups ignore case.
                 lhstbStringDates = CType(mobjStringExpiryDates(pstrExchangeId & "|" & pstrMarketId), Hashtable)
-                lhstbStringDates.Add(pobjMyExpiryDatesSQL.StringExpiryDate.Trim.ToUpper, pobjMyExpiryDatesSQL)
+                If Not lhstbStringDates Is Nothing Then
+                    lhstbStringDates.Add(pobjMyExpiryDatesSQL.StringExpiryDate.Trim.ToUpper, pobjMyExpiryDatesSQL)
+                End If
             End If
         End Sub
 
