@@ -9,7 +9,7 @@ Namespace UtilitiesHelper
     ''' Singleton that reads the masters database. The connection and the lookup caches are Shared,
     ''' so every caller works on the same connection and the same cached lists. Most lookups take
     ''' the mobjSharedObj lock so that queries on that one connection run one at a time.
-    ''' GetDistinctSeries, GetDistinctGroup and GetNextMonthScript run without it.
+    ''' GetDistinctSeries, GetDistinctGroup and GetNextMonthScript take it as well.
     ''' </summary>
     <Serializable()> _
     Partial Public Class UtilityScript
@@ -29,7 +29,7 @@ Namespace UtilitiesHelper
         Private Shared mobjSharedObj As New Object
         ''' <summary>
         ''' Expiry dates are cached per exchange and market. GetExpiryDates fills this cache only
-        ''' when no symbol filter was given.
+        ''' when neither a symbol nor an instrument type filter was given.
         ''' </summary>
         Private Shared mobjMyExpiryDates As New MyExpiryDatesHash()
         ''' <summary>
@@ -58,9 +58,11 @@ Namespace UtilitiesHelper
         ''' </summary>
         Public Shared ReadOnly Property GetInstance() As UtilityScript
             Get
-                If (mobjInstance Is Nothing) Then
-                    mobjInstance = New UtilityScript()
-                End If
+                SyncLock mobjSharedObj
+                    If (mobjInstance Is Nothing) Then
+                        mobjInstance = New UtilityScript()
+                    End If
+                End SyncLock
                 Return mobjInstance
             End Get
         End Property
@@ -230,6 +232,7 @@ Namespace UtilitiesHelper
         ''' </summary>
         Public Function DisConnectMasters() As Boolean
             Dim blnRetVal As Boolean
+            SyncLock mobjSharedObj
             Try
 
                 If Not mobjSQLLiteMastersCon Is Nothing Then
@@ -244,6 +247,7 @@ Namespace UtilitiesHelper
             Catch ex As Exception
                 blnRetVal = False
             End Try
+            End SyncLock
             Return blnRetVal
         End Function
         ''' <summary>
@@ -718,6 +722,7 @@ Namespace UtilitiesHelper
             Dim objList As New ArrayList
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
+            SyncLock mobjSharedObj
             Try
                 If ConnectMasters() Then
                     lobjCmd = mobjSQLLiteMastersCon.CreateCommand()
@@ -747,6 +752,7 @@ Namespace UtilitiesHelper
                 End If
                 lobjCmd = Nothing
             End Try
+            End SyncLock
 
             Return objList.ToArray(GetType(String))
         End Function
@@ -834,6 +840,7 @@ Namespace UtilitiesHelper
             Dim lobjCmd As SQLiteCommand
             Dim lobjRdr As SQLiteDataReader = Nothing
 
+            SyncLock mobjSharedObj
             Try
                 Dim lobjMyContractFieldInfoName As MyContractFieldName
                 If ConnectMasters() Then
@@ -869,7 +876,7 @@ Namespace UtilitiesHelper
                             lobjScript.PQFactor = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.PQFactor))
                         End If
 
-                        If Not lobjScript.TradingUnit Is Nothing AndAlso lobjScript.TradingUnit.Trim.Length > 0 AndAlso (lobjScript.TradingUnit <> "0") Then
+                        If Not lobjMyContractFieldInfoName.TradingUnit Is Nothing AndAlso lobjMyContractFieldInfoName.TradingUnit.Trim.Length > 0 AndAlso (lobjMyContractFieldInfoName.TradingUnit <> "0") Then
                             lobjScript.TradingUnit = LocalDbUtility.GetStringValue(lobjRdr(lobjMyContractFieldInfoName.TradingUnit))
                         End If
                         lobjScript.ExchangeId = pintExchangeId
@@ -887,6 +894,7 @@ Namespace UtilitiesHelper
                 End If
                 lobjCmd = Nothing
             End Try
+            End SyncLock
             Return lobjScripts
         End Function
         ''' <summary>
@@ -1092,21 +1100,21 @@ Namespace UtilitiesHelper
                                 ' The joined text is split back into arrays. With no rows both
                                 ' lists stay Nothing, and Nothing is returned.
                                 lintLongValueList = lstrLongExpiryList.ToString().Split("|"c)
-                                ' Only lists not narrowed by symbol go into the cache, because the
-                                ' cache is keyed by exchange and market alone.
-                                If pstrSymbol.Trim().Length = 0 Then
+                                ' Only lists not narrowed by symbol or instrument type go into the
+                                ' cache, because the cache is keyed by exchange and market alone.
+                                If pstrSymbol.Trim().Length = 0 AndAlso pstrInstType.Trim().Length = 0 Then
                                     mobjMyExpiryDates.AddLongExpiryList(lintLongValueList, pintExchangeId, pintMarketId)
                                 End If
                             End If
 
                             If (Not lstrStringExpiryList Is Nothing) Then
                                 lintStringValueList = lstrStringExpiryList.ToString().Split("|"c)
-                                If pstrSymbol.Trim().Length = 0 Then
+                                If pstrSymbol.Trim().Length = 0 AndAlso pstrInstType.Trim().Length = 0 Then
                                     mobjMyExpiryDates.AddStringExpiryList(lintStringValueList, pintExchangeId, pintMarketId)
                                 End If
                             End If
 
-                            If pstrSymbol.Trim().Length = 0 Then
+                            If pstrSymbol.Trim().Length = 0 AndAlso pstrInstType.Trim().Length = 0 Then
                                 mobjMyExpiryDates.AddExpiryList(lintLongValueList, lintStringValueList, pintExchangeId, pintMarketId)
                             End If
                             If pblnGetLongExpiryDates Then
@@ -1248,7 +1256,7 @@ Namespace UtilitiesHelper
                                 End If
                                 ' The company name is a prefix: "ABC" is searched as LIKE 'ABC%'.
                                 If pstrCompanyName <> "" Then
-                                    lstrQry = lstrQry + " AND sccompanyname like @CompanyName"
+                                    lstrQry = lstrQry + If(lstrQry.Contains(" WHERE "), " AND ", " WHERE ") + "sccompanyname like @CompanyName"
                                 End If
                                 lstrQry = lstrQry + " ORDER BY " + SecurityBean.f_Symbol + " asc"
                                 lblnQuerySet = True
@@ -1336,7 +1344,7 @@ Namespace UtilitiesHelper
                             ' exactly and the caller supplies % for a pattern. A Nothing symbol
                             ' throws on Trim and gives Nothing.
                             If pstrSymbol.Trim.Length > 0 Then
-                                lstrQry = lstrQry & " AND " & SecurityBean.f_Symbol & " Like @Symbol"
+                                lstrQry = lstrQry & If(lstrQry.Contains(" WHERE "), " AND ", " WHERE ") & SecurityBean.f_Symbol & " Like @Symbol"
                             End If
 
 
@@ -1667,8 +1675,8 @@ Namespace UtilitiesHelper
 #End Region
 
         ''' <summary>
-        ''' Distinct strike prices for a symbol and instrument, divided by 100 for display, in
-        ''' stored strike order. The expiry filter applies only when plngExpiryDate is above 0.
+        ''' Distinct strike prices for a symbol and instrument, divided by 100 for display (by
+        ''' 10000 on the currency market), in stored strike order. The expiry filter applies only when plngExpiryDate is above 0.
         ''' Returns an empty array when nothing matches and Nothing on error.
         ''' </summary>
         Public Function GetStrikePrices(ByVal pintExchangeId As Integer, ByVal pstrSymbol As String, Optional ByVal pstrInstrumentName As String = "", Optional ByVal plngExpiryDate As Long = 0, Optional ByVal pobjMarketId As Object = "", Optional ByVal pblnSearchByName As Boolean = False) As String()
@@ -1708,12 +1716,12 @@ Namespace UtilitiesHelper
                         objMyContractFieldInfoName = _
                                     mobjMyContractFieldController.GetMyContractFieldNames(pintExchangeId, CInt(pstrMarketId))
 
-                        ' The strikes' division reverses GetActualStrikePrice for non-currency
-                        ' markets. It divides by 100.0, so an integer column keeps the remainder
-                        ' (1250 gives 12.5) and a future's -1 stays below zero (-0.01), which the
-                        ' selectors show as no strike.
+                        ' The strikes' division reverses GetActualStrikePrice: 10000.0 on currency,
+                        ' else 100.0, so an integer column keeps the remainder (1250 gives 12.5)
+                        ' and a future's -1 stays below zero (-0.01), which the selectors show as
+                        ' no strike.
                         lstrColumn = If(pblnStrikes, objMyContractFieldInfoName.StrikePrice, objMyContractFieldInfoName.OptionType)
-                        lstrQry = "SELECT DISTINCT ( " + lstrColumn + If(pblnStrikes, " / 100.0", "") + " ) FROM " + objMyContractFieldInfoName.TableName
+                        lstrQry = "SELECT DISTINCT ( " + lstrColumn + If(pblnStrikes, If(CInt(pstrMarketId) = SELRANEX_CURRENCY_VALUE, " / 10000.0", " / 100.0"), "") + " ) FROM " + objMyContractFieldInfoName.TableName
                         lstrQry = lstrQry & " WHERE 1 = 1 "
                         ' A blank instrument (the option chain asks so) takes every instrument.
                         If If(pstrInstrumentName, "").Trim.Length > 0 Then
@@ -1834,7 +1842,7 @@ Namespace UtilitiesHelper
             If (pobjMap.PQFactor.Trim.Length > 0) AndAlso (pobjMap.PQFactor <> "0") Then
                 pobjScript.PQFactor = LocalDbUtility.GetStringValue(pobjRdr(pobjMap.PQFactor))
             End If
-            If pblnById AndAlso (pobjMap.TradingUnit.Trim = "0" OrElse pobjRdr(pobjMap.TradingUnit) Is DBNull.Value) Then
+            If pblnById AndAlso (pobjMap.TradingUnit.Trim = "0" OrElse (pobjMap.TradingUnit.Trim.Length > 0 AndAlso pobjRdr(pobjMap.TradingUnit) Is DBNull.Value)) Then
                 pobjScript.TradingUnit = CStr(0)
             ElseIf (pobjMap.TradingUnit.Trim.Length > 0) AndAlso (pobjMap.TradingUnit <> "0") Then
                 pobjScript.TradingUnit = If(pblnById, CType(pobjRdr(pobjMap.TradingUnit), String), LocalDbUtility.GetStringValue(pobjRdr(pobjMap.TradingUnit)))
