@@ -211,4 +211,36 @@ Public Class DownloadsTests
             File.Delete(lstrDatabase)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub PartialDownloadAddsANewContractOnce()
+        Dim lstrDatabase As String = Path.Combine(Path.GetDirectoryName(GetType(clsFTP).Assembly.Location), Constants.General.DATABASE_MASTERS & ".db")
+        File.Delete(lstrDatabase)
+        Using lobjCreate As New Finisar.SQLite.SQLiteConnection("Data Source=" & lstrDatabase & ";New=True")
+            lobjCreate.Open()
+            Dim lobjCmd As Finisar.SQLite.SQLiteCommand = lobjCreate.CreateCommand()
+            lobjCmd.CommandText = "CREATE TABLE Contracts (NCNID INTEGER, NCNToken INTEGER, NCNInstrumentName VARCHAR(10), NCNSymbol VARCHAR(20), NCNExpiryDate INTEGER, DisplayExpiryDate VARCHAR(20), NCNStrikePrice INTEGER, " &
+                                  "NCNOptionType VARCHAR(2), NCNBoardLotQuantity INTEGER, NCNTickSize INTEGER, NCNName VARCHAR(40), NCNExerciseStartDate VARCHAR(20), NCNExerciseEndDate VARCHAR(20), NCNSCID INTEGER, NCNSequenceId INTEGER)"
+            lobjCmd.ExecuteNonQuery()
+        End Using
+        Try
+            Using lobjServer As New ReplyServer("0|1 new|0|1~11,35001,FUTIDX,NIFTY,1300000000,27 Jan 2011,-1,XX,50,5,NIFTY,0,0,0,9"),
+                  lobjMessages As New MessageCloser,
+                  lobjForm As New frmDeltaDownload(lobjServer.Connect())
+                lobjForm.Show()
+
+                lobjForm.DownloadScripts(True, False, frmDeltaDownload.DOWNLOAD_TYPE.Partial)
+
+                Assert.Equal(2, lobjMessages.WaitFor(2))
+                Using lobjRead As New Finisar.SQLite.SQLiteConnection("Data Source=" & lstrDatabase & ";New=False")
+                    lobjRead.Open()
+                    Dim lobjCmd As Finisar.SQLite.SQLiteCommand = lobjRead.CreateCommand()
+                    lobjCmd.CommandText = "SELECT COUNT(*) FROM Contracts WHERE NCNID = 11"
+                    Assert.Equal(1, CInt(lobjCmd.ExecuteScalar()))
+                End Using
+            End Using
+        Finally
+            File.Delete(lstrDatabase)
+        End Try
+    End Sub
 End Class
