@@ -69,6 +69,16 @@ Public Class MastersTests
     End Sub
 
     <Fact>
+    Public Sub CurrencyStrikesAreShownAsQuoted()
+        Dim lobjCommand As SQLiteCommand = UtilityScript.MastersConnection.CreateCommand()
+        lobjCommand.CommandText = "CREATE TABLE NseCurrencyContracts (NCCINSTRUMENT VARCHAR(10), NCCSYMBOL VARCHAR(20), NCCEXPIRYDATE INTEGER, NCCSTRIKEPRICE INTEGER)"
+        lobjCommand.ExecuteNonQuery()
+        lobjCommand.CommandText = "INSERT INTO NseCurrencyContracts VALUES ('OPTCUR', 'USDINR', 1300000000, 825000)"
+        lobjCommand.ExecuteNonQuery()
+        Assert.Equal(New String() {"82.5"}, UtilityScript.GetInstance.GetStrikePrices(EX_NSE_VALUE, "USDINR", "OPTCUR", 0, SELRANEX_CURRENCY_VALUE))
+    End Sub
+
+    <Fact>
     Public Sub WithoutAMastersFileNoConnectionIsMadeAndNoScriptFound()
         UtilityScript.GetInstance.DisConnectMasters()
         Assert.False(UtilityScript.GetInstance.ConnectMasters())
