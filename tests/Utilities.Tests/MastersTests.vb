@@ -69,6 +69,15 @@ Public Class MastersTests
     End Sub
 
     <Fact>
+    Public Sub PlainExpiryListIsNotTheCachedListOfOneInstrument()
+        Dim lobjCommand As SQLiteCommand = UtilityScript.MastersConnection.CreateCommand()
+        lobjCommand.CommandText = "INSERT INTO Contracts VALUES (14, 35004, 'OPTIDX', 'NIFTY', 1302000000, '24 Feb 2011', 580000, 'CE', 50, 5, 'NIFTY', 4)"
+        lobjCommand.ExecuteNonQuery()
+        Assert.Equal(New String() {"1300000000"}, UtilityScript.GetInstance.GetExpiryDates(EX_NSE_VALUE, SELRANEX_DERIVATIVE_VALUE, "", "FUTIDX", True))
+        Assert.Equal(New String() {"1300000000", "1302000000"}, UtilityScript.GetInstance.GetExpiryDates(EX_NSE_VALUE, SELRANEX_DERIVATIVE_VALUE, "", "", True))
+    End Sub
+
+    <Fact>
     Public Sub CurrencyStrikesAreShownAsQuoted()
         Dim lobjCommand As SQLiteCommand = UtilityScript.MastersConnection.CreateCommand()
         lobjCommand.CommandText = "CREATE TABLE NseCurrencyContracts (NCCINSTRUMENT VARCHAR(10), NCCSYMBOL VARCHAR(20), NCCEXPIRYDATE INTEGER, NCCSTRIKEPRICE INTEGER)"
