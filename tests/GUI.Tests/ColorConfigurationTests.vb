@@ -101,4 +101,23 @@ Public Class ColorConfigurationTests
         Assert.Equal(Color.WhiteSmoke.ToArgb, lobjRead.BackColor.ToArgb)
     End Sub
 
+    <Fact>
+    Public Sub FirstRuleGoesIntoAnEmptyTableAndKeepsItsFont()
+        Dim lstrFile As String = Path.Combine(Application.StartupPath, "EmptyColorInfo.db")
+        If File.Exists(lstrFile) Then File.Delete(lstrFile)
+        Using lobjConnection As New SQLiteConnection("Data Source=" & lstrFile & ";New=True;Compress=True;Synchronous=False")
+            lobjConnection.Open()
+            Dim lobjCommand As SQLiteCommand = lobjConnection.CreateCommand()
+            lobjCommand.CommandText = "CREATE TABLE ColorInfo (Id INTEGER, FormId TEXT, Description TEXT, ColumnIdentifier TEXT, CompareValue TEXT, CompareCondition TEXT, BackColor TEXT, ForeColor TEXT, Font TEXT, ControlName TEXT, Priority INTEGER, ColumnId TEXT, ShowInfo TEXT, IsListView TEXT)"
+            lobjCommand.ExecuteNonQuery()
+            Dim lobjRule As ColorInfo = NewRule()
+            lobjRule.Font = New Font("Arial", 12, FontStyle.Bold Or FontStyle.Italic)
+            Assert.True(ColorInfo.AddInfo(lobjConnection, lobjRule, New ColorInfoCollection()))
+            Dim lobjRead As ColorInfo = ColorInfo.GetColorInfo(lobjConnection).Cast(Of ColorInfo).Single()
+            Assert.Equal(1, lobjRead.ID)
+            Assert.Equal(FontStyle.Bold Or FontStyle.Italic, lobjRead.Font.Style)
+            Assert.Equal(12.0F, lobjRead.Font.SizeInPoints)
+        End Using
+    End Sub
+
 End Class
