@@ -71,6 +71,19 @@ Public Class ControlTests
     End Sub
 
     <Fact>
+    Public Sub AutoCompleteWidensAgainWhenBackspaceShortensThePrefix()
+        Using lobjForm As New Form()
+            Dim lobjBox As New KeyAutoComplete()
+            lobjForm.Controls.Add(lobjBox)
+            lobjBox.Choices = New String() {"INFY", "ACC", "INFRA", "TCS"}
+            lobjBox.Type("infr", Keys.R)
+            Assert.Equal(New Object() {"INFRA"}, lobjBox.Items.Cast(Of Object).ToArray())
+            lobjBox.Type("INF", Keys.Back)
+            Assert.Equal(New Object() {"INFRA", "INFY"}, lobjBox.Items.Cast(Of Object).ToArray())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TabChangeCanBeCancelledAndADisabledTabIsRefused()
         Using lobjForm As New Form() With {.Size = New Size(400, 300), .StartPosition = FormStartPosition.Manual, .Location = New Point(0, 0)}
             Dim lobjTabs As New cmpTabControl() With {.Dock = DockStyle.Fill}
