@@ -373,9 +373,9 @@ Namespace LocalDb
                         lobjReturnString.Append(ScreensConstants.DisplayColumnNamesConstants.rowDelimiter)
                         Dim lstrSumDisplayArray As String = ""
                         For i As Integer = 0 To mobjUserScreenFieldsColl.Count - 1
-                            ' lstrSumDisplayArray starts as "" rather than Nothing, so a record
-                            ' delimiter is written before every cell, the first one included.
-                            If Not lstrSumDisplayArray Is Nothing Then
+                            ' A record delimiter is written before every cell but the first,
+                            ' as between the cells of a data row.
+                            If Not lstrSumDisplayArray Is Nothing AndAlso i > 0 Then
                                 lstrSumDisplayArray = lstrSumDisplayArray & ScreensConstants.DisplayColumnNamesConstants.recordDelimiter
                             Else
                                 lstrSumDisplayArray = lstrSumDisplayArray + ""
