@@ -490,6 +490,8 @@ Public Class ScreenSQL
                                             Else
                                                 ldblPreviousValue = larrPreviousValue(lintCntr)
                                             End If
+                                        ElseIf lstrFunctionType = "MAX" AndAlso larrPreviousValue(lintCntr) Is Nothing Then
+                                            ldblPreviousValue = ldblValue
                                         Else
                                             ldblPreviousValue = larrPreviousValue(lintCntr)
                                         End If
@@ -1007,7 +1009,7 @@ Public Class ScreenSQL
             Return "0" & "||" & lintCounter & Constants.StockConstants.RECORDSEPARATOR & lobjResultsBuilder.ToString
         Catch ex As Exception
             Logger.WriteLog("Error in GetPreEditUserScreenFields() : " & ex.Message)
-            Return False
+            Return "1" & Constants.StockConstants.COLUMNSEPARATOR & ex.Message
         Finally
             If Not lobjSqlReader Is Nothing Then
                 lobjSqlReader.Close()
@@ -1184,7 +1186,7 @@ Public Class ScreenSQL
                     If mstrSCRTable.Trim.Length > 0 Then
                         mstrSCRTable = ScreenField.ConvertFunctionsToSqliteFormat(mstrSCRTable)  'convert function into sqlite format
                     End If
-                    mstrSCRWhereClause = lobjDataRow(Constants.ScreenBean.f_WhereClause)
+                    mstrSCRWhereClause = Utilities.LocalDbUtilitySQL.GetStringValue(lobjDataRow(Constants.ScreenBean.f_WhereClause))
 
                     mblnSummaryTypeIsPresent = IsColumnPresentInTable(lobjDataColCollection, "SCRSUMMARYTYPE")
 
