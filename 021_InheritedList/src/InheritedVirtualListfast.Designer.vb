@@ -21,7 +21,9 @@ Partial Class InheritedVirtualListfast
     Private Sub InitializeComponent()
         Dim Vs2010MenuStripRenderer1 As Vs2010Renderers.Renderers.Vs2010MenuStripRenderer = New Vs2010Renderers.Renderers.Vs2010MenuStripRenderer()
         Dim Vs2010DefaultMenuStripColorTable1 As Vs2010Renderers.ColorTables.Vs2010DefaultMenuStripColorTable = New Vs2010Renderers.ColorTables.Vs2010DefaultMenuStripColorTable()
+        Me.components = New System.ComponentModel.Container()
         Me.cmPersistInfo = New Vs2010Renderers.Controls.Vs2010ContextMenu()
+        Me.components.Add(Me.cmPersistInfo)
         Me.mntListviewColorSettings = New System.Windows.Forms.ToolStripMenuItem()
         Me.mntCopy = New System.Windows.Forms.ToolStripMenuItem()
         Me.mntSaveSettings = New System.Windows.Forms.ToolStripMenuItem()
@@ -133,7 +135,7 @@ Partial Class InheritedVirtualListfast
         Me.BackColor = System.Drawing.Color.WhiteSmoke
         Me.ContextMenuStrip = Me.cmPersistInfo
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 11.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Pixel, CType(0, Byte))
-        Me.ForeColor = System.Drawing.Color.White
+        Me.ForeColor = System.Drawing.Color.Black
         Me.FullRowSelect = True
         Me.HideSelection = False
         Me.OverlayText.TextColor = System.Drawing.Color.Red
