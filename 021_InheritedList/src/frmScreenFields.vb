@@ -513,6 +513,8 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
     Private Function SaveNetColumnListToFile(ByVal pstrFileName As String, Optional ByRef pobjColumnHeader As ListView.ColumnHeaderCollection = Nothing) As String
+        Dim lobjFileStream As FileStream = Nothing
+        Dim lobjSW As StreamWriter = Nothing
         Try
 
             If Not pstrFileName Is Nothing Then
@@ -522,8 +524,8 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
                 If (File.Exists(lstrFullFilePath)) Then
                     File.Delete(lstrFullFilePath)
                 End If
-                Dim lobjFileStream As New FileStream(lstrFullFilePath, FileMode.Append, FileAccess.Write)
-                Dim lobjSW As New StreamWriter(lobjFileStream)
+                lobjFileStream = New FileStream(lstrFullFilePath, FileMode.Append, FileAccess.Write)
+                lobjSW = New StreamWriter(lobjFileStream)
                 Dim lobjStringBuilder As New StringBuilder()
                 Dim lintCount As Integer
                 Dim lstrSelectionCode As String
@@ -588,6 +590,13 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
             End If
         Catch ex As Exception
             Return "Unable to save column details"
+        Finally
+            If lobjSW IsNot Nothing Then
+                lobjSW.Close()
+            End If
+            If lobjFileStream IsNot Nothing Then
+                lobjFileStream.Close()
+            End If
         End Try
     End Function
 
@@ -888,14 +897,21 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
             If (lvwScreenFields.Items(lintCount).SubItems(4).Text = IsColumnSelected.Selected _
                     OrElse AdditionalCheckForIsRemovable(lvwScreenFields.Items(lintCount).SubItems(1).Text) = False) Then
+                Dim lintRecordIndex As Integer = lintCount + 1
+                For lintRecord As Integer = 1 To mobjRecordHelper.getRecords.Length - 1
+                    If mobjRecordHelper.getField(lintRecord, UserScreenFields.USFSFID) = lvwScreenFields.Items(lintCount).SubItems(2).Text Then
+                        lintRecordIndex = lintRecord
+                        Exit For
+                    End If
+                Next
                 For lobjParams = UserScreenFields.USFID To lintParamCount
 
                     ' /// Set the fields
                     larrParameterNames(lintTempCount * lintParamCount + lobjParams) = mstrSaveParameterNames(lobjParams) & lintTempCount
-                    ' Record 0 is the status record, so list row i reads record i + 1, and fields
+                    ' Each list row reads the fetched record with its field id, and fields
                     ' not overwritten below keep that record's values. Names get the row number as
                     ' a suffix, so the third row's id is named f_Id & 2.
-                    larrParameterValues(lintTempCount * lintParamCount + lobjParams) = mobjRecordHelper.getField(lintCount + 1, lobjParams)
+                    larrParameterValues(lintTempCount * lintParamCount + lobjParams) = mobjRecordHelper.getField(lintRecordIndex, lobjParams)
                 Next
 
                 larrParameterValues(lintTempCount * lintParamCount + UserScreenFields.USFUSID) = mlngUserId
@@ -1065,14 +1081,8 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
                 GoTo Here
             End If
         End If
-        Dim lobjRecordHelper As RecordSplitter.RecordHelper
-
-
         lstrStatus = SaveData(Nothing)
 
-        lobjRecordHelper = New RecordSplitter.RecordHelper(lstrStatus)
-
-        lstrStatus = lobjRecordHelper.getField(0, 1)
     Here:
         ' An empty status from either path is reported as success.
         If lstrStatus Is Nothing OrElse lstrStatus.Trim().Length = 0 Then
@@ -1233,14 +1243,14 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
     ''' <summary>
-    ''' Only records 2 to mintNumberOfRecords are searched, and an id that is not found counts as
+    ''' Records 1 to mintNumberOfRecords are searched, and an id that is not found counts as
     ''' not removable. A removable record must also pass AdditionalCheckForIsRemovable.
     ''' </summary>
     Private Function IsRemovable(ByVal pstrFieldId As String) As Boolean
 
         Dim lintCounter As Integer
 
-        For lintCounter = 2 To mintNumberOfRecords
+        For lintCounter = 1 To mintNumberOfRecords
             If (mobjRecordHelper.getField(lintCounter, UserScreenFields.USFSFID) = pstrFieldId) Then
 
                 If (mobjRecordHelper.getField(lintCounter, UserScreenFieldsPosition.IsRemovable) = "Y") Then
@@ -1460,22 +1470,20 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
                 For lintHeaderRow = 0 To 3 Step 1
                     CreateMessageFromColumnWiseData(lintHeaderRow, llstColumnWiseData, lsbTempData)
                 Next lintHeaderRow
-                ' With field 2 = 10 and a total line, entries 4 to 12 are appended in parallel,
+                ' With field 2 = 10 and a total line, entries 4 to 12 are appended in order,
                 ' and entry 13, the total, is appended last.
                 If pblnIsTotalLineIncluded Then
-                    Parallel.For(4, lintTotalColumnCount + 4,
-                                 Sub(pintRowNo)
-                                     CreateMessageFromColumnWiseData(pintRowNo, llstColumnWiseData, lsbTempData)
-                                 End Sub)
+                    For pintRowNo As Integer = 4 To lintTotalColumnCount + 3
+                        CreateMessageFromColumnWiseData(pintRowNo, llstColumnWiseData, lsbTempData)
+                    Next
                     ' For the net row
                     CreateMessageFromColumnWiseData(lintTotalColumnCount + 4, llstColumnWiseData, lsbTempData)
                 Else
                     ' Without a total line, entries 4 to lintTotalColumnCount + 3 are data. With
                     ' 10 rows that is entries 4 to 13.
-                    Parallel.For(4, lintTotalColumnCount + 5,
-                                 Sub(pintRowNo)
-                                     CreateMessageFromColumnWiseData(pintRowNo, llstColumnWiseData, lsbTempData)
-                                 End Sub)
+                    For pintRowNo As Integer = 4 To lintTotalColumnCount + 3
+                        CreateMessageFromColumnWiseData(pintRowNo, llstColumnWiseData, lsbTempData)
+                    Next
 
                 End If
 
@@ -1491,7 +1499,7 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     ''' <summary>
     ''' Appends one row across all columns. If the lists hold only the four header entries there are
     ''' no data records, and then no row is written at all, headers included. SyncLock keeps each
-    ''' row whole when this is called from the parallel loops.
+    ''' row whole if this is called from several threads.
     ''' </summary>
     Private Shared Sub CreateMessageFromColumnWiseData(ByVal pintRowNo As Integer, ByRef pobjColumnWiseData As List(Of String)(), ByRef pobjFullData As System.Text.StringBuilder)
 
