@@ -126,4 +126,20 @@ Public Class ListViewTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub NetPositionRebuiltInTheUsersColumnOrderKeepsItsRowOrder()
+        ' The user's column file shows Price before Symbol, so the reply is rebuilt column by column.
+        Dim lstrFile As String = Path.Combine(mstrUserFolder, frmScreenFields.GetBookFileNameForScreen(86))
+        Directory.CreateDirectory(mstrUserFolder)
+        File.WriteAllText(lstrFile, "Price,1,60,1|Symbol,2,80,1")
+        Try
+            Dim lstrRows As String = String.Concat(Enumerable.Range(1, 200).Select(Function(i) "~S" & i & "|1|" & i & "|" & i))
+            Dim lstrReply As String = frmScreenFields.ConvertResponseAsPerLocalSetting(New RecordSplitter.RecordHelper("0||201|4|200" & HEADER & lstrRows & "~|200||"), 0, 86, True)
+            Dim lobjReply As New RecordSplitter.RecordHelper(lstrReply)
+            Assert.Equal(Enumerable.Range(1, 200).Select(Function(i) "S" & i).Concat({""}).ToArray(), Enumerable.Range(5, 201).Select(Function(r) lobjReply.getField(r, 1)).ToArray())
+        Finally
+            File.Delete(lstrFile)
+        End Try
+    End Sub
+
 End Class
