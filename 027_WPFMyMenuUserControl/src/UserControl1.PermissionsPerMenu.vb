@@ -34,12 +34,12 @@ Partial Public Class UserControl1
                 End If
             Else
                 ' This is a late-bound call. Entries reaching here must be Controls that expose an
-                ' Items collection.
+                ' Items collection; a separator has none and is skipped.
                 If CType(itst, Control).Name.Trim.ToUpper = "mntAdmin".ToUpper + pstrarray(1).Trim.ToUpper Then
                     CType(itst, Control).Visibility = Windows.Visibility.Collapsed
                     Exit Sub
                 Else
-                    For intcounter2 = 0 To itst.Items.Count - 1
+                    For intcounter2 = 0 To If(itst.GetType Is GetType(RibbonSeparator), 0, itst.Items.Count) - 1
                         ' Children are cast directly, so every child of a searched entry must be a
                         ' RibbonApplicationMenuItem. Grandchildren are not searched.
                         Dim itmnu As RibbonApplicationMenuItem = DirectCast(itst.Items(intcounter2), RibbonApplicationMenuItem)
@@ -74,7 +74,7 @@ Partial Public Class UserControl1
                     CType(itst, Control).Visibility = Windows.Visibility.Collapsed
                     Exit Sub
                 Else
-                    For intcounter2 = 0 To itst.Items.Count - 1
+                    For intcounter2 = 0 To If(itst.GetType Is GetType(RibbonSeparator), 0, itst.Items.Count) - 1
                         Dim itmnu As RibbonApplicationMenuItem = DirectCast(itst.Items(intcounter2), RibbonApplicationMenuItem)
                         If itmnu.Name.Trim.ToUpper = "mntEmployee".ToUpper + pstrarray(1).Trim.ToUpper Then
                             itmnu.Visibility = Windows.Visibility.Collapsed
@@ -109,7 +109,7 @@ Partial Public Class UserControl1
                 CType(itst, Control).Visibility = Windows.Visibility.Collapsed
                 Exit Sub
             End If
-            For intcounter2 = 0 To itst.Items.Count - 1
+            For intcounter2 = 0 To If(itst.GetType Is GetType(RibbonSeparator), 0, itst.Items.Count) - 1
                 Dim itmnu As RibbonApplicationMenuItem = DirectCast(itst.Items(intcounter2), RibbonApplicationMenuItem)
                 If itmnu.Name.Trim.ToUpper = "mntVELROREN".ToUpper + pstrarray(1).Trim.ToUpper Then
                     itmnu.Visibility = Windows.Visibility.Collapsed
@@ -143,7 +143,7 @@ Partial Public Class UserControl1
                 Exit Sub
             End If
 
-            For intcounter2 = 0 To itst.Items.Count - 1
+            For intcounter2 = 0 To If(itst.GetType Is GetType(RibbonSeparator), 0, itst.Items.Count) - 1
                 Dim itmnu As RibbonApplicationMenuItem = DirectCast(itst.Items(intcounter2), RibbonApplicationMenuItem)
                 If itmnu.Name.Trim.ToUpper = "mntUsefullLinks".ToUpper + pstrarray(1).Trim.ToUpper Then
                     itmnu.Visibility = Windows.Visibility.Collapsed
@@ -174,7 +174,7 @@ Partial Public Class UserControl1
                     CType(itst, Control).Visibility = Windows.Visibility.Collapsed
                     Exit Sub
                 Else
-                    For intcounter2 = 0 To itst.Items.Count - 1
+                    For intcounter2 = 0 To If(itst.GetType Is GetType(RibbonSeparator), 0, itst.Items.Count) - 1
                         Dim itmnu As RibbonApplicationMenuItem = DirectCast(itst.Items(intcounter2), RibbonApplicationMenuItem)
                         If itmnu.Name.Trim.ToUpper = "mntTools".ToUpper + pstrarray(1).Trim.ToUpper Then
                             itmnu.Visibility = Windows.Visibility.Collapsed
@@ -207,7 +207,7 @@ Partial Public Class UserControl1
                     CType(itst, Control).Visibility = Windows.Visibility.Collapsed
                     Exit Sub
                 Else
-                    For intcounter2 = 0 To itst.Items.Count - 1
+                    For intcounter2 = 0 To If(itst.GetType Is GetType(RibbonSeparator), 0, itst.Items.Count) - 1
                         Dim itmnu As RibbonApplicationMenuItem = DirectCast(itst.Items(intcounter2), RibbonApplicationMenuItem)
                         If itmnu.Name.Trim.ToUpper = "mntATS".ToUpper + pstrarray(1).Trim.ToUpper Then
                             itmnu.Visibility = Windows.Visibility.Collapsed
@@ -240,7 +240,7 @@ Partial Public Class UserControl1
                     CType(itst, Control).Visibility = Windows.Visibility.Collapsed
                     Exit Sub
                 Else
-                    For intcounter2 = 0 To itst.Items.Count - 1
+                    For intcounter2 = 0 To If(itst.GetType Is GetType(RibbonSeparator), 0, itst.Items.Count) - 1
                         Dim itmnu As RibbonApplicationMenuItem = DirectCast(itst.Items(intcounter2), RibbonApplicationMenuItem)
                         If itmnu.Name.Trim.ToUpper = "mntHelp".ToUpper + pstrarray(1).Trim.ToUpper Then
                             itmnu.Visibility = Windows.Visibility.Collapsed
