@@ -113,4 +113,54 @@ Public Class PortfolioTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub EnterInTheNewPortfolioNameSavesIt()
+        mobjReplies("ListArbitragePortfolio") = "0||0~APID|APNAME|APFUTURELEG"
+        mobjReplies("ListArbitragePortfolioDetail") = "0||0|4|-1~Id|Portfolio|Symbol|Weightage~HRN0|SRN0|SLA0|SRN0~40|40|80|60~1|2|3|4"
+        mobjReplies("AddArbitragePortfolio") = "0|Saved|1~1|~APID|APNAME|APFUTURELEG|4|5|6|7|8|9|10|11|APROWSTATE~7|NEW ARB|1|0|0|0|0|0|0|0|0|1"
+
+        Dim lobjForm As New Portfolio.frmPortfolio(GetDataForStocks.GetInstance())
+        Try
+            lobjForm.Show()
+            CType(lobjForm.Controls.Find("btnAddPortfolio", True)(0), Button).PerformClick()
+            Dim ltxtName = CType(lobjForm.Controls.Find("txtName", True)(0), TextBox)
+            ltxtName.Text = "NEW ARB"
+            AnsweringDialogs(Sub() GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ltxtName, {New KeyEventArgs(Keys.Enter)}), False)
+            Assert.Contains(mobjRequests, Function(r) r.StartsWith("AddArbitragePortfolio?APNAME=NEW"))
+            Assert.Equal({"NEW ARB"}, CType(lobjForm.Controls.Find("cboPortfolios", True)(0), ComboBox).Items.Cast(Of Portfolio.ArbitragePortfolio)().Select(Function(p) p.Name).ToArray())
+        Finally
+            DisposeForm(lobjForm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AnsweringNoToDeletingADetailKeepsIt()
+        mobjReplies("ListArbitragePortfolio") = "0||1~APID|APNAME|APFUTURELEG~1|NIFTY ARB|2"
+        mobjReplies("ListArbitragePortfolioDetail") = "0||1|4|-1~Id|Portfolio|Symbol|Weightage~HRN0|SRN0|SLA0|SRN0~40|40|80|60~1|2|3|4~11|1|RELIANCE|50"
+
+        Dim lobjForm As New Portfolio.frmPortfolio(GetDataForStocks.GetInstance())
+        Try
+            lobjForm.Show()
+            Dim lobjDetails = CType(lobjForm.Controls.Find("lstPortfolioDetails", True)(0), ListView)
+            lobjDetails.Items(0).Selected = True
+            AnsweringDialogs(Sub() CType(lobjForm.Controls.Find("btnDeleteRecords", True)(0), Button).PerformClick(), True)
+            Assert.Equal(1, lobjDetails.Items.Count)
+            Assert.DoesNotContain(mobjRequests, Function(r) r.StartsWith("DeleteArbitragePortfolioDetail"))
+        Finally
+            DisposeForm(lobjForm)
+        End Try
+    End Sub
+
+    ''' <summary>Runs pAction while a timer answers each message box it shows: with its last button (No) or its first.</summary>
+    Private Shared Sub AnsweringDialogs(ByVal pAction As Action, ByVal pblnLast As Boolean)
+        Using lobjTimer As New Timer() With {.Interval = 100}
+            AddHandler lobjTimer.Tick, Sub()
+                                           Dim lfrmBox As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                           If lfrmBox IsNot Nothing Then CType(If(pblnLast, lfrmBox.CancelButton, lfrmBox.AcceptButton), IButtonControl).PerformClick()
+                                       End Sub
+            lobjTimer.Start()
+            pAction()
+        End Using
+    End Sub
+
 End Class
