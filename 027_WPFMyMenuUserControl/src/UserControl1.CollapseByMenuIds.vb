@@ -12,8 +12,8 @@ Partial Public Class UserControl1
     ''' <summary>
     ''' Applies the restriction list to the whole menu. Every entry whose Uid is in pstrid is
     ''' collapsed, and every other entry is made visible again. Because of this, each call replaces
-    ''' the effect of the previous call instead of adding to it. An empty list shows every entry
-    ''' except unnamed top-level ones. A list that is Nothing throws at the Sort call. Top-level
+    ''' the effect of the previous call instead of adding to it. An empty list shows every entry.
+    ''' A list that is Nothing throws at the Sort call. Top-level
     ''' entries and their tabs are handled first, then each submenu in turn, and each submenu
     ''' updates its matching ribbon group.
     ''' </summary>
@@ -55,12 +55,10 @@ Partial Public Class UserControl1
                 Next
             Else
                 strName = objapp.Name.Replace("mnt", "tab")
-                ' A blank Name gives a blank strName, and such top-level entries are left with
-                ' whatever visibility they had before. Only the hide branch above changes an
-                ' unnamed entry, so once collapsed it stays collapsed on later calls even after
-                ' its id leaves the list.
+                objapp.Visibility = System.Windows.Visibility.Visible
+                ' A blank Name gives a blank strName, so no tab is searched for it; the entry
+                ' itself is still shown, as in the submenu loops.
                 If Not String.IsNullOrEmpty(strName.Trim) Then
-                    objapp.Visibility = System.Windows.Visibility.Visible
                     For j = 0 To MyRibbon.Items.Count - 1
                         Dim objTab As Control
                         objTab = MyRibbon.Items(j)
@@ -101,7 +99,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgFile.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgFile.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -133,7 +131,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgFile.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgFile.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -163,7 +161,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgFile.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgFile.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -191,7 +189,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgView.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgView.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -221,7 +219,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgView.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgView.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -249,7 +247,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgView.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgView.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -279,7 +277,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgView.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgView.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -307,7 +305,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgView.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgView.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -335,7 +333,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgAts.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgAts.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -364,7 +362,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgEmployee.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgEmployee.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -393,7 +391,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgAdmin.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgAdmin.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -424,7 +422,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgAdmin.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgAdmin.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -452,7 +450,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgAdmin.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgAdmin.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -480,7 +478,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgTools.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgTools.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -510,7 +508,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgTools.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgTools.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
@@ -538,7 +536,7 @@ Partial Public Class UserControl1
                 For j As Integer = 0 To rgTools.Items.Count - 1
                     Dim objgroup As Control
                     objgroup = rgTools.Items(j)
-                    If objgroup.Name = strName Then
+                    If strName <> "" AndAlso objgroup.Name = strName Then
                         objgroup.Visibility = System.Windows.Visibility.Visible
                         Exit For
                     End If
