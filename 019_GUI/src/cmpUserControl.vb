@@ -53,7 +53,7 @@ Public Class cmpUserControl
          If mblnSkipOverride Then
             MyBase.Font = value
          ElseIf Me.Parent IsNot Nothing Then
-            MyBase.Font = New Font(Me.Parent.Font, FontStyle.Regular)
+            MyBase.Font = If(Me.Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Me.Parent.Font, FontStyle.Regular), Me.Parent.Font)
          End If
 
       End Set
