@@ -392,7 +392,7 @@ Public Class clsFTP
     End Sub
 
     Public Sub downloadFileTroughFtp(ByVal FTPAddress As String, ByVal filename As String, ByVal username As String, ByVal password As String, ByVal worker As BackgroundWorker, ByVal HttpFileLocation As String)
-        Dim contentLen As Int32, memStream As MemoryStream, downStream As Stream
+        Dim contentLen As Int32, memStream As MemoryStream, downStream As Stream = Nothing, ftpResponse As FtpWebResponse = Nothing
 
         downloadedData = New Byte() {}
 
@@ -421,7 +421,7 @@ Public Class clsFTP
             reqFTP.UseBinary = True
             reqFTP.KeepAlive = False
 
-            Dim ftpResponse As FtpWebResponse = TryCast(reqFTP.GetResponse(), FtpWebResponse)
+            ftpResponse = TryCast(reqFTP.GetResponse(), FtpWebResponse)
             downStream = ftpResponse.GetResponseStream()
 
 
@@ -462,6 +462,9 @@ Public Class clsFTP
             If Not worker Is Nothing Then worker.ReportProgress(-1)
             'this is to attempt an HTTP download if the FTP download fails.
             HTTPDownload(filename, HttpFileLocation, worker)
+        Finally
+            If Not downStream Is Nothing Then downStream.Close()
+            If Not ftpResponse Is Nothing Then ftpResponse.Close()
         End Try
 
         username = String.Empty
