@@ -61,6 +61,29 @@ Public Class ToolTipTests
     End Sub
 
     <Fact>
+    Public Sub ARowWithoutAFontLeavesTheRowsBeforeItWorking()
+        Dim lstrName As String = "TipTest" & Guid.NewGuid().ToString("N")
+        MakeTipDatabase(lstrName, "False")
+        Try
+            Using lobjConnection As New SQLiteConnection("Data Source=" & Path.Combine(Application.StartupPath, lstrName & ".db") & ";New=False")
+                lobjConnection.Open()
+                Dim lobjCommand As SQLiteCommand = lobjConnection.CreateCommand()
+                lobjCommand.CommandText = "INSERT INTO BalloonToolTip VALUES ('GUI.Tests', 'frmTipScreen', 'txtRate', 'Rate', 'Price', 1, 1, 'False', 200, 0, 16777215, NULL, 3000, 500, 'True', '?', 'False')"
+                lobjCommand.ExecuteNonQuery()
+            End Using
+            Dim lobjController As New MyToolTipController(lstrName, "BalloonToolTip")
+            Using lobjForm As New frmTipScreen()
+                lobjForm.Show()
+                lobjController.SetBalloonToolTip(lobjForm)
+                Assert.True(lobjForm.Press("?"c))
+                lobjController.DestroyPopupWindow(lobjForm.txtQty, EventArgs.Empty)
+            End Using
+        Finally
+            File.Delete(Path.Combine(Application.StartupPath, lstrName & ".db"))
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EveryScreenGetsItsTipsWhenItLoads()
         Dim lstrName As String = "TipTest" & Guid.NewGuid().ToString("N")
         MakeTipDatabase(lstrName, "False")
