@@ -128,6 +128,28 @@ Public Class DownloadsTests
 
 
     <Fact>
+    Public Sub ArchiveWithAFolderIsUnpackedWithTheFolder()
+        Dim lstrFolder As String = "p10dir" & Guid.NewGuid().ToString("N")
+        Dim lstrZip As String = Path.Combine(NewWorkFolder(), "folder.zip")
+        Using lobjZip As New ZipOutputStream(File.Create(lstrZip))
+            lobjZip.PutNextEntry(New ZipEntry(lstrFolder & "/"))
+            lobjZip.PutNextEntry(New ZipEntry(lstrFolder & "/fields.db"))
+            Dim lbytData As Byte() = Text.Encoding.ASCII.GetBytes("screen fields")
+            lobjZip.Write(lbytData, 0, lbytData.Length)
+        End Using
+        Dim lobjFtp As New clsFTP
+        Dim lobjEvents As New Recorder(lobjFtp)
+        Try
+            lobjFtp.UnZip(lstrZip, "", 1024)
+
+            Assert.Equal({"True|Master download Successfully"}, lobjEvents.Statuses)
+            Assert.Equal("screen fields", File.ReadAllText(Path.Combine(Application.StartupPath, lstrFolder, "fields.db")))
+        Finally
+            If Directory.Exists(Path.Combine(Application.StartupPath, lstrFolder)) Then Directory.Delete(Path.Combine(Application.StartupPath, lstrFolder), True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DialogDownloadsMastersAndScreensOverHttpKeepingTheOldDatabases()
         Dim lstrWork As String = NewWorkFolder()
         Dim lstrMasters As String = "p10m" & Guid.NewGuid().ToString("N") & ".db"
