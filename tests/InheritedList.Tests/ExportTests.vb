@@ -22,17 +22,22 @@ Public Class ExportTests
     End Sub
 
     ''' <summary>Fills a list as a book screen does, runs the export and returns the file written.</summary>
-    Private Function Export(ByVal pblnWord As Boolean) As String
+    Private Function Export(ByVal pblnWord As Boolean, Optional ByVal pstrMessage As String = "0||2|3|-1~Symbol|Qty|Id~SLA0|SRN0|HLA0~80|60|40~1|2|3~TCS|10|7~INFY,LTD|12.5|8", Optional ByVal pstrShortRow As String = Nothing) As String
         Dim lobjOwner As New Form
         Dim lobjList As New Global.InheritedList.InheritedList With {.Title = "Orders"}
         lobjOwner.Controls.Add(lobjList)
         lobjOwner.Show()
-        lobjList.SetMessage("0||2|3|-1~Symbol|Qty|Id~SLA0|SRN0|HLA0~80|60|40~1|2|3~TCS|10|7~INFY,LTD|12.5|8")
+        lobjList.SetMessage(pstrMessage)
+        If pstrShortRow IsNot Nothing Then lobjList.AddRow(pstrShortRow)
         frmExport.FormName = "Orders"
         frmExport.UserName = "trader1"
         frmExport.ListViewCtl1 = lobjList
         frmExport.ListViewCtl2 = Nothing
         Dim lobjExport As New frmExport
+        ' A failed export tells so in a modal box; this closes it so the test goes on.
+        Dim lobjCloser As New Timer With {.Interval = 100}
+        AddHandler lobjCloser.Tick, Sub() Array.ForEach(Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "frmMyMessage").ToArray(), Sub(f) f.Close())
+        lobjCloser.Start()
         Try
             lobjExport.Show()
             CType(lobjExport.Controls.Find(If(pblnWord, "rbWord", "rbExcel"), True)(0), RadioButton).Checked = True
@@ -44,6 +49,7 @@ Public Class ExportTests
             End While
             Assert.True(lobjExport.IsDisposed, "the export screen closes when done")
         Finally
+            lobjCloser.Dispose()
             DisposeForm(lobjExport)
             DisposeForm(lobjOwner)
         End Try
@@ -66,6 +72,18 @@ Public Class ExportTests
         Dim lstrLines() As String = File.ReadAllLines(Export(True)).Where(Function(l) l.Length > 0).ToArray()
         Assert.StartsWith("ORDERS  User: trader1  Export Time: ", lstrLines(0))
         Assert.Equal({"Symbol" & vbTab & "Qty", "TCS" & vbTab & "10", "INFY,LTD" & vbTab & "12.5"}, lstrLines.Skip(1).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ARowShorterThanTheListIsExportedWithItsZero()
+        Dim lstrLines() As String = File.ReadAllLines(Export(False, "0||1|3|-1~Symbol|Qty|Id~SLA0|SRN0|SRN0~80|60|40~1|2|3~TCS|10|7", "ACC|0"))
+        Assert.Equal({"TCS,10,7", "ACC,0,"}, lstrLines.Skip(2).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ARowShorterThanTheListIsWrittenToWord()
+        Dim lstrLines() As String = File.ReadAllLines(Export(True, "0||1|3|-1~Symbol|Qty|Id~SLA0|SRN0|SRN0~80|60|40~1|2|3~TCS|10|7", "ACC|0")).Where(Function(l) l.Length > 0).ToArray()
+        Assert.Equal({"TCS" & vbTab & "10" & vbTab & "7", "ACC" & vbTab & "0" & vbTab}, lstrLines.Skip(2).ToArray())
     End Sub
 
 End Class
