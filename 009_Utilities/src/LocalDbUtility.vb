@@ -1026,7 +1026,7 @@ Public Class LocalDbUtility
     ''' <param name="pstrColumnName">column name</param>
     ''' <returns>maximum id</returns>
     Public Shared Function GetMaxId(ByRef pobjConnection As SQLiteConnection, ByVal pstrTableName As String, ByVal pstrColumnName As String) As Integer
-        Dim objCommand As SQLiteCommand
+        Dim objCommand As SQLiteCommand = Nothing
         Dim objResult As Object
         Try
             SyncLock pobjConnection
@@ -1043,11 +1043,15 @@ Public Class LocalDbUtility
         Catch ex As Exception
             Trace.WriteLine("Error in GetMaxId : " & ex.Message)
             Return -1
+        Finally
+            If objCommand Is Nothing = False Then
+                objCommand.Dispose()
+            End If
         End Try
     End Function
 
     Public Shared Function GetMaxRowID(ByRef pobjConnection As SQLiteConnection, ByVal pstrTableName As String, ByVal pstrColumnName As String, plngMarketWatchId As Integer) As Integer
-        Dim objCommand As SQLiteCommand
+        Dim objCommand As SQLiteCommand = Nothing
         Dim objResult As Object
         Try
             SyncLock pobjConnection
@@ -1063,6 +1067,10 @@ Public Class LocalDbUtility
         Catch ex As Exception
             Trace.WriteLine("Error in GetMaxId : " & ex.Message)
             Return -1
+        Finally
+            If objCommand Is Nothing = False Then
+                objCommand.Dispose()
+            End If
         End Try
     End Function
 

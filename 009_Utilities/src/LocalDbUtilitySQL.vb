@@ -1066,7 +1066,7 @@ Imports System.Text
     End Function
 
     Public Shared Function GetMaxId(ByRef pobjConnection As SqlConnection, ByVal pstrTableName As String, ByVal pstrColumnName As String) As Integer
-        Dim lCmd As SqlCommand
+        Dim lCmd As SqlCommand = Nothing
         Dim lobjValue As Object
         Try
             SyncLock pobjConnection
@@ -1085,11 +1085,15 @@ Imports System.Text
         Catch ex As Exception
             Trace.WriteLine("Error in GetMaxId : " & ex.Message)
             Return -1
+        Finally
+            If lCmd Is Nothing = False Then
+                lCmd.Dispose()
+            End If
         End Try
     End Function
 
     Public Shared Function GetMaxRowID(ByRef pobjConnection As SqlConnection, ByVal pstrTableName As String, ByVal pstrColumnName As String, ByVal plngMarketWatchId As Integer) As Integer
-        Dim lCmd As SqlCommand
+        Dim lCmd As SqlCommand = Nothing
         Dim lobjValue As Object
         Try
             SyncLock pobjConnection
@@ -1108,6 +1112,10 @@ Imports System.Text
         Catch ex As Exception
             Trace.WriteLine("Error in GetMaxId : " & ex.Message)
             Return -1
+        Finally
+            If lCmd Is Nothing = False Then
+                lCmd.Dispose()
+            End If
         End Try
     End Function
 
