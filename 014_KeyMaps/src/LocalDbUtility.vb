@@ -37,6 +37,9 @@ Public Class LocalDbUtility
         If pstrValue.Trim = "" Then
             Return " Null "
         End If
+        If pstrValue.IndexOf(","c) >= 0 Then
+            Return "'" & pstrValue.Replace("'", "''") & "'"
+        End If
         Return pstrValue
     End Function
 
@@ -480,7 +483,13 @@ Public Class LocalDbUtility
                 objCommand = pobjCommand
             End If
             objCommand.CommandText = pstrUpdateQuery
-            objCommand.ExecuteNonQuery()
+            Try
+                objCommand.ExecuteNonQuery()
+            Finally
+                If pobjCommand Is Nothing Then
+                    objCommand.Dispose()
+                End If
+            End Try
             Return True
         Catch ex As Exception
             Logger.WriteLog("Error in ExecuteUpdateQuery : " & ex.Message)
