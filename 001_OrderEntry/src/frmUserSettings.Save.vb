@@ -170,13 +170,13 @@ Partial Public Class frmUserSettings
                 txtUserCacheSize.Focus()
                 Exit Sub
             End If
-            strPriceError = UtilityValidateChar.ValidatePrice(True, CDbl(txtIntrestRate.Text), 0, 100, False)
+            strPriceError = UtilityValidateChar.ValidateNumber(True, CDbl(txtIntrestRate.Text), 0, 100, False)
             If strPriceError <> "" AndAlso strPriceError.Trim.ToUpper <> "TRUE" Then
                 MessageBox_Show(Me, strPriceError, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 txtIntrestRate.Focus()
                 Exit Sub
             End If
-            strPriceError = UtilityValidateChar.ValidatePrice(True, CDbl(txtDividentRate.Text), 0, 100, False)
+            strPriceError = UtilityValidateChar.ValidateNumber(True, CDbl(txtDividentRate.Text), 0, 100, False)
             If strPriceError <> "" AndAlso strPriceError.Trim.ToUpper <> "TRUE" Then
                 MessageBox_Show(Me, strPriceError, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                 txtDividentRate.Focus()
