@@ -103,7 +103,7 @@ Public Class ContractSelector
                 ' A futures instrument is rejected when its option type is anything but "XX" or
                 ' blank.
                 If cmbInstrumentName.SelectedItem.StartsWith("FUT") Then
-                    If cmbOptionType.SelectedItem <> "XX" And cmbOptionType.SelectedValue <> "" Then
+                    If cmbOptionType.SelectedItem <> "XX" And cmbOptionType.SelectedItem <> "" Then
                         Return "Invalid Contract"
                     End If
                 End If
@@ -636,7 +636,7 @@ Public Class ContractSelector
                 cmbInstrumentName.Items.AddRange(mobjUtilityScip.FetchInstrumentNames(mstrExchangeId, mstrMarketId, 0))
             End If
         Catch ex As Exception
-
+            Logger.WriteLog("Error in ContractSelector.InitializeComponentCustom : " & ex.Message)
         End Try
 
         Me.cmbOptionType.Items.Clear()
@@ -977,8 +977,8 @@ Public Class ContractSelector
     End Sub
 
     ''' <summary>
-    ''' Nothing happens before Load completes. On an exception the error is logged, and the token
-    ''' and contract keep their previous values.
+    ''' Nothing happens before Load completes. On an exception the error is logged, the token is
+    ''' reset to zero and the contract keeps its previous value.
     ''' </summary>
     Public Sub PopulateCurrentToken()
         If mblnLoadingComplete Then
@@ -998,6 +998,7 @@ Public Class ContractSelector
                     mintToken = 0
                 End If
             Catch ex As Exception
+                mintToken = 0
                 Logger.WriteLog("Error in Current Token" + ex.Message)
             End Try
         End If

@@ -132,10 +132,8 @@ Imports System.Text
                 ' Zero stays as the plain text "0" with no decimal places. The string is compared
                 ' numerically here through late binding.
                 If lstrValue <> 0 Then
-                    ' The divisor is 1 followed by pintPresion zeros, built as an Int16. Precision
-                    ' must therefore be 1 to 4; at 5 the value 100000 overflows Int16, and the
-                    ' exception is not caught here.
-                    Dim intdec As Integer = Convert.ToInt16("1" & StrDup(pintPresion, "0"))
+                    ' The divisor is 1 followed by pintPresion zeros.
+                    Dim intdec As Double = Math.Pow(10, pintPresion)
                     lstrValue = (Convert.ToDouble(lstrValue)) / intdec
                     Dim intdecval As Integer = lstrValue.IndexOf(".")
                     ' A whole-number result has no point yet; one is appended so the padding below
@@ -148,7 +146,7 @@ Imports System.Text
                     ' truncated.
                     lstrValue = lstrValue.PadRight((intdecval + pintPresion + 1), "0"c)
                 End If
-            Else
+            ElseIf IsNumeric(pobjValue) Then
                 lstrValue = pobjValue
             End If
 
@@ -428,10 +426,11 @@ Imports System.Text
         Dim lintLoopIndex As Integer
         Try
             lstrQuery.Append(" CREATE TABLE " & pstrTableName & " ( ")
+            Dim lintColumnsStart As Integer = lstrQuery.Length
             For lintLoopIndex = 1 To pintNumberOfColumns
                 If (pstrNames(lintLoopIndex) <> "") Then
+                    If lstrQuery.Length > lintColumnsStart Then lstrQuery.Append(", ")
                     lstrQuery.Append(pstrNames(lintLoopIndex))
-                    If lintLoopIndex <> pintNumberOfColumns Then lstrQuery.Append(", ")
                 End If
             Next lintLoopIndex
             lstrQuery.Append(" ) ")
@@ -491,11 +490,12 @@ Imports System.Text
                 pintNumberOfColumns -= 1
             End If
             lstrQuery.Append("UPDATE " & pstrTableName & " SET ")
+            Dim lintSetStart As Integer = lstrQuery.Length
             For lintLoopIndex = lintStart To pintNumberOfColumns
                 ' The key column is left out of SET and used only in the WHERE clause.
                 If pintUpdateKeyIndex <> lintLoopIndex Then
+                    If lstrQuery.Length > lintSetStart Then lstrQuery.Append(", ")
                     lstrQuery.Append(pstrNames(lintLoopIndex) & "=" & pstrValues(lintLoopIndex))
-                    If lintLoopIndex <> pintNumberOfColumns Then lstrQuery.Append(", ")
                 End If
             Next lintLoopIndex
             lstrQuery.Append(" WHERE " & pstrNames(pintUpdateKeyIndex) & "=" & pstrValues(pintUpdateKeyIndex))
@@ -525,10 +525,11 @@ Imports System.Text
                 objHashTable.Add(Integer.Parse(pintUpdateKeyIndex(lintLoopIndex)), pintUpdateKeyIndex(lintLoopIndex))
             Next
             lstrQuery.Append("UPDATE " & pstrTableName & " SET ")
+            Dim lintSetStart As Integer = lstrQuery.Length
             For lintLoopIndex = lintStart To pintNumberOfColumns
                 If Not objHashTable.Contains(lintLoopIndex) Then
+                    If lstrQuery.Length > lintSetStart Then lstrQuery.Append(", ")
                     lstrQuery.Append(pstrNames(lintLoopIndex) & "=" & pstrValues(lintLoopIndex))
-                    If lintLoopIndex <> pintNumberOfColumns Then lstrQuery.Append(", ")
                 End If
             Next lintLoopIndex
             lstrQuery.Append(" WHERE ")
@@ -595,8 +596,9 @@ Imports System.Text
                         End Try
                         checkNCreateDataBase = CreateDataBase(objsqlcon, objQryCmd, strDatabasename, sbDBPath.ToString, pblnIncreasedDataBaseSize)
                         pblnIs_DataBaseCreated = True
+                    Else
+                        checkNCreateDataBase = True
                     End If
-                    checkNCreateDataBase = True
                 Else
                     checkNCreateDataBase = CreateDataBase(objsqlcon, objQryCmd, strDatabasename, sbDBPath.ToString, pblnIncreasedDataBaseSize)
                     pblnIs_DataBaseCreated = True
@@ -1064,7 +1066,7 @@ Imports System.Text
     End Function
 
     Public Shared Function GetMaxId(ByRef pobjConnection As SqlConnection, ByVal pstrTableName As String, ByVal pstrColumnName As String) As Integer
-        Dim lCmd As SqlCommand
+        Dim lCmd As SqlCommand = Nothing
         Dim lobjValue As Object
         Try
             SyncLock pobjConnection
@@ -1083,11 +1085,15 @@ Imports System.Text
         Catch ex As Exception
             Trace.WriteLine("Error in GetMaxId : " & ex.Message)
             Return -1
+        Finally
+            If lCmd Is Nothing = False Then
+                lCmd.Dispose()
+            End If
         End Try
     End Function
 
     Public Shared Function GetMaxRowID(ByRef pobjConnection As SqlConnection, ByVal pstrTableName As String, ByVal pstrColumnName As String, ByVal plngMarketWatchId As Integer) As Integer
-        Dim lCmd As SqlCommand
+        Dim lCmd As SqlCommand = Nothing
         Dim lobjValue As Object
         Try
             SyncLock pobjConnection
@@ -1106,6 +1112,10 @@ Imports System.Text
         Catch ex As Exception
             Trace.WriteLine("Error in GetMaxId : " & ex.Message)
             Return -1
+        Finally
+            If lCmd Is Nothing = False Then
+                lCmd.Dispose()
+            End If
         End Try
     End Function
 
