@@ -89,7 +89,7 @@ Public Class cmpGroupBox
             ElseIf Not (Parent Is Nothing) Then
                 ' This copies the parent's font with the style forced to Regular and discards the
                 ' argument. For example, a bold 11 px parent font gives a regular 11 px font here.
-                MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+                MyBase.Font = RegularFontOf(Parent.Font)
             End If
         End Set
     End Property
@@ -101,7 +101,7 @@ Public Class cmpGroupBox
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
         If Not (Parent Is Nothing) Then
             If Not mblnSkipFontOverride Then
-                MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+                MyBase.Font = RegularFontOf(Parent.Font)
             End If
             If Not mblnSkipForeColorOverride Then
                 MyBase.ForeColor = Parent.ForeColor
@@ -129,7 +129,7 @@ Public Class cmpGroupBox
 
     Protected Overrides Sub OnParentFontChanged(ByVal e As System.EventArgs)
         If Not mblnSkipFontOverride Then
-            MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+            MyBase.Font = RegularFontOf(Parent.Font)
         End If
         MyBase.OnParentFontChanged(e)
     End Sub

@@ -54,7 +54,7 @@ Public Class cmpLabel
             If mblnSkipFontOverride Then
                 MyBase.Font = Value
             ElseIf Not (Parent Is Nothing) Then
-                MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+                MyBase.Font = RegularFontOf(Parent.Font)
             End If
         End Set
     End Property
@@ -67,7 +67,7 @@ Public Class cmpLabel
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
         If Not (Parent Is Nothing) Then
             If Not mblnSkipFontOverride Then
-                MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+                MyBase.Font = RegularFontOf(Parent.Font)
             End If
             If Not mblnSkipForeColorOverride Then
                 MyBase.ForeColor = Parent.ForeColor
@@ -92,7 +92,7 @@ Public Class cmpLabel
 
     Protected Overrides Sub OnParentFontChanged(ByVal e As System.EventArgs)
         If Not mblnSkipFontOverride Then
-            MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+            MyBase.Font = RegularFontOf(Parent.Font)
         End If
         MyBase.OnParentFontChanged(e)
     End Sub

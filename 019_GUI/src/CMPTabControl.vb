@@ -258,7 +258,7 @@ Public Class cmpTabControl
         If Not Parent Is Nothing Then
             MyBase.BackColor = Parent.BackColor
             MyBase.ForeColor = Parent.ForeColor
-            MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+            MyBase.Font = RegularFontOf(Parent.Font)
         End If
         MyBase.OnParentChanged(e)
     End Sub
@@ -278,7 +278,7 @@ Public Class cmpTabControl
     End Sub
 
     Protected Overrides Sub OnParentFontChanged(ByVal e As System.EventArgs)
-        MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+        MyBase.Font = RegularFontOf(Parent.Font)
         MyBase.OnParentFontChanged(e)
     End Sub
 

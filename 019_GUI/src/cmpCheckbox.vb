@@ -45,7 +45,7 @@ Public Class cmpCheckbox
                 MyBase.Font = Value
             Else
                 If Not Me.Parent Is Nothing Then
-                    MyBase.Font = If(Me.Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Me.Parent.Font, FontStyle.Regular), Me.Parent.Font)
+                    MyBase.Font = RegularFontOf(Me.Parent.Font)
                 End If
             End If
         End Set
@@ -70,7 +70,7 @@ Public Class cmpCheckbox
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
         If Not Me.Parent Is Nothing Then
             If Not mblnSkipFontOverride Then
-                MyBase.Font = If(Me.Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Me.Parent.Font, FontStyle.Regular), Me.Parent.Font)
+                MyBase.Font = RegularFontOf(Me.Parent.Font)
             End If
             If Not mblnSkipForeColorOverride Then
                 MyBase.ForeColor = Me.Parent.ForeColor
@@ -98,7 +98,7 @@ Public Class cmpCheckbox
 
     Protected Overrides Sub OnParentFontChanged(ByVal e As System.EventArgs)
         If Not mblnSkipFontOverride Then
-            MyBase.Font = If(Me.Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Me.Parent.Font, FontStyle.Regular), Me.Parent.Font)
+            MyBase.Font = RegularFontOf(Me.Parent.Font)
         End If
         MyBase.OnParentFontChanged(e)
     End Sub

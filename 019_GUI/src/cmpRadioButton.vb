@@ -82,7 +82,7 @@ Public Class cmpRadioButton
     Protected Overrides Sub OnParentChanged(ByVal e As System.EventArgs)
         If Not (Parent Is Nothing) Then
             If Not mblnSkipFontOverride Then
-                MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+                MyBase.Font = RegularFontOf(Parent.Font)
             End If
             If Not mblnSkipForeColorOverride Then
                 MyBase.ForeColor = Parent.ForeColor
@@ -112,7 +112,7 @@ Public Class cmpRadioButton
 
     Protected Overrides Sub OnParentFontChanged(ByVal e As System.EventArgs)
         If Not mblnSkipFontOverride Then
-            MyBase.Font = If(Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Parent.Font, FontStyle.Regular), Parent.Font)
+            MyBase.Font = RegularFontOf(Parent.Font)
         End If
         MyBase.OnParentFontChanged(e)
     End Sub

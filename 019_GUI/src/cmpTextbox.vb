@@ -26,7 +26,7 @@ Public Class cmpTextbox
          ' The supplied value is not used. The font always comes from the parent in regular style,
          ' and nothing changes while there is no parent.
          If Me.Parent IsNot Nothing Then
-            MyBase.Font = If(Me.Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Me.Parent.Font, FontStyle.Regular), Me.Parent.Font)
+            MyBase.Font = RegularFontOf(Me.Parent.Font)
          End If
 
       End Set
@@ -110,7 +110,7 @@ Public Class cmpTextbox
             MyBase.ForeColor = Color.Black
          End If
 
-         MyBase.Font = If(Me.Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Me.Parent.Font, FontStyle.Regular), Me.Parent.Font)
+         MyBase.Font = RegularFontOf(Me.Parent.Font)
 
       End If
 
@@ -129,7 +129,7 @@ Public Class cmpTextbox
 
    Protected Overrides Sub OnParentFontChanged(ByVal e As System.EventArgs)
 
-      MyBase.Font = If(Me.Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Me.Parent.Font, FontStyle.Regular), Me.Parent.Font)
+      MyBase.Font = RegularFontOf(Me.Parent.Font)
 
    End Sub
 

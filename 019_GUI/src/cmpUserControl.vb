@@ -53,7 +53,7 @@ Public Class cmpUserControl
          If mblnSkipOverride Then
             MyBase.Font = value
          ElseIf Me.Parent IsNot Nothing Then
-            MyBase.Font = If(Me.Parent.Font.FontFamily.IsStyleAvailable(FontStyle.Regular), New Font(Me.Parent.Font, FontStyle.Regular), Me.Parent.Font)
+            MyBase.Font = RegularFontOf(Me.Parent.Font)
          End If
 
       End Set
@@ -73,11 +73,7 @@ Public Class cmpUserControl
          If Me.Parent IsNot Nothing Then
             MyBase.BackColor = Me.Parent.BackColor
             MyBase.ForeColor = Me.Parent.ForeColor
-            Try
-               MyBase.Font = New Font(Me.Parent.Font, FontStyle.Regular)
-            Catch ex As ArgumentException
-               MyBase.Font = Me.Parent.Font
-            End Try
+            MyBase.Font = RegularFontOf(Me.Parent.Font)
          End If
       End If
 
@@ -109,14 +105,7 @@ Public Class cmpUserControl
       If mblnSkipOverride Then
          'do nothing
       Else
-         ' Creating a regular-style font throws when the family has no regular style. The fallback
-         ' uses the parent's font as it is.
-         Try
-            MyBase.Font = New Font(Me.Parent.Font, FontStyle.Regular)
-
-         Catch ex As Exception
-            MyBase.Font = Me.Parent.Font
-         End Try
+         MyBase.Font = RegularFontOf(Me.Parent.Font)
       End If
 
       MyBase.OnParentFontChanged(e)
