@@ -258,7 +258,6 @@ Namespace LocalDb
             Dim lobjReturnString As New System.Text.StringBuilder()
             Dim ldblcurrentValue As Double
             Dim ldblPreviousValue As Double
-            Dim lintNumberOfRowsForAvg As Integer
             Dim lintTotalRecordForWhichAverageNeedsToBeTaken() As Integer
             Dim lstrSumArray As String()
             Dim lstrColumnValue As String
@@ -315,7 +314,6 @@ Namespace LocalDb
                                         ' the total shows 5.
                                         If lstrFunctionType = "AVG" Then
                                             lintTotalRecordForWhichAverageNeedsToBeTaken(lintCounter) = lintTotalRecordForWhichAverageNeedsToBeTaken(lintCounter) + 1
-                                            lintNumberOfRowsForAvg = lintNumberOfRowsForAvg + 1
                                         End If
 
 
