@@ -481,7 +481,6 @@ Public Class clsFTP
             ' application folder. FileMode.Create overwrites any existing file.
             Using downloadedFile As New FileStream(sFilename, FileMode.Create)
                 downloadedFile.Write(downloadedData, 0, downloadedData.Length)
-                downloadedFile.Close()
             End Using
 
             Me.UnZip(sFilename, "", 1024)

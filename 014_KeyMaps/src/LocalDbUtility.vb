@@ -475,7 +475,7 @@ Public Class LocalDbUtility
     End Function
 
     Public Shared Function ExecuteUpdateQuery(ByRef pobjConnection As SQLiteConnection, ByVal pstrUpdateQuery As String, ByRef pobjCommand As SQLiteCommand) As Boolean
-        Dim objCommand As SQLiteCommand
+        Dim objCommand As SQLiteCommand = Nothing
         Try
             If pobjCommand Is Nothing Then
                 objCommand = pobjConnection.CreateCommand
@@ -483,18 +483,16 @@ Public Class LocalDbUtility
                 objCommand = pobjCommand
             End If
             objCommand.CommandText = pstrUpdateQuery
-            Try
-                objCommand.ExecuteNonQuery()
-            Finally
-                If pobjCommand Is Nothing Then
-                    objCommand.Dispose()
-                End If
-            End Try
+            objCommand.ExecuteNonQuery()
             Return True
         Catch ex As Exception
             Logger.WriteLog("Error in ExecuteUpdateQuery : " & ex.Message)
             Logger.WriteLog("Error in ExecuteUpdateQuery :  Query : " & pstrUpdateQuery)
             Return False
+        Finally
+            If pobjCommand Is Nothing AndAlso objCommand Is Nothing = False Then
+                objCommand.Dispose()
+            End If
         End Try
     End Function
 
