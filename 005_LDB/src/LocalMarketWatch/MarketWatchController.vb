@@ -198,19 +198,12 @@ Namespace LocalMarketWatch
         Private Sub ADDFormulaANDFields()
             If Not mobjMWSelectedFormulas Is Nothing AndAlso mobjMWSelectedFormulas.Count > 0 Then
                 For i As Integer = 0 To mobjMWSelectedFormulas.Count - 1
-                    If Not FieldAlreadyAdded(mobjMWSelectedFormulas.Item(i)) Then
+                    If Not mobjMWFields.Contains(mobjMWSelectedFormulas.Item(i)) Then
                         mobjMWFields.Add(mobjMWSelectedFormulas.Item(i))
                     End If
                 Next
             End If
         End Sub
-
-        Private Function FieldAlreadyAdded(ByVal pobjField As Object) As Boolean
-            For Each lobjField As Object In mobjMWFields
-                If lobjField Is pobjField Then Return True
-            Next
-            Return False
-        End Function
 
         Public Function EditMarketWatch() As Boolean
             ' Only a controller built with a list id can edit it.
