@@ -721,10 +721,8 @@ Public Class ConnectionSettings
         pstrNumericString = pstrNumericString.Trim
 
         ' Test for non-numeric string. */
-        If IsNumeric(pstrNumericString) AndAlso Long.TryParse(pstrNumericString, llngNumericString) Then
-            ' Convert to a number and test range. */
-
-            llngNumericString = Convert.ToInt64(pstrNumericString)
+        If Long.TryParse(pstrNumericString, llngNumericString) Then
+            ' Converted to a number above; test range. */
             ' Bounds are inclusive, so only values outside them fail.
             If llngNumericString < plngMinimum Then
                 If pstrMessage IsNot Nothing Then

@@ -378,8 +378,7 @@ Public Class frmSetConnection
             pstrNumericString = pstrNumericString.Trim()
 
             Dim lngTempValueL As Long
-            If IsNumeric(pstrNumericString) AndAlso Long.TryParse(pstrNumericString, lngTempValueL) Then
-                lngTempValueL = Convert.ToInt64(pstrNumericString)
+            If Long.TryParse(pstrNumericString, lngTempValueL) Then
                 If lngTempValueL < plngMinimum Then
                     ' If number is below the minimum value allowed
                     If pstrMessage IsNot Nothing Then pstrMessage = pstrName & " must be greater than " & plngMinimum
