@@ -105,11 +105,9 @@ Partial Public Class frmListTrades
                                 ' Average = value / lot-adjusted quantity. For example, value 7500
                                 ' over 2 lots of 1000 gives 7500 / 2000 = 3.7500.
                                 sbpBuyAvgPrc.Text += FormatNumber(dblTotalBuyValue / lngTotalBuyMQty, 4)
-                            ElseIf strInstrument.Trim.Length > 0 AndAlso strInstrument.ToUpper.IndexOf("COM") > 0 Then
-                                ' This uses each row's own lot. For example, 3 lots
-                                ' with a lot of 10 and value 1500 give 1500 / 30 = 50.00.
-                                sbpBuyAvgPrc.Text += FormatNumber(dblTotalBuyValue / lngTotalBuyMQty, 2)
                             Else
+                                ' Each row's own lot counts. For example, 3 lots with a lot of
+                                ' 10 and value 1500 give 1500 / 30 = 50.00.
                                 sbpBuyAvgPrc.Text += FormatNumber(dblTotalBuyValue / lngTotalBuyMQty, 2)
                             End If
                         Else
@@ -118,8 +116,6 @@ Partial Public Class frmListTrades
                         If lngTotalSellQty > 0 Then
                             If strInstrument.Trim.Length > 0 AndAlso strInstrument.ToUpper.IndexOf("CUR") > 0 Then
                                 sbpSellAvgPrc.Text += FormatNumber(dblTotalSellValue / lngTotalSellMQty, 4)
-                            ElseIf strInstrument.Trim.Length > 0 AndAlso strInstrument.ToUpper.IndexOf("COM") > 0 Then
-                                sbpSellAvgPrc.Text += FormatNumber(dblTotalSellValue / lngTotalSellMQty, 2)
                             Else
                                 sbpSellAvgPrc.Text += FormatNumber(dblTotalSellValue / lngTotalSellMQty, 2)
                             End If
