@@ -410,7 +410,6 @@ Partial Public Class frmOFSBulkOrderModificationBook
             End Try
             ' Controls are re-enabled whether the call succeeded, failed or threw.
             Me.EnabledDisable(True)
-            Me.Cursor = Cursors.Default
 
         End If
         Me.Cursor = Cursors.Default
@@ -445,7 +444,6 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
             End Try
             Me.EnabledDisable(True)
-            Me.Cursor = Cursors.Default
         End If
         Me.Cursor = Cursors.Default
     End Sub

@@ -54,7 +54,6 @@ Partial Module modMDI
             Using objChartBODataFile As New System.IO.FileStream(Application.StartupPath & CHART_EXE_BO_FILE_NAME, System.IO.FileMode.Create)
             objBFStream = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
             objBFStream.Serialize(objChartBODataFile, gobjBusinessLogic)
-            objChartBODataFile.Close()
             End Using
         Catch ex As Exception
             Logger.WriteLog("Error in SerializeBO " & ex.Message)

@@ -244,7 +244,6 @@ Partial Module modMDI
             End If
 
             objSW.Flush()
-            objSW.Close()
 
         Catch
         Finally
