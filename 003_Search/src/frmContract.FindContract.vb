@@ -212,7 +212,7 @@ Partial Public Class frmContract
 		Me.Cursor = Cursors.WaitCursor
 		Try
 			' A symbol is the one required search field; the others may stay empty.
-			If CType(txtSymbol.Text, String) = "" Then
+			If txtSymbol.Text = "" Then
                 MyMessage.Show("Please enter the Symbol", "", Me.Text, CustomDialogIcons.cdiInformation)
 				txtSymbol.Focus()
 				Exit Sub
@@ -220,20 +220,20 @@ Partial Public Class frmContract
 			'Always assign header as many as parameters, so, that there is no mismatch.
 
 			lstrParm(0) = SearchConstants.PARAMSYMBOL
-			lstrParmValues(0) = CType(txtSymbol.Text, String)
+			lstrParmValues(0) = txtSymbol.Text
 
             lstrParm(1) = SearchConstants.PARAMINSTRUMENTTYPE
-            lstrParmValues(1) = CType(txtInstrumentName.Text, String)
+            lstrParmValues(1) = txtInstrumentName.Text
 
             lstrParm(2) = SearchConstants.PARAMEXPIRYDATE
             ' The expiry is sent in the long form the server expects, not as shown in the control.
-            lstrParmValues(2) = mobjUtiliytScrip.GetLongExpiryDateForScript(EX_NSE_VALUE, CType(ctlExpiryDate.ExpiryDate, String), "")
+            lstrParmValues(2) = mobjUtiliytScrip.GetLongExpiryDateForScript(EX_NSE_VALUE, ctlExpiryDate.ExpiryDate, "")
 
 			lstrParm(3) = SearchConstants.PARAMOPTIONTYPE
-			lstrParmValues(3) = CType(txtOptionType.Text, String)
+			lstrParmValues(3) = txtOptionType.Text
 
 			lstrParm(4) = SearchConstants.PARAMCONTRACTID
-			lstrParmValues(4) = CType(txtToken.Text, String)
+			lstrParmValues(4) = txtToken.Text
 
 			Try
                 lstrResult = mobjGetDataForStock.GetDataFromServer(NSEContractBean.SERVLET_NAME_CONTRACTS_SEARCH, lstrParm, lstrParmValues, False, Nothing)
@@ -249,7 +249,7 @@ Partial Public Class frmContract
 
 			' A leading "1" marks a server error, and "NULL" at positions 2–5 means no match.
 			' AndAlso skips the second test for an error reply, so a short error reply is shown.
-			If CType(lstrResult.Substring(0, 1), String) <> "1" AndAlso lstrResult.Substring(2, 4).ToUpper <> "NULL" Then
+			If lstrResult.Substring(0, 1) <> "1" AndAlso lstrResult.Substring(2, 4).ToUpper <> "NULL" Then
 				' The search reply carries no column names, so a header of seven names is spliced
 				' in after its first "~" segment. This lets RecordHelper resolve fields by name.
 				' If the reply has no "~", IndexOf gives -1, Substring throws, and the outer Catch
