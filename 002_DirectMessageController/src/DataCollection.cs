@@ -307,10 +307,9 @@ namespace DirectMessageController
                         {
                             Task t = Task.Factory.StartNew(() =>
                             {
-                                KeyValuePair<string, List<ObservableCollection<ConcurrentDictionary<long, string>>>> temp = lobjListColl;
                                 // The result comes back through the captured local. Each task is
                                 // awaited before the local is read.
-                                GetValueFromList(temp.Value, pintScriptCode, ref lstrCommonToken, (cts).Token);
+                                GetValueFromList(lobjListColl.Value, pintScriptCode, ref lstrCommonToken, (cts).Token);
                             });
                             t.Wait();
                             // An empty string counts as not found, and the search goes on to the
