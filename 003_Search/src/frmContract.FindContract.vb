@@ -132,7 +132,7 @@ Partial Public Class frmContract
 		Dim lstrStrikePrice As String
 		Dim lstrOptionType As String
         Dim lstrToken As String
-        Dim lngTempId As String
+        Dim lstrId As String
 
 		' Layout is suspended while the list is cleared and refilled.
 		lstContract.SuspendLayout()
@@ -150,14 +150,14 @@ Partial Public Class frmContract
 				llngNumberOfRecords = pobjRecordHelper.numberOfRecords
 
 				For lintCounter = ROW_DATA_START To llngNumberOfRecords - 1
-                    lngTempId = pobjRecordHelper.getFieldByName(lintCounter, f_Id)
+                    lstrId = pobjRecordHelper.getFieldByName(lintCounter, f_Id)
                     lstrToken = pobjRecordHelper.getFieldByName(lintCounter, f_Token)
                     lstrInstrument = pobjRecordHelper.getFieldByName(lintCounter, f_InstrumentType)
                     lstrSymbol = pobjRecordHelper.getFieldByName(lintCounter, f_Symbol)
 					lstrExpiryDate = pobjRecordHelper.getFieldByName(lintCounter, f_ExpiryDate)
                     lstrStrikePrice = pobjRecordHelper.getFieldByName(lintCounter, f_StrikePrice)
                     lstrOptionType = pobjRecordHelper.getFieldByName(lintCounter, f_OptionType)
-                    lstContract.Items.Add(New ContractItem(lngTempId, lstrSymbol, lstrInstrument, lstrExpiryDate, lstrStrikePrice, lstrOptionType, lstrToken))
+                    lstContract.Items.Add(New ContractItem(lstrId, lstrSymbol, lstrInstrument, lstrExpiryDate, lstrStrikePrice, lstrOptionType, lstrToken))
                 Next
             End If
 
