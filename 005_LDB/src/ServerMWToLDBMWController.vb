@@ -101,9 +101,6 @@ Public Class ServerMWToLDBMWController
 
         'Pass the parameter string array and get the response from sever.
         Dim mrecArrayMastSegments() As String
-        Dim mrecArrayMastMarketWatcg As String
-        Dim mrecArrayMastFields As String
-        Dim mrecArraytokens As String
         Dim mrecMastMarketWatch() As String
         Dim mrecMastFields() As String
         Dim mrecMastTokens() As String
@@ -119,11 +116,10 @@ Public Class ServerMWToLDBMWController
                 ' The remainder splits on "$" into three segments: the master record, the field
                 ' records and the token records.
                 lstrGetRecustionData = lstrGetRecustionData.Remove(0, 2)
-                mrecArrayMastMarketWatcg = lstrGetRecustionData
                 ' Indexes 0 to 2 are read without a length check. A reply with fewer than three
                 ' segments throws IndexOutOfRangeException, which the Catch below turns into False
                 ' before anything is written locally.
-                mrecArrayMastSegments = mrecArrayMastMarketWatcg.Split("$"c)
+                mrecArrayMastSegments = lstrGetRecustionData.Split("$"c)
                 'Get the huge string inside an array. 
                 'Get the string of markwt watch master store in an array.
                 'Fill the oject collection from this array.
@@ -139,9 +135,8 @@ Public Class ServerMWToLDBMWController
                 If Not IsNothing(mrecArrayMastSegments(1)) AndAlso mrecArrayMastSegments(1).Trim.Length > 0 Then
 
                     mrecArrayMastSegments(1) = Right(mrecArrayMastSegments(1), mrecArrayMastSegments(1).ToString.Length - 1)
-                    mrecArrayMastFields = mrecArrayMastSegments(1)
                     ' Field records are separated by "~" and the values inside one record by "|".
-                    mrecMastFields = mrecArrayMastFields.Split("~"c)
+                    mrecMastFields = mrecArrayMastSegments(1).Split("~"c)
 
                     'Convert each array element which is a record to an array of fields
                     For index As Integer = 0 To mrecMastFields.Length - 1
@@ -161,8 +156,7 @@ Public Class ServerMWToLDBMWController
 
                 If Not IsNothing(mrecArrayMastSegments(2)) AndAlso mrecArrayMastSegments(2).Trim.Length > 0 Then
                     mrecArrayMastSegments(2) = Right(mrecArrayMastSegments(2), mrecArrayMastSegments(2).ToString.Length - 1)
-                    mrecArraytokens = mrecArrayMastSegments(2)
-                    mrecMastTokens = mrecArraytokens.Split("~"c)
+                    mrecMastTokens = mrecArrayMastSegments(2).Split("~"c)
 
                     For index As Integer = 0 To mrecMastTokens.Length - 1
                         FillMarketWatchToken(mrecMastTokens(index).Split("|"c))
