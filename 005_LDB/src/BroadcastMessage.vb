@@ -88,7 +88,6 @@ Public Class BroadcastMessage
     Private Function GetInsertQuery() As String
         Dim strSaveTableSQL() As String
         Dim strValuesForSaving() As String
-        Dim strQuery As String
         ReDim strSaveTableSQL(NUMBER_OF_COLUMNS)
         ReDim strValuesForSaving(NUMBER_OF_COLUMNS)
         Try
@@ -113,8 +112,7 @@ Public Class BroadcastMessage
             strValuesForSaving(18) = LocalDbUtilitySQL.GetSQLStringValue(CurrentBroadcastMessage(18))
             strValuesForSaving(19) = LocalDbUtilitySQL.GetSQLStringValue(CurrentBroadcastMessage(19))
             strValuesForSaving(20) = LocalDbUtilitySQL.GetSQLNumericValue(CurrentBroadcastMessage(20))
-            strQuery = LocalDbUtilitySQL.GetInsertQuery(Constants.General.TABLE_BROADCAST_MESSAGES, strSaveTableSQL, strValuesForSaving, NUMBER_OF_COLUMNS, True)
-            Return strQuery
+            Return LocalDbUtilitySQL.GetInsertQuery(Constants.General.TABLE_BROADCAST_MESSAGES, strSaveTableSQL, strValuesForSaving, NUMBER_OF_COLUMNS, True)
         Catch ex As Exception
             Return ""
         End Try

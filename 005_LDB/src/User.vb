@@ -869,9 +869,7 @@ Public Class User
 
                 ' ExecuteScalar yields Nothing when no row matches, and that passes through the
                 ' String conversion unchanged.
-                Dim lstrUserID As String = mcmdUser.ExecuteScalar()
-
-                Return lstrUserID
+                Return mcmdUser.ExecuteScalar()
 
             Catch ex As Exception
                 Return ""
