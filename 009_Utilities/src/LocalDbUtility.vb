@@ -994,8 +994,7 @@ Public Class LocalDbUtility
                     objCommand.CommandText = " SELECT * FROM SysInfo "
                     objReader = objCommand.ExecuteReader()
                     If objReader.Read() Then
-                        Dim lngVersion As Long = CType(objReader.Item("CLIENTVERSION"), Long)
-                        Return lngVersion
+                        Return CType(objReader.Item("CLIENTVERSION"), Long)
                     End If
                 End If
             End SyncLock

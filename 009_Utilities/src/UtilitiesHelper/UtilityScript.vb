@@ -628,9 +628,7 @@ Namespace UtilitiesHelper
                 If (pintExchangeId = EX_ZALVITRO_VALUE OrElse _
                         pintExchangeId = EX_NSE_VALUE OrElse _
                         (pintExchangeId = 0)) Then
-                    Dim lobjSecurity As SecurityBase
-                    lobjSecurity = GetSecurity(pstrSymbol, pstrSeries, pintExchangeId)
-                    Return lobjSecurity
+                    Return GetSecurity(pstrSymbol, pstrSeries, pintExchangeId)
                 End If
             End If
             Return Nothing

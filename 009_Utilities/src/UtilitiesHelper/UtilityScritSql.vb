@@ -796,9 +796,7 @@ Namespace UtilitiesHelper
                 If (pintExchangeId = EX_ZALVITRO_VALUE OrElse _
                         pintExchangeId = EX_NSE_VALUE OrElse _
                         (pintExchangeId = 0)) Then
-                    Dim lobjSecurity As Security
-                    lobjSecurity = GetSecurity(pstrSymbol, pstrSeries, pintExchangeId)
-                    Return lobjSecurity
+                    Return GetSecurity(pstrSymbol, pstrSeries, pintExchangeId)
                 End If
             End If
             Return Nothing
@@ -2006,12 +2004,10 @@ Namespace UtilitiesHelper
         ''' culture, and text it cannot parse is returned unchanged.
         ''' </summary>
         Public Shared Function GetFormatedExpiryDate(ByVal pstrExpiryDate As String) As String
-            Dim lstrFormatedExpDate As String
             Dim lobjExpDate As Date
             Try
                 lobjExpDate = CDate(pstrExpiryDate)
-                lstrFormatedExpDate = Format(lobjExpDate, StockConstants.EXPIRY_DATE_FORMAT)
-                Return lstrFormatedExpDate
+                Return Format(lobjExpDate, StockConstants.EXPIRY_DATE_FORMAT)
             Catch ex As Exception
                 Return pstrExpiryDate
             End Try
