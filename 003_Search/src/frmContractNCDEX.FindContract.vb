@@ -236,7 +236,7 @@ Partial Public Class frmContractNCDEX
         Dim astrValueList(7) As String
         Dim objRecHelp As RecordSplitter.RecordHelper
         Dim strServletOut As String
-        Dim temp As String = ""
+        Dim strResult As String = ""
 
         Me.Cursor = Cursors.WaitCursor
         lstContract.Items.Clear()
@@ -269,22 +269,22 @@ Partial Public Class frmContractNCDEX
             astrValueList(FetchParameters.ContractID) = txtToken.Text
 
             Try
-                temp = mobjGetDataForStock.GetDataFromServer(Constants.NCDEXContractBean.SERVLET_NAME_CONTRACTS_SEARCH, astrParamList, astrValueList, False, Nothing)
+                strResult = mobjGetDataForStock.GetDataFromServer(Constants.NCDEXContractBean.SERVLET_NAME_CONTRACTS_SEARCH, astrParamList, astrValueList, False, Nothing)
             Catch ex As Exception
                 MyMessage.Show(ex.Message, "", Me.Text, CustomDialogIcons.CriticalErrorIcon)
             End Try
 
             ' A leading "1" marks a server error, and "NULL" in characters 2 to 5 marks an empty
             ' result. Either way the text from index 2 is shown and the list stays empty.
-            If temp.Substring(0, 1) = "1" OrElse temp.Substring(2, 4).ToUpper = "NULL" Then
-                MyMessage.Show(temp.Substring(2), "", Me.Text, CustomDialogIcons.CriticalErrorIcon)
+            If strResult.Substring(0, 1) = "1" OrElse strResult.Substring(2, 4).ToUpper = "NULL" Then
+                MyMessage.Show(strResult.Substring(2), "", Me.Text, CustomDialogIcons.CriticalErrorIcon)
                 Exit Sub
             Else
                 ' The search reply carries no column header, so one is spliced in after the first
                 ' "~": a column count of 7, then the seven names. For example, "0~r1~r2" becomes
                 ' "0~7|~NCDID|NCDToken|NCDInstrumentName|NCDSymbol|NCDExpiryDate|NCDStrikePrice|NCDOptionType~r1~r2".
                 ' A reply with no "~" throws here, and the outer handler logs it.
-                strServletOut = temp.Substring(0, temp.IndexOf("~")) + "~7|~NCDID|NCDToken|NCDInstrumentName|NCDSymbol|NCDExpiryDate|NCDStrikePrice|NCDOptionType" + temp.Substring(temp.IndexOf("~"))
+                strServletOut = strResult.Substring(0, strResult.IndexOf("~")) + "~7|~NCDID|NCDToken|NCDInstrumentName|NCDSymbol|NCDExpiryDate|NCDStrikePrice|NCDOptionType" + strResult.Substring(strResult.IndexOf("~"))
             End If
 
             'Creating Record Helper Object
