@@ -954,7 +954,7 @@ Public Class MarginPosition
         ' logged and also yields 0, the same result as an empty table.
         Dim lstrMAXId As String
         Dim lobjCommand As SqlClient.SqlCommand = Nothing
-        Dim oMNO As Object
+        Dim lobjMaxId As Object
         Dim lstrSQL As New StringBuilder
         lobjCommand = Nothing
         Try
@@ -962,11 +962,11 @@ Public Class MarginPosition
             lobjCommand = pobjConnection.CreateCommand
             lobjCommand.CommandTimeout = 90
             lobjCommand.CommandText = lstrSQL.ToString
-            oMNO = lobjCommand.ExecuteScalar
-            If (oMNO Is DBNull.Value) Then
+            lobjMaxId = lobjCommand.ExecuteScalar
+            If (lobjMaxId Is DBNull.Value) Then
                 lstrMAXId = 0
             Else
-                lstrMAXId = CStr(oMNO)
+                lstrMAXId = CStr(lobjMaxId)
             End If
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("Error in MarginPosition.GetMaxId() : " & ex.Message)
@@ -988,7 +988,7 @@ Public Class MarginPosition
         ' it behaves like GetMAXId.
         Dim lstrMAXId As String
         Dim lobjCommand As SqlClient.SqlCommand = Nothing
-        Dim oMNO As Object
+        Dim lobjMaxId As Object
         Dim lstrSQL As New StringBuilder
         Dim lobjSqlConnection As SqlConnection = Nothing
         lobjCommand = Nothing
@@ -1001,11 +1001,11 @@ Public Class MarginPosition
             If (lobjSqlConnection.State <> ConnectionState.Open) Then
                 lobjSqlConnection.Open()
             End If
-            oMNO = lobjCommand.ExecuteScalar
-            If (oMNO Is DBNull.Value) OrElse (oMNO Is Nothing) Then
+            lobjMaxId = lobjCommand.ExecuteScalar
+            If (lobjMaxId Is DBNull.Value) OrElse (lobjMaxId Is Nothing) Then
                 lstrMAXId = 0
             Else
-                lstrMAXId = CStr(oMNO)
+                lstrMAXId = CStr(lobjMaxId)
             End If
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("Error in MarginPosition.GetMaxId() : " & ex.Message)
@@ -1189,13 +1189,13 @@ Public Class MarginPosition
     ''' </summary>
     Public Shared Function AreThereOpenPosition(ByRef pobjConnection As SqlConnection) As Boolean
         Dim lobjCommand As SqlClient.SqlCommand = Nothing
-        Dim oMNO As Object
+        Dim lobjToken As Object
         lobjCommand = Nothing
         Try
             lobjCommand = pobjConnection.CreateCommand
             lobjCommand.CommandText = "SELECT   top 1 Token  FROM VVNETPOSITION  WHERE  TotalNetQuantity <> 0"
-            oMNO = lobjCommand.ExecuteScalar
-            If (oMNO Is DBNull.Value) OrElse (oMNO Is Nothing) Then
+            lobjToken = lobjCommand.ExecuteScalar
+            If (lobjToken Is DBNull.Value) OrElse (lobjToken Is Nothing) Then
                 Return False
             Else
                 Return True
