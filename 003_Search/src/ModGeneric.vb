@@ -136,9 +136,9 @@ Module modGeneric
         ' Nothing, blank or unparsable text unchecks the picker and keeps its previous value. This
         ' shows as empty only when ShowCheckBox is true.
         If pstrData Is Nothing OrElse pstrData.Trim() = "" OrElse Not IsDate(pstrData.Trim()) Then
-            CType(pdtpControl, DateTimePicker).Checked = False
+            pdtpControl.Checked = False
         Else
-            CType(pdtpControl, DateTimePicker).Value = CDate(pstrData)
+            pdtpControl.Value = CDate(pstrData)
         End If
     End Sub
 
