@@ -111,9 +111,9 @@ namespace DirectMessageController
                 // Segment 4 prices carry four implied decimals and others carry two. For example,
                 // an LTP of 123450 gives "12.3450" in segment 4 and "1234.50" elsewhere.
                 if (this.Segment == 4)
-                    this.LastTradePrice = ((decimal)objSelranexPicture.LTP / 10000).ToString("0.0000");
+                    this.LastTradePrice = ((decimal)objSelranexPicture.LTP / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor);
                 else
-                    this.LastTradePrice = ((decimal)objSelranexPicture.LTP / 100).ToString("0.00");
+                    this.LastTradePrice = ((decimal)objSelranexPicture.LTP / Global.PriceDivisior).ToString(Global.PriceFormettor);
                 this.LastTradeQty = objSelranexPicture.LastTradeQty;
                 this.TrdValueFlg = objSelranexPicture.TradeValueFlag;
                 this.Trend = objSelranexPicture.Trend;
@@ -189,19 +189,19 @@ namespace DirectMessageController
                 // 11000 give "90.00-110.00" outside segment 4.
                 if (Segment == 4)
                 {
-                    DailyPriceRange = (Convert.ToDecimal(objSelranexPicture.LowerCircuitLimit) / 10000).ToString("0.0000") + "-" + (Convert.ToDecimal(objSelranexPicture.UpperCircuitLimit) / 10000).ToString("0.0000");
+                    DailyPriceRange = (Convert.ToDecimal(objSelranexPicture.LowerCircuitLimit) / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor) + "-" + (Convert.ToDecimal(objSelranexPicture.UpperCircuitLimit) / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor);
                 }
                 else
                 {
-                    DailyPriceRange = (Convert.ToDecimal(objSelranexPicture.LowerCircuitLimit) / 100).ToString("0.00") + "-" + (Convert.ToDecimal(objSelranexPicture.UpperCircuitLimit) / 100).ToString("0.00");
+                    DailyPriceRange = (Convert.ToDecimal(objSelranexPicture.LowerCircuitLimit) / Global.PriceDivisior).ToString(Global.PriceFormettor) + "-" + (Convert.ToDecimal(objSelranexPicture.UpperCircuitLimit) / Global.PriceDivisior).ToString(Global.PriceFormettor);
                 }
                 this.OpenInterest = objSelranexPicture.OpenInterestQty;
 
                 this.Indicative_Equilbrium_Qty = objSelranexPicture.Indicative_Equilbrium_Qty;
                 if (Segment == 4)
-                    this.Indicative_Equilbrium_Price = ((decimal)objSelranexPicture.Indicative_Equilbrium_Price / 10000).ToString("0.0000");
+                    this.Indicative_Equilbrium_Price = ((decimal)objSelranexPicture.Indicative_Equilbrium_Price / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor);
                 else
-                    this.Indicative_Equilbrium_Price = ((decimal)objSelranexPicture.Indicative_Equilbrium_Price / 100).ToString("0.00");
+                    this.Indicative_Equilbrium_Price = ((decimal)objSelranexPicture.Indicative_Equilbrium_Price / Global.PriceDivisior).ToString(Global.PriceFormettor);
             }
             catch (Exception error)
             {
@@ -241,9 +241,9 @@ namespace DirectMessageController
                 // For example, "1234.50" with a close of 120000 gives 123450 - 120000 = 3450. The
                 // string is parsed with the current culture, the same culture that formatted it.
                 if (Segment == 4)
-                    intNetChange = (int)(Convert.ToDecimal(LastTradePrice) * 10000 - ClosePrice);
+                    intNetChange = (int)(Convert.ToDecimal(LastTradePrice) * Global.CurrencyPriceDivisior - ClosePrice);
                 else
-                    intNetChange = (int)(Convert.ToDecimal(LastTradePrice) * 100 - ClosePrice);
+                    intNetChange = (int)(Convert.ToDecimal(LastTradePrice) * Global.PriceDivisior - ClosePrice);
 
                 // With no volume traded today, the LTP is not a trade from this session, so the
                 // net change is forced to zero.
@@ -261,14 +261,14 @@ namespace DirectMessageController
                 sbMessage.Append("|");
                 if (Segment == 4)
                 {
-                    sbMessage.Append(((decimal)intNetChange / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)intNetChange / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                     sbMessage.Append("|");
                     sbMessage.Append(intNetChangePer.ToString("0.00"));
                     sbMessage.Append("|");
                 }
                 else
                 {
-                    sbMessage.Append(((decimal)intNetChange / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)intNetChange / Global.PriceDivisior).ToString(Global.PriceFormettor));
                     sbMessage.Append("|");
                     sbMessage.Append(intNetChangePer.ToString("0.00"));
                     sbMessage.Append("|");
@@ -278,97 +278,97 @@ namespace DirectMessageController
                 sbMessage.Append(LastTradeTime);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)AvgTradePrice / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)AvgTradePrice / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)AvgTradePrice / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)AvgTradePrice / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity1);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price1 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price1 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price1 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price1 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders1);
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity2);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price2 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price2 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price2 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price2 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders2);
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity3);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price3 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price3 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price3 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price3 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders3);
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity4);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price4 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price4 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price4 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price4 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders4);
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity5);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price5 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price5 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price5 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price5 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders5);
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity6);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price6 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price6 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price6 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price6 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders6);
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity7);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price7 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price7 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price7 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price7 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders7);
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity8);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price8 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price8 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price8 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price8 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders8);
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity9);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price9 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price9 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price9 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price9 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders9);
                 sbMessage.Append("|");
                 sbMessage.Append(Quantity10);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Price10 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Price10 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Price10 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Price10 / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(NumberOfOrders10);
                 sbMessage.Append("|");
@@ -377,35 +377,35 @@ namespace DirectMessageController
                 sbMessage.Append(TotalSellQty);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)ClosePrice / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)ClosePrice / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)ClosePrice / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)ClosePrice / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)OpenPrice / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)OpenPrice / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)OpenPrice / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)OpenPrice / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)HighPrice / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)HighPrice / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)HighPrice / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)HighPrice / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)LowPrice / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)LowPrice / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)LowPrice / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)LowPrice / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)Low52 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)Low52 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)Low52 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)Low52 / Global.PriceDivisior).ToString(Global.PriceFormettor));
 
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)High52 / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)High52 / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)High52 / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)High52 / Global.PriceDivisior).ToString(Global.PriceFormettor));
 
                 sbMessage.Append("|");
                 decimal decValueTradedToday = 0;
@@ -424,26 +424,26 @@ namespace DirectMessageController
                 sbMessage.Append(NUMBEROFTRADESTODAY);
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)UPPERCIRCUIT / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)UPPERCIRCUIT / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)UPPERCIRCUIT / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)UPPERCIRCUIT / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)LOWERCIRCUIT / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)LOWERCIRCUIT / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)LOWERCIRCUIT / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)LOWERCIRCUIT / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 // BuyAvgPrice, SellAvgPrice, Low52, High52 and CA are not filled by FillMessage,
                 // so they come out as zero.
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)BuyAvgPrice / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)BuyAvgPrice / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)BuyAvgPrice / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)BuyAvgPrice / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 if (Segment == 4)
-                    sbMessage.Append(((decimal)SellAvgPrice / 10000).ToString("0.0000"));
+                    sbMessage.Append(((decimal)SellAvgPrice / Global.CurrencyPriceDivisior).ToString(Global.CurrencyFormettor));
                 else
-                    sbMessage.Append(((decimal)SellAvgPrice / 100).ToString("0.00"));
+                    sbMessage.Append(((decimal)SellAvgPrice / Global.PriceDivisior).ToString(Global.PriceFormettor));
                 sbMessage.Append("|");
                 sbMessage.Append(LastUpdateTime);
                 sbMessage.Append("|");

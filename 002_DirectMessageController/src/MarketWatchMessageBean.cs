@@ -98,9 +98,9 @@ namespace DirectMessageController
                 // Market 4 prices carry four implied decimals and all other markets carry two. For
                 // example, LTP 12345 becomes "1.2345" on market 4 and "123.45" elsewhere.
                 if (Market == 4)
-                    LastTradePrice = ((decimal)(objSubStructure.LTP) / 10000).ToString();
+                    LastTradePrice = ((decimal)(objSubStructure.LTP) / Global.CurrencyPriceDivisior).ToString();
                 else
-                    LastTradePrice = ((decimal)(objSubStructure.LTP) / 100).ToString();
+                    LastTradePrice = ((decimal)(objSubStructure.LTP) / Global.PriceDivisior).ToString();
 
                 LastTradeQuantity = objSubStructure.LastTradeQty;
                 // The parts are not zero-padded, so 9 h 5 m 3 s becomes "9:5:3". The int casts
@@ -175,9 +175,9 @@ namespace DirectMessageController
                 // compared with ClosePrice, which was never scaled. The parse uses the current
                 // culture, as the earlier ToString did.
                 if (Market == 4)
-                    iNetChange = (int)(Convert.ToDecimal(LastTradePrice) * 10000 - (ClosePrice));
+                    iNetChange = (int)(Convert.ToDecimal(LastTradePrice) * Global.CurrencyPriceDivisior - (ClosePrice));
                 else
-                    iNetChange = (int)(Convert.ToDecimal(LastTradePrice) * 100 - (ClosePrice));
+                    iNetChange = (int)(Convert.ToDecimal(LastTradePrice) * Global.PriceDivisior - (ClosePrice));
                 // With no volume today, the LTP is not a price from today, so net change and its
                 // percentage are reported as 0.
                 if (
@@ -187,7 +187,7 @@ namespace DirectMessageController
 
                 if (Market == 4)
                 {
-                    stb.Append((decimal)(iNetChange) / 10000);
+                    stb.Append((decimal)(iNetChange) / Global.CurrencyPriceDivisior);
                     stb.Append("|");
                     // A zero close would divide by zero, so "0" is sent instead. Example: change
                     // 500 on close 12000 gives 50000 / 12000, shown as "4.17".
@@ -198,7 +198,7 @@ namespace DirectMessageController
                 }
                 else
                 {
-                    stb.Append((decimal)(iNetChange) / 100);
+                    stb.Append((decimal)(iNetChange) / Global.PriceDivisior);
                     stb.Append("|");
                     if (ClosePrice != 0)
                         stb.Append(((decimal)((iNetChange) * 100) / (ClosePrice)).ToString("0.00"));
@@ -213,31 +213,31 @@ namespace DirectMessageController
                 stb.Append("|");
                 if (Market == 4)
                 {
-                    stb.Append((decimal)AverageTradePrice / 10000);
+                    stb.Append((decimal)AverageTradePrice / Global.CurrencyPriceDivisior);
                     stb.Append("|");
                     stb.Append(BuyQuantity);
                     stb.Append("|");
-                    stb.Append((decimal)BuyPrice / 10000);
+                    stb.Append((decimal)BuyPrice / Global.CurrencyPriceDivisior);
                     stb.Append("|");
                     stb.Append(TotalBuyQuantity);
                     stb.Append("|");
                     stb.Append(SellQuantity);
                     stb.Append("|");
-                    stb.Append((decimal)SellPrice / 10000);
+                    stb.Append((decimal)SellPrice / Global.CurrencyPriceDivisior);
                     stb.Append("|");
                     stb.Append(TotalSellQuantity);
                     stb.Append("|");
-                    stb.Append((decimal)ClosePrice / 10000);
+                    stb.Append((decimal)ClosePrice / Global.CurrencyPriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)OpenPrice / 10000);
+                    stb.Append((decimal)OpenPrice / Global.CurrencyPriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)HighPrice / 10000);
+                    stb.Append((decimal)HighPrice / Global.CurrencyPriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)LowPrice / 10000);
+                    stb.Append((decimal)LowPrice / Global.CurrencyPriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)YearlyLow / 10000);
+                    stb.Append((decimal)YearlyLow / Global.CurrencyPriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)YearlyHigh / 10000);
+                    stb.Append((decimal)YearlyHigh / Global.CurrencyPriceDivisior);
                     stb.Append("|");
                     // The traded value is expressed in crores. Flag C means the value is already
                     // in crores, and flag L means lakhs, divided by 100. Any other flag is treated
@@ -259,9 +259,9 @@ namespace DirectMessageController
                     stb.Append("|");
                     stb.Append(NumberOfTradesToday);
                     stb.Append("|");
-                    stb.Append((decimal)UpperCircuit / 10000);
+                    stb.Append((decimal)UpperCircuit / Global.CurrencyPriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)LowerCircuit / 10000);
+                    stb.Append((decimal)LowerCircuit / Global.CurrencyPriceDivisior);
                     stb.Append("|");
                     stb.Append(BuyExchange);
                     stb.Append("|");
@@ -271,38 +271,38 @@ namespace DirectMessageController
                     stb.Append("|");
                     stb.Append(OpenInterest);
                     stb.Append("|");
-                    stb.Append((decimal)UnderlyingLTP / 10000);
+                    stb.Append((decimal)UnderlyingLTP / Global.CurrencyPriceDivisior);
                 }
                 else
                 {
 
                     // This uses the same field sequence as the market 4 branch, but with two
                     // implied decimals instead of four.
-                    stb.Append((decimal)AverageTradePrice / 100);
+                    stb.Append((decimal)AverageTradePrice / Global.PriceDivisior);
                     stb.Append("|");
                     stb.Append(BuyQuantity);
                     stb.Append("|");
-                    stb.Append((decimal)BuyPrice / 100);
+                    stb.Append((decimal)BuyPrice / Global.PriceDivisior);
                     stb.Append("|");
                     stb.Append(TotalBuyQuantity);
                     stb.Append("|");
                     stb.Append(SellQuantity);
                     stb.Append("|");
-                    stb.Append((decimal)SellPrice / 100);
+                    stb.Append((decimal)SellPrice / Global.PriceDivisior);
                     stb.Append("|");
                     stb.Append(TotalSellQuantity);
                     stb.Append("|");
-                    stb.Append((decimal)ClosePrice / 100);
+                    stb.Append((decimal)ClosePrice / Global.PriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)OpenPrice / 100);
+                    stb.Append((decimal)OpenPrice / Global.PriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)HighPrice / 100);
+                    stb.Append((decimal)HighPrice / Global.PriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)LowPrice / 100);
+                    stb.Append((decimal)LowPrice / Global.PriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)YearlyLow / 100);
+                    stb.Append((decimal)YearlyLow / Global.PriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)YearlyHigh / 100);
+                    stb.Append((decimal)YearlyHigh / Global.PriceDivisior);
                     stb.Append("|");
                     ValueTradedToday_inCr = 0;
                     if (TradingUnit == 'c' || TradingUnit == 'C')
@@ -321,9 +321,9 @@ namespace DirectMessageController
                     stb.Append("|");
                     stb.Append(NumberOfTradesToday);
                     stb.Append("|");
-                    stb.Append((decimal)UpperCircuit / 100);
+                    stb.Append((decimal)UpperCircuit / Global.PriceDivisior);
                     stb.Append("|");
-                    stb.Append((decimal)LowerCircuit / 100);
+                    stb.Append((decimal)LowerCircuit / Global.PriceDivisior);
                     stb.Append("|");
                     stb.Append(BuyExchange);
                     stb.Append("|");
@@ -333,7 +333,7 @@ namespace DirectMessageController
                     stb.Append("|");
                     stb.Append(OpenInterest);
                     stb.Append("|");
-                    stb.Append((decimal)UnderlyingLTP / 100);
+                    stb.Append((decimal)UnderlyingLTP / Global.PriceDivisior);
                 }
                 // The fields from here on are shared by both markets. None of them are set by
                 // FillMessage.
