@@ -48,8 +48,8 @@ Namespace LocalMarketWatch
             mobjConnection = pobjConnection
             mintMarketWatchId = pintMarketWatchId
             mobjUtilityLoginDetails = Utilities.UtilitiesHelper.UtilityLoginDetails.GETInstance
-            mobjScreens = New Screen(mlngUsId, CInt(Constants.ScreenConstants.SCREEN_ARBITRAGE_MARKET_WATCH), mobjScreensConn, mobjConnection)
-            mobjFormulas = New Screen(mlngUsId, CInt(Constants.ScreenConstants.SCREEN_LIST_FORMULA), mobjScreensConn, mobjConnection)
+            mobjScreens = New Screen(mlngUsId, Constants.ScreenConstants.SCREEN_ARBITRAGE_MARKET_WATCH, mobjScreensConn, mobjConnection)
+            mobjFormulas = New Screen(mlngUsId, Constants.ScreenConstants.SCREEN_LIST_FORMULA, mobjScreensConn, mobjConnection)
 
             ' Opens the user's screen-fields database only when no connection was passed and the
             ' user id is positive. The lists below are read from mobjConnection.
@@ -489,7 +489,7 @@ Namespace LocalMarketWatch
                 ' still leave room for every token.
                 Dim lintNoOfRows As Integer = 0
                 For Each token As MarketWatchToken In mobjMWTokens
-                    If CInt(token.RowNumber) + 1 > lintNoOfRows Then lintNoOfRows = CInt(token.RowNumber) + 1
+                    If token.RowNumber + 1 > lintNoOfRows Then lintNoOfRows = token.RowNumber + 1
                 Next
 
                 Try
