@@ -264,22 +264,22 @@ Partial Public Class frmContractDGCX
                 Exit Sub
             End If
 
-            mstrParams(0) = SearchConstants.PARAMSYMBOL
-            mstrValues(0) = txtSymbol.Text
+            mstrParams(FetchParameters.Symbol) = SearchConstants.PARAMSYMBOL
+            mstrValues(FetchParameters.Symbol) = txtSymbol.Text
 
-            mstrParams(1) = SearchConstants.PARAMINSTRUMENTTYPE
-            mstrValues(1) = txtInstrumentName.Text
+            mstrParams(FetchParameters.InstrumentType) = SearchConstants.PARAMINSTRUMENTTYPE
+            mstrValues(FetchParameters.InstrumentType) = txtInstrumentName.Text
 
-            mstrParams(2) = SearchConstants.PARAMEXPIRYDATE
+            mstrParams(FetchParameters.ExpiryDate) = SearchConstants.PARAMEXPIRYDATE
             ' The expiry picked in the control is turned into the form the server expects before
             ' it is sent.
-            mstrValues(2) = mobjUtilityScrip.GetLongExpiryDateForScript(EX_DGCX_VALUE, ctlExpiryDate.ExpiryDate, SELRANEX_COMMODITIES_VALUE)
+            mstrValues(FetchParameters.ExpiryDate) = mobjUtilityScrip.GetLongExpiryDateForScript(EX_DGCX_VALUE, ctlExpiryDate.ExpiryDate, SELRANEX_COMMODITIES_VALUE)
 
-            mstrParams(3) = SearchConstants.PARAMOPTIONTYPE
-            mstrValues(3) = txtOptionType.Text
+            mstrParams(FetchParameters.OptionType) = SearchConstants.PARAMOPTIONTYPE
+            mstrValues(FetchParameters.OptionType) = txtOptionType.Text
 
-            mstrParams(4) = SearchConstants.PARAMCONTRACTID
-            mstrValues(4) = txtToken.Text
+            mstrParams(FetchParameters.ContractID) = SearchConstants.PARAMCONTRACTID
+            mstrValues(FetchParameters.ContractID) = txtToken.Text
 
             Try
                 mstrResponse = mobjGetDataForStock.GetDataFromServer(DGCXContractBean.SERVLET_NAME_DGCX_CONTRACTS_SEARCH, mstrParams, mstrValues, False, Nothing)

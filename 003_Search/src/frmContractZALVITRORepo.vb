@@ -273,16 +273,16 @@ Public Class frmContractZALVITRORepo
                 Exit Sub
             End If
 
-            strParameters(0) = SearchConstants.PARAMSYMBOL
-            strParamValues(0) = txtSymbol.Text
-            strParameters(2) = SearchConstants.PARAMEXPIRYDATE
+            strParameters(FetchParameters.Symbol) = SearchConstants.PARAMSYMBOL
+            strParamValues(FetchParameters.Symbol) = txtSymbol.Text
+            strParameters(FetchParameters.ExpiryDate) = SearchConstants.PARAMEXPIRYDATE
             ' The expiry is sent in the long form returned by GetLongExpiryDateForScript, not as
             ' shown in the control.
-            strParamValues(2) = (mobjUtilityScrip.GetLongExpiryDateForScript(General.EX_ZALVITRO_VALUE, ctlExpiryDate.ExpiryDate, ""))
-            strParameters(3) = SearchConstants.PARAMOPTIONTYPE
-            strParamValues(3) = txtOptionType.Text
-            strParameters(4) = SearchConstants.PARAMCONTRACTID
-            strParamValues(4) = txtToken.Text
+            strParamValues(FetchParameters.ExpiryDate) = (mobjUtilityScrip.GetLongExpiryDateForScript(General.EX_ZALVITRO_VALUE, ctlExpiryDate.ExpiryDate, ""))
+            strParameters(FetchParameters.OptionType) = SearchConstants.PARAMOPTIONTYPE
+            strParamValues(FetchParameters.OptionType) = txtOptionType.Text
+            strParameters(FetchParameters.ContractID) = SearchConstants.PARAMCONTRACTID
+            strParamValues(FetchParameters.ContractID) = txtToken.Text
 
             'String sets the strOutput to the contract details
 
