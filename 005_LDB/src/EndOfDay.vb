@@ -373,7 +373,7 @@ Public Class EndOfDay
                     Dim objRecordHelper As New RecordHelper(strServerData)
                     ' A first field of "0" is the only reply that gets stored. The third field of
                     ' the first record is compared with the batch size to detect the last page.
-                    If (objRecordHelper.getField(0, 0).Equals("0")) Then
+                    If (objRecordHelper.getField(0, 0).Equals(General.SUCCESS_FLAG)) Then
                         objStartOfDayPositions.SetStartOfDayPositions(pobjConnection, mlngUserId, strServerData)
                         Console.WriteLine("Time taken to Insert Margin Positions " & DateTime.Now.Ticks - lngStartTicks)
                         blnDataThere = True
@@ -448,7 +448,7 @@ Public Class EndOfDay
                     lngStartTicks = DateTime.Now.Ticks
 
                     Dim objRecordHelper As New RecordHelper(strServerData)
-                    If (objRecordHelper.getField(0, 0).Equals("0")) Then
+                    If (objRecordHelper.getField(0, 0).Equals(General.SUCCESS_FLAG)) Then
                         objUserDeposit.SetUserDeposit(pobjConnection, mlngUserId, strServerData, "")
                         Console.WriteLine("Time taken to Insert Margin Positions " & DateTime.Now.Ticks - lngStartTicks)
                         blnDataThere = True
@@ -522,7 +522,7 @@ Public Class EndOfDay
                     '======================================================================================
                     'get splitted data in the form of collections
                     Dim objRecordHelper As New RecordHelper(strServerData)
-                    If (objRecordHelper.getField(0, 0).Equals("0")) Then
+                    If (objRecordHelper.getField(0, 0).Equals(General.SUCCESS_FLAG)) Then
                         objMarginPosition.SetMarginPosition(pobjConnection, mlngUserId, strServerData, "")
                         Console.WriteLine("Time taken to Insert Margin Positions " & DateTime.Now.Ticks - lngStartTicks)
                         blnDataThere = True

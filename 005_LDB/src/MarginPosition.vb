@@ -1082,7 +1082,7 @@ Public Class MarginPosition
                     ' The retry budget is reset once a batch is stored and its row count
                     ' read, so only gintDeltaMaxTries consecutive failures end the loop. A
                     ' failed fetch retries the same batch at once, with no pause.
-                    If objRecordHelper.getField(0, 0).Equals("0") Then
+                    If objRecordHelper.getField(0, 0).Equals(General.SUCCESS_FLAG) Then
                         SetMarginPosition(pobjConnection, plngUserId, lstrResponse, plngCount)
                         lblnSuccess = True
                         ' A batch size of 0, a retry budget of 0, or a row count below the

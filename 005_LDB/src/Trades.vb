@@ -1644,7 +1644,7 @@ Public Class Trade
                     Dim lobjRecordHelper As New RecordSplitter.RecordHelper(lstrData)
                     ' Status "0" means data follows, and SetTrade removes that status record
                     ' itself. Any other status ends the download.
-                    If lobjRecordHelper.getField(0, 0).Equals("0") Then
+                    If lobjRecordHelper.getField(0, 0).Equals(General.SUCCESS_FLAG) Then
                         If SetTrade(pobjConnection, plngUserId, lstrData, plngCount) Then
                             lintTries = gintDeltaMaxTries
                         Else

@@ -541,7 +541,7 @@ Public Class UserDeposit
                     ' count against it.
                     intTries = gintDeltaMaxTries
                     objRecordHelper = New RecordSplitter.RecordHelper(strStreamFromServer)
-                    If objRecordHelper.getField(0, 0).Equals("0") Then
+                    If objRecordHelper.getField(0, 0).Equals(General.SUCCESS_FLAG) Then
                         blnReturn = SetUserDeposit(pobjConnection, plngUserId, strStreamFromServer, plngCount, "")
 
                         ' Field 2 of the header is compared to the batch size; a short batch means

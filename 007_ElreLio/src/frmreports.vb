@@ -103,7 +103,7 @@ Public Class frmreports
             dt.Rows.Clear()
             ' Record 0 is a status header and "0" means success. Any other value leaves the table
             ' empty, and the report then renders with no rows.
-            If rhHeader.getField(0, 0).Equals("0") Then
+            If rhHeader.getField(0, 0).Equals(General.SUCCESS_FLAG) Then
                 For i As Integer = 1 To rhHeader.numberOfRecords - 1
                     Dim row As DataRow = dt.NewRow()
                     row.Item("Usloginid") = rhHeader.getField(i, 1)
