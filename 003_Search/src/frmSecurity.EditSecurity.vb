@@ -236,9 +236,9 @@ Partial Public Class frmSecurity
             ' field, is logged, the controls are cleared and the user is told.
             If (mobjRecordHelper.getField(0, 0) = SUCCESS_FLAG) Then
 
-                FillConrolsWithValues(tapSecurity.Controls, 3, 2)
+                FillConrolsWithValues(tapSecurity.Controls, ROW_DATA_START, ROW_COLUMN_NAME)
 
-                SetPermissionsControls(Integer.Parse(mobjRecordHelper.getFieldByName(3, SecurityBean.f_Permissions, 2)))
+                SetPermissionsControls(Integer.Parse(mobjRecordHelper.getFieldByName(ROW_DATA_START, SecurityBean.f_Permissions, ROW_COLUMN_NAME)))
 
                 ' Each exchange tab is filled only when IsValidExchange accepts that exchange.
                 ' Otherwise its controls keep their current values, though the tab is still
@@ -458,10 +458,10 @@ Partial Public Class frmSecurity
 
             Else
 
-                FillValuesFromControl(tapSecurity.Controls, mobjRecordHelper, 3, 2)
-                mobjRecordHelper.setFieldByName(3, SecurityBean.f_Permissions, CStr(GetPermissionFromControls()), 2)
-                lstrNames = mobjRecordHelper.getRecord(2)
-                lstrValues = mobjRecordHelper.getRecord(3)
+                FillValuesFromControl(tapSecurity.Controls, mobjRecordHelper, ROW_DATA_START, ROW_COLUMN_NAME)
+                mobjRecordHelper.setFieldByName(ROW_DATA_START, SecurityBean.f_Permissions, CStr(GetPermissionFromControls()), ROW_COLUMN_NAME)
+                lstrNames = mobjRecordHelper.getRecord(ROW_COLUMN_NAME)
+                lstrValues = mobjRecordHelper.getRecord(ROW_DATA_START)
 
             End If
             ' ReDim Preserve takes the new upper bound, so each array grows by three elements, not
@@ -611,7 +611,7 @@ Partial Public Class frmSecurity
 
                 ' This restores the values held in the fetched record. They are overwritten only
                 ' by a save attempt.
-                FillConrolsWithValues(tapSecurity.Controls, 3, 2)
+                FillConrolsWithValues(tapSecurity.Controls, ROW_DATA_START, ROW_COLUMN_NAME)
                 btnAddSecurity.Enabled = True
                 btnEditSecurity.Enabled = True
                 flgEdit = False
