@@ -171,7 +171,6 @@ Public Class CurrentMarketByPrice
     End Function
     ' Return insert statement based on pblnInsert value
     Private Function GetSaveStatement(ByVal pblnInsert As Boolean) As String
-        Dim strInsertStatement As String = Nothing
         Dim strUpdateStatement As String = Nothing
         Dim strValuesForSaving(NUMBER_OF_COLUMNS) As String
         Dim strSaveTableSQL() As String = GetNames()
@@ -185,8 +184,7 @@ Public Class CurrentMarketByPrice
             strValuesForSaving(CurrentMarketByPriceFields.CMBPLastTradePrice) = LocalDbUtilitySQL.GetSQLNumericValue(MarketByPriceValues(CurrentMarketByPriceFields.CMBPLastTradePrice))
             strValuesForSaving(CurrentMarketByPriceFields.CMBPLastTradeTime) = LocalDbUtilitySQL.GetSQLDateValue(MarketByPriceValues(CurrentMarketByPriceFields.CMBPLastTradeTime))
             If pblnInsert = True Then
-                strInsertStatement = LocalDbUtilitySQL.GetInsertQuery(CURRENT_MARKET_BY_PRICE, strSaveTableSQL, strValuesForSaving, NUMBER_OF_COLUMNS, True)
-                Return strInsertStatement
+                Return LocalDbUtilitySQL.GetInsertQuery(CURRENT_MARKET_BY_PRICE, strSaveTableSQL, strValuesForSaving, NUMBER_OF_COLUMNS, True)
             Else
                 Dim strCriteria(3) As Integer
                 strCriteria(0) = CurrentMarketByPriceFields.CMBPToken
