@@ -72,7 +72,7 @@ Public Class ServerMWToLDBMWController
         Dim lstrMarketwatchParamStr As New ArrayList()
         Dim lstrMarketwatchValueStr As New ArrayList()
 
-        Dim lstrGetRecustionData As String
+        Dim lstrServerReply As String
 
 
         'Intialize the values.
@@ -107,19 +107,19 @@ Public Class ServerMWToLDBMWController
 
         Try
             'Request the server for the market watch.
-            lstrGetRecustionData = pobjGetDataFromStock.GetDataFromServer("/MigrateMarketWatchToLocal", CType(lstrMarketwatchParamStr.ToArray(GetType(String)), String()), CType(lstrMarketwatchValueStr.ToArray(GetType(String)), String()), False, Nothing)
-            rhelperMarketWatch = New RecordHelper(lstrGetRecustionData)
+            lstrServerReply = pobjGetDataFromStock.GetDataFromServer("/MigrateMarketWatchToLocal", CType(lstrMarketwatchParamStr.ToArray(GetType(String)), String()), CType(lstrMarketwatchValueStr.ToArray(GetType(String)), String()), False, Nothing)
+            rhelperMarketWatch = New RecordHelper(lstrServerReply)
 
             'If the Market Watch vetting is successful then do the migration.
             If rhelperMarketWatch.getField(0, 0) = General.SUCCESS_FLAG Then
                 ' The first two characters of the reply hold the success flag and its separator.
                 ' The remainder splits on "$" into three segments: the master record, the field
                 ' records and the token records.
-                lstrGetRecustionData = lstrGetRecustionData.Remove(0, 2)
+                lstrServerReply = lstrServerReply.Remove(0, 2)
                 ' Indexes 0 to 2 are read without a length check. A reply with fewer than three
                 ' segments throws IndexOutOfRangeException, which the Catch below turns into False
                 ' before anything is written locally.
-                mrecArrayMastSegments = lstrGetRecustionData.Split("$"c)
+                mrecArrayMastSegments = lstrServerReply.Split("$"c)
                 'Get the huge string inside an array. 
                 'Get the string of markwt watch master store in an array.
                 'Fill the oject collection from this array.
