@@ -206,7 +206,7 @@ Public Class OrderMessageProcessor
             ' shown as a date. In other segments, values above 1 print nothing.
             If Me.mlngGoodTillDate = 1 Then
                 objStringBuilder.Append(" Good For Day ")
-            ElseIf mintSegmentId = 2 And Me.mlngGoodTillDate > 0 Then
+            ElseIf mintSegmentId = SEGMENT_ID.DERIVATIVE And Me.mlngGoodTillDate > 0 Then
                 objStringBuilder.Append(" GTD: ")
                 objStringBuilder.Append(DetermineDateBasedOnExchange(Me.mlngGoodTillDate))
             End If
@@ -248,7 +248,7 @@ Public Class OrderMessageProcessor
     ''' </summary>
     Private Function GetScriptDescription() As String
         Dim strScripDesc As String
-        If Me.mintSegmentId = 1 Then
+        If Me.mintSegmentId = SEGMENT_ID.EQUITY Then
             If Me.mstrSeries <> "" Then
                 Return Me.mstrSymbol & " - " & Me.mstrSeries
 
@@ -278,25 +278,25 @@ Public Class OrderMessageProcessor
     ''' </summary>
     Private Shared Function GetTransactionMsg(ByVal plngTransactionCode As Long) As String
         Select Case plngTransactionCode
-            Case 2000
+            Case TRANSACTION_CODE.ORDER_ENTRY_REQUEST
                 Return "Order Request"
-            Case 2231
+            Case TRANSACTION_CODE.ORDER_ENTRY_REJECTION
                 Return "Order Rejection"
-            Case 2073
+            Case TRANSACTION_CODE.ORDER_ENTRY_CONFIRMATION
                 Return "Order Confirmation"
-            Case 2074
+            Case TRANSACTION_CODE.ORDER_MODIFICATION_CONFIRMATION
                 Return "Order Modification Confirmation"
-            Case 2042
+            Case TRANSACTION_CODE.ORDER_MODIFICATION_REJECTION
                 Return "Order Modification Rejection"
-            Case 2075
+            Case TRANSACTION_CODE.ORDER_CANCELLATION_CONFIRMATION
                 Return "Order Cancellation Confirmation"
-            Case 2072
+            Case TRANSACTION_CODE.ORDER_CANCELLATION_REJECTION
                 Return "Order Cancellation Rejection"
-            Case 2012
+            Case TRANSACTION_CODE.ORDER_PRICE_CONFIRMATION
                 Return "Order Price Confirmation"
-            Case 2170
+            Case TRANSACTION_CODE.SENT_TO_FREEZE
                 Return "Order To Freeze"
-            Case 9999
+            Case TRANSACTION_CODE.SYSTEM_ERROR
                 Return "Order Rejection"
             Case Else
                 Return ""
