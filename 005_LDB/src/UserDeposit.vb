@@ -22,7 +22,7 @@ Public Class UserDeposit
     ''' unused. CreateTable, GetNames, GetInsertQuery and the stream parser all index by these
     ''' values, so the order here is the column order everywhere.
     ''' </summary>
-    Enum d As Integer
+    Enum UDFields As Integer
         UDID = 1
         UDSEQUENCEID
         UDUSID
@@ -68,7 +68,7 @@ Public Class UserDeposit
     Private Shared NUMBER_OF_COLUMNS As Integer = 30
 
     ''' <summary>
-    ''' Builds the per-user deposit table from column definitions indexed by d. Returns False when
+    ''' Builds the per-user deposit table from column definitions indexed by UDFields. Returns False when
     ''' no create statement could be built or creation throws.
     ''' </summary>
     Private Shared Function CreateTable(ByRef pobjConnection As SqlConnection, ByVal plngUserId As Long) As Boolean
@@ -77,36 +77,36 @@ Public Class UserDeposit
 
         ' The NOT NULL columns here must always be present in incoming rows, or the insert fails
         ' and the whole batch rolls back.
-        strFields(d.UDID) = UserDepositBean.f_Id + " bigint NOT NULL"
-        strFields(d.UDSEQUENCEID) = UserDepositBean.f_SequenceId + " int NOT NULL"
-        strFields(d.UDUSID) = UserDepositBean.f_UsId + " int NOT NULL"
-        strFields(d.UDUSBackOfficeID) = UserDepositBean.f_UsBackOfficeId + " varchar(30) NOT NULL"
-        strFields(d.UDPFID) = UserDepositBean.f_ProfileId + " int NULL "
-        strFields(d.UDExchange) = UserDepositBean.f_Exchange + " int NULL "
-        strFields(d.UDMARKET) = UserDepositBean.f_Market + " int NULL "
-        strFields(d.UDSEGMENT) = UserDepositBean.f_Segment + " int NULL "
-        strFields(d.UDOrderType) = UserDepositBean.f_OrderType + " char(10) NULL "
-        strFields(d.UDDepositLevel) = UserDepositBean.f_DepositLevel + " int NOT NULL "
-        strFields(d.UDDeposit) = UserDepositBean.f_Deposit + " bigint NOT NULL"
-        strFields(d.UDBankTransferAmount) = UserDepositBean.f_BankTransferAmount + " bigint NULL "
-        strFields(d.UDLedgerAmount) = UserDepositBean.f_LedgerAmount + " bigint NULL "
-        strFields(d.UDNonCashComponent) = UserDepositBean.f_NonCashComponent + " bigint NULL "
-        strFields(d.UDAmount1) = UserDepositBean.f_Amount1 + " bigint NULL "
-        strFields(d.UDAmount2) = UserDepositBean.f_Amount2 + " bigint NULL "
-        strFields(d.UDAmount3) = UserDepositBean.f_Amount3 + " bigint NULL "
-        strFields(d.UDMarkToMarketFactor) = UserDepositBean.f_MarkToMarketFactor + " bigint NULL "
-        strFields(d.UDValidTill) = UserDepositBean.f_ValidTill + " datetime NULL "
-        strFields(d.UDCreatedBy) = UserDepositBean.f_CreatedBy + " int NOT NULL"
-        strFields(d.UDCreatedByLogin) = UserDepositBean.f_CreatedByLogin + " varchar(30) NOT NULL"
-        strFields(d.UDCreatedAt) = UserDepositBean.f_CreatedAt + " datetime NULL"
-        strFields(d.UDLastUpdatedBy) = UserDepositBean.f_LastUpdatedBy + " int NULL "
-        strFields(d.UDLastUpdatedByLogin) = UserDepositBean.f_LastUpdatedByLogin + " Varchar(30) NULL "
-        strFields(d.UDLastUpdatedAt) = UserDepositBean.f_LastUpdatedAt + " datetime NULL "
-        strFields(d.UDFIELD1) = UserDepositBean.f_Field1 + " bigint NULL "
-        strFields(d.UDFIELD2) = UserDepositBean.f_Field2 + " datetime NULL "
-        strFields(d.UDFIELD3) = UserDepositBean.f_Field3 + " varchar(30) NULL "
-        strFields(d.UDFIELD4) = UserDepositBean.f_Field4 + " varchar(254) NULL "
-        strFields(d.UDROWSTATE) = UserDepositBean.f_RowState + " int NOT NULL"
+        strFields(UDFields.UDID) = UserDepositBean.f_Id + " bigint NOT NULL"
+        strFields(UDFields.UDSEQUENCEID) = UserDepositBean.f_SequenceId + " int NOT NULL"
+        strFields(UDFields.UDUSID) = UserDepositBean.f_UsId + " int NOT NULL"
+        strFields(UDFields.UDUSBackOfficeID) = UserDepositBean.f_UsBackOfficeId + " varchar(30) NOT NULL"
+        strFields(UDFields.UDPFID) = UserDepositBean.f_ProfileId + " int NULL "
+        strFields(UDFields.UDExchange) = UserDepositBean.f_Exchange + " int NULL "
+        strFields(UDFields.UDMARKET) = UserDepositBean.f_Market + " int NULL "
+        strFields(UDFields.UDSEGMENT) = UserDepositBean.f_Segment + " int NULL "
+        strFields(UDFields.UDOrderType) = UserDepositBean.f_OrderType + " char(10) NULL "
+        strFields(UDFields.UDDepositLevel) = UserDepositBean.f_DepositLevel + " int NOT NULL "
+        strFields(UDFields.UDDeposit) = UserDepositBean.f_Deposit + " bigint NOT NULL"
+        strFields(UDFields.UDBankTransferAmount) = UserDepositBean.f_BankTransferAmount + " bigint NULL "
+        strFields(UDFields.UDLedgerAmount) = UserDepositBean.f_LedgerAmount + " bigint NULL "
+        strFields(UDFields.UDNonCashComponent) = UserDepositBean.f_NonCashComponent + " bigint NULL "
+        strFields(UDFields.UDAmount1) = UserDepositBean.f_Amount1 + " bigint NULL "
+        strFields(UDFields.UDAmount2) = UserDepositBean.f_Amount2 + " bigint NULL "
+        strFields(UDFields.UDAmount3) = UserDepositBean.f_Amount3 + " bigint NULL "
+        strFields(UDFields.UDMarkToMarketFactor) = UserDepositBean.f_MarkToMarketFactor + " bigint NULL "
+        strFields(UDFields.UDValidTill) = UserDepositBean.f_ValidTill + " datetime NULL "
+        strFields(UDFields.UDCreatedBy) = UserDepositBean.f_CreatedBy + " int NOT NULL"
+        strFields(UDFields.UDCreatedByLogin) = UserDepositBean.f_CreatedByLogin + " varchar(30) NOT NULL"
+        strFields(UDFields.UDCreatedAt) = UserDepositBean.f_CreatedAt + " datetime NULL"
+        strFields(UDFields.UDLastUpdatedBy) = UserDepositBean.f_LastUpdatedBy + " int NULL "
+        strFields(UDFields.UDLastUpdatedByLogin) = UserDepositBean.f_LastUpdatedByLogin + " Varchar(30) NULL "
+        strFields(UDFields.UDLastUpdatedAt) = UserDepositBean.f_LastUpdatedAt + " datetime NULL "
+        strFields(UDFields.UDFIELD1) = UserDepositBean.f_Field1 + " bigint NULL "
+        strFields(UDFields.UDFIELD2) = UserDepositBean.f_Field2 + " datetime NULL "
+        strFields(UDFields.UDFIELD3) = UserDepositBean.f_Field3 + " varchar(30) NULL "
+        strFields(UDFields.UDFIELD4) = UserDepositBean.f_Field4 + " varchar(254) NULL "
+        strFields(UDFields.UDROWSTATE) = UserDepositBean.f_RowState + " int NOT NULL"
 
 
         Try
@@ -159,46 +159,46 @@ Public Class UserDeposit
         Dim astrValues(NUMBER_OF_COLUMNS) As String
 
         Try
-            ' Names come from GetNames, so each name and its value share the same d index.
+            ' Names come from GetNames, so each name and its value share the same UDFields index.
             astrFields = GetNames()
-            astrValues(d.UDID) = GetSQLNumericValue(CurrentUserDeposit(d.UDID))
-            astrValues(d.UDSEQUENCEID) = GetSQLNumericValue(CurrentUserDeposit(d.UDSEQUENCEID))
-            astrValues(d.UDUSID) = GetSQLNumericValue(CurrentUserDeposit(d.UDUSID))
-            astrValues(d.UDUSBackOfficeID) = GetSQLStringValue(CurrentUserDeposit(d.UDUSBackOfficeID))
-            astrValues(d.UDPFID) = GetSQLNumericValue(CurrentUserDeposit(d.UDPFID))
-            astrValues(d.UDExchange) = GetSQLNumericValue(CurrentUserDeposit(d.UDExchange))
-            astrValues(d.UDMARKET) = GetSQLNumericValue(CurrentUserDeposit(d.UDMARKET))
-            astrValues(d.UDSEGMENT) = GetSQLNumericValue(CurrentUserDeposit(d.UDSEGMENT))
-            astrValues(d.UDOrderType) = GetSQLStringValue(CurrentUserDeposit(d.UDOrderType))
-            astrValues(d.UDDeposit) = GetSQLNumericValue(CurrentUserDeposit(d.UDDeposit))
-            astrValues(d.UDDepositLevel) = GetSQLNumericValue(CurrentUserDeposit(d.UDDepositLevel))
-            astrValues(d.UDBankTransferAmount) = GetSQLNumericValue(CurrentUserDeposit(d.UDBankTransferAmount))
-            astrValues(d.UDLedgerAmount) = GetSQLNumericValue(CurrentUserDeposit(d.UDLedgerAmount))
-            astrValues(d.UDNonCashComponent) = GetSQLNumericValue(CurrentUserDeposit(d.UDNonCashComponent))
-            astrValues(d.UDAmount1) = GetSQLNumericValue(CurrentUserDeposit(d.UDAmount1))
-            astrValues(d.UDAmount2) = GetSQLNumericValue(CurrentUserDeposit(d.UDAmount2))
-            astrValues(d.UDAmount3) = GetSQLNumericValue(CurrentUserDeposit(d.UDAmount3))
-            astrValues(d.UDMarkToMarketFactor) = GetSQLNumericValue(CurrentUserDeposit(d.UDMarkToMarketFactor))
+            astrValues(UDFields.UDID) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDID))
+            astrValues(UDFields.UDSEQUENCEID) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDSEQUENCEID))
+            astrValues(UDFields.UDUSID) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDUSID))
+            astrValues(UDFields.UDUSBackOfficeID) = GetSQLStringValue(CurrentUserDeposit(UDFields.UDUSBackOfficeID))
+            astrValues(UDFields.UDPFID) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDPFID))
+            astrValues(UDFields.UDExchange) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDExchange))
+            astrValues(UDFields.UDMARKET) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDMARKET))
+            astrValues(UDFields.UDSEGMENT) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDSEGMENT))
+            astrValues(UDFields.UDOrderType) = GetSQLStringValue(CurrentUserDeposit(UDFields.UDOrderType))
+            astrValues(UDFields.UDDeposit) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDDeposit))
+            astrValues(UDFields.UDDepositLevel) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDDepositLevel))
+            astrValues(UDFields.UDBankTransferAmount) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDBankTransferAmount))
+            astrValues(UDFields.UDLedgerAmount) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDLedgerAmount))
+            astrValues(UDFields.UDNonCashComponent) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDNonCashComponent))
+            astrValues(UDFields.UDAmount1) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDAmount1))
+            astrValues(UDFields.UDAmount2) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDAmount2))
+            astrValues(UDFields.UDAmount3) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDAmount3))
+            astrValues(UDFields.UDMarkToMarketFactor) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDMarkToMarketFactor))
             ' Date columns use the date converter, strings the quoted converter, and all others
             ' the numeric one. Match the converter to the column type in CreateTable.
-            astrValues(d.UDValidTill) = GetSQLITEDateValue(CurrentUserDeposit(d.UDValidTill))
-            astrValues(d.UDCreatedBy) = GetSQLNumericValue(CurrentUserDeposit(d.UDCreatedBy))
-            astrValues(d.UDCreatedByLogin) = GetSQLStringValue(CurrentUserDeposit(d.UDCreatedByLogin))
-            astrValues(d.UDCreatedAt) = GetSQLITEDateValue(CurrentUserDeposit(d.UDCreatedAt))
-            astrValues(d.UDLastUpdatedBy) = GetSQLNumericValue(CurrentUserDeposit(d.UDLastUpdatedBy))
-            astrValues(d.UDLastUpdatedByLogin) = GetSQLStringValue(CurrentUserDeposit(d.UDLastUpdatedByLogin))
-            astrValues(d.UDLastUpdatedAt) = GetSQLITEDateValue(CurrentUserDeposit(d.UDLastUpdatedAt))
-            astrValues(d.UDFIELD1) = GetSQLNumericValue(CurrentUserDeposit(d.UDFIELD1))
-            astrValues(d.UDFIELD2) = GetSQLITEDateValue(CurrentUserDeposit(d.UDFIELD2))
-            astrValues(d.UDFIELD3) = GetSQLStringValue(CurrentUserDeposit(d.UDFIELD3))
-            astrValues(d.UDFIELD4) = GetSQLStringValue(CurrentUserDeposit(d.UDFIELD4))
-            astrValues(d.UDROWSTATE) = GetSQLNumericValue(CurrentUserDeposit(d.UDROWSTATE))
+            astrValues(UDFields.UDValidTill) = GetSQLITEDateValue(CurrentUserDeposit(UDFields.UDValidTill))
+            astrValues(UDFields.UDCreatedBy) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDCreatedBy))
+            astrValues(UDFields.UDCreatedByLogin) = GetSQLStringValue(CurrentUserDeposit(UDFields.UDCreatedByLogin))
+            astrValues(UDFields.UDCreatedAt) = GetSQLITEDateValue(CurrentUserDeposit(UDFields.UDCreatedAt))
+            astrValues(UDFields.UDLastUpdatedBy) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDLastUpdatedBy))
+            astrValues(UDFields.UDLastUpdatedByLogin) = GetSQLStringValue(CurrentUserDeposit(UDFields.UDLastUpdatedByLogin))
+            astrValues(UDFields.UDLastUpdatedAt) = GetSQLITEDateValue(CurrentUserDeposit(UDFields.UDLastUpdatedAt))
+            astrValues(UDFields.UDFIELD1) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDFIELD1))
+            astrValues(UDFields.UDFIELD2) = GetSQLITEDateValue(CurrentUserDeposit(UDFields.UDFIELD2))
+            astrValues(UDFields.UDFIELD3) = GetSQLStringValue(CurrentUserDeposit(UDFields.UDFIELD3))
+            astrValues(UDFields.UDFIELD4) = GetSQLStringValue(CurrentUserDeposit(UDFields.UDFIELD4))
+            astrValues(UDFields.UDROWSTATE) = GetSQLNumericValue(CurrentUserDeposit(UDFields.UDROWSTATE))
 
 
             If pblnInsert Then
                 Return Utilities.LocalDbUtilitySQL.GetInsertQuery(General.TABLE_USER_DEPOSITS, astrFields, astrValues, NUMBER_OF_COLUMNS, True)
             Else
-                Return GetUpdateQuery(General.TABLE_USER_DEPOSITS, astrFields, astrValues, d.UDID, NUMBER_OF_COLUMNS, True)
+                Return GetUpdateQuery(General.TABLE_USER_DEPOSITS, astrFields, astrValues, UDFields.UDID, NUMBER_OF_COLUMNS, True)
             End If
 
         Catch ex As Exception
@@ -207,41 +207,41 @@ Public Class UserDeposit
 
     End Function
     ''' <summary>
-    ''' Column names in d order. They must stay aligned with the definitions in CreateTable.
+    ''' Column names in UDFields order. They must stay aligned with the definitions in CreateTable.
     ''' </summary>
     Private Shared Function GetNames() As String()
         Dim strNamesArray(NUMBER_OF_COLUMNS) As String
 
-        strNamesArray(d.UDID) = UserDepositBean.f_Id
-        strNamesArray(d.UDSEQUENCEID) = UserDepositBean.f_SequenceId
-        strNamesArray(d.UDUSID) = UserDepositBean.f_UsId
-        strNamesArray(d.UDUSBackOfficeID) = UserDepositBean.f_UsBackOfficeId
-        strNamesArray(d.UDPFID) = UserDepositBean.f_ProfileId
-        strNamesArray(d.UDExchange) = UserDepositBean.f_Exchange
-        strNamesArray(d.UDMARKET) = UserDepositBean.f_Market
-        strNamesArray(d.UDSEGMENT) = UserDepositBean.f_Segment
-        strNamesArray(d.UDOrderType) = UserDepositBean.f_OrderType
-        strNamesArray(d.UDDeposit) = UserDepositBean.f_Deposit
-        strNamesArray(d.UDDepositLevel) = UserDepositBean.f_DepositLevel
-        strNamesArray(d.UDBankTransferAmount) = UserDepositBean.f_BankTransferAmount
-        strNamesArray(d.UDLedgerAmount) = UserDepositBean.f_LedgerAmount
-        strNamesArray(d.UDNonCashComponent) = UserDepositBean.f_NonCashComponent
-        strNamesArray(d.UDAmount1) = UserDepositBean.f_Amount1
-        strNamesArray(d.UDAmount2) = UserDepositBean.f_Amount2
-        strNamesArray(d.UDAmount3) = UserDepositBean.f_Amount3
-        strNamesArray(d.UDMarkToMarketFactor) = UserDepositBean.f_MarkToMarketFactor
-        strNamesArray(d.UDValidTill) = UserDepositBean.f_ValidTill
-        strNamesArray(d.UDCreatedBy) = UserDepositBean.f_CreatedBy
-        strNamesArray(d.UDCreatedByLogin) = UserDepositBean.f_CreatedByLogin
-        strNamesArray(d.UDCreatedAt) = UserDepositBean.f_CreatedAt
-        strNamesArray(d.UDLastUpdatedBy) = UserDepositBean.f_LastUpdatedBy
-        strNamesArray(d.UDLastUpdatedByLogin) = UserDepositBean.f_LastUpdatedByLogin
-        strNamesArray(d.UDLastUpdatedAt) = UserDepositBean.f_LastUpdatedAt
-        strNamesArray(d.UDFIELD1) = UserDepositBean.f_Field1
-        strNamesArray(d.UDFIELD2) = UserDepositBean.f_Field2
-        strNamesArray(d.UDFIELD3) = UserDepositBean.f_Field3
-        strNamesArray(d.UDFIELD4) = UserDepositBean.f_Field4
-        strNamesArray(d.UDROWSTATE) = UserDepositBean.f_RowState
+        strNamesArray(UDFields.UDID) = UserDepositBean.f_Id
+        strNamesArray(UDFields.UDSEQUENCEID) = UserDepositBean.f_SequenceId
+        strNamesArray(UDFields.UDUSID) = UserDepositBean.f_UsId
+        strNamesArray(UDFields.UDUSBackOfficeID) = UserDepositBean.f_UsBackOfficeId
+        strNamesArray(UDFields.UDPFID) = UserDepositBean.f_ProfileId
+        strNamesArray(UDFields.UDExchange) = UserDepositBean.f_Exchange
+        strNamesArray(UDFields.UDMARKET) = UserDepositBean.f_Market
+        strNamesArray(UDFields.UDSEGMENT) = UserDepositBean.f_Segment
+        strNamesArray(UDFields.UDOrderType) = UserDepositBean.f_OrderType
+        strNamesArray(UDFields.UDDeposit) = UserDepositBean.f_Deposit
+        strNamesArray(UDFields.UDDepositLevel) = UserDepositBean.f_DepositLevel
+        strNamesArray(UDFields.UDBankTransferAmount) = UserDepositBean.f_BankTransferAmount
+        strNamesArray(UDFields.UDLedgerAmount) = UserDepositBean.f_LedgerAmount
+        strNamesArray(UDFields.UDNonCashComponent) = UserDepositBean.f_NonCashComponent
+        strNamesArray(UDFields.UDAmount1) = UserDepositBean.f_Amount1
+        strNamesArray(UDFields.UDAmount2) = UserDepositBean.f_Amount2
+        strNamesArray(UDFields.UDAmount3) = UserDepositBean.f_Amount3
+        strNamesArray(UDFields.UDMarkToMarketFactor) = UserDepositBean.f_MarkToMarketFactor
+        strNamesArray(UDFields.UDValidTill) = UserDepositBean.f_ValidTill
+        strNamesArray(UDFields.UDCreatedBy) = UserDepositBean.f_CreatedBy
+        strNamesArray(UDFields.UDCreatedByLogin) = UserDepositBean.f_CreatedByLogin
+        strNamesArray(UDFields.UDCreatedAt) = UserDepositBean.f_CreatedAt
+        strNamesArray(UDFields.UDLastUpdatedBy) = UserDepositBean.f_LastUpdatedBy
+        strNamesArray(UDFields.UDLastUpdatedByLogin) = UserDepositBean.f_LastUpdatedByLogin
+        strNamesArray(UDFields.UDLastUpdatedAt) = UserDepositBean.f_LastUpdatedAt
+        strNamesArray(UDFields.UDFIELD1) = UserDepositBean.f_Field1
+        strNamesArray(UDFields.UDFIELD2) = UserDepositBean.f_Field2
+        strNamesArray(UDFields.UDFIELD3) = UserDepositBean.f_Field3
+        strNamesArray(UDFields.UDFIELD4) = UserDepositBean.f_Field4
+        strNamesArray(UDFields.UDROWSTATE) = UserDepositBean.f_RowState
 
         Return strNamesArray
 
@@ -293,46 +293,46 @@ Public Class UserDeposit
 
             objTransaction = pobjConnection.BeginTransaction()
 
-            ' Fields are read at the d positions, so the stream's column layout must follow the
+            ' Fields are read at the UDFields positions, so the stream's column layout must follow the
             ' enum order.
             For lngCount = 0 To objRecordHelper.getRecords.Length - 1
 
                 ' Rows with a blank or missing UDID are skipped and not counted.
-                If objRecordHelper.getField(lngCount, UserDeposit.d.UDID) IsNot Nothing AndAlso objRecordHelper.getField(lngCount, UserDeposit.d.UDID).Trim <> "" Then
+                If objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDID) IsNot Nothing AndAlso objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDID).Trim <> "" Then
 
                     ' A fresh array per row keeps fields from the previous row from leaking into
                     ' this one.
                     ReDim CurrentUserDeposit(UserDeposit.NUMBER_OF_COLUMNS)
-                    CurrentUserDeposit(UserDeposit.d.UDID) = objRecordHelper.getField(lngCount, UserDeposit.d.UDID)
-                    CurrentUserDeposit(UserDeposit.d.UDSEQUENCEID) = objRecordHelper.getField(lngCount, UserDeposit.d.UDSEQUENCEID)
-                    CurrentUserDeposit(UserDeposit.d.UDUSID) = objRecordHelper.getField(lngCount, UserDeposit.d.UDUSID)
-                    CurrentUserDeposit(UserDeposit.d.UDUSBackOfficeID) = objRecordHelper.getField(lngCount, UserDeposit.d.UDUSBackOfficeID)
-                    CurrentUserDeposit(UserDeposit.d.UDPFID) = objRecordHelper.getField(lngCount, UserDeposit.d.UDPFID)
-                    CurrentUserDeposit(UserDeposit.d.UDExchange) = objRecordHelper.getField(lngCount, UserDeposit.d.UDExchange)
-                    CurrentUserDeposit(UserDeposit.d.UDMARKET) = objRecordHelper.getField(lngCount, UserDeposit.d.UDMARKET)
-                    CurrentUserDeposit(UserDeposit.d.UDSEGMENT) = objRecordHelper.getField(lngCount, UserDeposit.d.UDSEGMENT)
-                    CurrentUserDeposit(UserDeposit.d.UDOrderType) = objRecordHelper.getField(lngCount, UserDeposit.d.UDOrderType)
-                    CurrentUserDeposit(UserDeposit.d.UDDeposit) = objRecordHelper.getField(lngCount, UserDeposit.d.UDDeposit)
-                    CurrentUserDeposit(UserDeposit.d.UDDepositLevel) = objRecordHelper.getField(lngCount, UserDeposit.d.UDDepositLevel)
-                    CurrentUserDeposit(UserDeposit.d.UDBankTransferAmount) = objRecordHelper.getField(lngCount, UserDeposit.d.UDBankTransferAmount)
-                    CurrentUserDeposit(UserDeposit.d.UDLedgerAmount) = objRecordHelper.getField(lngCount, UserDeposit.d.UDLedgerAmount)
-                    CurrentUserDeposit(UserDeposit.d.UDNonCashComponent) = objRecordHelper.getField(lngCount, UserDeposit.d.UDNonCashComponent)
-                    CurrentUserDeposit(UserDeposit.d.UDAmount1) = objRecordHelper.getField(lngCount, UserDeposit.d.UDAmount1)
-                    CurrentUserDeposit(UserDeposit.d.UDAmount2) = objRecordHelper.getField(lngCount, UserDeposit.d.UDAmount2)
-                    CurrentUserDeposit(UserDeposit.d.UDAmount3) = objRecordHelper.getField(lngCount, UserDeposit.d.UDAmount3)
-                    CurrentUserDeposit(UserDeposit.d.UDMarkToMarketFactor) = objRecordHelper.getField(lngCount, UserDeposit.d.UDMarkToMarketFactor)
-                    CurrentUserDeposit(UserDeposit.d.UDValidTill) = objRecordHelper.getField(lngCount, UserDeposit.d.UDValidTill)
-                    CurrentUserDeposit(UserDeposit.d.UDCreatedBy) = objRecordHelper.getField(lngCount, UserDeposit.d.UDCreatedBy)
-                    CurrentUserDeposit(UserDeposit.d.UDCreatedByLogin) = objRecordHelper.getField(lngCount, UserDeposit.d.UDCreatedByLogin)
-                    CurrentUserDeposit(UserDeposit.d.UDCreatedAt) = objRecordHelper.getField(lngCount, UserDeposit.d.UDCreatedAt)
-                    CurrentUserDeposit(UserDeposit.d.UDLastUpdatedBy) = objRecordHelper.getField(lngCount, UserDeposit.d.UDLastUpdatedBy)
-                    CurrentUserDeposit(UserDeposit.d.UDLastUpdatedByLogin) = objRecordHelper.getField(lngCount, UserDeposit.d.UDLastUpdatedByLogin)
-                    CurrentUserDeposit(UserDeposit.d.UDLastUpdatedAt) = objRecordHelper.getField(lngCount, UserDeposit.d.UDLastUpdatedAt)
-                    CurrentUserDeposit(UserDeposit.d.UDFIELD1) = objRecordHelper.getField(lngCount, UserDeposit.d.UDFIELD1)
-                    CurrentUserDeposit(UserDeposit.d.UDFIELD2) = objRecordHelper.getField(lngCount, UserDeposit.d.UDFIELD2)
-                    CurrentUserDeposit(UserDeposit.d.UDFIELD3) = objRecordHelper.getField(lngCount, UserDeposit.d.UDFIELD3)
-                    CurrentUserDeposit(UserDeposit.d.UDFIELD4) = objRecordHelper.getField(lngCount, UserDeposit.d.UDFIELD4)
-                    CurrentUserDeposit(UserDeposit.d.UDROWSTATE) = objRecordHelper.getField(lngCount, UserDeposit.d.UDROWSTATE)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDID) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDID)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDSEQUENCEID) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDSEQUENCEID)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDUSID) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDUSID)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDUSBackOfficeID) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDUSBackOfficeID)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDPFID) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDPFID)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDExchange) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDExchange)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDMARKET) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDMARKET)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDSEGMENT) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDSEGMENT)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDOrderType) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDOrderType)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDDeposit) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDDeposit)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDDepositLevel) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDDepositLevel)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDBankTransferAmount) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDBankTransferAmount)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDLedgerAmount) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDLedgerAmount)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDNonCashComponent) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDNonCashComponent)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDAmount1) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDAmount1)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDAmount2) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDAmount2)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDAmount3) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDAmount3)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDMarkToMarketFactor) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDMarkToMarketFactor)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDValidTill) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDValidTill)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDCreatedBy) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDCreatedBy)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDCreatedByLogin) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDCreatedByLogin)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDCreatedAt) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDCreatedAt)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDLastUpdatedBy) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDLastUpdatedBy)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDLastUpdatedByLogin) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDLastUpdatedByLogin)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDLastUpdatedAt) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDLastUpdatedAt)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDFIELD1) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDFIELD1)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDFIELD2) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDFIELD2)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDFIELD3) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDFIELD3)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDFIELD4) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDFIELD4)
+                    CurrentUserDeposit(UserDeposit.UDFields.UDROWSTATE) = objRecordHelper.getField(lngCount, UserDeposit.UDFields.UDROWSTATE)
 
 
                     ' Looks up the UDID first: an existing row is updated, otherwise a new one is
@@ -341,7 +341,7 @@ Public Class UserDeposit
                     objCmd = pobjConnection.CreateCommand()
                     objCmd.Transaction = objTransaction
                     objCmd.CommandText = strCheckQuery.ToString()
-                    objCmd.Parameters.AddWithValue("@Id", CurrentUserDeposit(UserDeposit.d.UDID))
+                    objCmd.Parameters.AddWithValue("@Id", CurrentUserDeposit(UserDeposit.UDFields.UDID))
                     objReader = objCmd.ExecuteReader()
 
                     If objReader.Read Then
@@ -478,9 +478,9 @@ Public Class UserDeposit
         Get
             If CurrentUserDeposit IsNot Nothing Then
                 If CurrentUserDeposit.Length >= NUMBER_OF_COLUMNS Then
-                    If CurrentUserDeposit(UserDeposit.d.UDSEQUENCEID) IsNot Nothing Then
-                        If CurrentUserDeposit(UserDeposit.d.UDSEQUENCEID).Trim.Length > 0 Then
-                            Return Long.Parse(CurrentUserDeposit(UserDeposit.d.UDSEQUENCEID))
+                    If CurrentUserDeposit(UserDeposit.UDFields.UDSEQUENCEID) IsNot Nothing Then
+                        If CurrentUserDeposit(UserDeposit.UDFields.UDSEQUENCEID).Trim.Length > 0 Then
+                            Return Long.Parse(CurrentUserDeposit(UserDeposit.UDFields.UDSEQUENCEID))
                         Else
                             Return 0
                         End If
@@ -553,7 +553,7 @@ Public Class UserDeposit
                         Else
                             ' The next batch starts from the sequence ID of the last row stored
                             ' from this one.
-                            strValues(0) = CurrentUserDeposit(UserDeposit.d.UDSEQUENCEID)
+                            strValues(0) = CurrentUserDeposit(UserDeposit.UDFields.UDSEQUENCEID)
                         End If
                     Else
                         blnReturn = False
