@@ -223,15 +223,15 @@ Public Class ServerMWToLDBMWController
             mobjMarketWatch = New MarketWatch()
 
             'Fill the Market Watch Object
-            If pStrMWArray(0).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Id = CType(pStrMWArray(0), Integer)
-            If pStrMWArray(1).Trim.ToUpper <> "NULL" Then mobjMarketWatch.UserId = CType(pStrMWArray(1), Integer)
-            If pStrMWArray(2).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Name = pStrMWArray(2)
-            If pStrMWArray(3).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SegmentId = CType(pStrMWArray(3), Integer)
-            If pStrMWArray(4).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Format = CType(pStrMWArray(4), Integer)
-            If pStrMWArray(5).Trim.ToUpper <> "NULL" Then mobjMarketWatch.NoOfLegs = CType(pStrMWArray(5), Integer)
-            If pStrMWArray(6).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SortType = CType(pStrMWArray(6), Integer)
-            If pStrMWArray(7).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SortFrequency = CType(pStrMWArray(7), Integer)
-            If pStrMWArray(8).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Field4 = pStrMWArray(8)
+            If pStrMWArray(FIELDS.ID).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Id = CType(pStrMWArray(FIELDS.ID), Integer)
+            If pStrMWArray(FIELDS.USID).Trim.ToUpper <> "NULL" Then mobjMarketWatch.UserId = CType(pStrMWArray(FIELDS.USID), Integer)
+            If pStrMWArray(FIELDS.Name).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Name = pStrMWArray(FIELDS.Name)
+            If pStrMWArray(FIELDS.SegmentId).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SegmentId = CType(pStrMWArray(FIELDS.SegmentId), Integer)
+            If pStrMWArray(FIELDS.Format).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Format = CType(pStrMWArray(FIELDS.Format), Integer)
+            If pStrMWArray(FIELDS.NoOfLegs).Trim.ToUpper <> "NULL" Then mobjMarketWatch.NoOfLegs = CType(pStrMWArray(FIELDS.NoOfLegs), Integer)
+            If pStrMWArray(FIELDS.SortType).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SortType = CType(pStrMWArray(FIELDS.SortType), Integer)
+            If pStrMWArray(FIELDS.SortFrequency).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SortFrequency = CType(pStrMWArray(FIELDS.SortFrequency), Integer)
+            If pStrMWArray(FIELDS.Field4).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Field4 = pStrMWArray(FIELDS.Field4)
             Return True
 
         Catch Excep As Exception
@@ -252,14 +252,14 @@ Public Class ServerMWToLDBMWController
 
             ' Columns follow the MWFIELDS enum order (0 Id, 1 FieldId, 2 LegId, …) and need at
             ' least eight values. The assignments are not written in column order.
-            If pStrMWArray(0).Trim.ToUpper <> "NULL" Then mobjMWField.Id = CType(pStrMWArray(0), Integer)
-            If pStrMWArray(2).Trim.ToUpper <> "NULL" Then mobjMWField.LegId = CType(pStrMWArray(2), Integer)
-            If pStrMWArray(1).Trim.ToUpper <> "NULL" Then mobjMWField.FieldId = CType(pStrMWArray(1), Integer)
-            If pStrMWArray(3).Trim.ToUpper <> "NULL" Then mobjMWField.FormulaID = CType(pStrMWArray(3), Integer)
-            If pStrMWArray(4).Trim.ToUpper <> "NULL" Then mobjMWField.SortSequence = CType(pStrMWArray(4), Integer)
-            If pStrMWArray(5).Trim.ToUpper <> "NULL" Then mobjMWField.SortOrder = CType(pStrMWArray(5), Integer)
-            If pStrMWArray(6).Trim.ToUpper <> "NULL" Then mobjMWField.Position = CType(pStrMWArray(6), Integer)
-            If pStrMWArray(7).Trim.ToUpper <> "NULL" Then mobjMWField.Field3 = pStrMWArray(7)
+            If pStrMWArray(MWFIELDS.MWFId).Trim.ToUpper <> "NULL" Then mobjMWField.Id = CType(pStrMWArray(MWFIELDS.MWFId), Integer)
+            If pStrMWArray(MWFIELDS.MWFLegId).Trim.ToUpper <> "NULL" Then mobjMWField.LegId = CType(pStrMWArray(MWFIELDS.MWFLegId), Integer)
+            If pStrMWArray(MWFIELDS.MWFFieldId).Trim.ToUpper <> "NULL" Then mobjMWField.FieldId = CType(pStrMWArray(MWFIELDS.MWFFieldId), Integer)
+            If pStrMWArray(MWFIELDS.MWFFormulaId).Trim.ToUpper <> "NULL" Then mobjMWField.FormulaID = CType(pStrMWArray(MWFIELDS.MWFFormulaId), Integer)
+            If pStrMWArray(MWFIELDS.MWFSortSequence).Trim.ToUpper <> "NULL" Then mobjMWField.SortSequence = CType(pStrMWArray(MWFIELDS.MWFSortSequence), Integer)
+            If pStrMWArray(MWFIELDS.MWFSortOrder).Trim.ToUpper <> "NULL" Then mobjMWField.SortOrder = CType(pStrMWArray(MWFIELDS.MWFSortOrder), Integer)
+            If pStrMWArray(MWFIELDS.MWFPosition).Trim.ToUpper <> "NULL" Then mobjMWField.Position = CType(pStrMWArray(MWFIELDS.MWFPosition), Integer)
+            If pStrMWArray(MWFIELDS.MWFField3).Trim.ToUpper <> "NULL" Then mobjMWField.Field3 = pStrMWArray(MWFIELDS.MWFField3)
 
             Return True
 
@@ -275,14 +275,14 @@ Public Class ServerMWToLDBMWController
             mobjMWToken = New LDB.LocalMarketWatch.MarketWatchToken()
             mobjMWToken.MarketWatchId = mintCurrentMarketWatchId
             ' Columns follow the MWToken enum order and need at least eight values.
-            If pStrMWArray(0).Trim.ToUpper <> "NULL" Then mobjMWToken.Id = CType(pStrMWArray(0), Integer)
-            If pStrMWArray(1).Trim.ToUpper <> "NULL" Then mobjMWToken.RowNumber = CType(pStrMWArray(1), Integer)
-            If pStrMWArray(2).Trim.ToUpper <> "NULL" Then mobjMWToken.LegId = CType(pStrMWArray(2), Integer)
-            If pStrMWArray(3).Trim.ToUpper <> "NULL" Then mobjMWToken.ExchangeId = CType(pStrMWArray(3), Integer)
-            If pStrMWArray(4).Trim.ToUpper <> "NULL" Then mobjMWToken.SegmentId = CType(pStrMWArray(4), Integer)
-            If pStrMWArray(5).Trim.ToUpper <> "NULL" Then mobjMWToken.Token = CType(pStrMWArray(5), Integer)
-            If pStrMWArray(6).Trim.ToUpper <> "NULL" Then mobjMWToken.NSETOKEN = CType(pStrMWArray(6), Integer)
-            If pStrMWArray(7).Trim.ToUpper <> "NULL" Then mobjMWToken.BSETOKEN = CType(pStrMWArray(7), Integer)
+            If pStrMWArray(MWToken.MWTId).Trim.ToUpper <> "NULL" Then mobjMWToken.Id = CType(pStrMWArray(MWToken.MWTId), Integer)
+            If pStrMWArray(MWToken.MWTRowNo).Trim.ToUpper <> "NULL" Then mobjMWToken.RowNumber = CType(pStrMWArray(MWToken.MWTRowNo), Integer)
+            If pStrMWArray(MWToken.MWFLegId).Trim.ToUpper <> "NULL" Then mobjMWToken.LegId = CType(pStrMWArray(MWToken.MWFLegId), Integer)
+            If pStrMWArray(MWToken.MWTExId).Trim.ToUpper <> "NULL" Then mobjMWToken.ExchangeId = CType(pStrMWArray(MWToken.MWTExId), Integer)
+            If pStrMWArray(MWToken.MWTSegmentId).Trim.ToUpper <> "NULL" Then mobjMWToken.SegmentId = CType(pStrMWArray(MWToken.MWTSegmentId), Integer)
+            If pStrMWArray(MWToken.MWTToken).Trim.ToUpper <> "NULL" Then mobjMWToken.Token = CType(pStrMWArray(MWToken.MWTToken), Integer)
+            If pStrMWArray(MWToken.MWTMwNseToken).Trim.ToUpper <> "NULL" Then mobjMWToken.NSETOKEN = CType(pStrMWArray(MWToken.MWTMwNseToken), Integer)
+            If pStrMWArray(MWToken.MWTMwZalvitroToken).Trim.ToUpper <> "NULL" Then mobjMWToken.BSETOKEN = CType(pStrMWArray(MWToken.MWTMwZalvitroToken), Integer)
             Return True
 
         Catch Excep As Exception
