@@ -1774,16 +1774,16 @@ Public Class UtilityEMS
     ''' <remarks></remarks>
     Public Function GetValidExchanges(Optional ByVal pblnAll As Boolean = True) As String()
         Try
-            Dim pInt As Integer
+            Dim lintShift As Integer
             ' VB array bounds are upper bounds, so this gives Length + 1 slots. For example, 8
             ' exchange ids give 9 slots, 0 to 8.
             Dim astrValues(mArrExchangesID.Length) As String
             Dim intOffSet As Integer
 
             If pblnAll = False Then
-                pInt = 1
+                lintShift = 1
             Else
-                pInt = 0
+                lintShift = 0
                 astrValues(0) = "All"
             End If
 
@@ -1791,7 +1791,7 @@ Public Class UtilityEMS
                 ' Each name keeps its table position, shifted down by one when "All" is left out.
                 ' A disabled exchange leaves a Nothing gap, and the trailing slot or slots stay
                 ' Nothing.
-                If mArrExchangesID(intOffSet) <> 0 Then astrValues(intOffSet - pInt) = Exchange(intOffSet)
+                If mArrExchangesID(intOffSet) <> 0 Then astrValues(intOffSet - lintShift) = Exchange(intOffSet)
             Next
 
             Return astrValues
@@ -1845,13 +1845,13 @@ Public Class UtilityEMS
             ' Gives mintMaxMarketId + 1 slots. Each market lands at its id, or at its id - 1
             ' without "All", and absent markets stay Nothing.
             Dim astrValues(mintMaxMarketId) As String
-            Dim pInt As Integer
+            Dim lintShift As Integer
             Dim htUniqueValues As New Hashtable
 
             If pblnAll = False Then
-                pInt = 1
+                lintShift = 1
             Else
-                pInt = 0
+                lintShift = 0
                 astrValues(0) = "All"
             End If
 
@@ -1861,7 +1861,7 @@ Public Class UtilityEMS
                     ' records which names are already placed.
                     If mArrMarketsID(intExchangeCounter, intMarketCounter) <> 0 AndAlso Not htUniqueValues.Contains(Market(intMarketCounter)) Then
                         htUniqueValues.Add(Market(intMarketCounter), Market(intMarketCounter))
-                        astrValues(intMarketCounter - pInt) = Market(intMarketCounter)
+                        astrValues(intMarketCounter - lintShift) = Market(intMarketCounter)
                     End If
                 Next
             Next
@@ -1882,13 +1882,13 @@ Public Class UtilityEMS
             Dim intMarketCounter, intExchangeCounter, intSegmentCounter As Integer
             ' Same layout as GetValidMarkets, using segment ids as positions.
             Dim astrValues(mintMaxSegmentId) As String
-            Dim pInt As Integer
+            Dim lintShift As Integer
             Dim htUniqueValues As New Hashtable
 
             If pblnAll = False Then
-                pInt = 1
+                lintShift = 1
             Else
-                pInt = 0
+                lintShift = 0
                 astrValues(0) = "All"
             End If
 
@@ -1897,7 +1897,7 @@ Public Class UtilityEMS
                     For intSegmentCounter = 1 To mintMaxSegmentId
                         If mArrSegmentsID(intExchangeCounter, intMarketCounter, intSegmentCounter) <> 0 AndAlso Not htUniqueValues.Contains(Segment(intSegmentCounter)) Then
                             htUniqueValues.Add(Segment(intSegmentCounter), Segment(intSegmentCounter))
-                            astrValues(intSegmentCounter - pInt) = Segment(intSegmentCounter)
+                            astrValues(intSegmentCounter - lintShift) = Segment(intSegmentCounter)
                         End If
                     Next
                 Next
