@@ -443,7 +443,7 @@ Partial Public Class frmSecurity
             End If
 
             Dim lstrArray() As String
-            Dim istrServletName As String
+            Dim lstrResult As String
             Dim lstrNames() As String
             Dim lstrValues() As String
             ' An empty ID means a new security. Values go into the blank record built by
@@ -472,9 +472,9 @@ Partial Public Class frmSecurity
 
             Try
                 If txtSCID.Text.Trim = "" Then
-                    istrServletName = mobjGetDataForStock.GetDataFromServer(SERVLET_NAME_ADD_SECURITY, lstrNames, lstrValues, False, Nothing)
+                    lstrResult = mobjGetDataForStock.GetDataFromServer(SERVLET_NAME_ADD_SECURITY, lstrNames, lstrValues, False, Nothing)
                 Else
-                    istrServletName = mobjGetDataForStock.GetDataFromServer(SERVLET_NAME_EDIT_SECURITY, lstrNames, lstrValues, False, Nothing)
+                    lstrResult = mobjGetDataForStock.GetDataFromServer(SERVLET_NAME_EDIT_SECURITY, lstrNames, lstrValues, False, Nothing)
                 End If
 
 
@@ -491,9 +491,9 @@ Partial Public Class frmSecurity
 
             ' The reply is read twice. Split on "|" gives the status and error message, and
             ' RecordHelper gives the new ID (row 1) and row state (row 2).
-            mobjRecordHelper1 = New RecordHelper(istrServletName)
+            mobjRecordHelper1 = New RecordHelper(lstrResult)
 
-            lstrArray = istrServletName.Split("|"c)
+            lstrArray = lstrResult.Split("|"c)
 
             If lstrArray(0) <> SUCCESS_FLAG Then
 
