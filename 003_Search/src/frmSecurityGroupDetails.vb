@@ -895,7 +895,7 @@ Public Class frmSecurityGroupDetails
     Private Sub FillSecurityListBox(ByVal pobjRecordHelper As RecordSplitter.RecordHelper)
 
         Dim strSCID, strSCSym, strSCSeries As String
-        Dim securityCode As Integer
+        Dim intRowCount As Integer
         Dim objSecurityItem As SecurityContractItem
 
         lvwSecurities.SuspendLayout()
@@ -905,10 +905,10 @@ Public Class frmSecurityGroupDetails
         ' Data rows begin at ROW_DATA_START. The strict comparison means the loop runs only when
         ' at least one data row is present.
         If pobjRecordHelper.numberOfRecords > Constants.General.ROW_DATA_START Then
-            For securityCode = Constants.General.ROW_DATA_START To (pobjRecordHelper.numberOfRecords - 1) Step 1
-                strSCID = pobjRecordHelper.getFieldByName(securityCode, Constants.SecurityBean.f_Id)
-                strSCSym = pobjRecordHelper.getFieldByName(securityCode, Constants.SecurityBean.f_Symbol)
-                strSCSeries = pobjRecordHelper.getFieldByName(securityCode, Constants.SecurityBean.f_Series)
+            For intRowCount = Constants.General.ROW_DATA_START To (pobjRecordHelper.numberOfRecords - 1) Step 1
+                strSCID = pobjRecordHelper.getFieldByName(intRowCount, Constants.SecurityBean.f_Id)
+                strSCSym = pobjRecordHelper.getFieldByName(intRowCount, Constants.SecurityBean.f_Symbol)
+                strSCSeries = pobjRecordHelper.getFieldByName(intRowCount, Constants.SecurityBean.f_Series)
                 objSecurityItem = New SecurityContractItem(strSCID, strSCSym, strSCSeries, Constants.General.SELRANEX_EQUITY_VALUE)
                 lvwSecurities.Items.Add(objSecurityItem)
             Next
