@@ -1896,7 +1896,7 @@ Friend Class DownloadScript
     ''' All failures end in the log, and nothing is rethrown to the caller.
     ''' </summary>
     Public Sub DeltaDownloadSecuritiesAndContracts()
-        Dim lintHttpResult As String = ""
+        Dim lstrHttpResult As String = ""
         Dim lintSecurityCount As Integer
         Dim lintConCount As Integer
         Dim lintNCDEXCount As Integer
@@ -1963,16 +1963,16 @@ Friend Class DownloadScript
             DataForStocks.GetDataForStocks.HttpTimeOut = 500000
 
             ' If the call returns Nothing, IndexOf below throws and the Catch at the end logs it.
-            lintHttpResult = mobjGetDataForStocks.GetDataFromServer("/DeltaDownload", strNames, lstrvalue, False, Nothing)
+            lstrHttpResult = mobjGetDataForStocks.GetDataFromServer("/DeltaDownload", strNames, lstrvalue, False, Nothing)
 
             ' Only the header before the first "~" is parsed here. The full response, header
             ' included, is passed on and split again by the apply step.
-            lintIndex = lintHttpResult.IndexOf("~")
+            lintIndex = lstrHttpResult.IndexOf("~")
 
             If lintIndex >= 0 Then
-                lstrResult = lintHttpResult.Substring(0, lintIndex)
+                lstrResult = lstrHttpResult.Substring(0, lintIndex)
             Else
-                lstrResult = lintHttpResult
+                lstrResult = lstrHttpResult
             End If
             If Not lstrResult Is Nothing AndAlso lstrResult.Length > 0 Then
                 ' Header layout: field 0 is the status and field 1 a message. Fields 2 to 12 are
@@ -2092,7 +2092,7 @@ Friend Class DownloadScript
                     ' Records are applied only on Yes. On No the response is dropped and the
                     ' stored sequence ids stay as they were.
                     If CommonDialog.MyMessage.Show(objstrbuild.ToString & " to be downloaded." & vbCrLf & "Do you want to download it now?", MY_TITLE, MY_TITLE, CustomDialogButtons.YesNo, CustomDialogIcons.Question) = CustomDialogResults.Yes Then
-                        DeltaDownload_Securities_Contracts(lintHttpResult, lintSecurityCount, lintConCount, _
+                        DeltaDownload_Securities_Contracts(lstrHttpResult, lintSecurityCount, lintConCount, _
                                                            lintNCDEXCount, lintNMCECount, lintMCXCount, lintBSEFO, _
                                                            lintZALVITROCurrencyCount, lintNSECurrencyCount, lintGBOTContractsCount, lintMCXCurrencyCount, lintNTACurrencyContractsCount)
                     End If
