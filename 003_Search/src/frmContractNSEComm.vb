@@ -92,7 +92,7 @@ Public Class frmContractNSEComm
         Dim lintCount As Integer
         Dim lstrFetchValues(3) As String
         Dim lstrFetchParameters(3) As String
-        Dim lstrThresholdCircuitData As String
+        Dim lstrResult As String
         ' Zero or a negative Id means no contract has been picked, so nothing is fetched.
         If mlngNSECOMMContractId <= 0 Then Return False
 
@@ -104,7 +104,7 @@ Public Class frmContractNSEComm
         lstrFetchValues(0) = mlngNSECOMMContractId
         ' On a failed call this returns False, so the caller leaves the details panel as it was.
         Try
-            lstrThresholdCircuitData = mobjGetDataForStock.GetDataFromServer(Constants.NSECommContractBean.SERVLET_NAME_GET_NSECOMM_CONTRACT_DETAILS, lstrFetchParameters, lstrFetchValues, False, Nothing)
+            lstrResult = mobjGetDataForStock.GetDataFromServer(Constants.NSECommContractBean.SERVLET_NAME_GET_NSECOMM_CONTRACT_DETAILS, lstrFetchParameters, lstrFetchValues, False, Nothing)
         Catch ex As Exception
             Logger.WriteLog("Error in frmContractNSECOMM inside FetchAllData" & ex.Message)
             Return False
@@ -113,15 +113,15 @@ Public Class frmContractNSEComm
         End Try
 
         'checking if record is  not  found
-        If lstrThresholdCircuitData.Substring(0, 1) = "1" Then
+        If lstrResult.Substring(0, 1) = "1" Then
             ' A leading "1" means the server did not return the record, and the rest of the reply
             ' is the message to show.
             Me.Cursor = Cursors.Default
-            CommonDialog.MyMessage.Show(lstrThresholdCircuitData.Substring(1), "", Me.Text, CommonDialog.CustomDialogIcons.Information)
+            CommonDialog.MyMessage.Show(lstrResult.Substring(1), "", Me.Text, CommonDialog.CustomDialogIcons.Information)
             Return False
         End If
 
-        mobjRecordHelper = New RecordSplitter.RecordHelper(lstrThresholdCircuitData)
+        mobjRecordHelper = New RecordSplitter.RecordHelper(lstrResult)
         Me.Cursor = Cursors.Default
         Return True
     End Function
@@ -267,7 +267,7 @@ Public Class frmContractNSEComm
         Dim lstrFetchParameters(7) As String
         Dim lstrContractDetailsFromServer As String
         Dim lstrContractDetails As String
-        Dim lstrError As String = ""
+        Dim lstrResult As String = ""
         Me.Cursor = Cursors.WaitCursor
 
         Try
@@ -301,7 +301,7 @@ Public Class frmContractNSEComm
 
             'Getting all the rows from the servlet
             Try
-                lstrError = mobjGetDataForStock.GetDataFromServer(Constants.NSECommContractBean.SERVLET_NAME_NSECOMM_CONTRACTS_SEARCH, lstrFetchParameters, lstrFetchValues, False, Nothing)
+                lstrResult = mobjGetDataForStock.GetDataFromServer(Constants.NSECommContractBean.SERVLET_NAME_NSECOMM_CONTRACTS_SEARCH, lstrFetchParameters, lstrFetchValues, False, Nothing)
             Catch ex As Exception
                 Logger.WriteLog("Error in frmContractNSECOMM inside btnFind_Click" & ex.Message)
                 CommonDialog.MyMessage.Show(ex.Message, "", Me.Text, CommonDialog.CustomDialogIcons.Information)
@@ -314,12 +314,12 @@ Public Class frmContractNSEComm
             ' A leading "1", or "NULL" at offset 2, means the search found nothing, and the text
             ' from offset 2 is shown. A reply shorter than six characters fails here. Substring
             ' then throws, which is logged and shows the user nothing.
-            If lstrError.Substring(0, 1) = "1" OrElse lstrError.Substring(2, 4).ToUpper = "NULL" Then
-                CommonDialog.MyMessage.Show(lstrError.Substring(2), "", Me.Text, CommonDialog.CustomDialogIcons.Information)
+            If lstrResult.Substring(0, 1) = "1" OrElse lstrResult.Substring(2, 4).ToUpper = "NULL" Then
+                CommonDialog.MyMessage.Show(lstrResult.Substring(2), "", Me.Text, CommonDialog.CustomDialogIcons.Information)
             Else
 
                 'Adding Recordset Head parameter to the values sent from the Servlet
-                lstrContractDetailsFromServer = lstrError.Substring(0, lstrError.IndexOf("~")) & "~7|~NCCID|NCCToken|NCCInstrumentName|NCCContractCode|NCCExpiryDate|NCCStrikePrice|NCCOptionType" & lstrError.Substring(lstrError.IndexOf("~"))
+                lstrContractDetailsFromServer = lstrResult.Substring(0, lstrResult.IndexOf("~")) & "~7|~NCCID|NCCToken|NCCInstrumentName|NCCContractCode|NCCExpiryDate|NCCStrikePrice|NCCOptionType" & lstrResult.Substring(lstrResult.IndexOf("~"))
 
                 ' The search reply carries no column header, so a seven-column header is spliced
                 ' in after its first "~" section to let RecordHelper find fields by name. Its
