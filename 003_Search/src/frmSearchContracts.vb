@@ -1082,7 +1082,7 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
     Private Sub AddToSelectedScrips()
         Dim lobjScrip As IScript
         Dim lintExchangeID As Integer
-        Dim lintToken As String
+        Dim lstrToken As String
         Dim lintMarketID As Integer
         Dim lobjLVI As ListViewItem
 
@@ -1095,8 +1095,8 @@ Partial Public Class frmSearchContracts : Inherits GUI.cmpForm
         For Each lobjLVI In lvwSearchedContracts.SelectedItems
             ' The item text is the first column, which every row fills with Id. It must parse as a
             ' Long, or CType throws.
-            lintToken = lobjLVI.Text.Trim()
-            lobjScrip = UtilityScript.GetInstance.GetScript(lintExchangeID, CType(lintToken, Long), lintMarketID)
+            lstrToken = lobjLVI.Text.Trim()
+            lobjScrip = UtilityScript.GetInstance.GetScript(lintExchangeID, CType(lstrToken, Long), lintMarketID)
 
             ' Rows with no matching script are skipped. If none match, btnAdd_Click shows "Select
             ' a Scrip" instead of raising the events.
