@@ -573,7 +573,7 @@ Public Class frmDeltaDownload
         Return False
     End Function
 
-    Private Delegate Sub del_ShowDownLoadRate(ByVal pstrDownloadRate As Integer, ByVal pstrMsg As String, ByVal pstrFileName As String)
+    Private Delegate Sub del_ShowDownLoadRate(ByVal pintDownloadRate As Integer, ByVal pstrMsg As String, ByVal pstrFileName As String)
     Private Delegate Sub del_ShowDownloadStatus(ByVal pblnStatus As Boolean, ByVal pstrMsg As String, ByVal pstrFileName As String)
     <System.Security.Permissions.SecurityPermission(System.Security.Permissions.SecurityAction.Demand, ControlThread:=True)>
     Private Sub GetMastersFileByFTP(ByVal pstrServerName As String, ByVal pstrUserName As String, ByVal pstrPassword As String, ByVal pstrFTPPath As String, ByVal pstrFileName As String, ByRef pstrReturnMessage As String)
@@ -669,12 +669,12 @@ Public Class frmDeltaDownload
         End If
     End Sub
 
-    Private Sub ShowDownLoadRate(ByVal pstrDownloadRate As Integer, ByVal pstrMsg As String, ByVal pstrFileName As String)
+    Private Sub ShowDownLoadRate(ByVal pintDownloadRate As Integer, ByVal pstrMsg As String, ByVal pstrFileName As String)
 
         If Me.InvokeRequired Then
             Dim d As New del_ShowDownLoadRate(AddressOf ShowDownLoadRate)
             Dim loRet As IAsyncResult
-            loRet = Me.BeginInvoke(d, New Object() {pstrDownloadRate, pstrMsg, pstrFileName})
+            loRet = Me.BeginInvoke(d, New Object() {pintDownloadRate, pstrMsg, pstrFileName})
             While Not loRet.IsCompleted
                 System.Threading.Thread.Sleep(5)
             End While
@@ -683,13 +683,13 @@ Public Class frmDeltaDownload
         End If
         Select Case UCase(pstrFileName)
             Case UCase(MastersFileName)
-                lblMastersDownload.Text = "Masters File: " & pstrDownloadRate & "% completed" & pstrMsg
+                lblMastersDownload.Text = "Masters File: " & pintDownloadRate & "% completed" & pstrMsg
                 ' ProgressBar.Value throws outside Minimum..Maximum, which is 0 to 100 by
                 ' default. The rate must therefore be a percentage.
-                pbarMastersDownload.Value = pstrDownloadRate
+                pbarMastersDownload.Value = pintDownloadRate
             Case UCase(ScreensFileName)
-                lblScreensDownload.Text = "Screens File: " & pstrDownloadRate & "% completed" & pstrMsg
-                pbarScreensDownload.Value = pstrDownloadRate
+                lblScreensDownload.Text = "Screens File: " & pintDownloadRate & "% completed" & pstrMsg
+                pbarScreensDownload.Value = pintDownloadRate
         End Select
     End Sub
 
