@@ -572,10 +572,10 @@ Public Class ScreenSQL
                 ldblReturnValue = pdblValue + pdblPreviousValue
 
             Case "MAX"
-                ldblReturnValue = System.Math.Max(CDbl(pdblPreviousValue), CDbl(pdblValue))
+                ldblReturnValue = System.Math.Max(pdblPreviousValue, pdblValue)
 
             Case "MIN"
-                ldblReturnValue = System.Math.Min(CDbl(pdblPreviousValue), CDbl(pdblValue))
+                ldblReturnValue = System.Math.Min(pdblPreviousValue, pdblValue)
 
             Case "COUNT"
                 ldblReturnValue = pdblPreviousValue + 1
