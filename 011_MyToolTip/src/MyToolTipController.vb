@@ -182,7 +182,6 @@ Public Class MyToolTipController
 ByVal pobjContainer As Control) As Control
 
         Dim fi As System.Reflection.FieldInfo
-        Dim obj As Object
 
         'These binding flags will search for private and public
         'instance fields. Moreover, the search will be case
@@ -202,8 +201,7 @@ ByVal pobjContainer As Control) As Control
             Return GetControlByNameRecursive(Name, pobjContainer)
 
         End If
-        obj = fi.GetValue(pobjContainer)
-        Return obj
+        Return fi.GetValue(pobjContainer)
     End Function
     Public Function GetControlByNameRecursive(ByVal pstrControlName As String, _
                                            ByRef pobjparentControl As Control) As Control

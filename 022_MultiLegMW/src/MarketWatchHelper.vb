@@ -1769,10 +1769,8 @@ Public Class MarketWatchHelper
 
     Public Function getPrice(ByVal PintExchange As Integer, ByVal PintMarket As Integer, ByVal PintToken As Integer, ByVal pblnIsBuy As Boolean) As Double
         Dim lstrKey As String
-        Dim ldblPrice As Double = 0
         lstrKey = PintToken & "^" & PintExchange & "^" & PintMarket
-        ldblPrice = getPrice(lstrKey, pblnIsBuy)
-        Return ldblPrice
+        Return getPrice(lstrKey, pblnIsBuy)
     End Function
 
     ''' <summary>
@@ -1801,11 +1799,8 @@ Public Class MarketWatchHelper
 
     Public Function getQuantity(ByVal PintExchange As Integer, ByVal PintMarket As Integer, ByVal PintToken As Integer, ByVal pblnIsBuy As Boolean) As Integer
         Dim lstrKey As String
-        Dim lintQuantity As Integer
         lstrKey = PintToken & "^" & PintExchange & "^" & PintMarket
-        lintQuantity = 0
-        lintQuantity = getQuantity(lstrKey, pblnIsBuy)
-        Return lintQuantity
+        Return getQuantity(lstrKey, pblnIsBuy)
     End Function
 
     ''' <summary>
@@ -1878,9 +1873,7 @@ Public Class MarketWatchHelper
         ' "-1" as text signals an empty grid, distinct from Nothing for a missing control.
         If mobjMarketWatchControl.MaxRow = 0 Then Return CStr(-1)
 
-        Dim lstrKey As String = ""
-        lstrKey = mobjMarketWatchControl.GetCurrentKey()
-        Return lstrKey
+        Return mobjMarketWatchControl.GetCurrentKey()
     End Function
 
     Public Function getCurrentTokens() As String()

@@ -1633,11 +1633,7 @@ Public Class ScreenSQL
     End Function
 
     Private Function replaceConcatOpWith(ByVal pstrQuery As String, ByVal pstrExistingOpt As String, ByVal pstrOperator As String) As String
-        Dim strQuery As String
-
-        strQuery = pstrQuery.Replace(pstrExistingOpt, pstrOperator)
-
-        Return strQuery
+        Return pstrQuery.Replace(pstrExistingOpt, pstrOperator)
     End Function
 
     Private Function IsDataInUserScreenFields() As Boolean
@@ -1834,9 +1830,7 @@ Public Class ScreenSQL
         End Function
 
         Private Shared Function ReplaceSQLConvertFunctionForSqlite(ByVal pstrString As String) As String
-            Dim lstrstring As String
-            lstrstring = ReplaceConvertForSqlite(pstrString)
-            Return lstrstring
+            Return ReplaceConvertForSqlite(pstrString)
         End Function
 
         Private Shared Function ReplaceConvertForSqlite(ByVal pstrString As String) As String
