@@ -532,7 +532,7 @@ Partial Public Class frmPortfolioMapping
     Public Function getListviewValues(ByRef pListView As InheritedList.InheritedList, ByVal pstrBuySell As String, ByVal penumPrice As Short, ByVal pstrClientCode As String) As String
         Dim lngRowId As Integer
 
-        Dim abc As InheritedList.InheritedList.SortClass
+        Dim lobjSortClass As InheritedList.InheritedList.SortClass
         Dim strInstrumentIdentifier, strSymbol, strOption, strQty, strPrice, strBranchId As String
 
         Dim strComminaSep As Object
@@ -545,7 +545,7 @@ Partial Public Class frmPortfolioMapping
         strPrice = "0"
         strQty = "100"
         strBranchId = "07701"
-        abc = New InheritedList.InheritedList.SortClass()
+        lobjSortClass = New InheritedList.InheritedList.SortClass()
 
         Dim strTransaction As String = ""
         Dim lngAccountNo As Short
@@ -561,9 +561,9 @@ Partial Public Class frmPortfolioMapping
         ' Total rows are removed and the list itself is re-sorted descending by column 3 as a
         ' number. The screen order changes and the order file follows it.
         RemoveTotal(pListView)
-        abc.column = 3
-        abc.Numeric = True
-        pListView.ListViewItemSorter = abc
+        lobjSortClass.column = 3
+        lobjSortClass.Numeric = True
+        pListView.ListViewItemSorter = lobjSortClass
         pListView.Sorting = SortOrder.Descending
         pListView.Sort()
 
