@@ -617,23 +617,23 @@ Public Class MultiLegMW
         Dim intNewPosition As Integer
         Dim newp As Point
 
-        Dim p7 As New System.Drawing.Point()
-        p7.X = e.X
-        p7.Y = e.Y
+        Dim lobjScreenPoint As New System.Drawing.Point()
+        lobjScreenPoint.X = e.X
+        lobjScreenPoint.Y = e.Y
         ' DragEventArgs carries screen coordinates, so the point is converted before the row
         ' is computed.
-        newp = Me.PointToClient(p7)
+        newp = Me.PointToClient(lobjScreenPoint)
         Dim str As String = e.Data.GetData(GetType(String))
-        Dim arr1() As String
+        Dim larrDragFields() As String
         If Not String.IsNullOrWhiteSpace(str) Then
             Dim s As String = str
-            arr1 = s.Split("|"c)
+            larrDragFields = s.Split("|"c)
 
             'Get position of row that was shifted
-            If arr1.Length > 0 AndAlso IsNumeric(arr1(0)) Then
+            If larrDragFields.Length > 0 AndAlso IsNumeric(larrDragFields(0)) Then
                 ' Drop at client y 120 with offset 0, header 33 and row height 16 lands on row
                 ' Floor(87 / 16) = 5.
-                intOldPosition = CShort(arr1(0))
+                intOldPosition = CShort(larrDragFields(0))
 
                 'Get position of row it was moved to
                 intNewPosition = Math.Floor((newp.Y + mlngYOffset - mlngHeaderHeight) / mintRowHeight)
