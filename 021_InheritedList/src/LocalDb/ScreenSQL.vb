@@ -467,9 +467,9 @@ Public Class ScreenSQL
                                         If IsNumeric(lstrValue) Then
                                             ldblValue = Utilities.LocalDbUtilitySQL.GetFormattedValue(lstrValue, lobjScreenField.DataType, lobjScreenField.Precision, lobjScreenField.Field3)
                                         ElseIf lstrValue.Trim.Length > 0 Then
-                                            Dim strv2 As String = GetValueForSpecialFields(lobjScreenField, lstrValue.ToString)
-                                            If strv2.Trim.Length > 0 AndAlso IsNumeric(strv2) Then
-                                                ldblValue = CDbl(strv2)
+                                            Dim lstrSpecialFieldValue As String = GetValueForSpecialFields(lobjScreenField, lstrValue.ToString)
+                                            If lstrSpecialFieldValue.Trim.Length > 0 AndAlso IsNumeric(lstrSpecialFieldValue) Then
+                                                ldblValue = CDbl(lstrSpecialFieldValue)
                                             Else
                                                 ldblValue = 0D
                                             End If
