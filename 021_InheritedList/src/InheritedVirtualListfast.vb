@@ -1993,8 +1993,8 @@ Public Class InheritedVirtualListfast
     ''' </summary>
     Private Sub InheritedVirtualListfast_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles MyBase.Scroll
 
-        Dim lackTrack As New StackTrace
-        If lackTrack.ToString.Contains("HandleKeyDown") Then
+        Dim lobjStackTrace As New StackTrace
+        If lobjStackTrace.ToString.Contains("HandleKeyDown") Then
             Exit Sub
         End If
 
