@@ -626,8 +626,7 @@ Public Class MultiLegMW
         Dim str As String = e.Data.GetData(GetType(String))
         Dim larrDragFields() As String
         If Not String.IsNullOrWhiteSpace(str) Then
-            Dim s As String = str
-            larrDragFields = s.Split("|"c)
+            larrDragFields = str.Split("|"c)
 
             'Get position of row that was shifted
             If larrDragFields.Length > 0 AndAlso IsNumeric(larrDragFields(0)) Then
