@@ -1455,7 +1455,7 @@ Public Class MarketWatchHelper
 
                     Next
                 Else
-                    CommonDialog.MyMessage.Show("Please delete rows from database having row number " & lobjRow.PositionOnScreen & vbCrLf & "MaxLegs = " & MaxLegs & "lstrKeys.Length = " & larrKeys.Length, "", "MarketWatchHelper", CType(1, CustomDialogIcons))
+                    CommonDialog.MyMessage.Show("Please delete rows from database having row number " & lobjRow.PositionOnScreen & vbCrLf & "MaxLegs = " & MaxLegs & "lstrKeys.Length = " & larrKeys.Length, "", "MarketWatchHelper", CustomDialogIcons.Information)
                 End If
             Next
 
@@ -1764,7 +1764,7 @@ Public Class MarketWatchHelper
 #Region "MarketWatch : Helper methods"
 
     Public Shared Sub AddRowErrorOccured(ByVal pStrError As String)
-        CommonDialog.MyMessage.Show(pStrError, "", "Error While Add Row", CType(5, CustomDialogIcons))
+        CommonDialog.MyMessage.Show(pStrError, "", "Error While Add Row", CustomDialogIcons.Error)
     End Sub
 
     Public Function getPrice(ByVal PintExchange As Integer, ByVal PintMarket As Integer, ByVal PintToken As Integer, ByVal pblnIsBuy As Boolean) As Double
