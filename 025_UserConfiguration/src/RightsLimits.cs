@@ -192,11 +192,10 @@ namespace UserConfiguration
 				if (! this.mblnProfileVisible) {
 					{
 						var withBlock = this.cboUserProfileLevel;
-						int C2 = 0;
-						int C1 = withBlock.Items.Count - 1;
-						for (int C = C2; C <= C1; C++) {
-							if (Operators.ConditionalCompareObjectEqual(withBlock.Items[C], "USER", false)) {
-								withBlock.SelectedIndex = C;
+						int lintLastIndex = withBlock.Items.Count - 1;
+						for (int lintIndex = 0; lintIndex <= lintLastIndex; lintIndex++) {
+							if (Operators.ConditionalCompareObjectEqual(withBlock.Items[lintIndex], "USER", false)) {
+								withBlock.SelectedIndex = lintIndex;
 								break;
 							}
 						}
