@@ -17,7 +17,7 @@ Partial Public Class MainWindow
     Implements INotifyPropertyChanged
 #Region "Member Variables"
     Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
-    Private SV As NewsContainar
+    Private mobjNewsContainer As NewsContainar
     Private mdblFontSize As Double = 12
     Private mobjNewBackGroundBrush As Brush
     Private mobjOLDBackGroundBrush As Brush
@@ -309,23 +309,23 @@ Partial Public Class MainWindow
                     Dim ldtblItems As DataTable = RSSDataAccessLayer.SelectDataFromTable("ItemMaster", Nothing, lobjSelecCols, lobjSelecColsValue, "LastUpdateTime DESC")
 
                     If mblnIsHorizontalDisplay = True Then
-                        SV = New NewsContainar(ldtblItems)
-                        SV.HeaderItems.Add(New HeaderItem(ldtbl.Rows(lintCounter)("TItle").ToString, ldtbl.Rows(lintCounter)("URL"), mobjHeaderBackGroundBrush))
+                        mobjNewsContainer = New NewsContainar(ldtblItems)
+                        mobjNewsContainer.HeaderItems.Add(New HeaderItem(ldtbl.Rows(lintCounter)("TItle").ToString, ldtbl.Rows(lintCounter)("URL"), mobjHeaderBackGroundBrush))
                         ' UpdateNewsItem finds containers by this name, so both places must build
                         ' it the same way. The NC_ prefix also keeps the name starting with a
                         ' letter, as WPF element names require.
-                        SV.Name = "NC_" & ldtbl.Rows(lintCounter)("ID")
+                        mobjNewsContainer.Name = "NC_" & ldtbl.Rows(lintCounter)("ID")
                         If IsFavoritePage = True Then
-                            SV.btnAdd.Visibility = Windows.Visibility.Hidden
-                            SV.btnDelete.ToolTip = "Remove From Favorite"
+                            mobjNewsContainer.btnAdd.Visibility = Windows.Visibility.Hidden
+                            mobjNewsContainer.btnDelete.ToolTip = "Remove From Favorite"
                         Else
-                            SV.btnAdd.Visibility = Windows.Visibility.Visible
-                            SV.btnDelete.ToolTip = "Delete Feed"
+                            mobjNewsContainer.btnAdd.Visibility = Windows.Visibility.Visible
+                            mobjNewsContainer.btnDelete.ToolTip = "Delete Feed"
                         End If
 
-                        SV.ID = ldtbl.Rows(lintCounter)("ID")
-                        SV.Height = mdblNewsitemHeight
-                        NewsContainerCollection.Add(SV)
+                        mobjNewsContainer.ID = ldtbl.Rows(lintCounter)("ID")
+                        mobjNewsContainer.Height = mdblNewsitemHeight
+                        NewsContainerCollection.Add(mobjNewsContainer)
                     Else
 
                         Dim NCV = New NewsContainerVerti(ldtblItems)
@@ -674,17 +674,17 @@ Partial Public Class MainWindow
                 SVVertical.Visibility = Windows.Visibility.Hidden
                 NewsContainerCollection.Clear()
 
-                SV = New NewsContainar(feed)
+                mobjNewsContainer = New NewsContainar(feed)
 
                 ' The header uses txtSearch.Text as it is now, which may differ from the text that
                 ' was searched.
-                SV.HeaderItems.Add(New HeaderItem(txtSearch.Text, pstrurl, mobjHeaderBackGroundBrush))
-                SV.Name = "NC_Google"
-                SV.btnAdd.Visibility = Windows.Visibility.Hidden
-                SV.btnDelete.Visibility = Windows.Visibility.Hidden
+                mobjNewsContainer.HeaderItems.Add(New HeaderItem(txtSearch.Text, pstrurl, mobjHeaderBackGroundBrush))
+                mobjNewsContainer.Name = "NC_Google"
+                mobjNewsContainer.btnAdd.Visibility = Windows.Visibility.Hidden
+                mobjNewsContainer.btnDelete.Visibility = Windows.Visibility.Hidden
 
-                NewsContainerCollection.Add(SV)
-                SV.CollapseExpand()
+                NewsContainerCollection.Add(mobjNewsContainer)
+                mobjNewsContainer.CollapseExpand()
 
 
             Else
@@ -915,15 +915,15 @@ Partial Public Class MainWindow
         NewsContainerCollectionVerti.Clear()
         If mblnIsHorizontalDisplay = True Then
 
-            SV = New NewsContainar(lDtbl)
+            mobjNewsContainer = New NewsContainar(lDtbl)
 
-            SV.HeaderItems.Add(New HeaderItem("Home", "", mobjHeaderBackGroundBrush))
-            SV.Name = "NC_Home"
-            SV.btnAdd.Visibility = Windows.Visibility.Hidden
-            SV.btnDelete.Visibility = Windows.Visibility.Hidden
-            SV.Height = mdblNewsitemHeight
-            NewsContainerCollection.Add(SV)
-            SV.CollapseExpand()
+            mobjNewsContainer.HeaderItems.Add(New HeaderItem("Home", "", mobjHeaderBackGroundBrush))
+            mobjNewsContainer.Name = "NC_Home"
+            mobjNewsContainer.btnAdd.Visibility = Windows.Visibility.Hidden
+            mobjNewsContainer.btnDelete.Visibility = Windows.Visibility.Hidden
+            mobjNewsContainer.Height = mdblNewsitemHeight
+            NewsContainerCollection.Add(mobjNewsContainer)
+            mobjNewsContainer.CollapseExpand()
 
         Else
             Dim lobjNewsContainerVerti As New NewsContainerVerti(lDtbl)
@@ -1240,15 +1240,15 @@ Partial Public Class MainWindow
 
         If mblnIsHorizontalDisplay = True Then
 
-            SV = New NewsContainar(feed)
+            mobjNewsContainer = New NewsContainar(feed)
 
-            SV.HeaderItems.Add(New HeaderItem(feed.Links(0).Title, feed.Links(0).Uri.ToString, mobjHeaderBackGroundBrush))
-            SV.Name = "NC_Watch"
-            SV.btnAdd.Visibility = Windows.Visibility.Hidden
-            SV.btnDelete.Visibility = Windows.Visibility.Hidden
+            mobjNewsContainer.HeaderItems.Add(New HeaderItem(feed.Links(0).Title, feed.Links(0).Uri.ToString, mobjHeaderBackGroundBrush))
+            mobjNewsContainer.Name = "NC_Watch"
+            mobjNewsContainer.btnAdd.Visibility = Windows.Visibility.Hidden
+            mobjNewsContainer.btnDelete.Visibility = Windows.Visibility.Hidden
 
-            NewsContainerCollection.Add(SV)
-            SV.CollapseExpand()
+            NewsContainerCollection.Add(mobjNewsContainer)
+            mobjNewsContainer.CollapseExpand()
         Else
             Dim NCV = New NewsContainerVerti(feed)
             NCV.HeaderItems.Add(New HeaderItem(feed.Links(0).Title, feed.Links(0).Uri.ToString, mobjHeaderBackGroundBrush))
