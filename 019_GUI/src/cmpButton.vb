@@ -156,7 +156,7 @@ Public Class cmpButton
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
         Dim dtLinearGrad As System.Drawing.Drawing2D.LinearGradientBrush = Nothing
         Dim brush As System.Drawing.SolidBrush = Nothing
-        Dim dttr As System.Drawing.StringFormat = Nothing
+        Dim lobjStringFormat As System.Drawing.StringFormat = Nothing
 
         'Call MyBase.OnPaint(e) Just in case PaintEventArgs changes.
         MyBase.OnPaint(e)
@@ -167,9 +167,9 @@ Public Class cmpButton
             If cmpButton.mblnShowBackCustomizedColor AndAlso Not mblnHovering Then
                 'Create a new LinearGraduantBrush(dtlineargrad).  A dt= 2 different colors that slide/stretch into each other
                 Dim rect As Rectangle = Me.ClientRectangle
-                dttr = New System.Drawing.StringFormat
-                dttr.Alignment = StringAlignment.Center
-                dttr.LineAlignment = StringAlignment.Center
+                lobjStringFormat = New System.Drawing.StringFormat
+                lobjStringFormat.Alignment = StringAlignment.Center
+                lobjStringFormat.LineAlignment = StringAlignment.Center
 
                 'Set the background color for the button
                 e.Graphics.Clear(BackColor)
@@ -185,9 +185,9 @@ Public Class cmpButton
                 e.Graphics.FillRectangle(dtLinearGrad, rect)
                 ' Show renders an '&' prefix as an underlined access key. The hover painting
                 ' strips '&' instead.
-                dttr.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
+                lobjStringFormat.HotkeyPrefix = System.Drawing.Text.HotkeyPrefix.Show
                 System.Windows.Forms.ControlPaint.DrawBorder(e.Graphics, rect, mobjDeselectedBorderColor, System.Windows.Forms.ButtonBorderStyle.Solid)
-                e.Graphics.DrawString(Me.Text, Me.Font, brush, CType(rect, System.Drawing.RectangleF), dttr)
+                e.Graphics.DrawString(Me.Text, Me.Font, brush, CType(rect, System.Drawing.RectangleF), lobjStringFormat)
                 pt1 = New Point
                 pt2 = New Point
                 dtLinearGrad.Dispose()
@@ -206,7 +206,7 @@ Public Class cmpButton
                 brush.Dispose()
             End If
             If dtLinearGrad IsNot Nothing Then dtLinearGrad.Dispose()
-            If dttr IsNot Nothing Then dttr.Dispose()
+            If lobjStringFormat IsNot Nothing Then lobjStringFormat.Dispose()
         End Try
     End Sub
 
@@ -217,9 +217,9 @@ Public Class cmpButton
             If cmpButton.mblnShowBackCustomizedColor Then
                 'Create a new LinearGraduantBrush(dtlineargrad).  A dt= 2 different colors that slide/stretch into each other
                 Dim rect As Rectangle = Me.ClientRectangle
-                Dim dttr As New System.Drawing.StringFormat
-                dttr.Alignment = StringAlignment.Center
-                dttr.LineAlignment = StringAlignment.Center
+                Dim lobjStringFormat As New System.Drawing.StringFormat
+                lobjStringFormat.Alignment = StringAlignment.Center
+                lobjStringFormat.LineAlignment = StringAlignment.Center
 
                 mblnHovering = True
 
@@ -235,7 +235,7 @@ Public Class cmpButton
                 Dim dtLinearGrad As New System.Drawing.Drawing2D.LinearGradientBrush(pt1, pt2, mobjSelectedBackColorGrad1, mobjSelectedBackColorGrad2)
                 g.FillRectangle(dtLinearGrad, rect)
                 System.Windows.Forms.ControlPaint.DrawBorder(g, rect, mobjOnMouseBorderColor, System.Windows.Forms.ButtonBorderStyle.Solid)
-                g.DrawString(Me.Text.Replace("&", ""), Me.Font, brush, CType(rect, System.Drawing.RectangleF), dttr)
+                g.DrawString(Me.Text.Replace("&", ""), Me.Font, brush, CType(rect, System.Drawing.RectangleF), lobjStringFormat)
                 mblnHovering = False
                 ' Clearing the focus flag hides the dashed border on later paints until focus is
                 ' gained again.
@@ -244,7 +244,7 @@ Public Class cmpButton
                 pt2 = New Point
                 dtLinearGrad.Dispose()
                 dtLinearGrad = Nothing
-                dttr.Dispose()
+                lobjStringFormat.Dispose()
             End If
         Catch ex As Exception
             Infrastructure.Logger.WriteLog("Error in OnMouseHover." + ex.Message)
