@@ -522,7 +522,7 @@ Namespace LocalDb
             Dim lstrQuery As String
             Dim lobjCommand As SQLiteCommand
             Dim lobjScreenField, lobjScreenFieldCheck, lobjScreenField1 As ScreenField
-            Dim lHTB1 As New Hashtable
+            Dim lobjUserScreenFieldsBySFId As New Hashtable
             Try
                 GetScreenData()
                 GetScreenFieldsData()
@@ -584,7 +584,7 @@ Namespace LocalDb
                     lobjScreenField1 = mobjUserScreenFieldsColl.Item(lintCounter)
                     ' A user selection listing the same SFId twice makes Add throw, and the whole
                     ' call ends in the Catch.
-                    lHTB1.Add(lobjScreenField1.SFId, lobjScreenField1)
+                    lobjUserScreenFieldsBySFId.Add(lobjScreenField1.SFId, lobjScreenField1)
 
                 Next
                 lobjScreenField1 = Nothing
@@ -594,7 +594,7 @@ Namespace LocalDb
                 ' (USFFIELD3), followed by display name, removable and default flags.
                 For lintCounter = 0 To mobjScreenFieldsColl.Count - 1
                     lobjScreenFieldCheck = mobjScreenFieldsColl.Item(lintCounter)
-                    If Not lHTB1.Contains(lobjScreenFieldCheck.SFId) Then
+                    If Not lobjUserScreenFieldsBySFId.Contains(lobjScreenFieldCheck.SFId) Then
                         lintCount = lintCount + 1
                         larrObj.Append(RECORDSEPARATOR)
                         larrObj.Append(COLUMNSEPARATOR)
