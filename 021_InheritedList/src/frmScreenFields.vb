@@ -1341,7 +1341,7 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
     ''' "LTP,2,75,1,7". Returns True only when the response has exactly these columns in this order.
     ''' </summary>
     Public Shared Function IS_ColumnStructureSame(ByRef pobjResponse As RecordSplitter.RecordHelper, ByVal plngUserId As Long, ByVal plngScreenId As Long, ByRef pobjListOfSelectedColumns As List(Of String)) As Boolean
-        Dim l1 As String()
+        Dim larrColumnDetails As String()
         Dim larrBookFieldList As String()
         Dim larrHeaderFields As String()
         Dim lobjbookfileReader As String()
@@ -1351,13 +1351,13 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         End If
         lobjbookfileReader = System.IO.File.ReadAllLines(Application.StartupPath & "\" & plngUserId & "\" & GetBookFileNameForScreen(plngScreenId))
         Dim i As Short
-        l1 = lobjbookfileReader(0).Split("|")
-        Dim l As Object
+        larrColumnDetails = lobjbookfileReader(0).Split("|")
+        Dim lobjSortedColumns As Object
         ' Sorted numerically on the position field, so "10" comes after "9". A non-numeric
         ' position throws.
-        l = (From lstrColumnDetails As String In l1 Order By CInt(lstrColumnDetails.Split(","c)(1).ToString()) Select lstrColumnDetails)
+        lobjSortedColumns = (From lstrColumnDetails As String In larrColumnDetails Order By CInt(lstrColumnDetails.Split(","c)(1).ToString()) Select lstrColumnDetails)
         Dim lstr As String
-        For Each lstr In l
+        For Each lstr In lobjSortedColumns
             larrBookFieldList = lstr.Split(","c)
             If larrBookFieldList.Length >= 3 AndAlso larrBookFieldList(3) = FileSelectUnselect.Selected Then
                 Dim lintcounter As Short = -999
