@@ -2846,9 +2846,7 @@ Final:
 
             If Not getExcelWorkSheet() Is Nothing Then
 
-                Dim syncLockObject1 As Object = Me.getExcelWorkSheet
-
-                SyncLock syncLockObject1
+                SyncLock Me.getExcelWorkSheet
 
                     colCount = 0
 
