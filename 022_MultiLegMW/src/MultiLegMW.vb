@@ -1867,22 +1867,22 @@ Final:
 
 
         Dim Keys() As String
-        Dim tempKey As String
+        Dim lstrSeparator As String
 
         GetKeys = ""
-        tempKey = ""
+        lstrSeparator = ""
 
         If lintRowNo = -1 Then
             For lintCtr As Integer = 0 To mobjMWRows.Length - 1
 
                 Keys = mobjMWRows(lintCtr).KeysTEM
                 If lintLegNo = -1 Then
-                    GetKeys &= tempKey & Join(Keys, "~")
+                    GetKeys &= lstrSeparator & Join(Keys, "~")
                     ' The separator starts empty, so the first key gets no leading "~".
-                    If tempKey = "" Then tempKey = "~"
+                    If lstrSeparator = "" Then lstrSeparator = "~"
                 Else
-                    GetKeys &= tempKey & Keys(lintLegNo)
-                    If tempKey = "" Then tempKey = "~"
+                    GetKeys &= lstrSeparator & Keys(lintLegNo)
+                    If lstrSeparator = "" Then lstrSeparator = "~"
                 End If
 
             Next
