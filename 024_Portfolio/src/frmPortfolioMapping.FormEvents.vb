@@ -58,13 +58,13 @@ Partial Public Class frmPortfolioMapping
 
             tokenInst = String.Join(",", arrKeys)
 
-            Dim tmpRH As RecordSplitter.RecordHelper
-            tmpRH = ArbitrageTransaction.GetListOfCashAndFuturePrice(tokenInst)
+            Dim lobjPriceRecords As RecordSplitter.RecordHelper
+            lobjPriceRecords = ArbitrageTransaction.GetListOfCashAndFuturePrice(tokenInst)
 
             ' Record 0 is never read; every later record is taken as field 0 = token key and field
             ' 1 = price.
-            For cnt As Short = 1 To tmpRH.numberOfRecords - 1
-                mTEMKeyHash.Item(tmpRH.getField(cnt, 0)) = tmpRH.getField(cnt, 1)
+            For cnt As Short = 1 To lobjPriceRecords.numberOfRecords - 1
+                mTEMKeyHash.Item(lobjPriceRecords.getField(cnt, 0)) = lobjPriceRecords.getField(cnt, 1)
             Next
 
             SetListOfCashAndFuturePrice(mTEMKeyHash, lstPortfolio1)
