@@ -105,20 +105,20 @@ Public Class LocalDbUtility
 
             Else
                 Try
-                    Dim dateToday As DateTime = New DateTime(1980, 1, 1)
-                    dateToday = dateToday.AddSeconds(pobjValue)
+                    Dim dateValue As DateTime = New DateTime(1980, 1, 1)
+                    dateValue = dateValue.AddSeconds(pobjValue)
 
                     If pintDataType = DataType.DATA_TYPE_DATE Then
-                        strReturnValue = dateToday.ToShortDateString()
+                        strReturnValue = dateValue.ToShortDateString()
                     ElseIf pintDataType = DataType.DATA_TYPE_DATE_TIME Then
-                        strReturnValue = dateToday.ToString
+                        strReturnValue = dateValue.ToString
                     ElseIf pintDataType = DataType.DATA_TYPE_TIME Then
-                        strReturnValue = dateToday.ToLocalTime
+                        strReturnValue = dateValue.ToLocalTime
                         strReturnValue = strReturnValue.Substring(strReturnValue.IndexOf(" ") + 1)
                     ElseIf pintDataType = DataType.DATA_TYPE_PURE_DATE Then
-                        strReturnValue = dateToday.ToShortDateString()
+                        strReturnValue = dateValue.ToShortDateString()
                     ElseIf pintDataType = DataType.DATA_TYPE_PURE_DATE_TIME Then
-                        strReturnValue = dateToday.ToString
+                        strReturnValue = dateValue.ToString
                     End If
 
                 Catch ex As Exception
@@ -134,9 +134,9 @@ Public Class LocalDbUtility
 
             Else
                 Try
-                    Dim dateToday As DateTime = New DateTime(1980, 1, 1)
-                    dateToday = dateToday.AddSeconds(pobjValue)
-                    strReturnValue = dateToday.Date
+                    Dim dateValue As DateTime = New DateTime(1980, 1, 1)
+                    dateValue = dateValue.AddSeconds(pobjValue)
+                    strReturnValue = dateValue.Date
 
                 Catch ex As Exception
                     'do nothing
