@@ -37,12 +37,12 @@ Public Class FormMasterCollection
    Public Default ReadOnly Property FormMaster(ByVal pintFormID As Integer) As FormMaster
      Get
        If MyBase.Count > 0 Then
-         Dim objDirectoryEntry As DictionaryEntry
+         Dim objDictionaryEntry As DictionaryEntry
          Dim objFormMaster As FormMaster
          Dim enumFormMaster As IEnumerator = MyBase.GetEnumerator
          While enumFormMaster.MoveNext
-           objDirectoryEntry = CType(enumFormMaster.Current, DictionaryEntry)
-           objFormMaster = CType(objDirectoryEntry.Value, FormMaster)
+           objDictionaryEntry = CType(enumFormMaster.Current, DictionaryEntry)
+           objFormMaster = CType(objDictionaryEntry.Value, FormMaster)
            If objFormMaster.ID = pintFormID Then
              Return objFormMaster
            End If
