@@ -168,17 +168,17 @@ Public Class ColorController
     ''' </summary>
     Public Function GetFormID_FromFormName(ByVal pstrFormName As String) As Integer
 
-        Dim mlngFormID As Integer
+        Dim lintFormID As Integer
         If Not mobjColorInfoCollection Is Nothing Then
             If Not mobjFormMasterCollection Is Nothing Then
                 If mobjFormMasterCollection.ContainsKey(pstrFormName) Then
-                    mlngFormID = mobjFormMasterCollection.Item(pstrFormName).Id
+                    lintFormID = mobjFormMasterCollection.Item(pstrFormName).Id
                 Else
-                    mlngFormID = 0
+                    lintFormID = 0
                 End If
             End If
         End If
-        Return mlngFormID
+        Return lintFormID
 
     End Function
 
