@@ -2213,7 +2213,7 @@ Public Class InheritedVirtualListfast
     ''' </summary>
     Public Function insertItem(ByVal lstrResult() As String) As Boolean
 
-        Dim mobjListViewItemInserted As Boolean
+        Dim lblnItemInserted As Boolean
         SyncLock mobjLockObject
 
             mobjInstance = mobjConstructor(0).Invoke(Nothing)
@@ -2246,7 +2246,7 @@ Public Class InheritedVirtualListfast
             'we want to add it only if it passed the filters
             If CType(Me.VirtualListDataSource, FasTradeListview.FastObjectListDataSource).CheckFilter(mobjInstance) Then
                 SyncLock Me.myListViewItemHash
-                    mobjListViewItemInserted = True
+                    lblnItemInserted = True
                     ' The new item goes to position 0 of the item cache, which matches a row
                     ' added at the top of the visible cache window.
                     Me.myListViewItemHash.Insert(0, Me.MakeListViewItem(mobjInstance))
@@ -2264,7 +2264,7 @@ Public Class InheritedVirtualListfast
                 End If
             End If
         End SyncLock
-        Return mobjListViewItemInserted
+        Return lblnItemInserted
     End Function
 
     ''' <summary>
@@ -2274,7 +2274,7 @@ Public Class InheritedVirtualListfast
     ''' </summary>
     Public Function insertItem(ByVal lobjRecordHelper As RecordHelper, Optional ByVal pintRecordIndex As Integer = 5, Optional ByVal pstrColumnNames As String() = Nothing) As Boolean
 
-        Dim mobjListViewItemInserted As Boolean
+        Dim lblnItemInserted As Boolean
         SyncLock mobjLockObject
 
             mobjInstance = mobjConstructor(0).Invoke(Nothing)
@@ -2339,7 +2339,7 @@ Public Class InheritedVirtualListfast
                 Dim lTemp = Me.OLVGroups
 
                 SyncLock Me.myListViewItemHash
-                    mobjListViewItemInserted = True
+                    lblnItemInserted = True
                     Me.myListViewItemHash.Insert(0, Me.MakeListViewItem(mobjInstance))
                     If Me.ShowGroups Then
                         Dim watch As Stopwatch
@@ -2355,7 +2355,7 @@ Public Class InheritedVirtualListfast
                 End SyncLock
             End If
         End SyncLock
-        Return mobjListViewItemInserted
+        Return lblnItemInserted
     End Function
 
     Public Sub SetModifiedValueToRecord(ByVal lobjRecordHelper As RecordHelper, ByVal pintIndexOfRecord As Integer)
