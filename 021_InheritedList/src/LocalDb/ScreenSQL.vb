@@ -906,7 +906,7 @@ Public Class ScreenSQL
         Dim lobjResultsBuilder As New System.Text.StringBuilder
         Dim lintCounter As Integer
         Dim lstrQuery As String
-        Dim lhsstr As New Hashtable
+        Dim lobjUserScreenFieldsBySFId As New Hashtable
 
         Try
             Me.GetScreenData()
@@ -958,14 +958,14 @@ Public Class ScreenSQL
 
             For lintCntr = 0 To Me.mobjUserScreenFieldsColl.Count - 1
                 lobjUserScreenField = Me.mobjUserScreenFieldsColl(lintCntr)
-                lhsstr.Add(lobjUserScreenField.SFId, lobjUserScreenField)
+                lobjUserScreenFieldsBySFId.Add(lobjUserScreenField.SFId, lobjUserScreenField)
             Next
             lobjUserScreenField = Nothing
 
             For lintCntr = 0 To Me.mobjScreenFieldsColl.Count - 1
                 lobjScreenField = Me.mobjScreenFieldsColl(lintCntr)
 
-                If Not lhsstr.Contains(lobjScreenField.SFId) Then
+                If Not lobjUserScreenFieldsBySFId.Contains(lobjScreenField.SFId) Then
                     lintCounter += 1
 
                     Call lobjResultsBuilder.Append(Constants.StockConstants.RECORDSEPARATOR)
