@@ -1009,22 +1009,22 @@ ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
                 ' groups and "|" between fields. Two rows give "0||2~v0|...|v14~v15|...|v29", and
                 ' the spare slots, row count included, are joined on the same way. The group size
                 ' is fixed at 15 and is not taken from lintParamCount.
-                Dim ls As StringBuilder = New StringBuilder()
-                ls.Append("0||")
-                ls.Append(lintTotalSelectedColumns)
-                ls.Append("~")
+                Dim lsbResponse As StringBuilder = New StringBuilder()
+                lsbResponse.Append("0||")
+                lsbResponse.Append(lintTotalSelectedColumns)
+                lsbResponse.Append("~")
                 Dim lintParam As Integer
                 For lintParam = 0 To larrParameterValues.Length - 1
                     If lintParam > 0 AndAlso lintParam Mod 15 = 0 Then
-                        ls.Append("~")
+                        lsbResponse.Append("~")
                     ElseIf lintParam > 0 Then
-                        ls.Append("|")
+                        lsbResponse.Append("|")
                     End If
-                    ls.Append(larrParameterValues(lintParam))
+                    lsbResponse.Append(larrParameterValues(lintParam))
                 Next lintParam
 
                 larrList = New ArrayList()
-                mobjScreens.SetPreEditUserScreenFields(ls.ToString)
+                mobjScreens.SetPreEditUserScreenFields(lsbResponse.ToString)
                 lstrResponse = "0|Column Settings Successfully Saved"
             Catch ex As Exception
                 lstrResponse = "1|Error while Saving to Local Database : " & ex.Message
