@@ -941,7 +941,7 @@ Partial Public Class MainWindow
 
     Private Sub AddToNewsScroller(ByVal pstrID As String, ByVal pstrTitle As String, ByVal pstrURL As String, ByVal pstrsummary As String, ByVal pPublishedTime As Date)
         Dim lobjNewsItem As New NewNewsItem(pstrTitle, pstrURL, pstrsummary, pPublishedTime)
-        lobjNewsItem.SetBrush(2)
+        lobjNewsItem.SetBrush(NewsItem.BRUSH_NEW)
         ScrollNewsItems.Add(lobjNewsItem)
 
 
@@ -950,7 +950,7 @@ Partial Public Class MainWindow
         Try
 
             Dim lobjNewsItem As New NewsItem(pstrTitle, pstrURL, pstrsummary, pPublishedTime)
-            lobjNewsItem.SetBrush(2)
+            lobjNewsItem.SetBrush(NewsItem.BRUSH_NEW)
             If mblnIsHorizontalDisplay = True Then
 
                 For lintCounter = 0 To NewsContainerCollection.Count - 1
@@ -978,7 +978,7 @@ Partial Public Class MainWindow
         Try
 
             Dim lobjNewsItem As New NewsItem(pstrTitle, pstrURL, pstrsummary, pPublishedTime)
-            lobjNewsItem.SetBrush(2)
+            lobjNewsItem.SetBrush(NewsItem.BRUSH_NEW)
             If mblnIsHorizontalDisplay = True Then
 
                 For lintCounter = 0 To NewsContainerCollection.Count - 1
