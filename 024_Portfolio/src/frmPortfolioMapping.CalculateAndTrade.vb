@@ -535,7 +535,7 @@ Partial Public Class frmPortfolioMapping
         Dim lobjSortClass As InheritedList.InheritedList.SortClass
         Dim strInstrumentIdentifier, strSymbol, strOption, strQty, strPrice, strBranchId As String
 
-        Dim strComminaSep As Object
+        Dim strLineSeparator As Object
 
         Dim strOptionValue As String
 
@@ -557,7 +557,7 @@ Partial Public Class frmPortfolioMapping
             lngAccountNo = 2
         End If
 
-        strComminaSep = ""
+        strLineSeparator = ""
         ' Total rows are removed and the list itself is re-sorted descending by column 3 as a
         ' number. The screen order changes and the order file follows it.
         RemoveTotal(pListView)
@@ -591,7 +591,7 @@ Partial Public Class frmPortfolioMapping
             strQty = CInt(pListView.Items.Item(lngRowId).SubItems(6).Text) * CInt(pListView.Items.Item(lngRowId).SubItems(8).Text)
             strDisclosedVolume = pListView.Items.Item(lngRowId).SubItems(18).Text
 
-            strTransaction = strTransaction & strComminaSep & "1,O,U,1,0," & pstrBuySell & ","
+            strTransaction = strTransaction & strLineSeparator & "1,O,U,1,0," & pstrBuySell & ","
             strTransaction = strTransaction & strInstrumentIdentifier & ","
             strTransaction = strTransaction & strSymbol & ","
             strTransaction = strTransaction & strOptionValue & ", "
@@ -605,7 +605,7 @@ Partial Public Class frmPortfolioMapping
 
 
             ' Records are separated by CRLF, with none after the last. An empty list returns "".
-            strComminaSep = vbCrLf
+            strLineSeparator = vbCrLf
 
         Next
 
