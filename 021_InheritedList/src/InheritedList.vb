@@ -678,14 +678,14 @@ Public Class InheritedList
             Dim ActualData As String = mobjRecordHelper.GetActualData()
             ' With fewer than five "~" segments, this indexing throws to the caller, since there
             ' is no handler here.
-            Dim temp() As String = ActualData.Split("~"c)
-            sb.Append(temp(1))
+            Dim larrSegments() As String = ActualData.Split("~"c)
+            sb.Append(larrSegments(1))
             sb.Append("~")
-            sb.Append(temp(2))
+            sb.Append(larrSegments(2))
             sb.Append("~")
-            sb.Append(temp(3))
+            sb.Append(larrSegments(3))
             sb.Append("~")
-            sb.Append(temp(4))
+            sb.Append(larrSegments(4))
             Return sb.ToString()
         Else
             Return Nothing
