@@ -386,7 +386,7 @@ Namespace LocalDb
                                 If lintTotalRecordForWhichAverageNeedsToBeTaken(i) = 0 Then
                                     lstrSumDisplayArray = lstrSumDisplayArray + lstrSumArray(i)
                                 Else
-                                    lstrSumDisplayArray = lstrSumDisplayArray & Convert.ToDouble(CDbl(lstrSumArray(i)) / lintTotalRecordForWhichAverageNeedsToBeTaken(i))
+                                    lstrSumDisplayArray = lstrSumDisplayArray & CDbl(lstrSumArray(i)) / lintTotalRecordForWhichAverageNeedsToBeTaken(i)
                                 End If
                             End If
                         Next
