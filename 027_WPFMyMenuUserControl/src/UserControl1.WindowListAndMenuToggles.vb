@@ -99,7 +99,7 @@ Partial Public Class UserControl1
         ' example, with 7 items it visits 6, 5 and then 4.
         For intIndex = mntWindow.Items.Count - 1 To 4 Step -1
             Dim ObjMenu As RibbonApplicationMenuItem = CType(mntWindow.Items(intIndex), RibbonApplicationMenuItem)
-            If CType(ObjMenu, FrameworkElement).Name = pstrWindowName Then
+            If ObjMenu.Name = pstrWindowName Then
                 ObjMenu.IsChecked = True
             Else
                 ObjMenu.IsChecked = False
@@ -126,7 +126,7 @@ Partial Public Class UserControl1
         ' starts at 4 so the fixed entries are kept.
         For intIndex = 4 To mntWindow.Items.Count - 1
             Dim objmenu As RibbonApplicationMenuItem = CType(mntWindow.Items(intIndex), RibbonApplicationMenuItem)
-            If CType(objmenu, FrameworkElement).Name = pstrWindowName Then
+            If objmenu.Name = pstrWindowName Then
                 arrayList.Add(mntWindow.Items(intIndex))
             End If
         Next
