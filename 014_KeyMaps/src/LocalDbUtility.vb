@@ -200,8 +200,7 @@ Public Class LocalDbUtility
             If pdblDate <= 0 Then
                 Return ""
             End If
-            Dim d As DateTime = DateAdd(DateInterval.Second, pdblDate, New DateTime(1980, 1, 1))
-            Return d.ToString
+            Return DateAdd(DateInterval.Second, pdblDate, New DateTime(1980, 1, 1)).ToString
         Catch ex As Exception
             Return ""
         End Try
