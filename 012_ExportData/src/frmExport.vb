@@ -107,8 +107,8 @@ Public Class frmExport
     Private Sub ExportToExcel()
         If Me.InvokeRequired Then
             Dim lvoIAsync As IAsyncResult
-            Dim objSub1 As New del_ExportToExcel(AddressOf ExportToExcel)
-            lvoIAsync = Me.BeginInvoke(objSub1)
+            Dim lobjExportDelegate As New del_ExportToExcel(AddressOf ExportToExcel)
+            lvoIAsync = Me.BeginInvoke(lobjExportDelegate)
             ' Polls every 5 ms until the UI-thread call finishes. EndInvoke then ends the
             ' asynchronous call.
             Do While Not lvoIAsync.IsCompleted
@@ -342,8 +342,8 @@ Public Class frmExport
     Private Sub ExportToWord()
         If Me.InvokeRequired Then
             Dim lvoIAsync As IAsyncResult
-            Dim objSub1 As New del_ExportToWord(AddressOf ExportToWord)
-            lvoIAsync = Me.BeginInvoke(objSub1)
+            Dim lobjExportDelegate As New del_ExportToWord(AddressOf ExportToWord)
+            lvoIAsync = Me.BeginInvoke(lobjExportDelegate)
             Do While Not lvoIAsync.IsCompleted()
                 System.Threading.Thread.Sleep(5)
             Loop
