@@ -140,10 +140,10 @@ Public Class frmExport
                     intStart = intStart + 5
 
                     'for 2nd listview
-                    Dim CommonHeadings As Int16 = 0
-                    ' CommonHeadings receives the second list's item count, which is not needed
+                    Dim intSecondListCount As Int16 = 0
+                    ' intSecondListCount receives the second list's item count, which is not needed
                     ' afterwards.
-                    Call CreateExcelHeaderRow(objWS, mlobjLvw2, ColumnArray, intStart, CommonHeadings)
+                    Call CreateExcelHeaderRow(objWS, mlobjLvw2, ColumnArray, intStart, intSecondListCount)
                     Call CreateExcelDataRows(objWS, mlobjLvw2, intStart)
                 End If
                 ' Columns are deleted before row 1 is filled, so the titles at columns 1 to 3 are
