@@ -555,9 +555,9 @@ Partial Public Class MainWindow
 
             ' A Thread created this way is a foreground thread. Closing the window while a search
             ' runs does not end the process until the download returns.
-            Dim t1 As System.Threading.Thread = New System.Threading.Thread(AddressOf SearchDataDownLoad)
-            t1.Name = "Search"
-            t1.Start(url)
+            Dim lobjSearchThread As System.Threading.Thread = New System.Threading.Thread(AddressOf SearchDataDownLoad)
+            lobjSearchThread.Name = "Search"
+            lobjSearchThread.Start(url)
         End If
     End Sub
 
