@@ -237,10 +237,10 @@ Public Class cmpTabControl
     ''' Nothing when no header does.
     ''' </summary>
     Private Function TestTab(ByVal pt As Point) As TabPage
-        Dim pintIndex As Integer
-        For pintIndex = 0 To Me.TabCount - 1
-            If Me.GetTabRect(pintIndex).Contains(pt.X, pt.Y) Then
-                Return Me.TabPages(pintIndex)
+        Dim lintIndex As Integer
+        For lintIndex = 0 To Me.TabCount - 1
+            If Me.GetTabRect(lintIndex).Contains(pt.X, pt.Y) Then
+                Return Me.TabPages(lintIndex)
             End If
         Next
         Return Nothing
