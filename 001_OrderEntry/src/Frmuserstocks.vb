@@ -1151,8 +1151,8 @@ Public Class frmUserStocks
             End If
             Me.Cursor = Cursors.WaitCursor
 
-            strArrParam(0) = CType(Constants.UserBean.f_BackOfficeId, String)
-            strArrParam(1) = CType(Constants.UserBean.f_LoginId, String)
+            strArrParam(0) = Constants.UserBean.f_BackOfficeId
+            strArrParam(1) = Constants.UserBean.f_LoginId
 
             strArrValues(0) = ctlBackOffice.SubUserLoginId
             strArrValues(1) = ctlBackOffice.SubUserLoginId

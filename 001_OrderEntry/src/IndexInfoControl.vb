@@ -359,9 +359,9 @@ Public Class IndexInfoControl
             ' exits at the length check.
             If lblIndexName.Tag Is Nothing Then lblIndexName.Tag = ""
             If pobjIndice IsNot Nothing Then
-                strIndiceName = CStr(pobjIndice.Name.Trim().ToUpper())
+                strIndiceName = pobjIndice.Name.Trim().ToUpper()
             Else
-                strIndiceName = CStr(lblIndexName.Tag.ToString().Trim().ToUpper())
+                strIndiceName = lblIndexName.Tag.ToString().Trim().ToUpper()
             End If
 
             If strIndiceName Is Nothing Then

@@ -450,7 +450,7 @@ Public Class OrderSlicingStrategy
                 If pstrBuySellIndicator.Trim.Length = 0 Then
                     CType(mobjOrderEntry(intCounter), OrderEntry.CashOrderEntry).SaveOrder(pstrValidationMessage, intOrdSeqNo, False, False, False)
                 Else
-                    If CStr(pstrBuySellIndicator) = CType(mobjOrderEntry(intCounter), OrderEntry.CashOrderEntry).BuySellIndicator Then
+                    If pstrBuySellIndicator = CType(mobjOrderEntry(intCounter), OrderEntry.CashOrderEntry).BuySellIndicator Then
                         CType(mobjOrderEntry(intCounter), OrderEntry.CashOrderEntry).SaveOrder(pstrValidationMessage, intOrdSeqNo, False, True, False)
                     End If
                 End If
@@ -458,7 +458,7 @@ Public Class OrderSlicingStrategy
                 If pstrBuySellIndicator.Trim.Length = 0 Then
                     CType(mobjOrderEntry(intCounter), OrderEntry.DerivativesOrderEntry).SaveOrder(pstrValidationMessage, intOrdSeqNo, False, False, True, False)
                 Else
-                    If CStr(pstrBuySellIndicator) = CType(mobjOrderEntry(intCounter), OrderEntry.DerivativesOrderEntry).BuySellIndicator Then
+                    If pstrBuySellIndicator = CType(mobjOrderEntry(intCounter), OrderEntry.DerivativesOrderEntry).BuySellIndicator Then
                         CType(mobjOrderEntry(intCounter), OrderEntry.DerivativesOrderEntry).SaveOrder(pstrValidationMessage, intOrdSeqNo, False, False, False, True)
                     End If
                 End If

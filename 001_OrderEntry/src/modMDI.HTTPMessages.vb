@@ -179,7 +179,7 @@ Partial Module modMDI
         ' The message is numbered before the counter is incremented, so MESSAGE0 pairs with
         ' MESSAGECOUNT 1.
         lstrParameters.Add(MESSAGE_STRING & lintMessageCount)
-        lstrValues.Add(CStr(pstrMessages))
+        lstrValues.Add(pstrMessages)
         lintMessageCount = lintMessageCount + 1
         lstrParameters.Add(MESSAGECOUNT_STRING)
         lstrValues.Add(lintMessageCount.ToString)

@@ -162,11 +162,11 @@ VenusCorp:
                         ' forms.
                         If gblnLDBAll OrElse gblnLDBSelf Then
                             strActualstrikeprice = UtilitiesHelper.UtilityScritSql.GetActualStrikePrice(ctlContractSelector.DisplayStrikePrice, ctlContractSelector.MarketId)
-                            Dim strExpiryDate As String = gobjUtilitySQLScript.GetLongExpiryDateForScript(ctlContractSelector.ExchangeId, CType(ctlContractSelector.ExpiryDate, String), CStr(ctlContractSelector.MarketId))
+                            Dim strExpiryDate As String = gobjUtilitySQLScript.GetLongExpiryDateForScript(ctlContractSelector.ExchangeId, ctlContractSelector.ExpiryDate, CStr(ctlContractSelector.MarketId))
                             objScript = gobjUtilitySQLScript.GetScript(ctlContractSelector.ExchangeId, ctlContractSelector.MarketId, ctlContractSelector.Symbol, ctlContractSelector.InstrumentName, strExpiryDate, strActualstrikeprice, ctlContractSelector.OptionType)
                         Else
                             strActualstrikeprice = UtilitiesHelper.UtilityScript.GetActualStrikePrice(ctlContractSelector.DisplayStrikePrice, ctlContractSelector.MarketId)
-                            Dim strExpiryDate As String = mobjBusinessLogic.ScriptDetails.GetLongExpiryDateForScript(ctlContractSelector.ExchangeId, CType(ctlContractSelector.ExpiryDate, String), CStr(ctlContractSelector.MarketId))
+                            Dim strExpiryDate As String = mobjBusinessLogic.ScriptDetails.GetLongExpiryDateForScript(ctlContractSelector.ExchangeId, ctlContractSelector.ExpiryDate, CStr(ctlContractSelector.MarketId))
                             objScript = mobjBusinessLogic.ScriptDetails.GetScript(ctlContractSelector.ExchangeId, ctlContractSelector.MarketId, ctlContractSelector.Symbol, ctlContractSelector.InstrumentName, strExpiryDate, strActualstrikeprice, ctlContractSelector.OptionType)
                         End If
                         If (Not (objScript Is Nothing)) Then

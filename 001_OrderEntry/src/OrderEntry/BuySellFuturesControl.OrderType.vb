@@ -70,7 +70,7 @@ SETPROTPERCENT:
             End If
         ElseIf (cboBookType.Text.Trim.ToUpper() = ORDER_TYPE_PF_CONV.ToUpper()) Then
             txtTriggerPrice.Enabled = True
-            txtPrice.Text = CStr("0.00")
+            txtPrice.Text = "0.00"
             If gobjUtilityEMS.GetExchangeId(cboExchange.Text) <> EX_ZALVITRO_VALUE AndAlso gobjUtilityEMS.GetExchangeId(cboExchange.Text) <> gobjUtilityEMS.GetExchangeId(EX_USE) AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjOrderEntry.Market) = SELRANEX_CURRENCY_VALUE Then
                 ' The price was set to "0.00" just above, so the length test passes, CInt("0.00")
                 ' is 0, and control falls through to CURRENCYPROT.
@@ -101,7 +101,7 @@ NSECURRENCY:    'For all other markets and exchanges
             End If
 
             If mobjBusinessLogic.EMS.GetMarketId(mobjOrderEntry.Market) = SELRANEX_CURRENCY_VALUE Then
-                txtPrice.Text = CStr("0.0000")
+                txtPrice.Text = "0.0000"
             End If
 
             If mobjBusinessLogic.EMS.GetMarketId(mobjOrderEntry.Market) = SELRANEX_COMMODITIES_VALUE Then
@@ -109,13 +109,13 @@ NSECURRENCY:    'For all other markets and exchanges
                     ' DecimalLocator sets the number of zero places, e.g. 3 gives "0.000"; any
                     ' value outside 1 to 4 keeps the default set above.
                     If mobjOrderEntry.ContractInfo.DecimalLocator = 1 Then
-                        txtPrice.Text = CStr("0.0")
+                        txtPrice.Text = "0.0"
                     ElseIf mobjOrderEntry.ContractInfo.DecimalLocator = 2 Then
-                        txtPrice.Text = CStr("0.00")
+                        txtPrice.Text = "0.00"
                     ElseIf mobjOrderEntry.ContractInfo.DecimalLocator = 3 Then
-                        txtPrice.Text = CStr("0.000")
+                        txtPrice.Text = "0.000"
                     ElseIf mobjOrderEntry.ContractInfo.DecimalLocator = 4 Then
-                        txtPrice.Text = CStr("0.0000")
+                        txtPrice.Text = "0.0000"
                     End If
                 End If
             End If
@@ -271,9 +271,9 @@ SETVISIBILITY:
                     strOrderType = ORDER_TYPE_STOPLOSS_NONCONV_VALUE
                 Case ORDER_TYPE_RL.ToUpper()
                     ' RL and SL have no named id constants here, so their ids are fixed strings.
-                    strOrderType = CStr("1")
+                    strOrderType = "1"
                 Case ORDER_TYPE_SL.ToUpper()
-                    strOrderType = CStr("3")
+                    strOrderType = "3"
                 Case ORDER_TYPE_RollOver.ToUpper()
                     strOrderType = ORDER_TYPE_RollOver_VALUE
                 Case ORDER_TYPE_OCO.ToUpper()

@@ -339,7 +339,7 @@ Partial Public Class BuySellFuturesControl
                 mobjOrderEntry.Symbol = mobjOrderEntry.ContractInfo.Symbol
                 mobjOrderEntry.Name = mobjOrderEntry.ContractInfo.Name
                 mobjOrderEntry.ExpiryDate = mobjOrderEntry.ContractInfo.DisplayExpiryDate
-                mobjOrderEntry.StrikePrice = CType(mobjOrderEntry.ContractInfo.DisplayStrikePrice, String)
+                mobjOrderEntry.StrikePrice = mobjOrderEntry.ContractInfo.DisplayStrikePrice
                 mobjOrderEntry.OptionType = mobjOrderEntry.ContractInfo.OptionType
 
                 'Getting Board Lot

@@ -322,7 +322,7 @@ Partial Public Class BuySellFuturesControl
                 End If
             ElseIf e.KeyCode = Keys.Up Then
 
-                If CStr(lblQuantity.Text) = "Lot" Then
+                If lblQuantity.Text = "Lot" Then
                 End If
                 ' Snaps to the next lot above. With a lot of 50, 120 gives Floor(120/50) + 1 = 3,
                 ' so the result is 150. Empty text throws here, so Up does nothing.

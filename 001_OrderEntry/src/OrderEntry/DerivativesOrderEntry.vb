@@ -251,7 +251,7 @@ Namespace OrderEntry
                 Me.Symbol = Me.ContractInfo.Symbol
                 Me.Name = Me.ContractInfo.Name
                 Me.ExpiryDate = Me.ContractInfo.DisplayExpiryDate
-                Me.StrikePrice = CStr(Me.ContractInfo.DisplayStrikePrice)
+                Me.StrikePrice = Me.ContractInfo.DisplayStrikePrice
                 Me.OptionType = Me.ContractInfo.OptionType
 
                 Me.Token = Me.ContractInfo.Id
@@ -287,7 +287,7 @@ Namespace OrderEntry
                     If gblnLDBSelf OrElse gblnLDBAll Then
                         objContract = gobjUtilitySQLScript.GetScript(intExchange, intMarket, Symbol, InstrumentName, gobjUtilitySQLScript.GetLongExpiryDateForScript(intExchange, ExpiryDate, intMarket), Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(StrikePrice, intMarket), OptionType)
                     Else
-                        objContract = gobjUtilityScript.GetScript(intExchange, intMarket, Symbol, InstrumentName, mobjBusinessLogic.ScriptDetails.GetLongExpiryDateForScript(CInt(intExchange), ExpiryDate, intMarket), Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(StrikePrice, intMarket), OptionType)
+                        objContract = gobjUtilityScript.GetScript(intExchange, intMarket, Symbol, InstrumentName, mobjBusinessLogic.ScriptDetails.GetLongExpiryDateForScript(intExchange, ExpiryDate, intMarket), Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(StrikePrice, intMarket), OptionType)
                     End If
                     If objContract Is Nothing Then
                         Dim strError As String = "Contract not found"

@@ -53,7 +53,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrSymbol = CStr(Value).Trim
+            mstrSymbol = Value.Trim
         End Set
     End Property
     Public Property Delivery() As Boolean
@@ -73,7 +73,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrName = CStr(Value).Trim
+            mstrName = Value.Trim
         End Set
     End Property
 
@@ -85,7 +85,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrInstrumentName = CStr(Value).Trim
+            mstrInstrumentName = Value.Trim
 
             ' Matching uses the value as passed, before trimming. A name that matches no branch
             ' leaves the previous segment unchanged. Setting InstrumentName after Segment
@@ -124,7 +124,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrExpiryDate = CStr(Value).Trim
+            mstrExpiryDate = Value.Trim
         End Set
     End Property
 
@@ -140,8 +140,8 @@ Public Class DerivativesOrderInfo
             ' Any text that parses to a negative number is stored as the marker "-1", so "-2.5"
             ' becomes "-1" and " 100 " becomes "100". Empty text skips the CDbl call, but
             ' non-numeric text makes CDbl throw and leaves the old value in place.
-            If CStr(Value).Trim.Length > 0 AndAlso CDbl(Value) < 0 Then Value = "-1"
-            mstrStrikePrice = CStr(Value).Trim
+            If Value.Trim.Length > 0 AndAlso CDbl(Value) < 0 Then Value = "-1"
+            mstrStrikePrice = Value.Trim
         End Set
     End Property
 
@@ -153,7 +153,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrOptionType = CStr(Value).Trim
+            mstrOptionType = Value.Trim
         End Set
     End Property
 
@@ -165,7 +165,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrGoodTillDate = CStr(Value).Trim
+            mstrGoodTillDate = Value.Trim
         End Set
     End Property
 
@@ -177,7 +177,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrGoodTillCancel = CStr(Value).Trim
+            mstrGoodTillCancel = Value.Trim
         End Set
     End Property
 
@@ -216,7 +216,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrParticipantCode = CStr(Value).Trim
+            mstrParticipantCode = Value.Trim
         End Set
     End Property
 
@@ -228,7 +228,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrClientType = CStr(Value).Trim
+            mstrClientType = Value.Trim
         End Set
     End Property
 
@@ -240,7 +240,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrSettlor = CStr(Value).Trim
+            mstrSettlor = Value.Trim
         End Set
     End Property
 
@@ -252,7 +252,7 @@ Public Class DerivativesOrderInfo
             If Value Is Nothing Then
                 Value = ""
             End If
-            mstrUserRemarks = CStr(Value).Trim
+            mstrUserRemarks = Value.Trim
         End Set
     End Property
 
