@@ -276,7 +276,7 @@ Namespace OrderEntry
                 If Exchange = "" Then
                     Dim strError As String = "Please select a valid Exchange"
                     pstrError = strError
-                    pintPropertyId = 2
+                    pintPropertyId = FNOBuySellParameters.Destination
                     Return False
                 End If
                 ' Only these markets look up a contract. For any other market objContract stays
@@ -292,7 +292,7 @@ Namespace OrderEntry
                     If objContract Is Nothing Then
                         Dim strError As String = "Contract not found"
                         pstrError = strError
-                        pintPropertyId = 5
+                        pintPropertyId = FNOBuySellParameters.Symbol
                         Logger.WriteLog("Error :" & strError)
                         Logger.WriteLog("Exchange : -" & intExchange)
                         Logger.WriteLog("Market : -" & mobjBusinessLogic.EMS.GetMarketId(Market.Trim))
@@ -310,7 +310,7 @@ Namespace OrderEntry
                             If objContract.Token >= 10000000 Then
                                 Dim strError As String = "Order Entry Not Allowed For The Scrip"
                                 pstrError = strError
-                                pintPropertyId = 5
+                                pintPropertyId = FNOBuySellParameters.Symbol
                                 Return False
                             End If
                         End If
@@ -325,7 +325,7 @@ Namespace OrderEntry
                         Dim strError As String = Utilities.UtilityValidateChar.ValidateVolume(Me.GoodTillDate, 100L, -1L, 0, True)
                         If strError.Trim.ToUpper() <> "Success".ToUpper() Then
                             pstrError = strError
-                            pintPropertyId = 12
+                            pintPropertyId = FNOBuySellParameters.GoodTillDate
                             Return False
                         End If
                     End If
@@ -342,7 +342,7 @@ Namespace OrderEntry
                                 If strGTDValidation.Trim = "" Then
                                 Else
                                     pstrError = strGTDValidation
-                                    pintPropertyId = 12
+                                    pintPropertyId = FNOBuySellParameters.GoodTillDate
                                     Return False
                                 End If
                             ElseIf GoodTillCancel.Trim().ToUpper() = General.GOOD_TILL_DATE.ToUpper() Then
@@ -350,7 +350,7 @@ Namespace OrderEntry
                                 Else
                                     Dim strError As String = " Validate Good Till Date"
                                     pstrError = strError
-                                    pintPropertyId = 12
+                                    pintPropertyId = FNOBuySellParameters.GoodTillDate
                                     Return False
                                 End If
                             End If
@@ -402,7 +402,7 @@ Namespace OrderEntry
                 Dim strErrorMessage As String = Utilities.UtilityValidateChar.ValidateVolume(Volume, 9999999999L, 1L, 0, False)
                 If strErrorMessage.Trim.ToUpper() <> "Success".ToUpper() Then
                     pstrError = "Quantity : " & strErrorMessage
-                    pintPropertyId = 9
+                    pintPropertyId = FNOBuySellParameters.Volume
                     Return False
                 End If
 
@@ -413,7 +413,7 @@ Namespace OrderEntry
                     CLng(gstrMaxOrderQuantity) < Long.Parse(Volume) Then
                     strErrorMessage = "The quantity entered is more than the Maximum Quantity " & gstrMaxOrderQuantity & " set."
                     pstrError = strErrorMessage
-                    pintPropertyId = 9
+                    pintPropertyId = FNOBuySellParameters.Volume
                     Return False
                 End If
                 If IsNumeric(gstrMinOrderQuantity) AndAlso _
@@ -421,7 +421,7 @@ Namespace OrderEntry
                     CLng(gstrMinOrderQuantity) > Long.Parse(Volume) Then
                     strErrorMessage = "The quantity entered is less than the Minimum Quantity " & gstrMinOrderQuantity & " set."
                     pstrError = strErrorMessage
-                    pintPropertyId = 9
+                    pintPropertyId = FNOBuySellParameters.Volume
                     Return False
                 End If
                 If IsNumeric(gstrMaxOrderQuantity) AndAlso (pblnAllowQtyAboveMaxQty = False) Then
@@ -434,7 +434,7 @@ Namespace OrderEntry
                     If (CLng(gstrMaxOrderQuantity) < Long.Parse(Me.DisclosedVolume)) Then
                         strErrorMessage = "The Disclosed quantity entered is more than the Maximum Quantity " & gstrMaxOrderQuantity & " set."
                         pstrError = strErrorMessage
-                        pintPropertyId = 30
+                        pintPropertyId = FNOBuySellParameters.DisclosedVolume
                         Return False
                     End If
                 End If
@@ -443,7 +443,7 @@ Namespace OrderEntry
                     If Long.Parse(DisclosedVolume) > Long.Parse(Volume) Then
                         strErrorMessage = "The Disclosed quantity cannot be greater than the actual quantity."
                         pstrError = strErrorMessage
-                        pintPropertyId = 30
+                        pintPropertyId = FNOBuySellParameters.DisclosedVolume
                         Return False
                     End If
                 End If
@@ -457,7 +457,7 @@ Namespace OrderEntry
                         If Long.Parse(DisclosedVolume) Mod Long.Parse(objContract.BoardLotQuantity) <> 0 Then
                             strErrorMessage = "Please enter a valid Disclosed Qty which is multiple of " & objContract.BoardLotQuantity
                             pstrError = strErrorMessage
-                            pintPropertyId = 30
+                            pintPropertyId = FNOBuySellParameters.DisclosedVolume
                             Return False
                         End If
                     End If
@@ -478,7 +478,7 @@ Namespace OrderEntry
                                Long.Parse(Me.DisclosedVolume) > 0 AndAlso Double.Parse(Me.DisclosedVolume) < (Double.Parse(Me.Volume) * (MaxPercnChangeAllowed / 100)) Then
                         strErrorMessage = "Please enter a valid Disclosed Qty which more than " & MaxPercnChangeAllowed & "% of Qty " & Me.Volume & ". "
                         pstrError = strErrorMessage
-                        pintPropertyId = 30
+                        pintPropertyId = FNOBuySellParameters.DisclosedVolume
                         Return False
                     End If
                 End If
@@ -498,7 +498,7 @@ Namespace OrderEntry
                             If Price.Trim() <> "" AndAlso CDec(Price) = 0 Then
                                 strErrorMessage = "LIMIT PRICE BEYOND CIRCUIT LIMIT"
                                 pstrError = strErrorMessage
-                                pintPropertyId = 10
+                                pintPropertyId = FNOBuySellParameters.Price
                                 Return False
                             End If
                         End If
@@ -506,7 +506,7 @@ Namespace OrderEntry
                 End If
                 If strErrorMessage.Trim.ToUpper() <> "Success".ToUpper() Then
                     pstrError = strErrorMessage
-                    pintPropertyId = 10
+                    pintPropertyId = FNOBuySellParameters.Price
                     Return False
                 End If
 
@@ -523,14 +523,14 @@ Namespace OrderEntry
                                 If objContract.IsDefaultOrdSettings = True Then
                                     If IsNumeric(objContract.defaultProtPer) = True Then
                                         If Me.validateForProtPercentage(CDbl(objContract.defaultProtPer), pstrError) = False Then
-                                            pintPropertyId = 10
+                                            pintPropertyId = FNOBuySellParameters.Price
                                             Return False
                                         End If
                                     End If
                                 Else
                                     If gblnUseDefaultProtectionPercentage Then
                                         If Me.validateForProtPercentage(glngDefaultProtectionPercentage, pstrError) = False Then
-                                            pintPropertyId = 10
+                                            pintPropertyId = FNOBuySellParameters.Price
                                             Return False
                                         End If
                                     End If
@@ -587,7 +587,7 @@ Namespace OrderEntry
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.Price, 7)) Mod objContract.TickSize <> 0 Then
                                     Dim strError As String = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000000 & " Rupees "
                                     pstrError = strError
-                                    pintPropertyId = 10
+                                    pintPropertyId = FNOBuySellParameters.Price
                                     Return False
                                 End If
                             Else
@@ -597,7 +597,7 @@ Namespace OrderEntry
                                     Dim strError As String = "Please enter a valid Price which is a multiple of " & _
                                         objContract.TickSize & " paise"
                                     pstrError = strError
-                                    pintPropertyId = 10
+                                    pintPropertyId = FNOBuySellParameters.Price
                                     Return False
                                 End If
                             End If
@@ -610,7 +610,7 @@ Namespace OrderEntry
                             If CLng(UtilityValidateChar.ShiftDecimalInText(Me.Price, 4)) Mod objContract.TickSize <> 0 Then
                                 Dim strError As String = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000 & " Rupees "
                                 pstrError = strError
-                                pintPropertyId = 10
+                                pintPropertyId = FNOBuySellParameters.Price
                                 Return False
                             End If
                         End If
@@ -634,7 +634,7 @@ Namespace OrderEntry
                 End If
                 If strErrorMessage.Trim.ToUpper() <> "Success".ToUpper() Then
                     pstrError = strErrorMessage
-                    pintPropertyId = 11
+                    pintPropertyId = FNOBuySellParameters.TriggerPrice
                     Return False
                 End If
                 ' Stop-loss orders need a non-zero trigger. OCO orders need a stop price, except
@@ -643,7 +643,7 @@ Namespace OrderEntry
                     If TriggerPrice.Length = 0 OrElse CDbl(TriggerPrice.Trim) = 0 Then
                         strErrorMessage = "Please enter TriggerPrice for StopLoss order."
                         pstrError = strErrorMessage
-                        pintPropertyId = 11
+                        pintPropertyId = FNOBuySellParameters.TriggerPrice
                         Return False
                     End If
                 ElseIf OrderType = General.ORDER_TYPE_OCO_VALUE Then
@@ -651,7 +651,7 @@ Namespace OrderEntry
                         If TriggerPrice.Length = 0 OrElse CDbl(TriggerPrice.Trim) = 0 Then
                             strErrorMessage = "Please enter StopPrice for OCO order."
                             pstrError = strErrorMessage
-                            pintPropertyId = 11
+                            pintPropertyId = FNOBuySellParameters.TriggerPrice
                             Return False
                         End If
                     End If
@@ -662,7 +662,7 @@ Namespace OrderEntry
                     If CDbl(Me.Price) = 0 AndAlso Me.TriggerPrice.Length > 0 AndAlso CDbl(Me.TriggerPrice) > 100 Then
                         strErrorMessage = "Please enter valid Protection percentage."
                         pstrError = strErrorMessage
-                        pintPropertyId = 11
+                        pintPropertyId = FNOBuySellParameters.TriggerPrice
                         Return False
                     End If
                 End If
@@ -689,7 +689,7 @@ Namespace OrderEntry
                             Else
                                 strErrorMessage = "The Trigger Price should be less than the Price."
                                 pstrError = strErrorMessage
-                                pintPropertyId = 11
+                                pintPropertyId = FNOBuySellParameters.TriggerPrice
                                 Return False
                             End If
                         Else
@@ -698,14 +698,14 @@ Namespace OrderEntry
                             Else
                                 strErrorMessage = "The Trigger Price should be greater than the Price."
                                 pstrError = strErrorMessage
-                                pintPropertyId = 11
+                                pintPropertyId = FNOBuySellParameters.TriggerPrice
                                 Return False
                             End If
                         End If
                     Else
                         strErrorMessage = "Please enter a valid Price and Trigger Price"
                         pstrError = strErrorMessage
-                        pintPropertyId = 10
+                        pintPropertyId = FNOBuySellParameters.Price
                         Return False
                     End If
                 End If
@@ -723,7 +723,7 @@ Namespace OrderEntry
                                 Dim strError As String = "Please enter a valid Trigger Price which is a multiple of " & _
                                     objContract.TickSize / 10000000 & " Rupees "
                                 pstrError = strError
-                                pintPropertyId = 11
+                                pintPropertyId = FNOBuySellParameters.TriggerPrice
                                 Return False
                             End If
                         Else
@@ -732,7 +732,7 @@ Namespace OrderEntry
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.TriggerPrice, 4)) Mod objContract.TickSize <> 0 Then
                                     Dim strError As String = "Please enter a valid Trigger Price which is a multiple of " & objContract.TickSize / 10000 & " paise "
                                     pstrError = strError
-                                    pintPropertyId = 11
+                                    pintPropertyId = FNOBuySellParameters.TriggerPrice
                                     Return False
                                 End If
                             Else
@@ -740,7 +740,7 @@ Namespace OrderEntry
                                     Dim strError As String = "Please enter a valid Trigger Price which is a multiple of " & _
                                         objContract.TickSize & " paise"
                                     pstrError = strError
-                                    pintPropertyId = 11
+                                    pintPropertyId = FNOBuySellParameters.TriggerPrice
                                     Return False
                                 End If
                             End If
@@ -758,7 +758,7 @@ Namespace OrderEntry
                         If decQty Mod decBoardLot <> 0 Then
                             Dim strError As String = "Please enter a valid Qty which is multiple of " & decBoardLot
                             pstrError = strError
-                            pintPropertyId = 9
+                            pintPropertyId = FNOBuySellParameters.Volume
                             Return False
                         End If
                     End If
@@ -770,14 +770,14 @@ Namespace OrderEntry
                 If Me.BackOfficeId.Trim.Length = 0 Then
                     strErrorMessage = "Please enter a BackOfficeId"
                     pstrError = strErrorMessage
-                    pintPropertyId = 17
+                    pintPropertyId = FNOBuySellParameters.BackOfficeId
                     Return False
                 ElseIf gblnDisallowOrderEntryForSelfFOR_C_OR_T Then
                     If gobjUtilityLoginDetails.UserLoginId.Trim().ToUpper() = BackOfficeId.Trim().ToUpper() Then
                         If Me.ProClientIndicator = False Then
                             Dim strError As String = "Order entry for self not allowed."
                             pstrError = strError
-                            pintPropertyId = 17
+                            pintPropertyId = FNOBuySellParameters.BackOfficeId
                             Return False
                         End If
                     End If
