@@ -274,8 +274,7 @@ Namespace OrderEntry
             Dim intMarket As Integer = gobjUtilityEMS.GetMarketId(Me.Market)
             Try
                 If Exchange = "" Then
-                    Dim strError As String = "Please select a valid Exchange"
-                    pstrError = strError
+                    pstrError = "Please select a valid Exchange"
                     pintPropertyId = FNOBuySellParameters.Destination
                     Return False
                 End If
@@ -308,8 +307,7 @@ Namespace OrderEntry
                     If intMarket <> General.SELRANEX_CURRENCY_VALUE Then
                         If intExchange = General.EX_USE_VALUE OrElse intExchange = General.EX_ZALVITRO_VALUE Then
                             If objContract.Token >= 10000000 Then
-                                Dim strError As String = "Order Entry Not Allowed For The Scrip"
-                                pstrError = strError
+                                pstrError = "Order Entry Not Allowed For The Scrip"
                                 pintPropertyId = FNOBuySellParameters.Symbol
                                 Return False
                             End If
@@ -348,8 +346,7 @@ Namespace OrderEntry
                             ElseIf GoodTillCancel.Trim().ToUpper() = General.GOOD_TILL_DATE.ToUpper() Then
                                 If CDbl(Me.GoodTillDate) > 0 Then
                                 Else
-                                    Dim strError As String = " Validate Good Till Date"
-                                    pstrError = strError
+                                    pstrError = " Validate Good Till Date"
                                     pintPropertyId = FNOBuySellParameters.GoodTillDate
                                     Return False
                                 End If
@@ -585,8 +582,7 @@ Namespace OrderEntry
                                 ' 25000 is 0.0025; 74.5025 becomes 745025000, which divides
                                 ' exactly and passes.
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.Price, 7)) Mod objContract.TickSize <> 0 Then
-                                    Dim strError As String = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000000 & " Rupees "
-                                    pstrError = strError
+                                    pstrError = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000000 & " Rupees "
                                     pintPropertyId = FNOBuySellParameters.Price
                                     Return False
                                 End If
@@ -594,9 +590,8 @@ Namespace OrderEntry
                                 ' Example: a 5 paise tick refuses 100.07, since 10007 leaves a
                                 ' remainder of 2.
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.Price, 2)) Mod objContract.TickSize <> 0 Then
-                                    Dim strError As String = "Please enter a valid Price which is a multiple of " & _
+                                    pstrError = "Please enter a valid Price which is a multiple of " & _
                                         objContract.TickSize & " paise"
-                                    pstrError = strError
                                     pintPropertyId = FNOBuySellParameters.Price
                                     Return False
                                 End If
@@ -608,8 +603,7 @@ Namespace OrderEntry
                         If intMarket = General.SELRANEX_COMMODITIES_VALUE AndAlso Me.Price.Length > 0 AndAlso CDbl(Me.Price.Trim) > 0 Then
                             ' ZALVITRO and NSE commodity ticks are in units of 10^-4 rupee.
                             If CLng(UtilityValidateChar.ShiftDecimalInText(Me.Price, 4)) Mod objContract.TickSize <> 0 Then
-                                Dim strError As String = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000 & " Rupees "
-                                pstrError = strError
+                                pstrError = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000 & " Rupees "
                                 pintPropertyId = FNOBuySellParameters.Price
                                 Return False
                             End If
@@ -720,9 +714,8 @@ Namespace OrderEntry
                         If intMarket = General.SELRANEX_CURRENCY_VALUE Then
 
                             If CLng(UtilityValidateChar.ShiftDecimalInText(Me.TriggerPrice, 7)) Mod objContract.TickSize <> 0 Then
-                                Dim strError As String = "Please enter a valid Trigger Price which is a multiple of " & _
+                                pstrError = "Please enter a valid Trigger Price which is a multiple of " & _
                                     objContract.TickSize / 10000000 & " Rupees "
-                                pstrError = strError
                                 pintPropertyId = FNOBuySellParameters.TriggerPrice
                                 Return False
                             End If
@@ -730,16 +723,14 @@ Namespace OrderEntry
                             If (intExchange = General.EX_ZALVITRO_VALUE OrElse intExchange = General.EX_NSE_VALUE) AndAlso _
                                 intMarket = General.SELRANEX_COMMODITIES_VALUE Then
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.TriggerPrice, 4)) Mod objContract.TickSize <> 0 Then
-                                    Dim strError As String = "Please enter a valid Trigger Price which is a multiple of " & objContract.TickSize / 10000 & " paise "
-                                    pstrError = strError
+                                    pstrError = "Please enter a valid Trigger Price which is a multiple of " & objContract.TickSize / 10000 & " paise "
                                     pintPropertyId = FNOBuySellParameters.TriggerPrice
                                     Return False
                                 End If
                             Else
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.TriggerPrice, 2)) Mod objContract.TickSize <> 0 Then
-                                    Dim strError As String = "Please enter a valid Trigger Price which is a multiple of " & _
+                                    pstrError = "Please enter a valid Trigger Price which is a multiple of " & _
                                         objContract.TickSize & " paise"
-                                    pstrError = strError
                                     pintPropertyId = FNOBuySellParameters.TriggerPrice
                                     Return False
                                 End If
@@ -756,8 +747,7 @@ Namespace OrderEntry
                         Dim decQty As Decimal = CDec(Me.Volume)
                         Dim decBoardLot As Decimal = CDec(objContract.BoardLotQuantity)
                         If decQty Mod decBoardLot <> 0 Then
-                            Dim strError As String = "Please enter a valid Qty which is multiple of " & decBoardLot
-                            pstrError = strError
+                            pstrError = "Please enter a valid Qty which is multiple of " & decBoardLot
                             pintPropertyId = FNOBuySellParameters.Volume
                             Return False
                         End If
@@ -775,8 +765,7 @@ Namespace OrderEntry
                 ElseIf gblnDisallowOrderEntryForSelfFOR_C_OR_T Then
                     If gobjUtilityLoginDetails.UserLoginId.Trim().ToUpper() = BackOfficeId.Trim().ToUpper() Then
                         If Me.ProClientIndicator = False Then
-                            Dim strError As String = "Order entry for self not allowed."
-                            pstrError = strError
+                            pstrError = "Order entry for self not allowed."
                             pintPropertyId = FNOBuySellParameters.BackOfficeId
                             Return False
                         End If
