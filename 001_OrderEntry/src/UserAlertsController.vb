@@ -373,7 +373,6 @@ Public Class UserAlertsController
     ''' parts throws, since nothing here catches it.
     ''' </summary>
     Public Function ConvertMWKeyTo_AlertKey(ByVal pstrKey As String) As String
-        Dim strKey As String = ""
         Dim SB As New StringBuilder
         Dim arrkeyParts() As String = pstrKey.Split(Constants.Delimiters.CARRET_SEPARATOR)
         SB.Append(Constants.MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_DECIMAL)
@@ -383,8 +382,7 @@ Public Class UserAlertsController
         SB.Append(arrkeyParts(2))
         SB.Append(Constants.Delimiters.CARRET_SEPARATOR)
         SB.Append(arrkeyParts(0))
-        strKey = SB.ToString
-        Return strKey
+        Return SB.ToString
     End Function
 
     ''' <summary>
