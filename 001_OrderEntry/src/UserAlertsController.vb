@@ -26,7 +26,7 @@ Public Class UserAlertsController
     Private _StopBroadcastPump As Boolean
     Private mobjBroadCastQueue As Queue
     Private mobjBroadcastSyncQueue As Queue
-    Private mstrBroadcastWinProcThread As Thread
+    Private mobjBroadcastWinProcThread As Thread
     Private mobjBroadCastThread As Thread
     Private mstrBroadcastStream As String
 #End Region
@@ -254,9 +254,9 @@ Public Class UserAlertsController
     Private Sub StartAcceptingBroadCast()
         mobjBroadCastQueue = New Queue
         mobjBroadcastSyncQueue = Queue.Synchronized(mobjBroadCastQueue)
-        mstrBroadcastWinProcThread = New Thread(AddressOf BroadCastPump)
-        mstrBroadcastWinProcThread.Name = "Use Alert Broadcast Pump"
-        mstrBroadcastWinProcThread.Start()
+        mobjBroadcastWinProcThread = New Thread(AddressOf BroadCastPump)
+        mobjBroadcastWinProcThread.Name = "Use Alert Broadcast Pump"
+        mobjBroadcastWinProcThread.Start()
     End Sub
 
     ''' <summary>

@@ -126,7 +126,7 @@ Partial Module modMDI
     Private Sub ReceiveSelectedScript(ByVal sender As Object, ByVal e As Search.ISearchEventArgs)
         Dim objForm As Object = e.Caller
         Dim objScriptCollection As ScriptCollection = e.Script
-        Dim strInvokingValue As Object() = {sender, e}
+        Dim objInvokingValues As Object() = {sender, e}
 
         Dim InvokeFlags As Integer
         Try
@@ -139,9 +139,9 @@ Partial Module modMDI
                 ' caller type must match exactly; subclasses are not matched. Only the
                 ' missing-method case is caught below, so any other exception from the target goes
                 ' back to the raiser of SelectionFinished.
-                objForm.GetType.InvokeMember(e.ReceiveScripFuncName, InvokeFlags, Nothing, objForm, strInvokingValue)
+                objForm.GetType.InvokeMember(e.ReceiveScripFuncName, InvokeFlags, Nothing, objForm, objInvokingValues)
             ElseIf objForm IsNot Nothing AndAlso objForm.GetType Is GetType(OrderEntry.ScriptAddControl) Then
-                objForm.GetType.InvokeMember(e.ReceiveScripFuncName, InvokeFlags, Nothing, objForm, strInvokingValue)
+                objForm.GetType.InvokeMember(e.ReceiveScripFuncName, InvokeFlags, Nothing, objForm, objInvokingValues)
             End If
         Catch ex As System.MissingMethodException
             'Handling when Recieve scrip function of any form is not there and does not throw the Exception to user

@@ -270,7 +270,7 @@ Partial Module modMDI
         Private mstrBroadcastServerIP As String
         Private mstrBroadcastReceiveIP As String
         Private mstrInteractiveIP As String
-        Private mstrBroadcastoverHTTP As Boolean
+        Private mblnBroadcastOverHTTP As Boolean
 #End Region
 
 #Region "Public Properties"
@@ -321,10 +321,10 @@ Partial Module modMDI
 
         Property BroadCastOverHTTP() As Boolean
             Get
-                Return Me.mstrBroadcastoverHTTP
+                Return Me.mblnBroadcastOverHTTP
             End Get
             Set(ByVal Value As Boolean)
-                Me.mstrBroadcastoverHTTP = Value
+                Me.mblnBroadcastOverHTTP = Value
             End Set
         End Property
 
@@ -340,7 +340,7 @@ Partial Module modMDI
             Me.mstrBroadcastServerIP = ""
             Me.mstrInteractiveIP = ""
             Me.mstrBroadcastMode = ""
-            Me.mstrBroadcastoverHTTP = False
+            Me.mblnBroadcastOverHTTP = False
         End Sub
 
         Public Sub ReadPorts(ByVal pstrFilename As String)
@@ -404,9 +404,9 @@ Partial Module modMDI
                                     ' other than YESNO_N, blank included, turns the flag on. A
                                     ' missing key leaves it False.
                                     If cszValues(1).ToUpper() = Constants.General.YESNO_N Then
-                                        Me.mstrBroadcastoverHTTP = False
+                                        Me.mblnBroadcastOverHTTP = False
                                     Else
-                                        Me.mstrBroadcastoverHTTP = True
+                                        Me.mblnBroadcastOverHTTP = True
                                     End If
                             End Select
                         End If
@@ -461,7 +461,7 @@ Partial Module modMDI
                 objPortFile.WriteLine(PORTS_BROADCASTMODE & "=" & Me.mstrBroadcastMode)
                 ' Written as YESNO_N or YESNO_Y. ReadPorts maps YESNO_N back to False and anything
                 ' else to True.
-                If Me.mstrBroadcastoverHTTP = False Then
+                If Me.mblnBroadcastOverHTTP = False Then
                     objPortFile.WriteLine(PORTS_BROADCAST_OVERHTTP & "=" & Constants.General.YESNO_N)
                 Else
                     objPortFile.WriteLine(PORTS_BROADCAST_OVERHTTP & "=" & Constants.General.YESNO_Y)

@@ -479,12 +479,12 @@ Partial Module modMDI
             ' Only one listener exists at a time. After the last client disconnects it is set to
             ' Nothing, so the next call builds a fresh one.
             If gobjServerSocket Is Nothing Then
-                gobjServerSocket = New ServerSocket(gstrServerSocketIP, gstrServerSocketPort)
+                gobjServerSocket = New ServerSocket(gstrServerSocketIP, gintServerSocketPort)
                 AddHandler gobjServerSocket.SocketListen, AddressOf ClientRequestReceive
                 AddHandler gobjServerSocket.SocketMessageDataReceive, AddressOf ServerSocketMessageReceived
                 AddHandler gobjServerSocket.SocketDisconnect, AddressOf ServerSocketDisconnect
                 AddHandler gobjServerSocket.SocketError, AddressOf ServerSocketError
-                gobjServerSocket.Listen(gstrServerSocketIP, gstrServerSocketPort)
+                gobjServerSocket.Listen(gstrServerSocketIP, gintServerSocketPort)
                 ' The pump thread must already be assigned. The queue and its synchronized wrapper
                 ' are created before Start so they exist when the thread runs. A Thread can be
                 ' started only once, so this runs only while the thread is still unstarted.
@@ -511,7 +511,7 @@ Partial Module modMDI
             ' AppSettingsReader.GetValue throws when a key is missing, leaving the globals
             ' unchanged.
             gstrServerSocketIP = CStr(mobjAppSettingsReader.GetValue("ExcelListenIP", GetType(String)))
-            gstrServerSocketPort = CInt(mobjAppSettingsReader.GetValue("ExcelListenPort", GetType(Integer)))
+            gintServerSocketPort = CInt(mobjAppSettingsReader.GetValue("ExcelListenPort", GetType(Integer)))
 
         Catch ex As Exception
             Logger.WriteLog("Error while ReadingExcelListeningConfigration" + ex.Message)

@@ -189,7 +189,7 @@ Partial Module modMDI
     ''' <summary>
     ''' Holds an integer port despite the string prefix in its name.
     ''' </summary>
-    Public gstrServerSocketPort As Integer = 2222
+    Public gintServerSocketPort As Integer = 2222
     Public Const gstrDirectBcastProcessName As String = "DirectController"
 
 #End Region

@@ -1182,10 +1182,10 @@ Public Class ScriptAddControl
     End Sub
 
     Private Sub txtSymbol_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSymbol.KeyPress, txtCompanyName.KeyPress
-        Dim strAsc As Integer = 0
+        Dim intAsc As Integer = 0
 
-        strAsc = Asc(e.KeyChar)
-        Select Case strAsc
+        intAsc = Asc(e.KeyChar)
+        Select Case intAsc
             ' Accepts only ASCII 48-57 (digits), 65-90 (A-Z), 97-122 (a-z) and 8 (backspace).
             ' Spaces and punctuation are blocked, including in the company box.
             Case 48 To 57, 65 To 90, 97 To 122, 8
@@ -1196,10 +1196,10 @@ Public Class ScriptAddControl
     End Sub
 
     Private Sub txtSymbolNSE_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSymbolNSE.KeyPress, txtCompanyNSE.KeyPress
-        Dim strAsc As Integer = 0
+        Dim intAsc As Integer = 0
 
-        strAsc = Asc(e.KeyChar)
-        Select Case strAsc
+        intAsc = Asc(e.KeyChar)
+        Select Case intAsc
             ' Accepts only ASCII 48-57 (digits), 65-90 (A-Z), 97-122 (a-z) and 8 (backspace).
             ' Spaces and punctuation are blocked, including in the company box.
             Case 48 To 57, 65 To 90, 97 To 122, 8
