@@ -493,7 +493,7 @@ Partial Public Class frmUserMarginDetail
         ' The key must match the name set in the Activated handler.
         If Not gblnMDIClosing AndAlso Not gfrmPopupWinColl Is Nothing AndAlso gfrmPopupWinColl.Count > 0 AndAlso gfrmPopupWinColl.ContainsKey("frmUserMarginDetail") Then
             gfrmPopupWinColl.Remove("frmUserMarginDetail")
-            gstrActivePopUpTabIndex -= 1
+            gintActivePopUpTabIndex -= 1
             gstrActivePopupWin = ""
         End If
         ' The dock panel state is reset so the form starts from the same state the next time it

@@ -304,20 +304,20 @@ Partial Module modMDI
             If Not gfrmPopupWinColl Is Nothing AndAlso gfrmPopupWinColl.Count > 0 Then
                 If pblnCalledFrmPOPUP = True Then
                     If gstrActivePopupWin <> "" Then
-                        ' Tag holds each popup's tab position, 1 to gstrActivePopUpTabIndex, as
+                        ' Tag holds each popup's tab position, 1 to gintActivePopUpTabIndex, as
                         ' numbered by isTopmostFormVisible(True). From a popup the next position
                         ' is the current popup's Tag + 1. If the active name is not a key, the
                         ' lookup yields Nothing, the Tag access throws, and the Catch returns
                         ' False.
                         lintTabIndex = DirectCast(gfrmPopupWinColl.Item(gstrActivePopupWin), cmpForm).Tag + 1
                     Else
-                        lintTabIndex = gstrActivePopUpTabIndex
+                        lintTabIndex = gintActivePopUpTabIndex
                     End If
 
                     ' The next position is past the last one, so this wraps round to the popup
                     ' with Tag 1. When that is the only popup, focus goes back to the active MDI
                     ' child, or to the main form if there is none.
-                    If (lintTabIndex > gstrActivePopUpTabIndex) Then
+                    If (lintTabIndex > gintActivePopUpTabIndex) Then
                         If Not gfrmMDIMain.ActiveMdiChild Is Nothing Then
                             For Each lFormID As String In gfrmPopupWinColl.Keys
                                 If DirectCast(gfrmPopupWinColl.Item(lFormID), cmpForm).Tag = 1 Then
@@ -364,7 +364,7 @@ Partial Module modMDI
                             ' focus back to the main window; otherwise the number wraps to 1.
                             If DirectCast(gfrmPopupWinColl.Item(lFormID), cmpForm).Tag = lintTabIndex Then
                                 lintTabIndex += 1
-                                If lintTabIndex > gstrActivePopUpTabIndex Then
+                                If lintTabIndex > gintActivePopUpTabIndex Then
                                     If pblnCalledFrmPOPUP = True Then
                                         If gfrmMDIMain.ActiveMdiChild IsNot Nothing AndAlso gfrmMDIMain.ActiveMdiChild.Visible = True AndAlso gfrmMDIMain.ActiveMdiChild.Handle <> IntPtr.Zero Then
                                             Putfocus(gfrmMDIMain.ActiveMdiChild.Handle)
@@ -463,7 +463,7 @@ Partial Module modMDI
                             ' 1..n in Hashtable order, visible or not, and n is stored as the top
                             ' tab index. In this mode the function always returns False. Example:
                             ' three popups plus frmGrabAnalysis get tags 1, 2 and 3, and
-                            ' gstrActivePopUpTabIndex becomes 3.
+                            ' gintActivePopUpTabIndex becomes 3.
                             DirectCast(gfrmPopupWinColl.Item(lFormID), cmpForm).Tag = lintTabIndex
                         End If
                     End If
@@ -471,7 +471,7 @@ Partial Module modMDI
             Next
         End If
         If pblnResetTags Then
-            gstrActivePopUpTabIndex = lintTabIndex
+            gintActivePopUpTabIndex = lintTabIndex
         End If
 
         Return lblnVisible

@@ -375,7 +375,7 @@ Partial Module modMDI
     Public gfrmSwitchPopupWinColl As List(Of GUI.cmpForm) = New List(Of GUI.cmpForm)
     Public gfrmPopupWinColl As New Hashtable
     Public gstrActivePopupWin As String = ""
-    Public gstrActivePopUpTabIndex As Int32 = 0
+    Public gintActivePopUpTabIndex As Int32 = 0
     Public gobjfrmQuoteStrategies As frmQuoteStrategies
 
     Public gblnIsMBPActive As Boolean = False
