@@ -97,11 +97,10 @@ Public Class ExchangeTime
             intHours = intHours + 1
         End If
 
-        Dim strTime As String = _
+        Return _
         Format(intHours, "00") & ":" & _
         Format(intMinutes, "00") & ":" & _
         Format(intTempSeconds, "00")
-        Return strTime
 
     End Function
 #End Region
