@@ -8,7 +8,7 @@ Public Class CreateMarketWatchTests
 
     ''' <summary>
     ''' Top Gainers from the menu, every row selected, its Create Market Watch button: a market watch window opens holding a
-    ''' row per listed contract, each row's CONTRACT cell holding its symbol as it opens (it was blank until a click repainted it).
+    ''' row per listed contract, each row's CONTRACT cell holding its symbol as it opens.
     ''' </summary>
     <Fact>
     Public Sub TopGainersCreateMarketWatchOpensAWatchWithTheRows()
@@ -84,7 +84,7 @@ Public Class CreateMarketWatchTests
             End Sub)
     End Sub
 
-    ''' <summary>File > Market Watch, Delete with no market watch chosen asks for one (the handler read the id of no item).</summary>
+    ''' <summary>File > Market Watch, Delete with no market watch chosen asks for one.</summary>
     <Fact>
     Public Sub MarketWatchDeleteWithNoneChosenAsksForOne()
         StartTests.InMainWindow("trader1", "trade123",

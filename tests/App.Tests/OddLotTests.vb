@@ -83,7 +83,7 @@ Public Class OddLotTests
         End Try
     End Sub
 
-    ''' <summary>A word pasted into the grab analysis' quantity and Enter leave the window working (the key handler threw).</summary>
+    ''' <summary>A word pasted into the grab analysis' quantity and Enter leave the window working.</summary>
     <Fact>
     Public Sub GrabAnalysisTakesEnterAfterAPastedWord()
         StartTests.InMainWindow("trader1", "trade123",

@@ -296,7 +296,7 @@ Public Class OrderEntryTests
             End Sub)
     End Sub
 
-    ''' <summary>A buy on a contract with no last traded price yet passes the protection check (every buy failed it).</summary>
+    ''' <summary>A buy on a contract with no last traded price yet passes the protection check.</summary>
     <Fact>
     Public Sub ProtectionCheckWithoutALastTradedPriceLetsABuyThrough()
         StartTests.InMainWindow("trader1", "trade123",
@@ -307,7 +307,7 @@ Public Class OrderEntryTests
             End Sub)
     End Sub
 
-    ''' <summary>A default quantity of 100 at a default disclosed 7% shows a disclosed quantity of 7 (it showed 8).</summary>
+    ''' <summary>A default quantity of 100 at a default disclosed 7% shows a disclosed quantity of 7.</summary>
     <Fact>
     Public Sub DefaultDisclosedPercentOfTheDefaultQuantityIsExact()
         StartTests.InMainWindow("trader1", "trade123",

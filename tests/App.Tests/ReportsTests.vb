@@ -291,7 +291,7 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
-    ''' <summary>User Stock of an account with no holdings: Sell and Square Off All say there is no stock (they read the first row of the empty list and said nothing).</summary>
+    ''' <summary>User Stock of an account with no holdings: Sell and Square Off All say there is no stock.</summary>
     <Fact>
     Public Sub UserStockWithNoHoldingsSaysThereIsNoStock()
         StartTests.InMainWindow("admin", "admin123",

@@ -225,7 +225,7 @@ Public Class ToolsTests
     End Sub
 
     ''' <summary>
-    ''' Admin > Send Messages: with no user code the send is refused (it threw); sent to a user, the message is an admin
+    ''' Admin > Send Messages: with no user code the send is refused; sent to a user, the message is an admin
     ''' message, which the user finds under Open Admin Messages and not under Order / Trade Messages; another user's under neither.
     ''' </summary>
     <Fact>
