@@ -105,9 +105,9 @@ Partial Public Class frmUserRoles
                     ' its id and its row state.
                     If Not bFound Then
                         paramNames(count) = RoleActionBean.f_Id & loopCnt
-                        paramValues(count) = CType("Null", String)
+                        paramValues(count) = "Null"
                         paramNames(count + 1) = RoleActionBean.f_RowState & loopCnt
-                        paramValues(count + 1) = CType("Null", String)
+                        paramValues(count + 1) = "Null"
                     End If
                     count = count + 2
 
@@ -149,9 +149,9 @@ Partial Public Class frmUserRoles
                     End If
                     If Not bFound Then
                         paramNames(count) = RoleActionBean.f_Id & (lstAllowedActions.Items.Count + loopCnt)
-                        paramValues(count) = CType("Null", String)
+                        paramValues(count) = "Null"
                         paramNames(count + 1) = RoleActionBean.f_RowState & (lstAllowedActions.Items.Count + loopCnt)
-                        paramValues(count + 1) = CType("Null", String)
+                        paramValues(count + 1) = "Null"
                     End If
                     count = count + 2
 
@@ -496,7 +496,7 @@ Partial Public Class frmUserRoles
         paramValues(0) = txtUserRole.Text.Trim()
 
         Dim values As String
-        values = GetDataFromServer(CType(Constants.RoleBean.SERVLET_LIST_ROLES, String), paramNames, paramValues, False, Nothing, False, "")
+        values = GetDataFromServer(Constants.RoleBean.SERVLET_LIST_ROLES, paramNames, paramValues, False, Nothing, False, "")
 
         mobjRecordHelper = New RecordHelper(values)
 

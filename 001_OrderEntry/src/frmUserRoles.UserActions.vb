@@ -142,9 +142,9 @@ Partial Public Class frmUserRoles
                                     lobjNewAction = Nothing
 
                                     lobjUserActions = New UserActions( _
-                                                            CType(mobjRecordHelper.getField(lintCount + 1, 0), String), _
-                                                            CType(mobjRecordHelper.getField(lintCount + 1, 1), String), _
-                                                            CType(mobjRecordHelper.getField(lintCount + 1, 3), String))
+                                                            mobjRecordHelper.getField(lintCount + 1, 0), _
+                                                            mobjRecordHelper.getField(lintCount + 1, 1), _
+                                                            mobjRecordHelper.getField(lintCount + 1, 3))
                                     mobjUserActionCollection.Add(lobjUserActions)
                                     ' Only the first matching master action is used for each row.
                                     Exit For
@@ -267,9 +267,9 @@ Partial Public Class frmUserRoles
                     lstrFieldNames(intCount) = UserActionBean.f_CId & CStr(lintCount)
                     ' The literal text "Null" is sent, not an empty value, to mark an action with
                     ' no existing record.
-                    lstrFieldValues(intCount) = CStr("Null")
+                    lstrFieldValues(intCount) = "Null"
                     lstrFieldNames(intCount + 1) = UserActionBean.f_RowState & CStr(lintCount)
-                    lstrFieldValues(intCount + 1) = CStr("Null")
+                    lstrFieldValues(intCount + 1) = "Null"
 
                 End If
                 ' This second advance of two completes the row's four entries. Without it the next
@@ -318,9 +318,9 @@ Partial Public Class frmUserRoles
                 If Not blnDisAllowedUserAlreadyExists Then
 
                     lstrFieldNames(intCount) = UserActionBean.f_CId & CStr(lstAllowedUserActions.Items.Count + lintCount)
-                    lstrFieldValues(intCount) = CStr("Null")
+                    lstrFieldValues(intCount) = "Null"
                     lstrFieldNames(intCount + 1) = UserActionBean.f_RowState & CStr(lstAllowedUserActions.Items.Count + lintCount)
-                    lstrFieldValues(intCount + 1) = CStr("Null")
+                    lstrFieldValues(intCount + 1) = "Null"
 
                 End If
 
@@ -360,9 +360,9 @@ Partial Public Class frmUserRoles
                     ' row state. The load reply puts row state in column 3, so keep the two
                     ' readers apart when changing either.
                     lUserActions = New UserActions( _
-                                                    CType(mobjRecordHelper.getField(lintCount + 1, 0), String), _
-                                                    CType(mobjRecordHelper.getField(lintCount + 1, 1), String), _
-                                                     CType(mobjRecordHelper.getField(lintCount + 1, 2), String))
+                                                    mobjRecordHelper.getField(lintCount + 1, 0), _
+                                                    mobjRecordHelper.getField(lintCount + 1, 1), _
+                                                     mobjRecordHelper.getField(lintCount + 1, 2))
                     mobjUserActionCollection.Add(lUserActions)
                 Next
             Else
