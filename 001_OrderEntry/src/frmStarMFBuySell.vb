@@ -38,8 +38,8 @@ Public Class frmStarMFBuySell
         AddHandler Me.txtAmountorQty.KeyPress, AddressOf UtilityKeyEvents.TextBox_Numeric_KeyPress
 
         ' Scheme choices are fetched only when the box has none yet.
-        If CType(Me.cmbSchemeCode, AutoCompleteTextBox).Choices.Length = 0 Then
-            CType(Me.cmbSchemeCode, AutoCompleteTextBox).Choices = gobjUtilityScript.GetStarMFSchemeCode()
+        If Me.cmbSchemeCode.Choices.Length = 0 Then
+            Me.cmbSchemeCode.Choices = gobjUtilityScript.GetStarMFSchemeCode()
         End If
 
         If Me.cmbTransactionType.Items.Count = 0 Then
@@ -120,14 +120,14 @@ Public Class frmStarMFBuySell
 
         ' The contract details must be loaded before EnableDisableControl runs. That method builds
         ' the caption from fields 8, 12, 14 and 18 of this array.
-        Me.mobjStraMFContractDetailArray = gobjUtilityScript.GetStraMFContracts(New StringBuilder, CType(Me.cmbSchemeCode, AutoCompleteTextBox).Text, String.Empty, String.Empty, String.Empty).ToString.Split("|"c)
+        Me.mobjStraMFContractDetailArray = gobjUtilityScript.GetStraMFContracts(New StringBuilder, Me.cmbSchemeCode.Text, String.Empty, String.Empty, String.Empty).ToString.Split("|"c)
 
         Me.EnableDisableControl(pblnIsPurchase, False)
 
     End Sub
 
     Private Sub cmbSchemeCode_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSchemeCode.SelectedIndexChanged
-        Dim strContracts As String = gobjUtilityScript.GetStraMFContracts(New StringBuilder, CType(Me.cmbSchemeCode, AutoCompleteTextBox).Text, String.Empty, String.Empty, String.Empty).ToString
+        Dim strContracts As String = gobjUtilityScript.GetStraMFContracts(New StringBuilder, Me.cmbSchemeCode.Text, String.Empty, String.Empty, String.Empty).ToString
         Me.mobjStraMFContractDetailArray = strContracts.Split("|"c)
 
         ' More than one field means a contract record, whose first field is the order token.
@@ -483,16 +483,16 @@ Public Class frmStarMFBuySell
 
     Private Function ValidateParameter() As Boolean
         ' Scheme Code
-        If CType(Me.cmbSchemeCode, AutoCompleteTextBox).Text.Trim.Length = 0 Then
+        If Me.cmbSchemeCode.Text.Trim.Length = 0 Then
             MyMessage.Show("Select the SchemeCode", gstrMyTitle, Me.Text, CustomDialogIcons.Error)
-            CType(Me.cmbSchemeCode, AutoCompleteTextBox).Focus()
+            Me.cmbSchemeCode.Focus()
             Return False
         End If
 
         ' A scheme lookup that yields one field or fewer means the scheme is unknown.
-        If (gobjUtilityScript.GetSchemeDetails(CType(Me.cmbSchemeCode, AutoCompleteTextBox).Text).Split("|"c).Length <= 1) Then
+        If (gobjUtilityScript.GetSchemeDetails(Me.cmbSchemeCode.Text).Split("|"c).Length <= 1) Then
             MyMessage.Show("Selected SchemeCode not found", gstrMyTitle, Me.Text, CustomDialogIcons.Error)
-            CType(Me.cmbSchemeCode, AutoCompleteTextBox).Focus()
+            Me.cmbSchemeCode.Focus()
             Return False
         End If
 
