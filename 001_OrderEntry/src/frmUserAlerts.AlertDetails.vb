@@ -330,12 +330,12 @@ Partial Public Class frmUserAlerts
                         ' written again after the exchange is set. This way the segment is applied
                         ' after the exchange in either control order.
                         If strSeg <> "" Then
-                            CType(Me.cboUASegmentId, ComboBox).Text = strSeg
+                            Me.cboUASegmentId.Text = strSeg
                         End If
                     End If
                     If lobjControl.Name.ToUpper().ToString = "CBOUASEGMENTID" Then
                         strSeg = gobjUtilityEMS.GetMarketString(strValue)
-                        CType(Me.cboUASegmentId, ComboBox).Text = strSeg
+                        Me.cboUASegmentId.Text = strSeg
                     End If
                     If lobjControl.Name.ToUpper().ToString = "CBOUAINDEXNAME" Then
 
@@ -343,13 +343,13 @@ Partial Public Class frmUserAlerts
                         If strValue <> "" Then
                             Dim strToken As String = mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, "UAToken")
                             lobjControl.Visible = True
-                            CType(Me.cboUAIndexName, ComboBox).Items.Clear()
+                            Me.cboUAIndexName.Items.Clear()
                             ' The combo gets a single item for the stored index, built from the
                             ' stored token and name, and that item is selected.
-                            CType(Me.cboUAIndexName, ComboBox).Items.Add(New IndexItem(strToken, strValue))
-                            CType(Me.cboUAIndexName, ComboBox).SelectedIndex = 0
+                            Me.cboUAIndexName.Items.Add(New IndexItem(strToken, strValue))
+                            Me.cboUAIndexName.SelectedIndex = 0
                         Else
-                            CType(Me.cboUAIndexName, ComboBox).Text = ""
+                            Me.cboUAIndexName.Text = ""
                         End If
                     End If
                     If lobjControl.Name.ToUpper().ToString = "CBOUAINTERVAL" Then
@@ -379,7 +379,7 @@ Partial Public Class frmUserAlerts
         Next
         ' When no index name was loaded and the segment is not equity, the contract comes from the
         ' contract selector. Symbol and series are cleared for this reason.
-        If CType(Me.cboUAIndexName, ComboBox).Text = "" Then
+        If Me.cboUAIndexName.Text = "" Then
             If mobjRecordHelper.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserAlertBean.f_SegmentId) <> Constants.General.SELRANEX_EQUITY_VALUE Then
                 ' Exchange and market are set first. PopulateCurrentToken runs last, after every
                 ' contract field is in place.

@@ -430,7 +430,7 @@ Partial Public Class frmUserAlerts
             If lobjControl.GetType.ToString = TYPE_DATE_TIME_PICKER Then
                 ' Stored with a 24-hour clock and milliseconds, so 2:07:09.5 PM becomes
                 ' "14:07:09.500".
-                mobjRecordHelper.setFieldByName(ROW_DATA_START, lobjControl.Name.ToString.Substring(3), Format(CDate(CType(lobjControl, DateTimePicker).Value), "dd-MM-yyyy HH:mm:ss.fff"))
+                mobjRecordHelper.setFieldByName(ROW_DATA_START, lobjControl.Name.ToString.Substring(3), Format(CType(lobjControl, DateTimePicker).Value, "dd-MM-yyyy HH:mm:ss.fff"))
             End If
             If lobjControl.GetType.ToString = "ContractSelector.ContractSelector" Then
                 ' An empty expiry is stored as it is. Any other expiry is converted using the
