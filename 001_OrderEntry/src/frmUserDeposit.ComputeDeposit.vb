@@ -176,7 +176,7 @@ Partial Public Class frmUserDeposit
                     ' (actual + ad hoc) * MTM factor, rounded to 2 places. For example, (1000 +
                     ' 200) * 1.5 = 1800. The ad hoc text is converted here without a TryParse
                     ' check.
-                    dblUserEffAmount = CType((dblUserActDepositAmount + CType(mtxtUserAdhocDeposit(intIndex).Text, Double)) * CType(mtxtUserMTMFactor(intIndex).Text, Double), Double)
+                    dblUserEffAmount = (dblUserActDepositAmount + CType(mtxtUserAdhocDeposit(intIndex).Text, Double)) * CType(mtxtUserMTMFactor(intIndex).Text, Double)
                     mtxtUserMTMEffAmt(intIndex).Text = Math.Round(dblUserEffAmount, 2)
                 End If
             Else
@@ -195,7 +195,7 @@ Partial Public Class frmUserDeposit
                     mtxtUserDepositAmount(intIndex).Text = ""
                     ' (actual + ad hoc) * multiplication factor, for example (500 + 100) * 2 =
                     ' 1200. Math.Round rounds half to even, so 0.125 becomes 0.12.
-                    dblUserDepositAmount = CType(dblUserActDepositAmount + CType(mtxtUserAdhocDeposit(intIndex).Text.Trim, Double), Double) * CType(mtxtUserMultiplicationFactor(intIndex).Text, Double)
+                    dblUserDepositAmount = (dblUserActDepositAmount + CType(mtxtUserAdhocDeposit(intIndex).Text.Trim, Double)) * CType(mtxtUserMultiplicationFactor(intIndex).Text, Double)
                     mtxtUserDepositAmount(intIndex).Text = Math.Round(dblUserDepositAmount, 2)
                 End If
             Else
@@ -318,7 +318,7 @@ Partial Public Class frmUserDeposit
             If mchkAddAdhocToMTM(intIndex).Checked And Not mtxtAdhocDeposit(intIndex).Text.Trim = "" Then
                 If Not mtxtMTMFactor(intIndex).Text = "" Or Not mtxtMTMFactor(intIndex).Text = "0" Or Not mtxtMTMFactor(intIndex).Text = "-1" Then
                     mtxtMTMEffAmt(intIndex).Text = ""
-                    dblEffAmount = CType((dblActDepositAmount + CType(mtxtAdhocDeposit(intIndex).Text, Double)) * CType(mtxtMTMFactor(intIndex).Text, Double), Double)
+                    dblEffAmount = (dblActDepositAmount + CType(mtxtAdhocDeposit(intIndex).Text, Double)) * CType(mtxtMTMFactor(intIndex).Text, Double)
                     mtxtMTMEffAmt(intIndex).Text = Math.Round(dblEffAmount, 2)
                 End If
             Else
@@ -334,7 +334,7 @@ Partial Public Class frmUserDeposit
             If mchkAddAdhoc(intIndex).Checked And Not mtxtAdhocDeposit(intIndex).Text.Trim = "" Then
                 If Not mtxtMultiplicationFactor(intIndex).Text = "" And Not mtxtAdhocDeposit(intIndex).Text.Trim = "" Then
                     mtxtDepositAmount(intIndex).Text = ""
-                    dblDepositAmount = CType(dblActDepositAmount + CType(mtxtAdhocDeposit(intIndex).Text.Trim, Double), Double) * CType(mtxtMultiplicationFactor(intIndex).Text, Double)
+                    dblDepositAmount = (dblActDepositAmount + CType(mtxtAdhocDeposit(intIndex).Text.Trim, Double)) * CType(mtxtMultiplicationFactor(intIndex).Text, Double)
                     mtxtDepositAmount(intIndex).Text = Math.Round(dblDepositAmount, 2)
                 End If
             Else

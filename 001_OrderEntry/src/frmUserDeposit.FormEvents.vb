@@ -300,7 +300,7 @@ Partial Public Class frmUserDeposit
                             pintDepostLevelSecondDigit = pintDeposlevel
                         Else
                             pintDepostLevelFirstDigit = Math.Floor(pintDeposlevel / 10)
-                            pintDepostLevelSecondDigit = CType(pintDeposlevel Mod 10, Integer)
+                            pintDepostLevelSecondDigit = pintDeposlevel Mod 10
                         End If
 
                         ' A tens digit of 0 is a user-level row. It fills the user section and the
@@ -316,7 +316,7 @@ Partial Public Class frmUserDeposit
                             pintDeposlevel = CType(Me.mobjPreviousRH.getFieldByName(pintTemp, UserDepositBean.f_DepositLevel), Integer)
                             If pintDeposlevel > 10 Then
                                 pintDepostLevelFirstDigit = Math.Floor(pintDeposlevel / 10)
-                                pintDepostLevelSecondDigit = CType(pintDeposlevel Mod 10, Integer)
+                                pintDepostLevelSecondDigit = pintDeposlevel Mod 10
                             End If
                             ConstructForm(pintDepostLevelFirstDigit, pintDepostLevelSecondDigit)
                             PopulateForm(pintDeposlevel)
