@@ -98,7 +98,7 @@ Public Class frmSMSMailUserAlert
             Else
 
                 ' On failure, field 1 carries the message text instead of a flag.
-                MyMessage.Show(CStr(oRecordHelper.getField(0, 1)), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
+                MyMessage.Show(oRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
 
             End If
         Else
@@ -174,7 +174,7 @@ Public Class frmSMSMailUserAlert
 
             Else
 
-                MyMessage.Show(CStr(oRecordHelper.getField(0, 1)), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(oRecordHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             End If
         Else
 

@@ -102,7 +102,7 @@ Public Class frmScreenFieldsSQL
                 strScrNms = objSR.ReadLine
                 If strScrNms Is Nothing Then Exit While
                 splitedString = strScrNms.Split(CChar(strSpliters))
-                cboScreenName.Items.Add(New ScreenIds(CLng(splitedString(0)), CStr(splitedString(1))))
+                cboScreenName.Items.Add(New ScreenIds(CLng(splitedString(0)), splitedString(1)))
             End While
         Catch objExp As Exception
         Finally

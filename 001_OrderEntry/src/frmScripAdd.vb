@@ -195,7 +195,7 @@ Public Class frmScripAdd
                     Me.MaximumSize = New Size(1000, 70)
                     Me.Size = New Size(1000, 70)
                     Me.ResumeLayout()
-                ElseIf (CType(CType(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).cboMarket, System.Windows.Forms.ComboBox).Text.Trim = Constants.General.SELRANEX_REPO) Then
+                ElseIf (CType(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).cboMarket.Text.Trim = Constants.General.SELRANEX_REPO) Then
                     DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).ctlRepoContractSelector.SetFocusToSymbol()
                 Else
                     DirectCast(ctlScriptAdd.Controls(ctlScriptAdd.Controls.Count - 1), OrderEntry.ScriptAddControl).ctlContractSelector.SetFocusToSymbol()

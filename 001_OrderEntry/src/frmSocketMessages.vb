@@ -166,7 +166,7 @@ Partial Public Class frmSocketMessages
         lobjctrlTabPage.Controls.Add(lobjListView)
 
         ' The list view is named after its tab page, e.g. "tpg105" becomes "lvw105".
-        lobjListView.Name = CType(pobjctrlTabPage.Name.ToString, String).Replace("tpg", "lvw")
+        lobjListView.Name = pobjctrlTabPage.Name.ToString.Replace("tpg", "lvw")
         lobjListView.Width = pobjctrlTabPage.Width
         lobjListView.Height = pobjctrlTabPage.Height
         '---- Initialize the View as A Details View With Gridlines Displayed

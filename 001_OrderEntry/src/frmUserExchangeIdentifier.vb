@@ -359,9 +359,9 @@ Public Class frmUserExchangeIdentifier
         ' The exchange and market combos are set before the code split on purpose. Changing them
         ' fires the combo handlers, which clear the branch code and load default vendor and
         ' program codes. Splitting last keeps the stored values.
-        gobjUtilityEMS.SetExchangeId(cmbExchange, CStr(mobjEditRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserExchangeIdentifier.f_Exchange)))
-        gobjUtilityEMS.SetMarketId(cmbMarket, CStr(mobjEditRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserExchangeIdentifier.f_Market)))
-        gobjUtilityEMS.SetSegmentId(cmbSegment, CStr(mobjEditRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserExchangeIdentifier.f_Segment)))
+        gobjUtilityEMS.SetExchangeId(cmbExchange, mobjEditRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserExchangeIdentifier.f_Exchange))
+        gobjUtilityEMS.SetMarketId(cmbMarket, mobjEditRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserExchangeIdentifier.f_Market))
+        gobjUtilityEMS.SetSegmentId(cmbSegment, mobjEditRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserExchangeIdentifier.f_Segment))
         txtBrokerId.Text = mobjEditRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserExchangeIdentifier.f_BrokerId)
         txtTraderID.Text = mobjEditRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserExchangeIdentifier.f_TraderId)
         Me.MakeDataForExchIdentifier(False, mobjEditRH.getFieldByName(Constants.General.ROW_DATA_START, Constants.UserExchangeIdentifier.f_NnfExchangeId))

@@ -475,7 +475,7 @@ Partial Public Class frmUserSettings
                 ' The combo text must match a KeyMaaping member name, or Enum.Parse throws and the
                 ' generic error below is shown. CStr of an enum gives its numeric value, so a
                 ' member valued 2 selects "keymap2.db".
-                gstrDefaultKeyMap = CStr(CType([Enum].Parse(GetType(Constants.General.KeyMaaping), CStr(Me.cbokeymapping.Text)), Constants.General.KeyMaaping))
+                gstrDefaultKeyMap = CStr(CType([Enum].Parse(GetType(Constants.General.KeyMaaping), Me.cbokeymapping.Text), Constants.General.KeyMaaping))
                 ' Overwrites the per-user keymap.db in the folder named by the login UserId.
                 ' Throws if the preset file or that folder does not exist.
                 File.Copy(Application.StartupPath & "\keymap" & gstrDefaultKeyMap & ".db", Application.StartupPath & "\" & gobjUtilityLoginDetails.UserId & "\keymap.db", True)
