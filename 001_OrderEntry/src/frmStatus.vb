@@ -204,13 +204,13 @@ Public Class frmStatus
             ' it, e.g. 20 + 100 + 120 gives x = 240.
             intRightXStart = 0
             For Each objColumn As ColumnHeader In ctlInheritedList.Columns
-                If objColumn.DisplayIndex < ctlInheritedList.Columns(3).DisplayIndex Then
+                If objColumn.DisplayIndex < ctlInheritedList.Columns(INDEX.STATUS).DisplayIndex Then
                     intRightXStart += objColumn.Width
                 End If
             Next
 
             intRightXEnd = intRightXStart + _
-                        ctlInheritedList.Columns(3).Width
+                        ctlInheritedList.Columns(INDEX.STATUS).Width
 
             lbxStatus.Width = intRightXEnd - intRightXStart
 
