@@ -44,11 +44,9 @@ Partial Public Class frmUser
         btnGetSelectedUser.Enabled = False
         btnSearchUser.Enabled = True
 
-        Dim s As String
-        s = MakeAddressDataString(tapAddress.Controls)
         ' This replaces the shared record helper, which the office tab also uses. Starting an add
         ' on either tab discards whatever records the helper held before.
-        mobjRecordHelper = New RecordSplitter.RecordHelper(s)
+        mobjRecordHelper = New RecordSplitter.RecordHelper(MakeAddressDataString(tapAddress.Controls))
     End Sub
 #End Region
 
@@ -271,11 +269,9 @@ Partial Public Class frmUser
         btnGetSelectedUser.Enabled = False
         btnSearchUser.Enabled = True
 
-        Dim s As String
-        s = MakeAddress1DataString(tapAddress.Controls)
         ' This rebuilds the same helper that the residence tab uses, so switching between adds on
         ' the two tabs resets its contents.
-        mobjRecordHelper = New RecordSplitter.RecordHelper(s)
+        mobjRecordHelper = New RecordSplitter.RecordHelper(MakeAddress1DataString(tapAddress.Controls))
     End Sub
 #End Region
 

@@ -195,7 +195,6 @@ Partial Public Class frmUser
         Dim lstrData As String
         Dim lstrControlValues As String
         Dim lstrInput As String
-        Dim lstrSendString As String
 
         lstrControlNames = Nothing
         lstrData = Nothing
@@ -217,9 +216,8 @@ Partial Public Class frmUser
         ' "0||~1|~City|State|~||".
         lstrControlValues = "0||~"
         lstrInput = "1|~" & lstrControlNames & "~" & lstrData
-        lstrSendString = lstrControlValues & lstrInput
 
-        Return lstrSendString
+        Return lstrControlValues & lstrInput
     End Function
 
     ''' <summary>
@@ -235,7 +233,6 @@ Partial Public Class frmUser
         Dim lstrData As String
         Dim lstrControlValues As String
         Dim lstrInput As String
-        Dim lstrSendString As String
 
         lstrControlNames = Nothing
         lstrData = Nothing
@@ -248,9 +245,8 @@ Partial Public Class frmUser
         Next
         lstrControlValues = "0||~"
         lstrInput = "1|~~~" & lstrControlNames & "~" & lstrData
-        lstrSendString = lstrControlValues & lstrInput
 
-        Return lstrSendString
+        Return lstrControlValues & lstrInput
     End Function
 
     ''' <summary>
@@ -266,7 +262,6 @@ Partial Public Class frmUser
         Dim lstrData As String
         Dim lstrControlValues As String
         Dim lstrInput As String
-        Dim lstrSendString As String
 
         lstrControlNames = Nothing
         lstrData = Nothing
@@ -279,9 +274,8 @@ Partial Public Class frmUser
         Next
         lstrControlValues = "0||~"
         lstrInput = "1|~~~" & lstrControlNames & "~~" & lstrData
-        lstrSendString = lstrControlValues & lstrInput
 
-        Return lstrSendString
+        Return lstrControlValues & lstrInput
     End Function
 
     ''' <summary>
@@ -450,7 +444,6 @@ Partial Public Class frmUser
     Private Function GetId(ByVal pstrIdName As String, ByVal pintNameRow As Integer, ByVal pintValueRow As Integer) As Integer
         Try
             Dim lstrFoundIdInArray As String
-            Dim lintId As Integer
 
             lstrFoundIdInArray = mobjRecordHelper.getFieldByName(pintValueRow, pstrIdName, pintNameRow)
             ' An empty field counts as id 0. Text that is not a number or overflows Integer also
@@ -458,8 +451,7 @@ Partial Public Class frmUser
             If lstrFoundIdInArray = "" Then
                 lstrFoundIdInArray = "0"
             End If
-            lintId = CInt(lstrFoundIdInArray)
-            Return lintId
+            Return CInt(lstrFoundIdInArray)
         Catch ex As Exception
             Return 0
         End Try

@@ -388,7 +388,6 @@ Partial Public Class frmUserAlerts
 
 
     Private Function GetInsertQueryForSelectedTypes(ByVal plngUserAlertID As Long, ByVal pintPriceType As Integer) As String
-        Dim lstrInsertQuery As String
         Dim lstrMiddlePart As String = GetMiddlePartForSelectedTypes(pintPriceType, False)
         If Not String.IsNullOrWhiteSpace(lstrMiddlePart) Then
             mstrFirstPart = GetAlertDetailsInsertQuery_1(plngUserAlertID)
@@ -397,8 +396,7 @@ Partial Public Class frmUserAlerts
             If mstrLastPart Is Nothing Then
                 mstrLastPart = GetAlertDetailsInsertQuery_3()
             End If
-            lstrInsertQuery = mstrFirstPart + lstrMiddlePart + mstrLastPart
-            Return lstrInsertQuery
+            Return mstrFirstPart + lstrMiddlePart + mstrLastPart
         End If
         Return ""
     End Function
