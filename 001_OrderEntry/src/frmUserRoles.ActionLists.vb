@@ -525,8 +525,8 @@ Partial Public Class frmUserRoles
         Dim objTargetAction As Action
         Dim objRoleAction As RoleActions
         Dim blnDuplicate As Boolean
-        Dim objSourceAction1 As Action
-        Dim objSourceAction2 As Action
+        Dim objAllowedAction As Action
+        Dim objDisAllowedAction As Action
         Dim intActionCount As Integer
 
         Cursor = Cursors.WaitCursor
@@ -609,8 +609,8 @@ nxt:
                     blnDuplicate = False
                     If lstAllowedActions.Items.Count > 0 Then
                         For intCount As Integer = 0 To lstAllowedActions.Items.Count - 1
-                            objSourceAction1 = lstAllowedActions.Items(intCount)
-                            If objSourceAction.ActionId = objSourceAction1.ActionId Then
+                            objAllowedAction = lstAllowedActions.Items(intCount)
+                            If objSourceAction.ActionId = objAllowedAction.ActionId Then
                                 blnDuplicate = True
                                 Exit For
                             End If
@@ -619,8 +619,8 @@ nxt:
 
                     If lstDisAllowedActions.Items.Count > 0 Then
                         For intCount As Integer = 0 To lstDisAllowedActions.Items.Count - 1
-                            objSourceAction2 = lstDisAllowedActions.Items(intCount)
-                            If objSourceAction.ActionId = objSourceAction2.ActionId Then
+                            objDisAllowedAction = lstDisAllowedActions.Items(intCount)
+                            If objSourceAction.ActionId = objDisAllowedAction.ActionId Then
                                 blnDuplicate = True
                                 Exit For
                             End If

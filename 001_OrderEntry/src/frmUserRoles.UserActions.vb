@@ -162,9 +162,9 @@ Partial Public Class frmUserRoles
                         lblnIsAssigned = False
                         If lstAllowedUserActions.Items.Count > 0 Then
                             For lintCount3 = 0 To lstAllowedUserActions.Items.Count - 1
-                                Dim lobjAction1 As Action
-                                lobjAction1 = CType(lstAllowedUserActions.Items.Item(lintCount3), Action)
-                                If lobjAction.ActionId = lobjAction1.ActionId Then
+                                Dim lobjAllowedAction As Action
+                                lobjAllowedAction = CType(lstAllowedUserActions.Items.Item(lintCount3), Action)
+                                If lobjAction.ActionId = lobjAllowedAction.ActionId Then
                                     lblnIsAssigned = True
                                     Exit For
                                 End If
@@ -172,9 +172,9 @@ Partial Public Class frmUserRoles
                         End If
                         If lstDisAllowedUserActions.Items.Count > 0 Then
                             For lintCount3 = 0 To lstDisAllowedUserActions.Items.Count - 1
-                                Dim lobjAction1 As Action
-                                lobjAction1 = CType(lstDisAllowedUserActions.Items.Item(lintCount3), Action)
-                                If lobjAction.ActionId = lobjAction1.ActionId Then
+                                Dim lobjDisAllowedAction As Action
+                                lobjDisAllowedAction = CType(lstDisAllowedUserActions.Items.Item(lintCount3), Action)
+                                If lobjAction.ActionId = lobjDisAllowedAction.ActionId Then
                                     lblnIsAssigned = True
                                     Exit For
                                 End If
