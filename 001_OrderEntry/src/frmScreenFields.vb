@@ -346,20 +346,20 @@ Public Class frmScreenFields
             Next
 
             If lintCounter <= mintNumberOfRecords Then
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 1) = CStr(mlngUserId)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 2) = CStr(Constants.ScreenConstants.MODE_THICK_CLIENT)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 3) = CStr(mlngScreenId)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 5) = CStr(lintCounter)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 12) = CStr(Me.GetWidth(lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(2).Text))
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFUSID) = CStr(mlngUserId)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFModeId) = CStr(Constants.ScreenConstants.MODE_THICK_CLIENT)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFSCRID) = CStr(mlngScreenId)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFPosition) = CStr(lintCounter)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFFIELD3) = CStr(Me.GetWidth(lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(2).Text))
                 ' A blank record id takes the width from the item's hidden Width column instead of
                 ' GetWidth.
                 If lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs).Trim.Length = 0 Then
-                    lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 12) = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(3).Text
+                    lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFFIELD3) = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(3).Text
                 End If
 
             End If
 
-            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 4) = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(2).Text
+            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFSFID) = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(2).Text
 
             lstrFieldMnemonic = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(1).Text
 
@@ -370,8 +370,8 @@ Public Class frmScreenFields
                     If objColumnHeader.Text = lstrFieldMnemonic Then
                         Try
                             lblnret = (SendMessage(objColumnHeader.ListView.Handle, LVM_GETCOLUMN, objColumnHeader.Index, objstructcolumn) <> 0)
-                            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 5) = CStr(objstructcolumn.iOrder)
-                            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 12) = CStr(objColumnHeader.Width)
+                            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFPosition) = CStr(objstructcolumn.iOrder)
+                            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFFIELD3) = CStr(objColumnHeader.Width)
 
                         Catch objException As Exception
                         End Try

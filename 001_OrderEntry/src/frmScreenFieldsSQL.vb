@@ -141,21 +141,21 @@ Public Class frmScreenFieldsSQL
 
         '--------- For saving use Only -------------
 
-        mstrSaveParameterNames(0) = Constants.UserScreenFieldBean.f_Id
-        mstrSaveParameterNames(1) = Constants.UserScreenFieldBean.f_UsId
-        mstrSaveParameterNames(2) = Constants.UserScreenFieldBean.f_ModeId
-        mstrSaveParameterNames(3) = Constants.UserScreenFieldBean.f_ScrId
-        mstrSaveParameterNames(4) = Constants.UserScreenFieldBean.f_SfId
-        mstrSaveParameterNames(5) = Constants.UserScreenFieldBean.f_Position
-        mstrSaveParameterNames(6) = Constants.UserScreenFieldBean.f_CreatedBy
-        mstrSaveParameterNames(7) = Constants.UserScreenFieldBean.f_CreatedAt
-        mstrSaveParameterNames(8) = Constants.UserScreenFieldBean.f_LastUpdatedBy
-        mstrSaveParameterNames(9) = Constants.UserScreenFieldBean.f_LastUpdatedAt
-        mstrSaveParameterNames(10) = Constants.UserScreenFieldBean.f_Field1
-        mstrSaveParameterNames(11) = Constants.UserScreenFieldBean.f_Field2
-        mstrSaveParameterNames(12) = Constants.UserScreenFieldBean.f_Field3
-        mstrSaveParameterNames(13) = Constants.UserScreenFieldBean.f_Field4
-        mstrSaveParameterNames(14) = Constants.UserScreenFieldBean.f_RowState
+        mstrSaveParameterNames(UserScreenFields.USFID) = Constants.UserScreenFieldBean.f_Id
+        mstrSaveParameterNames(UserScreenFields.USFUSID) = Constants.UserScreenFieldBean.f_UsId
+        mstrSaveParameterNames(UserScreenFields.USFModeId) = Constants.UserScreenFieldBean.f_ModeId
+        mstrSaveParameterNames(UserScreenFields.USFSCRID) = Constants.UserScreenFieldBean.f_ScrId
+        mstrSaveParameterNames(UserScreenFields.USFSFID) = Constants.UserScreenFieldBean.f_SfId
+        mstrSaveParameterNames(UserScreenFields.USFPosition) = Constants.UserScreenFieldBean.f_Position
+        mstrSaveParameterNames(UserScreenFields.USFCreatedBy) = Constants.UserScreenFieldBean.f_CreatedBy
+        mstrSaveParameterNames(UserScreenFields.USFCreatedAt) = Constants.UserScreenFieldBean.f_CreatedAt
+        mstrSaveParameterNames(UserScreenFields.USFLastUpdatedBy) = Constants.UserScreenFieldBean.f_LastUpdatedBy
+        mstrSaveParameterNames(UserScreenFields.USFLastUpdatedAt) = Constants.UserScreenFieldBean.f_LastUpdatedAt
+        mstrSaveParameterNames(UserScreenFields.USFFIELD1) = Constants.UserScreenFieldBean.f_Field1
+        mstrSaveParameterNames(UserScreenFields.USFFIELD2) = Constants.UserScreenFieldBean.f_Field2
+        mstrSaveParameterNames(UserScreenFields.USFFIELD3) = Constants.UserScreenFieldBean.f_Field3
+        mstrSaveParameterNames(UserScreenFields.USFFIELD4) = Constants.UserScreenFieldBean.f_Field4
+        mstrSaveParameterNames(UserScreenFields.USFROWSTATE) = Constants.UserScreenFieldBean.f_RowState
 
         '--------- Reset the Screen Name and Hide the GetScreen Fields Button ---------
         If Not mlngScreenId = -1 Then
@@ -339,10 +339,10 @@ Public Class frmScreenFieldsSQL
                 End If
             Next
             If intRows <= mintNumberOfRecords Then
-                pstrParameterValues(intRows * intCtr + 1) = CStr(mlngUserId)
-                pstrParameterValues(intRows * intCtr + 2) = CStr(Constants.ScreenConstants.MODE_THICK_CLIENT)
-                pstrParameterValues(intRows * intCtr + 3) = CStr(mlngScreenId)
-                pstrParameterValues(intRows * intCtr + 5) = CStr(intRows)
+                pstrParameterValues(intRows * intCtr + UserScreenFields.USFUSID) = CStr(mlngUserId)
+                pstrParameterValues(intRows * intCtr + UserScreenFields.USFModeId) = CStr(Constants.ScreenConstants.MODE_THICK_CLIENT)
+                pstrParameterValues(intRows * intCtr + UserScreenFields.USFSCRID) = CStr(mlngScreenId)
+                pstrParameterValues(intRows * intCtr + UserScreenFields.USFPosition) = CStr(intRows)
                 pstrParameterValues(intRows * intCtr + UserScreenFields.USFFIELD3) = CStr(GetWidth(lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(2).Text))
                 If pstrParameterValues(intRows * intCtr + 0).Trim.Length = 0 Then
                     pstrParameterValues(intRows * intCtr + UserScreenFields.USFFIELD3) = lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(3).Text
@@ -350,7 +350,7 @@ Public Class frmScreenFieldsSQL
             End If
             ' The field id always comes from the checked item, while the Id and the other copied
             ' values come from record r+1 in load order.
-            pstrParameterValues(intRows * intCtr + 4) = lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(2).Text
+            pstrParameterValues(intRows * intCtr + UserScreenFields.USFSFID) = lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(2).Text
 
             pstrColumn = lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(1).Text
 
@@ -362,7 +362,7 @@ Public Class frmScreenFieldsSQL
                     If objColumn.Text = pstrColumn Then
                         Try
                             blnSuccess = SendMessage(objColumn.ListView.Handle, LVM_GETCOLUMN, objColumn.Index, objLVColumn)
-                            pstrParameterValues(intRows * intCtr + 5) = CStr(objLVColumn.iOrder)
+                            pstrParameterValues(intRows * intCtr + UserScreenFields.USFPosition) = CStr(objLVColumn.iOrder)
                             pstrParameterValues(intRows * intCtr + UserScreenFields.USFFIELD3) = CStr(objColumn.Width)
                         Catch objExp As Exception
                         End Try
