@@ -134,17 +134,17 @@ Partial Public Class frmUser
             ' Both branches build the same payload, with record 4 sent as the old record and
             ' record 5 as the new one. Only the URL chosen further down differs.
             If txtADID.Text.Trim <> "" Then
-                FillValuesFromControl(tapAddress.Controls, mobjRecordHelper, 5, 4, 0)
-                mobjRecordHelper.setFieldByName(5, AddressBean.f_Type, cboADType.Text, 4)
-                mobjRecordHelper.setFieldByName(5, AddressBean.f_EntityType, cboADEntityType.Text, 4)
-                pstrOldRecord = mobjRecordHelper.getRecord(4)
-                pstrNewRecord = mobjRecordHelper.getRecord(5)
+                FillValuesFromControl(tapAddress.Controls, mobjRecordHelper, NameValueIndexes.UserAddressValueIndex, NameValueIndexes.UserAddressNameIndex, 0)
+                mobjRecordHelper.setFieldByName(NameValueIndexes.UserAddressValueIndex, AddressBean.f_Type, cboADType.Text, NameValueIndexes.UserAddressNameIndex)
+                mobjRecordHelper.setFieldByName(NameValueIndexes.UserAddressValueIndex, AddressBean.f_EntityType, cboADEntityType.Text, NameValueIndexes.UserAddressNameIndex)
+                pstrOldRecord = mobjRecordHelper.getRecord(NameValueIndexes.UserAddressNameIndex)
+                pstrNewRecord = mobjRecordHelper.getRecord(NameValueIndexes.UserAddressValueIndex)
             Else
-                FillValuesFromControl(tapAddress.Controls, mobjRecordHelper, 5, 4, 0)
-                mobjRecordHelper.setFieldByName(5, AddressBean.f_Type, cboADType.Text, 4)
-                mobjRecordHelper.setFieldByName(5, AddressBean.f_EntityType, cboADEntityType.Text, 4)
-                pstrOldRecord = mobjRecordHelper.getRecord(4)
-                pstrNewRecord = mobjRecordHelper.getRecord(5)
+                FillValuesFromControl(tapAddress.Controls, mobjRecordHelper, NameValueIndexes.UserAddressValueIndex, NameValueIndexes.UserAddressNameIndex, 0)
+                mobjRecordHelper.setFieldByName(NameValueIndexes.UserAddressValueIndex, AddressBean.f_Type, cboADType.Text, NameValueIndexes.UserAddressNameIndex)
+                mobjRecordHelper.setFieldByName(NameValueIndexes.UserAddressValueIndex, AddressBean.f_EntityType, cboADEntityType.Text, NameValueIndexes.UserAddressNameIndex)
+                pstrOldRecord = mobjRecordHelper.getRecord(NameValueIndexes.UserAddressNameIndex)
+                pstrNewRecord = mobjRecordHelper.getRecord(NameValueIndexes.UserAddressValueIndex)
             End If
 
             Try
@@ -226,9 +226,9 @@ Partial Public Class frmUser
             If lstUsers.SelectedItems.Count > 0 AndAlso Not lstUsers.SelectedItems(0) Is Nothing Then
                 ' The controls are repainted from record 5, the same record that the save fills
                 ' for this tab.
-                FillConrolsWithValues(tapAddress.Controls, 5, 4)
-                cboADType.Text = mobjRecordHelper.getFieldByName(5, AddressBean.f_Type, 4)
-                cboADEntityType.Text = mobjRecordHelper.getFieldByName(5, AddressBean.f_EntityType, 4)
+                FillConrolsWithValues(tapAddress.Controls, NameValueIndexes.UserAddressValueIndex, NameValueIndexes.UserAddressNameIndex)
+                cboADType.Text = mobjRecordHelper.getFieldByName(NameValueIndexes.UserAddressValueIndex, AddressBean.f_Type, NameValueIndexes.UserAddressNameIndex)
+                cboADEntityType.Text = mobjRecordHelper.getFieldByName(NameValueIndexes.UserAddressValueIndex, AddressBean.f_EntityType, NameValueIndexes.UserAddressNameIndex)
                 btnAddAddress.Enabled = True
                 btnEditAddress.Enabled = True
                 flgEditUserAddress = False
@@ -350,17 +350,17 @@ Partial Public Class frmUser
             If txtADID1.Text.Trim <> "" Then
                 ' The office address is written into record 6 and sent against record 4, while the
                 ' residence tab uses record 5.
-                FillValuesFromControl(tapAddress1.Controls, mobjRecordHelper, 6, 4, 1)
-                mobjRecordHelper.setFieldByName(6, AddressBean.f_Type, cboADType1.Text, 4)
-                mobjRecordHelper.setFieldByName(6, AddressBean.f_EntityType, cboADEntityType1.Text, 4)
-                pstrOldRecord = mobjRecordHelper.getRecord(4)
-                pstrNewRecord = mobjRecordHelper.getRecord(6)
+                FillValuesFromControl(tapAddress1.Controls, mobjRecordHelper, NameValueIndexes.UserAddress1ValueIndex, NameValueIndexes.UserAddressNameIndex, 1)
+                mobjRecordHelper.setFieldByName(NameValueIndexes.UserAddress1ValueIndex, AddressBean.f_Type, cboADType1.Text, NameValueIndexes.UserAddressNameIndex)
+                mobjRecordHelper.setFieldByName(NameValueIndexes.UserAddress1ValueIndex, AddressBean.f_EntityType, cboADEntityType1.Text, NameValueIndexes.UserAddressNameIndex)
+                pstrOldRecord = mobjRecordHelper.getRecord(NameValueIndexes.UserAddressNameIndex)
+                pstrNewRecord = mobjRecordHelper.getRecord(NameValueIndexes.UserAddress1ValueIndex)
             Else
-                FillValuesFromControl(tapAddress1.Controls, mobjRecordHelper, 6, 4, 1)
-                mobjRecordHelper.setFieldByName(6, AddressBean.f_Type, cboADType1.Text, 4)
-                mobjRecordHelper.setFieldByName(6, AddressBean.f_EntityType, cboADEntityType1.Text, 4)
-                pstrOldRecord = mobjRecordHelper.getRecord(4)
-                pstrNewRecord = mobjRecordHelper.getRecord(6)
+                FillValuesFromControl(tapAddress1.Controls, mobjRecordHelper, NameValueIndexes.UserAddress1ValueIndex, NameValueIndexes.UserAddressNameIndex, 1)
+                mobjRecordHelper.setFieldByName(NameValueIndexes.UserAddress1ValueIndex, AddressBean.f_Type, cboADType1.Text, NameValueIndexes.UserAddressNameIndex)
+                mobjRecordHelper.setFieldByName(NameValueIndexes.UserAddress1ValueIndex, AddressBean.f_EntityType, cboADEntityType1.Text, NameValueIndexes.UserAddressNameIndex)
+                pstrOldRecord = mobjRecordHelper.getRecord(NameValueIndexes.UserAddressNameIndex)
+                pstrNewRecord = mobjRecordHelper.getRecord(NameValueIndexes.UserAddress1ValueIndex)
             End If
 
             Try
@@ -425,9 +425,9 @@ Partial Public Class frmUser
             If lstUsers.SelectedItems.Count > 0 AndAlso Not lstUsers.SelectedItems(0) Is Nothing Then
                 ' The office tab restores from record 6, passing the same extra argument 1 that
                 ' its save passes to FillValuesFromControl.
-                FillConrolsWithValues(tapAddress1.Controls, 6, 4, 1)
-                cboADType1.Text = mobjRecordHelper.getFieldByName(6, AddressBean.f_Type, 4)
-                cboADEntityType1.Text = mobjRecordHelper.getFieldByName(6, AddressBean.f_EntityType, 4)
+                FillConrolsWithValues(tapAddress1.Controls, NameValueIndexes.UserAddress1ValueIndex, NameValueIndexes.UserAddressNameIndex, 1)
+                cboADType1.Text = mobjRecordHelper.getFieldByName(NameValueIndexes.UserAddress1ValueIndex, AddressBean.f_Type, NameValueIndexes.UserAddressNameIndex)
+                cboADEntityType1.Text = mobjRecordHelper.getFieldByName(NameValueIndexes.UserAddress1ValueIndex, AddressBean.f_EntityType, NameValueIndexes.UserAddressNameIndex)
                 btnAddUserAddress1.Enabled = True
                 btnEditUserAddress1.Enabled = True
                 flgEditUserAddress1 = False

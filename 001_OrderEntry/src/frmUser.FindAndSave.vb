@@ -193,26 +193,26 @@ Partial Public Class frmUser
 
                 ' Record 3 takes its field names from row 2. The address records 5 and 6 take
                 ' theirs from row 4.
-                FillConrolsWithValues(tapUser.Controls, 3, 2)
+                FillConrolsWithValues(tapUser.Controls, NameValueIndexes.UserValueIndex, NameValueIndexes.UserNameIndex)
 
-                strFieldName = mobjRecordHelper.getFieldByName(3, UserBean.f_Status)
+                strFieldName = mobjRecordHelper.getFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Status)
                 SetStatusId(cboUSStatus, strFieldName)
 
-                strFieldName = mobjRecordHelper.getFieldByName(3, UserBean.f_Type)
+                strFieldName = mobjRecordHelper.getFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Type)
                 SetTypeId(cboUSType, strFieldName)
 
                 'Set Permission Values in Check Boxes
-                SetPermissionsControls(grpUSFlags.Controls, mobjRecordHelper.getFieldByName(3, UserBean.f_Flags))
+                SetPermissionsControls(grpUSFlags.Controls, mobjRecordHelper.getFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Flags))
 
                 'Detail 1 address
-                FillConrolsWithValues(tapAddress.Controls, 5, 4)
-                cboADType.Text = mobjRecordHelper.getFieldByName(5, AddressBean.f_Type, 4)
-                cboADEntityType.Text = mobjRecordHelper.getFieldByName(5, AddressBean.f_EntityType, 4)
+                FillConrolsWithValues(tapAddress.Controls, NameValueIndexes.UserAddressValueIndex, NameValueIndexes.UserAddressNameIndex)
+                cboADType.Text = mobjRecordHelper.getFieldByName(NameValueIndexes.UserAddressValueIndex, AddressBean.f_Type, NameValueIndexes.UserAddressNameIndex)
+                cboADEntityType.Text = mobjRecordHelper.getFieldByName(NameValueIndexes.UserAddressValueIndex, AddressBean.f_EntityType, NameValueIndexes.UserAddressNameIndex)
 
                 'Detail 2 address
-                FillConrolsWithValues(tapAddress1.Controls, 6, 4, 1)
-                cboADType1.Text = mobjRecordHelper.getFieldByName(6, AddressBean.f_Type, 4)
-                cboADEntityType1.Text = mobjRecordHelper.getFieldByName(6, AddressBean.f_EntityType, 4)
+                FillConrolsWithValues(tapAddress1.Controls, NameValueIndexes.UserAddress1ValueIndex, NameValueIndexes.UserAddressNameIndex, 1)
+                cboADType1.Text = mobjRecordHelper.getFieldByName(NameValueIndexes.UserAddress1ValueIndex, AddressBean.f_Type, NameValueIndexes.UserAddressNameIndex)
+                cboADEntityType1.Text = mobjRecordHelper.getFieldByName(NameValueIndexes.UserAddress1ValueIndex, AddressBean.f_EntityType, NameValueIndexes.UserAddressNameIndex)
 
                 EnableDisableTabs(True)
                 'Got the values
@@ -493,11 +493,11 @@ Partial Public Class frmUser
 
             ' Controls are copied into record 3 first. The status, type and flags lines below then
             ' overwrite those fields, so they must stay after this call.
-            FillValuesFromControl(tapUser.Controls, mobjRecordHelper, 3, 2, 0)
+            FillValuesFromControl(tapUser.Controls, mobjRecordHelper, NameValueIndexes.UserValueIndex, NameValueIndexes.UserNameIndex, 0)
 
             'Set Combo box values
-            mobjRecordHelper.setFieldByName(3, UserBean.f_Status, GetStatusId(cboUSStatus))
-            mobjRecordHelper.setFieldByName(3, UserBean.f_Type, GetTypeId(cboUSType))
+            mobjRecordHelper.setFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Status, GetStatusId(cboUSStatus))
+            mobjRecordHelper.setFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Type, GetTypeId(cboUSType))
 
             If mstrLoginId IsNot Nothing Then
 
@@ -506,7 +506,7 @@ Partial Public Class frmUser
                 End If
             End If
 
-            mobjRecordHelper.setFieldByName(3, UserBean.f_Flags, GetPermissionFromControls(grpUSFlags.Controls))
+            mobjRecordHelper.setFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Flags, GetPermissionFromControls(grpUSFlags.Controls))
 
             strParam1 = mobjRecordHelper.getRecord(ROW_COLUMN_NAME)
             strValue1 = mobjRecordHelper.getRecord(ROW_DATA_START)
@@ -586,7 +586,7 @@ Partial Public Class frmUser
         If txtUSID.Text.Trim() <> "" Then
 
             ' The login id as loaded is kept here so the save can detect a change.
-            mstrLoginId = mobjRecordHelper.getFieldByName(3, UserBean.f_LoginId, 2)
+            mstrLoginId = mobjRecordHelper.getFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_LoginId, NameValueIndexes.UserNameIndex)
 
             'LoginId should not be editable
             EnableDisableControls(tapUser.Controls, True)
@@ -639,10 +639,10 @@ Partial Public Class frmUser
             ' The saved record is restored only if a user is still selected. Otherwise edit mode
             ' and the button states stay as they are.
             If lstUsers.SelectedItems.Count > 0 AndAlso Not lstUsers.SelectedItems(0) Is Nothing Then
-                FillConrolsWithValues(tapUser.Controls, 3, 2)
-                SetStatusId(cboUSStatus, mobjRecordHelper.getFieldByName(3, UserBean.f_Status))
-                SetTypeId(cboUSType, mobjRecordHelper.getFieldByName(3, UserBean.f_Type))
-                SetPermissionsControls(grpUSFlags.Controls, mobjRecordHelper.getFieldByName(3, UserBean.f_Flags))
+                FillConrolsWithValues(tapUser.Controls, NameValueIndexes.UserValueIndex, NameValueIndexes.UserNameIndex)
+                SetStatusId(cboUSStatus, mobjRecordHelper.getFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Status))
+                SetTypeId(cboUSType, mobjRecordHelper.getFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Type))
+                SetPermissionsControls(grpUSFlags.Controls, mobjRecordHelper.getFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Flags))
 
                 btnAddUser.Enabled = True
                 btnEditUser.Enabled = True
