@@ -136,37 +136,37 @@ Public Class frmUserAlertMessages
                 End If
             End If
 
-            lStrParameterNames(0) = UserAlertMessageBean.f_MessageType
-            lStrParameterValues(0) = CStr(mlngMessageType)
-            lStrParameterNames(1) = UserAlertMessageBean.f_BuySell
-            lStrParameterValues(1) = lStrBuySell
-            lStrParameterNames(2) = UserAlertMessageBean.f_ExchangeId
+            lStrParameterNames(Parameters.MessageType) = UserAlertMessageBean.f_MessageType
+            lStrParameterValues(Parameters.MessageType) = CStr(mlngMessageType)
+            lStrParameterNames(Parameters.BuySell) = UserAlertMessageBean.f_BuySell
+            lStrParameterValues(Parameters.BuySell) = lStrBuySell
+            lStrParameterNames(Parameters.ExchangeId) = UserAlertMessageBean.f_ExchangeId
             lStrExchangeId = gobjUtilityEMS.GetExchangeId(cboExchange)
             ' An id of "0" is sent as empty, the same as no selection.
             If lStrExchangeId <> "" AndAlso Not lStrExchangeId.Equals("0") Then
-                lStrParameterValues(2) = lStrExchangeId
+                lStrParameterValues(Parameters.ExchangeId) = lStrExchangeId
             Else
-                lStrParameterValues(2) = ""
+                lStrParameterValues(Parameters.ExchangeId) = ""
             End If
-            lStrParameterNames(3) = UserAlertMessageBean.f_MarketId
+            lStrParameterNames(Parameters.MarketId) = UserAlertMessageBean.f_MarketId
             lStrMarketId = gobjUtilityEMS.GetMarketId(cboMarket)
             If lStrMarketId <> "" AndAlso Not lStrMarketId.Equals("0") Then
-                lStrParameterValues(3) = lStrMarketId
+                lStrParameterValues(Parameters.MarketId) = lStrMarketId
             Else
-                lStrParameterValues(3) = ""
+                lStrParameterValues(Parameters.MarketId) = ""
             End If
-            lStrParameterNames(4) = UserAlertMessageBean.f_SegmentId
+            lStrParameterNames(Parameters.SegmentId) = UserAlertMessageBean.f_SegmentId
             lStrSegmentId = gobjUtilityEMS.GetSegmentId(cboSegment)
             If lStrSegmentId <> "" AndAlso Not lStrSegmentId.Equals("0") Then
-                lStrParameterValues(4) = lStrSegmentId
+                lStrParameterValues(Parameters.SegmentId) = lStrSegmentId
             Else
-                lStrParameterValues(4) = ""
+                lStrParameterValues(Parameters.SegmentId) = ""
             End If
-            lStrParameterNames(5) = UserBean.f_BackOfficeId
-            lStrParameterValues(5) = lStrBackOfficeId
+            lStrParameterNames(Parameters.BackOfficeId) = UserBean.f_BackOfficeId
+            lStrParameterValues(Parameters.BackOfficeId) = lStrBackOfficeId
 
-            lStrParameterNames(6) = UserAlertMessageBean.f_CreatedBy
-            lStrParameterValues(6) = ctlSendBy.SubUserBackOfficeId
+            lStrParameterNames(Parameters.SendBy) = UserAlertMessageBean.f_CreatedBy
+            lStrParameterValues(Parameters.SendBy) = ctlSendBy.SubUserBackOfficeId
             Try
                 ' The result is delivered through mobjDelegate to RefreshBook, not returned here.
                 GetDataFromServer(AlertsConstants.URL_LIST_USER_ALERT_MESSAGE, _
