@@ -319,47 +319,47 @@ Partial Public Class frmUserDeposit
 #End Region
 #Region "Populate DepositLevel Details"
     Public Sub PopulateDepositLevelDetails()
-        Dim lintCounter2() As Integer
-        Dim lintCounter3 As Integer
-        Dim lintCounter4 As Integer
-        Dim lintCounter5 As Integer
+        Dim lintDepositLevelDetail() As Integer
+        Dim lintExchangeId As Integer
+        Dim lintMarketId As Integer
+        Dim lintProductId As Integer
         mobjDepositLevelDetails = New ArrayList()
-        For lintCounter3 = 0 To gobjUtilityEMS.ValidExhangeIDs.Length - 1
+        For lintExchangeId = 0 To gobjUtilityEMS.ValidExhangeIDs.Length - 1
             ' Market IDs run up to MAXMarketID inclusive.
-            For lintCounter4 = 0 To gobjUtilityEMS.MAXMarketID
+            For lintMarketId = 0 To gobjUtilityEMS.MAXMarketID
                 ' Product index 0 is skipped, so each valid exchange and market pair yields
                 ' Product.Length - 1 entries, one per product from 1.
-                For lintCounter5 = 1 To Product.Length - 1
-                    If gobjUtilityEMS.ValidMarketIDs(lintCounter3, lintCounter4) > 0 Then
+                For lintProductId = 1 To Product.Length - 1
+                    If gobjUtilityEMS.ValidMarketIDs(lintExchangeId, lintMarketId) > 0 Then
                         ' Each entry needs its own array because the list keeps references.
                         ' Reusing one array would make every entry show the last values written.
-                        lintCounter2 = New Integer(3) {}
+                        lintDepositLevelDetail = New Integer(3) {}
                         ' ZALVITRO, NSE and the exchange ID for EX_USE count as securities. Every other
                         ' exchange counts as commodities.
-                        If lintCounter3 = EX_ZALVITRO_VALUE OrElse lintCounter3 = EX_NSE_VALUE OrElse lintCounter3 = gobjUtilityEMS.GetExchangeId(EX_USE) Then
-                            lintCounter2(0) = CATEGORY_SECURITIES
+                        If lintExchangeId = EX_ZALVITRO_VALUE OrElse lintExchangeId = EX_NSE_VALUE OrElse lintExchangeId = gobjUtilityEMS.GetExchangeId(EX_USE) Then
+                            lintDepositLevelDetail(0) = CATEGORY_SECURITIES
                             ' The show flags are only set to True here and are never reset, so a
                             ' second call keeps earlier results even though the list is rebuilt.
                             mblnShowSecurities = True
                         Else
-                            lintCounter2(0) = CATEGORY_COMMODITIES
+                            lintDepositLevelDetail(0) = CATEGORY_COMMODITIES
                             mblnShowCommodities = True
                         End If
-                        lintCounter2(1) = lintCounter3
-                        lintCounter2(2) = lintCounter4
-                        lintCounter2(3) = lintCounter5
-                        mobjDepositLevelDetails.Add(lintCounter2)
+                        lintDepositLevelDetail(1) = lintExchangeId
+                        lintDepositLevelDetail(2) = lintMarketId
+                        lintDepositLevelDetail(3) = lintProductId
+                        mobjDepositLevelDetails.Add(lintDepositLevelDetail)
                         ' ZALVITRO and NSE on the commodities market also get a second,
                         ' commodities-category entry with the same exchange, market and product.
-                        If lintCounter3 = EX_ZALVITRO_VALUE OrElse lintCounter3 = EX_NSE_VALUE Then
-                            If lintCounter4 = SELRANEX_COMMODITIES_VALUE Then
-                                lintCounter2 = New Integer(3) {}
-                                lintCounter2(0) = CATEGORY_COMMODITIES
+                        If lintExchangeId = EX_ZALVITRO_VALUE OrElse lintExchangeId = EX_NSE_VALUE Then
+                            If lintMarketId = SELRANEX_COMMODITIES_VALUE Then
+                                lintDepositLevelDetail = New Integer(3) {}
+                                lintDepositLevelDetail(0) = CATEGORY_COMMODITIES
                                 mblnShowCommodities = True
-                                lintCounter2(1) = lintCounter3
-                                lintCounter2(2) = lintCounter4
-                                lintCounter2(3) = lintCounter5
-                                mobjDepositLevelDetails.Add(lintCounter2)
+                                lintDepositLevelDetail(1) = lintExchangeId
+                                lintDepositLevelDetail(2) = lintMarketId
+                                lintDepositLevelDetail(3) = lintProductId
+                                mobjDepositLevelDetails.Add(lintDepositLevelDetail)
                             End If
                         End If
                     End If
@@ -373,29 +373,29 @@ Partial Public Class frmUserDeposit
 #Region "Get User Deposit Level Details"
     Public Sub GetUserDepositLevelDetails(ByVal pintCategory As Integer, ByVal pintDepositLevel As Integer, ByRef pobjDepositLevelDetails As ArrayList)
         Dim lintCounter3 As Integer
-        Dim lintCounter2() As Integer
+        Dim lintDepositLevelDetail() As Integer
         Dim TempHash As Hashtable = New Hashtable()
-        lintCounter2 = New Integer(3) {}
+        lintDepositLevelDetail = New Integer(3) {}
         Dim lintDepositLevel() As Integer = New Integer(3) {}
         ' Only level 0 adds anything: a single entry with every element zero. Any other level
         ' leaves the list unchanged.
         If pintDepositLevel = 0 Then
-            lintCounter2 = New Integer(3) {}
-            pobjDepositLevelDetails.Add(lintCounter2)
+            lintDepositLevelDetail = New Integer(3) {}
+            pobjDepositLevelDetails.Add(lintDepositLevelDetail)
         End If
     End Sub
 #End Region
 #Region "Get Deposit Level Details"
     Public Sub GetDepositLevelDetails(ByVal pintCategory As Integer, ByVal pintDepositLevel As Integer, ByRef pobjDepositLevelDetails As ArrayList)
         Dim lintCounter4 As Integer
-        Dim lintCounter2() As Integer
+        Dim lintDepositLevelDetail() As Integer
         Dim lintListItem() As Integer
         Dim lintCounter3 As Integer
         Dim TempHash As Hashtable = New Hashtable()
         Dim lintDepositLevel() As Integer
         Dim lstrKey As String
 
-        lintCounter2 = New Integer(3) {}
+        lintDepositLevelDetail = New Integer(3) {}
         lintDepositLevel = New Integer(3) {}
 
         ' Mask of kept positions {category, exchange, market, product}. Category is always kept.
@@ -438,21 +438,21 @@ Partial Public Class frmUserDeposit
                     ' Masked-out positions become zero, so entries that differ only there collapse
                     ' to one key. For example, level 3 turns {1, 5, 2, 4} into the key "1|5|2|0|".
                     If lintDepositLevel(lintCounter4) = 1 Then
-                        lintCounter2(lintCounter4) = lintListItem(lintCounter4)
+                        lintDepositLevelDetail(lintCounter4) = lintListItem(lintCounter4)
                     Else
-                        lintCounter2(lintCounter4) = 0
+                        lintDepositLevelDetail(lintCounter4) = 0
                     End If
-                    lstrKey = lstrKey & lintCounter2(lintCounter4) & "|"
+                    lstrKey = lstrKey & lintDepositLevelDetail(lintCounter4) & "|"
                 Next
                 ' Each masked tuple is added at most once, and a fixed set of keys is never added
                 ' even when new. The output list is appended to, not cleared.
                 If TempHash.Item(lstrKey) Is Nothing AndAlso lstrKey <> "" AndAlso lstrKey <> "2|1|3|0|" AndAlso lstrKey <> "2|1|3|1|" AndAlso lstrKey <> "2|1|3|2|" AndAlso lstrKey <> "2|2|3|0|" AndAlso lstrKey <> "2|2|3|1|" AndAlso lstrKey <> "2|2|3|2|" Then
                     TempHash.Add(lstrKey, lstrKey)
-                    pobjDepositLevelDetails.Add(lintCounter2)
+                    pobjDepositLevelDetails.Add(lintDepositLevelDetail)
                     ' The output list holds the added array by reference, so a new buffer is
                     ' needed before the next pass. After a skipped duplicate the same buffer is
                     ' simply overwritten.
-                    lintCounter2 = New Integer(3) {}
+                    lintDepositLevelDetail = New Integer(3) {}
                 End If
 
             End If
