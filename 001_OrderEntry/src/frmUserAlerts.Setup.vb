@@ -425,7 +425,7 @@ CheckValue:
     ''' </summary>
     Private Sub PopulateContolsForKey()
         Dim clsStrKey() As String = Key.Split("^"c)
-        If CDbl(clsStrKey(0)) = 60 Then
+        If CDbl(clsStrKey(0)) = UserAlertsController.Security_Index.Security Then
             Dim strExchangeId, strMarketId, strToken As String
             strExchangeId = clsStrKey(1)
             strMarketId = clsStrKey(2)
