@@ -424,12 +424,12 @@ CheckValue:
     ''' throw.
     ''' </summary>
     Private Sub PopulateContolsForKey()
-        Dim clsStrKey() As String = Key.Split("^"c)
-        If CDbl(clsStrKey(0)) = UserAlertsController.Security_Index.Security Then
+        Dim strKeyParts() As String = Key.Split("^"c)
+        If CDbl(strKeyParts(0)) = UserAlertsController.Security_Index.Security Then
             Dim strExchangeId, strMarketId, strToken As String
-            strExchangeId = clsStrKey(1)
-            strMarketId = clsStrKey(2)
-            strToken = clsStrKey(3)
+            strExchangeId = strKeyParts(1)
+            strMarketId = strKeyParts(2)
+            strToken = strKeyParts(3)
             Dim objBaseScript As IScript = gobjUtilityScript.GetScript(strExchangeId, strToken, strMarketId)
 
             ' If no script is found for the key, nothing is filled, but the controls are still
@@ -457,7 +457,7 @@ CheckValue:
             Me.rbnUAIndex.Checked = True
             cboUAIndexName.Enabled = True
             cboUAIndexName.Items.Clear()
-            Dim objIndex As Indices = gobjUtilityScript.gobjIndicesById(clsStrKey(1))
+            Dim objIndex As Indices = gobjUtilityScript.gobjIndicesById(strKeyParts(1))
             If Not objIndex Is Nothing Then
                 Me.cboUAEXID.Text = gobjUtilityEMS.GetExchangeString(objIndex.Source)
                 Me.cboUASegmentId.Text = gobjUtilityEMS.GetMarketString(objIndex.Segment)
