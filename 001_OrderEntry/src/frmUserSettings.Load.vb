@@ -296,19 +296,19 @@ Partial Public Class frmUserSettings : Inherits cmpForm
                 ' Only the single style values 1, 2, 4 and 8 are recognised. Any other value, such
                 ' as a combined 3, falls back to Regular. Regular is zero, so adding it changes
                 ' nothing.
-                If CDbl(strFontProps(2)) = 1 Then
+                If CDbl(strFontProps(FontParameters.FontStyle)) = 1 Then
                     objFontStyle = System.Drawing.FontStyle.Bold + System.Drawing.FontStyle.Regular
-                ElseIf CDbl(strFontProps(2)) = 2 Then
+                ElseIf CDbl(strFontProps(FontParameters.FontStyle)) = 2 Then
                     objFontStyle = System.Drawing.FontStyle.Italic + System.Drawing.FontStyle.Regular
-                ElseIf CDbl(strFontProps(2)) = 4 Then
+                ElseIf CDbl(strFontProps(FontParameters.FontStyle)) = 4 Then
                     objFontStyle = System.Drawing.FontStyle.Strikeout + System.Drawing.FontStyle.Regular
-                ElseIf CDbl(strFontProps(2)) = 8 Then
+                ElseIf CDbl(strFontProps(FontParameters.FontStyle)) = 8 Then
                     objFontStyle = System.Drawing.FontStyle.Underline + System.Drawing.FontStyle.Regular
                 End If
 
                 ' Unlike the two fonts below, this has no Try. A bad size or font name here raises
                 ' out of the load handler.
-                lblSETInteractiveFont.Font = New System.Drawing.Font(strFontProps(0), CSng(strFontProps(1)), objFontStyle)
+                lblSETInteractiveFont.Font = New System.Drawing.Font(strFontProps(FontParameters.FontFamilyName), CSng(strFontProps(FontParameters.FontSize)), objFontStyle)
             End If
         End If
         If gobjIndicesFont IsNot Nothing AndAlso gobjIndicesFont <> "" Then
@@ -316,18 +316,18 @@ Partial Public Class frmUserSettings : Inherits cmpForm
             If strFontProps.Length = 3 Then
                 Dim objFontStyle As System.Drawing.FontStyle
                 objFontStyle = System.Drawing.FontStyle.Regular
-                If CDbl(strFontProps(2)) = 1 Then
+                If CDbl(strFontProps(FontParameters.FontStyle)) = 1 Then
                     objFontStyle = System.Drawing.FontStyle.Bold + System.Drawing.FontStyle.Regular
-                ElseIf CDbl(strFontProps(2)) = 2 Then
+                ElseIf CDbl(strFontProps(FontParameters.FontStyle)) = 2 Then
                     objFontStyle = System.Drawing.FontStyle.Italic + System.Drawing.FontStyle.Regular
-                ElseIf CDbl(strFontProps(2)) = 4 Then
+                ElseIf CDbl(strFontProps(FontParameters.FontStyle)) = 4 Then
                     objFontStyle = System.Drawing.FontStyle.Strikeout + System.Drawing.FontStyle.Regular
-                ElseIf CDbl(strFontProps(2)) = 8 Then
+                ElseIf CDbl(strFontProps(FontParameters.FontStyle)) = 8 Then
                     objFontStyle = System.Drawing.FontStyle.Underline + System.Drawing.FontStyle.Regular
                 End If
                 Try
                     ' A font that cannot be built is ignored and the designer font stays.
-                    lblIndicesFontSelector.Font = New System.Drawing.Font(strFontProps(0), CSng(strFontProps(1)), objFontStyle)
+                    lblIndicesFontSelector.Font = New System.Drawing.Font(strFontProps(FontParameters.FontFamilyName), CSng(strFontProps(FontParameters.FontSize)), objFontStyle)
                 Catch ex As Exception
                 End Try
             End If
@@ -340,17 +340,17 @@ Partial Public Class frmUserSettings : Inherits cmpForm
             If strFontProps.Length = 3 Then
                 Dim objFontStyle As System.Drawing.FontStyle
                 objFontStyle = System.Drawing.FontStyle.Regular
-                If CDbl(strFontProps(2)) = 1 Then
+                If CDbl(strFontProps(FontParameters.FontStyle)) = 1 Then
                     objFontStyle = System.Drawing.FontStyle.Bold + System.Drawing.FontStyle.Regular
-                ElseIf CDbl(strFontProps(2)) = 2 Then
+                ElseIf CDbl(strFontProps(FontParameters.FontStyle)) = 2 Then
                     objFontStyle = System.Drawing.FontStyle.Italic + System.Drawing.FontStyle.Regular
-                ElseIf CDbl(strFontProps(2)) = 4 Then
+                ElseIf CDbl(strFontProps(FontParameters.FontStyle)) = 4 Then
                     objFontStyle = System.Drawing.FontStyle.Strikeout + System.Drawing.FontStyle.Regular
-                ElseIf CDbl(strFontProps(2)) = 8 Then
+                ElseIf CDbl(strFontProps(FontParameters.FontStyle)) = 8 Then
                     objFontStyle = System.Drawing.FontStyle.Underline + System.Drawing.FontStyle.Regular
                 End If
                 Try
-                    lblListViewFontSelector.Font = New System.Drawing.Font(strFontProps(0), CSng(strFontProps(1)), objFontStyle)
+                    lblListViewFontSelector.Font = New System.Drawing.Font(strFontProps(FontParameters.FontFamilyName), CSng(strFontProps(FontParameters.FontSize)), objFontStyle)
 
                 Catch ex As Exception
                 End Try
