@@ -119,7 +119,7 @@ Public Class frmScreenFieldsSQL
         cboScreenName.DisplayMember = "Text"
     End Sub
 
-    Private Sub frmScreenFields_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmScreenFieldsSQL_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         LoadScreenFields()
 

@@ -64,7 +64,7 @@ Public Class frmTradeModificationNetPosition
     ''' Runs on every close, including Cancel, so the event always fires; a blank quantity is sent
     ''' as 0.
     ''' </summary>
-    Private Sub frmPartialSquareOffQtyForm_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
+    Private Sub frmTradeModificationNetPosition_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         If Me.txtQty.Text.Trim.Length = 0 Then
             Me.txtQty.Text = 0
         End If
