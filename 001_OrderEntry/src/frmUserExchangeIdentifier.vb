@@ -150,7 +150,7 @@ Public Class frmUserExchangeIdentifier
             Exit Sub
         End If
         ' The pin must be exactly 6 digits, matching the box's MaxLength and FIELDLENGTHS.PINCODE.
-        If txtPincode.Text.Length < 6 Then
+        If txtPincode.Text.Length < FIELDLENGTHS.PINCODE Then
             MyMessage.Show("Please enter the Valid Pin Code", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             txtPincode.Select()
             Exit Sub
@@ -159,13 +159,13 @@ Public Class frmUserExchangeIdentifier
             MyMessage.Show("Please enter the Branch Code", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             txtBrCode.Select()
             Exit Sub
-        ElseIf txtBrCode.Text.Length < 4 Then
+        ElseIf txtBrCode.Text.Length < FIELDLENGTHS.BRCODE Then
             If cmbExchange.Text = Constants.General.EX_ZALVITRO OrElse cmbExchange.Text = Constants.General.EX_USE Then
                 MyMessage.Show("Please enter the 4 digits Branch Code", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 txtBrCode.Select()
                 Exit Sub
             End If
-        ElseIf txtBrCode.Text.Length = 4 Then
+        ElseIf txtBrCode.Text.Length = FIELDLENGTHS.BRCODE Then
             If (cmbExchange.Text <> Constants.General.EX_ZALVITRO) AndAlso (cmbExchange.Text <> Constants.General.EX_USE) Then
                 MyMessage.Show("Please enter the 3 digits Branch Code", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 txtBrCode.Select()
@@ -177,7 +177,7 @@ Public Class frmUserExchangeIdentifier
             txtTerminalID.Select()
             Exit Sub
         End If
-        If txtTerminalID.Text.Length < 3 Then
+        If txtTerminalID.Text.Length < FIELDLENGTHS.TERMINALID Then
             MyMessage.Show("Please enter the 3 digit Terminal ID", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             txtTerminalID.Select()
             Exit Sub
@@ -581,9 +581,9 @@ Public Class frmUserExchangeIdentifier
         ' USE and 3 for all other exchanges.
         txtBrCode.Text = ""
         If cmbExchange.Text = Constants.General.EX_ZALVITRO OrElse cmbExchange.Text = Constants.General.EX_USE Then
-            txtBrCode.MaxLength = 4
+            txtBrCode.MaxLength = FIELDLENGTHS.BRCODE
         Else
-            txtBrCode.MaxLength = 3
+            txtBrCode.MaxLength = FIELDLENGTHS.BRCODE - 1
         End If
 
     End Sub
