@@ -262,7 +262,7 @@ Partial Public Class frmUser
             mlblProfileType(intLoopIndex).Location = New System.Drawing.Point(200, 100 + intLoopIndex * 30)
             mlblProfileType(intLoopIndex).Name = "lblProfileType" + CStr(intLoopIndex)
             mlblProfileType(intLoopIndex).TabIndex = 0
-            mlblProfileType(intLoopIndex).Text = mobjUserProfileRecords.getField(intLoopIndex + 1, 13)
+            mlblProfileType(intLoopIndex).Text = mobjUserProfileRecords.getField(intLoopIndex + 1, UserProfileMessage.ProfileTypeDescription)
 
 
             If mtxtProfileName(intLoopIndex) Is Nothing Then
@@ -279,7 +279,7 @@ Partial Public Class frmUser
             ' Each row gets a name box at 2 * (i + 1) and its button one higher, so row 0 tabs 2
             ' then 3.
             mtxtProfileName(intLoopIndex).TabIndex = 2 * (intLoopIndex + 1)
-            mtxtProfileName(intLoopIndex).Text = mobjUserProfileRecords.getField(intLoopIndex + 1, 14)
+            mtxtProfileName(intLoopIndex).Text = mobjUserProfileRecords.getField(intLoopIndex + 1, UserProfileMessage.ProfileName)
             mtxtProfileName(intLoopIndex).Enabled = False
 
             If mbtnProfileSearch(intLoopIndex) Is Nothing Then
@@ -331,41 +331,41 @@ Partial Public Class frmUser
             lintOffset = lintLoopIndex * ROW_COUNT
             lstrIndex = CStr(lintLoopIndex)
 
-            astrKeys(lintOffset + 0) = UserProfileBean.f_Id + lstrIndex
-            astrValues(lintOffset + 0) = mobjUserProfileRecords.getField(lintLoopIndex + 1, 0)
+            astrKeys(lintOffset + UserProfileMessage.Id) = UserProfileBean.f_Id + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.Id) = mobjUserProfileRecords.getField(lintLoopIndex + 1, UserProfileMessage.Id)
 
-            astrKeys(lintOffset + 1) = UserProfileBean.f_UsId + lstrIndex
-            astrValues(lintOffset + 1) = mobjUserProfileRecords.getField(lintLoopIndex + 1, 1)
+            astrKeys(lintOffset + UserProfileMessage.UsId) = UserProfileBean.f_UsId + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.UsId) = mobjUserProfileRecords.getField(lintLoopIndex + 1, UserProfileMessage.UsId)
 
-            astrKeys(lintOffset + 2) = UserProfileBean.f_ProfileTypeId + lstrIndex
-            astrValues(lintOffset + 2) = mobjUserProfileRecords.getField(lintLoopIndex + 1, 2)
+            astrKeys(lintOffset + UserProfileMessage.ProfileTypeId) = UserProfileBean.f_ProfileTypeId + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.ProfileTypeId) = mobjUserProfileRecords.getField(lintLoopIndex + 1, UserProfileMessage.ProfileTypeId)
 
-            astrKeys(lintOffset + 8) = UserProfileBean.f_Field1 + lstrIndex
-            astrValues(lintOffset + 8) = mobjUserProfileRecords.getField(lintLoopIndex + 1, 8)
+            astrKeys(lintOffset + UserProfileMessage.Field1) = UserProfileBean.f_Field1 + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.Field1) = mobjUserProfileRecords.getField(lintLoopIndex + 1, UserProfileMessage.Field1)
 
-            astrKeys(lintOffset + 9) = UserProfileBean.f_Field2 + lstrIndex
-            astrValues(lintOffset + 9) = mobjUserProfileRecords.getField(lintLoopIndex + 1, 9)
+            astrKeys(lintOffset + UserProfileMessage.Field2) = UserProfileBean.f_Field2 + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.Field2) = mobjUserProfileRecords.getField(lintLoopIndex + 1, UserProfileMessage.Field2)
 
-            astrKeys(lintOffset + 10) = UserProfileBean.f_Field3 + lstrIndex
-            astrValues(lintOffset + 10) = mobjUserProfileRecords.getField(lintLoopIndex + 1, 10)
+            astrKeys(lintOffset + UserProfileMessage.Field3) = UserProfileBean.f_Field3 + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.Field3) = mobjUserProfileRecords.getField(lintLoopIndex + 1, UserProfileMessage.Field3)
 
-            astrKeys(lintOffset + 11) = UserProfileBean.f_Field4 + lstrIndex
-            astrValues(lintOffset + 11) = mobjUserProfileRecords.getField(lintLoopIndex + 1, 11)
+            astrKeys(lintOffset + UserProfileMessage.Field4) = UserProfileBean.f_Field4 + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.Field4) = mobjUserProfileRecords.getField(lintLoopIndex + 1, UserProfileMessage.Field4)
 
-            astrKeys(lintOffset + 12) = UserProfileBean.f_RowState + lstrIndex
-            astrValues(lintOffset + 12) = mobjUserProfileRecords.getField(lintLoopIndex + 1, 12)
+            astrKeys(lintOffset + UserProfileMessage.RowState) = UserProfileBean.f_RowState + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.RowState) = mobjUserProfileRecords.getField(lintLoopIndex + 1, UserProfileMessage.RowState)
 
             'Profile Name has been modified.
-            astrKeys(lintOffset + 14) = UserProfileBean.f_ProfileName + lstrIndex
+            astrKeys(lintOffset + UserProfileMessage.ProfileName) = UserProfileBean.f_ProfileName + lstrIndex
             ' The edited name is sent as typed; the cached records keep the saved name until the
             ' server reports success.
-            astrValues(lintOffset + 14) = mtxtProfileName(lintLoopIndex).Text
+            astrValues(lintOffset + UserProfileMessage.ProfileName) = mtxtProfileName(lintLoopIndex).Text
 
-            astrKeys(lintOffset + 15) = UserBean.f_LoginId + lstrIndex
-            astrValues(lintOffset + 15) = mstrUSLOGINID
+            astrKeys(lintOffset + UserProfileMessage.USLoginId) = UserBean.f_LoginId + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.USLoginId) = mstrUSLOGINID
 
-            astrKeys(lintOffset + 16) = UserBean.f_BackOfficeId + lstrIndex
-            astrValues(lintOffset + 16) = mstrUSBackofficeId
+            astrKeys(lintOffset + UserProfileMessage.USBackOfficeId) = UserBean.f_BackOfficeId + lstrIndex
+            astrValues(lintOffset + UserProfileMessage.USBackOfficeId) = mstrUSBackofficeId
 
         Next
         strRecords = gobjGetDataForStocks.GetDataFromServer(UserConstants.URL_EDIT_USER_PROFILES, astrKeys, astrValues, False, Nothing)
