@@ -565,27 +565,27 @@ Public Class frmStarMFBuySell
 
     Public Sub SetValuesWhileEditOrder(ByVal pstrFolio As String, ByVal pstrKYC As String, ByVal pstrTranMode As String, ByVal pstrTransType As String, ByVal pstrBackOfficeId As String, ByVal pstrRemarks As String, ByVal pstrSubBrokerCode As String, ByVal pstrEUINs As String, ByVal pblnMinRedemtion As Boolean)
         If pstrKYC = "1" Then
-            Me.cmbKyc.SelectedIndex = 0
+            Me.cmbKyc.SelectedIndex = KYCIndex.Yes
         Else
-            Me.cmbKyc.SelectedIndex = 1
+            Me.cmbKyc.SelectedIndex = KYCIndex.No
         End If
 
         ' The indexes are set before the folio text on purpose. Changing the transaction mode
         ' fires cmbTransactionMode_SelectedIndexChanged, which clears txtFolio. Any code other
         ' than "C" or "N" selects Physical.
         If pstrTranMode.Trim.ToUpper = "C" Then
-            Me.cmbTransactionMode.SelectedIndex = 0
+            Me.cmbTransactionMode.SelectedIndex = TransactionModeIndex.CDSLDemat
         ElseIf pstrTranMode.Trim.ToUpper = "N" Then
-            Me.cmbTransactionMode.SelectedIndex = 1
+            Me.cmbTransactionMode.SelectedIndex = TransactionModeIndex.NSDLDemat
         Else
-            Me.cmbTransactionMode.SelectedIndex = 2
+            Me.cmbTransactionMode.SelectedIndex = TransactionModeIndex.Physical
         End If
 
         ' "1" maps back to Fresh and any other value to Additional, matching GetValues.
         If pstrTransType = "1" Then
-            Me.cmbTransactionType.SelectedIndex = 0
+            Me.cmbTransactionType.SelectedIndex = TransactionType.Fresh
         Else
-            Me.cmbTransactionType.SelectedIndex = 1
+            Me.cmbTransactionType.SelectedIndex = TransactionType.Additional
         End If
 
         Me.BackOffice1.SetTxtBackOfficeId = pstrBackOfficeId
