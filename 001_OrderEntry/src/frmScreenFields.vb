@@ -308,7 +308,7 @@ Public Class frmScreenFields
         Dim lstrSCRLSTParemeters() As String
         Dim lstrSCRLSTValues() As String
         Dim lstrFieldMnemonic As String
-        Dim llngErrorNumber As Integer
+        Dim lintFieldIndex As Integer
         Dim lstrColumn As String
 
         Dim lblnret As Boolean
@@ -336,12 +336,12 @@ Public Class frmScreenFields
 
         For lintCounter = 0 To Me.lvwScreenFields.CheckedIndices.Count - 1
 
-            For llngErrorNumber = 0 To lintNumberOfPrmtrs
-                lstrSCRLSTParemeters(lintCounter * lintNumberOfPrmtrs + llngErrorNumber) = Me.mstrSaveParameterNames(llngErrorNumber) & CStr(lintCounter)
+            For lintFieldIndex = 0 To lintNumberOfPrmtrs
+                lstrSCRLSTParemeters(lintCounter * lintNumberOfPrmtrs + lintFieldIndex) = Me.mstrSaveParameterNames(lintFieldIndex) & CStr(lintCounter)
                 If mintNumberOfRecords > lintCounter Then
                     ' Fetched records are reused by position, so checked item n takes over the
                     ' stored values of record n+1.
-                    lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + llngErrorNumber) = mobjRecordHelper.getField(lintCounter + 1, llngErrorNumber)
+                    lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + lintFieldIndex) = mobjRecordHelper.getField(lintCounter + 1, lintFieldIndex)
                 End If
             Next
 
@@ -383,9 +383,9 @@ Public Class frmScreenFields
         ' Rows that were shown but are now unchecked are sent blank. They keep only the fetched
         ' record id and the value at the block's last index.
         For lintCounter = lvwScreenFields.CheckedItems.Count To mintNumberOfShowRecords - 1
-            For llngErrorNumber = 0 To lintNumberOfPrmtrs
-                lstrSCRLSTParemeters(lintCounter * lintNumberOfPrmtrs + llngErrorNumber) = Me.mstrSaveParameterNames(llngErrorNumber) & CStr(lintCounter)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + llngErrorNumber) = ""
+            For lintFieldIndex = 0 To lintNumberOfPrmtrs
+                lstrSCRLSTParemeters(lintCounter * lintNumberOfPrmtrs + lintFieldIndex) = Me.mstrSaveParameterNames(lintFieldIndex) & CStr(lintCounter)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + lintFieldIndex) = ""
             Next
             lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs) = mobjRecordHelper.getField(lintCounter + 1, UserScreenFields.USFID)
             lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + lintNumberOfPrmtrs - 1) = mobjRecordHelper.getField(lintCounter + 1, lintNumberOfPrmtrs - 1)

@@ -293,7 +293,7 @@ Public Class frmScreenFieldsSQL
 
     Private Function SaveData(ByRef pobjColumnHeader As ListView.ColumnHeaderCollection) As String
         Dim intCtr As Integer
-        Dim intCtr1 As Integer
+        Dim intFieldIndex As Integer
         Dim intRows As Integer
         Dim intNumberSelected As Integer
         Dim pstrParameterNames() As String
@@ -329,13 +329,13 @@ Public Class frmScreenFieldsSQL
         ' they should be used in the same Order
 
         For intRows = 0 To lvwScreenFields.CheckedIndices.Count - 1
-            For intCtr1 = 0 To intCtr
+            For intFieldIndex = 0 To intCtr
                 ' Row r starts at r times the constant, and each name gets the row number
                 ' appended, so row 2 sends the Id name followed by "2". Values are copied from
                 ' record r+1 only while that record exists.
-                pstrParameterNames(intRows * intCtr + intCtr1) = mstrSaveParameterNames(intCtr1) & CStr(intRows)
+                pstrParameterNames(intRows * intCtr + intFieldIndex) = mstrSaveParameterNames(intFieldIndex) & CStr(intRows)
                 If mintNumberOfRecords > intRows Then
-                    pstrParameterValues(intRows * intCtr + intCtr1) = mobjRecordHelper.getField(intRows + 1, intCtr1)
+                    pstrParameterValues(intRows * intCtr + intFieldIndex) = mobjRecordHelper.getField(intRows + 1, intFieldIndex)
                 End If
             Next
             If intRows <= mintNumberOfRecords Then
@@ -375,9 +375,9 @@ Public Class frmScreenFieldsSQL
         ' Rows that were checked at load but are no longer covered are sent blank, except the Id
         ' and the value in the slot just before the next row starts.
         For intRows = lvwScreenFields.CheckedItems.Count To mintNumberOfShowRecords - 1
-            For intCtr1 = 0 To intCtr
-                pstrParameterNames(intRows * intCtr + intCtr1) = mstrSaveParameterNames(intCtr1) & CStr(intRows)
-                pstrParameterValues(intRows * intCtr + intCtr1) = ""
+            For intFieldIndex = 0 To intCtr
+                pstrParameterNames(intRows * intCtr + intFieldIndex) = mstrSaveParameterNames(intFieldIndex) & CStr(intRows)
+                pstrParameterValues(intRows * intCtr + intFieldIndex) = ""
             Next
             pstrParameterValues(intRows * intCtr) = mobjRecordHelper.getField(intRows + 1, UserScreenFields.USFID)
             pstrParameterValues(intRows * intCtr + intCtr - 1) = mobjRecordHelper.getField(intRows + 1, intCtr - 1)
