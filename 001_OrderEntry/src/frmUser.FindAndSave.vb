@@ -446,8 +446,8 @@ Partial Public Class frmUser
 
         Dim strUserId As String
         Dim objStringReader As String
-        Dim strParam1() As String
-        Dim strValue1() As String
+        Dim strParamNames() As String
+        Dim strParamValues() As String
         Dim strMessage As String
 
 
@@ -508,21 +508,21 @@ Partial Public Class frmUser
 
             mobjRecordHelper.setFieldByName(NameValueIndexes.UserValueIndex, UserBean.f_Flags, GetPermissionFromControls(grpUSFlags.Controls))
 
-            strParam1 = mobjRecordHelper.getRecord(ROW_COLUMN_NAME)
-            strValue1 = mobjRecordHelper.getRecord(ROW_DATA_START)
+            strParamNames = mobjRecordHelper.getRecord(ROW_COLUMN_NAME)
+            strParamValues = mobjRecordHelper.getRecord(ROW_DATA_START)
 
             Try
                 ' ReDim Preserve to Length + 2 raises the upper bound by two, adding three empty
                 ' slots. For example, 14 elements become 17, with indices 14 to 16 left Nothing.
                 ' Both arrays grow alike, so names and values stay paired.
-                ReDim Preserve strParam1(strParam1.Length + 2)
-                ReDim Preserve strValue1(strValue1.Length + 2)
+                ReDim Preserve strParamNames(strParamNames.Length + 2)
+                ReDim Preserve strParamValues(strParamValues.Length + 2)
 
                 ' The presence of a USID decides add versus edit, not flgAdd or flgEdit.
                 If strUserId.Trim <> "" Then
-                    objStringReader = GetDataFromServer(URL_EDIT_USER, strParam1, strValue1, False, Nothing, False, "")
+                    objStringReader = GetDataFromServer(URL_EDIT_USER, strParamNames, strParamValues, False, Nothing, False, "")
                 Else
-                    objStringReader = GetDataFromServer(URL_ADD_USER, strParam1, strValue1, False, Nothing, False, "")
+                    objStringReader = GetDataFromServer(URL_ADD_USER, strParamNames, strParamValues, False, Nothing, False, "")
                 End If
             Catch exp As Exception
                 MyMessage.Show(exp.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
