@@ -218,16 +218,16 @@ Partial Public Class frmUserDeposit
             ' In edit mode the user and back office ids are locked, and the existing deposit is
             ' requested by its UDID.
             If mlngId <> ADD_MODE Then
-                Dim pstrParams2(), pstrvalue2() As String
-                ReDim pstrParams2(3)
-                ReDim pstrvalue2(3)
+                Dim pstrParamNames(), pstrParamValues() As String
+                ReDim pstrParamNames(3)
+                ReDim pstrParamValues(3)
 
                 Me.txtUDUSID.Enabled = False 'created on [11 jan 2011] to disable text box
                 Me.ctlUSBackOfficeId.Enabled = False
 
-                pstrParams2(0) = "UDID"
-                pstrvalue2(0) = Me.mlngId
-                GetDataFromServer(SERVLET_NAME_USERDEPOSIT_PREEDIT, pstrParams2, pstrvalue2, False, mobjDelegate, False, "")
+                pstrParamNames(0) = "UDID"
+                pstrParamValues(0) = Me.mlngId
+                GetDataFromServer(SERVLET_NAME_USERDEPOSIT_PREEDIT, pstrParamNames, pstrParamValues, False, mobjDelegate, False, "")
 
 
             Else
@@ -266,7 +266,7 @@ Partial Public Class frmUserDeposit
                     Dim pintDeposlevel As Integer
                     Dim pintDepostLevelFirstDigit As Integer
                     Dim pintDepostLevelSecondDigit As Integer
-                    Dim pintTemp As Integer
+                    Dim pintRow As Integer
                     ' The error header is the text before the last "~". If the response has no
                     ' "~", LastIndexOf gives -1, Substring throws, and the exception is only
                     ' logged below.
@@ -283,13 +283,13 @@ Partial Public Class frmUserDeposit
                     Me.mobjPreviousRH = New RecordHelper(pstrResult)
 
 
-                    For pintTemp = ROW_DATA_START To mobjPreviousRH.numberOfRecords - 1
+                    For pintRow = ROW_DATA_START To mobjPreviousRH.numberOfRecords - 1
 
                         ' An empty level field keeps the value from the previous row, or 0 on the
                         ' first row.
-                        If Me.mobjPreviousRH.getFieldByName(pintTemp, UserDepositBean.f_DepositLevel) <> "" Then
+                        If Me.mobjPreviousRH.getFieldByName(pintRow, UserDepositBean.f_DepositLevel) <> "" Then
 
-                            pintDeposlevel = CType(Me.mobjPreviousRH.getFieldByName(pintTemp, UserDepositBean.f_DepositLevel), Integer)
+                            pintDeposlevel = CType(Me.mobjPreviousRH.getFieldByName(pintRow, UserDepositBean.f_DepositLevel), Integer)
                         End If
 
                         ' A deposit level packs two combo indexes: tens are the securities level
@@ -311,9 +311,9 @@ Partial Public Class frmUserDeposit
                             ConstructUserLevelForm(pintDepostLevelFirstDigit, pintDepostLevelSecondDigit)
                             PopulateUserForm()
 
-                        ElseIf Convert.ToString(mlngId) = Me.mobjPreviousRH.getFieldByName(pintTemp, UserDepositBean.f_Id) Then
+                        ElseIf Convert.ToString(mlngId) = Me.mobjPreviousRH.getFieldByName(pintRow, UserDepositBean.f_Id) Then
 
-                            pintDeposlevel = CType(Me.mobjPreviousRH.getFieldByName(pintTemp, UserDepositBean.f_DepositLevel), Integer)
+                            pintDeposlevel = CType(Me.mobjPreviousRH.getFieldByName(pintRow, UserDepositBean.f_DepositLevel), Integer)
                             If pintDeposlevel > 10 Then
                                 pintDepostLevelFirstDigit = Math.Floor(pintDeposlevel / 10)
                                 pintDepostLevelSecondDigit = pintDeposlevel Mod 10
