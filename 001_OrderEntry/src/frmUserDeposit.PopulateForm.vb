@@ -374,7 +374,7 @@ Partial Public Class frmUserDeposit
     Public Sub GetUserDepositLevelDetails(ByVal pintCategory As Integer, ByVal pintDepositLevel As Integer, ByRef pobjDepositLevelDetails As ArrayList)
         Dim lintCounter3 As Integer
         Dim lintDepositLevelDetail() As Integer
-        Dim TempHash As Hashtable = New Hashtable()
+        Dim lobjAddedKeys As Hashtable = New Hashtable()
         lintDepositLevelDetail = New Integer(3) {}
         Dim lintDepositLevel() As Integer = New Integer(3) {}
         ' Only level 0 adds anything: a single entry with every element zero. Any other level
@@ -391,7 +391,7 @@ Partial Public Class frmUserDeposit
         Dim lintDepositLevelDetail() As Integer
         Dim lintListItem() As Integer
         Dim lintCounter3 As Integer
-        Dim TempHash As Hashtable = New Hashtable()
+        Dim lobjAddedKeys As Hashtable = New Hashtable()
         Dim lintDepositLevel() As Integer
         Dim lstrKey As String
 
@@ -446,8 +446,8 @@ Partial Public Class frmUserDeposit
                 Next
                 ' Each masked tuple is added at most once, and a fixed set of keys is never added
                 ' even when new. The output list is appended to, not cleared.
-                If TempHash.Item(lstrKey) Is Nothing AndAlso lstrKey <> "" AndAlso lstrKey <> "2|1|3|0|" AndAlso lstrKey <> "2|1|3|1|" AndAlso lstrKey <> "2|1|3|2|" AndAlso lstrKey <> "2|2|3|0|" AndAlso lstrKey <> "2|2|3|1|" AndAlso lstrKey <> "2|2|3|2|" Then
-                    TempHash.Add(lstrKey, lstrKey)
+                If lobjAddedKeys.Item(lstrKey) Is Nothing AndAlso lstrKey <> "" AndAlso lstrKey <> "2|1|3|0|" AndAlso lstrKey <> "2|1|3|1|" AndAlso lstrKey <> "2|1|3|2|" AndAlso lstrKey <> "2|2|3|0|" AndAlso lstrKey <> "2|2|3|1|" AndAlso lstrKey <> "2|2|3|2|" Then
+                    lobjAddedKeys.Add(lstrKey, lstrKey)
                     pobjDepositLevelDetails.Add(lintDepositLevelDetail)
                     ' The output list holds the added array by reference, so a new buffer is
                     ' needed before the next pass. After a skipped duplicate the same buffer is
