@@ -45,7 +45,7 @@ Partial Public Class frmUserDeposit
         Dim lstResults As New ArrayList()
         Dim i As Integer, n As Integer
         Dim strTempHeading As String
-        Dim x As String
+        Dim strBlockDeposit As String
         Dim lngTempDepositLevelValue As Integer
         Dim strTempKeys As String = ""
         If mblnConstructForm = False Then Exit Sub
@@ -374,12 +374,12 @@ Partial Public Class frmUserDeposit
                 ' mblockDeposits must not be Nothing on this path, because its Length is read
                 ' before any entry is checked.
                 If Not mblnAllowUserDeposits AndAlso mblockDeposits.Length > 0 Then
-                    For Each x In mblockDeposits
+                    For Each strBlockDeposit In mblockDeposits
                         ' The match is a substring test on the upper-cased heading, so an entry
                         ' such as "ZALVITRO" locks every row whose heading contains ZALVITRO. Blank entries
                         ' are skipped. The entry itself is not trimmed before matching, so any
                         ' spaces around it must also appear in the heading.
-                        If x.Trim <> "" AndAlso strTempHeading.IndexOf(UCase(x)) <> -1 Then
+                        If strBlockDeposit.Trim <> "" AndAlso strTempHeading.IndexOf(UCase(strBlockDeposit)) <> -1 Then
                             ' The recalculation runs while the boxes are still enabled, and only
                             ' then is the row locked. The first matching entry is enough, so the
                             ' loop exits after it.
