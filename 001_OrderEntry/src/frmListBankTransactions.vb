@@ -623,17 +623,17 @@ Partial Public Class frmListBankTransactions
             ' Serializes refreshes, so two responses cannot rebuild the list at the same time.
             SyncLock Me
                 Logger.WriteLog("RefreshForm enter", True)
-                Dim lobjDumpVariable As RecordSplitter.RecordHelper = Nothing
+                Dim lobjReplyRecords As RecordSplitter.RecordHelper = Nothing
                 Try
                     ' The text after the last "~" is the totals record, so it is cut off before
                     ' the rows are parsed. Without a "~" past position 0, the whole result is
                     ' parsed.
                     If pstrResult.LastIndexOf("~") > 0 Then
-                        lobjDumpVariable = New RecordSplitter.RecordHelper(pstrResult.Substring(0, pstrResult.LastIndexOf("~")))
+                        lobjReplyRecords = New RecordSplitter.RecordHelper(pstrResult.Substring(0, pstrResult.LastIndexOf("~")))
                     Else
-                        lobjDumpVariable = New RecordSplitter.RecordHelper(pstrResult)
+                        lobjReplyRecords = New RecordSplitter.RecordHelper(pstrResult)
                     End If
-                    If lobjDumpVariable.getField(0, 0).ToString.Contains("<head><title>Error Page </title></head>") = True Then
+                    If lobjReplyRecords.getField(0, 0).ToString.Contains("<head><title>Error Page </title></head>") = True Then
                         Exit Sub
                     End If
 
@@ -642,14 +642,14 @@ Partial Public Class frmListBankTransactions
                     ' A positive value in field 0 of record 0 is treated as an error: field 1 is
                     ' shown and the list is cleared. A non-numeric value throws into the catch
                     ' below.
-                    If CInt(lobjDumpVariable.getField(0, 0)) > 0 Then
-                        MessageBox_Show(Me, lobjDumpVariable.getField(0, 1), gstrMyTitle, Me.Text, MessageBoxIcon.Warning)
-                        ClearList(lobjDumpVariable)
+                    If CInt(lobjReplyRecords.getField(0, 0)) > 0 Then
+                        MessageBox_Show(Me, lobjReplyRecords.getField(0, 1), gstrMyTitle, Me.Text, MessageBoxIcon.Warning)
+                        ClearList(lobjReplyRecords)
                     Else
-                        lobjDumpVariable.setField(0, 4, CStr(-1))
+                        lobjReplyRecords.setField(0, 4, CStr(-1))
 
                         ' Totals are parsed only when the response has more than five records.
-                        If lobjDumpVariable.records.Length > 5 Then
+                        If lobjReplyRecords.records.Length > 5 Then
                             Dim lobjExtraRecordHelper As RecordSplitter.RecordHelper
                             Dim lstrExtraRec As String
                             Try
@@ -659,7 +659,7 @@ Partial Public Class frmListBankTransactions
                                 ' lookup.
                                 lstrExtraRec = "~" & pstrResult.Substring(pstrResult.LastIndexOf("~"), (pstrResult.Length - pstrResult.LastIndexOf("~"))) & "~~~"
                                 lobjExtraRecordHelper = New RecordSplitter.RecordHelper(lstrExtraRec)
-                                lobjExtraRecordHelper.records(1) = lobjDumpVariable.getRecord(1)
+                                lobjExtraRecordHelper.records(1) = lobjReplyRecords.getRecord(1)
                                 lobjExtraRecordHelper.records(Constants.LEVEL_5) = lobjExtraRecordHelper.records(Constants.LEVEL_2)
                                 ' Empty totals become 0. Any parse failure is swallowed, leaving
                                 ' the previous totals in place.
@@ -674,7 +674,7 @@ Partial Public Class frmListBankTransactions
                         ' load do not carry over.
                         mobjEarlyTrades.Clear()
                         Logger.WriteLog("start Set msg", True)
-                        Me.ctlInheritedList.SetMessageForOrderBook(lobjDumpVariable, glstRemarksColl, mstrInternalRemarks)
+                        Me.ctlInheritedList.SetMessageForOrderBook(lobjReplyRecords, glstRemarksColl, mstrInternalRemarks)
                         Logger.WriteLog("End Set msg", True)
                         mblnFocusOnOrdList = True
                     End If
@@ -690,11 +690,11 @@ Partial Public Class frmListBankTransactions
                 ' are redrawn.
                 Try
                     InitializeColumnIndexes()
-                    lobjDumpVariable = Nothing
+                    lobjReplyRecords = Nothing
                     EnabledDisable(True)
                     ' GetLablelNSetFocus does not read its argument, so passing Nothing has no
                     ' effect.
-                    GetLablelNSetFocus(lobjDumpVariable)
+                    GetLablelNSetFocus(lobjReplyRecords)
                 Catch ex As Exception
                     Logger.WriteLog("frmListBankTransactions RefreshForm Exception1" & ex.Message)
                 End Try

@@ -215,13 +215,13 @@ Partial Public Class frmListOrders
             Exit Sub
         End If
         SyncLock Me
-            Dim lobjDumpVariable As RecordHelper = Nothing
+            Dim lobjReplyRecords As RecordHelper = Nothing
             Try
-                If Not ReadOrderListReply(pstrResult, lobjDumpVariable, mlngTotalQty, mlngTotalPendingQty, mdmlTotalOrderValue) Then
-                    MessageBox_Show(Me, lobjDumpVariable.getField(0, 1), gstrMyTitle, Me.Text, MessageBoxIcon.Warning)
-                    ClearList(lobjDumpVariable)
+                If Not ReadOrderListReply(pstrResult, lobjReplyRecords, mlngTotalQty, mlngTotalPendingQty, mdmlTotalOrderValue) Then
+                    MessageBox_Show(Me, lobjReplyRecords.getField(0, 1), gstrMyTitle, Me.Text, MessageBoxIcon.Warning)
+                    ClearList(lobjReplyRecords)
                 Else
-                    ctlInheritedList.SetMessageForOrderBook(lobjDumpVariable, glstRemarksColl, "")
+                    ctlInheritedList.SetMessageForOrderBook(lobjReplyRecords, glstRemarksColl, "")
                     mblnFocusOnOrdList = True
                 End If
                 ClearOrderStatusStrip()
