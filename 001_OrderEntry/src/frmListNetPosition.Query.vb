@@ -397,19 +397,19 @@ Partial Public Class frmListNetPosition
                 If gblnRefreshBooksOnBroadcast Then
                     Dim lobjReplyRecords As RecordSplitter.RecordHelper
                     lobjReplyRecords = New RecordSplitter.RecordHelper(lstrResultFromSync)
-                    Dim lintcounter As Int16
+                    Dim lintFieldCount As Int16
                     ' Header record 0 drives this pass: field 0 equal to "1" or field 1 equal to
                     ' "NULL" means no data, field 2 is how many trailing records to scan, and
                     ' field 3 plus 4 is the field count a position record must have. For example,
                     ' with 10 records, field 2 = 4 and field 3 = 20, records 6 to 8 are read, each
                     ' must hold 24 fields, and fields 20 to 23 are stored.
                     If lobjReplyRecords.getField(0, 0) <> "1" AndAlso lobjReplyRecords.getField(0, 1) <> "NULL" AndAlso lobjReplyRecords.numberOfRecords >= CDbl(lobjReplyRecords.getField(0, 2)) Then
-                        lintcounter = Convert.ToInt16(lobjReplyRecords.getField(0, 3)) + 4
+                        lintFieldCount = Convert.ToInt16(lobjReplyRecords.getField(0, 3)) + 4
                         ' The last record is never stored because the loop stops at
-                        ' numberOfRecords - 2. Records whose length differs from lintcounter are
+                        ' numberOfRecords - 2. Records whose length differs from lintFieldCount are
                         ' skipped.
                         For lintCount As Integer = lobjReplyRecords.numberOfRecords - CDbl(lobjReplyRecords.getField(0, 2)) To lobjReplyRecords.numberOfRecords - 2
-                            If lintcounter = lobjReplyRecords.getRecord(lintCount).Length Then
+                            If lintFieldCount = lobjReplyRecords.getRecord(lintCount).Length Then
                                 ' The four values before the end of the record are passed in field
                                 ' order. A value CLng cannot convert ends the whole loop through
                                 ' the empty Catch, and rows stored before it stay stored.
@@ -417,10 +417,10 @@ Partial Public Class frmListNetPosition
                                 lobjReplyRecords.getFieldByName(lintCount, "EXCH", 1), _
                                 lobjReplyRecords.getFieldByName(lintCount, "SELRANEX", 1), _
                                 lobjReplyRecords.getFieldByName(lintCount, "SELECT", 1), _
-                                CLng(lobjReplyRecords.getField(lintCount, lintcounter - 4)), _
-                                CLng(lobjReplyRecords.getField(lintCount, lintcounter - 3)), _
-                                CLng(lobjReplyRecords.getField(lintCount, lintcounter - 2)), _
-                                CLng(lobjReplyRecords.getField(lintCount, lintcounter - 1)), _
+                                CLng(lobjReplyRecords.getField(lintCount, lintFieldCount - 4)), _
+                                CLng(lobjReplyRecords.getField(lintCount, lintFieldCount - 3)), _
+                                CLng(lobjReplyRecords.getField(lintCount, lintFieldCount - 2)), _
+                                CLng(lobjReplyRecords.getField(lintCount, lintFieldCount - 1)), _
                                 lobjReplyRecords.getFieldByName(lintCount, "Dealer Id", 1))
                             End If
                         Next
