@@ -364,38 +364,38 @@ Partial Public Class frmListNetPosition
                 End If
                 'Disable the button till the time operation is over
                 EnableDisableButtons(False)
-                Dim lintPosRef2 As Integer = -1
+                Dim lintCFQtyColIndex As Integer = -1
                 Dim lintPosRef As Integer = 0
                 lintPosRef = CType(ctlInheritedList.CheckedIndices(0), Integer)
                 ' Columns are found by header caption, and -1 means the column is not shown.
                 ' Conversion needs "C/F Qty" to be visible, and renaming a caption breaks these
                 ' lookups.
-                lintPosRef2 = ctlInheritedList.GetColumnIndex("C/F Qty")
-                Dim lintCheckedIndex As Integer
-                Dim lintSpecialIndex As Integer
-                Dim lintCheckBoxIndex As Integer
+                lintCFQtyColIndex = ctlInheritedList.GetColumnIndex("C/F Qty")
+                Dim lintExchColIndex As Integer
+                Dim lintSelranexColIndex As Integer
+                Dim lintSelectColIndex As Integer
                 Dim lintUserIdIndex As Integer
-                lintCheckBoxIndex = ctlInheritedList.GetColumnIndex("Select")
-                lintCheckedIndex = ctlInheritedList.GetColumnIndex("Exch")
-                lintSpecialIndex = ctlInheritedList.GetColumnIndex("Selranex")
+                lintSelectColIndex = ctlInheritedList.GetColumnIndex("Select")
+                lintExchColIndex = ctlInheritedList.GetColumnIndex("Exch")
+                lintSelranexColIndex = ctlInheritedList.GetColumnIndex("Selranex")
                 lintUserIdIndex = ctlInheritedList.GetColumnIndex("UserId")
-                If lintPosRef2 <> -1 Then
+                If lintCFQtyColIndex <> -1 Then
                     Dim strCheckedValue As String
-                    Dim strUserid As String
+                    Dim strToken As String
                     Dim lintUniqueIndex As Integer
                     Dim strUniqueId As String
                     Dim strExch, strSelranex, strUserIdValue As String
 
                     ' The first argument to frmPositionConversion is read from the "Select" column
                     ' of the checked row.
-                    strUserid = ctlInheritedList.GetItemAt(lintPosRef, lintCheckBoxIndex)
-                    strExch = ctlInheritedList.GetItemAt(lintPosRef, lintCheckedIndex)
-                    strSelranex = ctlInheritedList.GetItemAt(lintPosRef, lintSpecialIndex)
+                    strToken = ctlInheritedList.GetItemAt(lintPosRef, lintSelectColIndex)
+                    strExch = ctlInheritedList.GetItemAt(lintPosRef, lintExchColIndex)
+                    strSelranex = ctlInheritedList.GetItemAt(lintPosRef, lintSelranexColIndex)
                     strUserIdValue = ctlInheritedList.GetItemAt(lintPosRef, lintUserIdIndex)
                     lintUniqueIndex = ctlInheritedList.GetColumnIndex(KeyMapConstants.UniqueIdentifier)
                     strUniqueId = ctlInheritedList.GetItemAt(lintPosRef, lintUniqueIndex)
 
-                    strCheckedValue = ctlInheritedList.GetItemAt(lintPosRef, lintPosRef2)
+                    strCheckedValue = ctlInheritedList.GetItemAt(lintPosRef, lintCFQtyColIndex)
                     ' A blank or non-numeric C/F Qty throws here. The handler logs it and the
                     ' buttons are re-enabled after End Try.
                     If CType(strCheckedValue.Trim, Integer) = 0 Then
@@ -403,7 +403,7 @@ Partial Public Class frmListNetPosition
                         EnableDisableButtons(True)
                         Exit Sub
                     End If
-                    Dim frmobj As New frmPositionConversion(strUserid, strExch, strSelranex, strUserIdValue, strUniqueId)
+                    Dim frmobj As New frmPositionConversion(strToken, strExch, strSelranex, strUserIdValue, strUniqueId)
                     frmobj.ShowDialog()
                     ' The list is reloaded after the dialog closes whatever the user did in it, so
                     ' a conversion shows at once.
