@@ -369,7 +369,7 @@ Partial Public Class frmListMarketByMovement
                     lstrColList = lstrLine.Split("|")
                     If lstrColList.Length > 0 Then
                         Dim lstrVals() As String
-                        Dim llngtrunObj As LV_COLUMN
+                        Dim objLVCOLUMN As LV_COLUMN
                         Dim retval As Boolean
                         Dim larrColSelected As New ArrayList
 
@@ -382,13 +382,13 @@ Partial Public Class frmListMarketByMovement
                                     ' Headers are compared trimmed and case-insensitively. Only
                                     ' the first matching column is changed.
                                     If lstrVals(0).Trim().ToUpper() = lobjColHdr.Text.Trim().ToUpper() Then
-                                        llngtrunObj = New LV_COLUMN
+                                        objLVCOLUMN = New LV_COLUMN
                                         ' Only iOrder is read by the list view because the mask
                                         ' holds only LVCF_ORDER. The text and width fields are not
                                         ' sent.
-                                        llngtrunObj.mask = LVCF_ORDER
-                                        llngtrunObj.iOrder = lstrVals(1)
-                                        retval = (SendMessage(Me.ctlInheritedList.Handle, LVM_SETCOLUMN, lobjColHdr.Index, llngtrunObj) <> 0)
+                                        objLVCOLUMN.mask = LVCF_ORDER
+                                        objLVCOLUMN.iOrder = lstrVals(1)
+                                        retval = (SendMessage(Me.ctlInheritedList.Handle, LVM_SETCOLUMN, lobjColHdr.Index, objLVCOLUMN) <> 0)
 
                                         ' Columns in the hide list stay at width 0 whatever width
                                         ' the file gives.
