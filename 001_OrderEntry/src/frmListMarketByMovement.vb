@@ -885,7 +885,6 @@ Partial Public Class frmListMarketByMovement
                     ' LoadChart is skipped, so the chart keeps whatever it last drew.
                     Dim llngCnt As Double = objRecordHelper.getField(0, 2)
                     If llngCnt = 0 Then
-                        Dim objvisble As Boolean = Me.Visible
                         Exit Sub
                     End If
 
