@@ -430,7 +430,7 @@ Partial Public Class frmListTrades
 
                         ' Records 0 to 4 form the header and record 5 is the trade row, so
                         ' anything shorter carries no trade.
-                        If lobjRecordHelper.numberOfRecords >= 5 Then
+                        If lobjRecordHelper.numberOfRecords >= mintSearchTRIDForRecords Then
 
                             'Care should be taken incase of a Master.
                             If ctlInheritedList.FullListCount() = 0 Then
