@@ -171,7 +171,7 @@ Public Class frmListBasket
             Else
                 Dim obRecordHelper As RecordHelper = Nothing
                 obRecordHelper = New RecordHelper(pstrResult)
-                If obRecordHelper.getField(0, 0) = "0" Then
+                If obRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                     ' Rows are added only when the status field is "0" and numberOfRecords exceeds
                     ' 5. The loop starts at 1, so record 0 is never added. Records whose first
                     ' field is empty are skipped.
@@ -300,7 +300,7 @@ Public Class frmListBasket
                 astrCriteriaValues(2) = ""
                 mstrData = GetDataFromServer("ListBasketDetails", astrCriteriaNames, astrCriteriaValues, False, Nothing, False, "")
                 Dim pobjRecordHelper As New RecordHelper(mstrData)
-                If pobjRecordHelper.getField(0, 0) = "0" Then
+                If pobjRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                     lsvDefault.SetMessage(pobjRecordHelper)
                 End If
             End If
@@ -467,7 +467,7 @@ Public Class frmListBasket
                     Dim pobjRecordHelper As New RecordHelper(mstrData)
                     ' On success the list is cleared and the basket names are requested again. On
                     ' failure the server's message in field 1 is shown.
-                    If pobjRecordHelper.getField(0, 0) = "0" Then
+                    If pobjRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                         ClearAndResetUserBasket()
                         FillBasketNames()
                         MessageBox_Show(Me, "Delete Successfully", gstrMyTitle, Me.Text, MessageBoxIcon.Information)
@@ -646,7 +646,7 @@ Public Class frmListBasket
                 astrCriteriaValues(2) = gobjUtilityLoginDetails.UserId
                 mstrData = GetDataFromServer("ListBasketDetails", astrCriteriaNames, astrCriteriaValues, False, Nothing, False, "")
                 Dim pobjRecordHelper As New RecordHelper(mstrData)
-                If pobjRecordHelper.getField(0, 0) = "0" Then
+                If pobjRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                     ' The list and totals are cleared before loading, so rows from an earlier
                     ' basket do not mix in. isEdit is set only when the server returns status "0".
                     ClearAndResetUserBasket()
@@ -748,7 +748,7 @@ Public Class frmListBasket
                 Next
                 mstrData = GetDataFromServer("AddEditBasketDetails", astrCriteriaNames, astrCriteriaValues, False, Nothing, False, "")
                 Dim pobjRecordHelper As New RecordHelper(mstrData)
-                If pobjRecordHelper.getField(0, 0) = "0" Then
+                If pobjRecordHelper.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                     FillBasketNames()
                     ' The form returns to browse mode only after a successful save. On failure the
                     ' edits stay in place.

@@ -428,7 +428,7 @@ Partial Public Class frmListOrders
             Dim objRhAlert As New RecordHelper(strResult)
 
             ' A first field of "0" means the cancel request was accepted.
-            If (objRhAlert.getField(0, 0) = "0") Then
+            If (objRhAlert.getField(0, 0) = Constants.General.SUCCESS_FLAG) Then
                 If gblnShowOrderSent Then
                     Dim objSide As Object
                     ' The side of the current row picks the broadcast code: "1" for BUY, "2" for
@@ -623,7 +623,7 @@ Partial Public Class frmListOrders
 
             Dim objRhAlert As New RecordHelper(strResult)
 
-            If (objRhAlert.getField(0, 0) = "0") Then
+            If (objRhAlert.getField(0, 0) = Constants.General.SUCCESS_FLAG) Then
                 If gblnShowOrderSent Then
                     Dim objSide As Object
                     objSide = GetValue("Buy/Sell")
