@@ -488,11 +488,11 @@ Partial Public Class frmListBankTransactions
         Dim llngSelectedRows As Integer
         Dim llvtSelectedTrade As ListViewItem = Nothing
         If ctlInheritedList.CheckBoxes Then
-            llngSelectedRows = CType(ctlInheritedList.CheckedItems.Count, Integer)
+            llngSelectedRows = ctlInheritedList.CheckedItems.Count
             If ctlInheritedList.CheckedItems.Count > 0 Then llvtSelectedTrade = CType(ctlInheritedList.CheckedItems(0), ListViewItem)
 
         Else
-            llngSelectedRows = CType(ctlInheritedList.SelectedItems.Count, Integer)
+            llngSelectedRows = ctlInheritedList.SelectedItems.Count
             If ctlInheritedList.SelectedItems.Count > 0 Then llvtSelectedTrade = CType(ctlInheritedList.SelectedItems(0), ListViewItem)
         End If
 

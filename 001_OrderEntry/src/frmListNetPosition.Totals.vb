@@ -366,7 +366,7 @@ Partial Public Class frmListNetPosition
                 EnableDisableButtons(False)
                 Dim lintCFQtyColIndex As Integer = -1
                 Dim lintPosRef As Integer = 0
-                lintPosRef = CType(ctlInheritedList.CheckedIndices(0), Integer)
+                lintPosRef = ctlInheritedList.CheckedIndices(0)
                 ' Columns are found by header caption, and -1 means the column is not shown.
                 ' Conversion needs "C/F Qty" to be visible, and renaming a caption breaks these
                 ' lookups.

@@ -1373,13 +1373,13 @@ Partial Public Class frmListVELRORENTrades
                         ' Without a market lot the average is plain value over quantity, to 2
                         ' decimals. For example, 3000 / 20 = 150.00.
                         If lintTotalBuyQty > 0 Then
-                            sbpBuyAvgPrc.Text = sbpBuyAvgPrc.Text + FormatNumber(CType(lintTotalBuyValue / lintTotalBuyQty, Double), 2)
+                            sbpBuyAvgPrc.Text = sbpBuyAvgPrc.Text + FormatNumber(lintTotalBuyValue / lintTotalBuyQty, 2)
                         Else
                             sbpBuyAvgPrc.Text = sbpBuyAvgPrc.Text + CType(0, String)
                         End If
 
                         If lintTotalSellQty > 0 Then
-                            sbpSellAvgPrc.Text = sbpSellAvgPrc.Text + FormatNumber(CType(lintTotalSellValue / lintTotalSellQty, Double), 2)
+                            sbpSellAvgPrc.Text = sbpSellAvgPrc.Text + FormatNumber(lintTotalSellValue / lintTotalSellQty, 2)
                         Else
                             sbpSellAvgPrc.Text = sbpSellAvgPrc.Text + CType(0, String)
                         End If
