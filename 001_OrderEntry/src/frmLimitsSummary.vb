@@ -64,7 +64,7 @@ Public Class frmLimitsSummary
         mstrSummaryParameterValues(LimitsSummary.Details) = "N"
 
         Try
-            pstrResult = CStr(GetDataFromServer(Constants.RmsConstants.URL_VIEW_LIMITSSUMMARY, mstrSummaryParameterNames, mstrSummaryParameterValues, False, Nothing, False, ""))
+            pstrResult = GetDataFromServer(Constants.RmsConstants.URL_VIEW_LIMITSSUMMARY, mstrSummaryParameterNames, mstrSummaryParameterValues, False, Nothing, False, "")
             mobjRecordHelper = New RecordHelper(pstrResult)
             ' Field (0,0) is a status code and any non-zero value is an error whose text is in
             ' field (0,1). Exit Try still reaches the cursor reset and the clearing of
@@ -201,7 +201,7 @@ Public Class frmLimitsSummary
             mstrSummaryParameterValues(LimitsSummary.ShowSegment) = "N"
         End If
         Try
-            pstrResult = CStr(GetDataFromServer(Constants.RmsConstants.URL_VIEW_LIMITSSUMMARY, mstrSummaryParameterNames, mstrSummaryParameterValues, False, Nothing, False, ""))
+            pstrResult = GetDataFromServer(Constants.RmsConstants.URL_VIEW_LIMITSSUMMARY, mstrSummaryParameterNames, mstrSummaryParameterValues, False, Nothing, False, "")
             mobjRecordHelper = New RecordHelper(pstrResult)
             If CDbl(mobjRecordHelper.getField(0, 0)) <> 0 Then
                 MyMessage.Show(mobjRecordHelper.getField(0, 1).ToString(), gstrMyTitle, Text, CustomDialogIcons.Error)

@@ -157,7 +157,7 @@ Public Class frmListFormula
             ' load.
             Try
                 Dim strFormulaOps As New struFormula
-                strFormulaName = CStr(pobjRecordHelper.getFieldByName(i, "Name", 1))
+                strFormulaName = pobjRecordHelper.getFieldByName(i, "Name", 1)
 
                 ' Rows with a blank name are skipped. A name seen before updates the formula, user
                 ' and display text but keeps the first ID stored for it.
@@ -165,16 +165,16 @@ Public Class frmListFormula
                     If dctFormula.ContainsKey(strFormulaName) = False Then
 
                         strFormulaOps.intFormulaId = CInt(pobjRecordHelper.getFieldByName(i, "ID", 1))
-                        strFormulaOps.strFormulaName = CStr(pobjRecordHelper.getFieldByName(i, "Name", 1))
-                        strFormulaOps.strFormula = CStr(pobjRecordHelper.getFieldByName(i, "Formula", 1))
-                        strFormulaOps.strUser = CStr(pobjRecordHelper.getFieldByName(i, "User", 1))
-                        strFormulaOps.strFormulaDesc = CStr(pobjRecordHelper.getFieldByName(i, "Display Formula", 1))
+                        strFormulaOps.strFormulaName = pobjRecordHelper.getFieldByName(i, "Name", 1)
+                        strFormulaOps.strFormula = pobjRecordHelper.getFieldByName(i, "Formula", 1)
+                        strFormulaOps.strUser = pobjRecordHelper.getFieldByName(i, "User", 1)
+                        strFormulaOps.strFormulaDesc = pobjRecordHelper.getFieldByName(i, "Display Formula", 1)
 
                         dctFormula.Add(strFormulaOps.strFormulaName, strFormulaOps)
                     Else
-                        dctFormula(strFormulaName).strFormula = CStr(pobjRecordHelper.getFieldByName(i, "Formula", 1))
-                        dctFormula(strFormulaName).strUser = CStr(pobjRecordHelper.getFieldByName(i, "User", 1))
-                        dctFormula(strFormulaName).strFormulaDesc = CStr(pobjRecordHelper.getFieldByName(i, "Display Formula", 1))
+                        dctFormula(strFormulaName).strFormula = pobjRecordHelper.getFieldByName(i, "Formula", 1)
+                        dctFormula(strFormulaName).strUser = pobjRecordHelper.getFieldByName(i, "User", 1)
+                        dctFormula(strFormulaName).strFormulaDesc = pobjRecordHelper.getFieldByName(i, "Display Formula", 1)
                     End If
                 End If
 

@@ -83,7 +83,7 @@ Partial Public Class frmListNetPosition
                             ' The key is Token^Exch^Market^UsId^DelIntra^Dealer, with each part
                             ' trimmed. It must match the text held in the lintuniqueIndex column,
                             ' or the row is treated as new and inserted.
-                            lstrSearchKey.Append(CStr(lobjBroadRefRecordHelper.getField(CType(lintRowIndx, Integer), CType(lintTokenColIndx, Integer)).Trim())).Append("^").Append(Trim(lstrExch)).Append("^").Append(Trim(lstrMarket)).Append("^").Append(Trim(lstrUsId)).Append("^").Append(Trim(lstrDelIntra)).Append("^").Append(Trim(lstrDealer))
+                            lstrSearchKey.Append(lobjBroadRefRecordHelper.getField(CType(lintRowIndx, Integer), CType(lintTokenColIndx, Integer)).Trim()).Append("^").Append(Trim(lstrExch)).Append("^").Append(Trim(lstrMarket)).Append("^").Append(Trim(lstrUsId)).Append("^").Append(Trim(lstrDelIntra)).Append("^").Append(Trim(lstrDealer))
                             lblnFound = False
                             lintItemPos = CType(ctlInheritedList.FindTextMatchInRange(lstrSearchKey.ToString, 0, lintuniqueIndex), Short)
 
