@@ -960,7 +960,7 @@ CloseMW:
         Dim FoundMW As Boolean
         Dim lngId As Long
         Dim filename As String
-        Dim Warning As String = ""
+        Dim strNameSuffix As String = ""
         Dim Openfd As New OpenFileDialog
         Openfd.Filter = "Text files (*.txt)|*.txt|All files (*.*)|*.*"
         If Openfd.ShowDialog = DialogResult.OK Then
@@ -998,12 +998,12 @@ NEW_ID:
                         If mwnode.ChildNodes.Item(count).Name.Contains("MWUSID") Then
                             strMarketWatchParameterValue.Add(gobjUtilityLoginDetails.UserId.ToString)
                         ElseIf mwnode.ChildNodes.Item(count).Name.Contains("MWName") Then
-                            ' Warning is non-empty only on a rename retry. It is appended once and
-                            ' then cleared. Example: name "Banks" with Warning "412" is sent as
+                            ' strNameSuffix is non-empty only on a rename retry. It is appended once and
+                            ' then cleared. Example: name "Banks" with strNameSuffix "412" is sent as
                             ' "Banks_412".
-                            If Warning <> "" Then
-                                strMarketWatchParameterValue.Add(mwnode.ChildNodes.Item(count).InnerText & "_" & Warning)
-                                Warning = ""
+                            If strNameSuffix <> "" Then
+                                strMarketWatchParameterValue.Add(mwnode.ChildNodes.Item(count).InnerText & "_" & strNameSuffix)
+                                strNameSuffix = ""
                             Else
                                 strMarketWatchParameterValue.Add(mwnode.ChildNodes.Item(count).InnerText)
                             End If
@@ -1159,7 +1159,7 @@ NEW_ID:
                         ' Random.Next(999) gives 0 to 998, so the retried name gets a one- to
                         ' three-digit suffix. If that name also exists, the user comes back to
                         ' this prompt.
-                        Warning = (ran.Next(999))
+                        strNameSuffix = (ran.Next(999))
                         GoTo NEW_ID
                     Else
                         Exit Sub
