@@ -966,11 +966,11 @@ CloseMW:
         If Openfd.ShowDialog = DialogResult.OK Then
             Dim filinfo As New System.IO.FileInfo(Openfd.FileName)
             filename = Openfd.FileName
-            Dim xlsdoc As Xml.XmlDocument = Nothing
-            xlsdoc = New System.Xml.XmlDocument
-            xlsdoc.XmlResolver = Nothing
+            Dim xmldoc As Xml.XmlDocument = Nothing
+            xmldoc = New System.Xml.XmlDocument
+            xmldoc.XmlResolver = Nothing
             Try
-                xlsdoc.Load(filename)
+                xmldoc.Load(filename)
             Catch ex As Xml.XmlException
                 Logger.WriteLog("Error while loading MarketWatch file : " & ex.Message)
                 cmpMessageBox.MyMessage.Show("The selected file is not a valid MarketWatch file", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
@@ -988,7 +988,7 @@ NEW_ID:
             strMarketWatchTokenParameterValue = New ArrayList
             Try
 
-                MWNodes = xlsdoc.SelectNodes("/MarketWatch")
+                MWNodes = xmldoc.SelectNodes("/MarketWatch")
                 For Each mwnode As Xml.XmlNode In MWNodes
                     ' The loop stops two short of the last child, so the final two children of
                     ' each MarketWatch element are never sent as header parameters. Field and
@@ -1015,7 +1015,7 @@ NEW_ID:
                     Next
                 Next
 
-                MWNodes = xlsdoc.SelectNodes("/MarketWatch/MarketFields/MarketField")
+                MWNodes = xmldoc.SelectNodes("/MarketWatch/MarketFields/MarketField")
                 count = 0
                 For Each mwnode As Xml.XmlNode In MWNodes
                     For i As Integer = 0 To mwnode.ChildNodes.Count - 1
@@ -1095,12 +1095,12 @@ NEW_ID:
                 End Try
                 MarketWatchUpdated(lngId)
                 Try
-                    If xlsdoc Is Nothing Then
-                        xlsdoc = New System.Xml.XmlDocument
-                        xlsdoc.XmlResolver = Nothing
-                        xlsdoc.Load(filename)
+                    If xmldoc Is Nothing Then
+                        xmldoc = New System.Xml.XmlDocument
+                        xmldoc.XmlResolver = Nothing
+                        xmldoc.Load(filename)
                     End If
-                    MWNodes = xlsdoc.SelectNodes("/MarketWatch/MarketWatchTokens/MarketWatchToken")
+                    MWNodes = xmldoc.SelectNodes("/MarketWatch/MarketWatchTokens/MarketWatchToken")
                     count = 0
                     ' The token request starts with a row count and MultiSelect "Y". Example:
                     ' three MarketWatchToken nodes give rowcount "3" and token names ending in 0,
