@@ -459,8 +459,8 @@ Partial Public Class frmListOrders
                     If Not (strResult Is Nothing) AndAlso strResult.Trim.Length > 0 AndAlso strResult.Trim() = "0~" Then
                         strResult = "0|"
                     End If
-                    Dim Array() As String = strResult.Split("|")
-                    If Array(0) = Constants.General.SUCCESS_FLAG Then
+                    Dim lstrReplyFields() As String = strResult.Split("|")
+                    If lstrReplyFields(0) = Constants.General.SUCCESS_FLAG Then
 
                         'show the Successful Cancellation message
                         If mStrStatus(intStatus, 0) = 5 Then
@@ -468,9 +468,9 @@ Partial Public Class frmListOrders
                             ListOrder(True, True, "", "", "", "", "", "", Nothing)
                         End If
                     Else
-                        ' A reply without "|" has no Array(1). The resulting exception is caught
+                        ' A reply without "|" has no lstrReplyFields(1). The resulting exception is caught
                         ' and logged, and no message is shown.
-                        MessageBox_Show(Me, Array(1).ToString, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
+                        MessageBox_Show(Me, lstrReplyFields(1).ToString, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                     End If
                 Catch objEx As Exception
                     Logger.WriteLog(" Exception" & objEx.Message)
@@ -649,8 +649,8 @@ Partial Public Class frmListOrders
                     If Not (strResult Is Nothing) AndAlso strResult.Trim.Length > 0 AndAlso strResult.Trim() = "0~" Then
                         strResult = "0|"
                     End If
-                    Dim Array() As String = strResult.Split("|")
-                    If Array(0) = Constants.General.SUCCESS_FLAG Then
+                    Dim lstrReplyFields() As String = strResult.Split("|")
+                    If lstrReplyFields(0) = Constants.General.SUCCESS_FLAG Then
 
                         'show the Successful Cancellation message
                         If mStrStatus(intStatus, 0) = 5 Then
@@ -658,7 +658,7 @@ Partial Public Class frmListOrders
                             ListOrder(True, True, "", "", "", "", "", "", Nothing)
                         End If
                     Else
-                        MessageBox_Show(Me, Array(1).ToString, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
+                        MessageBox_Show(Me, lstrReplyFields(1).ToString, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                     End If
                 Catch objEx As Exception
                     Logger.WriteLog(" Exception" & objEx.Message)
