@@ -618,7 +618,6 @@ Public Class frmListActivityLog
     ''' type is not order or trade, or when a filter rejects the record; the caller then skips it.
     ''' </summary>
     Private Function CheckConvertToActivityLogStucture(ByVal pobjRecordHelper As RecordHelper) As String()
-        Dim lstrResultArray() As String
         Dim lstrResultArrayList As New ArrayList
         Dim lstrTemp As String
         Dim lstrActualValue As String
@@ -701,8 +700,7 @@ Public Class frmListActivityLog
                 Next
             End If
         End If
-        lstrResultArray = lstrResultArrayList.ToArray(GetType(String))
-        Return lstrResultArray
+        Return lstrResultArrayList.ToArray(GetType(String))
     End Function
 
     ''' <summary>

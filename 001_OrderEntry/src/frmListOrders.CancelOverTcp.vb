@@ -34,7 +34,6 @@ Partial Public Class frmListOrders
 
     Private Function sentCancelOrdOverTcp(ByVal pstrRemarks As String, ByVal pstrNode As String) As Boolean
 
-        Dim lblnSent As Boolean
         Dim lStringBuilderOrders As Text.StringBuilder
 
         Try
@@ -85,8 +84,7 @@ Partial Public Class frmListOrders
 
                 lStringBuilderOrders.Length = 0
 
-                lblnSent = True
-                Return lblnSent
+                Return True
             Else
                 Return False
             End If
@@ -373,7 +371,6 @@ Partial Public Class frmListOrders
     ''' </summary>
     Private Function sentCancelOrdOverTcp() As Boolean
 
-        Dim lblnSent As Boolean
 
         Dim lstrRemarks As String
         Dim lStringBuilderOrders As Text.StringBuilder
@@ -414,8 +411,7 @@ Partial Public Class frmListOrders
                 Logger.WriteLog("Del Order Sent Frm EXE : " & Date.Now.ToString("dd/MM/yyyy HH:mm:ss.fffff"))
 
                 lStringBuilderOrders.Length = 0
-                lblnSent = True
-                Return lblnSent
+                Return True
             Else
                 Return False
             End If
