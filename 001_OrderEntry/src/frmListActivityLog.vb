@@ -169,8 +169,7 @@ Public Class frmListActivityLog
             ' Set before the request so streamed records are ignored until RefreshForm has loaded
             ' the response.
             mblnManualRefreshing = True
-            Dim delgate As New HTTPHelper.ResponseReturned(AddressOf RefreshForm)
-            GetDataFromServer(OrderConstants.URL_LIST_ACTIVITYLOG, mstrParameterNames, mstrParameterValues, False, delgate, False, "")
+            GetDataFromServer(OrderConstants.URL_LIST_ACTIVITYLOG, mstrParameterNames, mstrParameterValues, False, New HTTPHelper.ResponseReturned(AddressOf RefreshForm), False, "")
             Return True
         Catch ex As Exception
             mblnManualRefreshing = False

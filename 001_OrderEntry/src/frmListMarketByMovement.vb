@@ -123,8 +123,7 @@ Partial Public Class frmListMarketByMovement
             Logger.WriteLog(objStackTrace2.ToString())
             ' The reply is handled in FillListViewAfterResponse, which checks itself whether it is
             ' on the UI thread.
-            Dim del As [Delegate] = New HTTPHelper.ResponseReturned(AddressOf FillListViewAfterResponse)
-            GetDataFromServer("ListMarketMovement", lstrFieldName, lstrFieldValue, False, del, False, "")
+            GetDataFromServer("ListMarketMovement", lstrFieldName, lstrFieldValue, False, New HTTPHelper.ResponseReturned(AddressOf FillListViewAfterResponse), False, "")
 
 
         Catch ex As Exception
@@ -181,8 +180,7 @@ Partial Public Class frmListMarketByMovement
 
 
 
-            Dim del As [Delegate] = New HTTPHelper.ResponseReturned(AddressOf FillListViewAfterResponse)
-            GetDataFromServer("ListMarketMovement", lstrFieldName, lstrFieldValue, False, del, False, "")
+            GetDataFromServer("ListMarketMovement", lstrFieldName, lstrFieldValue, False, New HTTPHelper.ResponseReturned(AddressOf FillListViewAfterResponse), False, "")
 
 
         Catch ex As Exception

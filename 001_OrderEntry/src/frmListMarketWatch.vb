@@ -261,8 +261,7 @@ Public Class frmListMarketWatch
                     Dim lstrUserSaveParameterValue(3) As String
                     lstrUserSaveParameters(SaveParameters.BackOfficeId) = Constants.MarketWatchBean.f_Id
                     lstrUserSaveParameterValue(SaveParameters.BackOfficeId) = objCBItem.MarketWatchId
-                    Dim strResponse As String = GetDataFromServer(Constants.MarketwatchConstants.URL_DELETE_MARKET_WATCH, lstrUserSaveParameters, lstrUserSaveParameterValue)
-                    objRecordHelper = New RecordHelper(strResponse)
+                    objRecordHelper = New RecordHelper(GetDataFromServer(Constants.MarketwatchConstants.URL_DELETE_MARKET_WATCH, lstrUserSaveParameters, lstrUserSaveParameterValue))
                     If objRecordHelper.getField(0, RecordIndex.ResponseCode) = 0 Then
                         If gobjUtilityLoginDetails.DefaultMWID = objCBItem.MarketWatchId Then
                             ' This runs only after the delete succeeds, so the default is

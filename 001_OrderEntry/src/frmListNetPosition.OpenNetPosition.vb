@@ -504,8 +504,7 @@ Partial Public Class frmListNetPosition
                             LDB.NetPositions.CheckViews(gobjNetTransactionConn, gobjUtilityLoginDetails.UserId, Application.StartupPath, GetRecordTypeFilter, False)
                         End If
                         If pblnGetValuesFromControl Then SetValueParametersFromControl("", "", "")
-                        Dim strWhereClause As String = GetWhereClause(pstrUsID, pstrExch, pstrToken)
-                        mobjNetPositionScreen.ProcessHeaderData(strWhereClause, pobjRecordHelper)
+                        mobjNetPositionScreen.ProcessHeaderData(GetWhereClause(pstrUsID, pstrExch, pstrToken), pobjRecordHelper)
                         lstrData = mobjNetPositionScreen.FullData
                         ' The rows are loaded before column widths, hidden columns and totals are
                         ' applied. FetchStatusData must run last because it reads the final totals

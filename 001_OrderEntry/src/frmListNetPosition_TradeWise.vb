@@ -2149,8 +2149,7 @@ Public Class frmListNetPosition_TradeWise
 
     Public Sub UpdateMTM(ByVal pstrBroadCastMsg As String)
         Try
-            Dim lobjRecordHelper As New RecordSplitter.RecordHelper(pstrBroadCastMsg)
-            UpdateUnique_MTM(lobjRecordHelper)
+            UpdateUnique_MTM(New RecordSplitter.RecordHelper(pstrBroadCastMsg))
         Catch ex As Exception
         End Try
 

@@ -1155,8 +1155,7 @@ Partial Public Class frmListVELRORENTrades
     Private Function GetDataByCallingServlet() As Boolean
         Try
             EnabledDisableButton(False)
-            Dim lDelResult As HTTPRequestHelper.HTTPHelper.ResponseReturned = AddressOf RefreshForm
-            GetDataFromServer(URL_LIST_TRADE, mstrNameParameters, mstrValueParameters, False, lDelResult, False, "")
+            GetDataFromServer(URL_LIST_TRADE, mstrNameParameters, mstrValueParameters, False, New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshForm), False, "")
             Return True
         Catch lobjException As Exception
             Logger.WriteLog("frmListVELRORENTrades GetDataByCallingServlet Exception" & lobjException.Message)
@@ -2056,8 +2055,7 @@ Partial Public Class frmListVELRORENTrades
                             Dim lstrSegmentName As String = ctlInheritedList.GetSelectedValue(lobjMap)
                             lobjReturnValue = gobjUtilityEMS.GetSegmentId(lstrSegmentName)
                         Case KeyMaps.KeyMapConstants.TOKEN.ToUpper
-                            Dim lstrTokenName As String = ctlInheritedList.GetSelectedValue(lobjMap)
-                            lobjReturnValue = lstrTokenName
+                            lobjReturnValue = ctlInheritedList.GetSelectedValue(lobjMap)
                         ' The result is token^exchange^market, or Nothing if any of the three is
                         ' blank.
                         Case KeyMaps.KeyMapConstants.KEY
