@@ -76,8 +76,8 @@ Partial Public Class frmListOrders
                                 ' trade response is copied in at records(1), and records(2) is
                                 ' copied to records(5), so that "Value" can be read by name from
                                 ' record 5.
-                                Dim mdmlTotalValueStr As String = ("~" & pstrResult.Substring(pstrResult.LastIndexOf("~"), pstrResult.Length - pstrResult.LastIndexOf("~")) & "~~~")
-                                Dim objRhtotalValue As New RecordSplitter.RecordHelper(mdmlTotalValueStr)
+                                Dim lstrExtraRec As String = ("~" & pstrResult.Substring(pstrResult.LastIndexOf("~"), pstrResult.Length - pstrResult.LastIndexOf("~")) & "~~~")
+                                Dim objRhtotalValue As New RecordSplitter.RecordHelper(lstrExtraRec)
                                 objRhtotalValue.records(1) = objRh.getRecord(1)
                                 objRhtotalValue.records(5) = objRhtotalValue.records(2)
                                 mdmlTotalTradeValue = objRhtotalValue.getFieldByName(5, "Value", 1)
