@@ -1290,10 +1290,10 @@ Partial Public Class frmListVELRORENTrades
             Dim lintTotalSellQty As Long
             Dim lintTotalSellValue As Long
             Dim lstrCurrentBuyQty As String = Nothing
-            Dim lstrCurrentBuyValue As String = Nothing
+            Dim lstrCurrentValue As String = Nothing
             Dim litem As Integer
             Dim lstrMarketLot As String
-            Dim lstrCurrentSellQty As String
+            Dim lstrCurrentQty As String
             Dim lstrInstrumentType As String
             Try
                 ' Market lot and instrument type come from row 0 only and are applied to the
@@ -1303,32 +1303,32 @@ Partial Public Class frmListVELRORENTrades
 
                 If mintBuySellColumnIndex > -1 AndAlso mintQtyIndex > -1 Then
                     For litem = 0 To ctlInheritedList.GetItemCount() - 1
-                        lstrCurrentSellQty = ctlInheritedList.GetItemAt(litem, mintQtyIndex)
+                        lstrCurrentQty = ctlInheritedList.GetItemAt(litem, mintQtyIndex)
                         ' this will work for all the lists
 
                         If mintValueIndex > -1 Then
-                            lstrCurrentBuyValue = ctlInheritedList.GetItemAt(litem, mintValueIndex)
+                            lstrCurrentValue = ctlInheritedList.GetItemAt(litem, mintValueIndex)
                         End If
 
                         ' Rows whose side is neither borrow nor lend are skipped. That keeps the
                         ' blank-side totals row out of the sums.
                         If String.IsNullOrWhiteSpace(ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex)) Then Continue For
                         If ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "BUY" OrElse ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "BORROW" Then
-                            If lstrCurrentSellQty IsNot Nothing AndAlso lstrCurrentSellQty.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentSellQty) Then
-                                lintTotalBuyQty = lintTotalBuyQty + CType(lstrCurrentSellQty, Long)
+                            If lstrCurrentQty IsNot Nothing AndAlso lstrCurrentQty.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentQty) Then
+                                lintTotalBuyQty = lintTotalBuyQty + CType(lstrCurrentQty, Long)
                             End If
 
-                            If lstrCurrentBuyValue IsNot Nothing AndAlso lstrCurrentBuyValue.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentBuyValue) Then
+                            If lstrCurrentValue IsNot Nothing AndAlso lstrCurrentValue.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentValue) Then
                                 ' Values are summed as Long, so a fractional cell value is rounded
                                 ' to a whole number before it is added.
-                                lintTotalBuyValue = lintTotalBuyValue + CType(lstrCurrentBuyValue, Long)
+                                lintTotalBuyValue = lintTotalBuyValue + CType(lstrCurrentValue, Long)
                             End If
                         ElseIf ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "SELL" OrElse ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "LEND" Then
-                            If lstrCurrentSellQty IsNot Nothing AndAlso lstrCurrentSellQty.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentSellQty) Then
-                                lintTotalSellQty = lintTotalSellQty + CType(lstrCurrentSellQty, Long)
+                            If lstrCurrentQty IsNot Nothing AndAlso lstrCurrentQty.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentQty) Then
+                                lintTotalSellQty = lintTotalSellQty + CType(lstrCurrentQty, Long)
                             End If
-                            If lstrCurrentBuyValue IsNot Nothing AndAlso lstrCurrentBuyValue.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentBuyValue) Then
-                                lintTotalSellValue = lintTotalSellValue + CType(lstrCurrentBuyValue, Long)
+                            If lstrCurrentValue IsNot Nothing AndAlso lstrCurrentValue.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentValue) Then
+                                lintTotalSellValue = lintTotalSellValue + CType(lstrCurrentValue, Long)
                             End If
                         End If
                     Next
