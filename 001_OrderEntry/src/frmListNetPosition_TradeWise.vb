@@ -1546,7 +1546,7 @@ Public Class frmListNetPosition_TradeWise
         lstrExchangeId = ""
         lstrMarketID = ""
         lstrSOBLoginId = ""
-        Dim lstrStatus As String
+        Dim lstrCellValue As String
         Dim lstrOldExchangeToken As String = ""
         lstrDealerID = ""
         lstrMarginPositionSegment = ""
@@ -1624,60 +1624,60 @@ Public Class frmListNetPosition_TradeWise
             If llngItemFoundAt > -1 Then
                 lblnIsRemoved = True
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintBuyQtyColIndex))
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintBuyQtyColIndex))
                 ' A blank or non-numeric cell is skipped, and that figure stays at zero.
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    llngBuyQty = CLng(lstrStatus)
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    llngBuyQty = CLng(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintBuyValueColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    ldblBuyValue = CDbl(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintBuyValueColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    ldblBuyValue = CDbl(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintSellQtyColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    llngSellQty = CLng(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintSellQtyColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    llngSellQty = CLng(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintSellValueColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    ldblSellValue = CDbl(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintSellValueColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    ldblSellValue = CDbl(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintAVGBuyPrcColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    ldblBuyAvPrice = CDbl(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintAVGBuyPrcColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    ldblBuyAvPrice = CDbl(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintAVGSellPrcColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    ldblSellAvPrice = CDbl(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintAVGSellPrcColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    ldblSellAvPrice = CDbl(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintDayNetQtyColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    lintNetQty = CLng(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintDayNetQtyColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    lintNetQty = CLng(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintDayNetValueColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    ldblNetValue = CDbl(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintDayNetValueColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    ldblNetValue = CDbl(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintDayNetAvPrcColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    ldblNetAvgPrc = CDbl(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintDayNetAvPrcColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    ldblNetAvgPrc = CDbl(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintCFValueColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    ldblCFItemValue = CDbl(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintCFValueColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    ldblCFItemValue = CDbl(lstrCellValue)
                 End If
 
-                lstrStatus = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintCFQtyColIndex))
-                If Not String.IsNullOrWhiteSpace(lstrStatus) AndAlso IsNumeric(lstrStatus) Then
-                    lintCFQty = CLng(lstrStatus)
+                lstrCellValue = ctlInheritedList.GetItemAt(CInt(llngItemFoundAt), CInt(mintCFQtyColIndex))
+                If Not String.IsNullOrWhiteSpace(lstrCellValue) AndAlso IsNumeric(lstrCellValue) Then
+                    lintCFQty = CLng(lstrCellValue)
                 End If
 
             End If
