@@ -294,65 +294,65 @@ Public Class frmListMostActiveByValue
     Private Sub tbhigh_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tbhigh.KeyDown
         ' The arrow keys act only when the text is numeric, so an empty box ignores them.
         If IsNumeric(Me.tbhigh.Text) Then
-            Dim lstrTickSize As Double = 0.05
-            Dim lstrTickValue As Double
+            Dim dblTickSize As Double = 0.05
+            Dim dblTickValue As Double
             Try
                 If Me.tbhigh.Text.Trim.Length = 0 OrElse _
                     Me.tbhigh.Text.Trim = "/" Then
-                    lstrTickValue = 0
+                    dblTickValue = 0
                 Else
-                    lstrTickValue = CDbl(Me.tbhigh.Text)
+                    dblTickValue = CDbl(Me.tbhigh.Text)
                 End If
 
 
                 ' The step is fixed at 0.05; for example, 1.00 becomes 0.95 on Down and 1.05 on
                 ' Up. A value of exactly 0.05 is left as it is. The reset to "0" tests the value
                 ' read before the step, so only a value that was already negative is reset.
-                If lstrTickSize > 0 AndAlso e.KeyCode = Keys.Down Then
-                    If lstrTickValue <> lstrTickSize Then
-                        Me.tbhigh.Text = CStr(lstrTickValue - lstrTickSize)
+                If dblTickSize > 0 AndAlso e.KeyCode = Keys.Down Then
+                    If dblTickValue <> dblTickSize Then
+                        Me.tbhigh.Text = CStr(dblTickValue - dblTickSize)
                     End If
-                    If lstrTickValue < 0 Then
+                    If dblTickValue < 0 Then
                         Me.tbhigh.Text = "0"  '## This is for trhe case of Group "Y"
                     End If
-                ElseIf lstrTickSize > 0 AndAlso e.KeyCode = Keys.Up Then
-                    Me.tbhigh.Text = CStr(lstrTickValue + lstrTickSize)
+                ElseIf dblTickSize > 0 AndAlso e.KeyCode = Keys.Up Then
+                    Me.tbhigh.Text = CStr(dblTickValue + dblTickSize)
                 ElseIf e.KeyCode = Keys.Delete Then
                     e.Handled = True
                 End If
             Catch ex As Exception
                 Logger.WriteLog("Error in tbHigh.keydown:" & ex.Message)
-                Logger.WriteLog(" Value of TickSize " & CStr(lstrTickSize))
+                Logger.WriteLog(" Value of TickSize " & CStr(dblTickSize))
             End Try
         End If
     End Sub
 
     Private Sub tbLow_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tbLow.KeyDown
         If IsNumeric(Me.tbLow.Text) Then
-            Dim lstrTickSize As Double = 0.05
-            Dim lstrTickValue As Double
+            Dim dblTickSize As Double = 0.05
+            Dim dblTickValue As Double
             Try
                 If Me.tbLow.Text.Trim.Length = 0 OrElse _
                     Me.tbLow.Text.Trim = "/" Then
-                    lstrTickValue = 0
+                    dblTickValue = 0
                 Else
-                    lstrTickValue = CDbl(Me.tbLow.Text)
+                    dblTickValue = CDbl(Me.tbLow.Text)
                 End If
-                If lstrTickSize > 0 AndAlso e.KeyCode = Keys.Down Then
-                    If lstrTickValue <> lstrTickSize Then
-                        Me.tbLow.Text = CStr(lstrTickValue - lstrTickSize)
+                If dblTickSize > 0 AndAlso e.KeyCode = Keys.Down Then
+                    If dblTickValue <> dblTickSize Then
+                        Me.tbLow.Text = CStr(dblTickValue - dblTickSize)
                     End If
-                    If lstrTickValue < 0 Then
+                    If dblTickValue < 0 Then
                         Me.tbLow.Text = "0"  '## This is for trhe case of Group "Y"
                     End If
-                ElseIf lstrTickSize > 0 AndAlso e.KeyCode = Keys.Up Then
-                    Me.tbLow.Text = CStr(lstrTickValue + lstrTickSize)
+                ElseIf dblTickSize > 0 AndAlso e.KeyCode = Keys.Up Then
+                    Me.tbLow.Text = CStr(dblTickValue + dblTickSize)
                 ElseIf e.KeyCode = Keys.Delete Then
                     e.Handled = True
                 End If
             Catch ex As Exception
                 Logger.WriteLog("Error in tbLow.keydown:" & ex.Message)
-                Logger.WriteLog(" Value of TickSize " & CStr(lstrTickSize))
+                Logger.WriteLog(" Value of TickSize " & CStr(dblTickSize))
             End Try
 
         End If

@@ -425,56 +425,56 @@ Public Class frmListMostActiveByVolume
 
     Private Sub tbhigh_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tbhigh.KeyDown
         If IsNumeric(Me.tbhigh.Text) Then
-            Dim lstrValue As Double
+            Dim dblValue As Double
             ' Up and Down move the value by 0.05. For example, 1 becomes 1.05 on Up.
-            Dim lstrTickSize As Double = 0.05
+            Dim dblTickSize As Double = 0.05
             Try
                 If Me.tbhigh.Text.Trim.Length = 0 OrElse Me.tbhigh.Text.Trim = "/" Then
-                    lstrValue = 0
+                    dblValue = 0
                 Else
-                    lstrValue = CDbl(Me.tbhigh.Text)
+                    dblValue = CDbl(Me.tbhigh.Text)
                 End If
-                If lstrTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Down Then
-                    If lstrValue <> lstrTickSize Then
-                        Me.tbhigh.Text = CStr(lstrValue - lstrTickSize)
+                If dblTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Down Then
+                    If dblValue <> dblTickSize Then
+                        Me.tbhigh.Text = CStr(dblValue - dblTickSize)
                     End If
-                    If lstrValue - lstrTickSize < CDbl(0) Then Me.tbhigh.Text = "0"
-                ElseIf lstrTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Up Then
-                    Me.tbhigh.Text = CStr(lstrValue + lstrTickSize)
+                    If dblValue - dblTickSize < CDbl(0) Then Me.tbhigh.Text = "0"
+                ElseIf dblTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Up Then
+                    Me.tbhigh.Text = CStr(dblValue + dblTickSize)
                 ElseIf e.KeyCode = Keys.Delete Then
                     ' Delete is marked as handled whenever the text is numeric.
                     e.Handled = True
                 End If
             Catch ex As Exception
                 Infrastructure.Logger.WriteLog("Error in tbHigh.keydown:" & ex.Message)
-                Infrastructure.Logger.WriteLog(" Value of TickSize " & lstrTickSize)
+                Infrastructure.Logger.WriteLog(" Value of TickSize " & dblTickSize)
             End Try
 
         End If
     End Sub
     Private Sub tbLow_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles tbLow.KeyDown
         If IsNumeric(Me.tbLow.Text) Then
-            Dim lstrTickSize As Double = 0.05
-            Dim lstrValue As Double
+            Dim dblTickSize As Double = 0.05
+            Dim dblValue As Double
             Try
                 If Me.tbLow.Text.Trim.Length = 0 OrElse Me.tbLow.Text.Trim = "/" Then
-                    lstrValue = CDbl(0)
+                    dblValue = CDbl(0)
                 Else
-                    lstrValue = CDbl(Me.tbLow.Text)
+                    dblValue = CDbl(Me.tbLow.Text)
                 End If
-                If lstrTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Down Then
-                    If lstrValue <> lstrTickSize Then
-                        Me.tbLow.Text = CStr(lstrValue - lstrTickSize)
+                If dblTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Down Then
+                    If dblValue <> dblTickSize Then
+                        Me.tbLow.Text = CStr(dblValue - dblTickSize)
                     End If
-                    If lstrValue - lstrTickSize < CDbl(0) Then Me.tbLow.Text = "0"
-                ElseIf lstrTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Up Then
-                    Me.tbLow.Text = CStr(lstrValue + lstrTickSize)
+                    If dblValue - dblTickSize < CDbl(0) Then Me.tbLow.Text = "0"
+                ElseIf dblTickSize > CDbl(0) AndAlso e.KeyCode = Keys.Up Then
+                    Me.tbLow.Text = CStr(dblValue + dblTickSize)
                 ElseIf e.KeyCode = Keys.Delete Then
                     e.Handled = True
                 End If
             Catch ex As Exception
                 Infrastructure.Logger.WriteLog("Error in tbLow.keydown:" & ex.Message)
-                Infrastructure.Logger.WriteLog(" Value of TickSize " & lstrTickSize)
+                Infrastructure.Logger.WriteLog(" Value of TickSize " & dblTickSize)
             End Try
 
         End If
