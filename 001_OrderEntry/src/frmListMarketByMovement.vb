@@ -650,9 +650,9 @@ Partial Public Class frmListMarketByMovement
         Try
 
             Dim lintOpenIndex() As Integer
-            Dim lintDateIndex() As Date
+            Dim ldtTimeSlots() As Date
             Dim PrevArray(,) As Decimal
-            Dim lintOIArray() As Decimal
+            Dim ldecOIArray() As Decimal
             Dim lintVolumeArray() As Integer
 
             IS3DENABLE = True
@@ -702,10 +702,10 @@ Partial Public Class frmListMarketByMovement
             CreateChartLegend(crtMarketByMovement, "OpenIntrest", "OpenIntrest")
 
             ReDim PrevArray(1, 1)
-            ReDim lintDateIndex(1)
+            ReDim ldtTimeSlots(1)
             ReDim lintOpenIndex(1)
             ReDim lintVolumeArray(1)
-            ReDim lintOIArray(1)
+            ReDim ldecOIArray(1)
 
             ' The array has one more row than the grid, with column 0 for low and column 1 for
             ' high.
@@ -714,46 +714,46 @@ Partial Public Class frmListMarketByMovement
             ' The chart is filled only when the grid has no totals row. Otherwise the areas and
             ' series created above stay empty.
             If ctlInheritedList.IsTotalIncluded = False Then
-                ReDim Preserve lintDateIndex(ctlInheritedList.GetItemCount() - 1)
+                ReDim Preserve ldtTimeSlots(ctlInheritedList.GetItemCount() - 1)
                 ReDim Preserve lintOpenIndex(ctlInheritedList.GetItemCount() - 1)
                 ReDim Preserve lintVolumeArray(ctlInheritedList.GetItemCount() - 1)
-                ReDim Preserve lintOIArray(ctlInheritedList.GetItemCount() - 1)
+                ReDim Preserve ldecOIArray(ctlInheritedList.GetItemCount() - 1)
 
                 ' Rows are read from last to first, so the chart's first point is the grid's last
                 ' row. With 3 rows the points come from rows 2, 1, 0.
                 For r As Integer = ctlInheritedList.GetItemCount() - 1 To 0 Step -1
 
-                    Dim lstrHigh As Decimal = ctlInheritedList.GetItemAt(r, ctlInheritedList.GetColumnIndex("High Price"))
-                    Dim lstrLow As Decimal = ctlInheritedList.GetItemAt(r, ctlInheritedList.GetColumnIndex("Low Price"))
-                    PrevArray(r, 0) = lstrLow
-                    PrevArray(r, 1) = lstrHigh
-                    Dim lstrDate As Date
-                    lstrDate = CType(ctlInheritedList.GetItemAt(r, ctlInheritedList.GetColumnIndex("Time Slot")), Date)
+                    Dim ldecHigh As Decimal = ctlInheritedList.GetItemAt(r, ctlInheritedList.GetColumnIndex("High Price"))
+                    Dim ldecLow As Decimal = ctlInheritedList.GetItemAt(r, ctlInheritedList.GetColumnIndex("Low Price"))
+                    PrevArray(r, 0) = ldecLow
+                    PrevArray(r, 1) = ldecHigh
+                    Dim ldtTimeSlot As Date
+                    ldtTimeSlot = CType(ctlInheritedList.GetItemAt(r, ctlInheritedList.GetColumnIndex("Time Slot")), Date)
                     ' Only the time of day is kept. CDate of the "hh:mm:ss" text gives that time
                     ' with no date part.
-                    lintDateIndex(r) = CDate(lstrDate.TimeOfDay.ToString)
+                    ldtTimeSlots(r) = CDate(ldtTimeSlot.TimeOfDay.ToString)
 
                     ' A RangeColumn point takes its two Y values from one comma-joined string, low
                     ' first. For example, low 101.5 and high 103.25 give "101.5,103.25".
-                    Dim c As String = lstrLow.ToString & "," & lstrHigh.ToString
+                    Dim lstrLowHigh As String = ldecLow.ToString & "," & ldecHigh.ToString
                     Dim mydblpntRange As DataVisualization.Charting.DataPoint
                     ' Every point gets X = 0, so points are placed by their order in the series,
                     ' and the time is shown only through AxisLabel.
-                    mydblpntRange = New DataVisualization.Charting.DataPoint(0, c)
-                    mydblpntRange.AxisLabel = lstrDate.TimeOfDay.ToString
+                    mydblpntRange = New DataVisualization.Charting.DataPoint(0, lstrLowHigh)
+                    mydblpntRange.AxisLabel = ldtTimeSlot.TimeOfDay.ToString
                     crtMarketByMovement.Series("HighLow").Points.Add(mydblpntRange)
 
                     Dim lintVolume As Integer = ctlInheritedList.GetItemAt(r, ctlInheritedList.GetColumnIndex("Traded Volume"))
                     lintVolumeArray(r) = lintVolume
                     Dim mydblpntVolume As DataVisualization.Charting.DataPoint
                     mydblpntVolume = New DataVisualization.Charting.DataPoint(0, lintVolume)
-                    mydblpntVolume.AxisLabel = lstrDate.TimeOfDay.ToString
+                    mydblpntVolume.AxisLabel = ldtTimeSlot.TimeOfDay.ToString
                     crtMarketByMovement.Series("TVolume").Points.Add(mydblpntVolume)
 
-                    Dim lintOI As Decimal = ctlInheritedList.GetItemAt(r, ctlInheritedList.GetColumnIndex("Open Interest"))
-                    lintOIArray(r) = lintOI
+                    Dim ldecOI As Decimal = ctlInheritedList.GetItemAt(r, ctlInheritedList.GetColumnIndex("Open Interest"))
+                    ldecOIArray(r) = ldecOI
                     lintOpenIndex(r) = r
-                    crtMarketByMovement.Series("OpenIntrest").Points.Add(lintOI)
+                    crtMarketByMovement.Series("OpenIntrest").Points.Add(ldecOI)
 
                 Next
 
