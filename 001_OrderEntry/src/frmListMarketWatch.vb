@@ -495,9 +495,9 @@ CloseMW:
                 End If
             Else
 
-                Dim dblDefaultMarketWatch As Boolean = False
-                dblDefaultMarketWatch = SaveUserSettings()
-                If dblDefaultMarketWatch = True Then
+                Dim blnDefaultMarketWatch As Boolean = False
+                blnDefaultMarketWatch = SaveUserSettings()
+                If blnDefaultMarketWatch = True Then
                     cmpMessageBox.MyMessage.Show("Default MarketWatch Set Successfully.", gstrMyTitle, GUI.Constants.MY_TITLE)
                     gobjUtilityLoginDetails.DefaultMWID = strMarketWatchId
                 Else
