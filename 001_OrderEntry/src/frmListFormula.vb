@@ -234,7 +234,7 @@ Public Class frmListFormula
     End Function
 
     Private Sub GetFormulasDbConnection(ByRef pobjDatabaseConn As SqlClient.SqlConnection, ByVal pintScreenId As Integer)
-        Dim objOrderLcl As New FormulaLocal(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId)
+        Dim objFormulaLocal As New FormulaLocal(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId)
         pobjDatabaseConn = gobjTransactionConn
     End Sub
 
