@@ -560,7 +560,7 @@ Partial Public Class frmListOrders
         Else
             ' Collects the OEIDs of rows that were not cancelled over TCP, comma-separated, so
             ' they can go to the server.
-            Dim strNseOrderIds As String = "" 'Com-5987 for display Error message for Nse Order and then manage Tcp only for ZALVITRO
+            Dim strNseOrderIds As String = "" 'for display Error message for Nse Order and then manage Tcp only for ZALVITRO
             'If TCP is on and Connected
             If gblnOrdOverTCP AndAlso Not (gobjInteractiveSocket Is Nothing) AndAlso gobjInteractiveSocket.ConnectedToServer Then
                 Dim objExchangeIndex As Short = -999
