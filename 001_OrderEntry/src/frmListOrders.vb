@@ -563,27 +563,27 @@ Partial Public Class frmListOrders
             Dim strNseOrderIds As String = "" 'for display Error message for Nse Order and then manage Tcp only for ZALVITRO
             'If TCP is on and Connected
             If gblnOrdOverTCP AndAlso Not (gobjInteractiveSocket Is Nothing) AndAlso gobjInteractiveSocket.ConnectedToServer Then
-                Dim objExchangeIndex As Short = -999
-                Dim objOrdidIndex As Short = -999
+                Dim objOEIDIndex As Short = -999
+                Dim objInternalRefNoIndex As Short = -999
                 Dim objExchIndex As Short = -999
                 Dim objMarketIndex As Short = -999
-                objExchangeIndex = ctlInheritedList.GetColumnIndex("OEID")
-                objOrdidIndex = ctlInheritedList.GetColumnIndex("Internal Ref. No.")
+                objOEIDIndex = ctlInheritedList.GetColumnIndex("OEID")
+                objInternalRefNoIndex = ctlInheritedList.GetColumnIndex("Internal Ref. No.")
                 objExchIndex = ctlInheritedList.GetColumnIndex("Exch")
                 objMarketIndex = ctlInheritedList.GetColumnIndex("Market")
                 ' All four columns must resolve to something other than -999. Otherwise nothing is
                 ' sent over TCP, and the server path receives the whole selection.
-                If objExchangeIndex <> -999 AndAlso objOrdidIndex <> -999 AndAlso objExchIndex <> -999 AndAlso objMarketIndex <> -999 Then
+                If objOEIDIndex <> -999 AndAlso objInternalRefNoIndex <> -999 AndAlso objExchIndex <> -999 AndAlso objMarketIndex <> -999 Then
                     'cancelling all pending orders on TCP
                     For Each objItem As ListViewItem In objSelectedItems
                         If CheckExchangeMarketOnTCP(objItem.SubItems.Item(objExchIndex).Text.Trim, objItem.SubItems.Item(objMarketIndex).Text.Trim) Then
-                            If sentCancelOrdOverTcp(objItem.SubItems.Item(objOrdidIndex).Text.Trim, objItem.SubItems.Item(objExchangeIndex).Text.Trim) = False Then
-                                strNseOrderIds += objItem.SubItems.Item(objExchangeIndex).Text().Trim() + ","
+                            If sentCancelOrdOverTcp(objItem.SubItems.Item(objInternalRefNoIndex).Text.Trim, objItem.SubItems.Item(objOEIDIndex).Text.Trim) = False Then
+                                strNseOrderIds += objItem.SubItems.Item(objOEIDIndex).Text().Trim() + ","
                             Else
                                 blnSentViaTCP = True
                             End If
                         Else
-                            strNseOrderIds += objItem.SubItems.Item(objExchangeIndex).Text().Trim() + ","
+                            strNseOrderIds += objItem.SubItems.Item(objOEIDIndex).Text().Trim() + ","
                         End If
                     Next
 
