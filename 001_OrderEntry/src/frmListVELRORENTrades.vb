@@ -588,7 +588,7 @@ Partial Public Class frmListVELRORENTrades
             SyncLock ctlInheritedList
                 Dim lintOrdNo As Integer          'Returns the index of order number
                 Dim lstrOrdNum As String
-                Dim flgFlag As Boolean
+                Dim blnAlreadyListed As Boolean
                 Dim lintNum As Short
                 Dim lobjNewRecord As RecordHelper
                 Dim litem As ListViewItem = Nothing
@@ -669,14 +669,14 @@ Partial Public Class frmListVELRORENTrades
                                         lintNum = -1
                                         lintNum = ctlInheritedList.FindTextMatchInRange(lstrOrdNum, 0, 0)
                                         If lintNum > -1 Then
-                                            flgFlag = True
+                                            blnAlreadyListed = True
                                         Else
                                             lintNum = 0
                                         End If
 
                                         ' A duplicate key inserts nothing and leaves the totals
                                         ' unchanged, so a repeated broadcast is not counted twice.
-                                        If Not flgFlag Then
+                                        If Not blnAlreadyListed Then
                                             Try
 
                                                 ctlInheritedList.insertItem(lobjNewRecord, 5, Nothing)
