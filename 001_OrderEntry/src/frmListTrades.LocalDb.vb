@@ -56,9 +56,9 @@ Partial Public Class frmListTrades
                 Dim strMarketLot As String
                 Dim strTotalMarkerLot, strTotalValues As String
 
-                Dim dblTotalBuyQty As Integer
+                Dim intTotalBuyQty As Integer
                 Dim dblTotalBuyValue As Double
-                Dim dblTotalSellQty As Integer
+                Dim intTotalSellQty As Integer
                 Dim dblTotalSellValue As Double
 
 
@@ -127,8 +127,8 @@ Partial Public Class frmListTrades
                     ' stays empty here.
                     If Not (strTotalBuyQty Is Nothing) AndAlso strTotalBuyQty.Trim.Length > 0 Then
                         sbarTotalBuy.Text = "TBQ="
-                        dblTotalBuyQty = CInt(strTotalBuyQty) + intTotalQty
-                        sbarTotalBuy.Text &= dblTotalBuyQty
+                        intTotalBuyQty = CInt(strTotalBuyQty) + intTotalQty
+                        sbarTotalBuy.Text &= intTotalBuyQty
                     End If
 
                     If Not (strTotalBuyValue Is Nothing) AndAlso strTotalBuyValue.Trim.Length > 0 Then
@@ -148,7 +148,7 @@ Partial Public Class frmListTrades
                                 ' Average for COM symbols is value / quantity × lot / 100. For
                                 ' example, value 1000, quantity 10 and lot 5 give 1000 / 10 × 5 /
                                 ' 100 = 5.
-                                dblAveragePrice = CDbl(FormatNumber((dblTotalBuyValue / dblTotalBuyQty * CInt(strMarketLot)) / 100, 4))
+                                dblAveragePrice = CDbl(FormatNumber((dblTotalBuyValue / intTotalBuyQty * CInt(strMarketLot)) / 100, 4))
                             Else
                                 ' Average for all other symbols is value / (lot × quantity)
                                 ' summed. For example, 5000 / 100 gives 50.
@@ -179,8 +179,8 @@ Partial Public Class frmListTrades
 
                     If Not (strTotalSellQty Is Nothing) AndAlso strTotalSellQty.Trim.Length > 0 Then
                         sbarTotalSell.Text = "TSQ="
-                        dblTotalSellQty = CInt(strTotalSellQty) + intTotalQty
-                        sbarTotalSell.Text &= dblTotalSellQty
+                        intTotalSellQty = CInt(strTotalSellQty) + intTotalQty
+                        sbarTotalSell.Text &= intTotalSellQty
                     End If
 
                     If Not (strTotalSellValue Is Nothing) AndAlso strTotalSellValue.Trim.Length > 0 Then
@@ -196,7 +196,7 @@ Partial Public Class frmListTrades
                         If Not (strMarketLot Is Nothing) AndAlso strMarketLot.Trim.Length > 0 AndAlso IsNumeric(strMarketLot) Then
 
                             If Not String.IsNullOrEmpty(strSymb) AndAlso strSymb.Contains("COM") Then
-                                dblAveragePrice = FormatNumber(dblTotalSellValue / (dblTotalSellQty * CInt(strMarketLot)), 4)
+                                dblAveragePrice = FormatNumber(dblTotalSellValue / (intTotalSellQty * CInt(strMarketLot)), 4)
                             Else
                                 dblAveragePrice = FormatNumber(dblTotalSellValue / mlngTotalSMarketLot, 4)
                             End If
