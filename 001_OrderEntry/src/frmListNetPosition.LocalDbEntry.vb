@@ -259,8 +259,8 @@ Partial Public Class frmListNetPosition
     Private Sub CalculateMTMPL(ByVal pstrExchId As String, ByVal pstrMktid As String, ByVal pdblLTP As Double, ByVal pintItemIndx As Short, ByVal pintCFQTY As Integer)
         Try
             Dim dblMTM As Double = 0.0
-            Dim dblPL As String
-            dblPL = ctlInheritedList.GetItemAt(CInt(pintItemIndx), CInt(lintPLIndex))
+            Dim strPL As String
+            strPL = ctlInheritedList.GetItemAt(CInt(pintItemIndx), CInt(lintPLIndex))
             If pstrMktid = Constants.General.SELRANEX_CURRENCY_VALUE Then
                 ' Divides by 1,000,000 in total, so 82500000 becomes 82.5. Currency values are
                 ' shown with 4 decimals.
@@ -269,10 +269,10 @@ Partial Public Class frmListNetPosition
                     ' A negative CF quantity reverses the price difference, so a short position
                     ' gains when the price falls.
                     If pintCFQTY > 0 Then
-                        dblMTM = ((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY) * mlngBroadLot) - CDbl(dblPL)
+                        dblMTM = ((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY) * mlngBroadLot) - CDbl(strPL)
 
                     Else
-                        dblMTM = ((mdblCfApr - pdblLTP) * Math.Abs(pintCFQTY) * mlngBroadLot) - CDbl(dblPL)
+                        dblMTM = ((mdblCfApr - pdblLTP) * Math.Abs(pintCFQTY) * mlngBroadLot) - CDbl(strPL)
 
                     End If
 
@@ -283,7 +283,7 @@ Partial Public Class frmListNetPosition
 
                 ctlInheritedList.SetModifiedValueToRecord(FormatNumber(pdblLTP, 4, TriState.True, TriState.UseDefault, TriState.UseDefault), CInt(pintItemIndx), CInt(lintCMPColIndx), False)
                 ctlInheritedList.SetModifiedValueToRecord(FormatNumber(dblMTM, 4, TriState.True, TriState.UseDefault, TriState.UseDefault), CInt(pintItemIndx), CInt(lintMTMIndex), False)
-                ldblMTMPL = (dblMTM + CDbl(dblPL))
+                ldblMTMPL = (dblMTM + CDbl(strPL))
                 ctlInheritedList.SetModifiedValueToRecord(FormatNumber(ldblMTMPL, 4, TriState.True, TriState.UseDefault, TriState.UseDefault), CInt(pintItemIndx), CInt(lintMTMPLIndex), False)
             Else
                 ' Divides by 10,000, so 250000 becomes 25.00. Values are shown with 2 decimals.
@@ -293,20 +293,20 @@ Partial Public Class frmListNetPosition
                     ' non-currency market multiplies by it.
                     If pstrMktid = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
                         If pintCFQTY <> 0 Then
-                            dblMTM = ((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY)) - CDbl(dblPL)
+                            dblMTM = ((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY)) - CDbl(strPL)
                         Else
                             dblMTM = 0.0
                         End If
                     Else
                         If pintCFQTY <> 0 Then
-                            dblMTM = ((((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY)) * mlngBroadLot) - CDbl(dblPL))
+                            dblMTM = ((((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY)) * mlngBroadLot) - CDbl(strPL))
                         Else
                             dblMTM = 0.0
                         End If
                     End If
                 Else
                     If pintCFQTY <> 0 Then
-                        dblMTM = ((((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY)) * mlngBroadLot) - CDbl(dblPL))
+                        dblMTM = ((((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY)) * mlngBroadLot) - CDbl(strPL))
                     Else
                         dblMTM = 0.0
                     End If
@@ -314,7 +314,7 @@ Partial Public Class frmListNetPosition
 
                 ctlInheritedList.SetModifiedValueToRecord(FormatNumber(pdblLTP, 2, TriState.True, TriState.UseDefault, TriState.UseDefault), CInt(pintItemIndx), CInt(lintCMPColIndx), False)
                 ctlInheritedList.SetModifiedValueToRecord(FormatNumber(dblMTM, 2, TriState.True, TriState.UseDefault, TriState.UseDefault), CInt(pintItemIndx), CInt(lintMTMIndex), False)
-                ldblMTMPL = (dblMTM + CDbl(dblPL))
+                ldblMTMPL = (dblMTM + CDbl(strPL))
                 ctlInheritedList.SetModifiedValueToRecord(FormatNumber(ldblMTMPL, 2, TriState.True, TriState.UseDefault, TriState.UseDefault), CInt(pintItemIndx), CInt(lintMTMPLIndex), False)
 
             End If
