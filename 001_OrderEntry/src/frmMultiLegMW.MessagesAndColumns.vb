@@ -544,7 +544,7 @@ Partial Public Class frmMultiLegMW
         ' A blank key returns "". A key with too few "|" parts throws IndexOutOfRangeException.
         If pstrKey.Trim.Length > 0 Then
             arr = pstrKey.Split(CChar("|"))
-            strMarketID = CStr(arr(2))
+            strMarketID = arr(2)
         End If
         Return strMarketID
     End Function
@@ -553,7 +553,7 @@ Partial Public Class frmMultiLegMW
         Dim strToken As String = ""
         If pstrKey.Trim.Length > 0 Then
             arr = pstrKey.Split(CChar("|"))
-            strToken = CStr(arr(4))
+            strToken = arr(4)
         End If
         Return strToken
     End Function
@@ -567,7 +567,7 @@ Partial Public Class frmMultiLegMW
             intExchId = arr(6)
             strExchangeID = gobjUtilityEMS.GetExchangeString(intExchId.ToString)
         End If
-        Return CStr(strExchangeID)
+        Return strExchangeID
     End Function
     Public Function Exists(ByVal pintToken As Integer, ByVal pintExchange As Integer, ByVal pintMarket As Integer) As Boolean
         Dim intPos As Integer
