@@ -364,7 +364,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
             sbpQty.Text = "Tot.Qty. = " & CStr(mlngTotalQty)
             sbpPendingQty.Text = "Tot.Pen.Qty. = " & CStr(mlngTotalPendingQty)
 
-            sbpValue.Text = "Tot.Ord.Val. = " & CStr(CDec(mdmlTotalOrderValue))
+            sbpValue.Text = "Tot.Ord.Val. = " & CStr(mdmlTotalOrderValue)
 
         Catch ex As Exception
             Logger.WriteLog("Error in Calculate Totals in Order Book." & ex.Message)
@@ -383,7 +383,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
         If (ctlTradeInheritedListview.GetItemCount() > 0) Then
             If ctlTradeInheritedListview.GetItemCount() > 0 Then
-                sbpTradedValue.Text = "Tot.Trd.Val.=" & CDec(mdmlTotalTradeValue)
+                sbpTradedValue.Text = "Tot.Trd.Val.=" & mdmlTotalTradeValue
             End If
         End If
     End Sub
