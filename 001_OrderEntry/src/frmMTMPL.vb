@@ -1189,9 +1189,9 @@ Public Class frmMTMPL
                                             M2M = (AvPr - CDbl(strLTP)) * Math.Abs(Qty) * CDbl(strLotSize)
                                         End If
                                         If lintSelranexId = CDbl(General.SELRANEX_CURRENCY_VALUE) Then
-                                            M2M = CDbl(FormatNumber(CDbl(M2M), 4, TriState.True))
+                                            M2M = CDbl(FormatNumber(M2M, 4, TriState.True))
                                         Else
-                                            M2M = CDbl(FormatNumber(CDbl(M2M), 2, TriState.True))
+                                            M2M = CDbl(FormatNumber(M2M, 2, TriState.True))
                                         End If
                                         ' P/L is subtracted from M2M here, and the totals below
                                         ' add it back, so Total is the raw price difference.
