@@ -198,8 +198,7 @@ Public Class frmMypf
         str = setData()
 
         Dim splstring() As String
-        Dim ss As String = str
-        splstring = ss.Split("|")
+        splstring = str.Split("|")
         ' Replies are "|"-separated. Field 0 "1" means failure with the text in field 1, and field
         ' 2 holds the record count.
         If splstring(0) = "1" Then
@@ -752,8 +751,7 @@ Public Class frmMypf
             txtSaudaDate.Focus()
         Else
             beScriptAdd = GetDataFromServer(Constants.UserConstants.SERVLET_AddPortfolioScript, nameParametersScripAdd, valuesParametersScripAdd, False)
-            Dim stradd As String = beScriptAdd
-            strspl3 = stradd.Split("|")
+            strspl3 = beScriptAdd.Split("|")
             ' On this servlet "0" in field 0 means success, unlike the "1" failure test used by
             ' the other requests.
             If strspl3(0) = "0" Then
@@ -1052,8 +1050,7 @@ Public Class frmMypf
 
         Dim strQty As String
         s = qty.Split("|")
-        Dim ss1 As String = strData
-        s = ss1.Split("|")
+        s = strData.Split("|")
         If s(2) > 0 Then
             strQty = strData.Substring(strData.LastIndexOf("~") + 1, strData.Length - (strData.LastIndexOf("~") + 1))
             OutputString = strQty
@@ -1156,8 +1153,7 @@ Public Class frmMypf
             txtPrice.Focus()
         Else
             separ = GetDataFromServer(Constants.UserConstants.SERVLET_EditPortfolioScript, nameParameters, valuesParameters, False)
-            Dim stradd As String = separ
-            strspl7 = stradd.Split("|")
+            strspl7 = separ.Split("|")
             If strspl7(0) = "1" Then
                 MyMessage.Show(strspl7(1), gstrMyTitle, Text, CustomDialogIcons.btiExclamation)
                 Me.Cursor = Cursors.Default
