@@ -25,8 +25,7 @@ Public Class frmMutualFundPlatform
         Try
             mblnOpenReportsInBrowser = CType(appSettings.GetValue("OpenReportsInBrowser", GetType(Boolean)), Boolean)
         Catch ex1 As Exception
-            Dim objEx As Exception = ex1
-            WriteLog("There was some error fetching OpenReportsInBrowser from config file from frmMutualFundPlatform" + objEx.Message)
+            WriteLog("There was some error fetching OpenReportsInBrowser from config file from frmMutualFundPlatform" + ex1.Message)
         End Try
 
         GenerateUrl()

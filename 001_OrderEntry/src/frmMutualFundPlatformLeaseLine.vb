@@ -26,8 +26,7 @@ Public Class frmMutualFundPlatformLeaseLine
         Try
             mblnOpenReportsInBrowser = CType(appSettings.GetValue("OpenReportsInBrowser", GetType(Boolean)), Boolean)
         Catch ex1 As Exception
-            Dim objEx As Exception = ex1
-            WriteLog("There was some error fetching OpenReportsInBrowser from config file from frmMutualFundPlatformLeaseLine" + objEx.Message)
+            WriteLog("There was some error fetching OpenReportsInBrowser from config file from frmMutualFundPlatformLeaseLine" + ex1.Message)
         End Try
 
         GenerateUrl()
