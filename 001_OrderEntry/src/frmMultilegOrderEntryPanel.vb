@@ -473,8 +473,7 @@ Public Class frmMultilegOrderEntryPanel
         End If
 
         Try
-            Dim lStrTemp As String = GetDataFromServer("GetMarketByPrice", lastrName, lastrValue, False, Nothing, False, "")
-            lstrReply = lStrTemp
+            lstrReply = GetDataFromServer("GetMarketByPrice", lastrName, lastrValue, False, Nothing, False, "")
         Catch ex As Exception
             lstrReply = ""
         End Try
