@@ -431,8 +431,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "SetParameters", "Connection Settings", Sub() ShowConnectionSettings(Me))
         Dim lmnuExchange As MenuItem = AddItem(lmnu, "DefaultExchange", "Default Exchange")
         For Each lstrExchange As String In New String() {"NSE", "ZALVITRO", "NCDEX", "NMCE", "MCX", "GBOT"}
-            Dim lstrName As String = lstrExchange
-            Dim lmnuExch As MenuItem = AddItem(lmnuExchange, lstrName, lstrName, Sub() SetDefaultExchange(lstrName))
+            Dim lmnuExch As MenuItem = AddItem(lmnuExchange, lstrExchange, lstrExchange, Sub() SetDefaultExchange(lstrExchange))
             lmnuExch.RadioCheck = True
             mobjDefaultExchangeItems.Add(lmnuExch)
         Next
