@@ -168,8 +168,7 @@ Partial Public Class frmMultiLegMW
                 ' Otherwise a sheet named "Sheet3" must exist, and it is renamed. The Market Watch
                 ' sheet is selected again afterwards so it stays active.
                 If oWB.Sheets.Count <= 2 Then
-                    Dim objMyWB As Object = oWB
-                    objSelectedSheet = oWB.Sheets.Add(After:=oWB.Sheets(objMyWB.Sheets.Count))
+                    objSelectedSheet = oWB.Sheets.Add(After:=oWB.Sheets(oWB.Sheets.Count))
                     objSelectedSheet.Name = "OrderBook"
 
                     oWB.Sheets("Market Watch - " & mstrMarketWatchName).Select()
