@@ -268,8 +268,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
                             Return gobjUtilityEMS.GetSegmentId(pstrSegmetString)
 
                         Case KeyMapConstants.TOKEN.ToUpper
-                            Dim pstrToken As String = ctlInheritedList.GetSelectedValue(pstrOrderColumnText)
-                            Return pstrToken
+                            Return ctlInheritedList.GetSelectedValue(pstrOrderColumnText)
 
                         Case KeyMapConstants.KEY
                             Dim pstrToken As String = CStr(GetValue(KeyMapConstants.TOKEN))
