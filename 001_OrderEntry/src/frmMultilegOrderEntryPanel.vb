@@ -993,9 +993,9 @@ L1:
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.ExpiryDate)) = ""
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.StrikePrice)) = ""
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.OptionType)) = ""
-                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Volume)) = CType(lControlInfo.txtqty, GUI.cmpTextBox).Text
-                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.DisclosedVolume)) = CType(lControlInfo.txtRQty, GUI.cmpTextBox).Text
-                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Price)) = CType(lControlInfo.txtrate, GUI.cmpTextBox).Text
+                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Volume)) = lControlInfo.txtqty.Text
+                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.DisclosedVolume)) = lControlInfo.txtRQty.Text
+                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Price)) = lControlInfo.txtrate.Text
                         ' BuySellIndicator is 1 for BUY and 2 for any other side.
                         If lControlInfo.BuySell = "BUY" Then
                             lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.BuySellIndicator)) = 1
@@ -1007,7 +1007,7 @@ L1:
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.TriggerPrice)) = ""
                         If mintExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                             If lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE OrElse lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-                                If CType(CType(lControlInfo.txtrate, GUI.cmpTextBox).Text, Decimal) > 0 Then
+                                If CType(lControlInfo.txtrate.Text, Decimal) > 0 Then
                                     If lobjSecurityInfo.IsDefaultOrdSettings AndAlso IsNumeric(lobjSecurityInfo.defaultProtPer) AndAlso CType(lobjSecurityInfo.defaultProtPer, Double) > 0 Then
                                         lstrParameters(36) = CType(lobjSecurityInfo.defaultProtPer, Double) * 100000000
                                         Continue For
@@ -1038,9 +1038,9 @@ L1:
                         lstrParameters(7 + lintCount) = ""
                         lstrParameters(8 + lintCount) = ""
                         lstrParameters(9 + lintCount) = ""
-                        lstrParameters(10 + lintCount) = CType(lControlInfo.txtqty, GUI.cmpTextBox).Text
-                        lstrParameters(15 + lintCount) = CType(lControlInfo.txtRQty, GUI.cmpTextBox).Text
-                        lstrParameters(11 + lintCount) = CType(lControlInfo.txtrate, GUI.cmpTextBox).Text
+                        lstrParameters(10 + lintCount) = lControlInfo.txtqty.Text
+                        lstrParameters(15 + lintCount) = lControlInfo.txtRQty.Text
+                        lstrParameters(11 + lintCount) = lControlInfo.txtrate.Text
                         If lControlInfo.BuySell = "BUY" Then
                             lstrParameters(14 + lintCount) = 1
                         Else
@@ -1052,7 +1052,7 @@ L1:
                         lstrParameters(16 + lintCount) = ""
                         If mintExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                             If lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE OrElse lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-                                If CType(CType(lControlInfo.txtrate, GUI.cmpTextBox).Text, Decimal) > 0 Then
+                                If CType(lControlInfo.txtrate.Text, Decimal) > 0 Then
                                     If lobjSecurityInfo.IsDefaultOrdSettings AndAlso IsNumeric(lobjSecurityInfo.defaultProtPer) AndAlso CType(lobjSecurityInfo.defaultProtPer, Double) > 0 Then
                                         lstrParameters(16 + lintCount) = CType(lobjSecurityInfo.defaultProtPer, Double) * 100000000
                                     Else
@@ -1080,9 +1080,9 @@ L1:
                         lstrParameters(7) = lobjContractInfoInfo.ExpiryDate
                         lstrParameters(8) = lobjContractInfoInfo.StrikePrice
                         lstrParameters(9) = lobjContractInfoInfo.OptionType
-                        lstrParameters(10) = CType(lControlInfo.txtqty, GUI.cmpTextBox).Text
-                        lstrParameters(15) = CType(lControlInfo.txtRQty, GUI.cmpTextBox).Text
-                        lstrParameters(11) = CType(lControlInfo.txtrate, GUI.cmpTextBox).Text
+                        lstrParameters(10) = lControlInfo.txtqty.Text
+                        lstrParameters(15) = lControlInfo.txtRQty.Text
+                        lstrParameters(11) = lControlInfo.txtrate.Text
                         If lControlInfo.BuySell = "BUY" Then
                             lstrParameters(14) = 1
                         Else
@@ -1094,7 +1094,7 @@ L1:
 
                         If mintExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                             If lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE OrElse lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-                                If CType(CType(lControlInfo.txtrate, GUI.cmpTextBox).Text, Decimal) > 0 Then
+                                If CType(lControlInfo.txtrate.Text, Decimal) > 0 Then
                                     ' Protection percentage is sent scaled by 100000000, so 2.5
                                     ' becomes 250000000. The contract's own default settings take
                                     ' precedence over glngDefaultProtectionPercentage.
@@ -1127,9 +1127,9 @@ L1:
                         lstrParameters(7 + lintCount) = lobjContractInfoInfo.ExpiryDate
                         lstrParameters(8 + lintCount) = lobjContractInfoInfo.StrikePrice
                         lstrParameters(9 + lintCount) = lobjContractInfoInfo.OptionType
-                        lstrParameters(10 + lintCount) = CType(lControlInfo.txtqty, GUI.cmpTextBox).Text
-                        lstrParameters(15 + lintCount) = CType(lControlInfo.txtRQty, GUI.cmpTextBox).Text
-                        lstrParameters(11 + lintCount) = CType(lControlInfo.txtrate, GUI.cmpTextBox).Text
+                        lstrParameters(10 + lintCount) = lControlInfo.txtqty.Text
+                        lstrParameters(15 + lintCount) = lControlInfo.txtRQty.Text
+                        lstrParameters(11 + lintCount) = lControlInfo.txtrate.Text
                         If lControlInfo.BuySell = "BUY" Then
                             lstrParameters(14 + lintCount) = 1
                         Else
@@ -1141,7 +1141,7 @@ L1:
                         lstrParameters(16 + lintCount) = ""
                         If mintExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                             If lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE OrElse lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-                                If CType(CType(lControlInfo.txtrate, GUI.cmpTextBox).Text, Decimal) > 0 Then
+                                If CType(lControlInfo.txtrate.Text, Decimal) > 0 Then
                                     If lobjContractInfoInfo.IsDefaultOrdSettings AndAlso IsNumeric(lobjContractInfoInfo.defaultProtPer) AndAlso CType(lobjContractInfoInfo.defaultProtPer, Double) > 0 Then
                                         lstrParameters(16 + lintCount) = CType(lobjContractInfoInfo.defaultProtPer, Double) * 100000000
                                     Else
