@@ -159,12 +159,9 @@ Public Class frmMypf
     ''' Input with fewer than three fields throws.
     ''' </summary>
     Private Function setDate1(ByVal pstrDate As String) As String
-        Dim spl As String = pstrDate
         Dim str() As String
-        Dim s As String
-        str = spl.Split("/")
-        s = str(1) & "-" & str(0) & "-" & str(2)
-        Return s
+        str = pstrDate.Split("/")
+        Return str(1) & "-" & str(0) & "-" & str(2)
     End Function
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
@@ -210,9 +207,8 @@ Public Class frmMypf
 
         If cmbExchange.SelectedIndex + 1 <> 3 Then
 
-            Dim strspl As String = str
             Dim strsp() As String
-            strsp = strspl.Split("~")
+            strsp = str.Split("~")
             ' totalqty keeps every "~" segment of the reply. GenerateOrder, GetSymbol and
             ' GetEditItems read list row i from segment i + 5.
             totalqty = str.Split("~")
@@ -253,9 +249,8 @@ Public Class frmMypf
             ' For ALL the whole reply is shown, and tokenstring, splittoken and totalqty keep the
             ' values of the last single-exchange fetch. The exchange handler turns buy, sell and
             ' MBP off while ALL is selected.
-            Dim spl1 As String = str
             Dim s1() As String
-            s1 = spl1.Split("|")
+            s1 = str.Split("|")
             If s1(2) > 0 Then
                 objRecordset = New RecordSplitter.RecordHelper(str)
 
@@ -273,12 +268,9 @@ Public Class frmMypf
     ''' Same swap as setDate1 but keeps "/": "28/04/2008" becomes "04/28/2008".
     ''' </summary>
     Private Function setDate(ByVal pstrDate As String) As String
-        Dim spl As String = pstrDate
         Dim str() As String
-        Dim s As String
-        str = spl.Split("/")
-        s = str(1) & "/" & str(0) & "/" & str(2)
-        Return s
+        str = pstrDate.Split("/")
+        Return str(1) & "/" & str(0) & "/" & str(2)
     End Function
     ''' <summary>
     ''' Posts to the servlet and returns the reply text. If the two arrays differ in length,
