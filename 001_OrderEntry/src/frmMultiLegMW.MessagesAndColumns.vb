@@ -330,8 +330,8 @@ Partial Public Class frmMultiLegMW
                 'kill the process
                 For Each singleProces As Process In objMySystemRunningProcesses
                     If singleProces.MainWindowHandle.ToString = (ctlMarketWatchControl.getExcelWorkSheet().Application.Hwnd).ToString Then
-                        Dim procical As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(singleProces.Id)
-                        procical.Kill()
+                        Dim lobjExcelProcess As System.Diagnostics.Process = System.Diagnostics.Process.GetProcessById(singleProces.Id)
+                        lobjExcelProcess.Kill()
                         Exit For
                     End If
                 Next
