@@ -169,11 +169,10 @@ Partial Public Class frmMDI
     End Sub
 
     Private Sub BuildMenu()
-        Dim m As MainMenu = mnuMain
         Dim lmnu As MenuItem, lmnuSub As MenuItem
 
         '--- File
-        lmnu = AddItem(m, "File", "&File")
+        lmnu = AddItem(mnuMain, "File", "&File")
         AddItem(lmnu, "Myhome", "My Homepage", Sub() OpenScreen("frmMasters"))
         AddItem(lmnu, "MyMarketWatch", "Market Watch", Sub() OpenScreen("frmListMarketWatch"))
         AddItem(lmnu, "NewMarketWatch", "New Market Watch", Sub() OpenScreen("frmListMarketWatch"))
@@ -241,7 +240,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "Exit", "E&xit", Sub() LogOut(LOG_OUT.AFTER_LOGIN_EXIT))
 
         '--- View
-        lmnu = AddItem(m, "View", "&View")
+        lmnu = AddItem(mnuMain, "View", "&View")
         AddItem(lmnu, "MyOrderBook", "Order Book", Sub() OpenOrderList(Nothing))
         AddItem(lmnu, "MyPaymentsBook", "Payment Book", Sub() OpenScreen("frmListBankTransactions"))
         AddItem(lmnu, "OrderTradeSummary", "Order Trade Summary", Sub() OpenScreen("frmOrdTrdSummary"))
@@ -294,7 +293,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "ExportToExcel", "Export To Excel", Sub() ExportActiveScreen())
 
         '--- Market Eye
-        lmnu = AddItem(m, "MarketEye", "&Market Eye")
+        lmnu = AddItem(mnuMain, "MarketEye", "&Market Eye")
         AddItem(lmnu, "Top20", "Top 20", Sub() OpenScreen("frmListTopGainers"))
         AddItem(lmnu, "MostActiveByVolume", "Most Active By Volume", Sub() OpenScreen("frmListMostActiveByVolume"))
         AddItem(lmnu, "MostActiveByValue", "Most Active By Value", Sub() OpenScreen("frmListMostActiveByValue"))
@@ -315,7 +314,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "UserAlertDetails", "Alert Details", Sub() OpenScreen("frmListUserAlerts"))
 
         '--- VELROREN (lending and borrowing)
-        lmnu = AddItem(m, "VELROREN", "VE&LROREN")
+        lmnu = AddItem(mnuMain, "VELROREN", "VE&LROREN")
         AddItem(lmnu, "MyVELRORENTrades", "VELROREN Trades", Sub() OpenScreen("frmListVELRORENTrades"))
         AddItem(lmnu, "MySLBOI", "SLB OI", Sub() OpenScreen("frmListSLBOI"))
         AddItem(lmnu, "MyVELRORENSelranexData", "VELROREN SELRANEX Data", Sub() OpenScreen("frmListVELRORENTrades"))
@@ -323,7 +322,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "MySLBNEWTRADEDWD", "SLB New Trade Download", Sub() OpenSLBTradeDownload())
 
         '--- ATS
-        lmnu = AddItem(m, "ATS", "&ATS")
+        lmnu = AddItem(mnuMain, "ATS", "&ATS")
         AddItem(lmnu, "AutoQuoteEntry", "Auto Quote Entry", Sub() ShowKept(gobjfrmQuoteStrategies, Function() New frmQuoteStrategies))
         AddItem(lmnu, "AutoOrderSlicing", "Auto Order Slicing", Sub() OpenScreen("frmOrderSlicing"))
         AddItem(lmnu, "ArbitragePortfolio", "Arbitrage Portfolio", Sub() If Not IsFormAlreadyOpen(GetType(Portfolio.frmPortfolio), True, True, False) Then ShowKept(Nothing, Function() New Portfolio.frmPortfolio(gobjGetDataForStocks)))
@@ -331,7 +330,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "PortfolioMapping", "Portfolio Mapping", Sub() If Not IsFormAlreadyOpen(GetType(Portfolio.frmPortfolioMapping), True, True, False) Then ShowKept(Nothing, Function() New Portfolio.frmPortfolioMapping(gobjGetDataForStocks)))
 
         '--- Admin
-        lmnu = AddItem(m, "Admin", "A&dmin")
+        lmnu = AddItem(mnuMain, "Admin", "A&dmin")
         AddItem(lmnu, "Users", "Users", Sub() OpenScreen("frmUser"))
         AddItem(lmnu, "ZALVITROSurveillance", "ZALVITRO Exchange Surveillance", Sub() OpenScreen("frmExchangeAdminReportUSE"))
         AddItem(lmnu, "IPAddress", "IP Address", Sub() OpenScreen("frmListIPAddress"))
@@ -397,7 +396,7 @@ Partial Public Class frmMDI
         AddItem(lmnuSub, "GBOTContracts", "GBOT Contracts", Sub() ShowDetailsScreen(GetType(Search.frmContractDGCX)))
 
         '--- Employee
-        lmnu = AddItem(m, "Employee", "&Employee")
+        lmnu = AddItem(mnuMain, "Employee", "&Employee")
         AddItem(lmnu, "EmployeeMarginSummary", "Margin Summary", Sub() OpenScreen("frmAdminMarginSummary"))
         AddItem(lmnu, "EmployeeTurnOverSummary", "TurnOver Summary", Sub() OpenScreen("frmOrdTrdSummary"))
         AddItem(lmnu, "EmployeeLimitSummary", "Limit Summary", Sub() OpenScreen("frmLimitsSummary"))
@@ -405,7 +404,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "EmployeeViewClientMaster", "View Client Master", Sub() OpenScreen("frmClientMasters"))
 
         '--- Tools
-        lmnu = AddItem(m, "Tools", "&Tools")
+        lmnu = AddItem(mnuMain, "Tools", "&Tools")
         AddItem(lmnu, "TransferFunds", "Transfer Funds", Sub() ShowKept(Nothing, Function() New frmTransferDeposit With {.TransactionType = UserConstants.TRANSACTION_TYPE_TRANSFER}))
         AddItem(lmnu, "DPTransfer", "DP Transfer", Sub() CType(OpenScreen("frmDPTransfer"), frmDPTransfer).OpenReport())
         AddItem(lmnu, "UserSettings", "User Settings", Sub() OpenUserSettings(Nothing))
@@ -449,7 +448,7 @@ Partial Public Class frmMDI
         AddItem(lmnuSub, "CorporateInformation", "Corporate Information", Sub() OpenScreen("frmCorporateInfo"))
 
         '--- Window
-        lmnu = AddItem(m, "Window", "&Window")
+        lmnu = AddItem(mnuMain, "Window", "&Window")
         lmnu.MdiList = True
         AddItem(lmnu, "TileHorizontal", "Tile Horizontal", Sub() Me.LayoutMdi(MdiLayout.TileHorizontal))
         AddItem(lmnu, "TileVertical", "Tile Vertical", Sub() Me.LayoutMdi(MdiLayout.TileVertical))
@@ -465,7 +464,7 @@ Partial Public Class frmMDI
         AddItem(lmnu, "ShowHideMessages", "Message Panel", Sub() ShowHideMsgPnl())
 
         '--- Help
-        lmnu = AddItem(m, "Help", "&Help")
+        lmnu = AddItem(mnuMain, "Help", "&Help")
         AddItem(lmnu, "ProductHelp", "Product Help", Sub() ShowNotAvailable("Product Help"))
         AddItem(lmnu, "DealerTerminalHelp", "Dealer Terminal Help", Sub() ShowNotAvailable("Dealer Terminal Help"))
         AddItem(lmnu, "SpreadHelp", "Spread Help", Sub() ShowNotAvailable("Spread Help"))
