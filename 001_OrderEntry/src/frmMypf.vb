@@ -149,9 +149,7 @@ Public Class frmMypf
         mstrValueParameters(4) = todate.Text
         mstrValueParameters(5) = cmbMarket.SelectedIndex + 1
 
-        Dim strData As String
-        strData = GetDataFromServer(Constants.UserConstants.SERVLET_PORTFOLIO, mstrNameParameters, mstrValueParameters, False)
-        Return strData
+        Return GetDataFromServer(Constants.UserConstants.SERVLET_PORTFOLIO, mstrNameParameters, mstrValueParameters, False)
     End Function
 
     ''' <summary>
