@@ -830,9 +830,7 @@ L1:
         Return True
     End Function
     Public Function validateForProtPercentage(ByVal ContractInfo As Utilities.ContractBase, ByVal plngProtper As Double, ByRef pstrError As String) As Boolean
-        Dim lblnReply As Boolean = True
-
-        validateForProtPercentage = lblnReply
+        validateForProtPercentage = True
     End Function
 #End Region
 
