@@ -99,8 +99,8 @@ Partial Public Class frmOFSBulkOrderModificationBook
             If ctlInheritedList.GetItemCount > 0 Then
                 Dim lngOEIDCol As Short = -999
                 Me.Cursor = Cursors.WaitCursor
-                Dim strExchange As Short = -999
-                Dim strMarket As Short = -999
+                Dim shtExchangeCol As Short = -999
+                Dim shtMarketCol As Short = -999
                 Dim intItemCount As Integer
                 Dim blnSentOverTcp As Boolean = False
                 ' With gblnDisableConfirmationPopUp set, cancel-all runs without asking.
@@ -115,14 +115,14 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
                 Dim lngInternalNoCol As Short = -999
 
-                strExchange = -999
-                strMarket = -999
+                shtExchangeCol = -999
+                shtMarketCol = -999
 
                 lngOEIDCol = -999
                 lngOEIDCol = ctlInheritedList.GetColumnIndex("OEID")
                 lngInternalNoCol = ctlInheritedList.GetColumnIndex("Internal Ref. No.")
-                strExchange = ctlInheritedList.GetColumnIndex("Exch")
-                strMarket = ctlInheritedList.GetColumnIndex("Market")
+                shtExchangeCol = ctlInheritedList.GetColumnIndex("Exch")
+                shtMarketCol = ctlInheritedList.GetColumnIndex("Market")
                 ' Exit Try still falls through to EnabledDisable(True) and the cursor reset below,
                 ' so the wait cursor set above is cleared.
                 If lngOEIDCol = -999 Then Exit Try
@@ -147,13 +147,13 @@ Partial Public Class frmOFSBulkOrderModificationBook
                 If ((cboStatus.Text.Trim.ToUpper) <> ("Unsent Orders".Trim.ToUpper)) Then
                     Dim strSentToServer As String = ""
                     If gblnOrdOverTCP AndAlso gobjInteractiveSocket IsNot Nothing AndAlso gobjInteractiveSocket.ConnectedToServer Then
-                        If lngOEIDCol <> -999 AndAlso lngInternalNoCol <> -999 AndAlso strExchange <> -999 AndAlso strMarket <> -999 Then
+                        If lngOEIDCol <> -999 AndAlso lngInternalNoCol <> -999 AndAlso shtExchangeCol <> -999 AndAlso shtMarketCol <> -999 Then
                             For intRowCounter As Integer = 0 To intItemCount
                                 ' Only rows whose exchange and market pass
                                 ' CheckExchangeMarketOnTCP are cancelled one by one on the socket.
                                 ' Any other row, or a failed send, is queued for the web request
                                 ' below.
-                                If CheckExchangeMarketOnTCP(ctlInheritedList.GetItemAt(intRowCounter, strExchange).Trim, ctlInheritedList.GetItemAt(intRowCounter, strMarket).Trim) Then
+                                If CheckExchangeMarketOnTCP(ctlInheritedList.GetItemAt(intRowCounter, shtExchangeCol).Trim, ctlInheritedList.GetItemAt(intRowCounter, shtMarketCol).Trim) Then
                                     If Not sentCancelOrdOverTcp(ctlInheritedList.GetItemAt(intRowCounter, lngInternalNoCol).Trim, ctlInheritedList.GetItemAt(intRowCounter, lngOEIDCol).Trim) Then
                                         strSentToServer = strSentToServer & ctlInheritedList.GetItemAt(intRowCounter, lngOEIDCol).Trim & ","
                                     Else
