@@ -231,9 +231,9 @@ Partial Public Class frmMultiLegMW
         ' The Short loop counter means CShort overflows beyond 32768 columns.
         For intIndex = 0 To CShort(arrColumns.Length - 1)
             If mobjMarketWatchController.MarketWatchSelectedFields.Contains(arrColumns(intIndex).ID) Then
-                mobjMarketWatchController.MarketWatchSelectedFields.MarketWatchField(arrColumns(intIndex).ID).Width = CInt(arrColumns(intIndex).Width)
+                mobjMarketWatchController.MarketWatchSelectedFields.MarketWatchField(arrColumns(intIndex).ID).Width = arrColumns(intIndex).Width
                 mobjMarketWatchController.MarketWatchSelectedFields.MarketWatchField(arrColumns(intIndex).ID).Position = intIndex
-                mobjMarketWatchController.MarketWatchSelectedFields.MarketWatchField(arrColumns(intIndex).ID).SortSequence = CInt(arrColumns(intIndex).SortSequence)
+                mobjMarketWatchController.MarketWatchSelectedFields.MarketWatchField(arrColumns(intIndex).ID).SortSequence = arrColumns(intIndex).SortSequence
                 mobjMarketWatchController.MarketWatchSelectedFields.MarketWatchField(arrColumns(intIndex).ID).SortOrder = CInt(arrColumns(intIndex).SortDirection)
             End If
         Next
