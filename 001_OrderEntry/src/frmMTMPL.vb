@@ -1137,15 +1137,15 @@ Public Class frmMTMPL
                 Dim strToken As String = DataHashKey.ToString
                 lintSelranexId = CInt(lobjData.getField(2, 3))
 
-                Dim strLTP As String = CStr(lobjData.getField(2, 8))
+                Dim strLTP As String = lobjData.getField(2, 8)
 
                 If strLTP <> "" Then
 
-                    Dim strLotSize As String = CStr(lobjData.getField(2, 70))
+                    Dim strLotSize As String = lobjData.getField(2, 70)
                     ' Field 70 carries the lot size. When it is absent or not numeric, field 64 is
                     ' used instead.
                     If strLotSize Is Nothing OrElse Not IsNumeric(strLotSize) Then
-                        strLotSize = CStr(lobjData.getField(2, 64))                      ' if lotsize is not coming then take it from midpoint
+                        strLotSize = lobjData.getField(2, 64)                      ' if lotsize is not coming then take it from midpoint
                     End If
                     ' Broadcasts for instruments this window never subscribed to, or that arrive
                     ' before the first load, leave the display unchanged.
