@@ -479,7 +479,7 @@ Partial Public Class frmMDI
 
     Private Sub OpenMarketStatistics()
         Static lobjStatistics As Object = Nothing
-        Dim lstrExchange As String = If(gobjUtilityEMS IsNot Nothing, CStr(gobjUtilityEMS.GetExchangeId(gstrDefaultExchange)), EX_NSE_VALUE)
+        Dim lstrExchange As String = If(gobjUtilityEMS IsNot Nothing, gobjUtilityEMS.GetExchangeId(gstrDefaultExchange), EX_NSE_VALUE)
         ShowMarketStatistics(CInt(lstrExchange), CInt(SELRANEX_EQUITY_VALUE), lobjStatistics, Me, Me, "")
     End Sub
 

@@ -813,10 +813,10 @@ Public Class frmMDI
     Private Sub OpenOrderEntry(ByVal pintSegment As Integer, ByVal pstrBuySell As String)
         Dim lobjOrders As ArrayList
         If pintSegment = SELRANEX_EQUITY_VALUE Then
-            Dim lstrExchange As String = If(gobjUtilityEMS IsNot Nothing, CStr(gobjUtilityEMS.GetExchangeId(gstrCMExchange)), gstrCMExchange)
+            Dim lstrExchange As String = If(gobjUtilityEMS IsNot Nothing, gobjUtilityEMS.GetExchangeId(gstrCMExchange), gstrCMExchange)
             lobjOrders = GetCurrentlySelectedScript(glngCMToken & "^" & lstrExchange & "^" & pintSegment, If(pstrBuySell = BUY_VALUE, 1, 2), 0, True, "", False)
         Else
-            Dim lstrExchange As String = If(gobjUtilityEMS IsNot Nothing, CStr(gobjUtilityEMS.GetExchangeId(gstrFNOExchange)), gstrFNOExchange)
+            Dim lstrExchange As String = If(gobjUtilityEMS IsNot Nothing, gobjUtilityEMS.GetExchangeId(gstrFNOExchange), gstrFNOExchange)
             lobjOrders = GetCurrentlySelectedScript(glngFNOToken & "^" & lstrExchange & "^" & pintSegment, If(pstrBuySell = BUY_VALUE, 1, 2), 0, False, "", False)
         End If
         If gfrmFloatingOrder Is Nothing OrElse gfrmFloatingOrder.IsDisposed Then
