@@ -287,7 +287,7 @@ Partial Public Class frmMultiLegMW
                     ' Focus returns to the first leg's entry control. Equity uses the symbol text
                     ' box, other markets use the contract selector. If no market is chosen, the
                     ' container gets focus.
-                    For lintCtr = 0 To CInt(gfrmScripAdd.getctlScript.Controls.Count - 1)
+                    For lintCtr = 0 To gfrmScripAdd.getctlScript.Controls.Count - 1
 
                         If gfrmScripAdd.getctlScript.Controls(lintCtr).GetType Is GetType(OrderEntry.ScriptAddControl) Then
                             If CType(gfrmScripAdd.getctlScript.Controls(lintCtr), OrderEntry.ScriptAddControl).LegID = 0 Then

@@ -584,7 +584,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
         Else
             ' The market and token arrays are indexed by the exchange array's length, so all three
             ' are expected to be the same length.
-            For pIntCount = 0 To CInt(pstrArray.Length - 1)
+            For pIntCount = 0 To pstrArray.Length - 1
                 ' Rows with any of the three values blank are skipped.
                 If pstrArray(pIntCount).Trim.Length > 0 AndAlso pstrArray1(pIntCount).Trim.Length > 0 AndAlso pstrArray2(pIntCount).Trim.Length > 0 Then
                     pstrExchangeId = gobjUtilityEMS.GetExchangeId(pstrArray(pIntCount).Trim)
