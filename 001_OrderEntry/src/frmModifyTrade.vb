@@ -104,7 +104,7 @@ Partial Public Class frmModifyTrade
         Try
             ' Field (0,0) equal to "0" means the record loaded; any other status returns field
             ' (0,1) as the error text. An empty return string tells the caller the form is filled.
-            If objExchangeRecHelper.getField(0, 0) = "0" Then
+            If objExchangeRecHelper.getField(0, 0) = General.SUCCESS_FLAG Then
                 lblTrId = objExchangeRecHelper.getFieldByName(Constants.General.ROW_DATA_START, Constants.TradeBean.f_Id)
 
                 ' The local store and the server name the exchange column differently, so each

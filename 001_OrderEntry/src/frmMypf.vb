@@ -744,7 +744,7 @@ Public Class frmMypf
             strspl3 = beScriptAdd.Split("|")
             ' On this servlet "0" in field 0 means success, unlike the "1" failure test used by
             ' the other requests.
-            If strspl3(0) = "0" Then
+            If strspl3(0) = General.SUCCESS_FLAG Then
                 MyMessage.Show(strspl3(1), gstrMyTitle, Text, CustomDialogIcons.btiExclamation)
                 btnRefresh_Click(sender, e)
             Else

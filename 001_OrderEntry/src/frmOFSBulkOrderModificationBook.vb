@@ -518,7 +518,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
         ' When the cancel went over TCP, no reply is parsed and no message is shown here.
         If (blnCancelInitiatedOverTCP = False) Then
             Dim objMyOrdersResults As New RecordSplitter.RecordHelper(strResults)
-            If objMyOrdersResults.getField(0, 0) = "0" Then
+            If objMyOrdersResults.getField(0, 0) = General.SUCCESS_FLAG Then
 
                 If gblnShowOrderSent = True Then
                     Dim objOrderSentBroadCost As Object
@@ -718,7 +718,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
         ' when some orders went over TCP.
         If (blnCancelInitiatedOverTCP = False OrElse strResults IsNot Nothing) Then
             Dim objMyOrdersResults As New RecordSplitter.RecordHelper(strResults)
-            If objMyOrdersResults.getField(0, 0) = "0" Then
+            If objMyOrdersResults.getField(0, 0) = General.SUCCESS_FLAG Then
 
                 If gblnShowOrderSent = True Then
                     Dim objOrderSentBroadCost As Object

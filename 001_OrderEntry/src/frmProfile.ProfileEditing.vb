@@ -466,7 +466,7 @@ Partial Public Class frmProfile
 
         ' The reply counts as a success only when its first non-blank character is "0". The
         ' message to show is in field 1 of row 0 in both cases.
-        If (strReply.Trim.Substring(0, 1) = "0") Then
+        If (strReply.Trim.Substring(0, 1) = General.SUCCESS_FLAG) Then
 
             MyMessage.Show(mobjRecordHelper.getField(0, 1), modMDI.gstrMyTitle, Me.Text, CustomDialogIcons.csdiInformation)
 
