@@ -1123,21 +1123,20 @@ Public Class frmMTMPL
         SyncLock Me
             Try
                 ' The fixed prefix puts the broadcast itself in record 2, so every read below uses
-                ' record index 2. The field positions used (2 exchange, 3 segment/market, 4 token,
-                ' 8 last trade price) match the POSITION enum.
+                ' record index 2, at the field positions the POSITION enum names.
                 pstrBroadCastMsg = "0|~0|1|54~" & pstrBroadCastMsg
                 Dim lobjData As New RecordSplitter.RecordHelper(pstrBroadCastMsg)
                 Dim DataHashKey As New Text.StringBuilder
-                DataHashKey.Append(lobjData.getField(2, 4).ToString)
+                DataHashKey.Append(lobjData.getField(2, POSITION.CommonToken).ToString)
                 DataHashKey.Append("^")
-                DataHashKey.Append(lobjData.getField(2, 2).ToString)
+                DataHashKey.Append(lobjData.getField(2, POSITION.Exchange).ToString)
                 DataHashKey.Append("^")
-                DataHashKey.Append(lobjData.getField(2, 3).ToString)
+                DataHashKey.Append(lobjData.getField(2, POSITION.Segment).ToString)
 
                 Dim strToken As String = DataHashKey.ToString
-                lintSelranexId = CInt(lobjData.getField(2, 3))
+                lintSelranexId = CInt(lobjData.getField(2, POSITION.Segment))
 
-                Dim strLTP As String = lobjData.getField(2, 8)
+                Dim strLTP As String = lobjData.getField(2, POSITION.LastTradePrice)
 
                 If strLTP <> "" Then
 
