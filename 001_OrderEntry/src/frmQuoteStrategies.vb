@@ -203,7 +203,7 @@ Partial Class frmQuoteStrategies
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         If ctlInheritedList.CheckedItems.Count > 0 Then
-            If CommonDialog.MyMessage.Show("Are you sure; you want to delete the Strategy " + ctlInheritedList.CheckedItems(0).SubItems(1).Text, gstrMyTitle, Me.Text, CustomDialogButtons.MB_YESNO, CustomDialogIcons.MB_ICONWARNING) = CustomDialogResults.MB_BUTTON1_YES Then
+            If CommonDialog.MyMessage.Show("Are you sure; you want to delete the Strategy " + ctlInheritedList.CheckedItems(0).SubItems(QuoteStrategyColumns.StrategyName).Text, gstrMyTitle, Me.Text, CustomDialogButtons.MB_YESNO, CustomDialogIcons.MB_ICONWARNING) = CustomDialogResults.MB_BUTTON1_YES Then
                 Dim lstrKey As String
                 lstrKey = GetSelectedKey()
                 Dim lobjStartegy As Strategy
