@@ -41,7 +41,7 @@ Public Class frmOFS
                 Exit Sub
             End If
             lobjOrder = New CashOrderEntry
-            lobjOrder.Mode = 1
+            lobjOrder.Mode = CashOrderEntry.MODES.Add
             lobjOrder.BusinessLogic = gobjBusinessLogic
             lobjOrder.Exchange = cboExchange.Text
             lobjOrder.Market = General.SELRANEX_OFS
@@ -58,7 +58,7 @@ Public Class frmOFS
             lobjOrder.LoginId = ctlBackOfficeId.SubUserBackOfficeId.Trim
             AddHandler lobjOrder.OrderSent, AddressOf OrderSent
             ' The first call validates; when it stops there (order key set), the second sends.
-            If lobjOrder.SaveOrder(lstrMessage) AndAlso lobjOrder.OrderEntryState = 2 Then lobjOrder.SaveOrder(lstrMessage)
+            If lobjOrder.SaveOrder(lstrMessage) AndAlso lobjOrder.OrderEntryState = CashOrderEntry.ORDER_ENTRY_STATE.SendForConfirmation Then lobjOrder.SaveOrder(lstrMessage)
             If lstrMessage.Trim.Length > 0 Then MyMessage.Show(lstrMessage, gstrMyTitle, Me.Text, CustomDialogIcons.Warning)
         Catch ex As Exception
             Logger.WriteLog("frmOFS.btnPlaceBid_Click : " & ex.Message)
