@@ -293,8 +293,8 @@ Partial Public Class frmQuoteOrderEntry
     End Sub
 
     Private Sub SetCashValuesFromControl(ByRef pobjCashOrderEntry As CashOrderEntry, ByVal pstrPrice As String)
-        ' Only mode 1 fills the entry. In any other mode the entry is left as passed in.
-        If pobjCashOrderEntry.Mode = 1 Then
+        ' Only Add mode (1) fills the entry. In any other mode the entry is left as passed in.
+        If pobjCashOrderEntry.Mode = CashOrderEntry.MODES.Add Then
             pobjCashOrderEntry.Exchange = cboExchange.Text
             pobjCashOrderEntry.Market = cboMarket.Text
             pobjCashOrderEntry.Symbol = mstrSymbol
@@ -317,12 +317,12 @@ Partial Public Class frmQuoteOrderEntry
             pobjCashOrderEntry.ImmediateOrCancel = False
             pobjCashOrderEntry.OrderType = General.ORDER_TYPE_RL
             pobjCashOrderEntry.BookType = General.ORDER_TYPE_RL
-        ElseIf pobjCashOrderEntry.Mode = 2 Then
+        ElseIf pobjCashOrderEntry.Mode = CashOrderEntry.MODES.Edit Then
         End If
     End Sub
 
     Private Sub SetDerivativeValuesFromControl(ByRef pobjDerivativeOrderEntry As DerivativesOrderEntry, ByVal pstrPrice As String)
-        If pobjDerivativeOrderEntry.Mode = 1 Then
+        If pobjDerivativeOrderEntry.Mode = DerivativesOrderEntry.MODES.Add Then
 
             pobjDerivativeOrderEntry.Exchange = cboExchange.Text
             pobjDerivativeOrderEntry.Market = cboMarket.Text
@@ -357,7 +357,7 @@ Partial Public Class frmQuoteOrderEntry
             pobjDerivativeOrderEntry.OrderType = General.ORDER_TYPE_LIMIT_VALUE
             pobjDerivativeOrderEntry.UserRemarks = ""
             pobjDerivativeOrderEntry.ParticipantCode = ""
-        ElseIf pobjDerivativeOrderEntry.Mode = 2 Then
+        ElseIf pobjDerivativeOrderEntry.Mode = DerivativesOrderEntry.MODES.Edit Then
         End If
     End Sub
 
