@@ -996,9 +996,9 @@ L1:
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Price)) = lControlInfo.txtrate.Text
                         ' BuySellIndicator is 1 for BUY and 2 for any other side.
                         If lControlInfo.BuySell = "BUY" Then
-                            lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.BuySellIndicator)) = 1
+                            lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.BuySellIndicator)) = General.BUY_VALUE
                         Else
-                            lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.BuySellIndicator)) = 2
+                            lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.BuySellIndicator)) = General.SELL_VALUE
                         End If
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Name)) = lobjSecurityInfo.Name
 
@@ -1040,9 +1040,9 @@ L1:
                         lstrParameters(15 + lintCount) = lControlInfo.txtRQty.Text
                         lstrParameters(11 + lintCount) = lControlInfo.txtrate.Text
                         If lControlInfo.BuySell = "BUY" Then
-                            lstrParameters(14 + lintCount) = 1
+                            lstrParameters(14 + lintCount) = General.BUY_VALUE
                         Else
-                            lstrParameters(14 + lintCount) = 2
+                            lstrParameters(14 + lintCount) = General.SELL_VALUE
                         End If
                         lstrParameters(5 + lintCount) = lobjSecurityInfo.Name
                         lstrParameters(12 + lintCount) = ""
@@ -1082,9 +1082,9 @@ L1:
                         lstrParameters(15) = lControlInfo.txtRQty.Text
                         lstrParameters(11) = lControlInfo.txtrate.Text
                         If lControlInfo.BuySell = "BUY" Then
-                            lstrParameters(14) = 1
+                            lstrParameters(14) = General.BUY_VALUE
                         Else
-                            lstrParameters(14) = 2
+                            lstrParameters(14) = General.SELL_VALUE
                         End If
                         lstrParameters(5) = lobjContractInfoInfo.Name
 
@@ -1129,9 +1129,9 @@ L1:
                         lstrParameters(15 + lintCount) = lControlInfo.txtRQty.Text
                         lstrParameters(11 + lintCount) = lControlInfo.txtrate.Text
                         If lControlInfo.BuySell = "BUY" Then
-                            lstrParameters(14 + lintCount) = 1
+                            lstrParameters(14 + lintCount) = General.BUY_VALUE
                         Else
-                            lstrParameters(14 + lintCount) = 2
+                            lstrParameters(14 + lintCount) = General.SELL_VALUE
                         End If
                         lstrParameters(5 + lintCount) = lobjContractInfoInfo.Name
                         lstrParameters(12 + lintCount) = ""
