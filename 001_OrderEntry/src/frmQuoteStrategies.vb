@@ -704,9 +704,9 @@ Partial Class frmQuoteStrategies
                         strBuySell = pobjRecordHelper.getField(0, 60).Trim
                         ' Any side text other than "BUY" counts as sell (2).
                         If strBuySell.Trim.ToUpper = "BUY" Then
-                            strBuySell = 1
+                            strBuySell = General.BUY_VALUE
                         Else
-                            strBuySell = 2
+                            strBuySell = General.SELL_VALUE
                         End If
                         ' Field 10 is the order record's Qty column in the order name map. The
                         ' trade branch reads field 9, the trade record's Qty.
@@ -727,9 +727,9 @@ Partial Class frmQuoteStrategies
                         strUserId = CLng(pobjRecordHelper.getField(0, 31).Trim)
                         strBuySell = pobjRecordHelper.getField(0, 41).Trim
                         If strBuySell.Trim.ToUpper = "BUY" Then
-                            strBuySell = 1
+                            strBuySell = General.BUY_VALUE
                         Else
-                            strBuySell = 2
+                            strBuySell = General.SELL_VALUE
                         End If
                         strPendingQty = CLng(pobjRecordHelper.getField(0, 9).Trim)
                     End If
