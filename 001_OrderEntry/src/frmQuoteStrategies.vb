@@ -969,7 +969,7 @@ Partial Class frmQuoteStrategies
     Public Sub ReceiveMBP_Message(ByVal pstrBroadCastMsg As String)
         Try
             '60 is the message beginning for BPMUpdates.
-            If pstrBroadCastMsg.Substring(0, 2) = "60" Then
+            If pstrBroadCastMsg.Substring(0, 2) = Constants.MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_TEXT Then
 
                 Dim lDataUpdate As New DataUpdate(AddressOf UpdateLTP)
                 Dim lasyncResult As IAsyncResult = Me.BeginInvoke(lDataUpdate, New Object() {pstrBroadCastMsg})
