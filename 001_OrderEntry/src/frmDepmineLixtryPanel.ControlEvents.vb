@@ -309,9 +309,9 @@ Partial Public Class frmDepmineLixtryPanel
                     Dim dteMaturityDate_Standard As Date = Now
                     ' If IP_Period is empty or not an integer, the cutoff stays at the current
                     ' time.
-                    If CStr(Me.mobjDepmineLixtry.DeptContract.IP_Period) <> "" Then
+                    If Me.mobjDepmineLixtry.DeptContract.IP_Period <> "" Then
                         Try
-                            dteMaturityDate_Standard = dteMaturityDate_Standard.AddMonths(CInt(CStr(Me.mobjDepmineLixtry.DeptContract.IP_Period)))
+                            dteMaturityDate_Standard = dteMaturityDate_Standard.AddMonths(CInt(Me.mobjDepmineLixtry.DeptContract.IP_Period))
                         Catch ex As Exception
                         End Try
                     End If

@@ -442,7 +442,7 @@ Partial Public Class frmDepmineLixtryPanel
         strValues(0) = mobjDepmineLixtry.DeptContract.Token
         strValues(1) = gobjUtilityEMS.GetExchangeId(mobjDepmineLixtry.Destination)
         strValues(2) = gobjUtilityEMS.GetMarketId(mobjDepmineLixtry.Market)
-        strValues(3) = CStr(mobjDepmineLixtry.DeptContract.Symbol)
+        strValues(3) = mobjDepmineLixtry.DeptContract.Symbol
         strValues(4) = mobjDepmineLixtry.Volume
         strValues(5) = mobjDepmineLixtry.Price
         strValues(7) = mobjDepmineLixtry.BackOfficeId

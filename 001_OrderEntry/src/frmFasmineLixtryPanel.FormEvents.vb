@@ -459,7 +459,7 @@ Partial Public Class frmFasmineLixtryPanel
                     ctlBackOfficeId.SetTxtBackOfficeId = mstrTempBackOfficeId
                     mstrTempBackOfficeId = ""
                 End If
-                If ctlBackOfficeId.SubUserBackOfficeId.Trim.ToUpper = BROKER_ID OrElse CStr(ctlBackOfficeId.Text.Trim.ToUpper) = BROKER_ID Then
+                If ctlBackOfficeId.SubUserBackOfficeId.Trim.ToUpper = BROKER_ID OrElse ctlBackOfficeId.Text.Trim.ToUpper = BROKER_ID Then
                     ctlBackOfficeId.SetTxtBackOfficeId = ""
                 End If
                 ctlBackOfficeId.Enabled = True

@@ -86,7 +86,7 @@ Partial Public Class frmFasmineLixtryPanel
                             ' contract's DecimalLocator. For example, setting 3 with locator 2 on
                             ' "2450.50" selects "50".
                             If (gintBSECOMMDecInMBPMW > mobjDerOrderInfo.ContractInfo.DecimalLocator) Then
-                                txtPrice.Select((txtPrice.Text.Length - CInt(mobjDerOrderInfo.ContractInfo.DecimalLocator)), (CInt(mobjDerOrderInfo.ContractInfo.DecimalLocator)))
+                                txtPrice.Select((txtPrice.Text.Length - mobjDerOrderInfo.ContractInfo.DecimalLocator), mobjDerOrderInfo.ContractInfo.DecimalLocator)
                             Else
                                 txtPrice.Select(txtPrice.Text.Length - gintBSECOMMDecInMBPMW, gintBSECOMMDecInMBPMW)
                             End If
@@ -95,7 +95,7 @@ Partial Public Class frmFasmineLixtryPanel
                             If (gintBSECOMMDecInMBPMW > mobjDerOrderInfo.ContractInfo.DecimalLocator) Then
                                 ' Counts back from the decimal point. For example, "24500.00" with
                                 ' 2 selects the "00" at positions 3 and 4.
-                                txtPrice.Select((lngdeci - CInt(mobjDerOrderInfo.ContractInfo.DecimalLocator)), (CInt(mobjDerOrderInfo.ContractInfo.DecimalLocator)))
+                                txtPrice.Select((lngdeci - mobjDerOrderInfo.ContractInfo.DecimalLocator), mobjDerOrderInfo.ContractInfo.DecimalLocator)
                             Else
                                 txtPrice.Select(lngdeci - gintBSECOMMDecInMBPMW, gintBSECOMMDecInMBPMW)
                             End If

@@ -261,7 +261,7 @@ Public Class frmGrabAnalysis
             If mintTotalQty > mintQty Then
 
                 If mintQty <> 0 Then
-                    mdblAvgPrice = CType(mdblTotalCash, Double) / CType(mintQty, Double)
+                    mdblAvgPrice = mdblTotalCash / mintQty
                 Else
                     mdblAvgPrice = 0
                 End If
