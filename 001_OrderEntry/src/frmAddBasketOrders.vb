@@ -209,13 +209,13 @@ Public Class frmAddBasketOrders
         End Try
     End Sub
 
-    Public Delegate Sub Fdel_illBasketNameFromServer(ByVal pstrResponse As String)
+    Public Delegate Sub del_FillBasketNameFromServer(ByVal pstrResponse As String)
     Private Sub FillBasketNameFromServer(ByVal pstrResponse As String)
         Try
             ' The reply can arrive off the UI thread. Binding the combo must be marshalled back
             ' onto it.
             If Me.InvokeRequired Then
-                Me.BeginInvoke(New Fdel_illBasketNameFromServer(AddressOf FillBasketNameFromServer), New Object() {pstrResponse})
+                Me.BeginInvoke(New del_FillBasketNameFromServer(AddressOf FillBasketNameFromServer), New Object() {pstrResponse})
             Else
                 Dim lobjRecordHelper = New RecordSplitter.RecordHelper(pstrResponse)
                 ' Record 0 holds the status. Baskets are read from record 1 onward, only on status
