@@ -216,19 +216,19 @@ Public Class frmBasketTradeDetail
             Dim lobjAddOrderInfo As New AdditionalBasketOrderInfo
 
             For counter As Integer = 0 To lsvTradeDetails.GetItemCount() - 1
-                Dim ltokr As String = lsvTradeDetails.GetItemAt(counter, 0)
+                Dim lstrToken As String = lsvTradeDetails.GetItemAt(counter, 0)
                 ' An empty token, an unknown script or a duplicate row each abort the whole
                 ' basket, so either every row is sent or none is.
-                If Not String.IsNullOrEmpty(ltokr) Then
+                If Not String.IsNullOrEmpty(lstrToken) Then
                     Dim lobjBasketOrderInfo As New BasketOrderInfo
                     ' Scripts are looked up with exchange id 1, which is the same id
                     ' PlaceBasketOrder passes when it builds the names and values.
-                    lobjBasketOrderInfo.lobjIScript = gobjUtilityScript.GetScriptByToken(1, ltokr, 1, True)
+                    lobjBasketOrderInfo.lobjIScript = gobjUtilityScript.GetScriptByToken(1, lstrToken, 1, True)
                     If Not (lobjBasketOrderInfo.lobjIScript Is Nothing) Then
                         ' The key is the token plus a fixed suffix, so a token that appears twice
                         ' in the list stops the whole basket. The user then sees the same "script
                         ' not found" message as for a missing script.
-                        If Not lobjScriptColl.ContainsKey(ltokr + "^1" + "^1") Then
+                        If Not lobjScriptColl.ContainsKey(lstrToken + "^1" + "^1") Then
                             lobjBasketOrderInfo.lintQty = lsvTradeDetails.GetItemAt(counter, lsvTradeDetails.GetColumnIndex("Qty"))
                             Dim buysel As String = lsvTradeDetails.GetItemAt(counter, lsvTradeDetails.GetColumnIndex("BuySell"))
                             ' Square off sends the opposite side of each trade. Re-executing a
@@ -259,7 +259,7 @@ Public Class frmBasketTradeDetail
                             End If
 
 
-                            lobjScriptColl.Add(ltokr + "^1" + "^1", lobjBasketOrderInfo)
+                            lobjScriptColl.Add(lstrToken + "^1" + "^1", lobjBasketOrderInfo)
 
                         Else
                             Call PlaceOrderFailMessage()
