@@ -391,32 +391,32 @@ Public Class frmBasketTradeDetail
         Try
 
             larrstrValues(FNOBuySellParameters.Destination) = (pintExcId)
-            For Each Larrstrvalues1 As KeyValuePair(Of String, BasketOrderInfo) In pobjScriptColl
+            For Each lobjBasketOrder As KeyValuePair(Of String, BasketOrderInfo) In pobjScriptColl
 
 
                 ' Only the first script in the collection fills the fixed order fields. The others
                 ' are packed into the per-script slots below.
                 If llngIdx = 0 Then
 
-                    larrstrValues(FNOBuySellParameters.Token) = Larrstrvalues1.Value.lobjIScript.Id
+                    larrstrValues(FNOBuySellParameters.Token) = lobjBasketOrder.Value.lobjIScript.Id
                     ' The cast throws if the script is not a ZALVITROSecurity. The Catch below logs
                     ' it and throws it on, so no array is returned.
-                    larrstrValues(FNOBuySellParameters.ZalvitroToken) = CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Token
+                    larrstrValues(FNOBuySellParameters.ZalvitroToken) = CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Token
 
                     larrstrValues(FNOBuySellParameters.NseToken) = "-1"
                     larrstrValues(FNOBuySellParameters.InstrumentType) = ""
 
                     larrstrValues(FNOBuySellParameters.ExpiryDate) = ""
 
-                    larrstrValues(FNOBuySellParameters.Source) = Larrstrvalues1.Value.lobjIScript.ExchangeId
-                    larrstrValues(FNOBuySellParameters.Market) = Larrstrvalues1.Value.lobjIScript.MarketId
-                    larrstrValues(FNOBuySellParameters.Symbol) = Larrstrvalues1.Value.lobjIScript.Symbol
-                    larrstrValues(FNOBuySellParameters.Series) = CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Series
+                    larrstrValues(FNOBuySellParameters.Source) = lobjBasketOrder.Value.lobjIScript.ExchangeId
+                    larrstrValues(FNOBuySellParameters.Market) = lobjBasketOrder.Value.lobjIScript.MarketId
+                    larrstrValues(FNOBuySellParameters.Symbol) = lobjBasketOrder.Value.lobjIScript.Symbol
+                    larrstrValues(FNOBuySellParameters.Series) = CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Series
 
-                    larrstrValues(FNOBuySellParameters.Volume) = Larrstrvalues1.Value.lintQty
+                    larrstrValues(FNOBuySellParameters.Volume) = lobjBasketOrder.Value.lintQty
                     larrstrValues(FNOBuySellParameters.DisclosedVolume) = ""
                     larrstrValues(FNOBuySellParameters.Price) = "0"
-                    larrstrValues(FNOBuySellParameters.Name) = CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Name
+                    larrstrValues(FNOBuySellParameters.Name) = CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Name
                     larrstrValues(FNOBuySellParameters.TriggerPrice) = ""
                     larrstrValues(FNOBuySellParameters.Delivery) = "Y"
                     If Flag = frmAddBasketOrders.TradeType.CancelOrder Then
@@ -427,7 +427,7 @@ Public Class frmBasketTradeDetail
                         larrstrValues(FNOBuySellParameters.BasketRefNo) = strBsketref(1)
                     End If
 
-                    If Larrstrvalues1.Value.lstrBuySell = General.BUY Then
+                    If lobjBasketOrder.Value.lstrBuySell = General.BUY Then
                         larrstrValues(FNOBuySellParameters.BuySellIndicator) = General.BUY_VALUE
                     Else
                         larrstrValues(FNOBuySellParameters.BuySellIndicator) = General.SELL_VALUE
@@ -439,7 +439,7 @@ Public Class frmBasketTradeDetail
                     ' "ScriptInfoN" names. The format is Symbol|Series|Qty| |0|Name|. For example,
                     ' symbol ABC, series A, quantity 10 and name Abc Ltd give "ABC|A|10| |0|Abc
                     ' Ltd|".
-                    larrstrValues(42 + llngIdx) = Larrstrvalues1.Value.lobjIScript.Symbol & "|" & CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Series & "|" & Larrstrvalues1.Value.lintQty & "| |0|" & CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Name & "|"
+                    larrstrValues(42 + llngIdx) = lobjBasketOrder.Value.lobjIScript.Symbol & "|" & CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Series & "|" & lobjBasketOrder.Value.lintQty & "| |0|" & CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Name & "|"
                 End If
                 llngIdx += 1
             Next
