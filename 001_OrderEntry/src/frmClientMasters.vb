@@ -110,7 +110,7 @@ Partial Public Class frmClientMasters
     Private Sub btnListAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnListAll.Click
         ListClientMasterDetailsAll()
     End Sub
-    Private Sub CmpButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCloseForm.Click
+    Private Sub btnCloseForm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCloseForm.Click
         Me.Close()
     End Sub
     Private Sub btnClearBoxes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearBoxes.Click
