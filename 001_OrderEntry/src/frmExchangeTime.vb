@@ -6,7 +6,7 @@ Partial Public Class frmExchangeTime
         CtlTime1.ActivateTimer(True)
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmExchangeTime_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Right-aligned on the primary screen; y = -15 pushes the caption partly above the top
         ' edge.
         Dim loc As New Point(Screen.PrimaryScreen.Bounds.Width - Me.Width, -15)
@@ -14,7 +14,7 @@ Partial Public Class frmExchangeTime
         Me.Opacity = 0.5
     End Sub
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmExchangeTime_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Maximize is undone and the window is pinned to 125 x 55.
         If Me.WindowState = FormWindowState.Maximized Then
             Me.WindowState = FormWindowState.Normal
