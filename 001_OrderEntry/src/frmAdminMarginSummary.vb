@@ -366,7 +366,7 @@ Public Class frmAdminMarginSummary
         Dim strResp() As String
         Dim i As Integer
         Dim j As Byte
-        Dim lstrRowData(), lstrRowData1(), strID() As String
+        Dim lstrParameterNames(), lstrParameterValues(), strID() As String
         Dim lstrFinalID As String = ""
         Dim groupid As Integer
         ' Sized before the empty-list and no-selection checks. Those checks return before the
@@ -384,11 +384,11 @@ Public Class frmAdminMarginSummary
         Try
             EnabledDisable(False)
             Cursor = Cursors.WaitCursor
-            ReDim lstrRowData(ctlInheritedList.CheckedObjects.Count * 6 + 3)
-            ReDim lstrRowData1(ctlInheritedList.CheckedObjects.Count * 6 + 3)
+            ReDim lstrParameterNames(ctlInheritedList.CheckedObjects.Count * 6 + 3)
+            ReDim lstrParameterValues(ctlInheritedList.CheckedObjects.Count * 6 + 3)
             groupid = 0
-            lstrRowData(0) = SearchConstants.PARAMUSERID
-            lstrRowData1(0) = ""
+            lstrParameterNames(0) = SearchConstants.PARAMUSERID
+            lstrParameterValues(0) = ""
             Dim lintCount As Integer
             If MyMessage.Show("Are you sure you want to SquareOff at Market Price ", gstrMyTitle, MyText, CustomDialogButtons.CDIB_YesNo, CustomDialogIcons.CDIC_Information) = CustomDialogResults.CDIR_Yes Then
                 For i = 0 To ctlInheritedList.CheckedObjects.Count - 1
@@ -407,8 +407,8 @@ Public Class frmAdminMarginSummary
                 For lintCount = 1 To strID.GetLength(0) - 2
                     lstrFinalID = lstrFinalID + "," + strID(lintCount)
                 Next
-                lstrRowData1(0) = lstrFinalID
-                strPlaceSquareOffOrderResp = GetDataFromServer(Orders.SERVLET_NAME_ADMINSQUAREOFF_ORDER, lstrRowData, lstrRowData1, False, Nothing, False, "")
+                lstrParameterValues(0) = lstrFinalID
+                strPlaceSquareOffOrderResp = GetDataFromServer(Orders.SERVLET_NAME_ADMINSQUAREOFF_ORDER, lstrParameterNames, lstrParameterValues, False, Nothing, False, "")
                 strResp = strPlaceSquareOffOrderResp.Split("|"c)
                 ' A reply starting with "1" shows its second field. Other replies are not
                 ' reported.
@@ -429,7 +429,7 @@ Public Class frmAdminMarginSummary
         Dim strPlaceSquareOffOrderResp As String
         Dim strResp() As String
         Dim i As Integer
-        Dim lstrRowData(), lstrRowData1(), strID() As String
+        Dim lstrParameterNames(), lstrParameterValues(), strID() As String
         Dim lstrFinalID As String = ""
         Dim groupid As Integer
         strID = New String(ctlInheritedList.Items.Count) {}
@@ -441,9 +441,9 @@ Public Class frmAdminMarginSummary
         Try
             EnabledDisable(False)
             Cursor = Cursors.WaitCursor
-            ReDim lstrRowData(ctlInheritedList.Items.Count * 6 + 3)
-            ReDim lstrRowData1(ctlInheritedList.Items.Count * 6 + 3)
-            lstrRowData(0) = SearchConstants.PARAMUSERID
+            ReDim lstrParameterNames(ctlInheritedList.Items.Count * 6 + 3)
+            ReDim lstrParameterValues(ctlInheritedList.Items.Count * 6 + 3)
+            lstrParameterNames(0) = SearchConstants.PARAMUSERID
             groupid = 0
             If MyMessage.Show("Are you sure you want to SquareOffAll at Market Price ", gstrMyTitle, MyText, CustomDialogButtons.CDIB_YesNo, CustomDialogIcons.CDIC_Information) = CustomDialogResults.CDIR_Yes Then
                 For i = 0 To ctlInheritedList.Items.Count - 1
@@ -456,8 +456,8 @@ Public Class frmAdminMarginSummary
                 For lngcount = 1 To strID.GetLength(0) - 2
                     lstrFinalID = lstrFinalID + "," + strID(lngcount)
                 Next
-                lstrRowData1(0) = lstrFinalID
-                strPlaceSquareOffOrderResp = GetDataFromServer(Orders.SERVLET_NAME_ADMINSQUAREOFF_ORDER, lstrRowData, lstrRowData1, False, Nothing, False, "")
+                lstrParameterValues(0) = lstrFinalID
+                strPlaceSquareOffOrderResp = GetDataFromServer(Orders.SERVLET_NAME_ADMINSQUAREOFF_ORDER, lstrParameterNames, lstrParameterValues, False, Nothing, False, "")
                 strResp = strPlaceSquareOffOrderResp.Split("|"c)
                 If strResp(0) = "1" Then
                     MyMessage.Show(strResp(1).ToString, gstrMyTitle, MyText, CustomDialogIcons.CDIC_Error)
