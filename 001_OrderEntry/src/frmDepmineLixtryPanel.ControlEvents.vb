@@ -88,47 +88,47 @@ Partial Public Class frmDepmineLixtryPanel
         Try
             If e.KeyCode <> Keys.Back AndAlso e.KeyCode <> Keys.Delete AndAlso e.KeyCode <> Keys.Right AndAlso e.KeyCode <> Keys.Left Then
 
-                Dim lstrMeTick As Double = 0, lstrPrice As Double = 0, lblnMeTick As Boolean = False
+                Dim ldblMeTick As Double = 0, ldblPrice As Double = 0, lblnMeTick As Boolean = False
 
                 Dim ptxtMe As TextBox = CType(sender, TextBox)
                 Dim nStartPos As Integer = ptxtMe.SelectionStart
 
                 ' Empty text or a lone "/" counts as a price of 0.
                 If ptxtMe.Text.Trim().Length = 0 OrElse ptxtMe.Text.Trim() = "/" Then
-                    lstrPrice = 0
+                    ldblPrice = 0
                 Else
-                    lstrPrice = CDbl(ptxtMe.Text)
+                    ldblPrice = CDbl(ptxtMe.Text)
                 End If
 
                 If Not Me.mobjDepmineLixtry Is Nothing AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                    lstrMeTick = Convert.ToDouble(Me.mobjDepmineLixtry.DeptContract.ActualTickSize)
+                    ldblMeTick = Convert.ToDouble(Me.mobjDepmineLixtry.DeptContract.ActualTickSize)
                 End If
 
-                If lstrMeTick > 0 AndAlso e.KeyCode = Keys.Down Then
+                If ldblMeTick > 0 AndAlso e.KeyCode = Keys.Down Then
                     If e.Modifiers = Keys.Control OrElse e.Modifiers = Keys.ControlKey Then
                         ' When the price equals exactly one tick, Ctrl+Down leaves it unchanged.
-                        If lstrPrice <> lstrMeTick OrElse lblnMeTick Then
-                            ptxtMe.Text = lstrPrice - (lstrMeTick * 4)
+                        If ldblPrice <> ldblMeTick OrElse lblnMeTick Then
+                            ptxtMe.Text = ldblPrice - (ldblMeTick * 4)
                         End If
                         If Not lblnMeTick AndAlso CDbl(ptxtMe.Text.Trim()) < 0 Then
                             ptxtMe.Text = "0"
                         End If
                         Exit Sub
                     End If
-                ElseIf lstrMeTick > 0 AndAlso e.KeyCode = Keys.Up Then
+                ElseIf ldblMeTick > 0 AndAlso e.KeyCode = Keys.Up Then
                     If e.Modifiers = Keys.Control OrElse e.Modifiers = Keys.ControlKey Then
-                        ptxtMe.Text = lstrPrice + (lstrMeTick * 4)
+                        ptxtMe.Text = ldblPrice + (ldblMeTick * 4)
                         Exit Sub
                     End If
                 End If
 
-                If lstrMeTick > 0 AndAlso e.KeyCode = Keys.Down Then
-                    ptxtMe.Text = lstrPrice - lstrMeTick
+                If ldblMeTick > 0 AndAlso e.KeyCode = Keys.Down Then
+                    ptxtMe.Text = ldblPrice - ldblMeTick
                     If CDbl(ptxtMe.Text.Trim()) < 0 Then
                         ptxtMe.Text = "0"
                     End If
-                ElseIf lstrMeTick > 0 AndAlso e.KeyCode = Keys.Up Then
-                    ptxtMe.Text = lstrPrice + lstrMeTick
+                ElseIf ldblMeTick > 0 AndAlso e.KeyCode = Keys.Up Then
+                    ptxtMe.Text = ldblPrice + ldblMeTick
                 End If
             End If
         Catch ex As Exception
@@ -144,45 +144,45 @@ Partial Public Class frmDepmineLixtryPanel
         Try
             If e.KeyCode <> Keys.Back AndAlso e.KeyCode <> Keys.Delete AndAlso e.KeyCode <> Keys.Right AndAlso e.KeyCode <> Keys.Left Then
 
-                Dim lstrFaceValue As Double = 0, lstrValue As Double = 0, lblnFaceValue As Boolean = False
+                Dim ldblFaceValue As Double = 0, ldblValue As Double = 0, lblnFaceValue As Boolean = False
 
                 Dim ptxtMe As TextBox = CType(sender, TextBox)
                 Dim nStartPos As Integer = ptxtMe.SelectionStart
 
                 If ptxtMe.Text.Trim.Length = 0 OrElse ptxtMe.Text.Trim = "/" Then
-                    lstrValue = 0
+                    ldblValue = 0
                 Else
-                    lstrValue = CDbl(ptxtMe.Text)
+                    ldblValue = CDbl(ptxtMe.Text)
                 End If
 
                 If Not Me.mobjDepmineLixtry Is Nothing AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                    lstrFaceValue = Convert.ToDouble(Me.mobjDepmineLixtry.DeptContract.FaceValue)
+                    ldblFaceValue = Convert.ToDouble(Me.mobjDepmineLixtry.DeptContract.FaceValue)
                 End If
 
-                If lstrFaceValue > 0 AndAlso e.KeyCode = Keys.Down Then
+                If ldblFaceValue > 0 AndAlso e.KeyCode = Keys.Down Then
                     If e.Modifiers = Keys.Control OrElse e.Modifiers = Keys.ControlKey Then
-                        If lstrValue <> lstrFaceValue OrElse lblnFaceValue Then
-                            ptxtMe.Text = lstrValue - (lstrFaceValue * 4)
+                        If ldblValue <> ldblFaceValue OrElse lblnFaceValue Then
+                            ptxtMe.Text = ldblValue - (ldblFaceValue * 4)
                         End If
                         If Not lblnFaceValue AndAlso CDbl(ptxtMe.Text.Trim) < 0 Then
                             ptxtMe.Text = "0"
                         End If
                         Exit Sub
                     End If
-                ElseIf lstrFaceValue > 0 AndAlso e.KeyCode = Keys.Up Then
+                ElseIf ldblFaceValue > 0 AndAlso e.KeyCode = Keys.Up Then
                     If e.Modifiers = Keys.Control OrElse e.Modifiers = Keys.ControlKey Then
-                        ptxtMe.Text = lstrValue + (lstrFaceValue * 4)
+                        ptxtMe.Text = ldblValue + (ldblFaceValue * 4)
                         Exit Sub
                     End If
                 End If
 
-                If lstrFaceValue > 0 AndAlso e.KeyCode = Keys.Down Then
-                    ptxtMe.Text = lstrValue - lstrFaceValue
+                If ldblFaceValue > 0 AndAlso e.KeyCode = Keys.Down Then
+                    ptxtMe.Text = ldblValue - ldblFaceValue
                     If CDbl(ptxtMe.Text.Trim) < 0 Then
                         ptxtMe.Text = "0"
                     End If
-                ElseIf lstrFaceValue > 0 AndAlso e.KeyCode = Keys.Up Then
-                    ptxtMe.Text = lstrValue + lstrFaceValue
+                ElseIf ldblFaceValue > 0 AndAlso e.KeyCode = Keys.Up Then
+                    ptxtMe.Text = ldblValue + ldblFaceValue
                 End If
             End If
         Catch ex As Exception
