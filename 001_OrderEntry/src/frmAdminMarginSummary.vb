@@ -685,14 +685,14 @@ Public Class frmAdminMarginSummary
                 Try
                     Dim lobjRecordHelper As New RecordSplitter.RecordHelper(pstrResult)
                     If lobjRecordHelper.getField(0, 0) = General.SUCCESS_FLAG Then
-                        Dim lblnAddMode As String
-                        lblnAddMode = ctlInheritedList.GetSelectedValue("ID")
-                        If lblnAddMode.Trim.Length = 0 Then
-                            lblnAddMode = General.ADD_MODE
+                        Dim lstrId As String
+                        lstrId = ctlInheritedList.GetSelectedValue("ID")
+                        If lstrId.Trim.Length = 0 Then
+                            lstrId = General.ADD_MODE
                         End If
                         Dim lobjAddEditUseDeposit As New frmUserDeposit
                         lobjAddEditUseDeposit.BackOfficeId = UserDepositBean.f_Id
-                        lobjAddEditUseDeposit.Id = lblnAddMode
+                        lobjAddEditUseDeposit.Id = lstrId
                         lobjAddEditUseDeposit.ShowDialog()
                     End If
                 Catch ex As Exception
