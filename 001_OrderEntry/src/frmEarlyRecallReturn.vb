@@ -15,7 +15,7 @@ Public Class frmEarlyRecallReturn
     Private mstrSymbol As String
     Private mintExpiryDate As Integer
     Private lstrTradeTime As String
-    Private mlngTradeVolume As String
+    Private mstrTradeVolume As String
     Private llngTradeNumber As String
     Private lstrParticipantCode As String
     Private mstrBackOfficeId As String
@@ -93,7 +93,7 @@ Public Class frmEarlyRecallReturn
         mstrScriptCode = pstrToken
         mstrOrderNo = pstrOrderNumber
         mstrBackOfficeId = pstrBackOfficeId
-        mlngTradeVolume = pintVolume
+        mstrTradeVolume = pintVolume
         mblnRollOver = pblnIsRollOver
         Call EnableDisableRollOver(pblnIsRollOver)
         If gblnLDBSelf = True Or gblnLDBSelf = True Then
@@ -157,8 +157,8 @@ Public Class frmEarlyRecallReturn
             mintExpiryDate = CType(lobjScrip, ContractBase).ExpiryDate
             ' The quantity box starts at the full trade volume, which also becomes the upper limit
             ' for the quantity.
-            txtQuantity.Text = mlngTradeVolume
-            mintQty = CLng(mlngTradeVolume)
+            txtQuantity.Text = mstrTradeVolume
+            mintQty = CLng(mstrTradeVolume)
             BackOffice1.SetTxtBackOfficeId = mstrBackOfficeId
         End If
         Return True
