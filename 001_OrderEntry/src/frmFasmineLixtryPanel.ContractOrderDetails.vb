@@ -178,7 +178,7 @@ Partial Public Class frmFasmineLixtryPanel
             Dim strSrcExchangeId As String = gobjUtilityEMS.GetExchangeId(mobjDerOrderInfo.Exchange).Trim
             Dim strMrktId As String = gobjUtilityEMS.GetMarketId(mobjDerOrderInfo.Market).Trim
             Dim strSegmentId As String = gobjUtilityEMS.GetSegmentId(mobjDerOrderInfo.Segment).Trim
-            Dim lngExpiryDate As String
+            Dim lstrExpiryDate As String
             Dim strStrikePrice As String
 
             ' This writes to the shared series field, so "*D" stays in place for later messages
@@ -205,13 +205,13 @@ Partial Public Class frmFasmineLixtryPanel
             ' The expiry date and strike price come from one of two script helpers, chosen by the
             ' LDB flags. The field layout is the same either way.
             If gblnLDBAll OrElse gblnLDBSelf Then
-                lngExpiryDate = (gobjUtilitySQLScript.GetLongExpiryDateForScript(CInt(strSrcExchangeId), mobjDerOrderInfo.ExpiryDate, strMrktId))
+                lstrExpiryDate = (gobjUtilitySQLScript.GetLongExpiryDateForScript(CInt(strSrcExchangeId), mobjDerOrderInfo.ExpiryDate, strMrktId))
 
-                strSendPara.Append(appendBlankSpaces(lngExpiryDate, 10))
+                strSendPara.Append(appendBlankSpaces(lstrExpiryDate, 10))
                 strStrikePrice = UtilitiesHelper.UtilityScritSql.GetActualStrikePrice(mobjDerOrderInfo.StrikePrice, CInt(strMrktId))
             Else
-                lngExpiryDate = (gobjUtilityScript.GetLongExpiryDateForScript(CInt(strSrcExchangeId), mobjDerOrderInfo.ExpiryDate, strMrktId))
-                strSendPara.Append(appendBlankSpaces(lngExpiryDate, 10))
+                lstrExpiryDate = (gobjUtilityScript.GetLongExpiryDateForScript(CInt(strSrcExchangeId), mobjDerOrderInfo.ExpiryDate, strMrktId))
+                strSendPara.Append(appendBlankSpaces(lstrExpiryDate, 10))
                 strStrikePrice = UtilitiesHelper.UtilityScript.GetActualStrikePrice(mobjDerOrderInfo.StrikePrice, CInt(strMrktId))
             End If
             strSendPara.Append(appendBlankSpaces(strStrikePrice, 20))
