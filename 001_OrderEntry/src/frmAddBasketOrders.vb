@@ -83,7 +83,7 @@ Public Class frmAddBasketOrders
     Public PRO_CLIENT_INDICATOR As Boolean
 
     Private mblnInstitutionalClient As Boolean
-    Private mintExchangeId As String
+    Private mstrExchangeId As String
 
     Public mstrTempBackOfficeId As String = ""
 
@@ -117,7 +117,7 @@ Public Class frmAddBasketOrders
 
         ' Set before FillClientTypes, which compares it against EX_ZALVITRO_VALUE to decide on the
         ' blank entry.
-        mintExchangeId = "1"
+        mstrExchangeId = "1"
 
         FillClientTypes()
 
@@ -137,7 +137,7 @@ Public Class frmAddBasketOrders
 
         If PRO_CLIENT_INDICATOR = True AndAlso mblnInstitutionalClient = True Then
             cboClientType.Items.Clear()
-            If mintExchangeId <> EX_ZALVITRO_VALUE Then
+            If mstrExchangeId <> EX_ZALVITRO_VALUE Then
                 cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(Constants.General.INSTITUTION)
@@ -145,7 +145,7 @@ Public Class frmAddBasketOrders
             cboClientType.Items.Add(Constants.General.SPLCLI)
         ElseIf PRO_CLIENT_INDICATOR = True AndAlso mblnInstitutionalClient = False Then
             cboClientType.Items.Clear()
-            If mintExchangeId <> EX_ZALVITRO_VALUE Then
+            If mstrExchangeId <> EX_ZALVITRO_VALUE Then
                 cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(Constants.General.CLIENT)
@@ -153,7 +153,7 @@ Public Class frmAddBasketOrders
             cboClientType.Text = Constants.General.CLIENT
         ElseIf PRO_CLIENT_INDICATOR = False AndAlso mblnInstitutionalClient = True Then
             cboClientType.Items.Clear()
-            If mintExchangeId <> EX_ZALVITRO_VALUE Then
+            If mstrExchangeId <> EX_ZALVITRO_VALUE Then
                 cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(Constants.General.INSTITUTION)
@@ -163,7 +163,7 @@ Public Class frmAddBasketOrders
 
         ElseIf PRO_CLIENT_INDICATOR = False AndAlso mblnInstitutionalClient = False Then
             cboClientType.Items.Clear()
-            If mintExchangeId <> EX_ZALVITRO_VALUE Then
+            If mstrExchangeId <> EX_ZALVITRO_VALUE Then
                 cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(Constants.General.CLIENT)
@@ -265,7 +265,7 @@ Public Class frmAddBasketOrders
             ctlbackofficeid.Enabled = True
             ctlbackofficeid.ResetControlDisplay = True
             ' Client type stays disabled for DGCX even for non-Pro orders.
-            If mintExchangeId = EX_DGCX_VALUE Then
+            If mstrExchangeId = EX_DGCX_VALUE Then
                 cboClientType.Enabled = False
             Else
                 cboClientType.Enabled = True
