@@ -83,7 +83,7 @@ Public Class frmDownloadDPRelease
     End Class
 
     Private Sub btnDownload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownload.Click
-        Dim lstrMesgHndr As RecordHelper
+        Dim lobjMesgHndr As RecordHelper
         Dim lpStream As StreamWriter
         Dim lstrDownLoadFolder As String = Application.StartupPath() + "\Downloads"
         Dim lstrFileName As String
@@ -132,15 +132,15 @@ Public Class frmDownloadDPRelease
             End If
 
             Me.Cursor = Cursors.WaitCursor
-            Dim gstrReturn As String
-            gstrReturn = GetDataFromServer("DownloadDpRelease", mstrParameters, mstrValues, False, Nothing, False, "")
-            lstrMesgHndr = New RecordHelper(gstrReturn)
-            If Not lstrMesgHndr Is Nothing Then
-                If lstrMesgHndr.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
+            Dim lstrReturn As String
+            lstrReturn = GetDataFromServer("DownloadDpRelease", mstrParameters, mstrValues, False, Nothing, False, "")
+            lobjMesgHndr = New RecordHelper(lstrReturn)
+            If Not lobjMesgHndr Is Nothing Then
+                If lobjMesgHndr.getField(0, 0) = Constants.General.SUCCESS_FLAG Then
                     ' Record 0 is the status header. Each later record holds the file name in
                     ' field 0 and the file content in field 1.
-                    For lintCount = 1 To lstrMesgHndr.numberOfRecords
-                        lstrFileName = lstrMesgHndr.getField(lintCount, 0)
+                    For lintCount = 1 To lobjMesgHndr.numberOfRecords
+                        lstrFileName = lobjMesgHndr.getField(lintCount, 0)
                         If lstrFileName <> "" Then
                             Try
                                 ' The base path gets exactly one trailing separator, so a sibling
@@ -157,7 +157,7 @@ Public Class frmDownloadDPRelease
                                 End If
                                 ' An existing file with the same name is overwritten.
                                 lpStream = New StreamWriter(lstrFullPath)
-                                lpStream.Write(lstrMesgHndr.getField(lintCount, 1))
+                                lpStream.Write(lobjMesgHndr.getField(lintCount, 1))
                                 lpStream.Flush()
                                 lpStream.Close()
                                 lpStream = Nothing
@@ -181,7 +181,7 @@ Public Class frmDownloadDPRelease
                     Next
                 Else
                     Me.Cursor = Cursors.Default
-                    MyMessage.Show(lstrMesgHndr.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Failure)
+                    MyMessage.Show(lobjMesgHndr.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Failure)
                     Exit Sub
                 End If
             End If
@@ -212,25 +212,25 @@ Public Class frmDownloadDPRelease
     End Sub
 
     Private Sub GetBankDetails()
-        Dim gstrReturn As String
+        Dim lstrReturn As String
         Dim lstrParameter(2) As String
         Dim lstrValue(2) As String
 
         Try
-            gstrReturn = GetDataFromServer(Constants.UserDPBean.URL_LIST_DP, lstrParameter, lstrValue, False, Nothing, False, "")
-            Dim lstrMesgHndr As New RecordSplitter.RecordHelper(gstrReturn)
-            If lstrMesgHndr.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then
+            lstrReturn = GetDataFromServer(Constants.UserDPBean.URL_LIST_DP, lstrParameter, lstrValue, False, Nothing, False, "")
+            Dim lobjMesgHndr As New RecordSplitter.RecordHelper(lstrReturn)
+            If lobjMesgHndr.getField(0, 0).Equals(Constants.General.SUCCESS_FLAG) Then
                 ' The record count comes from header field 2, not from numberOfRecords. A
                 ' non-numeric value throws and is only logged, which leaves the bank list empty.
-                Dim lintCount As Integer = lstrMesgHndr.getField(0, 2)
+                Dim lintCount As Integer = lobjMesgHndr.getField(0, 2)
                 mobjBankDetails = New Hashtable
                 For I As Integer = 1 To lintCount
                     ' A duplicate bank id makes Add throw. The outer Catch then keeps the banks
                     ' added so far.
-                    mobjBankDetails.Add(lstrMesgHndr.getField(I, 0), lstrMesgHndr.getField(I, 1))
+                    mobjBankDetails.Add(lobjMesgHndr.getField(I, 0), lobjMesgHndr.getField(I, 1))
                 Next
             Else
-                MyMessage.Show(lstrMesgHndr.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
+                MyMessage.Show(lobjMesgHndr.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                 Exit Sub
             End If
         Catch ex As Exception
