@@ -53,11 +53,11 @@ Public Class frmExchangeAdminReportUSE
 
     Private Sub GenerateUrl()
         Try
-            Dim lstrGridParam1 As String = ""
-            Dim lstrGridParam2 As String = ""
+            Dim lstrLoginSuffix As String = ""
+            Dim lstrUserIdParam As String = ""
             'client website
-            lstrGridParam1 = lobjAppReader.GetValue("WEB_EXCHANGE_REPORT_PARAM1", GetType(String))
-            lstrGridParam2 = lobjAppReader.GetValue("WEB_EXCHANGE_REPORT_PARAM2", GetType(String))
+            lstrLoginSuffix = lobjAppReader.GetValue("WEB_EXCHANGE_REPORT_PARAM1", GetType(String))
+            lstrUserIdParam = lobjAppReader.GetValue("WEB_EXCHANGE_REPORT_PARAM2", GetType(String))
             'get url for server
             If gblnSecureConnection Then
                 mstrReportUrl = "https://" & HTTPRequestHelper.HTTPHelper.ServerCurrent
@@ -67,12 +67,12 @@ Public Class frmExchangeAdminReportUSE
 
             ' Each parameter is appended only when it is not blank, and each one is followed by
             ' its login value: the key after PARAM1 and the user ID after PARAM2.
-            If lstrGridParam1.Trim() <> "" Then
-                mstrReportUrl = mstrReportUrl & lstrGridParam1
+            If lstrLoginSuffix.Trim() <> "" Then
+                mstrReportUrl = mstrReportUrl & lstrLoginSuffix
                 mstrReportUrl = mstrReportUrl & gobjUtilityLoginDetails.LoginKeyValue
             End If
-            If lstrGridParam2.Trim() <> "" Then
-                mstrReportUrl = mstrReportUrl & lstrGridParam2
+            If lstrUserIdParam.Trim() <> "" Then
+                mstrReportUrl = mstrReportUrl & lstrUserIdParam
                 mstrReportUrl = mstrReportUrl & gobjUtilityLoginDetails.UserLoginId
             End If
         Catch ex As Exception
