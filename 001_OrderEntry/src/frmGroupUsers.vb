@@ -124,14 +124,14 @@ Public Class frmGroupUsers
         End If
         lstrServers(0) = "GRID"
         lstrValues(0) = lstrGroupId
-        Dim lstrAddGroupUsers As EmployeeItem
-        Dim lstrRemoveGroupUsers As EmployeeItem
+        Dim lobjAddGroupUser As EmployeeItem
+        Dim lobjRemoveGroupUser As EmployeeItem
         If Me.lstrAddUser.Items.Count > 0 Then
             For lIntoldValue = 0 To Me.lstrAddUser.Items.Count - 1
-                lstrAddGroupUsers = CType(Me.lstrAddUser.Items(lIntoldValue), EmployeeItem)
+                lobjAddGroupUser = CType(Me.lstrAddUser.Items(lIntoldValue), EmployeeItem)
                 ' Each ID is put in front of the string, so the list is sent in reverse order. For
                 ' A then B this gives "A," and then "B,A,".
-                lStrGroupUSIds = lstrAddGroupUsers.USId & "," & lStrGroupUSIds
+                lStrGroupUSIds = lobjAddGroupUser.USId & "," & lStrGroupUSIds
             Next
             ' This drops the single trailing comma, so "B,A," becomes "B,A". It only runs when the
             ' loop has added at least one ID, so the string is never empty here.
@@ -143,8 +143,8 @@ Public Class frmGroupUsers
         End If
         If Me.lstRemoveSubUsers.Items.Count > 0 Then
             For lIntoldValue = 0 To Me.lstRemoveSubUsers.Items.Count - 1
-                lstrRemoveGroupUsers = CType(Me.lstRemoveSubUsers.Items(lIntoldValue), EmployeeItem)
-                lStrRemoveGroupUSIds = lstrRemoveGroupUsers.USId & "," & lStrRemoveGroupUSIds
+                lobjRemoveGroupUser = CType(Me.lstRemoveSubUsers.Items(lIntoldValue), EmployeeItem)
+                lStrRemoveGroupUSIds = lobjRemoveGroupUser.USId & "," & lStrRemoveGroupUSIds
             Next
             lStrRemoveGroupUSIds = lStrRemoveGroupUSIds.Substring(0, lStrRemoveGroupUSIds.Length - 1)
             lstrServers(2) = "RemoveGroupUSIds"
@@ -218,7 +218,7 @@ Public Class frmGroupUsers
     Private Sub btnRemove_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRemove.Click
         Dim lIntIndex As Integer
         Dim lintoldValue As Integer = 0
-        Dim lstrTempEmployeeItem As EmployeeItem
+        Dim lobjTempEmployeeItem As EmployeeItem
         Try
             If Me.lstSubUsers.SelectedItems.Count = 0 Then
                 MyMessage.Show("Please select an Group from the List of Groups ", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
@@ -229,9 +229,9 @@ Public Class frmGroupUsers
                 ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
                 Dim lobjSelected As New ArrayList(Me.lstSubUsers.SelectedItems)
                 For lintoldValue = 0 To lobjSelected.Count - 1
-                    lstrTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
-                    lIntIndex = Me.lstSubUsers.Items.IndexOf(lstrTempEmployeeItem)
-                    mstrSubUserUSId = lstrTempEmployeeItem.USId
+                    lobjTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
+                    lIntIndex = Me.lstSubUsers.Items.IndexOf(lobjTempEmployeeItem)
+                    mstrSubUserUSId = lobjTempEmployeeItem.USId
                     ' This result comes back through mblnRemoveDuplicate, so it must be read right
                     ' after the call, before anything else calls CheckDuplicateSubUsers.
                     CheckDuplicateSubUsers(mstrSubUserUSId, Me.lstRemoveSubUsers)
@@ -241,10 +241,10 @@ Public Class frmGroupUsers
                         ' are. Only the duplicate and any remaining selected items stay behind.
                         Exit Sub
                     End If
-                    mstrSubUserFname = lstrTempEmployeeItem.FName
-                    mstrSubUserLoginId = lstrTempEmployeeItem.LoginId
-                    mstrSubUserBackOfficeId = lstrTempEmployeeItem.BackOfficeId
-                    mstrSubUserLname = lstrTempEmployeeItem.LName
+                    mstrSubUserFname = lobjTempEmployeeItem.FName
+                    mstrSubUserLoginId = lobjTempEmployeeItem.LoginId
+                    mstrSubUserBackOfficeId = lobjTempEmployeeItem.BackOfficeId
+                    mstrSubUserLname = lobjTempEmployeeItem.LName
                     ' A new EmployeeItem is built from the fields before the old one is removed.
                     Me.lstRemoveSubUsers.Items.Add(New EmployeeItem(mstrSubUserUSId, mstrSubUserFname, mstrSubUserLname, mstrSubUserLoginId, mstrSubUserBackOfficeId))
                     ' The index was taken before the Add, and Add only appends to the other list,
@@ -261,7 +261,7 @@ Public Class frmGroupUsers
     Private Sub btnBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBack.Click
         Dim lIntIndex As Integer
         Dim lintoldValue As Integer = 0
-        Dim lstrTempEmployeeItem As EmployeeItem
+        Dim lobjTempEmployeeItem As EmployeeItem
         If Me.lstRemoveSubUsers.SelectedItems.Count = 0 Then
             MyMessage.Show("Please select an Groups from the List of Groups", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
             Exit Sub
@@ -271,19 +271,19 @@ Public Class frmGroupUsers
             ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
             Dim lobjSelected As New ArrayList(Me.lstRemoveSubUsers.SelectedItems)
             For lintoldValue = 0 To lobjSelected.Count - 1
-                lstrTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
-                lIntIndex = Me.lstRemoveSubUsers.Items.IndexOf(lstrTempEmployeeItem)
-                mstrSubUserUSId = lstrTempEmployeeItem.USId
+                lobjTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
+                lIntIndex = Me.lstRemoveSubUsers.Items.IndexOf(lobjTempEmployeeItem)
+                mstrSubUserUSId = lobjTempEmployeeItem.USId
                 ' An item is refused if its USId is already in lstSubUsers.
                 CheckDuplicateSubUsers(mstrSubUserUSId, Me.lstSubUsers)
                 If mblnRemoveDuplicate Then
                     MyMessage.Show("Record already exists", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                     Exit Sub
                 End If
-                mstrSubUserFname = lstrTempEmployeeItem.FName
-                mstrSubUserLoginId = lstrTempEmployeeItem.LoginId
-                mstrSubUserBackOfficeId = lstrTempEmployeeItem.BackOfficeId
-                mstrSubUserLname = lstrTempEmployeeItem.LName
+                mstrSubUserFname = lobjTempEmployeeItem.FName
+                mstrSubUserLoginId = lobjTempEmployeeItem.LoginId
+                mstrSubUserBackOfficeId = lobjTempEmployeeItem.BackOfficeId
+                mstrSubUserLname = lobjTempEmployeeItem.LName
                 Me.lstSubUsers.Items.Add(New EmployeeItem(mstrSubUserUSId, mstrSubUserFname, mstrSubUserLname, mstrSubUserLoginId, mstrSubUserBackOfficeId))
                 Me.lstRemoveSubUsers.Items.RemoveAt(lIntIndex)
             Next
@@ -376,11 +376,11 @@ Public Class frmGroupUsers
             ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
             Dim lobjSelected As New ArrayList(Me.lstUsers.SelectedItems)
             For lintoldValue = 0 To lobjSelected.Count - 1
-                Dim lstrTempEmployeeItem As EmployeeItem
+                Dim lobjTempEmployeeItem As EmployeeItem
                 Dim lstrUSId As String
-                lstrTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
-                lIntIndex = Me.lstUsers.Items.IndexOf(lstrTempEmployeeItem)
-                lstrUSId = lstrTempEmployeeItem.USId
+                lobjTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
+                lIntIndex = Me.lstUsers.Items.IndexOf(lobjTempEmployeeItem)
+                lstrUSId = lobjTempEmployeeItem.USId
                 ' The duplicate check looks only at lstrAddUser, the pending list, not at the
                 ' group's current members.
                 CheckDuplicateSubUsers(lstrUSId, Me.lstrAddUser)
@@ -393,10 +393,10 @@ Public Class frmGroupUsers
                     Dim lstrFName As String
                     Dim lstrLName As String
                     Dim lstrLoginId, lstrBackOfficeId As String
-                    lstrFName = lstrTempEmployeeItem.FName
-                    lstrLoginId = lstrTempEmployeeItem.LoginId
-                    lstrBackOfficeId = lstrTempEmployeeItem.BackOfficeId
-                    lstrLName = lstrTempEmployeeItem.LName
+                    lstrFName = lobjTempEmployeeItem.FName
+                    lstrLoginId = lobjTempEmployeeItem.LoginId
+                    lstrBackOfficeId = lobjTempEmployeeItem.BackOfficeId
+                    lstrLName = lobjTempEmployeeItem.LName
                     Me.lstrAddUser.Items.Add(New EmployeeItem(lstrUSId, lstrFName, lstrLName, lstrLoginId, lstrBackOfficeId))
                     Me.lstUsers.Items.RemoveAt(lIntIndex)
                 Catch ex As Exception
@@ -421,20 +421,20 @@ Public Class frmGroupUsers
             ' The selected users are taken before any is moved: a removed item doesn't leave the selection under Mono.
             Dim lobjSelected As New ArrayList(Me.lstrAddUser.SelectedItems)
             For lintoldValue = 0 To lobjSelected.Count - 1
-                Dim lstrTempEmployeeItem As EmployeeItem
-                lstrTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
-                lIntIndex = Me.lstrAddUser.Items.IndexOf(lstrTempEmployeeItem)
-                mstrSubUserUSId = lstrTempEmployeeItem.USId
+                Dim lobjTempEmployeeItem As EmployeeItem
+                lobjTempEmployeeItem = CType(lobjSelected(lintoldValue), EmployeeItem)
+                lIntIndex = Me.lstrAddUser.Items.IndexOf(lobjTempEmployeeItem)
+                mstrSubUserUSId = lobjTempEmployeeItem.USId
                 CheckDuplicateSubUsers(mstrSubUserUSId, Me.lstUsers)
                 If mblnRemoveDuplicate Then
                     MyMessage.Show("Record already exists", gstrMyTitle, Me.Text, CustomDialogIcons.Information)
                     Exit Sub
                 End If
                 Try
-                    mstrSubUserFname = lstrTempEmployeeItem.FName
-                    mstrSubUserLoginId = lstrTempEmployeeItem.LoginId
-                    mstrSubUserBackOfficeId = lstrTempEmployeeItem.BackOfficeId
-                    mstrSubUserLname = lstrTempEmployeeItem.LName
+                    mstrSubUserFname = lobjTempEmployeeItem.FName
+                    mstrSubUserLoginId = lobjTempEmployeeItem.LoginId
+                    mstrSubUserBackOfficeId = lobjTempEmployeeItem.BackOfficeId
+                    mstrSubUserLname = lobjTempEmployeeItem.LName
                     Me.lstUsers.Items.Add(New EmployeeItem(mstrSubUserUSId, mstrSubUserFname, mstrSubUserLname, mstrSubUserLoginId, mstrSubUserBackOfficeId))
                     Me.lstrAddUser.Items.RemoveAt(lIntIndex)
                 Catch ex As Exception
@@ -496,7 +496,7 @@ Public Class frmGroupUsers
     ''' </summary>
     Public Sub CheckDuplicateSubUsers(ByVal pstrSubUserId As String, ByVal pstRemoveSubUsers As ListBox)
         Dim lintoldValue As Integer = 0
-        Dim lstrTempEmployeeItem As EmployeeItem
+        Dim lobjTempEmployeeItem As EmployeeItem
         Dim lstrTempSubUserId As String
         mblnRemoveDuplicate = False
         Try
@@ -504,8 +504,8 @@ Public Class frmGroupUsers
                 For lintoldValue = 0 To pstRemoveSubUsers.Items.Count - 1
                     ' Every item in the list must be an EmployeeItem. Any other type ends up in
                     ' ExceptionHandler.
-                    lstrTempEmployeeItem = CType(pstRemoveSubUsers.Items(lintoldValue), EmployeeItem)
-                    lstrTempSubUserId = lstrTempEmployeeItem.USId
+                    lobjTempEmployeeItem = CType(pstRemoveSubUsers.Items(lintoldValue), EmployeeItem)
+                    lstrTempSubUserId = lobjTempEmployeeItem.USId
                     If pstrSubUserId = lstrTempSubUserId Then
                         mblnRemoveDuplicate = True
                         Exit Sub
