@@ -196,7 +196,7 @@ Public Class frmAddEditUserBankDetails
     Private Sub txtAccountName_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAccountName.KeyPress
         ' Only Backspace (8), Enter (13) and digits reach the box; Enter lets the AcceptButton
         ' fire.
-        If Asc(e.KeyChar) = Keys.Enter OrElse Asc(e.KeyChar) = 8 OrElse IsNumeric(e.KeyChar) Then Exit Sub
+        If Asc(e.KeyChar) = Keys.Enter OrElse Asc(e.KeyChar) = Keys.Back OrElse IsNumeric(e.KeyChar) Then Exit Sub
         e.Handled = True
     End Sub
 
