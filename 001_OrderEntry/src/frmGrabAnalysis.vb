@@ -197,11 +197,11 @@ Public Class frmGrabAnalysis
         ' Exceptions are swallowed. A failure before the label updates leaves the previous figures
         ' showing.
         Try
-            Dim mdblTotalCash As Double = 0
-            Dim mintTotalQty As Integer = 0
-            Dim mdblPrice As Double = 0
-            Dim mdblAvgPrice As Double
-            Dim muint_Idx As Integer
+            Dim dblTotalCash As Double = 0
+            Dim intTotalQty As Integer = 0
+            Dim dblPrice As Double = 0
+            Dim dblAvgPrice As Double
+            Dim intIdx As Integer
             Dim intQty As Integer = 0
             Dim dblLimitPrice As Double
             Dim blnmark As Boolean
@@ -223,29 +223,29 @@ Public Class frmGrabAnalysis
             ' total stays below the requested quantity, and only the remainder from the level that
             ' reaches it. Example: bids 100 at 10 and 200 at 9.5, quantity 250: 100 x 10 = 1000,
             ' then 150 x 9.5 = 1425, so the average is 2425 / 250 = 9.7 and the limit is 9.5.
-            For muint_Idx = 0 To 4
-                intQty = mArrBuyValues(muint_Idx, 0)
-                mintTotalQty = mintTotalQty + intQty
-                mdblPrice = mArrBuyValues(muint_Idx, 1)
-                If dblLimitPrice > mdblPrice Then
-                    If mdblPrice <> 0 Then
-                        dblLimitPrice = mdblPrice
+            For intIdx = 0 To 4
+                intQty = mArrBuyValues(intIdx, 0)
+                intTotalQty = intTotalQty + intQty
+                dblPrice = mArrBuyValues(intIdx, 1)
+                If dblLimitPrice > dblPrice Then
+                    If dblPrice <> 0 Then
+                        dblLimitPrice = dblPrice
                     End If
                 End If
 
-                If mintTotalQty < mintQty Then
+                If intTotalQty < mintQty Then
 
                     ' intQ1 holds the total before the current level, so the level that completes
                     ' the quantity adds only mintQty - intQ1.
-                    intQ1 = mintTotalQty
-                    mdblTotalCash = mdblTotalCash + (mdblPrice * intQty)
-                    intAvlQty = mintTotalQty
+                    intQ1 = intTotalQty
+                    dblTotalCash = dblTotalCash + (dblPrice * intQty)
+                    intAvlQty = intTotalQty
                     blnmark = True
                 Else
                     If blnmark Then
-                        mdblTotalCash = mdblTotalCash + (mdblPrice * (mintQty - intQ1))
+                        dblTotalCash = dblTotalCash + (dblPrice * (mintQty - intQ1))
                     Else
-                        mdblTotalCash = mdblTotalCash + (mdblPrice * mintQty)
+                        dblTotalCash = dblTotalCash + (dblPrice * mintQty)
                     End If
                     intAvlQty = mintQty
                     Exit For
@@ -254,33 +254,33 @@ Public Class frmGrabAnalysis
 
             Next
 
-            ' The walk exits with mintTotalQty above mintQty when a level covers the rest; an
+            ' The walk exits with intTotalQty above mintQty when a level covers the rest; an
             ' exact match falls to the ElseIf with the same result. When the five levels hold less
             ' than requested, the average and the available quantity cover only what the book
             ' holds.
-            If mintTotalQty > mintQty Then
+            If intTotalQty > mintQty Then
 
                 If mintQty <> 0 Then
-                    mdblAvgPrice = mdblTotalCash / mintQty
+                    dblAvgPrice = dblTotalCash / mintQty
                 Else
-                    mdblAvgPrice = 0
+                    dblAvgPrice = 0
                 End If
 
-            ElseIf mintTotalQty <> 0 Then
+            ElseIf intTotalQty <> 0 Then
 
-                mdblAvgPrice = mdblTotalCash / mintTotalQty
+                dblAvgPrice = dblTotalCash / intTotalQty
             End If
 
             ' MarketId above 1 shows four decimals, the rest two. Group separators are stripped so
             ' the label holds a plain number that the paint handler can split at the point.
             If Not mobjScripDtls Is Nothing AndAlso mobjScripDtls.MarketId > 1 Then
 
-                txtSellAvgPrc.Text = FormatNumber(mdblAvgPrice, 4, TriState.True, TriState.UseDefault, TriState.UseDefault).Replace(",", "")
+                txtSellAvgPrc.Text = FormatNumber(dblAvgPrice, 4, TriState.True, TriState.UseDefault, TriState.UseDefault).Replace(",", "")
                 txtSellLimitPrc.Text = FormatNumber(dblLimitPrice, 4, TriState.True, TriState.UseDefault, TriState.UseDefault).Replace(",", "")
 
             Else
 
-                txtSellAvgPrc.Text = FormatNumber(mdblAvgPrice, 2, TriState.True, TriState.UseDefault, TriState.UseDefault).Replace(",", "")
+                txtSellAvgPrc.Text = FormatNumber(dblAvgPrice, 2, TriState.True, TriState.UseDefault, TriState.UseDefault).Replace(",", "")
                 txtSellLimitPrc.Text = FormatNumber(dblLimitPrice, 2, TriState.True, TriState.UseDefault, TriState.UseDefault).Replace(",", "")
 
             End If
@@ -298,11 +298,11 @@ Public Class frmGrabAnalysis
     ''' <remarks></remarks>
     Private Sub BuyPriceCalculations()
         Try
-            Dim mdblTotalCash As Double = 0
-            Dim mintTotalQty As Integer = 0
-            Dim mdblPrice As Double = 0
+            Dim dblTotalCash As Double = 0
+            Dim intTotalQty As Integer = 0
+            Dim dblPrice As Double = 0
             Dim dblAvgPrice As Double
-            Dim muint_Idx As Integer
+            Dim intIdx As Integer
             Dim dblLimitPrice As Double
             Dim blnmark As Boolean
             Dim intQ1 As Integer = 0
@@ -321,26 +321,26 @@ Public Class frmGrabAnalysis
             ' Same walk over the offers. Example: offers 100 at 10, 200 at 10.5 and 300 at 11,
             ' quantity 250: 1000 + 150 x 10.5 = 2575, average 10.3, limit 10.5. Level 2 is never
             ' read.
-            For muint_Idx = 0 To 4
-                intQty = mArrSellValues(muint_Idx, 0)
-                mintTotalQty = mintTotalQty + intQty
-                mdblPrice = mArrSellValues(muint_Idx, 1)
+            For intIdx = 0 To 4
+                intQty = mArrSellValues(intIdx, 0)
+                intTotalQty = intTotalQty + intQty
+                dblPrice = mArrSellValues(intIdx, 1)
 
-                If mdblPrice > dblLimitPrice Then
-                    dblLimitPrice = mdblPrice
+                If dblPrice > dblLimitPrice Then
+                    dblLimitPrice = dblPrice
                 End If
 
-                If mintTotalQty < mintQty Then
-                    intQ1 = mintTotalQty
-                    mdblTotalCash = mdblTotalCash + (mdblPrice * intQty)
-                    intAvlQty = mintTotalQty
+                If intTotalQty < mintQty Then
+                    intQ1 = intTotalQty
+                    dblTotalCash = dblTotalCash + (dblPrice * intQty)
+                    intAvlQty = intTotalQty
                     blnmark = True
 
                 Else
                     If blnmark Then
-                        mdblTotalCash = mdblTotalCash + (mdblPrice * (mintQty - intQ1))
+                        dblTotalCash = dblTotalCash + (dblPrice * (mintQty - intQ1))
                     Else
-                        mdblTotalCash = mdblTotalCash + (mdblPrice * mintQty)
+                        dblTotalCash = dblTotalCash + (dblPrice * mintQty)
                     End If
 
                     intAvlQty = mintQty
@@ -351,15 +351,15 @@ Public Class frmGrabAnalysis
             Next
 
 
-            If mintTotalQty > mintQty Then
+            If intTotalQty > mintQty Then
                 If mintQty <> 0 Then
-                    dblAvgPrice = mdblTotalCash / mintQty
+                    dblAvgPrice = dblTotalCash / mintQty
                 Else
                     dblAvgPrice = 0
                 End If
 
-            ElseIf mintTotalQty <> 0 Then
-                dblAvgPrice = mdblTotalCash / mintTotalQty
+            ElseIf intTotalQty <> 0 Then
+                dblAvgPrice = dblTotalCash / intTotalQty
             End If
 
             If Not mobjScripDtls Is Nothing AndAlso mobjScripDtls.MarketId > 1 Then
