@@ -1472,12 +1472,12 @@ Public Class frmAuctionMBP
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Private Sub txtSymbol_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSymbol.SelectedIndexChanged
-        Dim iExchId As String = gobjUtilityEMS.GetExchangeId(cboExchange.Text)
-        Dim iMarketId As String = gobjUtilityEMS.GetMarketId(cboMarket.Text)
+        Dim strExchId As String = gobjUtilityEMS.GetExchangeId(cboExchange.Text)
+        Dim strMarketId As String = gobjUtilityEMS.GetMarketId(cboMarket.Text)
         ' Only a ZALVITRO equity symbol fills the scrip code; for other combinations the code box keeps
         ' its text.
-        If (iExchId = Constants.General.EX_ZALVITRO_VALUE AndAlso iMarketId = Constants.General.SELRANEX_EQUITY_VALUE) Then
-            Dim objScript As Utilities.IScript = gobjUtilityScript.GetScript(CInt(iExchId), CInt(iMarketId), txtSymbol.Text, txtSeries.Text)
+        If (strExchId = Constants.General.EX_ZALVITRO_VALUE AndAlso strMarketId = Constants.General.SELRANEX_EQUITY_VALUE) Then
+            Dim objScript As Utilities.IScript = gobjUtilityScript.GetScript(CInt(strExchId), CInt(strMarketId), txtSymbol.Text, txtSeries.Text)
             If Not objScript Is Nothing Then
                 cboScripCode.Text = objScript.Token
             End If
