@@ -305,7 +305,7 @@ Public Class frmAddBasketOrders
                     lstrFields(0) = "BasketId"
                     lstrValues(0) = cboBaskets.SelectedValue
                     lstrFields(1) = "BasketName"
-                    lstrValues(1) = cboBaskets.Text.ToString
+                    lstrValues(1) = cboBaskets.Text
                     lstrFields(2) = "USID"
                     ' Item(2) is the IsDefault column (ListBasket.IsDefault). The user id goes as
                     ' USID only when it is "1", otherwise USID is blank.
@@ -319,7 +319,7 @@ Public Class frmAddBasketOrders
                     ' Set only after a load request is sent, so the name sent with the order is
                     ' the basket last loaded with Go. A later change of the combo does not alter
                     ' it.
-                    mstrBasketName = cboBaskets.Text.ToString
+                    mstrBasketName = cboBaskets.Text
                 End If
             Else
                 MessageBox_Show(Me, "Please enter amount", gstrMyTitle, Text, MessageBoxIcon.Information)

@@ -324,7 +324,7 @@ Public Class frmAuctionMBP
                 ' only on this fallback path, and may be set to Nothing.
                 If (iScriptBase Is Nothing) Then
                     If (gobjUtilityEMS.GetExchangeId(cboExchange.Text) = Constants.General.EX_ZALVITRO_VALUE AndAlso cboScripCode.Text.Trim.Length > 0) Then
-                        iScriptBase = gobjUtilityScript.GetSecurityWithZalvitroScripCode(cboScripCode.Text.ToString)
+                        iScriptBase = gobjUtilityScript.GetSecurityWithZalvitroScripCode(cboScripCode.Text)
                     End If
                     mobjZALVITROScripDtls = iScriptBase
                 End If

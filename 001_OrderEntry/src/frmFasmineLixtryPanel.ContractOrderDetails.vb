@@ -151,7 +151,7 @@ Partial Public Class frmFasmineLixtryPanel
         ' because some branches do not set it.
         If mintMarketId = SELRANEX_CURRENCY_VALUE OrElse mintMarketId = SELRANEX_DERIVATIVE_VALUE Then
             If mintExchangeId = EX_ZALVITRO_VALUE Then
-                If lblTriggerPrice.Text.ToString().Contains("Prot %") Then
+                If lblTriggerPrice.Text.Contains("Prot %") Then
                     lblTriggerPrice.Visible = False
                     txtTriggerPrice.Visible = False
                     pnlTriggerPrice.Enabled = False
