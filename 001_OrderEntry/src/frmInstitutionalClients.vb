@@ -2001,7 +2001,7 @@ Partial Public Class frmInstitutionalClients
 
                             lstrFileName = lachrSplit(lintI).Substring(0, CInt(lstrEOF))
                             If lstrFileName.Trim <> "" Then
-                                'fix 3.1.0.7 File content shd be updated in Save dialog 
+                                'File content shd be updated in Save dialog
                                 lstrData = lachrSplit(lintI).Substring(CInt(lstrEOF + 1))
                                 SaveDownLoadTrade.InitialDirectory = lstrLogFilePath
                                 SaveDownLoadTrade.FileName = lstrFileName
