@@ -1950,7 +1950,7 @@ Partial Public Class frmInstitutionalClients
     ''' </summary>
     Private Sub btnDownloadTrades_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDownloadTrades.Click
         Dim lblnDownloadSuccess As Boolean
-        Dim lachrSplit() As String
+        Dim larrstrParts() As String
         Dim lobjRecordHelper As RecordSplitter.RecordHelper
         Dim lobjFile As IO.StreamWriter
         Dim lstrData As String
@@ -1987,22 +1987,22 @@ Partial Public Class frmInstitutionalClients
             ' file chosen.
             If lstrReturn.IndexOf("~") <> -1 Then
                 lstrReturn = lstrReturn.Substring(lstrReturn.IndexOf("~") + 1)
-                lachrSplit = lstrReturn.Split("~"c)
-                If lachrSplit.Length > 0 Then
+                larrstrParts = lstrReturn.Split("~"c)
+                If larrstrParts.Length > 0 Then
                     Dim lstrFileName As String
                     Dim lstrEOF As String
-                    For lintI = 0 To lachrSplit.Length - 1
+                    For lintI = 0 To larrstrParts.Length - 1
                         lstrFileName = ""
                         lstrData = ""
-                        lstrEOF = CType(lachrSplit(lintI).IndexOf("|"), String)
+                        lstrEOF = CType(larrstrParts(lintI).IndexOf("|"), String)
                         ' A part with no "|" or with "|" at position 0 has no file name and is
                         ' skipped.
                         If CDbl(lstrEOF) > 0 Then
 
-                            lstrFileName = lachrSplit(lintI).Substring(0, CInt(lstrEOF))
+                            lstrFileName = larrstrParts(lintI).Substring(0, CInt(lstrEOF))
                             If lstrFileName.Trim <> "" Then
                                 'File content shd be updated in Save dialog
-                                lstrData = lachrSplit(lintI).Substring(CInt(lstrEOF + 1))
+                                lstrData = larrstrParts(lintI).Substring(CInt(lstrEOF + 1))
                                 SaveDownLoadTrade.InitialDirectory = lstrLogFilePath
                                 SaveDownLoadTrade.FileName = lstrFileName
                                 SaveDownLoadTrade.Filter = "All files (*.*)|*.*"
