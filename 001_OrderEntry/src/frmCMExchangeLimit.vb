@@ -91,7 +91,7 @@ Partial Public Class frmCMExchangeLimit
     Public Sub RefreshTrdMemLimits()
         Try
 
-            Dim mstrResponse As String
+            Dim lstrResponse As String
 
             ' ReDim without Preserve gives fresh arrays, so values left in the shared arrays by an
             ' earlier request are not sent again.
@@ -114,9 +114,9 @@ Partial Public Class frmCMExchangeLimit
 
             ' This is a synchronous call with no delegate, so the reply is parsed at once. The
             ' Finally below re-enables the button that btnViewCmLimit_Click disabled.
-            mstrResponse = GetDataFromServer("/RptColateralFetch", mstrViewNameParam, mstrViewValueParam, False, Nothing, False, "")
+            lstrResponse = GetDataFromServer("/RptColateralFetch", mstrViewNameParam, mstrViewValueParam, False, Nothing, False, "")
 
-            DisplayRecords(mstrResponse)
+            DisplayRecords(lstrResponse)
         Catch ex As Exception
 
         Finally
@@ -376,8 +376,8 @@ Partial Public Class frmCMExchangeLimit
 
     Private Sub DisplayRefreshresult(ByVal pstrResult As String)
         Try
-            Dim mrecHelper As New RecordSplitter.RecordHelper(pstrResult)
-            MyMessage.Show(mrecHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.ICON_INFORMATION)
+            Dim recHelper As New RecordSplitter.RecordHelper(pstrResult)
+            MyMessage.Show(recHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.ICON_INFORMATION)
         Catch ex As Exception
 
         End Try
@@ -399,7 +399,7 @@ Partial Public Class frmCMExchangeLimit
         ' Nothing is sent until an upload has built the table. The preview group, and the Refresh
         ' button inside it, become visible only from here.
         If Not mobjUpdLimitColl Is Nothing Then
-            Dim mobjDelegate As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf previewDtls)
+            Dim objDelegate As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf previewDtls)
             grpPreview.Visible = True
 
             ReDim mstrViewNameParam(8)
@@ -418,7 +418,7 @@ Partial Public Class frmCMExchangeLimit
             Else
                 mstrViewValueParam(View_Param.VALUES_IN_LAKHS) = "N"
             End If
-            GetDataFromServer("/RptColateralFetch", mstrViewNameParam, mstrViewValueParam, False, mobjDelegate, False, "")
+            GetDataFromServer("/RptColateralFetch", mstrViewNameParam, mstrViewValueParam, False, objDelegate, False, "")
 
         End If
     End Sub
@@ -530,7 +530,7 @@ Partial Public Class frmCMExchangeLimit
             MyMessage.Show("Select Trading Member ", gstrMyTitle, Me.Text, CustomDialogIcons.ICON_NOTIFICATION)
             Exit Sub
         End If
-        Dim mstrResponse As String
+        Dim lstrResponse As String
 
         mblnQueryToExchange = False
         For Each litem As ListViewItem In ctlPreview.CheckedItems
@@ -551,8 +551,8 @@ Partial Public Class frmCMExchangeLimit
             mstrLimitValueParam(SetLimit_Param.MEMBER_TYPE) = gstrExchLimitMemType
             ' With no delegate the call returns the reply directly, so each checked member is sent
             ' and its reply shown one at a time.
-            mstrResponse = GetDataFromServer("/AddExchangeLimits", mstrLimitNameParam, mstrLimitValueParam, False, Nothing, False, "")
-            Dim recHelper As New RecordSplitter.RecordHelper(mstrResponse)
+            lstrResponse = GetDataFromServer("/AddExchangeLimits", mstrLimitNameParam, mstrLimitValueParam, False, Nothing, False, "")
+            Dim recHelper As New RecordSplitter.RecordHelper(lstrResponse)
             Me.Cursor = Cursors.Default
             MyMessage.Show(recHelper.getField(0, 1), gstrMyTitle, Me.Text, CustomDialogIcons.ICON_INFORMATION)
 
@@ -563,9 +563,9 @@ Partial Public Class frmCMExchangeLimit
 
     Private Sub btnReleaseAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReleaseAll.Click
         If ctlPreview.Items.Count > 0 Then
-            Dim mstrResponse As String
-            Dim mstrMsg As String
-            mstrMsg = "Released"
+            Dim lstrResponse As String
+            Dim lstrMsg As String
+            lstrMsg = "Released"
             mblnQueryToExchange = False
             ' Every row is sent, checked or not, and the single message below reports whether any
             ' reply held an error status.
@@ -583,15 +583,15 @@ Partial Public Class frmCMExchangeLimit
                 mstrLimitValueParam(SetLimit_Param.TMGRPCODE) = UCase(litem.SubItems(1).Text.Trim)
                 mstrLimitValueParam(SetLimit_Param.CLEARING_LIMIT_VALUE) = ""
                 mstrLimitValueParam(SetLimit_Param.MEMBER_TYPE) = gstrExchLimitMemType
-                mstrResponse = GetDataFromServer("/AddExchangeLimits", mstrLimitNameParam, mstrLimitValueParam, False, Nothing, False, "")
-                Dim recHelper As New RecordSplitter.RecordHelper(mstrResponse)
+                lstrResponse = GetDataFromServer("/AddExchangeLimits", mstrLimitNameParam, mstrLimitValueParam, False, Nothing, False, "")
+                Dim recHelper As New RecordSplitter.RecordHelper(lstrResponse)
                 Me.Cursor = Cursors.Default
                 If Not IsNumeric(recHelper.getField(0, 0)) OrElse CInt(recHelper.getField(0, 0)) > 0 Then
-                    mstrMsg = "Not all limits were released"
+                    lstrMsg = "Not all limits were released"
                 End If
 
             Next
-            MyMessage.Show(mstrMsg, gstrMyTitle, Me.Text, CustomDialogIcons.ICON_INFORMATION)
+            MyMessage.Show(lstrMsg, gstrMyTitle, Me.Text, CustomDialogIcons.ICON_INFORMATION)
             mblnQueryToExchange = True
         End If
     End Sub
@@ -600,8 +600,8 @@ Partial Public Class frmCMExchangeLimit
         If ctlPreview.CheckedItems.Count > 0 Then
             Dim ldblLimit As Double = 0
             Dim ldblNewLimit As Double = 0
-            Dim mstrMsg As String
-            mstrMsg = "Released"
+            Dim lstrMsg As String
+            lstrMsg = "Released"
             mblnQueryToExchange = False
             ' Only one checked row is needed to get here, but the loop walks every row. It sends
             ' only rows whose new limit is strictly above the current one. For example, 500000
@@ -612,7 +612,7 @@ Partial Public Class frmCMExchangeLimit
                 ldblNewLimit = CDbl(litem.SubItems(4).Text.Trim)
                 If ldblLimit > ldblNewLimit Then
 
-                    Dim mstrResponse As String
+                    Dim lstrResponse As String
 
                     ReDim mstrLimitNameParam(9)
                     ReDim mstrLimitValueParam(9)
@@ -626,14 +626,14 @@ Partial Public Class frmCMExchangeLimit
                     mstrLimitValueParam(SetLimit_Param.TMGRPCODE) = UCase(litem.SubItems(1).Text.Trim)
                     mstrLimitValueParam(SetLimit_Param.CLEARING_LIMIT_VALUE) = ""
                     mstrLimitValueParam(SetLimit_Param.MEMBER_TYPE) = gstrExchLimitMemType
-                    mstrResponse = GetDataFromServer("/AddExchangeLimits", mstrLimitNameParam, mstrLimitValueParam, False, Nothing, False, "")
-                    Dim recHelper As New RecordSplitter.RecordHelper(mstrResponse)
+                    lstrResponse = GetDataFromServer("/AddExchangeLimits", mstrLimitNameParam, mstrLimitValueParam, False, Nothing, False, "")
+                    Dim recHelper As New RecordSplitter.RecordHelper(lstrResponse)
                     Me.Cursor = Cursors.Default
 
 
                 End If
             Next
-            MyMessage.Show(mstrMsg, gstrMyTitle, Me.Text, CustomDialogIcons.ICON_INFORMATION)
+            MyMessage.Show(lstrMsg, gstrMyTitle, Me.Text, CustomDialogIcons.ICON_INFORMATION)
             mblnQueryToExchange = True
         Else
             MyMessage.Show("Select Trading Member ", gstrMyTitle, Me.Text, CustomDialogIcons.ICON_INFORMATION)
@@ -648,7 +648,7 @@ Partial Public Class frmCMExchangeLimit
             If mblnQueryToExchange Then
                 Try
                     Dim objDelegate As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf QueryToExchangeResp)
-                    Dim mstrResponse As String
+                    Dim lstrResponse As String
 
                     ReDim mstrRefreshNameParam(5)
                     ReDim mstrRefreshValueParam(5)
@@ -669,7 +669,7 @@ Partial Public Class frmCMExchangeLimit
                         mstrRefreshValueParam(Refresh_Param.COLLATERAL_QUERY_TYPE) = pstrLimitType
                     End If
 
-                    mstrResponse = GetDataFromServer("/GetCollaterals", mstrRefreshNameParam, mstrRefreshValueParam, False, objDelegate, False, "")
+                    lstrResponse = GetDataFromServer("/GetCollaterals", mstrRefreshNameParam, mstrRefreshValueParam, False, objDelegate, False, "")
                 Catch ex As Exception
 
                 End Try
@@ -683,7 +683,7 @@ Partial Public Class frmCMExchangeLimit
             If mblnQueryToExchange Then
                 Try
                     Dim objDelegate As New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf QueryToExchangeResp)
-                    Dim mstrResponse As String
+                    Dim lstrResponse As String
 
                     ReDim mstrRefreshNameParam(5)
                     ReDim mstrRefreshValueParam(5)
@@ -702,7 +702,7 @@ Partial Public Class frmCMExchangeLimit
                         mstrRefreshValueParam(Refresh_Param.COLLATERAL_QUERY_TYPE) = pstrLimitType
                     End If
 
-                    mstrResponse = GetDataFromServer("/GetUSEMTM", mstrRefreshNameParam, mstrRefreshValueParam, False, objDelegate, False, "")
+                    lstrResponse = GetDataFromServer("/GetUSEMTM", mstrRefreshNameParam, mstrRefreshValueParam, False, objDelegate, False, "")
                 Catch ex As Exception
 
                 End Try
