@@ -138,7 +138,7 @@ Public Class frmExercise
     ''' </summary>
     Private Sub InitializeExercise()
 
-        '13752 - Initializing.
+        'Initializing.
         ReDim mstrParameterValues(PARAMETER_SIZE)
 
         Dim objContract As Utilities.ContractBase
