@@ -84,14 +84,14 @@ Public Class frmCancelUnsentOrders
         Dim pintUserId As Integer
         pintUserId = gobjUtilityLoginDetails.UserId
 
-        Dim mstrAccount As String
-        mstrAccount = ctlSearchControl.SelectedAccount
+        Dim lstrAccount As String
+        lstrAccount = ctlSearchControl.SelectedAccount
 
         ' A False result from the local fetch sends the same filters to the server instead.
-        If Not FetchFromLocalDatabase(pintUserId, mstrAccount) Then
+        If Not FetchFromLocalDatabase(pintUserId, lstrAccount) Then
             GetDataByCallingServlet()
         Else
-            Dim mstrMessage As String = ""
+            Dim lstrMessage As String = ""
             Try
                 ' The screen object and its connection handler are created once. Later calls reuse
                 ' them, so the handler is never attached twice.
@@ -103,13 +103,13 @@ Public Class frmCancelUnsentOrders
                 ' The where clause is rebuilt from the current search control values on every
                 ' call.
                 mobjOrderScreen.ProcessHeaderData(GetWhereClauseForLDB, Nothing)
-                mstrMessage = mobjOrderScreen.FullData
+                lstrMessage = mobjOrderScreen.FullData
 
                 ctlInheritedList.Items.Clear()
-                ctlInheritedList.SetMessage(mstrMessage)
+                ctlInheritedList.SetMessage(lstrMessage)
             Catch ex As Exception
                 Logger.WriteLog("Error in frmCancelUnsentOrders.ListOrders : " + ex.Message)
-                MyMessage.Show("Error While Retrieving from Local Database : " + mstrMessage, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
+                MyMessage.Show("Error While Retrieving from Local Database : " + lstrMessage, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
             End Try
 
         End If
@@ -497,10 +497,10 @@ Public Class frmCancelUnsentOrders
         Dim objItem As ListViewItem
         ' These arrays hold one slot more than the item count; the joining loops below rely on
         ' that extra slot.
-        Dim mArrValues(ctlInheritedList.CheckedItems.Count) As String
-        Dim mAllArrValues(ctlInheritedList.Items.Count) As String
+        Dim larrValues(ctlInheritedList.CheckedItems.Count) As String
+        Dim larrAllValues(ctlInheritedList.Items.Count) As String
         i = 0
-        Dim mstrValues As String = ""
+        Dim lstrValues As String = ""
         ' The tag set by the clicked button picks the list. btnDelete is tested first, so its tag
         ' must be empty whenever Cancel All is the caller.
         If btnDelete.Tag = "CANCEL".ToUpper() Then
@@ -508,35 +508,35 @@ Public Class frmCancelUnsentOrders
                 Return ""
             End If
             For Each objItem In ctlInheritedList.CheckedItems
-                mArrValues(i) = objItem.SubItems(0).Text.Trim()
+                larrValues(i) = objItem.SubItems(0).Text.Trim()
                 i += 1
             Next
-            mstrValues = mArrValues(0)
+            lstrValues = larrValues(0)
             ' Arrays declared with Count as upper bound hold Count + 1 slots, so stopping at
             ' GetLength(0) - 2 joins exactly the filled ones. For example, three checked rows give
             ' a length of 4, the loop runs i = 1 to 2, and the result is "201,204,205".
-            For i = 1 To mArrValues.GetLength(0) - 2
-                mstrValues += "," + mArrValues(i)
+            For i = 1 To larrValues.GetLength(0) - 2
+                lstrValues += "," + larrValues(i)
             Next
             ' Both tags are cleared after building the list, so the next call goes only by the
             ' button just pressed. With both tags empty the function returns "".
             btnDelete.Tag = ""
             btnDeleteAll.Tag = ""
-            Return mstrValues
+            Return lstrValues
         ElseIf btnDeleteAll.Tag = "CANCELALL".ToUpper() Then
             For Each objItem In ctlInheritedList.Items
-                mAllArrValues(i) = objItem.SubItems(0).Text.Trim()
+                larrAllValues(i) = objItem.SubItems(0).Text.Trim()
                 i += 1
             Next
-            mstrValues = mAllArrValues(0)
+            lstrValues = larrAllValues(0)
             ' The bound works as in the checked-items loop: Items.Count + 1 slots, of which the
             ' last stays empty and is skipped.
-            For i = 1 To mAllArrValues.GetLength(0) - 2
-                mstrValues += "," + mAllArrValues(i)
+            For i = 1 To larrAllValues.GetLength(0) - 2
+                lstrValues += "," + larrAllValues(i)
             Next
             btnDelete.Tag = ""
             btnDeleteAll.Tag = ""
-            Return mstrValues
+            Return lstrValues
         End If
         Return ""
     End Function
