@@ -468,16 +468,16 @@ Public Class frmIndices
         If gobjUtilityScript.gobjIndicesByName.Item(ctlIndices.GetCellData(ctlIndices.CurRow, ctlIndices.GetColumnIndexFromName("Name")).ToUpper) Is Nothing Then
             Exit Sub
         End If
-        Dim mstrSelectedScripCode As String = DirectCast(gobjUtilityScript.gobjIndicesByName.Item(ctlIndices.GetCellData(ctlIndices.CurRow, ctlIndices.GetColumnIndexFromName("Name")).ToUpper), Indices).Id
-        Dim mstrSearchBy As String = UserAlertsController.Security_Index.Index & "^" & mstrSelectedScripCode
+        Dim lstrSelectedScripCode As String = DirectCast(gobjUtilityScript.gobjIndicesByName.Item(ctlIndices.GetCellData(ctlIndices.CurRow, ctlIndices.GetColumnIndexFromName("Name")).ToUpper), Indices).Id
+        Dim lstrSearchBy As String = UserAlertsController.Security_Index.Index & "^" & lstrSelectedScripCode
         Dim objfrmAddAlert As New frmUserAlerts()
         ' An existing alert for this index opens for editing by its id. Otherwise the form opens
         ' in add mode, keyed by "search type^index id".
-        If gobjUserAlertController.IndicesColl.Contains(CInt(mstrSelectedScripCode)) Then
-            objfrmAddAlert.UserAlertId = gobjUserAlertController.GetAlertID_FromKey(mstrSearchBy)
+        If gobjUserAlertController.IndicesColl.Contains(CInt(lstrSelectedScripCode)) Then
+            objfrmAddAlert.UserAlertId = gobjUserAlertController.GetAlertID_FromKey(lstrSearchBy)
         Else
             objfrmAddAlert.UserAlertId = Constants.General.ADD_MODE
-            objfrmAddAlert.Key = mstrSearchBy
+            objfrmAddAlert.Key = lstrSearchBy
         End If
         ' As an MDI child, the alert window is owned by the MDI parent.
         If gblnMDIChild Then
