@@ -655,12 +655,12 @@ Public Class frmAdminMarginSummary
                     Exit Try
                 End If
             End If
-            Dim pParams(2) As String
-            Dim pstrResponse(2) As String
+            Dim lstrParameterNames(2) As String
+            Dim lstrParameterValues(2) As String
             If UserDepFlag = True Then
-                pParams(0) = Constants.UserDepositBean.f_Id
-                pstrResponse(0) = ctlInheritedList.GetSelectedValue("ID")
-                GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_PREEDIT, pParams, pstrResponse, False, mobjUserDepositDelegate, False, "")
+                lstrParameterNames(0) = Constants.UserDepositBean.f_Id
+                lstrParameterValues(0) = ctlInheritedList.GetSelectedValue("ID")
+                GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_PREEDIT, lstrParameterNames, lstrParameterValues, False, mobjUserDepositDelegate, False, "")
             End If
 
         Catch ex As Exception
