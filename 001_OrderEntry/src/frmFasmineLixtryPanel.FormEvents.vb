@@ -200,19 +200,19 @@ Partial Public Class frmFasmineLixtryPanel
 
     Public Sub SaveWinSizenLoc()
         Try
-            Dim gobjWinLocSizeChangedColl As New Hashtable
-            Dim gobjWinLocSize As New WindowLocationAndSize(Me.Name, _
+            Dim lobjWinLocSizeChangedColl As New Hashtable
+            Dim lobjWinLocSize As New WindowLocationAndSize(Me.Name, _
                                                         Me.Location.X, _
                                                         Me.Location.Y, _
                                                         Me.Size.Width, _
                                                         Me.Size.Height)
-            gobjWinLocSizeChangedColl.Add(Me.Name, gobjWinLocSize)
+            lobjWinLocSizeChangedColl.Add(Me.Name, lobjWinLocSize)
             ' The LDB flags choose the SQL store. Only the SQLite path refreshes the in-memory
             ' FormDetails entry, and only one that already exists. Failures are ignored.
             If gblnLDBSelf OrElse gblnLDBAll Then
-                UserWindowSettingsSQL.SaveWindowsLocationAndSize(gobjUserScreenFieldsConn, gobjWinLocSizeChangedColl, False)
+                UserWindowSettingsSQL.SaveWindowsLocationAndSize(gobjUserScreenFieldsConn, lobjWinLocSizeChangedColl, False)
             Else
-                UserWindowSettings.SaveWindowsLocationAndSize(gobjSQLLiteUserScreenFieldsCon, gobjWinLocSizeChangedColl, False)
+                UserWindowSettings.SaveWindowsLocationAndSize(gobjSQLLiteUserScreenFieldsCon, lobjWinLocSizeChangedColl, False)
                 If FormDetails.WindowsLocationAndSize.ContainsKey(UCase(Me.Name.Trim)) = True Then
                     FormDetails.WindowsLocationAndSize(UCase(Me.Name.Trim)) = New WindowLocationAndSize(UCase(Me.Name.Trim), Me.Location.X, Me.Location.Y, Me.Width, Me.Height)
                 End If
