@@ -356,7 +356,7 @@ Public Class frmAddBasketOrders
     Private Sub btnPlaceOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlaceOrder.Click
         If MessageBox_Show(Me, "Are you Sure you want to place selected basket order?", gstrMyTitle, Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
             Try
-                Dim pobjBasketOrederInfo As New Dictionary(Of String, BasketOrderInfo)
+                Dim lobjBasketOrderInfo As New Dictionary(Of String, BasketOrderInfo)
                 'For loop for add script in Dictionary.
                 For i As Integer = 0 To lsvDefault.GetItemCount - 1
                     Dim lstrELID As String = lsvDefault.GetItemAt(i, 0)
@@ -365,7 +365,7 @@ Public Class frmAddBasketOrders
                         lobjBasketOrder.lobjIScript = gobjUtilityScript.GetScriptByToken(1, lstrELID, 1, True)
                         'Checking script is not null and not exist in Dictionary then add in Dictionay
 
-                        If lobjBasketOrder.lobjIScript IsNot Nothing AndAlso Not pobjBasketOrederInfo.ContainsKey(lstrELID + "^1" + "^1") Then
+                        If lobjBasketOrder.lobjIScript IsNot Nothing AndAlso Not lobjBasketOrderInfo.ContainsKey(lstrELID + "^1" + "^1") Then
                             'Addind the Quantity of each script to BasketOrderInfo Object
                             lobjBasketOrder.lintQty = CInt(lsvDefault.GetItemAt(i, lsvDefault.GetColumnIndex("Qty")))
                             'Checking Quantity is ZERO OR not
@@ -376,7 +376,7 @@ Public Class frmAddBasketOrders
                                 Exit Sub
                             End If
                             'Adding BasketOrderInfo object in Dictionary
-                            pobjBasketOrederInfo.Add(lstrELID + "^1" + "^1", lobjBasketOrder)
+                            lobjBasketOrderInfo.Add(lstrELID + "^1" + "^1", lobjBasketOrder)
                         Else
                             'Calling this method when Script is not found
                             PlaceOrderFailMessage()
@@ -392,8 +392,8 @@ Public Class frmAddBasketOrders
                 'Validating the Frm and passing the Variable Err to identify the reason of Error(i.e.For which textBox Error occures)
                 Dim lstrError As String = ""
                 'Checking Scripts is available in Collection for ordering 
-                If pobjBasketOrederInfo.Count > 0 AndAlso ValidateOrder(lstrError) Then
-                    PlaceBasketOrder(pobjBasketOrederInfo)
+                If lobjBasketOrderInfo.Count > 0 AndAlso ValidateOrder(lstrError) Then
+                    PlaceBasketOrder(lobjBasketOrderInfo)
                 ElseIf Not String.IsNullOrEmpty(lstrError) Then
                     MessageBox_Show(Me, lstrError, gstrMyTitle, Text, MessageBoxIcon.Information)
                 End If
