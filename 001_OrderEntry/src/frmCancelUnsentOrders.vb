@@ -81,14 +81,14 @@ Public Class frmCancelUnsentOrders
     ''' </summary>
     ''' <map>ListOrder->$Order List.html</map>
     Private Sub ListOrders()
-        Dim pintUserId As Integer
-        pintUserId = gobjUtilityLoginDetails.UserId
+        Dim lintUserId As Integer
+        lintUserId = gobjUtilityLoginDetails.UserId
 
         Dim lstrAccount As String
         lstrAccount = ctlSearchControl.SelectedAccount
 
         ' A False result from the local fetch sends the same filters to the server instead.
-        If Not FetchFromLocalDatabase(pintUserId, lstrAccount) Then
+        If Not FetchFromLocalDatabase(lintUserId, lstrAccount) Then
             GetDataByCallingServlet()
         Else
             Dim lstrMessage As String = ""
@@ -96,7 +96,7 @@ Public Class frmCancelUnsentOrders
                 ' The screen object and its connection handler are created once. Later calls reuse
                 ' them, so the handler is never attached twice.
                 If mobjOrderScreen Is Nothing Then
-                    mobjOrderScreen = New InheritedList.LocalDb.ScreenSQL(pintUserId, ScreenConstants.SCREEN_LIST_ORDER, gobjSQLScreensConn, gobjUserScreenFieldsConn)
+                    mobjOrderScreen = New InheritedList.LocalDb.ScreenSQL(lintUserId, ScreenConstants.SCREEN_LIST_ORDER, gobjSQLScreensConn, gobjUserScreenFieldsConn)
                     AddHandler mobjOrderScreen.GetDatabaseConnection, AddressOf GetOrdersDbConnection
                 End If
 
