@@ -243,24 +243,24 @@ Public Class frmExchangeAdminReportUSE
         End If
 
         If CommonDialog.MyMessage.Show("Are you Sure you want to Cancel selected Order?", gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) <> CustomDialogResults.Yes Then Exit Sub
-        Dim pstrParaName(3) As String
-        Dim pstrParaValue(3) As String
+        Dim lstrParaName(3) As String
+        Dim lstrParaValue(3) As String
 
-        pstrParaName(0) = "UOEID"
+        lstrParaName(0) = "UOEID"
         ' The server gets one comma-separated string of order IDs taken from the OEID column.
-        pstrParaValue(0) = SelectedNodes(False, False)
+        lstrParaValue(0) = SelectedNodes(False, False)
         ' No callback is passed, so the lists are not refreshed after the cancel.
-        modMDI.GetDataFromServer("DeleteAdminOrder", pstrParaName, pstrParaValue, False, Nothing, False, "")
+        modMDI.GetDataFromServer("DeleteAdminOrder", lstrParaName, lstrParaValue, False, Nothing, False, "")
     End Sub
 
     Private Sub btnCancelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelAll.Click
         If CommonDialog.MyMessage.Show("Are you Sure you want to Cancel All Order?", gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) <> CustomDialogResults.Yes Then Exit Sub
-        Dim pstrParaName(3) As String
-        Dim pstrParaValue(3) As String
+        Dim lstrParaName(3) As String
+        Dim lstrParaValue(3) As String
 
-        pstrParaName(0) = "UOEID"
-        pstrParaValue(0) = SelectedNodes(True, False)
-        modMDI.GetDataFromServer("DeleteAdminOrder", pstrParaName, pstrParaValue, False, Nothing, False, "")
+        lstrParaName(0) = "UOEID"
+        lstrParaValue(0) = SelectedNodes(True, False)
+        modMDI.GetDataFromServer("DeleteAdminOrder", lstrParaName, lstrParaValue, False, Nothing, False, "")
     End Sub
 
     Private Sub btnSquareoff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSquareoff.Click
@@ -271,13 +271,13 @@ Public Class frmExchangeAdminReportUSE
         End If
 
         If CommonDialog.MyMessage.Show("Are you Sure you want to Squareoff?", gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) <> CustomDialogResults.Yes Then Exit Sub
-        Dim pstrParaName(3) As String
-        Dim pstrParaValue(3) As String
+        Dim lstrParaName(3) As String
+        Dim lstrParaValue(3) As String
 
-        pstrParaName(0) = "PositionId"
+        lstrParaName(0) = "PositionId"
         ' The position IDs come from the PositionId column of the net position list.
-        pstrParaValue(0) = SelectedNodes(False, True)
-        modMDI.GetDataFromServer("USEAdminSquareOff", pstrParaName, pstrParaValue, False, Nothing, False, "")
+        lstrParaValue(0) = SelectedNodes(False, True)
+        modMDI.GetDataFromServer("USEAdminSquareOff", lstrParaName, lstrParaValue, False, Nothing, False, "")
 
     End Sub
 
