@@ -34,13 +34,13 @@ Partial Public Class frmDepmineLixtryPanel
     ''' leaves the controls as they are.
     ''' </summary>
     Private Sub SetControlBasedOnSegment()
-        If Me.mobjDepmineLixtry.DeptContract.Segment = "I" Then
+        If Me.mobjDeptOrderEntry.DeptContract.Segment = "I" Then
             Me.txtVolume.Enabled = False
             Me.txtValue.Enabled = True
             Me.pnlDisclosedQty.Visible = False
             Me.pnlDisclosedValue.Visible = True
             Me.txtValue.Focus()
-        ElseIf Me.mobjDepmineLixtry.DeptContract.Segment = "R" Then
+        ElseIf Me.mobjDeptOrderEntry.DeptContract.Segment = "R" Then
             Me.txtVolume.Enabled = True
             Me.txtValue.Enabled = False
             Me.pnlDisclosedQty.Visible = True
@@ -100,8 +100,8 @@ Partial Public Class frmDepmineLixtryPanel
                     ldblPrice = CDbl(ptxtMe.Text)
                 End If
 
-                If Not Me.mobjDepmineLixtry Is Nothing AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                    ldblMeTick = Convert.ToDouble(Me.mobjDepmineLixtry.DeptContract.ActualTickSize)
+                If Not Me.mobjDeptOrderEntry Is Nothing AndAlso Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
+                    ldblMeTick = Convert.ToDouble(Me.mobjDeptOrderEntry.DeptContract.ActualTickSize)
                 End If
 
                 If ldblMeTick > 0 AndAlso e.KeyCode = Keys.Down Then
@@ -155,8 +155,8 @@ Partial Public Class frmDepmineLixtryPanel
                     ldblValue = CDbl(ptxtMe.Text)
                 End If
 
-                If Not Me.mobjDepmineLixtry Is Nothing AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                    ldblFaceValue = Convert.ToDouble(Me.mobjDepmineLixtry.DeptContract.FaceValue)
+                If Not Me.mobjDeptOrderEntry Is Nothing AndAlso Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
+                    ldblFaceValue = Convert.ToDouble(Me.mobjDeptOrderEntry.DeptContract.FaceValue)
                 End If
 
                 If ldblFaceValue > 0 AndAlso e.KeyCode = Keys.Down Then
@@ -193,17 +193,17 @@ Partial Public Class frmDepmineLixtryPanel
     Private Sub txtValue_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtValue.LostFocus
         ' mblnLoadingComplete keeps these checks from firing while the form is being filled.
         If Me.mblnLoadingComplete AndAlso Not String.IsNullOrWhiteSpace(Me.txtValue.Text) Then
-            If Me.mobjDepmineLixtry.DeptContract.Segment = "I" Then
+            If Me.mobjDeptOrderEntry.DeptContract.Segment = "I" Then
                 ' Institutional value must be a whole multiple of face value. Volume is value /
                 ' face value, so 500000 / 100000 gives 5.
-                If CDec(Me.txtValue.Text) Mod Me.mobjDepmineLixtry.DeptContract.FaceValue = 0 Then
-                    Me.txtVolume.Text = Convert.ToInt32(CDec(Me.txtValue.Text) / Me.mobjDepmineLixtry.DeptContract.FaceValue)
+                If CDec(Me.txtValue.Text) Mod Me.mobjDeptOrderEntry.DeptContract.FaceValue = 0 Then
+                    Me.txtVolume.Text = Convert.ToInt32(CDec(Me.txtValue.Text) / Me.mobjDeptOrderEntry.DeptContract.FaceValue)
                 Else
                     Me.txtValue.Focus()
                     ' An invalid value is reset to 0 and focus is returned before the message is
                     ' shown.
                     Me.txtValue.Text = "0"
-                    MessageBox_Show(Me, "Please specify a Value in multiples of Face Value i.e.(" & Me.mobjDepmineLixtry.DeptContract.FaceValue & ")", gstrMyTitle, gstrMyTitle, MessageBoxIcon.Information)
+                    MessageBox_Show(Me, "Please specify a Value in multiples of Face Value i.e.(" & Me.mobjDeptOrderEntry.DeptContract.FaceValue & ")", gstrMyTitle, gstrMyTitle, MessageBoxIcon.Information)
                 End If
             End If
         End If
@@ -212,10 +212,10 @@ Partial Public Class frmDepmineLixtryPanel
 
     Private Sub txtDisclosedValue_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDisclosedValue.LostFocus
         If Me.mblnLoadingComplete AndAlso Not String.IsNullOrWhiteSpace(Me.txtDisclosedValue.Text) Then
-            If Me.mobjDepmineLixtry.DeptContract.Segment = "I" Then
+            If Me.mobjDeptOrderEntry.DeptContract.Segment = "I" Then
                 ' Unlike txtValue, an invalid disclosed value is only warned about and is kept.
-                If CDec(Me.txtDisclosedValue.Text) Mod Me.mobjDepmineLixtry.DeptContract.FaceValue <> 0 Then
-                    MessageBox_Show(Me, "Please specify a Value in multiples of Face Value i.e.(" & Me.mobjDepmineLixtry.DeptContract.FaceValue & ")", gstrMyTitle, gstrMyTitle, MessageBoxIcon.Information)
+                If CDec(Me.txtDisclosedValue.Text) Mod Me.mobjDeptOrderEntry.DeptContract.FaceValue <> 0 Then
+                    MessageBox_Show(Me, "Please specify a Value in multiples of Face Value i.e.(" & Me.mobjDeptOrderEntry.DeptContract.FaceValue & ")", gstrMyTitle, gstrMyTitle, MessageBoxIcon.Information)
                     Me.txtDisclosedValue.Focus()
                 End If
             End If
@@ -238,9 +238,9 @@ Partial Public Class frmDepmineLixtryPanel
     ''' </summary>
     Private Sub txtYield_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtYield.LostFocus
         If Not String.IsNullOrWhiteSpace(Me.txtYield.Text) Then
-            If Not Me.mobjDepmineLixtry Is Nothing AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
+            If Not Me.mobjDeptOrderEntry Is Nothing AndAlso Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
                 Dim dteMaturityDate As New Date(1970, 1, 1)
-                dteMaturityDate = dteMaturityDate.AddMinutes(Me.mobjDepmineLixtry.DeptContract.LongExpiryDate)
+                dteMaturityDate = dteMaturityDate.AddMinutes(Me.mobjDeptOrderEntry.DeptContract.LongExpiryDate)
 
                 Dim lintDiffLastTrade_Maturity As Int32 = DateDiff(DateInterval.Day, Now.AddDays(1), dteMaturityDate, FirstDayOfWeek.Sunday)
                 If lintDiffLastTrade_Maturity = 0 Then
@@ -248,14 +248,14 @@ Partial Public Class frmDepmineLixtryPanel
                 End If
 
                 Dim lngNumberOfYears As Decimal = lintDiffLastTrade_Maturity / 365
-                If Me.mobjDepmineLixtry.DeptContract.Segment = "I" Then
-                    Dim lngFaceValue As Decimal = Me.txtYield.Text * Me.mobjDepmineLixtry.DeptContract.FaceValue / 100
+                If Me.mobjDeptOrderEntry.DeptContract.Segment = "I" Then
+                    Dim lngFaceValue As Decimal = Me.txtYield.Text * Me.mobjDeptOrderEntry.DeptContract.FaceValue / 100
                     ' Institutional prices are quoted per 100 of face value. Retail, in the Else
                     ' branch, uses the face value itself as the base.
-                    Me.txtPrice.Text = (100 * ((Me.mobjDepmineLixtry.DeptContract.Coupon / 100 + (1 / lngNumberOfYears)) - (CDec(Me.txtYield.Text) / 100 / 2))) / ((1 / lngNumberOfYears) + (CDec(Me.txtYield.Text) / 100 / 2))
+                    Me.txtPrice.Text = (100 * ((Me.mobjDeptOrderEntry.DeptContract.Coupon / 100 + (1 / lngNumberOfYears)) - (CDec(Me.txtYield.Text) / 100 / 2))) / ((1 / lngNumberOfYears) + (CDec(Me.txtYield.Text) / 100 / 2))
                 Else
-                    Dim lngYieldIn100 As Decimal = (Me.txtYield.Text * 100) / Me.mobjDepmineLixtry.DeptContract.FaceValue
-                    Me.txtPrice.Text = (Me.mobjDepmineLixtry.DeptContract.FaceValue * ((Me.mobjDepmineLixtry.DeptContract.Coupon / 100 + (1 / lngNumberOfYears)) - (CDec(Me.txtYield.Text) / 100 / 2))) / ((1 / lngNumberOfYears) + (CDec(Me.txtYield.Text) / 100 / 2))
+                    Dim lngYieldIn100 As Decimal = (Me.txtYield.Text * 100) / Me.mobjDeptOrderEntry.DeptContract.FaceValue
+                    Me.txtPrice.Text = (Me.mobjDeptOrderEntry.DeptContract.FaceValue * ((Me.mobjDeptOrderEntry.DeptContract.Coupon / 100 + (1 / lngNumberOfYears)) - (CDec(Me.txtYield.Text) / 100 / 2))) / ((1 / lngNumberOfYears) + (CDec(Me.txtYield.Text) / 100 / 2))
                 End If
                 ' The price is shown with 4 decimals, the same as txtPrice_LostFocus produces.
                 Me.txtPrice.Text = FormatNumber(Me.txtPrice.Text, 4, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
@@ -270,30 +270,30 @@ Partial Public Class frmDepmineLixtryPanel
     ''' </summary>
     Private Sub txtVolume_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPrice.LostFocus, txtVolume.TextChanged
         If Me.mblnLoadingComplete AndAlso Not String.IsNullOrWhiteSpace(Me.txtPrice.Text) Then
-            If Not String.IsNullOrWhiteSpace(Me.txtVolume.Text) AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
+            If Not String.IsNullOrWhiteSpace(Me.txtVolume.Text) AndAlso Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
                 ' Accrued_Interest is applied per unit of volume.
-                Me.txtAccruedInterest.Text = CDec(Me.txtVolume.Text) * Me.mobjDepmineLixtry.DeptContract.Accrued_Interest
-                If Me.mobjDepmineLixtry.DeptContract.Segment = "R" AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
+                Me.txtAccruedInterest.Text = CDec(Me.txtVolume.Text) * Me.mobjDeptOrderEntry.DeptContract.Accrued_Interest
+                If Me.mobjDeptOrderEntry.DeptContract.Segment = "R" AndAlso Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
                     ' For Retail the volume is typed and the value is derived from it.
                     ' Institutional does the reverse in txtValue_LostFocus.
-                    Me.txtValue.Text = CDec(Me.txtVolume.Text) * Me.mobjDepmineLixtry.DeptContract.FaceValue
+                    Me.txtValue.Text = CDec(Me.txtVolume.Text) * Me.mobjDeptOrderEntry.DeptContract.FaceValue
                 End If
                 If Not String.IsNullOrWhiteSpace(Me.txtAccruedInterest.Text) Then
-                    If Me.mobjDepmineLixtry.DeptContract.Segment = "R" Then
+                    If Me.mobjDeptOrderEntry.DeptContract.Segment = "R" Then
                         Me.txtConsideration.Text = (CDec(Me.txtVolume.Text) * CDec(Me.txtPrice.Text)) + CDec(Me.txtAccruedInterest.Text)
                     Else
                         ' Institutional price is per 100 of face. Example: face 100000, price
                         ' 99.5, volume 5 gives 497500 plus accrued interest.
-                        Me.txtConsideration.Text = (Convert.ToDouble(Me.mobjDepmineLixtry.DeptContract.FaceValue * CDec(Me.txtPrice.Text)) * CDbl(Me.txtVolume.Text)) / 100 + Convert.ToDouble(CDec(Me.txtAccruedInterest.Text))
+                        Me.txtConsideration.Text = (Convert.ToDouble(Me.mobjDeptOrderEntry.DeptContract.FaceValue * CDec(Me.txtPrice.Text)) * CDbl(Me.txtVolume.Text)) / 100 + Convert.ToDouble(CDec(Me.txtAccruedInterest.Text))
                     End If
                 End If
             End If
             ' The yield is recomputed even when the volume is empty. It only needs a price.
-            If Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
+            If Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
                 Dim lngLastTraded_Yield As Decimal
 
                 Dim dteMaturityDate As New Date(1970, 1, 1)
-                dteMaturityDate = dteMaturityDate.AddMinutes(Me.mobjDepmineLixtry.DeptContract.LongExpiryDate)
+                dteMaturityDate = dteMaturityDate.AddMinutes(Me.mobjDeptOrderEntry.DeptContract.LongExpiryDate)
 
                 Dim lintDiffLastTrade_Maturity As Int32 = DateDiff(DateInterval.Day, Now.AddDays(1), dteMaturityDate, FirstDayOfWeek.Sunday)
                 ' A zero day count is raised to 1 so the yield formulas below never divide by zero
@@ -302,28 +302,28 @@ Partial Public Class frmDepmineLixtryPanel
                     lintDiffLastTrade_Maturity = 1
                 End If
                 Dim lngNumberOfYears As Decimal
-                If Me.mobjDepmineLixtry.DeptContract.Standard = "NS" Then
+                If Me.mobjDeptOrderEntry.DeptContract.Standard = "NS" Then
                     ' NS bonds never show a yield.
                     Me.txtYield.Text = 0
-                ElseIf Me.mobjDepmineLixtry.DeptContract.Standard = "S" Then
+                ElseIf Me.mobjDeptOrderEntry.DeptContract.Standard = "S" Then
                     Dim dteMaturityDate_Standard As Date = Now
                     ' If IP_Period is empty or not an integer, the cutoff stays at the current
                     ' time.
-                    If Me.mobjDepmineLixtry.DeptContract.IP_Period <> "" Then
+                    If Me.mobjDeptOrderEntry.DeptContract.IP_Period <> "" Then
                         Try
-                            dteMaturityDate_Standard = dteMaturityDate_Standard.AddMonths(CInt(Me.mobjDepmineLixtry.DeptContract.IP_Period))
+                            dteMaturityDate_Standard = dteMaturityDate_Standard.AddMonths(CInt(Me.mobjDeptOrderEntry.DeptContract.IP_Period))
                         Catch ex As Exception
                         End Try
                     End If
-                    Dim lngFaceValuePlusCoupon As Decimal = 100 + Me.mobjDepmineLixtry.DeptContract.Coupon
+                    Dim lngFaceValuePlusCoupon As Decimal = 100 + Me.mobjDeptOrderEntry.DeptContract.Coupon
                     ' If maturity falls within one interest period from now, a simple yield on the
                     ' dirty price (price plus accrued interest, per 100) is used. It is annualised
                     ' over the remaining days.
                     If dteMaturityDate < dteMaturityDate_Standard Then
-                        If Me.mobjDepmineLixtry.DeptContract.Segment = "R" Then
-                            lngLastTraded_Yield = ((CDec(Me.txtPrice.Text) + CDec(Me.txtAccruedInterest.Text)) * 100) / Me.mobjDepmineLixtry.DeptContract.FaceValue
-                        ElseIf Me.mobjDepmineLixtry.DeptContract.Segment = "I" Then
-                            lngLastTraded_Yield = CDec(Me.txtPrice.Text) + ((CDec(Me.txtAccruedInterest.Text) * 100) / Me.mobjDepmineLixtry.DeptContract.FaceValue)
+                        If Me.mobjDeptOrderEntry.DeptContract.Segment = "R" Then
+                            lngLastTraded_Yield = ((CDec(Me.txtPrice.Text) + CDec(Me.txtAccruedInterest.Text)) * 100) / Me.mobjDeptOrderEntry.DeptContract.FaceValue
+                        ElseIf Me.mobjDeptOrderEntry.DeptContract.Segment = "I" Then
+                            lngLastTraded_Yield = CDec(Me.txtPrice.Text) + ((CDec(Me.txtAccruedInterest.Text) * 100) / Me.mobjDeptOrderEntry.DeptContract.FaceValue)
                         End If
                         Me.txtYield.Text = ((lngFaceValuePlusCoupon - lngLastTraded_Yield) * 365 * 100) / (lngLastTraded_Yield * lintDiffLastTrade_Maturity)
                     Else
@@ -331,20 +331,20 @@ Partial Public Class frmDepmineLixtryPanel
                         ' (face - price) / years) / ((face + price) / 2) * 100. Example: face
                         ' 1000, coupon 10, price 950, 5 years gives 110 / 975 = 11.2821.
                         lngNumberOfYears = lintDiffLastTrade_Maturity / 365
-                        If Me.mobjDepmineLixtry.DeptContract.Segment = "I" Then
-                            lngLastTraded_Yield = Me.txtPrice.Text * Me.mobjDepmineLixtry.DeptContract.FaceValue / 100
-                            Me.txtYield.Text = (100 * ((Me.mobjDepmineLixtry.DeptContract.Coupon * Me.mobjDepmineLixtry.DeptContract.FaceValue / 100 + ((Me.mobjDepmineLixtry.DeptContract.FaceValue - lngLastTraded_Yield) / lngNumberOfYears))) / ((Me.mobjDepmineLixtry.DeptContract.FaceValue + lngLastTraded_Yield) / 2))
-                        ElseIf Me.mobjDepmineLixtry.DeptContract.Segment = "R" Then
-                            lngLastTraded_Yield = Me.txtPrice.Text * 100 / Me.mobjDepmineLixtry.DeptContract.FaceValue
-                            Me.txtYield.Text = (100 * ((Me.mobjDepmineLixtry.DeptContract.Coupon * Me.mobjDepmineLixtry.DeptContract.FaceValue / 100 + ((Me.mobjDepmineLixtry.DeptContract.FaceValue - CDec(Me.txtPrice.Text)) / lngNumberOfYears))) / ((Me.mobjDepmineLixtry.DeptContract.FaceValue + CDec(Me.txtPrice.Text)) / 2))
+                        If Me.mobjDeptOrderEntry.DeptContract.Segment = "I" Then
+                            lngLastTraded_Yield = Me.txtPrice.Text * Me.mobjDeptOrderEntry.DeptContract.FaceValue / 100
+                            Me.txtYield.Text = (100 * ((Me.mobjDeptOrderEntry.DeptContract.Coupon * Me.mobjDeptOrderEntry.DeptContract.FaceValue / 100 + ((Me.mobjDeptOrderEntry.DeptContract.FaceValue - lngLastTraded_Yield) / lngNumberOfYears))) / ((Me.mobjDeptOrderEntry.DeptContract.FaceValue + lngLastTraded_Yield) / 2))
+                        ElseIf Me.mobjDeptOrderEntry.DeptContract.Segment = "R" Then
+                            lngLastTraded_Yield = Me.txtPrice.Text * 100 / Me.mobjDeptOrderEntry.DeptContract.FaceValue
+                            Me.txtYield.Text = (100 * ((Me.mobjDeptOrderEntry.DeptContract.Coupon * Me.mobjDeptOrderEntry.DeptContract.FaceValue / 100 + ((Me.mobjDeptOrderEntry.DeptContract.FaceValue - CDec(Me.txtPrice.Text)) / lngNumberOfYears))) / ((Me.mobjDeptOrderEntry.DeptContract.FaceValue + CDec(Me.txtPrice.Text)) / 2))
                         End If
                         Me.txtYield.Text = FormatNumber(Me.txtYield.Text, 4, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
                     End If
-                ElseIf Me.mobjDepmineLixtry.DeptContract.Standard = "SS" Then
-                    If Me.mobjDepmineLixtry.DeptContract.Segment = "I" Then
+                ElseIf Me.mobjDeptOrderEntry.DeptContract.Standard = "SS" Then
+                    If Me.mobjDeptOrderEntry.DeptContract.Segment = "I" Then
                         lngLastTraded_Yield = CDec(Me.txtPrice.Text)
-                    ElseIf Me.mobjDepmineLixtry.DeptContract.Segment = "R" Then
-                        lngLastTraded_Yield = CDbl(Me.txtPrice.Text) * 100 / Convert.ToDouble(Me.mobjDepmineLixtry.DeptContract.FaceValue)
+                    ElseIf Me.mobjDeptOrderEntry.DeptContract.Segment = "R" Then
+                        lngLastTraded_Yield = CDbl(Me.txtPrice.Text) * 100 / Convert.ToDouble(Me.mobjDeptOrderEntry.DeptContract.FaceValue)
                     End If
 
                     ' SS yield is a discount yield per 100. Example: price 98 with 365 days left
@@ -387,28 +387,28 @@ Partial Public Class frmDepmineLixtryPanel
                     ElseIf objContractBase.Segment = "R" Then
                         Me.txtSegment.Text = "Retail"
                     End If
-                    If Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                        If Me.mobjDepmineLixtry.DeptContract.Segment <> objContractBase.Segment Then
+                    If Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
+                        If Me.mobjDeptOrderEntry.DeptContract.Segment <> objContractBase.Segment Then
                             Me.RePopulateContolsOnChangeOfSegment()
                         End If
                     End If
                 End If
                 Dim lstrOldSegment As String
-                If Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                    lstrOldSegment = Me.mobjDepmineLixtry.DeptContract.Segment
+                If Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
+                    lstrOldSegment = Me.mobjDeptOrderEntry.DeptContract.Segment
                 End If
                 ' DeptContract becomes Nothing when the lookup finds no bond.
-                Me.mobjDepmineLixtry.DeptContract = objContractBase
-                If Not Me.mobjDepmineLixtry Is Nothing AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                    If Me.mobjDepmineLixtry.DeptContract.Segment <> lstrOldSegment Then
+                Me.mobjDeptOrderEntry.DeptContract = objContractBase
+                If Not Me.mobjDeptOrderEntry Is Nothing AndAlso Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
+                    If Me.mobjDeptOrderEntry.DeptContract.Segment <> lstrOldSegment Then
                         Me.RePopulateContolsOnChangeOfSegment()
                     End If
                 End If
             End If
             ' This runs even when the reload above was skipped, so the layout always follows the
             ' current contract's Standard.
-            If Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                If Me.mobjDepmineLixtry.DeptContract.Standard.Trim.ToUpper = "NS" Then
+            If Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
+                If Me.mobjDeptOrderEntry.DeptContract.Standard.Trim.ToUpper = "NS" Then
                     Me.pnlYield.Visible = False
                     Me.pnlEstAccuredInterest.Visible = False
                     Me.txtYield.Text = 0
@@ -416,11 +416,11 @@ Partial Public Class frmDepmineLixtryPanel
                     ' NS bonds are entered at the dirty price, so the accrued interest and yield
                     ' are hidden and zeroed.
                     Me.lblPrice.Text = "Dirty Prc."
-                ElseIf Me.mobjDepmineLixtry.DeptContract.Standard.Trim.ToUpper = "S" Then
+                ElseIf Me.mobjDeptOrderEntry.DeptContract.Standard.Trim.ToUpper = "S" Then
                     Me.pnlYield.Visible = True
                     Me.pnlEstAccuredInterest.Visible = True
                     Me.lblPrice.Text = "Clean Prc."
-                ElseIf Me.mobjDepmineLixtry.DeptContract.Standard.Trim.ToUpper = "SS" Then
+                ElseIf Me.mobjDeptOrderEntry.DeptContract.Standard.Trim.ToUpper = "SS" Then
                     Me.pnlYield.Visible = True
                     Me.pnlEstAccuredInterest.Visible = False
                     Me.txtAccruedInterest.Text = 0
@@ -453,12 +453,12 @@ Partial Public Class frmDepmineLixtryPanel
                     End If
                 End If
                 Dim lstrOldSegment As String
-                If Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                    lstrOldSegment = Me.mobjDepmineLixtry.DeptContract.Segment
+                If Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
+                    lstrOldSegment = Me.mobjDeptOrderEntry.DeptContract.Segment
                 End If
-                Me.mobjDepmineLixtry.DeptContract = objContractBase
-                If Not Me.mobjDepmineLixtry Is Nothing AndAlso Not Me.mobjDepmineLixtry.DeptContract Is Nothing Then
-                    If Me.mobjDepmineLixtry.DeptContract.Segment <> lstrOldSegment Then
+                Me.mobjDeptOrderEntry.DeptContract = objContractBase
+                If Not Me.mobjDeptOrderEntry Is Nothing AndAlso Not Me.mobjDeptOrderEntry.DeptContract Is Nothing Then
+                    If Me.mobjDeptOrderEntry.DeptContract.Segment <> lstrOldSegment Then
                         Me.RePopulateContolsOnChangeOfSegment()
                     End If
                 End If

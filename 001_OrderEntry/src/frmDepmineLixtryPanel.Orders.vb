@@ -14,12 +14,12 @@ Partial Public Class frmDepmineLixtryPanel
 
 #Region "Public Functions"
 
-    Public Sub EditOrder(ByRef pobjDepmineLixtry As OrderEntry.DepmineLixtry)
+    Public Sub EditOrder(ByRef pobjDeptOrderEntry As OrderEntry.DeptOrderEntry)
         ClearControls()
-        mobjDepmineLixtry = pobjDepmineLixtry
+        mobjDeptOrderEntry = pobjDeptOrderEntry
         ' Mode 2 marks a modification. It sets the button caption, sends to URL_EDIT_ORDER and
         ' fills the order-identity slots in GetNames and GetValues.
-        mobjDepmineLixtry.Mode = 2
+        mobjDeptOrderEntry.Mode = 2
         ' Locks symbol, ISIN, client code, client type, settlement and negotiate, so a
         ' modification keeps the instrument and client of the existing order.
         EnableDisableControls(False)
@@ -29,21 +29,21 @@ Partial Public Class frmDepmineLixtryPanel
 
     End Sub
 
-    Public Sub AddOrder(ByRef pobjDepmineLixtry As OrderEntry.DepmineLixtry)
+    Public Sub AddOrder(ByRef pobjDeptOrderEntry As OrderEntry.DeptOrderEntry)
         ClearControls()
-        mobjDepmineLixtry = pobjDepmineLixtry
+        mobjDeptOrderEntry = pobjDeptOrderEntry
         ' Mode 1 marks a new order. The identity slots are then sent as empty strings.
-        mobjDepmineLixtry.Mode = 1
+        mobjDeptOrderEntry.Mode = 1
         If gobjUtilityLoginDetails IsNot Nothing Then
             ctlBackOfficeId.LoginDetails = gobjUtilityLoginDetails
         End If
         EnableDisableControls(True)
-        PopulateAutoFillTextBoxes(pobjDepmineLixtry.Market)
+        PopulateAutoFillTextBoxes(pobjDeptOrderEntry.Market)
         SetControlForBuySellMode()
         SetOrderRetention(cboGoodTillCancel.Text)
         ' Symbol, ISIN and accrued interest are prefilled only when the caller supplied a
         ' contract.
-        If mobjDepmineLixtry IsNot Nothing AndAlso mobjDepmineLixtry.DeptContract IsNot Nothing Then
+        If mobjDeptOrderEntry IsNot Nothing AndAlso mobjDeptOrderEntry.DeptContract IsNot Nothing Then
             RePopulateContolsOnChangeOfSegment()
             PopulateControl()
         End If
@@ -93,30 +93,30 @@ Partial Public Class frmDepmineLixtryPanel
     End Sub
 
     Private Sub PopulateControl()
-        txtSymbol.Text = mobjDepmineLixtry.DeptContract.Symbol
-        txtISIN.Text = mobjDepmineLixtry.DeptContract.ISIN
-        txtAccruedInterest.Text = mobjDepmineLixtry.DeptContract.Accrued_Interest
+        txtSymbol.Text = mobjDeptOrderEntry.DeptContract.Symbol
+        txtISIN.Text = mobjDeptOrderEntry.DeptContract.ISIN
+        txtAccruedInterest.Text = mobjDeptOrderEntry.DeptContract.Accrued_Interest
     End Sub
 
     Private Sub PopulateControlOnEdit()
 
         SelectSettlementType()
-        cboMarket.Text = mobjDepmineLixtry.Market
+        cboMarket.Text = mobjDeptOrderEntry.Market
         PopulateControl()
-        txtValue.Text = mobjDepmineLixtry.Value
-        txtVolume.Text = mobjDepmineLixtry.VolumeRemaining
-        txtPrice.Text = mobjDepmineLixtry.Price
-        ctlBackOfficeId.SetTxtBackOfficeId = mobjDepmineLixtry.BackOfficeId
-        cboClientType.Text = mobjDepmineLixtry.ClientType
-        chkAON.Checked = mobjDepmineLixtry.AON
-        txtDisclosedVolume.Text = mobjDepmineLixtry.DisclosedVolume
-        txtDisclosedValue.Text = mobjDepmineLixtry.DisclosedValue
-        cboGoodTillCancel.Text = mobjDepmineLixtry.OrderRetentionStatus
+        txtValue.Text = mobjDeptOrderEntry.Value
+        txtVolume.Text = mobjDeptOrderEntry.VolumeRemaining
+        txtPrice.Text = mobjDeptOrderEntry.Price
+        ctlBackOfficeId.SetTxtBackOfficeId = mobjDeptOrderEntry.BackOfficeId
+        cboClientType.Text = mobjDeptOrderEntry.ClientType
+        chkAON.Checked = mobjDeptOrderEntry.AON
+        txtDisclosedVolume.Text = mobjDeptOrderEntry.DisclosedVolume
+        txtDisclosedValue.Text = mobjDeptOrderEntry.DisclosedValue
+        cboGoodTillCancel.Text = mobjDeptOrderEntry.OrderRetentionStatus
         SetOrderRetention(cboGoodTillCancel.Text)
-        If mobjDepmineLixtry.OrderRetentionStatus = GOOD_TILL_DATE Then
-            dtpGoodTillDate.Value = DateAdd(DateInterval.Second, mobjDepmineLixtry.GoodTillDate, CDate("1970-01-01"))
-        ElseIf mobjDepmineLixtry.OrderRetentionStatus = GOOD_TILL_TIME Then
-            dtpGoodTillDate.Value = DateAdd(DateInterval.Second, mobjDepmineLixtry.GoodTillDate, CDate("1970-01-01"))
+        If mobjDeptOrderEntry.OrderRetentionStatus = GOOD_TILL_DATE Then
+            dtpGoodTillDate.Value = DateAdd(DateInterval.Second, mobjDeptOrderEntry.GoodTillDate, CDate("1970-01-01"))
+        ElseIf mobjDeptOrderEntry.OrderRetentionStatus = GOOD_TILL_TIME Then
+            dtpGoodTillDate.Value = DateAdd(DateInterval.Second, mobjDeptOrderEntry.GoodTillDate, CDate("1970-01-01"))
         End If
         ' Called directly to rerun the volume box's recalculation for the loaded values. Sender
         ' and e are Nothing here.
@@ -124,10 +124,10 @@ Partial Public Class frmDepmineLixtryPanel
 
         ' For segment "I" the value is volume times face value, e.g. 5 x 100000 = 500000. This
         ' overwrites the value loaded from the order above.
-        If mobjDepmineLixtry.DeptContract.Segment = "I" Then
-            txtValue.Text = CDbl(txtVolume.Text) * Convert.ToDouble(mobjDepmineLixtry.DeptContract.FaceValue)
+        If mobjDeptOrderEntry.DeptContract.Segment = "I" Then
+            txtValue.Text = CDbl(txtVolume.Text) * Convert.ToDouble(mobjDeptOrderEntry.DeptContract.FaceValue)
             If Not (String.IsNullOrWhiteSpace(txtDisclosedVolume.Text)) Then
-                txtDisclosedValue.Text = CDbl(txtDisclosedVolume.Text) * Convert.ToDouble(mobjDepmineLixtry.DeptContract.FaceValue)
+                txtDisclosedValue.Text = CDbl(txtDisclosedVolume.Text) * Convert.ToDouble(mobjDeptOrderEntry.DeptContract.FaceValue)
             End If
 
         End If
@@ -148,7 +148,7 @@ Partial Public Class frmDepmineLixtryPanel
     Private Sub SetControlForBuySellMode()
         SuspendLayout()
         ' Both sides are upper-cased, so "buy" and "BUY" pick the same colours.
-        If mobjDepmineLixtry.BuySellIndicator.ToUpper() = BUY.ToUpper() Then
+        If mobjDeptOrderEntry.BuySellIndicator.ToUpper() = BUY.ToUpper() Then
             ' Colours are reassigned only when the current colour name differs.
             If Me.BackColor.Name <> Color.Navy.Name Then
                 Me.BackColor = Color.Navy
@@ -156,7 +156,7 @@ Partial Public Class frmDepmineLixtryPanel
                 btnBuySell.ForeColor = Color.Black
             End If
             btnBuySell.Text = "&Buy"
-        ElseIf mobjDepmineLixtry.BuySellIndicator.ToUpper() = SELL.ToUpper() Then
+        ElseIf mobjDeptOrderEntry.BuySellIndicator.ToUpper() = SELL.ToUpper() Then
             If (Me.BackColor.Name <> Color.Red.Name) Then
                 Me.BackColor = Color.Red
                 Me.ForeColor = Color.Black
@@ -165,7 +165,7 @@ Partial Public Class frmDepmineLixtryPanel
             btnBuySell.Text = "&Sell"
         End If
         ' In modify mode the caption is replaced, but the colours still show the order's side.
-        If mobjDepmineLixtry.Mode = 2 Then
+        If mobjDeptOrderEntry.Mode = 2 Then
             btnBuySell.Text = "&Modify"
         End If
         ResumeLayout()
@@ -176,50 +176,50 @@ Partial Public Class frmDepmineLixtryPanel
     ''' reads only the object and not the controls.
     ''' </summary>
     Private Sub GetValuesFromControl()
-        If mobjDepmineLixtry IsNot Nothing Then
-            mobjDepmineLixtry.AON = chkAON.Checked
-            mobjDepmineLixtry.BackOfficeId = ctlBackOfficeId.SubUserLoginId
-            mobjDepmineLixtry.ClientType = cboClientType.Text
-            mobjDepmineLixtry.Destination = EX_ZALVITRO_VALUE
-            mobjDepmineLixtry.DisclosedVolume = txtDisclosedVolume.Text
-            mobjDepmineLixtry.EstConsideration = txtConsideration.Text
-            mobjDepmineLixtry.EstYieldToMaturity = txtYield.Text
-            mobjDepmineLixtry.Exchange = EX_ZALVITRO_VALUE
-            mobjDepmineLixtry.Key = CurrentKey
-            mobjDepmineLixtry.LoginId = ctlBackOfficeId.SubUserLoginId
-            mobjDepmineLixtry.Market = SELRANEX_DEBT_VALUE
-            mobjDepmineLixtry.Price = txtPrice.Text
-            mobjDepmineLixtry.OrderRetentionStatus = cboGoodTillCancel.Text
-            If mobjDepmineLixtry.OrderRetentionStatus = GOOD_TILL_DATE Then
+        If mobjDeptOrderEntry IsNot Nothing Then
+            mobjDeptOrderEntry.AON = chkAON.Checked
+            mobjDeptOrderEntry.BackOfficeId = ctlBackOfficeId.SubUserLoginId
+            mobjDeptOrderEntry.ClientType = cboClientType.Text
+            mobjDeptOrderEntry.Destination = EX_ZALVITRO_VALUE
+            mobjDeptOrderEntry.DisclosedVolume = txtDisclosedVolume.Text
+            mobjDeptOrderEntry.EstConsideration = txtConsideration.Text
+            mobjDeptOrderEntry.EstYieldToMaturity = txtYield.Text
+            mobjDeptOrderEntry.Exchange = EX_ZALVITRO_VALUE
+            mobjDeptOrderEntry.Key = CurrentKey
+            mobjDeptOrderEntry.LoginId = ctlBackOfficeId.SubUserLoginId
+            mobjDeptOrderEntry.Market = SELRANEX_DEBT_VALUE
+            mobjDeptOrderEntry.Price = txtPrice.Text
+            mobjDeptOrderEntry.OrderRetentionStatus = cboGoodTillCancel.Text
+            If mobjDeptOrderEntry.OrderRetentionStatus = GOOD_TILL_DATE Then
                 ' Good-till-date is sent as whole seconds since 1970-01-01 at midnight of the
                 ' chosen day. Good-till-time keeps the time of day.
-                mobjDepmineLixtry.GoodTillDate = DateDiff(DateInterval.Second, CDate("1970-01-01"), dtpGoodTillDate.Value.Date)
-            ElseIf mobjDepmineLixtry.OrderRetentionStatus = GOOD_TILL_TIME Then
-                mobjDepmineLixtry.GoodTillDate = DateDiff(DateInterval.Second, CDate("1970-01-01"), dtpGoodTillDate.Value)
-            ElseIf mobjDepmineLixtry.OrderRetentionStatus = ORDER_TYPE_PF_KILL Then
-                mobjDepmineLixtry.ImmediateOrCancel = True
+                mobjDeptOrderEntry.GoodTillDate = DateDiff(DateInterval.Second, CDate("1970-01-01"), dtpGoodTillDate.Value.Date)
+            ElseIf mobjDeptOrderEntry.OrderRetentionStatus = GOOD_TILL_TIME Then
+                mobjDeptOrderEntry.GoodTillDate = DateDiff(DateInterval.Second, CDate("1970-01-01"), dtpGoodTillDate.Value)
+            ElseIf mobjDeptOrderEntry.OrderRetentionStatus = ORDER_TYPE_PF_KILL Then
+                mobjDeptOrderEntry.ImmediateOrCancel = True
             End If
             If (cboSettlementType.Text = "T+0") Then
-                mobjDepmineLixtry.SettlementType = OrderEntry.Settlement.Settlement_T_0
+                mobjDeptOrderEntry.SettlementType = OrderEntry.Settlement.Settlement_T_0
             ElseIf (cboSettlementType.Text = "T+1") Then
-                mobjDepmineLixtry.SettlementType = OrderEntry.Settlement.Settlement_T_1
+                mobjDeptOrderEntry.SettlementType = OrderEntry.Settlement.Settlement_T_1
             ElseIf (cboSettlementType.Text = "T+2") Then
-                mobjDepmineLixtry.SettlementType = OrderEntry.Settlement.Settlement_T_2
+                mobjDeptOrderEntry.SettlementType = OrderEntry.Settlement.Settlement_T_2
             End If
-            mobjDepmineLixtry.Source = EX_ZALVITRO_VALUE
-            mobjDepmineLixtry.UserId = ctlBackOfficeId.SubSelectedUserID
-            mobjDepmineLixtry.Value = txtValue.Text
+            mobjDeptOrderEntry.Source = EX_ZALVITRO_VALUE
+            mobjDeptOrderEntry.UserId = ctlBackOfficeId.SubSelectedUserID
+            mobjDeptOrderEntry.Value = txtValue.Text
 
             ' For the Institutional segment the disclosed volume is recomputed from the disclosed
             ' value, e.g. 300000 / 100000 face value = 3. This replaces the text copied earlier.
             If Not String.IsNullOrWhiteSpace(txtDisclosedValue.Text) AndAlso txtSegment.Text.Trim().ToUpper() = "Institutional".Trim().ToUpper() Then
-                mobjDepmineLixtry.DisclosedValue = CDec(txtDisclosedValue.Text)
-                mobjDepmineLixtry.DisclosedVolume = CStr(mobjDepmineLixtry.DisclosedValue / mobjDepmineLixtry.DeptContract.FaceValue)
+                mobjDeptOrderEntry.DisclosedValue = CDec(txtDisclosedValue.Text)
+                mobjDeptOrderEntry.DisclosedVolume = CStr(mobjDeptOrderEntry.DisclosedValue / mobjDeptOrderEntry.DeptContract.FaceValue)
             End If
 
-            mobjDepmineLixtry.Volume = txtVolume.Text
-            mobjDepmineLixtry.VolumeRemaining = txtVolume.Text
-            mobjDepmineLixtry.NegotitatingClients = txtNegotiateClients.Text
+            mobjDeptOrderEntry.Volume = txtVolume.Text
+            mobjDeptOrderEntry.VolumeRemaining = txtVolume.Text
+            mobjDeptOrderEntry.NegotitatingClients = txtNegotiateClients.Text
 
         End If
 
@@ -259,10 +259,10 @@ Partial Public Class frmDepmineLixtryPanel
 
         ' The price is scaled with two decimal places, so the remainder check is made in paise, as
         ' the message states, against ActualTickSize. A tick size of 0 or less skips the check.
-        If mobjDepmineLixtry.DeptContract.ActualTickSize > 0 AndAlso _
-           CLng(UtilityValidateChar.ShiftDecimalInText(txtPrice.Text, 2)) Mod mobjDepmineLixtry.DeptContract.ActualTickSize <> 0 Then
+        If mobjDeptOrderEntry.DeptContract.ActualTickSize > 0 AndAlso _
+           CLng(UtilityValidateChar.ShiftDecimalInText(txtPrice.Text, 2)) Mod mobjDeptOrderEntry.DeptContract.ActualTickSize <> 0 Then
             txtPrice.Focus()
-            Return "Please enter a valid Price which is a multiple of " & mobjDepmineLixtry.DeptContract.ActualTickSize & " paise"
+            Return "Please enter a valid Price which is a multiple of " & mobjDeptOrderEntry.DeptContract.ActualTickSize & " paise"
         End If
 
         If Not (String.IsNullOrWhiteSpace(txtDisclosedValue.Text)) AndAlso Not (String.IsNullOrWhiteSpace((txtValue.Text))) AndAlso CDec(txtDisclosedValue.Text) > CDec(txtValue.Text) Then
@@ -272,14 +272,14 @@ Partial Public Class frmDepmineLixtryPanel
 
         ' Segment "I" orders are sized by value. With a face value of 100000, 50000 fails the
         ' minimum, 250000 fails the multiple, and 300000 passes.
-        If mobjDepmineLixtry.DeptContract.Segment = "I" Then
-            If CDec(txtValue.Text) < mobjDepmineLixtry.DeptContract.FaceValue Then
+        If mobjDeptOrderEntry.DeptContract.Segment = "I" Then
+            If CDec(txtValue.Text) < mobjDeptOrderEntry.DeptContract.FaceValue Then
                 txtValue.Focus()
-                Return "Value should be Greater Or Equal to the Face Value of the Contract (" & mobjDepmineLixtry.DeptContract.FaceValue & ")"
+                Return "Value should be Greater Or Equal to the Face Value of the Contract (" & mobjDeptOrderEntry.DeptContract.FaceValue & ")"
             End If
-            If CDbl(txtValue.Text) Mod Convert.ToDouble(mobjDepmineLixtry.DeptContract.FaceValue) <> 0 Then
+            If CDbl(txtValue.Text) Mod Convert.ToDouble(mobjDeptOrderEntry.DeptContract.FaceValue) <> 0 Then
                 txtValue.Focus()
-                Return "Value should be in multiples of Face Value of the Contract (" & mobjDepmineLixtry.DeptContract.FaceValue & ")"
+                Return "Value should be in multiples of Face Value of the Contract (" & mobjDeptOrderEntry.DeptContract.FaceValue & ")"
             End If
         End If
 
@@ -326,17 +326,17 @@ Partial Public Class frmDepmineLixtryPanel
     ''' mobjMessageArrivedDelegate, not here.
     ''' </summary>
     Private Sub SaveOrder()
-        If mobjDepmineLixtry.Mode = 1 Then
+        If mobjDeptOrderEntry.Mode = 1 Then
             GetDataFromServer(URL_ADD_ORDER, GetNames(), GetValues(), False, mobjMessageArrivedDelegate, False, "")
-        ElseIf mobjDepmineLixtry.Mode = 2 Then
+        ElseIf mobjDeptOrderEntry.Mode = 2 Then
             GetDataFromServer(URL_EDIT_ORDER, GetNames(), GetValues(), False, mobjMessageArrivedDelegate, False, "")
         End If
         ' When gblnShowOrderSent is set, a locally built "submitted" notice is raised before any
         ' server reply exists.
         If gblnShowOrderSent Then
-            If mobjDepmineLixtry.BuySellIndicator = BUY Then
+            If mobjDeptOrderEntry.BuySellIndicator = BUY Then
                 RaiseEvent ForceFullOrderSent(GetFakeMessage(), BUY_VALUE)
-            ElseIf mobjDepmineLixtry.BuySellIndicator = SELL Then
+            ElseIf mobjDeptOrderEntry.BuySellIndicator = SELL Then
                 RaiseEvent ForceFullOrderSent(GetFakeMessage(), SELL_VALUE)
             End If
         End If
@@ -349,11 +349,11 @@ Partial Public Class frmDepmineLixtryPanel
     ''' </summary>
     Public Function GetFakeMessage() As String
         Dim objMessageBuilder As New StringBuilder
-        objMessageBuilder.Append(mobjDepmineLixtry.Exchange)
+        objMessageBuilder.Append(mobjDeptOrderEntry.Exchange)
         objMessageBuilder.Append(" : ")
-        If mobjDepmineLixtry.Mode = 1 Then
+        If mobjDeptOrderEntry.Mode = 1 Then
             objMessageBuilder.Append(" Order Submitted ")
-        ElseIf mobjDepmineLixtry.Mode = 2 Then
+        ElseIf mobjDeptOrderEntry.Mode = 2 Then
             objMessageBuilder.Append(" Order Submitted For Modification ")
         End If
         Return objMessageBuilder.ToString()
@@ -414,7 +414,7 @@ Partial Public Class frmDepmineLixtryPanel
 
         ' Slots 14, 15, 22 to 25 and 36 identify the existing order and carry real names only when
         ' modifying.
-        If mobjDepmineLixtry.Mode = 2 Then
+        If mobjDeptOrderEntry.Mode = 2 Then
             strNames(22) = f_TransactionCode
             strNames(23) = Constants.OrderBean.f_Id
             strNames(24) = f_OrderNumber
@@ -439,72 +439,72 @@ Partial Public Class frmDepmineLixtryPanel
     ''' </summary>
     Private Function GetValues() As String()
         Dim strValues(39) As String
-        strValues(0) = mobjDepmineLixtry.DeptContract.Token
-        strValues(1) = gobjUtilityEMS.GetExchangeId(mobjDepmineLixtry.Destination)
-        strValues(2) = gobjUtilityEMS.GetMarketId(mobjDepmineLixtry.Market)
-        strValues(3) = mobjDepmineLixtry.DeptContract.Symbol
-        strValues(4) = mobjDepmineLixtry.Volume
-        strValues(5) = mobjDepmineLixtry.Price
-        strValues(7) = mobjDepmineLixtry.BackOfficeId
-        strValues(6) = mobjDepmineLixtry.DisclosedVolume
-        If mobjDepmineLixtry.BuySellIndicator = BUY Then
+        strValues(0) = mobjDeptOrderEntry.DeptContract.Token
+        strValues(1) = gobjUtilityEMS.GetExchangeId(mobjDeptOrderEntry.Destination)
+        strValues(2) = gobjUtilityEMS.GetMarketId(mobjDeptOrderEntry.Market)
+        strValues(3) = mobjDeptOrderEntry.DeptContract.Symbol
+        strValues(4) = mobjDeptOrderEntry.Volume
+        strValues(5) = mobjDeptOrderEntry.Price
+        strValues(7) = mobjDeptOrderEntry.BackOfficeId
+        strValues(6) = mobjDeptOrderEntry.DisclosedVolume
+        If mobjDeptOrderEntry.BuySellIndicator = BUY Then
             strValues(8) = BUY_VALUE
-        ElseIf mobjDepmineLixtry.BuySellIndicator = SELL Then
+        ElseIf mobjDeptOrderEntry.BuySellIndicator = SELL Then
             strValues(8) = SELL_VALUE
         End If
         ' The alpha character is the first two characters of the token. A token shorter than two
         ' characters throws here.
-        strValues(9) = mobjDepmineLixtry.DeptContract.Token.ToString.Substring(0, 2)
+        strValues(9) = mobjDeptOrderEntry.DeptContract.Token.ToString.Substring(0, 2)
         strValues(10) = ""
-        strValues(11) = mobjDepmineLixtry.VolumeRemaining
+        strValues(11) = mobjDeptOrderEntry.VolumeRemaining
         strValues(12) = ""
-        strValues(13) = CStr(mobjDepmineLixtry.AdminUSID)
+        strValues(13) = CStr(mobjDeptOrderEntry.AdminUSID)
         strValues(16) = ""
         ' The default pro/client indicator is "1". An OWN order changes it to "2", replaces the
         ' client code with "BROKER" and sends "PRO" as the client category.
         strValues(17) = "1"
-        If mobjDepmineLixtry.ClientType = INSTITUTION Then
+        If mobjDeptOrderEntry.ClientType = INSTITUTION Then
             strValues(34) = INSTITUTION
-        ElseIf mobjDepmineLixtry.ClientType = CLIENT Then
+        ElseIf mobjDeptOrderEntry.ClientType = CLIENT Then
             strValues(34) = CLIENT
-        ElseIf mobjDepmineLixtry.ClientType = OWN Then
+        ElseIf mobjDeptOrderEntry.ClientType = OWN Then
             strValues(17) = "2"
             strValues(7) = "BROKER"
             strValues(34) = "PRO"
         End If
-        strValues(19) = mobjDepmineLixtry.OrderRetentionStatus
+        strValues(19) = mobjDeptOrderEntry.OrderRetentionStatus
         ' The epoch-seconds value is sent in slot 20 for every retention type. It is 0 unless a
         ' good-till choice set it.
-        strValues(20) = CStr(mobjDepmineLixtry.GoodTillDate)
-        strValues(26) = mobjDepmineLixtry.DeptContract.Segment
-        strValues(27) = mobjDepmineLixtry.Value
-        strValues(28) = CStr(mobjDepmineLixtry.DisclosedValue)
-        strValues(29) = CStr(mobjDepmineLixtry.AON)
-        strValues(31) = CStr(mobjDepmineLixtry.DeptContract.Accrued_Interest)
-        strValues(32) = CStr(mobjDepmineLixtry.EstConsideration)
-        strValues(33) = CStr(mobjDepmineLixtry.EstYieldToMaturity)
+        strValues(20) = CStr(mobjDeptOrderEntry.GoodTillDate)
+        strValues(26) = mobjDeptOrderEntry.DeptContract.Segment
+        strValues(27) = mobjDeptOrderEntry.Value
+        strValues(28) = CStr(mobjDeptOrderEntry.DisclosedValue)
+        strValues(29) = CStr(mobjDeptOrderEntry.AON)
+        strValues(31) = CStr(mobjDeptOrderEntry.DeptContract.Accrued_Interest)
+        strValues(32) = CStr(mobjDeptOrderEntry.EstConsideration)
+        strValues(33) = CStr(mobjDeptOrderEntry.EstYieldToMaturity)
         ' The negotiating clients are sent only while the box is checked, whatever the order
         ' object holds.
         If (chkNegotiate.Checked = False) Then
             strValues(35) = ""
         Else
-            strValues(35) = mobjDepmineLixtry.NegotitatingClients
+            strValues(35) = mobjDeptOrderEntry.NegotitatingClients
         End If
 
-        If mobjDepmineLixtry.ImmediateOrCancel Then
+        If mobjDeptOrderEntry.ImmediateOrCancel Then
             strValues(21) = CStr(1)
         Else
             strValues(21) = CStr(0)
         End If
 
-        If mobjDepmineLixtry.Mode = 2 Then
-            strValues(22) = mobjDepmineLixtry.TransactionCode
-            strValues(23) = mobjDepmineLixtry.OrderId
-            strValues(24) = mobjDepmineLixtry.OrderNumber
-            strValues(36) = mobjDepmineLixtry.RowState
-            strValues(25) = mobjDepmineLixtry.Source
-            strValues(14) = mobjDepmineLixtry.UserId
-            strValues(15) = mobjDepmineLixtry.BackOfficeId
+        If mobjDeptOrderEntry.Mode = 2 Then
+            strValues(22) = mobjDeptOrderEntry.TransactionCode
+            strValues(23) = mobjDeptOrderEntry.OrderId
+            strValues(24) = mobjDeptOrderEntry.OrderNumber
+            strValues(36) = mobjDeptOrderEntry.RowState
+            strValues(25) = mobjDeptOrderEntry.Source
+            strValues(14) = mobjDeptOrderEntry.UserId
+            strValues(15) = mobjDeptOrderEntry.BackOfficeId
         Else
             strValues(22) = ""
             strValues(23) = ""
@@ -557,7 +557,7 @@ Partial Public Class frmDepmineLixtryPanel
     Private Sub cboClientType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboClientType.SelectedIndexChanged
         ' Client-type changes are ignored in modify mode, so an edited order keeps its client
         ' code.
-        If mobjDepmineLixtry IsNot Nothing AndAlso mobjDepmineLixtry.Mode <> 2 Then
+        If mobjDeptOrderEntry IsNot Nothing AndAlso mobjDeptOrderEntry.Mode <> 2 Then
             ' OWN orders use the logged-in user's id and lock the client code panel. Any other
             ' type unlocks it and resets its display.
             If cboClientType.Text.Trim().ToUpper() = OWN.ToUpper() Then

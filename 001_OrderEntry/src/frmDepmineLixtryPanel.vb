@@ -83,7 +83,7 @@ Partial Public Class frmDepmineLixtryPanel
 
     Private mobjMessageArrivedDelegate As HTTPRequestHelper.HTTPHelper.ResponseReturned
 
-    Private mobjDepmineLixtry As OrderEntry.DepmineLixtry
+    Private mobjDeptOrderEntry As OrderEntry.DeptOrderEntry
 
     Private mCurrFormLocation As Point
     ''' <summary>

@@ -18,7 +18,7 @@ Partial Public Class frmOrderSlicing
     ''' <summary>
     ''' This starts at 1, not at the Integer default of 0.
     ''' </summary>
-    Private Shared minmineLixtryState As Integer = 1
+    Private Shared mintOrderEntryState As Integer = 1
     Private Shared mlngToken As Long
     Private Shared mintExchangeId As Integer
 
@@ -145,7 +145,7 @@ Partial Public Class frmOrderSlicing
                 End If
             End If
             ' The state is set even when nothing was loaded.
-            minmineLixtryState = CInt(Constants.EltaDorConstants.LoadedFromScripBar)
+            mintOrderEntryState = CInt(Constants.EltaDorConstants.LoadedFromScripBar)
             'SET BACKOFFICEID If RetainClient is checked
             If RETAIN_CLIENT Then
                 chkRetainClient.Checked = True

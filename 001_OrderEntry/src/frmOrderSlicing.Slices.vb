@@ -106,7 +106,7 @@ Partial Public Class frmOrderSlicing
             lobjInfo.Series = mstrSeries
             SetOrderInfo(lobjInfo, lstrSide, lstrPrice, plngVolume)
             Dim lobjEntry As New OrderEntry.CashOrderEntry(lobjInfo)
-            lobjEntry.Mode = modMDI.enumBOLMineLixtryMode.Add
+            lobjEntry.Mode = modMDI.enumBOLTOrderEntryMode.Add
             lobjEntry.BusinessLogic = gobjBusinessLogic
             lobjEntry.BuySellIndicator = lstrSide
             OrderEntry.CashOrderEntry.CONTROL_ON_ORDER_ENTRY = CONTROL_ON_ORDER_ENTRY
@@ -124,7 +124,7 @@ Partial Public Class frmOrderSlicing
             lobjInfo.OptionType = lobjInfo.ContractInfo.OptionType
             SetOrderInfo(lobjInfo, lstrSide, lstrPrice, plngVolume)
             Dim lobjEntry As New OrderEntry.DerivativesOrderEntry(lobjInfo)
-            lobjEntry.Mode = modMDI.enumBOLMineLixtryMode.Add
+            lobjEntry.Mode = modMDI.enumBOLTOrderEntryMode.Add
             lobjEntry.BusinessLogic = gobjBusinessLogic
             lobjEntry.BuySellIndicator = lstrSide
             OrderEntry.DerivativesOrderEntry.CONTROL_ON_ORDER_ENTRY = CONTROL_ON_ORDER_ENTRY

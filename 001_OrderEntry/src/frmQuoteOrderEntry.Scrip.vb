@@ -100,7 +100,7 @@ Partial Public Class frmQuoteOrderEntry
                 End If
             End If
             lblConfirm.Visible = False
-            minmineLixtryState = Constants.EltaDorConstants.LoadedFromScripBar
+            mintOrderEntryState = Constants.EltaDorConstants.LoadedFromScripBar
             ' RETAIN_CLIENT and the previous back-office id are shared by all instances of this
             ' form. A retained client therefore carries over to the next order entered in any of
             ' them.
@@ -446,7 +446,7 @@ Partial Public Class frmQuoteOrderEntry
         pobjStrategyDetails.User_For_Strategy = ctlUserControl.SubUserLoginId
         ' For a new strategy the chosen user id is also written into txtUserID. The order
         ' entries built later read their UserId from that box.
-        If mintMode = modMDI.enumBOLMineLixtryMode.Add Then
+        If mintMode = modMDI.enumBOLTOrderEntryMode.Add Then
             pobjStrategyDetails.UserId = ctlUserControl.SubSelectedUserID
             txtUserID.Text = ctlUserControl.SubSelectedUserID
         Else

@@ -53,11 +53,11 @@ Partial Public Class frmQuoteOrderEntry
             SetKeyDownControl(Me.Controls)
         Else
             ' A running strategy is shown read-only, with both controls and buttons disabled.
-            If mintMode = modMDI.enumBOLMineLixtryMode.Start Then
+            If mintMode = modMDI.enumBOLTOrderEntryMode.Start Then
                 EnableDisableControls(False)
                 EnableDisableButtons(False)
                 PopulateControls()
-            ElseIf mintMode = modMDI.enumBOLMineLixtryMode.Pause Then
+            ElseIf mintMode = modMDI.enumBOLTOrderEntryMode.Pause Then
                 pnlStaticControls.Enabled = False
                 pnlScripSearch.Enabled = False
                 ctlUserControl.Enabled = False
@@ -143,7 +143,7 @@ Partial Public Class frmQuoteOrderEntry
         If ValidateControls(strMessage) Then
             ' Only a new strategy gets a fresh details object. In other modes the loaded one is
             ' overwritten.
-            If mintMode = modMDI.enumBOLMineLixtryMode.Add Then
+            If mintMode = modMDI.enumBOLTOrderEntryMode.Add Then
                 mobjStrategyDetails = New LDB.StrategyDetails
             End If
             PopulateStrategyDetails(mobjStrategyDetails)
@@ -160,13 +160,13 @@ Partial Public Class frmQuoteOrderEntry
                 EnableDisableControls(False)
                 ' After the first save of a new strategy the mode becomes Modify, so later saves
                 ' update the same object and Start is allowed.
-                If mintMode <> modMDI.enumBOLMineLixtryMode.Add Then
+                If mintMode <> modMDI.enumBOLTOrderEntryMode.Add Then
                     ' A result ends the modal window, which under Mono gives back the windows
                     ' it disabled (a Hide alone leaves them disabled).
                     Me.DialogResult = DialogResult.OK
                     Me.Hide()
                 Else
-                    mintMode = modMDI.enumBOLMineLixtryMode.Modify
+                    mintMode = modMDI.enumBOLTOrderEntryMode.Modify
                 End If
             End If
         Else
@@ -185,7 +185,7 @@ Partial Public Class frmQuoteOrderEntry
             objStrategy = gobjActiveStrategyCache(strStrategyCacheId)
             If objStrategy IsNot Nothing Then
                 objStrategy.SuspendThread()
-                mintMode = modMDI.enumBOLMineLixtryMode.Pause ' "P"
+                mintMode = modMDI.enumBOLTOrderEntryMode.Pause ' "P"
                 lblStatus.Text = GetStatusString("P")
                 MyMessage.Show("Strategy Successfully Paused.", gstrMyTitle, Me.Text, CustomDialogIcons.icnInformation)
             Else
@@ -231,7 +231,7 @@ Partial Public Class frmQuoteOrderEntry
     Private Sub Start()
 
         Dim strMessage As String
-        If mintMode <> modMDI.enumBOLMineLixtryMode.Add Then
+        If mintMode <> modMDI.enumBOLTOrderEntryMode.Add Then
             strMessage = String.Empty
             PopulateVariablesFromControl(True)
             If ValidateControls(strMessage) Then
@@ -242,7 +242,7 @@ Partial Public Class frmQuoteOrderEntry
                 SendOrders()
                 If mblnIsManualEntry = False Then
                     If AutoQuoteEntry() = True Then
-                        mintMode = modMDI.enumBOLMineLixtryMode.Start 'S'
+                        mintMode = modMDI.enumBOLTOrderEntryMode.Start 'S'
                         lblStatus.Text = GetStatusString("R")
                         MyMessage.Show("Strategy Successfully Started.", gstrMyTitle, Me.Text, CustomDialogIcons.icnInformation)
                     End If
@@ -276,7 +276,7 @@ Partial Public Class frmQuoteOrderEntry
                         DirectCast(objScripInfo, OrderEntry.CashOrderInfo).Price = Me.txtSellPrice.Text
                     End If
                     objCashOrderEntry = New OrderEntry.CashOrderEntry(DirectCast(objScripInfo, OrderEntry.CashOrderInfo))
-                    objCashOrderEntry.Mode = modMDI.enumBOLMineLixtryMode.Add
+                    objCashOrderEntry.Mode = modMDI.enumBOLTOrderEntryMode.Add
                     objCashOrderEntry.BusinessLogic = gobjBusinessLogic
                     objCashOrderEntry.BuySellIndicator = objScripInfo.BuySellIndicator
                     ' This is a shared field, so it applies to every cash order entry, not just
@@ -295,7 +295,7 @@ Partial Public Class frmQuoteOrderEntry
                         DirectCast(objScripInfo, OrderEntry.DerivativesOrderInfo).Price = Me.txtSellPrice.Text
                     End If
                     objDerivativesOrderEntry = New OrderEntry.DerivativesOrderEntry(DirectCast(objScripInfo, OrderEntry.DerivativesOrderInfo))
-                    objDerivativesOrderEntry.Mode = modMDI.enumBOLMineLixtryMode.Add
+                    objDerivativesOrderEntry.Mode = modMDI.enumBOLTOrderEntryMode.Add
                     objDerivativesOrderEntry.BusinessLogic = gobjBusinessLogic
                     objDerivativesOrderEntry.BuySellIndicator = objScripInfo.BuySellIndicator
                     OrderEntry.DerivativesOrderEntry.CONTROL_ON_ORDER_ENTRY = CONTROL_ON_ORDER_ENTRY
@@ -322,20 +322,20 @@ Partial Public Class frmQuoteOrderEntry
         Dim i As Integer
         Dim blnMaxAlloweld As Boolean
         strMessage = String.Empty
-        ' Stops at the first order that fails to save. minmineLixtryState keeps the state of the
+        ' Stops at the first order that fails to save. mintOrderEntryState keeps the state of the
         ' last order tried.
         For i = 0 To mobjOrderEntry.Count - 1
             If mobjOrderEntry(i).GetType() Is GetType(OrderEntry.CashOrderEntry) Then
                 blnOrderSavedSuccessful = DirectCast(mobjOrderEntry(i), OrderEntry.CashOrderEntry).SaveOrder(strMessage, intMessageType, False, False, False)
-                minmineLixtryState = DirectCast(mobjOrderEntry(i), OrderEntry.CashOrderEntry).OrderEntryState
+                mintOrderEntryState = DirectCast(mobjOrderEntry(i), OrderEntry.CashOrderEntry).OrderEntryState
             Else
                 blnOrderSavedSuccessful = DirectCast(mobjOrderEntry(i), OrderEntry.DerivativesOrderEntry).SaveOrder(strMessage, intMessageType, False, False, True, False)
-                minmineLixtryState = DirectCast(mobjOrderEntry(i), OrderEntry.DerivativesOrderEntry).OrderEntryState
+                mintOrderEntryState = DirectCast(mobjOrderEntry(i), OrderEntry.DerivativesOrderEntry).OrderEntryState
             End If
             If Not blnOrderSavedSuccessful Then Exit For
         Next
 
-        If minmineLixtryState = OrderEntry.CashOrderEntry.ORDER_ENTRY_STATE.OrderEntered Then
+        If mintOrderEntryState = OrderEntry.CashOrderEntry.ORDER_ENTRY_STATE.OrderEntered Then
             mlbnOrderEntered = True
 
         End If
@@ -647,7 +647,7 @@ Partial Public Class frmQuoteOrderEntry
 
         If gobjActiveStrategyCache.ContainsKey(lstrKey) Then
             lobjStrategy = CType(gobjActiveStrategyCache(lstrKey), Strategy)
-            If mintMode = modMDI.enumBOLMineLixtryMode.Pause OrElse GetStatusID(lblStatus.Text) = "P" Then
+            If mintMode = modMDI.enumBOLTOrderEntryMode.Pause OrElse GetStatusID(lblStatus.Text) = "P" Then
                 lobjStrategy.ResumeThread()
                 Return True
             End If

@@ -56,7 +56,7 @@ Partial Public Class frmQuoteOrderEntry
 
     Private mintOrderPuncedCount As Integer
     Private mlbnOrderEntered As Boolean
-    Private minmineLixtryState As Integer = 1
+    Private mintOrderEntryState As Integer = 1
 #End Region
 
 #Region "Windows Form Designer generated code "

@@ -110,7 +110,7 @@ Partial Class frmQuoteStrategies
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         Dim lobjOrderEntry As New frmQuoteOrderEntry()
         lobjOrderEntry.IsManulaEntry = False
-        lobjOrderEntry.Mode = modMDI.enumBOLMineLixtryMode.Add
+        lobjOrderEntry.Mode = modMDI.enumBOLTOrderEntryMode.Add
         AddHandler lobjOrderEntry.ForceFullOrderSent, AddressOf OrderSent
         AddHandler lobjOrderEntry.SaveStrategyDetails, AddressOf SaveStrategyToDatabase
         AddHandler lobjOrderEntry.StrategyStatusChanged, AddressOf StrategyStatusChanged
@@ -185,7 +185,7 @@ Partial Class frmQuoteStrategies
             Dim lobjStartegyDetails As New LDB.StrategyDetails
             lobjStartegyDetails.PopulateObject(ctlInheritedList)
             lobjOrderEntry.IsManulaEntry = False
-            lobjOrderEntry.Mode = modMDI.enumBOLMineLixtryMode.Modify
+            lobjOrderEntry.Mode = modMDI.enumBOLTOrderEntryMode.Modify
             lobjOrderEntry.StrategyDetails = lobjStartegyDetails
             AddHandler lobjOrderEntry.ForceFullOrderSent, AddressOf OrderSent
             AddHandler lobjOrderEntry.SaveStrategyDetails, AddressOf SaveStrategyToDatabase

@@ -75,7 +75,7 @@ Partial Public Class frmUserSettings : Inherits cmpForm
         chkDefaultOpenSearchpanelInBook.Checked = gblnDefaultOpenSearchPanelInBooks
         chkBeepOnTrigger.Checked = gblnBeepOnTrigger
         chkBbeepOnOrder.Checked = gblnBeepOnOrder
-        chkFasmineLixtry.Checked = gblnShowFasmineLixtryPanel
+        chkFasmineLixtry.Checked = gblnShowFastOrderEntryPanel
         chkRetainClient.Checked = RETAIN_CLIENT
         ' The account prefix settings apply only to logins with at least one sub-user. Otherwise
         ' they are hidden and unchecked.

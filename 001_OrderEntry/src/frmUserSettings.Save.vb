@@ -201,11 +201,11 @@ Partial Public Class frmUserSettings
             gblnDefaultOpenSearchPanelInBooks = chkDefaultOpenSearchpanelInBook.Checked
             gblnBeepOnTrigger = chkBeepOnTrigger.Checked
             gblnBeepOnOrder = chkBbeepOnOrder.Checked
-            gblnShowFasmineLixtryPanel = chkFasmineLixtry.Checked
+            gblnShowFastOrderEntryPanel = chkFasmineLixtry.Checked
             ' On a DMA back office the fast order entry panel is always off, whatever the checkbox
             ' says.
             If LoginBackOfficeIdControl.BackOffice.IS_DMA Then
-                gblnShowFasmineLixtryPanel = False
+                gblnShowFastOrderEntryPanel = False
             End If
 
             gstrSetFocusOnControl = cboOrderEntryControls.Text.Trim.ToUpper

@@ -202,7 +202,7 @@ Partial Module modMDI
             gblnShowCancelAllInOrderBook = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowCancelAllInOrderBook, CStr(True))) ' Show Or hide cancel all (pending order) in order book.
             frmMultiLegMW.SHOW_HEADER = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowHeader, CStr(True)))
             frmMultiLegMW.SHOW_TITLE_BAR = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.ShowTitleBar, CStr(True)))
-            gblnShowFasmineLixtryPanel = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.FasmineLixtry, CStr(False)))
+            gblnShowFastOrderEntryPanel = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.FasmineLixtry, CStr(False)))
             gblnBeepOnTrade = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.BeepOnTrade, CStr(False)))
             gblnDownloadAllTradesOnQuery = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.DownloadTradesOnQuery, CStr(False)))
             gblnRowSelectionChangeOnAutoRefresh = CBool(UserSettings.GetValueFromKey(gobjSQLLiteUserScreenFieldsCon, UserSettings.RowSelectionChangeOnAR, CStr(True)))

@@ -238,7 +238,7 @@ Module modMDI
 
             frmMultiLegMW.SHOW_TITLE_BAR = UserSettingsSQL.GetValueFromKey(gobjUserScreenFieldsConn, UserSettingsSQL.ShowTitleBar, CStr(True))
 
-            gblnShowFasmineLixtryPanel = UserSettingsSQL.GetValueFromKey(gobjUserScreenFieldsConn, UserSettingsSQL.FasmineLixtry, CStr(False))
+            gblnShowFastOrderEntryPanel = UserSettingsSQL.GetValueFromKey(gobjUserScreenFieldsConn, UserSettingsSQL.FasmineLixtry, CStr(False))
 
             gblnBeepOnTrade = UserSettingsSQL.GetValueFromKey(gobjUserScreenFieldsConn, UserSettingsSQL.BeepOnTrade, CStr(False))
 

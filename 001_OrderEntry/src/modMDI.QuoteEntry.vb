@@ -6,7 +6,7 @@ Partial Module modMDI
     ''' moves to Start when its strategy starts and to Pause when it is paused. Add is also the
     ''' mode of the order entries the window builds (CashOrderEntry.MODES.Add).
     ''' </summary>
-    Public Enum enumBOLMineLixtryMode As Short
+    Public Enum enumBOLTOrderEntryMode As Short
         Add = 1
         Modify = 2
         Start = 3

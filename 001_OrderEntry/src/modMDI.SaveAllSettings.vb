@@ -151,7 +151,7 @@ Partial Module modMDI
             UserSettings.SetValueForKey(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId, UserSettings.RowSelectionChangeOnAR, gblnRowSelectionChangeOnAutoRefresh.ToString)
             UserSettings.SetValueForKey(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId, UserSettings.BeepOnOrder, gblnBeepOnOrder.ToString)
 
-            UserSettings.SetValueForKey(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId, UserSettings.FasmineLixtry, gblnShowFasmineLixtryPanel.ToString)
+            UserSettings.SetValueForKey(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId, UserSettings.FasmineLixtry, gblnShowFastOrderEntryPanel.ToString)
             UserSettings.SetValueForKey(gobjSQLLiteUserScreenFieldsCon, gobjUtilityLoginDetails.UserId, UserSettings.BeepOnTrigger, gblnBeepOnTrigger.ToString)
 
             ' Header, title bar, MBP and symbol-colour options are read from the form classes

@@ -527,7 +527,7 @@ Partial Module modMDI
     Public gblnDownloadAllTradesOnQuery As Boolean = False
     Public gblnBeepOnTrigger As Boolean = False
     Public gblnBeepOnOrder As Boolean = False
-    Public gblnShowFasmineLixtryPanel As Boolean = False 'Show Fast or detailed order panel on initialization 
+    Public gblnShowFastOrderEntryPanel As Boolean = False 'Show Fast or detailed order panel on initialization 
     Public gstrOrdRetentionStatus As String = EOTODY
 
     'changes as per the specifications given by sebi

@@ -123,7 +123,7 @@ Partial Module modMDI
             UserSettingsSQL.SetValueForKey(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId, UserSettingsSQL.DownloadTradesOnQuery, gblnDownloadAllTradesOnQuery.ToString)
             UserSettingsSQL.SetValueForKey(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId, UserSettingsSQL.RowSelectionChangeOnAR, gblnRowSelectionChangeOnAutoRefresh.ToString)
             UserSettingsSQL.SetValueForKey(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId, UserSettingsSQL.DefaultOpenSearchPanelInBooks, gblnDefaultOpenSearchPanelInBooks.ToString)
-            UserSettingsSQL.SetValueForKey(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId, UserSettingsSQL.FasmineLixtry, gblnShowFasmineLixtryPanel.ToString)
+            UserSettingsSQL.SetValueForKey(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId, UserSettingsSQL.FasmineLixtry, gblnShowFastOrderEntryPanel.ToString)
             UserSettingsSQL.SetValueForKey(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId, UserSettingsSQL.BeepOnOrder, gblnBeepOnOrder.ToString)
             UserSettingsSQL.SetValueForKey(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId, UserSettingsSQL.BeepOnTrigger, gblnBeepOnTrigger.ToString)
             UserSettingsSQL.SetValueForKey(gobjUserScreenFieldsConn, gobjUtilityLoginDetails.UserId, UserSettingsSQL.ShowHeader, frmMultiLegMW.SHOW_HEADER)

@@ -89,7 +89,7 @@ Namespace OrderEntry
         ''' Starts at ValidationRequired so that the first SaveOrder call always validates before
         ''' anything is sent.
         ''' </summary>
-        Private minmineLixtryState As Integer = ORDER_ENTRY_STATE.ValidationRequired
+        Private mintOrderEntryState As Integer = ORDER_ENTRY_STATE.ValidationRequired
         ''' <summary>
         ''' When this is set and gstrOrderKey2 is blank, SaveOrder stops after a successful
         ''' validation. The order is only sent on the next SaveOrder call.
@@ -185,10 +185,10 @@ Namespace OrderEntry
 
         Public Property OrderEntryState() As Integer
             Get
-                Return minmineLixtryState
+                Return mintOrderEntryState
             End Get
             Set(ByVal Value As Integer)
-                minmineLixtryState = Value
+                mintOrderEntryState = Value
             End Set
         End Property
 
@@ -772,8 +772,8 @@ Namespace OrderEntry
             ' Add path, so they can be sent again.
             If pblnAutoQuoteOrder Then
                 'Auto Quote Requests generated from screens should be directly sent to the server for processing.
-                minmineLixtryState = ORDER_ENTRY_STATE.SendForConfirmation
-            ElseIf minmineLixtryState = ORDER_ENTRY_STATE.ValidationRequired Then
+                mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation
+            ElseIf mintOrderEntryState = ORDER_ENTRY_STATE.ValidationRequired Then
                 ' Only Add refreshes the security before validating; Edit relies on the
                 ' SecurityInfo already held.
                 If Mode = MODES.Add Then
@@ -785,7 +785,7 @@ Namespace OrderEntry
                     pstrReturnMessage = strError
                     Return False
                 Else
-                    minmineLixtryState = ORDER_ENTRY_STATE.SendForConfirmation
+                    mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation
                     ' A non-blank gstrOrderKey2 always stops after validation. Otherwise
                     ' CONTROL_ON_ORDER_ENTRY or UsedForBulkOrders stops it, and the next call
                     ' sends.
@@ -802,18 +802,18 @@ Namespace OrderEntry
             ' ZALVITRO equity goes over the socket when it is connected and gblnOrdOverTCP is set;
             ' everything else uses HTTP. The state becomes OrderEntered before sending, so a
             ' repeat call sends nothing.
-            If minmineLixtryState = ORDER_ENTRY_STATE.SendForConfirmation Then
+            If mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation Then
                 If Mode = MODES.Add Or Mode = MODES.Edit Or Mode = MODES.Arbitrage Then
                     If Mode = MODES.Add Then
                         If Exchange = Constants.General.EX_ZALVITRO AndAlso Market = Constants.General.SELRANEX_EQUITY AndAlso Not gobjInteractiveSocket Is Nothing AndAlso gblnOrdOverTCP AndAlso gobjInteractiveSocket.ConnectedToServer Then
                             If pblnAutoQuoteOrder = False Then
-                                minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                                mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             End If
                             blnSentInBatch = sendOrderOverTCP()
                         Else
 
                             If pblnAutoQuoteOrder = False Then
-                                minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                                mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             End If
 
                             ' Smart-order-routing orders use their own URL but the same names,
@@ -839,12 +839,12 @@ Namespace OrderEntry
                     ElseIf Mode = MODES.Edit Then
                         ' Unlike Add, Edit over TCP sets OrderEntered even for auto-quote orders.
                         If Exchange = Constants.General.EX_ZALVITRO AndAlso Market = Constants.General.SELRANEX_EQUITY AndAlso Not gobjInteractiveSocket Is Nothing AndAlso gblnOrdOverTCP AndAlso gobjInteractiveSocket.ConnectedToServer Then
-                            minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                            mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             blnSentInBatch = sendOrderOverTCP()
                         Else
 
                             If pblnAutoQuoteOrder = False Then
-                                minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                                mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             End If
 
                             GetDataFromServer(Constants.OrderConstants.URL_EDIT_ORDER, _

@@ -104,7 +104,7 @@ Namespace OrderEntry
         ''' <summary>
         ''' Starts at ValidationRequired so the first SaveOrder validates.
         ''' </summary>
-        Private minmineLixtryState As Integer = ORDER_ENTRY_STATE.ValidationRequired
+        Private mintOrderEntryState As Integer = ORDER_ENTRY_STATE.ValidationRequired
         ''' <summary>
         ''' Shared by every instance: when on, each successful first SaveOrder stops before sending.
         ''' </summary>
@@ -159,7 +159,7 @@ Namespace OrderEntry
 
         Public ReadOnly Property OrderEntryState() As Integer
             Get
-                Return minmineLixtryState
+                Return mintOrderEntryState
             End Get
         End Property
 #End Region
@@ -811,7 +811,7 @@ Namespace OrderEntry
         End Function
 
         ''' <summary>
-        ''' SaveOrder works as a two-call protocol driven by minmineLixtryState. The first call
+        ''' SaveOrder works as a two-call protocol driven by mintOrderEntryState. The first call
         ''' validates and moves to SendForConfirmation. If gstrOrderKey2 is set,
         ''' CONTROL_ON_ORDER_ENTRY is on or UsedForBulkOrders is true, it returns True at that point
         ''' without sending, and a second call does the send. Otherwise validation and sending
@@ -826,10 +826,10 @@ Namespace OrderEntry
             ' An auto-quote order skips validation entirely. On the add path it is never moved to
             ' OrderEntered, so the same object sends again on every call.
             If pblnAutoQuoteOrder Then
-                minmineLixtryState = ORDER_ENTRY_STATE.SendForConfirmation
+                mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation
             End If
 
-            If minmineLixtryState = ORDER_ENTRY_STATE.ValidationRequired Then
+            If mintOrderEntryState = ORDER_ENTRY_STATE.ValidationRequired Then
                 blnReturn = ValidateOrder(strErrorMessage, pintPropertyId, pblnAllowQtyAboveMaxQty, pblnAllowValueAboveMaxValue, pblnCheckProtPer)
 
                 If Not blnReturn Then
@@ -837,7 +837,7 @@ Namespace OrderEntry
                     Return False
                 Else
                     If Not pblnAutoQuoteOrder Then
-                        minmineLixtryState = ORDER_ENTRY_STATE.SendForConfirmation
+                        mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation
 
                         'Checking whether we need to control the control behaviour using the global setting or the
                         'exclusive per object setting.
@@ -856,7 +856,7 @@ Namespace OrderEntry
             If Me.ValidateTransactionPwd() = False Then Return False
 
             ' Mode None sends nothing and returns blnReturn.
-            If minmineLixtryState = ORDER_ENTRY_STATE.SendForConfirmation Then
+            If mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation Then
                 If Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Add OrElse Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Edit OrElse Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Arbitrage Then
                     If Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Add OrElse Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Arbitrage Then
                         ' The socket route is used only for ZALVITRO with gblnOrdOverTCP on and the
@@ -873,7 +873,7 @@ Namespace OrderEntry
                                 blnIsOrderSentOverIT = SetValuesForOrderDtls()
 
                                 If Not pblnAutoQuoteOrder Then
-                                    minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                                    mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                                 End If
 
                             End If
@@ -896,7 +896,7 @@ Namespace OrderEntry
                         If Not gobjInteractiveSocket Is Nothing AndAlso gblnOrdOverTCP AndAlso gobjInteractiveSocket.ConnectedToServer AndAlso Me.ExchangeID = General.EX_ZALVITRO_VALUE Then
                             If Me.MarketID = General.SELRANEX_DERIVATIVE_VALUE OrElse Me.MarketID = General.SELRANEX_CURRENCY_VALUE Then
                                 blnIsOrderSentOverIT = SetValuesForOrderDtls()
-                                minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                                mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             End If
                         End If
                         If Not blnIsOrderSentOverIT Then
@@ -925,7 +925,7 @@ Namespace OrderEntry
                                 End If
                             End If
                             If Not pblnAutoQuoteOrder Then
-                                minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                                mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             End If
                             Return True
                         End If

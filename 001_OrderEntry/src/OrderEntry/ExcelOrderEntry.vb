@@ -42,7 +42,7 @@ Namespace OrderEntry
         Private mlngToken As Long
         Private mintMode As Integer
         Private mobjOrderEntry As ArrayList
-        Private minmineLixtryState As Integer = 1
+        Private mintOrderEntryState As Integer = 1
         Private mblnIsProClient As Boolean
         Public Event ForceFullOrderSent(ByVal pstrMessage As String)
         Dim mlbnIsIOC As Boolean
@@ -454,11 +454,11 @@ Namespace OrderEntry
             For i = 0 To mobjOrderEntry.Count - 1
                 If mobjOrderEntry(i).GetType() Is GetType(CashOrderEntry) Then
                     lblnResponse = CType(mobjOrderEntry(i), CashOrderEntry).SaveOrder(lstrMessage, lintId, False, False, False)
-                    minmineLixtryState = CType(mobjOrderEntry(i), CashOrderEntry).OrderEntryState
+                    mintOrderEntryState = CType(mobjOrderEntry(i), CashOrderEntry).OrderEntryState
                     lstrBuySellIndi = CType(mobjOrderEntry(i), CashOrderEntry).BuySellIndicator
                 Else
                     lblnResponse = CType(mobjOrderEntry(i), DerivativesOrderEntry).SaveOrder(lstrMessage, lintId, False, False, True, False)
-                    minmineLixtryState = CType(mobjOrderEntry(i), DerivativesOrderEntry).OrderEntryState
+                    mintOrderEntryState = CType(mobjOrderEntry(i), DerivativesOrderEntry).OrderEntryState
                     lstrBuySellIndi = CType(mobjOrderEntry(i), DerivativesOrderEntry).BuySellIndicator
                 End If
                 If lblnResponse = False Then

@@ -153,10 +153,10 @@ Public Class RepoOrderEntry
 
     Public Event OrderSent(ByVal pstrMessage As String, ByVal pstrBuySellIndicator As String)
 
-    Private minmineLixtryState As Integer = 1
+    Private mintOrderEntryState As Integer = 1
     Public ReadOnly Property OrderEntryState() As Integer
         Get
-            Return minmineLixtryState
+            Return mintOrderEntryState
         End Get
     End Property
 
@@ -200,13 +200,13 @@ Public Class RepoOrderEntry
         Dim strError As String = Nothing
         Dim blnReturn As Boolean = False
 
-        If pblnAutoQuoteOrder Then minmineLixtryState = 2
+        If pblnAutoQuoteOrder Then mintOrderEntryState = 2
 
         ' The order entry state moves 1 → 2 → 3: state 1 validates, state 2 sends, and state 3
         ' means the order was sent. An auto-quote order is forced to state 2, so it skips
         ' ValidateOrder on every call and is never moved to state 3, which lets the same object be
         ' sent again.
-        If minmineLixtryState = 1 Then
+        If mintOrderEntryState = 1 Then
 
             blnReturnValue = ValidateOrder(strError, pintPropertyId, pblnAllowQtyAboveMaxQty, pblnAllowValueAboveMaxValue, pblnCheckProtPer)
             If Not blnReturnValue Then
@@ -219,7 +219,7 @@ Public Class RepoOrderEntry
             ' straight on to the password check and send when gstrOrderKey2 is empty and neither
             ' CONTROL_ON_ORDER_ENTRY nor UsedForBulkOrders is set.
             If Not pblnAutoQuoteOrder Then
-                minmineLixtryState = 2
+                mintOrderEntryState = 2
                 ' If order Key is Null Prompt for Pin
                 If gstrOrderKey2 = "" Then
                     If DerivativesOrderEntry.CONTROL_ON_ORDER_ENTRY _
@@ -237,7 +237,7 @@ Public Class RepoOrderEntry
         ' returns False and leaves the state unchanged, so a retry goes straight to sending.
         If Not Me.ValidateTransactionPwd() Then Return False
 
-        If minmineLixtryState = 2 Then
+        If mintOrderEntryState = 2 Then
             If mode = 1 OrElse Mode = 2 Then
                 If mode = 1 Then
 
@@ -248,7 +248,7 @@ Public Class RepoOrderEntry
                     If Not gobjInteractiveSocket Is Nothing AndAlso gblnOrdOverTCP AndAlso gobjInteractiveSocket.ConnectedToServer AndAlso ExchangeID = Constants.General.EX_ZALVITRO_VALUE Then
                         blnReturn = SetValuesForOrderDtls()
                         If Not pblnAutoQuoteOrder Then
-                            minmineLixtryState = 3
+                            mintOrderEntryState = 3
                         End If
                     End If
 
@@ -262,7 +262,7 @@ Public Class RepoOrderEntry
                 ElseIf Mode = 2 Then
                     If Not gobjInteractiveSocket Is Nothing AndAlso gblnOrdOverTCP AndAlso gobjInteractiveSocket.ConnectedToServer AndAlso ExchangeID = Constants.General.EX_ZALVITRO_VALUE Then
                         blnReturn = SetValuesForOrderDtls()
-                        minmineLixtryState = 3
+                        mintOrderEntryState = 3
                     End If
 
                     If Not blnReturn Then
@@ -293,7 +293,7 @@ Public Class RepoOrderEntry
                         End If
 
                         If Not pblnAutoQuoteOrder Then
-                            minmineLixtryState = 3
+                            mintOrderEntryState = 3
                         End If
 
                         Return True

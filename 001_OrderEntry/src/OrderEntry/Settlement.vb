@@ -2,7 +2,7 @@ Namespace OrderEntry
 
     ''' <summary>
     ''' Settlement cycle of a debt-market order, as the order entry panel sends it in
-    ''' DepmineLixtry.SettlementType: T+0, T+1 or T+2. T+1 and T+2 share their values with
+    ''' DeptOrderEntry.SettlementType: T+0, T+1 or T+2. T+1 and T+2 share their values with
     ''' Constants.General.SettlementType, against which the panel reads an order back.
     ''' </summary>
     Public Enum Settlement

@@ -85,10 +85,10 @@ Partial Public Class frmDepmineLixtryPanel
 
     Private ReadOnly Property CurrentKey() As String
         Get
-            If (Not mobjDepmineLixtry Is Nothing) AndAlso (Not mobjDepmineLixtry.DeptContract Is Nothing) Then
+            If (Not mobjDeptOrderEntry Is Nothing) AndAlso (Not mobjDeptOrderEntry.DeptContract Is Nothing) Then
                 ' Key format is Token^ExchangeId^MarketId; the result is an empty string when
                 ' there is no order or contract.
-                Return mobjDepmineLixtry.DeptContract.Token & "^" & mobjDepmineLixtry.DeptContract.ExchangeId & "^" & mobjDepmineLixtry.DeptContract.MarketId
+                Return mobjDeptOrderEntry.DeptContract.Token & "^" & mobjDeptOrderEntry.DeptContract.ExchangeId & "^" & mobjDeptOrderEntry.DeptContract.MarketId
             Else
                 Return ""
             End If
@@ -112,9 +112,9 @@ Partial Public Class frmDepmineLixtryPanel
 
     Private Sub FillSettlementTypeBasedOnSegment()
         cboSettlementType.Items.Clear()
-        If mobjDepmineLixtry.DeptContract.Segment = "I" Then
+        If mobjDeptOrderEntry.DeptContract.Segment = "I" Then
             cboSettlementType.Items.Add("T+1")
-        ElseIf mobjDepmineLixtry.DeptContract.Segment = "R" Then
+        ElseIf mobjDeptOrderEntry.DeptContract.Segment = "R" Then
             cboSettlementType.Items.Add("T+2")
         End If
 
@@ -147,11 +147,11 @@ Partial Public Class frmDepmineLixtryPanel
 
     End Sub
     Private Sub SelectSettlementType()
-        If mobjDepmineLixtry.SettlementType = Constants.General.SettlementType.T1 Then
+        If mobjDeptOrderEntry.SettlementType = Constants.General.SettlementType.T1 Then
             ' These strings must match the items added in FillSettlementTypeBasedOnSegment
             ' exactly, or the combo shows no matching entry.
             cboSettlementType.Text = "T+1"
-        ElseIf mobjDepmineLixtry.SettlementType = Constants.General.SettlementType.T2 Then
+        ElseIf mobjDeptOrderEntry.SettlementType = Constants.General.SettlementType.T2 Then
             cboSettlementType.Text = "T+2"
         End If
     End Sub

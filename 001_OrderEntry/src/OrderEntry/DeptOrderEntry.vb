@@ -3,7 +3,7 @@ Namespace OrderEntry
 ''' Order record for debt and bond contracts. Contract identity lives in Symbol, ExpiryDate and
 ''' Segment, which DeptContract fills in when a contract is assigned.
 ''' </summary>
-Public Class DepmineLixtry
+Public Class DeptOrderEntry
     Inherits OrderEntry.OrderInfo
 
     Private mobjDeptContract As Utilities.BOND
