@@ -42,7 +42,7 @@ Namespace OrderEntry
             If mobjOrderEntry.ExchangeID = Constants.General.EX_ZALVITRO_VALUE OrElse mobjOrderEntry.ExchangeID = Constants.General.EX_NSE_VALUE Then
                 ' The banned-period prompt is skipped in state 2, which this code treats as saved
                 ' and awaiting confirmation. So the user is asked only before the first save.
-                If mobjOrderEntry.MarketID = Constants.General.SELRANEX_DERIVATIVE_VALUE AndAlso mobjOrderEntry.OrderEntryState <> 2 Then
+                If mobjOrderEntry.MarketID = Constants.General.SELRANEX_DERIVATIVE_VALUE AndAlso mobjOrderEntry.OrderEntryState <> DerivativesOrderEntry.ORDER_ENTRY_STATE.SendForConfirmation Then
                     If mobjOrderEntry.ExchangeID = Constants.General.EX_ZALVITRO_VALUE AndAlso mobjOrderEntry.ContractInfo IsNot Nothing Then
                         If CType(mobjOrderEntry.ContractInfo, Utilities.ZALVITROContract).IsInBannedPeroid Then
                             ' Declining returns before SetScriptInfoDetails and SaveOrder run.
@@ -61,7 +61,7 @@ Namespace OrderEntry
             mobjOrderEntry.SetScriptInfoDetails()
 
             lblnStatus = mobjOrderEntry.SaveOrder(lstrMessage, lintErrorCode, False, False, True, False)
-            If mobjOrderEntry.OrderEntryState = 3 Then
+            If mobjOrderEntry.OrderEntryState = DerivativesOrderEntry.ORDER_ENTRY_STATE.OrderEntered Then
                 'After order is modified disable the pop-up screen by setting mlbnOrderEntered True
                 ' doing this as last trade information is fetched from the server while saving the order before modification
                 mlbnOrderEntered = True
@@ -142,7 +142,7 @@ Namespace OrderEntry
             ' save succeeded or a limit prompt was declined.
             CLIENT_TYPE_OF_PREVIOUS_ORDER = Me.cboClientType.Text
             ' Display Message
-            If lblnStatus AndAlso mobjOrderEntry.OrderEntryState = 2 Then
+            If lblnStatus AndAlso mobjOrderEntry.OrderEntryState = DerivativesOrderEntry.ORDER_ENTRY_STATE.SendForConfirmation Then
                 If mobjOrderEntry.UsedForBulkOrders = False Then
                     If mobjOrderEntry.Mode = 2 Then
                         'Disable all the controls except Price, volume and trigger
@@ -161,7 +161,7 @@ Namespace OrderEntry
                     lblConfirm.Visible = True
                     lblConfirm.Focus()
                 End If
-            ElseIf Not lblnStatus AndAlso mobjOrderEntry.OrderEntryState = 1 Then
+            ElseIf Not lblnStatus AndAlso mobjOrderEntry.OrderEntryState = DerivativesOrderEntry.ORDER_ENTRY_STATE.ValidationRequired Then
                 'Saving the order failed
                 If mobjOrderEntry.Mode = 2 Then
                     EnableDisableEditableControls(True)
@@ -193,13 +193,13 @@ Namespace OrderEntry
             End If
             ' In bulk mode, any state other than 1 hands the values back through
             ' ReturnOrderValues. The control is hidden and the order is not confirmed here.
-            If mobjOrderEntry.UsedForBulkOrders AndAlso mobjOrderEntry.OrderEntryState <> 1 Then
+            If mobjOrderEntry.UsedForBulkOrders AndAlso mobjOrderEntry.OrderEntryState <> DerivativesOrderEntry.ORDER_ENTRY_STATE.ValidationRequired Then
                 RaiseEvent ReturnOrderValues(mobjOrderEntry.GetValues)
                 Me.Hide()
                 Exit Function
             Else
                 'This code added to handle case of FO market depth popup
-                If mobjOrderEntry.OrderEntryState = 3 Then
+                If mobjOrderEntry.OrderEntryState = DerivativesOrderEntry.ORDER_ENTRY_STATE.OrderEntered Then
                     EnableDisableEditableControls(True)
                     EnableDisableControls(True)
                     If IsNothing(cboBookType.SelectedItem) = False Then
@@ -243,7 +243,7 @@ Namespace OrderEntry
 
         Public Function ValidateArbitrageOrder() As Boolean
             ' In state 2 the order is already saved, so it is not validated again.
-            If mobjOrderEntry.OrderEntryState = 2 Then
+            If mobjOrderEntry.OrderEntryState = DerivativesOrderEntry.ORDER_ENTRY_STATE.SendForConfirmation Then
                 'A new Order Entry Already Saved Pressing Escape
                 Return True
             End If

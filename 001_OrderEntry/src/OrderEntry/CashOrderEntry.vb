@@ -648,7 +648,7 @@ Namespace OrderEntry
                 ' The surveillance prompts use the SecurityInfo property set by
                 ' SetScriptInfoDetails, not the local lookup. They return False like errors, and
                 ' they run only while OrderEntryState is ValidationRequired (1).
-                If gblnPromptIf_T_GroupScrip AndAlso OrderEntryState = 1 Then
+                If gblnPromptIf_T_GroupScrip AndAlso OrderEntryState = ORDER_ENTRY_STATE.ValidationRequired Then
 
                     'The Script is of "T" group
                     'An Alert should be shown to avoid rejected order.
