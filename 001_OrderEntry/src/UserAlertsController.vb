@@ -26,7 +26,7 @@ Public Class UserAlertsController
     Private _StopBroadcastPump As Boolean
     Private mobjBroadCastQueue As Queue
     Private mobjBroadcastSyncQueue As Queue
-    Private mstrBroadcastWinProcThread As Thread
+    Private mobjBroadcastWinProcThread As Thread
     Private mobjBroadCastThread As Thread
     Private mstrBroadcastStream As String
 #End Region
@@ -254,9 +254,9 @@ Public Class UserAlertsController
     Private Sub StartAcceptingBroadCast()
         mobjBroadCastQueue = New Queue
         mobjBroadcastSyncQueue = Queue.Synchronized(mobjBroadCastQueue)
-        mstrBroadcastWinProcThread = New Thread(AddressOf BroadCastPump)
-        mstrBroadcastWinProcThread.Name = "Use Alert Broadcast Pump"
-        mstrBroadcastWinProcThread.Start()
+        mobjBroadcastWinProcThread = New Thread(AddressOf BroadCastPump)
+        mobjBroadcastWinProcThread.Name = "Use Alert Broadcast Pump"
+        mobjBroadcastWinProcThread.Start()
     End Sub
 
     ''' <summary>
@@ -373,7 +373,6 @@ Public Class UserAlertsController
     ''' parts throws, since nothing here catches it.
     ''' </summary>
     Public Function ConvertMWKeyTo_AlertKey(ByVal pstrKey As String) As String
-        Dim strKey As String = ""
         Dim SB As New StringBuilder
         Dim arrkeyParts() As String = pstrKey.Split(Constants.Delimiters.CARRET_SEPARATOR)
         SB.Append(Constants.MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_DECIMAL)
@@ -383,8 +382,7 @@ Public Class UserAlertsController
         SB.Append(arrkeyParts(2))
         SB.Append(Constants.Delimiters.CARRET_SEPARATOR)
         SB.Append(arrkeyParts(0))
-        strKey = SB.ToString
-        Return strKey
+        Return SB.ToString
     End Function
 
     ''' <summary>

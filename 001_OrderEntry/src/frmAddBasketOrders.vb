@@ -83,7 +83,7 @@ Public Class frmAddBasketOrders
     Public PRO_CLIENT_INDICATOR As Boolean
 
     Private mblnInstitutionalClient As Boolean
-    Private mintExchangeId As String
+    Private mstrExchangeId As String
 
     Public mstrTempBackOfficeId As String = ""
 
@@ -117,7 +117,7 @@ Public Class frmAddBasketOrders
 
         ' Set before FillClientTypes, which compares it against EX_ZALVITRO_VALUE to decide on the
         ' blank entry.
-        mintExchangeId = "1"
+        mstrExchangeId = "1"
 
         FillClientTypes()
 
@@ -137,7 +137,7 @@ Public Class frmAddBasketOrders
 
         If PRO_CLIENT_INDICATOR = True AndAlso mblnInstitutionalClient = True Then
             cboClientType.Items.Clear()
-            If mintExchangeId <> EX_ZALVITRO_VALUE Then
+            If mstrExchangeId <> EX_ZALVITRO_VALUE Then
                 cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(Constants.General.INSTITUTION)
@@ -145,7 +145,7 @@ Public Class frmAddBasketOrders
             cboClientType.Items.Add(Constants.General.SPLCLI)
         ElseIf PRO_CLIENT_INDICATOR = True AndAlso mblnInstitutionalClient = False Then
             cboClientType.Items.Clear()
-            If mintExchangeId <> EX_ZALVITRO_VALUE Then
+            If mstrExchangeId <> EX_ZALVITRO_VALUE Then
                 cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(Constants.General.CLIENT)
@@ -153,7 +153,7 @@ Public Class frmAddBasketOrders
             cboClientType.Text = Constants.General.CLIENT
         ElseIf PRO_CLIENT_INDICATOR = False AndAlso mblnInstitutionalClient = True Then
             cboClientType.Items.Clear()
-            If mintExchangeId <> EX_ZALVITRO_VALUE Then
+            If mstrExchangeId <> EX_ZALVITRO_VALUE Then
                 cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(Constants.General.INSTITUTION)
@@ -163,7 +163,7 @@ Public Class frmAddBasketOrders
 
         ElseIf PRO_CLIENT_INDICATOR = False AndAlso mblnInstitutionalClient = False Then
             cboClientType.Items.Clear()
-            If mintExchangeId <> EX_ZALVITRO_VALUE Then
+            If mstrExchangeId <> EX_ZALVITRO_VALUE Then
                 cboClientType.Items.Add("")
             End If
             cboClientType.Items.Add(Constants.General.CLIENT)
@@ -209,13 +209,13 @@ Public Class frmAddBasketOrders
         End Try
     End Sub
 
-    Public Delegate Sub Fdel_illBasketNameFromServer(ByVal pstrResponse As String)
+    Public Delegate Sub del_FillBasketNameFromServer(ByVal pstrResponse As String)
     Private Sub FillBasketNameFromServer(ByVal pstrResponse As String)
         Try
             ' The reply can arrive off the UI thread. Binding the combo must be marshalled back
             ' onto it.
             If Me.InvokeRequired Then
-                Me.BeginInvoke(New Fdel_illBasketNameFromServer(AddressOf FillBasketNameFromServer), New Object() {pstrResponse})
+                Me.BeginInvoke(New del_FillBasketNameFromServer(AddressOf FillBasketNameFromServer), New Object() {pstrResponse})
             Else
                 Dim lobjRecordHelper = New RecordSplitter.RecordHelper(pstrResponse)
                 ' Record 0 holds the status. Baskets are read from record 1 onward, only on status
@@ -265,7 +265,7 @@ Public Class frmAddBasketOrders
             ctlbackofficeid.Enabled = True
             ctlbackofficeid.ResetControlDisplay = True
             ' Client type stays disabled for DGCX even for non-Pro orders.
-            If mintExchangeId = EX_DGCX_VALUE Then
+            If mstrExchangeId = EX_DGCX_VALUE Then
                 cboClientType.Enabled = False
             Else
                 cboClientType.Enabled = True
@@ -305,7 +305,7 @@ Public Class frmAddBasketOrders
                     lstrFields(0) = "BasketId"
                     lstrValues(0) = cboBaskets.SelectedValue
                     lstrFields(1) = "BasketName"
-                    lstrValues(1) = cboBaskets.Text.ToString
+                    lstrValues(1) = cboBaskets.Text
                     lstrFields(2) = "USID"
                     ' Item(2) is the IsDefault column (ListBasket.IsDefault). The user id goes as
                     ' USID only when it is "1", otherwise USID is blank.
@@ -319,7 +319,7 @@ Public Class frmAddBasketOrders
                     ' Set only after a load request is sent, so the name sent with the order is
                     ' the basket last loaded with Go. A later change of the combo does not alter
                     ' it.
-                    mstrBasketName = cboBaskets.Text.ToString
+                    mstrBasketName = cboBaskets.Text
                 End If
             Else
                 MessageBox_Show(Me, "Please enter amount", gstrMyTitle, Text, MessageBoxIcon.Information)
@@ -356,7 +356,7 @@ Public Class frmAddBasketOrders
     Private Sub btnPlaceOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlaceOrder.Click
         If MessageBox_Show(Me, "Are you Sure you want to place selected basket order?", gstrMyTitle, Text, MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
             Try
-                Dim pobjBasketOrederInfo As New Dictionary(Of String, BasketOrderInfo)
+                Dim lobjBasketOrderInfo As New Dictionary(Of String, BasketOrderInfo)
                 'For loop for add script in Dictionary.
                 For i As Integer = 0 To lsvDefault.GetItemCount - 1
                     Dim lstrELID As String = lsvDefault.GetItemAt(i, 0)
@@ -365,7 +365,7 @@ Public Class frmAddBasketOrders
                         lobjBasketOrder.lobjIScript = gobjUtilityScript.GetScriptByToken(1, lstrELID, 1, True)
                         'Checking script is not null and not exist in Dictionary then add in Dictionay
 
-                        If lobjBasketOrder.lobjIScript IsNot Nothing AndAlso Not pobjBasketOrederInfo.ContainsKey(lstrELID + "^1" + "^1") Then
+                        If lobjBasketOrder.lobjIScript IsNot Nothing AndAlso Not lobjBasketOrderInfo.ContainsKey(lstrELID + "^1" + "^1") Then
                             'Addind the Quantity of each script to BasketOrderInfo Object
                             lobjBasketOrder.lintQty = CInt(lsvDefault.GetItemAt(i, lsvDefault.GetColumnIndex("Qty")))
                             'Checking Quantity is ZERO OR not
@@ -376,7 +376,7 @@ Public Class frmAddBasketOrders
                                 Exit Sub
                             End If
                             'Adding BasketOrderInfo object in Dictionary
-                            pobjBasketOrederInfo.Add(lstrELID + "^1" + "^1", lobjBasketOrder)
+                            lobjBasketOrderInfo.Add(lstrELID + "^1" + "^1", lobjBasketOrder)
                         Else
                             'Calling this method when Script is not found
                             PlaceOrderFailMessage()
@@ -392,8 +392,8 @@ Public Class frmAddBasketOrders
                 'Validating the Frm and passing the Variable Err to identify the reason of Error(i.e.For which textBox Error occures)
                 Dim lstrError As String = ""
                 'Checking Scripts is available in Collection for ordering 
-                If pobjBasketOrederInfo.Count > 0 AndAlso ValidateOrder(lstrError) Then
-                    PlaceBasketOrder(pobjBasketOrederInfo)
+                If lobjBasketOrderInfo.Count > 0 AndAlso ValidateOrder(lstrError) Then
+                    PlaceBasketOrder(lobjBasketOrderInfo)
                 ElseIf Not String.IsNullOrEmpty(lstrError) Then
                     MessageBox_Show(Me, lstrError, gstrMyTitle, Text, MessageBoxIcon.Information)
                 End If

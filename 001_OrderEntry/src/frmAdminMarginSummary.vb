@@ -366,7 +366,7 @@ Public Class frmAdminMarginSummary
         Dim strResp() As String
         Dim i As Integer
         Dim j As Byte
-        Dim lstrRowData(), lstrRowData1(), strID() As String
+        Dim lstrParameterNames(), lstrParameterValues(), strID() As String
         Dim lstrFinalID As String = ""
         Dim groupid As Integer
         ' Sized before the empty-list and no-selection checks. Those checks return before the
@@ -384,11 +384,11 @@ Public Class frmAdminMarginSummary
         Try
             EnabledDisable(False)
             Cursor = Cursors.WaitCursor
-            ReDim lstrRowData(ctlInheritedList.CheckedObjects.Count * 6 + 3)
-            ReDim lstrRowData1(ctlInheritedList.CheckedObjects.Count * 6 + 3)
+            ReDim lstrParameterNames(ctlInheritedList.CheckedObjects.Count * 6 + 3)
+            ReDim lstrParameterValues(ctlInheritedList.CheckedObjects.Count * 6 + 3)
             groupid = 0
-            lstrRowData(0) = SearchConstants.PARAMUSERID
-            lstrRowData1(0) = ""
+            lstrParameterNames(0) = SearchConstants.PARAMUSERID
+            lstrParameterValues(0) = ""
             Dim lintCount As Integer
             If MyMessage.Show("Are you sure you want to SquareOff at Market Price ", gstrMyTitle, MyText, CustomDialogButtons.CDIB_YesNo, CustomDialogIcons.CDIC_Information) = CustomDialogResults.CDIR_Yes Then
                 For i = 0 To ctlInheritedList.CheckedObjects.Count - 1
@@ -407,8 +407,8 @@ Public Class frmAdminMarginSummary
                 For lintCount = 1 To strID.GetLength(0) - 2
                     lstrFinalID = lstrFinalID + "," + strID(lintCount)
                 Next
-                lstrRowData1(0) = lstrFinalID
-                strPlaceSquareOffOrderResp = GetDataFromServer(Orders.SERVLET_NAME_ADMINSQUAREOFF_ORDER, lstrRowData, lstrRowData1, False, Nothing, False, "")
+                lstrParameterValues(0) = lstrFinalID
+                strPlaceSquareOffOrderResp = GetDataFromServer(Orders.SERVLET_NAME_ADMINSQUAREOFF_ORDER, lstrParameterNames, lstrParameterValues, False, Nothing, False, "")
                 strResp = strPlaceSquareOffOrderResp.Split("|"c)
                 ' A reply starting with "1" shows its second field. Other replies are not
                 ' reported.
@@ -429,7 +429,7 @@ Public Class frmAdminMarginSummary
         Dim strPlaceSquareOffOrderResp As String
         Dim strResp() As String
         Dim i As Integer
-        Dim lstrRowData(), lstrRowData1(), strID() As String
+        Dim lstrParameterNames(), lstrParameterValues(), strID() As String
         Dim lstrFinalID As String = ""
         Dim groupid As Integer
         strID = New String(ctlInheritedList.Items.Count) {}
@@ -441,9 +441,9 @@ Public Class frmAdminMarginSummary
         Try
             EnabledDisable(False)
             Cursor = Cursors.WaitCursor
-            ReDim lstrRowData(ctlInheritedList.Items.Count * 6 + 3)
-            ReDim lstrRowData1(ctlInheritedList.Items.Count * 6 + 3)
-            lstrRowData(0) = SearchConstants.PARAMUSERID
+            ReDim lstrParameterNames(ctlInheritedList.Items.Count * 6 + 3)
+            ReDim lstrParameterValues(ctlInheritedList.Items.Count * 6 + 3)
+            lstrParameterNames(0) = SearchConstants.PARAMUSERID
             groupid = 0
             If MyMessage.Show("Are you sure you want to SquareOffAll at Market Price ", gstrMyTitle, MyText, CustomDialogButtons.CDIB_YesNo, CustomDialogIcons.CDIC_Information) = CustomDialogResults.CDIR_Yes Then
                 For i = 0 To ctlInheritedList.Items.Count - 1
@@ -456,8 +456,8 @@ Public Class frmAdminMarginSummary
                 For lngcount = 1 To strID.GetLength(0) - 2
                     lstrFinalID = lstrFinalID + "," + strID(lngcount)
                 Next
-                lstrRowData1(0) = lstrFinalID
-                strPlaceSquareOffOrderResp = GetDataFromServer(Orders.SERVLET_NAME_ADMINSQUAREOFF_ORDER, lstrRowData, lstrRowData1, False, Nothing, False, "")
+                lstrParameterValues(0) = lstrFinalID
+                strPlaceSquareOffOrderResp = GetDataFromServer(Orders.SERVLET_NAME_ADMINSQUAREOFF_ORDER, lstrParameterNames, lstrParameterValues, False, Nothing, False, "")
                 strResp = strPlaceSquareOffOrderResp.Split("|"c)
                 If strResp(0) = "1" Then
                     MyMessage.Show(strResp(1).ToString, gstrMyTitle, MyText, CustomDialogIcons.CDIC_Error)
@@ -655,12 +655,12 @@ Public Class frmAdminMarginSummary
                     Exit Try
                 End If
             End If
-            Dim pParams(2) As String
-            Dim pstrResponse(2) As String
+            Dim lstrParameterNames(2) As String
+            Dim lstrParameterValues(2) As String
             If UserDepFlag = True Then
-                pParams(0) = Constants.UserDepositBean.f_Id
-                pstrResponse(0) = ctlInheritedList.GetSelectedValue("ID")
-                GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_PREEDIT, pParams, pstrResponse, False, mobjUserDepositDelegate, False, "")
+                lstrParameterNames(0) = Constants.UserDepositBean.f_Id
+                lstrParameterValues(0) = ctlInheritedList.GetSelectedValue("ID")
+                GetDataFromServer(Constants.UserDepositBean.SERVLET_NAME_USERDEPOSIT_PREEDIT, lstrParameterNames, lstrParameterValues, False, mobjUserDepositDelegate, False, "")
             End If
 
         Catch ex As Exception
@@ -685,14 +685,14 @@ Public Class frmAdminMarginSummary
                 Try
                     Dim lobjRecordHelper As New RecordSplitter.RecordHelper(pstrResult)
                     If lobjRecordHelper.getField(0, 0) = General.SUCCESS_FLAG Then
-                        Dim lblnAddMode As String
-                        lblnAddMode = ctlInheritedList.GetSelectedValue("ID")
-                        If lblnAddMode.Trim.Length = 0 Then
-                            lblnAddMode = General.ADD_MODE
+                        Dim lstrId As String
+                        lstrId = ctlInheritedList.GetSelectedValue("ID")
+                        If lstrId.Trim.Length = 0 Then
+                            lstrId = General.ADD_MODE
                         End If
                         Dim lobjAddEditUseDeposit As New frmUserDeposit
                         lobjAddEditUseDeposit.BackOfficeId = UserDepositBean.f_Id
-                        lobjAddEditUseDeposit.Id = lblnAddMode
+                        lobjAddEditUseDeposit.Id = lstrId
                         lobjAddEditUseDeposit.ShowDialog()
                     End If
                 Catch ex As Exception

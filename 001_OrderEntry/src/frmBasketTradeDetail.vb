@@ -216,19 +216,19 @@ Public Class frmBasketTradeDetail
             Dim lobjAddOrderInfo As New AdditionalBasketOrderInfo
 
             For counter As Integer = 0 To lsvTradeDetails.GetItemCount() - 1
-                Dim ltokr As String = lsvTradeDetails.GetItemAt(counter, 0)
+                Dim lstrToken As String = lsvTradeDetails.GetItemAt(counter, 0)
                 ' An empty token, an unknown script or a duplicate row each abort the whole
                 ' basket, so either every row is sent or none is.
-                If Not String.IsNullOrEmpty(ltokr) Then
+                If Not String.IsNullOrEmpty(lstrToken) Then
                     Dim lobjBasketOrderInfo As New BasketOrderInfo
                     ' Scripts are looked up with exchange id 1, which is the same id
                     ' PlaceBasketOrder passes when it builds the names and values.
-                    lobjBasketOrderInfo.lobjIScript = gobjUtilityScript.GetScriptByToken(1, ltokr, 1, True)
+                    lobjBasketOrderInfo.lobjIScript = gobjUtilityScript.GetScriptByToken(1, lstrToken, 1, True)
                     If Not (lobjBasketOrderInfo.lobjIScript Is Nothing) Then
                         ' The key is the token plus a fixed suffix, so a token that appears twice
                         ' in the list stops the whole basket. The user then sees the same "script
                         ' not found" message as for a missing script.
-                        If Not lobjScriptColl.ContainsKey(ltokr + "^1" + "^1") Then
+                        If Not lobjScriptColl.ContainsKey(lstrToken + "^1" + "^1") Then
                             lobjBasketOrderInfo.lintQty = lsvTradeDetails.GetItemAt(counter, lsvTradeDetails.GetColumnIndex("Qty"))
                             Dim buysel As String = lsvTradeDetails.GetItemAt(counter, lsvTradeDetails.GetColumnIndex("BuySell"))
                             ' Square off sends the opposite side of each trade. Re-executing a
@@ -259,7 +259,7 @@ Public Class frmBasketTradeDetail
                             End If
 
 
-                            lobjScriptColl.Add(ltokr + "^1" + "^1", lobjBasketOrderInfo)
+                            lobjScriptColl.Add(lstrToken + "^1" + "^1", lobjBasketOrderInfo)
 
                         Else
                             Call PlaceOrderFailMessage()
@@ -391,32 +391,32 @@ Public Class frmBasketTradeDetail
         Try
 
             larrstrValues(FNOBuySellParameters.Destination) = (pintExcId)
-            For Each Larrstrvalues1 As KeyValuePair(Of String, BasketOrderInfo) In pobjScriptColl
+            For Each lobjBasketOrder As KeyValuePair(Of String, BasketOrderInfo) In pobjScriptColl
 
 
                 ' Only the first script in the collection fills the fixed order fields. The others
                 ' are packed into the per-script slots below.
                 If llngIdx = 0 Then
 
-                    larrstrValues(FNOBuySellParameters.Token) = Larrstrvalues1.Value.lobjIScript.Id
+                    larrstrValues(FNOBuySellParameters.Token) = lobjBasketOrder.Value.lobjIScript.Id
                     ' The cast throws if the script is not a ZALVITROSecurity. The Catch below logs
                     ' it and throws it on, so no array is returned.
-                    larrstrValues(FNOBuySellParameters.ZalvitroToken) = CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Token
+                    larrstrValues(FNOBuySellParameters.ZalvitroToken) = CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Token
 
                     larrstrValues(FNOBuySellParameters.NseToken) = "-1"
                     larrstrValues(FNOBuySellParameters.InstrumentType) = ""
 
                     larrstrValues(FNOBuySellParameters.ExpiryDate) = ""
 
-                    larrstrValues(FNOBuySellParameters.Source) = Larrstrvalues1.Value.lobjIScript.ExchangeId
-                    larrstrValues(FNOBuySellParameters.Market) = Larrstrvalues1.Value.lobjIScript.MarketId
-                    larrstrValues(FNOBuySellParameters.Symbol) = Larrstrvalues1.Value.lobjIScript.Symbol
-                    larrstrValues(FNOBuySellParameters.Series) = CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Series
+                    larrstrValues(FNOBuySellParameters.Source) = lobjBasketOrder.Value.lobjIScript.ExchangeId
+                    larrstrValues(FNOBuySellParameters.Market) = lobjBasketOrder.Value.lobjIScript.MarketId
+                    larrstrValues(FNOBuySellParameters.Symbol) = lobjBasketOrder.Value.lobjIScript.Symbol
+                    larrstrValues(FNOBuySellParameters.Series) = CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Series
 
-                    larrstrValues(FNOBuySellParameters.Volume) = Larrstrvalues1.Value.lintQty
+                    larrstrValues(FNOBuySellParameters.Volume) = lobjBasketOrder.Value.lintQty
                     larrstrValues(FNOBuySellParameters.DisclosedVolume) = ""
                     larrstrValues(FNOBuySellParameters.Price) = "0"
-                    larrstrValues(FNOBuySellParameters.Name) = CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Name
+                    larrstrValues(FNOBuySellParameters.Name) = CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Name
                     larrstrValues(FNOBuySellParameters.TriggerPrice) = ""
                     larrstrValues(FNOBuySellParameters.Delivery) = "Y"
                     If Flag = frmAddBasketOrders.TradeType.CancelOrder Then
@@ -427,7 +427,7 @@ Public Class frmBasketTradeDetail
                         larrstrValues(FNOBuySellParameters.BasketRefNo) = strBsketref(1)
                     End If
 
-                    If Larrstrvalues1.Value.lstrBuySell = General.BUY Then
+                    If lobjBasketOrder.Value.lstrBuySell = General.BUY Then
                         larrstrValues(FNOBuySellParameters.BuySellIndicator) = General.BUY_VALUE
                     Else
                         larrstrValues(FNOBuySellParameters.BuySellIndicator) = General.SELL_VALUE
@@ -439,7 +439,7 @@ Public Class frmBasketTradeDetail
                     ' "ScriptInfoN" names. The format is Symbol|Series|Qty| |0|Name|. For example,
                     ' symbol ABC, series A, quantity 10 and name Abc Ltd give "ABC|A|10| |0|Abc
                     ' Ltd|".
-                    larrstrValues(42 + llngIdx) = Larrstrvalues1.Value.lobjIScript.Symbol & "|" & CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Series & "|" & Larrstrvalues1.Value.lintQty & "| |0|" & CType(Larrstrvalues1.Value.lobjIScript, ZALVITROSecurity).Name & "|"
+                    larrstrValues(42 + llngIdx) = lobjBasketOrder.Value.lobjIScript.Symbol & "|" & CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Series & "|" & lobjBasketOrder.Value.lintQty & "| |0|" & CType(lobjBasketOrder.Value.lobjIScript, ZALVITROSecurity).Name & "|"
                 End If
                 llngIdx += 1
             Next

@@ -53,11 +53,11 @@ Public Class frmExchangeAdminReportUSE
 
     Private Sub GenerateUrl()
         Try
-            Dim lstrGridParam1 As String = ""
-            Dim lstrGridParam2 As String = ""
+            Dim lstrLoginSuffix As String = ""
+            Dim lstrUserIdParam As String = ""
             'client website
-            lstrGridParam1 = lobjAppReader.GetValue("WEB_EXCHANGE_REPORT_PARAM1", GetType(String))
-            lstrGridParam2 = lobjAppReader.GetValue("WEB_EXCHANGE_REPORT_PARAM2", GetType(String))
+            lstrLoginSuffix = lobjAppReader.GetValue("WEB_EXCHANGE_REPORT_PARAM1", GetType(String))
+            lstrUserIdParam = lobjAppReader.GetValue("WEB_EXCHANGE_REPORT_PARAM2", GetType(String))
             'get url for server
             If gblnSecureConnection Then
                 mstrReportUrl = "https://" & HTTPRequestHelper.HTTPHelper.ServerCurrent
@@ -67,12 +67,12 @@ Public Class frmExchangeAdminReportUSE
 
             ' Each parameter is appended only when it is not blank, and each one is followed by
             ' its login value: the key after PARAM1 and the user ID after PARAM2.
-            If lstrGridParam1.Trim() <> "" Then
-                mstrReportUrl = mstrReportUrl & lstrGridParam1
+            If lstrLoginSuffix.Trim() <> "" Then
+                mstrReportUrl = mstrReportUrl & lstrLoginSuffix
                 mstrReportUrl = mstrReportUrl & gobjUtilityLoginDetails.LoginKeyValue
             End If
-            If lstrGridParam2.Trim() <> "" Then
-                mstrReportUrl = mstrReportUrl & lstrGridParam2
+            If lstrUserIdParam.Trim() <> "" Then
+                mstrReportUrl = mstrReportUrl & lstrUserIdParam
                 mstrReportUrl = mstrReportUrl & gobjUtilityLoginDetails.UserLoginId
             End If
         Catch ex As Exception
@@ -243,24 +243,24 @@ Public Class frmExchangeAdminReportUSE
         End If
 
         If CommonDialog.MyMessage.Show("Are you Sure you want to Cancel selected Order?", gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) <> CustomDialogResults.Yes Then Exit Sub
-        Dim pstrParaName(3) As String
-        Dim pstrParaValue(3) As String
+        Dim lstrParaName(3) As String
+        Dim lstrParaValue(3) As String
 
-        pstrParaName(0) = "UOEID"
+        lstrParaName(0) = "UOEID"
         ' The server gets one comma-separated string of order IDs taken from the OEID column.
-        pstrParaValue(0) = SelectedNodes(False, False)
+        lstrParaValue(0) = SelectedNodes(False, False)
         ' No callback is passed, so the lists are not refreshed after the cancel.
-        modMDI.GetDataFromServer("DeleteAdminOrder", pstrParaName, pstrParaValue, False, Nothing, False, "")
+        modMDI.GetDataFromServer("DeleteAdminOrder", lstrParaName, lstrParaValue, False, Nothing, False, "")
     End Sub
 
     Private Sub btnCancelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelAll.Click
         If CommonDialog.MyMessage.Show("Are you Sure you want to Cancel All Order?", gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) <> CustomDialogResults.Yes Then Exit Sub
-        Dim pstrParaName(3) As String
-        Dim pstrParaValue(3) As String
+        Dim lstrParaName(3) As String
+        Dim lstrParaValue(3) As String
 
-        pstrParaName(0) = "UOEID"
-        pstrParaValue(0) = SelectedNodes(True, False)
-        modMDI.GetDataFromServer("DeleteAdminOrder", pstrParaName, pstrParaValue, False, Nothing, False, "")
+        lstrParaName(0) = "UOEID"
+        lstrParaValue(0) = SelectedNodes(True, False)
+        modMDI.GetDataFromServer("DeleteAdminOrder", lstrParaName, lstrParaValue, False, Nothing, False, "")
     End Sub
 
     Private Sub btnSquareoff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSquareoff.Click
@@ -271,13 +271,13 @@ Public Class frmExchangeAdminReportUSE
         End If
 
         If CommonDialog.MyMessage.Show("Are you Sure you want to Squareoff?", gstrMyTitle, Text, CustomDialogButtons.YesNo, CustomDialogIcons.Information) <> CustomDialogResults.Yes Then Exit Sub
-        Dim pstrParaName(3) As String
-        Dim pstrParaValue(3) As String
+        Dim lstrParaName(3) As String
+        Dim lstrParaValue(3) As String
 
-        pstrParaName(0) = "PositionId"
+        lstrParaName(0) = "PositionId"
         ' The position IDs come from the PositionId column of the net position list.
-        pstrParaValue(0) = SelectedNodes(False, True)
-        modMDI.GetDataFromServer("USEAdminSquareOff", pstrParaName, pstrParaValue, False, Nothing, False, "")
+        lstrParaValue(0) = SelectedNodes(False, True)
+        modMDI.GetDataFromServer("USEAdminSquareOff", lstrParaName, lstrParaValue, False, Nothing, False, "")
 
     End Sub
 

@@ -169,8 +169,7 @@ Public Class frmListActivityLog
             ' Set before the request so streamed records are ignored until RefreshForm has loaded
             ' the response.
             mblnManualRefreshing = True
-            Dim delgate As New HTTPHelper.ResponseReturned(AddressOf RefreshForm)
-            GetDataFromServer(OrderConstants.URL_LIST_ACTIVITYLOG, mstrParameterNames, mstrParameterValues, False, delgate, False, "")
+            GetDataFromServer(OrderConstants.URL_LIST_ACTIVITYLOG, mstrParameterNames, mstrParameterValues, False, New HTTPHelper.ResponseReturned(AddressOf RefreshForm), False, "")
             Return True
         Catch ex As Exception
             mblnManualRefreshing = False
@@ -618,7 +617,6 @@ Public Class frmListActivityLog
     ''' type is not order or trade, or when a filter rejects the record; the caller then skips it.
     ''' </summary>
     Private Function CheckConvertToActivityLogStucture(ByVal pobjRecordHelper As RecordHelper) As String()
-        Dim lstrResultArray() As String
         Dim lstrResultArrayList As New ArrayList
         Dim lstrTemp As String
         Dim lstrActualValue As String
@@ -701,8 +699,7 @@ Public Class frmListActivityLog
                 Next
             End If
         End If
-        lstrResultArray = lstrResultArrayList.ToArray(GetType(String))
-        Return lstrResultArray
+        Return lstrResultArrayList.ToArray(GetType(String))
     End Function
 
     ''' <summary>

@@ -261,8 +261,7 @@ Public Class frmListMarketWatch
                     Dim lstrUserSaveParameterValue(3) As String
                     lstrUserSaveParameters(SaveParameters.BackOfficeId) = Constants.MarketWatchBean.f_Id
                     lstrUserSaveParameterValue(SaveParameters.BackOfficeId) = objCBItem.MarketWatchId
-                    Dim strResponse As String = GetDataFromServer(Constants.MarketwatchConstants.URL_DELETE_MARKET_WATCH, lstrUserSaveParameters, lstrUserSaveParameterValue)
-                    objRecordHelper = New RecordHelper(strResponse)
+                    objRecordHelper = New RecordHelper(GetDataFromServer(Constants.MarketwatchConstants.URL_DELETE_MARKET_WATCH, lstrUserSaveParameters, lstrUserSaveParameterValue))
                     If objRecordHelper.getField(0, RecordIndex.ResponseCode) = 0 Then
                         If gobjUtilityLoginDetails.DefaultMWID = objCBItem.MarketWatchId Then
                             ' This runs only after the delete succeeds, so the default is
@@ -496,9 +495,9 @@ CloseMW:
                 End If
             Else
 
-                Dim dblDefaultMarketWatch As Boolean = False
-                dblDefaultMarketWatch = SaveUserSettings()
-                If dblDefaultMarketWatch = True Then
+                Dim blnDefaultMarketWatch As Boolean = False
+                blnDefaultMarketWatch = SaveUserSettings()
+                If blnDefaultMarketWatch = True Then
                     cmpMessageBox.MyMessage.Show("Default MarketWatch Set Successfully.", gstrMyTitle, GUI.Constants.MY_TITLE)
                     gobjUtilityLoginDetails.DefaultMWID = strMarketWatchId
                 Else
@@ -960,17 +959,17 @@ CloseMW:
         Dim FoundMW As Boolean
         Dim lngId As Long
         Dim filename As String
-        Dim Warning As String = ""
+        Dim strNameSuffix As String = ""
         Dim Openfd As New OpenFileDialog
         Openfd.Filter = "Text files (*.txt)|*.txt|All files (*.*)|*.*"
         If Openfd.ShowDialog = DialogResult.OK Then
             Dim filinfo As New System.IO.FileInfo(Openfd.FileName)
             filename = Openfd.FileName
-            Dim xlsdoc As Xml.XmlDocument = Nothing
-            xlsdoc = New System.Xml.XmlDocument
-            xlsdoc.XmlResolver = Nothing
+            Dim xmldoc As Xml.XmlDocument = Nothing
+            xmldoc = New System.Xml.XmlDocument
+            xmldoc.XmlResolver = Nothing
             Try
-                xlsdoc.Load(filename)
+                xmldoc.Load(filename)
             Catch ex As Xml.XmlException
                 Logger.WriteLog("Error while loading MarketWatch file : " & ex.Message)
                 cmpMessageBox.MyMessage.Show("The selected file is not a valid MarketWatch file", gstrMyTitle, Me.Text, CustomDialogIcons.Exclamation)
@@ -988,7 +987,7 @@ NEW_ID:
             strMarketWatchTokenParameterValue = New ArrayList
             Try
 
-                MWNodes = xlsdoc.SelectNodes("/MarketWatch")
+                MWNodes = xmldoc.SelectNodes("/MarketWatch")
                 For Each mwnode As Xml.XmlNode In MWNodes
                     ' The loop stops two short of the last child, so the final two children of
                     ' each MarketWatch element are never sent as header parameters. Field and
@@ -998,12 +997,12 @@ NEW_ID:
                         If mwnode.ChildNodes.Item(count).Name.Contains("MWUSID") Then
                             strMarketWatchParameterValue.Add(gobjUtilityLoginDetails.UserId.ToString)
                         ElseIf mwnode.ChildNodes.Item(count).Name.Contains("MWName") Then
-                            ' Warning is non-empty only on a rename retry. It is appended once and
-                            ' then cleared. Example: name "Banks" with Warning "412" is sent as
+                            ' strNameSuffix is non-empty only on a rename retry. It is appended once and
+                            ' then cleared. Example: name "Banks" with strNameSuffix "412" is sent as
                             ' "Banks_412".
-                            If Warning <> "" Then
-                                strMarketWatchParameterValue.Add(mwnode.ChildNodes.Item(count).InnerText & "_" & Warning)
-                                Warning = ""
+                            If strNameSuffix <> "" Then
+                                strMarketWatchParameterValue.Add(mwnode.ChildNodes.Item(count).InnerText & "_" & strNameSuffix)
+                                strNameSuffix = ""
                             Else
                                 strMarketWatchParameterValue.Add(mwnode.ChildNodes.Item(count).InnerText)
                             End If
@@ -1015,7 +1014,7 @@ NEW_ID:
                     Next
                 Next
 
-                MWNodes = xlsdoc.SelectNodes("/MarketWatch/MarketFields/MarketField")
+                MWNodes = xmldoc.SelectNodes("/MarketWatch/MarketFields/MarketField")
                 count = 0
                 For Each mwnode As Xml.XmlNode In MWNodes
                     For i As Integer = 0 To mwnode.ChildNodes.Count - 1
@@ -1095,12 +1094,12 @@ NEW_ID:
                 End Try
                 MarketWatchUpdated(lngId)
                 Try
-                    If xlsdoc Is Nothing Then
-                        xlsdoc = New System.Xml.XmlDocument
-                        xlsdoc.XmlResolver = Nothing
-                        xlsdoc.Load(filename)
+                    If xmldoc Is Nothing Then
+                        xmldoc = New System.Xml.XmlDocument
+                        xmldoc.XmlResolver = Nothing
+                        xmldoc.Load(filename)
                     End If
-                    MWNodes = xlsdoc.SelectNodes("/MarketWatch/MarketWatchTokens/MarketWatchToken")
+                    MWNodes = xmldoc.SelectNodes("/MarketWatch/MarketWatchTokens/MarketWatchToken")
                     count = 0
                     ' The token request starts with a row count and MultiSelect "Y". Example:
                     ' three MarketWatchToken nodes give rowcount "3" and token names ending in 0,
@@ -1159,7 +1158,7 @@ NEW_ID:
                         ' Random.Next(999) gives 0 to 998, so the retried name gets a one- to
                         ' three-digit suffix. If that name also exists, the user comes back to
                         ' this prompt.
-                        Warning = (ran.Next(999))
+                        strNameSuffix = (ran.Next(999))
                         GoTo NEW_ID
                     Else
                         Exit Sub

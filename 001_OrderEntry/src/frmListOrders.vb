@@ -76,8 +76,8 @@ Partial Public Class frmListOrders
                                 ' trade response is copied in at records(1), and records(2) is
                                 ' copied to records(5), so that "Value" can be read by name from
                                 ' record 5.
-                                Dim mdmlTotalValueStr As String = ("~" & pstrResult.Substring(pstrResult.LastIndexOf("~"), pstrResult.Length - pstrResult.LastIndexOf("~")) & "~~~")
-                                Dim objRhtotalValue As New RecordSplitter.RecordHelper(mdmlTotalValueStr)
+                                Dim lstrExtraRec As String = ("~" & pstrResult.Substring(pstrResult.LastIndexOf("~"), pstrResult.Length - pstrResult.LastIndexOf("~")) & "~~~")
+                                Dim objRhtotalValue As New RecordSplitter.RecordHelper(lstrExtraRec)
                                 objRhtotalValue.records(1) = objRh.getRecord(1)
                                 objRhtotalValue.records(5) = objRhtotalValue.records(2)
                                 mdmlTotalTradeValue = objRhtotalValue.getFieldByName(5, "Value", 1)
@@ -428,7 +428,7 @@ Partial Public Class frmListOrders
             Dim objRhAlert As New RecordHelper(strResult)
 
             ' A first field of "0" means the cancel request was accepted.
-            If (objRhAlert.getField(0, 0) = "0") Then
+            If (objRhAlert.getField(0, 0) = Constants.General.SUCCESS_FLAG) Then
                 If gblnShowOrderSent Then
                     Dim objSide As Object
                     ' The side of the current row picks the broadcast code: "1" for BUY, "2" for
@@ -459,8 +459,8 @@ Partial Public Class frmListOrders
                     If Not (strResult Is Nothing) AndAlso strResult.Trim.Length > 0 AndAlso strResult.Trim() = "0~" Then
                         strResult = "0|"
                     End If
-                    Dim Array() As String = strResult.Split("|")
-                    If Array(0) = Constants.General.SUCCESS_FLAG Then
+                    Dim lstrReplyFields() As String = strResult.Split("|")
+                    If lstrReplyFields(0) = Constants.General.SUCCESS_FLAG Then
 
                         'show the Successful Cancellation message
                         If mStrStatus(intStatus, 0) = 5 Then
@@ -468,9 +468,9 @@ Partial Public Class frmListOrders
                             ListOrder(True, True, "", "", "", "", "", "", Nothing)
                         End If
                     Else
-                        ' A reply without "|" has no Array(1). The resulting exception is caught
+                        ' A reply without "|" has no lstrReplyFields(1). The resulting exception is caught
                         ' and logged, and no message is shown.
-                        MessageBox_Show(Me, Array(1).ToString, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
+                        MessageBox_Show(Me, lstrReplyFields(1).ToString, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                     End If
                 Catch objEx As Exception
                     Logger.WriteLog(" Exception" & objEx.Message)
@@ -560,30 +560,30 @@ Partial Public Class frmListOrders
         Else
             ' Collects the OEIDs of rows that were not cancelled over TCP, comma-separated, so
             ' they can go to the server.
-            Dim strNseOrderIds As String = "" 'Com-5987 for display Error message for Nse Order and then manage Tcp only for ZALVITRO
+            Dim strNseOrderIds As String = "" 'for display Error message for Nse Order and then manage Tcp only for ZALVITRO
             'If TCP is on and Connected
             If gblnOrdOverTCP AndAlso Not (gobjInteractiveSocket Is Nothing) AndAlso gobjInteractiveSocket.ConnectedToServer Then
-                Dim objExchangeIndex As Short = -999
-                Dim objOrdidIndex As Short = -999
+                Dim objOEIDIndex As Short = -999
+                Dim objInternalRefNoIndex As Short = -999
                 Dim objExchIndex As Short = -999
                 Dim objMarketIndex As Short = -999
-                objExchangeIndex = ctlInheritedList.GetColumnIndex("OEID")
-                objOrdidIndex = ctlInheritedList.GetColumnIndex("Internal Ref. No.")
+                objOEIDIndex = ctlInheritedList.GetColumnIndex("OEID")
+                objInternalRefNoIndex = ctlInheritedList.GetColumnIndex("Internal Ref. No.")
                 objExchIndex = ctlInheritedList.GetColumnIndex("Exch")
                 objMarketIndex = ctlInheritedList.GetColumnIndex("Market")
                 ' All four columns must resolve to something other than -999. Otherwise nothing is
                 ' sent over TCP, and the server path receives the whole selection.
-                If objExchangeIndex <> -999 AndAlso objOrdidIndex <> -999 AndAlso objExchIndex <> -999 AndAlso objMarketIndex <> -999 Then
+                If objOEIDIndex <> -999 AndAlso objInternalRefNoIndex <> -999 AndAlso objExchIndex <> -999 AndAlso objMarketIndex <> -999 Then
                     'cancelling all pending orders on TCP
                     For Each objItem As ListViewItem In objSelectedItems
                         If CheckExchangeMarketOnTCP(objItem.SubItems.Item(objExchIndex).Text.Trim, objItem.SubItems.Item(objMarketIndex).Text.Trim) Then
-                            If sentCancelOrdOverTcp(objItem.SubItems.Item(objOrdidIndex).Text.Trim, objItem.SubItems.Item(objExchangeIndex).Text.Trim) = False Then
-                                strNseOrderIds += objItem.SubItems.Item(objExchangeIndex).Text().Trim() + ","
+                            If sentCancelOrdOverTcp(objItem.SubItems.Item(objInternalRefNoIndex).Text.Trim, objItem.SubItems.Item(objOEIDIndex).Text.Trim) = False Then
+                                strNseOrderIds += objItem.SubItems.Item(objOEIDIndex).Text().Trim() + ","
                             Else
                                 blnSentViaTCP = True
                             End If
                         Else
-                            strNseOrderIds += objItem.SubItems.Item(objExchangeIndex).Text().Trim() + ","
+                            strNseOrderIds += objItem.SubItems.Item(objOEIDIndex).Text().Trim() + ","
                         End If
                     Next
 
@@ -623,7 +623,7 @@ Partial Public Class frmListOrders
 
             Dim objRhAlert As New RecordHelper(strResult)
 
-            If (objRhAlert.getField(0, 0) = "0") Then
+            If (objRhAlert.getField(0, 0) = Constants.General.SUCCESS_FLAG) Then
                 If gblnShowOrderSent Then
                     Dim objSide As Object
                     objSide = GetValue("Buy/Sell")
@@ -649,8 +649,8 @@ Partial Public Class frmListOrders
                     If Not (strResult Is Nothing) AndAlso strResult.Trim.Length > 0 AndAlso strResult.Trim() = "0~" Then
                         strResult = "0|"
                     End If
-                    Dim Array() As String = strResult.Split("|")
-                    If Array(0) = Constants.General.SUCCESS_FLAG Then
+                    Dim lstrReplyFields() As String = strResult.Split("|")
+                    If lstrReplyFields(0) = Constants.General.SUCCESS_FLAG Then
 
                         'show the Successful Cancellation message
                         If mStrStatus(intStatus, 0) = 5 Then
@@ -658,7 +658,7 @@ Partial Public Class frmListOrders
                             ListOrder(True, True, "", "", "", "", "", "", Nothing)
                         End If
                     Else
-                        MessageBox_Show(Me, Array(1).ToString, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
+                        MessageBox_Show(Me, lstrReplyFields(1).ToString, gstrMyTitle, Me.Text, MessageBoxIcon.Information)
                     End If
                 Catch objEx As Exception
                     Logger.WriteLog(" Exception" & objEx.Message)

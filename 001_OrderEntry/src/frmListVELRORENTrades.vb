@@ -588,7 +588,7 @@ Partial Public Class frmListVELRORENTrades
             SyncLock ctlInheritedList
                 Dim lintOrdNo As Integer          'Returns the index of order number
                 Dim lstrOrdNum As String
-                Dim flgFlag As Boolean
+                Dim blnAlreadyListed As Boolean
                 Dim lintNum As Short
                 Dim lobjNewRecord As RecordHelper
                 Dim litem As ListViewItem = Nothing
@@ -669,14 +669,14 @@ Partial Public Class frmListVELRORENTrades
                                         lintNum = -1
                                         lintNum = ctlInheritedList.FindTextMatchInRange(lstrOrdNum, 0, 0)
                                         If lintNum > -1 Then
-                                            flgFlag = True
+                                            blnAlreadyListed = True
                                         Else
                                             lintNum = 0
                                         End If
 
                                         ' A duplicate key inserts nothing and leaves the totals
                                         ' unchanged, so a repeated broadcast is not counted twice.
-                                        If Not flgFlag Then
+                                        If Not blnAlreadyListed Then
                                             Try
 
                                                 ctlInheritedList.insertItem(lobjNewRecord, 5, Nothing)
@@ -1155,8 +1155,7 @@ Partial Public Class frmListVELRORENTrades
     Private Function GetDataByCallingServlet() As Boolean
         Try
             EnabledDisableButton(False)
-            Dim lDelResult As HTTPRequestHelper.HTTPHelper.ResponseReturned = AddressOf RefreshForm
-            GetDataFromServer(URL_LIST_TRADE, mstrNameParameters, mstrValueParameters, False, lDelResult, False, "")
+            GetDataFromServer(URL_LIST_TRADE, mstrNameParameters, mstrValueParameters, False, New HTTPRequestHelper.HTTPHelper.ResponseReturned(AddressOf RefreshForm), False, "")
             Return True
         Catch lobjException As Exception
             Logger.WriteLog("frmListVELRORENTrades GetDataByCallingServlet Exception" & lobjException.Message)
@@ -1291,10 +1290,10 @@ Partial Public Class frmListVELRORENTrades
             Dim lintTotalSellQty As Long
             Dim lintTotalSellValue As Long
             Dim lstrCurrentBuyQty As String = Nothing
-            Dim lstrCurrentBuyValue As String = Nothing
+            Dim lstrCurrentValue As String = Nothing
             Dim litem As Integer
             Dim lstrMarketLot As String
-            Dim lstrCurrentSellQty As String
+            Dim lstrCurrentQty As String
             Dim lstrInstrumentType As String
             Try
                 ' Market lot and instrument type come from row 0 only and are applied to the
@@ -1304,32 +1303,32 @@ Partial Public Class frmListVELRORENTrades
 
                 If mintBuySellColumnIndex > -1 AndAlso mintQtyIndex > -1 Then
                     For litem = 0 To ctlInheritedList.GetItemCount() - 1
-                        lstrCurrentSellQty = ctlInheritedList.GetItemAt(litem, mintQtyIndex)
+                        lstrCurrentQty = ctlInheritedList.GetItemAt(litem, mintQtyIndex)
                         ' this will work for all the lists
 
                         If mintValueIndex > -1 Then
-                            lstrCurrentBuyValue = ctlInheritedList.GetItemAt(litem, mintValueIndex)
+                            lstrCurrentValue = ctlInheritedList.GetItemAt(litem, mintValueIndex)
                         End If
 
                         ' Rows whose side is neither borrow nor lend are skipped. That keeps the
                         ' blank-side totals row out of the sums.
                         If String.IsNullOrWhiteSpace(ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex)) Then Continue For
                         If ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "BUY" OrElse ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "BORROW" Then
-                            If lstrCurrentSellQty IsNot Nothing AndAlso lstrCurrentSellQty.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentSellQty) Then
-                                lintTotalBuyQty = lintTotalBuyQty + CType(lstrCurrentSellQty, Long)
+                            If lstrCurrentQty IsNot Nothing AndAlso lstrCurrentQty.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentQty) Then
+                                lintTotalBuyQty = lintTotalBuyQty + CType(lstrCurrentQty, Long)
                             End If
 
-                            If lstrCurrentBuyValue IsNot Nothing AndAlso lstrCurrentBuyValue.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentBuyValue) Then
+                            If lstrCurrentValue IsNot Nothing AndAlso lstrCurrentValue.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentValue) Then
                                 ' Values are summed as Long, so a fractional cell value is rounded
                                 ' to a whole number before it is added.
-                                lintTotalBuyValue = lintTotalBuyValue + CType(lstrCurrentBuyValue, Long)
+                                lintTotalBuyValue = lintTotalBuyValue + CType(lstrCurrentValue, Long)
                             End If
                         ElseIf ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "SELL" OrElse ctlInheritedList.GetItemAt(litem, mintBuySellColumnIndex).Trim.ToUpper() = "LEND" Then
-                            If lstrCurrentSellQty IsNot Nothing AndAlso lstrCurrentSellQty.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentSellQty) Then
-                                lintTotalSellQty = lintTotalSellQty + CType(lstrCurrentSellQty, Long)
+                            If lstrCurrentQty IsNot Nothing AndAlso lstrCurrentQty.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentQty) Then
+                                lintTotalSellQty = lintTotalSellQty + CType(lstrCurrentQty, Long)
                             End If
-                            If lstrCurrentBuyValue IsNot Nothing AndAlso lstrCurrentBuyValue.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentBuyValue) Then
-                                lintTotalSellValue = lintTotalSellValue + CType(lstrCurrentBuyValue, Long)
+                            If lstrCurrentValue IsNot Nothing AndAlso lstrCurrentValue.Trim.Length > 0 AndAlso IsNumeric(lstrCurrentValue) Then
+                                lintTotalSellValue = lintTotalSellValue + CType(lstrCurrentValue, Long)
                             End If
                         End If
                     Next
@@ -1373,13 +1372,13 @@ Partial Public Class frmListVELRORENTrades
                         ' Without a market lot the average is plain value over quantity, to 2
                         ' decimals. For example, 3000 / 20 = 150.00.
                         If lintTotalBuyQty > 0 Then
-                            sbpBuyAvgPrc.Text = sbpBuyAvgPrc.Text + FormatNumber(CType(lintTotalBuyValue / lintTotalBuyQty, Double), 2)
+                            sbpBuyAvgPrc.Text = sbpBuyAvgPrc.Text + FormatNumber(lintTotalBuyValue / lintTotalBuyQty, 2)
                         Else
                             sbpBuyAvgPrc.Text = sbpBuyAvgPrc.Text + CType(0, String)
                         End If
 
                         If lintTotalSellQty > 0 Then
-                            sbpSellAvgPrc.Text = sbpSellAvgPrc.Text + FormatNumber(CType(lintTotalSellValue / lintTotalSellQty, Double), 2)
+                            sbpSellAvgPrc.Text = sbpSellAvgPrc.Text + FormatNumber(lintTotalSellValue / lintTotalSellQty, 2)
                         Else
                             sbpSellAvgPrc.Text = sbpSellAvgPrc.Text + CType(0, String)
                         End If
@@ -2056,8 +2055,7 @@ Partial Public Class frmListVELRORENTrades
                             Dim lstrSegmentName As String = ctlInheritedList.GetSelectedValue(lobjMap)
                             lobjReturnValue = gobjUtilityEMS.GetSegmentId(lstrSegmentName)
                         Case KeyMaps.KeyMapConstants.TOKEN.ToUpper
-                            Dim lstrTokenName As String = ctlInheritedList.GetSelectedValue(lobjMap)
-                            lobjReturnValue = lstrTokenName
+                            lobjReturnValue = ctlInheritedList.GetSelectedValue(lobjMap)
                         ' The result is token^exchange^market, or Nothing if any of the three is
                         ' blank.
                         Case KeyMaps.KeyMapConstants.KEY

@@ -1123,29 +1123,28 @@ Public Class frmMTMPL
         SyncLock Me
             Try
                 ' The fixed prefix puts the broadcast itself in record 2, so every read below uses
-                ' record index 2. The field positions used (2 exchange, 3 segment/market, 4 token,
-                ' 8 last trade price) match the POSITION enum.
+                ' record index 2, at the field positions the POSITION enum names.
                 pstrBroadCastMsg = "0|~0|1|54~" & pstrBroadCastMsg
                 Dim lobjData As New RecordSplitter.RecordHelper(pstrBroadCastMsg)
                 Dim DataHashKey As New Text.StringBuilder
-                DataHashKey.Append(lobjData.getField(2, 4).ToString)
+                DataHashKey.Append(lobjData.getField(2, POSITION.CommonToken).ToString)
                 DataHashKey.Append("^")
-                DataHashKey.Append(lobjData.getField(2, 2).ToString)
+                DataHashKey.Append(lobjData.getField(2, POSITION.Exchange).ToString)
                 DataHashKey.Append("^")
-                DataHashKey.Append(lobjData.getField(2, 3).ToString)
+                DataHashKey.Append(lobjData.getField(2, POSITION.Segment).ToString)
 
                 Dim strToken As String = DataHashKey.ToString
-                lintSelranexId = CInt(lobjData.getField(2, 3))
+                lintSelranexId = CInt(lobjData.getField(2, POSITION.Segment))
 
-                Dim strLTP As String = CStr(lobjData.getField(2, 8))
+                Dim strLTP As String = lobjData.getField(2, POSITION.LastTradePrice)
 
                 If strLTP <> "" Then
 
-                    Dim strLotSize As String = CStr(lobjData.getField(2, 70))
+                    Dim strLotSize As String = lobjData.getField(2, 70)
                     ' Field 70 carries the lot size. When it is absent or not numeric, field 64 is
                     ' used instead.
                     If strLotSize Is Nothing OrElse Not IsNumeric(strLotSize) Then
-                        strLotSize = CStr(lobjData.getField(2, 64))                      ' if lotsize is not coming then take it from midpoint
+                        strLotSize = lobjData.getField(2, 64)                      ' if lotsize is not coming then take it from midpoint
                     End If
                     ' Broadcasts for instruments this window never subscribed to, or that arrive
                     ' before the first load, leave the display unchanged.
@@ -1189,9 +1188,9 @@ Public Class frmMTMPL
                                             M2M = (AvPr - CDbl(strLTP)) * Math.Abs(Qty) * CDbl(strLotSize)
                                         End If
                                         If lintSelranexId = CDbl(General.SELRANEX_CURRENCY_VALUE) Then
-                                            M2M = CDbl(FormatNumber(CDbl(M2M), 4, TriState.True))
+                                            M2M = CDbl(FormatNumber(M2M, 4, TriState.True))
                                         Else
-                                            M2M = CDbl(FormatNumber(CDbl(M2M), 2, TriState.True))
+                                            M2M = CDbl(FormatNumber(M2M, 2, TriState.True))
                                         End If
                                         ' P/L is subtracted from M2M here, and the totals below
                                         ' add it back, so Total is the raw price difference.

@@ -473,8 +473,7 @@ Public Class frmMultilegOrderEntryPanel
         End If
 
         Try
-            Dim lStrTemp As String = GetDataFromServer("GetMarketByPrice", lastrName, lastrValue, False, Nothing, False, "")
-            lstrReply = lStrTemp
+            lstrReply = GetDataFromServer("GetMarketByPrice", lastrName, lastrValue, False, Nothing, False, "")
         Catch ex As Exception
             lstrReply = ""
         End Try
@@ -831,9 +830,7 @@ L1:
         Return True
     End Function
     Public Function validateForProtPercentage(ByVal ContractInfo As Utilities.ContractBase, ByVal plngProtper As Double, ByRef pstrError As String) As Boolean
-        Dim lblnReply As Boolean = True
-
-        validateForProtPercentage = lblnReply
+        validateForProtPercentage = True
     End Function
 #End Region
 
@@ -994,21 +991,21 @@ L1:
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.ExpiryDate)) = ""
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.StrikePrice)) = ""
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.OptionType)) = ""
-                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Volume)) = CType(lControlInfo.txtqty, GUI.cmpTextBox).Text
-                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.DisclosedVolume)) = CType(lControlInfo.txtRQty, GUI.cmpTextBox).Text
-                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Price)) = CType(lControlInfo.txtrate, GUI.cmpTextBox).Text
+                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Volume)) = lControlInfo.txtqty.Text
+                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.DisclosedVolume)) = lControlInfo.txtRQty.Text
+                        lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Price)) = lControlInfo.txtrate.Text
                         ' BuySellIndicator is 1 for BUY and 2 for any other side.
                         If lControlInfo.BuySell = "BUY" Then
-                            lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.BuySellIndicator)) = 1
+                            lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.BuySellIndicator)) = General.BUY_VALUE
                         Else
-                            lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.BuySellIndicator)) = 2
+                            lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.BuySellIndicator)) = General.SELL_VALUE
                         End If
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.Name)) = lobjSecurityInfo.Name
 
                         lstrParameters(CInt(frmMultilegOrderEntryPanel.FNOBuySellParameters.TriggerPrice)) = ""
                         If mintExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                             If lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE OrElse lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-                                If CType(CType(lControlInfo.txtrate, GUI.cmpTextBox).Text, Decimal) > 0 Then
+                                If CType(lControlInfo.txtrate.Text, Decimal) > 0 Then
                                     If lobjSecurityInfo.IsDefaultOrdSettings AndAlso IsNumeric(lobjSecurityInfo.defaultProtPer) AndAlso CType(lobjSecurityInfo.defaultProtPer, Double) > 0 Then
                                         lstrParameters(36) = CType(lobjSecurityInfo.defaultProtPer, Double) * 100000000
                                         Continue For
@@ -1039,13 +1036,13 @@ L1:
                         lstrParameters(7 + lintCount) = ""
                         lstrParameters(8 + lintCount) = ""
                         lstrParameters(9 + lintCount) = ""
-                        lstrParameters(10 + lintCount) = CType(lControlInfo.txtqty, GUI.cmpTextBox).Text
-                        lstrParameters(15 + lintCount) = CType(lControlInfo.txtRQty, GUI.cmpTextBox).Text
-                        lstrParameters(11 + lintCount) = CType(lControlInfo.txtrate, GUI.cmpTextBox).Text
+                        lstrParameters(10 + lintCount) = lControlInfo.txtqty.Text
+                        lstrParameters(15 + lintCount) = lControlInfo.txtRQty.Text
+                        lstrParameters(11 + lintCount) = lControlInfo.txtrate.Text
                         If lControlInfo.BuySell = "BUY" Then
-                            lstrParameters(14 + lintCount) = 1
+                            lstrParameters(14 + lintCount) = General.BUY_VALUE
                         Else
-                            lstrParameters(14 + lintCount) = 2
+                            lstrParameters(14 + lintCount) = General.SELL_VALUE
                         End If
                         lstrParameters(5 + lintCount) = lobjSecurityInfo.Name
                         lstrParameters(12 + lintCount) = ""
@@ -1053,7 +1050,7 @@ L1:
                         lstrParameters(16 + lintCount) = ""
                         If mintExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                             If lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE OrElse lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-                                If CType(CType(lControlInfo.txtrate, GUI.cmpTextBox).Text, Decimal) > 0 Then
+                                If CType(lControlInfo.txtrate.Text, Decimal) > 0 Then
                                     If lobjSecurityInfo.IsDefaultOrdSettings AndAlso IsNumeric(lobjSecurityInfo.defaultProtPer) AndAlso CType(lobjSecurityInfo.defaultProtPer, Double) > 0 Then
                                         lstrParameters(16 + lintCount) = CType(lobjSecurityInfo.defaultProtPer, Double) * 100000000
                                     Else
@@ -1081,13 +1078,13 @@ L1:
                         lstrParameters(7) = lobjContractInfoInfo.ExpiryDate
                         lstrParameters(8) = lobjContractInfoInfo.StrikePrice
                         lstrParameters(9) = lobjContractInfoInfo.OptionType
-                        lstrParameters(10) = CType(lControlInfo.txtqty, GUI.cmpTextBox).Text
-                        lstrParameters(15) = CType(lControlInfo.txtRQty, GUI.cmpTextBox).Text
-                        lstrParameters(11) = CType(lControlInfo.txtrate, GUI.cmpTextBox).Text
+                        lstrParameters(10) = lControlInfo.txtqty.Text
+                        lstrParameters(15) = lControlInfo.txtRQty.Text
+                        lstrParameters(11) = lControlInfo.txtrate.Text
                         If lControlInfo.BuySell = "BUY" Then
-                            lstrParameters(14) = 1
+                            lstrParameters(14) = General.BUY_VALUE
                         Else
-                            lstrParameters(14) = 2
+                            lstrParameters(14) = General.SELL_VALUE
                         End If
                         lstrParameters(5) = lobjContractInfoInfo.Name
 
@@ -1095,7 +1092,7 @@ L1:
 
                         If mintExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                             If lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE OrElse lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-                                If CType(CType(lControlInfo.txtrate, GUI.cmpTextBox).Text, Decimal) > 0 Then
+                                If CType(lControlInfo.txtrate.Text, Decimal) > 0 Then
                                     ' Protection percentage is sent scaled by 100000000, so 2.5
                                     ' becomes 250000000. The contract's own default settings take
                                     ' precedence over glngDefaultProtectionPercentage.
@@ -1128,13 +1125,13 @@ L1:
                         lstrParameters(7 + lintCount) = lobjContractInfoInfo.ExpiryDate
                         lstrParameters(8 + lintCount) = lobjContractInfoInfo.StrikePrice
                         lstrParameters(9 + lintCount) = lobjContractInfoInfo.OptionType
-                        lstrParameters(10 + lintCount) = CType(lControlInfo.txtqty, GUI.cmpTextBox).Text
-                        lstrParameters(15 + lintCount) = CType(lControlInfo.txtRQty, GUI.cmpTextBox).Text
-                        lstrParameters(11 + lintCount) = CType(lControlInfo.txtrate, GUI.cmpTextBox).Text
+                        lstrParameters(10 + lintCount) = lControlInfo.txtqty.Text
+                        lstrParameters(15 + lintCount) = lControlInfo.txtRQty.Text
+                        lstrParameters(11 + lintCount) = lControlInfo.txtrate.Text
                         If lControlInfo.BuySell = "BUY" Then
-                            lstrParameters(14 + lintCount) = 1
+                            lstrParameters(14 + lintCount) = General.BUY_VALUE
                         Else
-                            lstrParameters(14 + lintCount) = 2
+                            lstrParameters(14 + lintCount) = General.SELL_VALUE
                         End If
                         lstrParameters(5 + lintCount) = lobjContractInfoInfo.Name
                         lstrParameters(12 + lintCount) = ""
@@ -1142,7 +1139,7 @@ L1:
                         lstrParameters(16 + lintCount) = ""
                         If mintExchangeId = Constants.General.EX_ZALVITRO_VALUE Then
                             If lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_DERIVATIVE_VALUE OrElse lControlInfo.ScriptDetail.MarketId = Constants.General.SELRANEX_CURRENCY_VALUE Then
-                                If CType(CType(lControlInfo.txtrate, GUI.cmpTextBox).Text, Decimal) > 0 Then
+                                If CType(lControlInfo.txtrate.Text, Decimal) > 0 Then
                                     If lobjContractInfoInfo.IsDefaultOrdSettings AndAlso IsNumeric(lobjContractInfoInfo.defaultProtPer) AndAlso CType(lobjContractInfoInfo.defaultProtPer, Double) > 0 Then
                                         lstrParameters(16 + lintCount) = CType(lobjContractInfoInfo.defaultProtPer, Double) * 100000000
                                     Else

@@ -149,9 +149,7 @@ Public Class frmMypf
         mstrValueParameters(4) = todate.Text
         mstrValueParameters(5) = cmbMarket.SelectedIndex + 1
 
-        Dim strData As String
-        strData = GetDataFromServer(Constants.UserConstants.SERVLET_PORTFOLIO, mstrNameParameters, mstrValueParameters, False)
-        Return strData
+        Return GetDataFromServer(Constants.UserConstants.SERVLET_PORTFOLIO, mstrNameParameters, mstrValueParameters, False)
     End Function
 
     ''' <summary>
@@ -159,12 +157,9 @@ Public Class frmMypf
     ''' Input with fewer than three fields throws.
     ''' </summary>
     Private Function setDate1(ByVal pstrDate As String) As String
-        Dim spl As String = pstrDate
         Dim str() As String
-        Dim s As String
-        str = spl.Split("/")
-        s = str(1) & "-" & str(0) & "-" & str(2)
-        Return s
+        str = pstrDate.Split("/")
+        Return str(1) & "-" & str(0) & "-" & str(2)
     End Function
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
@@ -198,8 +193,7 @@ Public Class frmMypf
         str = setData()
 
         Dim splstring() As String
-        Dim ss As String = str
-        splstring = ss.Split("|")
+        splstring = str.Split("|")
         ' Replies are "|"-separated. Field 0 "1" means failure with the text in field 1, and field
         ' 2 holds the record count.
         If splstring(0) = "1" Then
@@ -211,9 +205,8 @@ Public Class frmMypf
 
         If cmbExchange.SelectedIndex + 1 <> 3 Then
 
-            Dim strspl As String = str
             Dim strsp() As String
-            strsp = strspl.Split("~")
+            strsp = str.Split("~")
             ' totalqty keeps every "~" segment of the reply. GenerateOrder, GetSymbol and
             ' GetEditItems read list row i from segment i + 5.
             totalqty = str.Split("~")
@@ -254,9 +247,8 @@ Public Class frmMypf
             ' For ALL the whole reply is shown, and tokenstring, splittoken and totalqty keep the
             ' values of the last single-exchange fetch. The exchange handler turns buy, sell and
             ' MBP off while ALL is selected.
-            Dim spl1 As String = str
             Dim s1() As String
-            s1 = spl1.Split("|")
+            s1 = str.Split("|")
             If s1(2) > 0 Then
                 objRecordset = New RecordSplitter.RecordHelper(str)
 
@@ -274,12 +266,9 @@ Public Class frmMypf
     ''' Same swap as setDate1 but keeps "/": "28/04/2008" becomes "04/28/2008".
     ''' </summary>
     Private Function setDate(ByVal pstrDate As String) As String
-        Dim spl As String = pstrDate
         Dim str() As String
-        Dim s As String
-        str = spl.Split("/")
-        s = str(1) & "/" & str(0) & "/" & str(2)
-        Return s
+        str = pstrDate.Split("/")
+        Return str(1) & "/" & str(0) & "/" & str(2)
     End Function
     ''' <summary>
     ''' Posts to the servlet and returns the reply text. If the two arrays differ in length,
@@ -752,11 +741,10 @@ Public Class frmMypf
             txtSaudaDate.Focus()
         Else
             beScriptAdd = GetDataFromServer(Constants.UserConstants.SERVLET_AddPortfolioScript, nameParametersScripAdd, valuesParametersScripAdd, False)
-            Dim stradd As String = beScriptAdd
-            strspl3 = stradd.Split("|")
+            strspl3 = beScriptAdd.Split("|")
             ' On this servlet "0" in field 0 means success, unlike the "1" failure test used by
             ' the other requests.
-            If strspl3(0) = "0" Then
+            If strspl3(0) = General.SUCCESS_FLAG Then
                 MyMessage.Show(strspl3(1), gstrMyTitle, Text, CustomDialogIcons.btiExclamation)
                 btnRefresh_Click(sender, e)
             Else
@@ -1052,8 +1040,7 @@ Public Class frmMypf
 
         Dim strQty As String
         s = qty.Split("|")
-        Dim ss1 As String = strData
-        s = ss1.Split("|")
+        s = strData.Split("|")
         If s(2) > 0 Then
             strQty = strData.Substring(strData.LastIndexOf("~") + 1, strData.Length - (strData.LastIndexOf("~") + 1))
             OutputString = strQty
@@ -1156,8 +1143,7 @@ Public Class frmMypf
             txtPrice.Focus()
         Else
             separ = GetDataFromServer(Constants.UserConstants.SERVLET_EditPortfolioScript, nameParameters, valuesParameters, False)
-            Dim stradd As String = separ
-            strspl7 = stradd.Split("|")
+            strspl7 = separ.Split("|")
             If strspl7(0) = "1" Then
                 MyMessage.Show(strspl7(1), gstrMyTitle, Text, CustomDialogIcons.btiExclamation)
                 Me.Cursor = Cursors.Default

@@ -364,7 +364,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
             sbpQty.Text = "Tot.Qty. = " & CStr(mlngTotalQty)
             sbpPendingQty.Text = "Tot.Pen.Qty. = " & CStr(mlngTotalPendingQty)
 
-            sbpValue.Text = "Tot.Ord.Val. = " & CStr(CDec(mdmlTotalOrderValue))
+            sbpValue.Text = "Tot.Ord.Val. = " & CStr(mdmlTotalOrderValue)
 
         Catch ex As Exception
             Logger.WriteLog("Error in Calculate Totals in Order Book." & ex.Message)
@@ -383,7 +383,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
 
         If (ctlTradeInheritedListview.GetItemCount() > 0) Then
             If ctlTradeInheritedListview.GetItemCount() > 0 Then
-                sbpTradedValue.Text = "Tot.Trd.Val.=" & CDec(mdmlTotalTradeValue)
+                sbpTradedValue.Text = "Tot.Trd.Val.=" & mdmlTotalTradeValue
             End If
         End If
     End Sub
@@ -518,7 +518,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
         ' When the cancel went over TCP, no reply is parsed and no message is shown here.
         If (blnCancelInitiatedOverTCP = False) Then
             Dim objMyOrdersResults As New RecordSplitter.RecordHelper(strResults)
-            If objMyOrdersResults.getField(0, 0) = "0" Then
+            If objMyOrdersResults.getField(0, 0) = General.SUCCESS_FLAG Then
 
                 If gblnShowOrderSent = True Then
                     Dim objOrderSentBroadCost As Object
@@ -718,7 +718,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
         ' when some orders went over TCP.
         If (blnCancelInitiatedOverTCP = False OrElse strResults IsNot Nothing) Then
             Dim objMyOrdersResults As New RecordSplitter.RecordHelper(strResults)
-            If objMyOrdersResults.getField(0, 0) = "0" Then
+            If objMyOrdersResults.getField(0, 0) = General.SUCCESS_FLAG Then
 
                 If gblnShowOrderSent = True Then
                     Dim objOrderSentBroadCost As Object

@@ -110,7 +110,7 @@ Partial Class frmQuoteStrategies
     Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         Dim lobjOrderEntry As New frmQuoteOrderEntry()
         lobjOrderEntry.IsManulaEntry = False
-        lobjOrderEntry.Mode = 1 'ADD
+        lobjOrderEntry.Mode = modMDI.enumBOLTOrderEntryMode.Add
         AddHandler lobjOrderEntry.ForceFullOrderSent, AddressOf OrderSent
         AddHandler lobjOrderEntry.SaveStrategyDetails, AddressOf SaveStrategyToDatabase
         AddHandler lobjOrderEntry.StrategyStatusChanged, AddressOf StrategyStatusChanged
@@ -185,7 +185,7 @@ Partial Class frmQuoteStrategies
             Dim lobjStartegyDetails As New LDB.StrategyDetails
             lobjStartegyDetails.PopulateObject(ctlInheritedList)
             lobjOrderEntry.IsManulaEntry = False
-            lobjOrderEntry.Mode = 2 ' MODIFY
+            lobjOrderEntry.Mode = modMDI.enumBOLTOrderEntryMode.Modify
             lobjOrderEntry.StrategyDetails = lobjStartegyDetails
             AddHandler lobjOrderEntry.ForceFullOrderSent, AddressOf OrderSent
             AddHandler lobjOrderEntry.SaveStrategyDetails, AddressOf SaveStrategyToDatabase
@@ -203,7 +203,7 @@ Partial Class frmQuoteStrategies
 
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         If ctlInheritedList.CheckedItems.Count > 0 Then
-            If CommonDialog.MyMessage.Show("Are you sure; you want to delete the Strategy " + ctlInheritedList.CheckedItems(0).SubItems(1).Text, gstrMyTitle, Me.Text, CustomDialogButtons.MB_YESNO, CustomDialogIcons.MB_ICONWARNING) = CustomDialogResults.MB_BUTTON1_YES Then
+            If CommonDialog.MyMessage.Show("Are you sure; you want to delete the Strategy " + ctlInheritedList.CheckedItems(0).SubItems(QuoteStrategyColumns.StrategyName).Text, gstrMyTitle, Me.Text, CustomDialogButtons.MB_YESNO, CustomDialogIcons.MB_ICONWARNING) = CustomDialogResults.MB_BUTTON1_YES Then
                 Dim lstrKey As String
                 lstrKey = GetSelectedKey()
                 Dim lobjStartegy As Strategy
@@ -704,9 +704,9 @@ Partial Class frmQuoteStrategies
                         strBuySell = pobjRecordHelper.getField(0, 60).Trim
                         ' Any side text other than "BUY" counts as sell (2).
                         If strBuySell.Trim.ToUpper = "BUY" Then
-                            strBuySell = 1
+                            strBuySell = General.BUY_VALUE
                         Else
-                            strBuySell = 2
+                            strBuySell = General.SELL_VALUE
                         End If
                         ' Field 10 is the order record's Qty column in the order name map. The
                         ' trade branch reads field 9, the trade record's Qty.
@@ -727,9 +727,9 @@ Partial Class frmQuoteStrategies
                         strUserId = CLng(pobjRecordHelper.getField(0, 31).Trim)
                         strBuySell = pobjRecordHelper.getField(0, 41).Trim
                         If strBuySell.Trim.ToUpper = "BUY" Then
-                            strBuySell = 1
+                            strBuySell = General.BUY_VALUE
                         Else
-                            strBuySell = 2
+                            strBuySell = General.SELL_VALUE
                         End If
                         strPendingQty = CLng(pobjRecordHelper.getField(0, 9).Trim)
                     End If
@@ -969,7 +969,7 @@ Partial Class frmQuoteStrategies
     Public Sub ReceiveMBP_Message(ByVal pstrBroadCastMsg As String)
         Try
             '60 is the message beginning for BPMUpdates.
-            If pstrBroadCastMsg.Substring(0, 2) = "60" Then
+            If pstrBroadCastMsg.Substring(0, 2) = Constants.MessageIdentifiers.MESSAGE_MARKET_BY_PRICE_TEXT Then
 
                 Dim lDataUpdate As New DataUpdate(AddressOf UpdateLTP)
                 Dim lasyncResult As IAsyncResult = Me.BeginInvoke(lDataUpdate, New Object() {pstrBroadCastMsg})

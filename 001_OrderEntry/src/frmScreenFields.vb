@@ -308,7 +308,7 @@ Public Class frmScreenFields
         Dim lstrSCRLSTParemeters() As String
         Dim lstrSCRLSTValues() As String
         Dim lstrFieldMnemonic As String
-        Dim llngErrorNumber As Integer
+        Dim lintFieldIndex As Integer
         Dim lstrColumn As String
 
         Dim lblnret As Boolean
@@ -336,30 +336,30 @@ Public Class frmScreenFields
 
         For lintCounter = 0 To Me.lvwScreenFields.CheckedIndices.Count - 1
 
-            For llngErrorNumber = 0 To lintNumberOfPrmtrs
-                lstrSCRLSTParemeters(lintCounter * lintNumberOfPrmtrs + llngErrorNumber) = Me.mstrSaveParameterNames(llngErrorNumber) & CStr(lintCounter)
+            For lintFieldIndex = 0 To lintNumberOfPrmtrs
+                lstrSCRLSTParemeters(lintCounter * lintNumberOfPrmtrs + lintFieldIndex) = Me.mstrSaveParameterNames(lintFieldIndex) & CStr(lintCounter)
                 If mintNumberOfRecords > lintCounter Then
                     ' Fetched records are reused by position, so checked item n takes over the
                     ' stored values of record n+1.
-                    lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + llngErrorNumber) = mobjRecordHelper.getField(lintCounter + 1, llngErrorNumber)
+                    lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + lintFieldIndex) = mobjRecordHelper.getField(lintCounter + 1, lintFieldIndex)
                 End If
             Next
 
             If lintCounter <= mintNumberOfRecords Then
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 1) = CStr(mlngUserId)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 2) = CStr(Constants.ScreenConstants.MODE_THICK_CLIENT)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 3) = CStr(mlngScreenId)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 5) = CStr(lintCounter)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 12) = CStr(Me.GetWidth(lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(2).Text))
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFUSID) = CStr(mlngUserId)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFModeId) = CStr(Constants.ScreenConstants.MODE_THICK_CLIENT)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFSCRID) = CStr(mlngScreenId)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFPosition) = CStr(lintCounter)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFFIELD3) = CStr(Me.GetWidth(lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(2).Text))
                 ' A blank record id takes the width from the item's hidden Width column instead of
                 ' GetWidth.
                 If lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs).Trim.Length = 0 Then
-                    lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 12) = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(3).Text
+                    lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFFIELD3) = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(3).Text
                 End If
 
             End If
 
-            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 4) = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(2).Text
+            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFSFID) = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(2).Text
 
             lstrFieldMnemonic = lvwScreenFields.Items(Me.lvwScreenFields.CheckedIndices(lintCounter)).SubItems(1).Text
 
@@ -370,8 +370,8 @@ Public Class frmScreenFields
                     If objColumnHeader.Text = lstrFieldMnemonic Then
                         Try
                             lblnret = (SendMessage(objColumnHeader.ListView.Handle, LVM_GETCOLUMN, objColumnHeader.Index, objstructcolumn) <> 0)
-                            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 5) = CStr(objstructcolumn.iOrder)
-                            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + 12) = CStr(objColumnHeader.Width)
+                            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFPosition) = CStr(objstructcolumn.iOrder)
+                            lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + UserScreenFields.USFFIELD3) = CStr(objColumnHeader.Width)
 
                         Catch objException As Exception
                         End Try
@@ -383,9 +383,9 @@ Public Class frmScreenFields
         ' Rows that were shown but are now unchecked are sent blank. They keep only the fetched
         ' record id and the value at the block's last index.
         For lintCounter = lvwScreenFields.CheckedItems.Count To mintNumberOfShowRecords - 1
-            For llngErrorNumber = 0 To lintNumberOfPrmtrs
-                lstrSCRLSTParemeters(lintCounter * lintNumberOfPrmtrs + llngErrorNumber) = Me.mstrSaveParameterNames(llngErrorNumber) & CStr(lintCounter)
-                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + llngErrorNumber) = ""
+            For lintFieldIndex = 0 To lintNumberOfPrmtrs
+                lstrSCRLSTParemeters(lintCounter * lintNumberOfPrmtrs + lintFieldIndex) = Me.mstrSaveParameterNames(lintFieldIndex) & CStr(lintCounter)
+                lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + lintFieldIndex) = ""
             Next
             lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs) = mobjRecordHelper.getField(lintCounter + 1, UserScreenFields.USFID)
             lstrSCRLSTValues(lintCounter * lintNumberOfPrmtrs + lintNumberOfPrmtrs - 1) = mobjRecordHelper.getField(lintCounter + 1, lintNumberOfPrmtrs - 1)

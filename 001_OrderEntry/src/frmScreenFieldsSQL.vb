@@ -102,7 +102,7 @@ Public Class frmScreenFieldsSQL
                 strScrNms = objSR.ReadLine
                 If strScrNms Is Nothing Then Exit While
                 splitedString = strScrNms.Split(CChar(strSpliters))
-                cboScreenName.Items.Add(New ScreenIds(CLng(splitedString(0)), CStr(splitedString(1))))
+                cboScreenName.Items.Add(New ScreenIds(CLng(splitedString(0)), splitedString(1)))
             End While
         Catch objExp As Exception
         Finally
@@ -119,7 +119,7 @@ Public Class frmScreenFieldsSQL
         cboScreenName.DisplayMember = "Text"
     End Sub
 
-    Private Sub frmScreenFields_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmScreenFieldsSQL_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         LoadScreenFields()
 
@@ -141,21 +141,21 @@ Public Class frmScreenFieldsSQL
 
         '--------- For saving use Only -------------
 
-        mstrSaveParameterNames(0) = Constants.UserScreenFieldBean.f_Id
-        mstrSaveParameterNames(1) = Constants.UserScreenFieldBean.f_UsId
-        mstrSaveParameterNames(2) = Constants.UserScreenFieldBean.f_ModeId
-        mstrSaveParameterNames(3) = Constants.UserScreenFieldBean.f_ScrId
-        mstrSaveParameterNames(4) = Constants.UserScreenFieldBean.f_SfId
-        mstrSaveParameterNames(5) = Constants.UserScreenFieldBean.f_Position
-        mstrSaveParameterNames(6) = Constants.UserScreenFieldBean.f_CreatedBy
-        mstrSaveParameterNames(7) = Constants.UserScreenFieldBean.f_CreatedAt
-        mstrSaveParameterNames(8) = Constants.UserScreenFieldBean.f_LastUpdatedBy
-        mstrSaveParameterNames(9) = Constants.UserScreenFieldBean.f_LastUpdatedAt
-        mstrSaveParameterNames(10) = Constants.UserScreenFieldBean.f_Field1
-        mstrSaveParameterNames(11) = Constants.UserScreenFieldBean.f_Field2
-        mstrSaveParameterNames(12) = Constants.UserScreenFieldBean.f_Field3
-        mstrSaveParameterNames(13) = Constants.UserScreenFieldBean.f_Field4
-        mstrSaveParameterNames(14) = Constants.UserScreenFieldBean.f_RowState
+        mstrSaveParameterNames(UserScreenFields.USFID) = Constants.UserScreenFieldBean.f_Id
+        mstrSaveParameterNames(UserScreenFields.USFUSID) = Constants.UserScreenFieldBean.f_UsId
+        mstrSaveParameterNames(UserScreenFields.USFModeId) = Constants.UserScreenFieldBean.f_ModeId
+        mstrSaveParameterNames(UserScreenFields.USFSCRID) = Constants.UserScreenFieldBean.f_ScrId
+        mstrSaveParameterNames(UserScreenFields.USFSFID) = Constants.UserScreenFieldBean.f_SfId
+        mstrSaveParameterNames(UserScreenFields.USFPosition) = Constants.UserScreenFieldBean.f_Position
+        mstrSaveParameterNames(UserScreenFields.USFCreatedBy) = Constants.UserScreenFieldBean.f_CreatedBy
+        mstrSaveParameterNames(UserScreenFields.USFCreatedAt) = Constants.UserScreenFieldBean.f_CreatedAt
+        mstrSaveParameterNames(UserScreenFields.USFLastUpdatedBy) = Constants.UserScreenFieldBean.f_LastUpdatedBy
+        mstrSaveParameterNames(UserScreenFields.USFLastUpdatedAt) = Constants.UserScreenFieldBean.f_LastUpdatedAt
+        mstrSaveParameterNames(UserScreenFields.USFFIELD1) = Constants.UserScreenFieldBean.f_Field1
+        mstrSaveParameterNames(UserScreenFields.USFFIELD2) = Constants.UserScreenFieldBean.f_Field2
+        mstrSaveParameterNames(UserScreenFields.USFFIELD3) = Constants.UserScreenFieldBean.f_Field3
+        mstrSaveParameterNames(UserScreenFields.USFFIELD4) = Constants.UserScreenFieldBean.f_Field4
+        mstrSaveParameterNames(UserScreenFields.USFROWSTATE) = Constants.UserScreenFieldBean.f_RowState
 
         '--------- Reset the Screen Name and Hide the GetScreen Fields Button ---------
         If Not mlngScreenId = -1 Then
@@ -293,7 +293,7 @@ Public Class frmScreenFieldsSQL
 
     Private Function SaveData(ByRef pobjColumnHeader As ListView.ColumnHeaderCollection) As String
         Dim intCtr As Integer
-        Dim intCtr1 As Integer
+        Dim intFieldIndex As Integer
         Dim intRows As Integer
         Dim intNumberSelected As Integer
         Dim pstrParameterNames() As String
@@ -329,20 +329,20 @@ Public Class frmScreenFieldsSQL
         ' they should be used in the same Order
 
         For intRows = 0 To lvwScreenFields.CheckedIndices.Count - 1
-            For intCtr1 = 0 To intCtr
+            For intFieldIndex = 0 To intCtr
                 ' Row r starts at r times the constant, and each name gets the row number
                 ' appended, so row 2 sends the Id name followed by "2". Values are copied from
                 ' record r+1 only while that record exists.
-                pstrParameterNames(intRows * intCtr + intCtr1) = mstrSaveParameterNames(intCtr1) & CStr(intRows)
+                pstrParameterNames(intRows * intCtr + intFieldIndex) = mstrSaveParameterNames(intFieldIndex) & CStr(intRows)
                 If mintNumberOfRecords > intRows Then
-                    pstrParameterValues(intRows * intCtr + intCtr1) = mobjRecordHelper.getField(intRows + 1, intCtr1)
+                    pstrParameterValues(intRows * intCtr + intFieldIndex) = mobjRecordHelper.getField(intRows + 1, intFieldIndex)
                 End If
             Next
             If intRows <= mintNumberOfRecords Then
-                pstrParameterValues(intRows * intCtr + 1) = CStr(mlngUserId)
-                pstrParameterValues(intRows * intCtr + 2) = CStr(Constants.ScreenConstants.MODE_THICK_CLIENT)
-                pstrParameterValues(intRows * intCtr + 3) = CStr(mlngScreenId)
-                pstrParameterValues(intRows * intCtr + 5) = CStr(intRows)
+                pstrParameterValues(intRows * intCtr + UserScreenFields.USFUSID) = CStr(mlngUserId)
+                pstrParameterValues(intRows * intCtr + UserScreenFields.USFModeId) = CStr(Constants.ScreenConstants.MODE_THICK_CLIENT)
+                pstrParameterValues(intRows * intCtr + UserScreenFields.USFSCRID) = CStr(mlngScreenId)
+                pstrParameterValues(intRows * intCtr + UserScreenFields.USFPosition) = CStr(intRows)
                 pstrParameterValues(intRows * intCtr + UserScreenFields.USFFIELD3) = CStr(GetWidth(lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(2).Text))
                 If pstrParameterValues(intRows * intCtr + 0).Trim.Length = 0 Then
                     pstrParameterValues(intRows * intCtr + UserScreenFields.USFFIELD3) = lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(3).Text
@@ -350,7 +350,7 @@ Public Class frmScreenFieldsSQL
             End If
             ' The field id always comes from the checked item, while the Id and the other copied
             ' values come from record r+1 in load order.
-            pstrParameterValues(intRows * intCtr + 4) = lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(2).Text
+            pstrParameterValues(intRows * intCtr + UserScreenFields.USFSFID) = lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(2).Text
 
             pstrColumn = lvwScreenFields.Items(lvwScreenFields.CheckedIndices(intRows)).SubItems(1).Text
 
@@ -362,7 +362,7 @@ Public Class frmScreenFieldsSQL
                     If objColumn.Text = pstrColumn Then
                         Try
                             blnSuccess = SendMessage(objColumn.ListView.Handle, LVM_GETCOLUMN, objColumn.Index, objLVColumn)
-                            pstrParameterValues(intRows * intCtr + 5) = CStr(objLVColumn.iOrder)
+                            pstrParameterValues(intRows * intCtr + UserScreenFields.USFPosition) = CStr(objLVColumn.iOrder)
                             pstrParameterValues(intRows * intCtr + UserScreenFields.USFFIELD3) = CStr(objColumn.Width)
                         Catch objExp As Exception
                         End Try
@@ -375,9 +375,9 @@ Public Class frmScreenFieldsSQL
         ' Rows that were checked at load but are no longer covered are sent blank, except the Id
         ' and the value in the slot just before the next row starts.
         For intRows = lvwScreenFields.CheckedItems.Count To mintNumberOfShowRecords - 1
-            For intCtr1 = 0 To intCtr
-                pstrParameterNames(intRows * intCtr + intCtr1) = mstrSaveParameterNames(intCtr1) & CStr(intRows)
-                pstrParameterValues(intRows * intCtr + intCtr1) = ""
+            For intFieldIndex = 0 To intCtr
+                pstrParameterNames(intRows * intCtr + intFieldIndex) = mstrSaveParameterNames(intFieldIndex) & CStr(intRows)
+                pstrParameterValues(intRows * intCtr + intFieldIndex) = ""
             Next
             pstrParameterValues(intRows * intCtr) = mobjRecordHelper.getField(intRows + 1, UserScreenFields.USFID)
             pstrParameterValues(intRows * intCtr + intCtr - 1) = mobjRecordHelper.getField(intRows + 1, intCtr - 1)

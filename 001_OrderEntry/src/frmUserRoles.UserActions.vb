@@ -142,9 +142,9 @@ Partial Public Class frmUserRoles
                                     lobjNewAction = Nothing
 
                                     lobjUserActions = New UserActions( _
-                                                            CType(mobjRecordHelper.getField(lintCount + 1, 0), String), _
-                                                            CType(mobjRecordHelper.getField(lintCount + 1, 1), String), _
-                                                            CType(mobjRecordHelper.getField(lintCount + 1, 3), String))
+                                                            mobjRecordHelper.getField(lintCount + 1, 0), _
+                                                            mobjRecordHelper.getField(lintCount + 1, 1), _
+                                                            mobjRecordHelper.getField(lintCount + 1, 3))
                                     mobjUserActionCollection.Add(lobjUserActions)
                                     ' Only the first matching master action is used for each row.
                                     Exit For
@@ -162,9 +162,9 @@ Partial Public Class frmUserRoles
                         lblnIsAssigned = False
                         If lstAllowedUserActions.Items.Count > 0 Then
                             For lintCount3 = 0 To lstAllowedUserActions.Items.Count - 1
-                                Dim lobjAction1 As Action
-                                lobjAction1 = CType(lstAllowedUserActions.Items.Item(lintCount3), Action)
-                                If lobjAction.ActionId = lobjAction1.ActionId Then
+                                Dim lobjAllowedAction As Action
+                                lobjAllowedAction = CType(lstAllowedUserActions.Items.Item(lintCount3), Action)
+                                If lobjAction.ActionId = lobjAllowedAction.ActionId Then
                                     lblnIsAssigned = True
                                     Exit For
                                 End If
@@ -172,9 +172,9 @@ Partial Public Class frmUserRoles
                         End If
                         If lstDisAllowedUserActions.Items.Count > 0 Then
                             For lintCount3 = 0 To lstDisAllowedUserActions.Items.Count - 1
-                                Dim lobjAction1 As Action
-                                lobjAction1 = CType(lstDisAllowedUserActions.Items.Item(lintCount3), Action)
-                                If lobjAction.ActionId = lobjAction1.ActionId Then
+                                Dim lobjDisAllowedAction As Action
+                                lobjDisAllowedAction = CType(lstDisAllowedUserActions.Items.Item(lintCount3), Action)
+                                If lobjAction.ActionId = lobjDisAllowedAction.ActionId Then
                                     lblnIsAssigned = True
                                     Exit For
                                 End If
@@ -267,9 +267,9 @@ Partial Public Class frmUserRoles
                     lstrFieldNames(intCount) = UserActionBean.f_CId & CStr(lintCount)
                     ' The literal text "Null" is sent, not an empty value, to mark an action with
                     ' no existing record.
-                    lstrFieldValues(intCount) = CStr("Null")
+                    lstrFieldValues(intCount) = "Null"
                     lstrFieldNames(intCount + 1) = UserActionBean.f_RowState & CStr(lintCount)
-                    lstrFieldValues(intCount + 1) = CStr("Null")
+                    lstrFieldValues(intCount + 1) = "Null"
 
                 End If
                 ' This second advance of two completes the row's four entries. Without it the next
@@ -318,9 +318,9 @@ Partial Public Class frmUserRoles
                 If Not blnDisAllowedUserAlreadyExists Then
 
                     lstrFieldNames(intCount) = UserActionBean.f_CId & CStr(lstAllowedUserActions.Items.Count + lintCount)
-                    lstrFieldValues(intCount) = CStr("Null")
+                    lstrFieldValues(intCount) = "Null"
                     lstrFieldNames(intCount + 1) = UserActionBean.f_RowState & CStr(lstAllowedUserActions.Items.Count + lintCount)
-                    lstrFieldValues(intCount + 1) = CStr("Null")
+                    lstrFieldValues(intCount + 1) = "Null"
 
                 End If
 
@@ -360,9 +360,9 @@ Partial Public Class frmUserRoles
                     ' row state. The load reply puts row state in column 3, so keep the two
                     ' readers apart when changing either.
                     lUserActions = New UserActions( _
-                                                    CType(mobjRecordHelper.getField(lintCount + 1, 0), String), _
-                                                    CType(mobjRecordHelper.getField(lintCount + 1, 1), String), _
-                                                     CType(mobjRecordHelper.getField(lintCount + 1, 2), String))
+                                                    mobjRecordHelper.getField(lintCount + 1, 0), _
+                                                    mobjRecordHelper.getField(lintCount + 1, 1), _
+                                                     mobjRecordHelper.getField(lintCount + 1, 2))
                     mobjUserActionCollection.Add(lUserActions)
                 Next
             Else

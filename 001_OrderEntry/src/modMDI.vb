@@ -189,7 +189,7 @@ Partial Module modMDI
     ''' <summary>
     ''' Holds an integer port despite the string prefix in its name.
     ''' </summary>
-    Public gstrServerSocketPort As Integer = 2222
+    Public gintServerSocketPort As Integer = 2222
     Public Const gstrDirectBcastProcessName As String = "DirectController"
 
 #End Region
@@ -375,7 +375,7 @@ Partial Module modMDI
     Public gfrmSwitchPopupWinColl As List(Of GUI.cmpForm) = New List(Of GUI.cmpForm)
     Public gfrmPopupWinColl As New Hashtable
     Public gstrActivePopupWin As String = ""
-    Public gstrActivePopUpTabIndex As Int32 = 0
+    Public gintActivePopUpTabIndex As Int32 = 0
     Public gobjfrmQuoteStrategies As frmQuoteStrategies
 
     Public gblnIsMBPActive As Boolean = False
@@ -527,7 +527,7 @@ Partial Module modMDI
     Public gblnDownloadAllTradesOnQuery As Boolean = False
     Public gblnBeepOnTrigger As Boolean = False
     Public gblnBeepOnOrder As Boolean = False
-    Public gblnShowFasmineLixtryPanel As Boolean = False 'Show Fast or detailed order panel on initialization 
+    Public gblnShowFastOrderEntryPanel As Boolean = False 'Show Fast or detailed order panel on initialization 
     Public gstrOrdRetentionStatus As String = EOTODY
 
     'changes as per the specifications given by sebi

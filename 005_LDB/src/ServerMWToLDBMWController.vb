@@ -72,7 +72,7 @@ Public Class ServerMWToLDBMWController
         Dim lstrMarketwatchParamStr As New ArrayList()
         Dim lstrMarketwatchValueStr As New ArrayList()
 
-        Dim lstrGetRecustionData As String
+        Dim lstrServerReply As String
 
 
         'Intialize the values.
@@ -101,29 +101,25 @@ Public Class ServerMWToLDBMWController
 
         'Pass the parameter string array and get the response from sever.
         Dim mrecArrayMastSegments() As String
-        Dim mrecArrayMastMarketWatcg As String
-        Dim mrecArrayMastFields As String
-        Dim mrecArraytokens As String
         Dim mrecMastMarketWatch() As String
         Dim mrecMastFields() As String
         Dim mrecMastTokens() As String
 
         Try
             'Request the server for the market watch.
-            lstrGetRecustionData = pobjGetDataFromStock.GetDataFromServer("/MigrateMarketWatchToLocal", CType(lstrMarketwatchParamStr.ToArray(GetType(String)), String()), CType(lstrMarketwatchValueStr.ToArray(GetType(String)), String()), False, Nothing)
-            rhelperMarketWatch = New RecordHelper(lstrGetRecustionData)
+            lstrServerReply = pobjGetDataFromStock.GetDataFromServer("/MigrateMarketWatchToLocal", CType(lstrMarketwatchParamStr.ToArray(GetType(String)), String()), CType(lstrMarketwatchValueStr.ToArray(GetType(String)), String()), False, Nothing)
+            rhelperMarketWatch = New RecordHelper(lstrServerReply)
 
             'If the Market Watch vetting is successful then do the migration.
             If rhelperMarketWatch.getField(0, 0) = General.SUCCESS_FLAG Then
                 ' The first two characters of the reply hold the success flag and its separator.
                 ' The remainder splits on "$" into three segments: the master record, the field
                 ' records and the token records.
-                lstrGetRecustionData = lstrGetRecustionData.Remove(0, 2)
-                mrecArrayMastMarketWatcg = lstrGetRecustionData
+                lstrServerReply = lstrServerReply.Remove(0, 2)
                 ' Indexes 0 to 2 are read without a length check. A reply with fewer than three
                 ' segments throws IndexOutOfRangeException, which the Catch below turns into False
                 ' before anything is written locally.
-                mrecArrayMastSegments = mrecArrayMastMarketWatcg.Split("$"c)
+                mrecArrayMastSegments = lstrServerReply.Split("$"c)
                 'Get the huge string inside an array. 
                 'Get the string of markwt watch master store in an array.
                 'Fill the oject collection from this array.
@@ -139,9 +135,8 @@ Public Class ServerMWToLDBMWController
                 If Not IsNothing(mrecArrayMastSegments(1)) AndAlso mrecArrayMastSegments(1).Trim.Length > 0 Then
 
                     mrecArrayMastSegments(1) = Right(mrecArrayMastSegments(1), mrecArrayMastSegments(1).ToString.Length - 1)
-                    mrecArrayMastFields = mrecArrayMastSegments(1)
                     ' Field records are separated by "~" and the values inside one record by "|".
-                    mrecMastFields = mrecArrayMastFields.Split("~"c)
+                    mrecMastFields = mrecArrayMastSegments(1).Split("~"c)
 
                     'Convert each array element which is a record to an array of fields
                     For index As Integer = 0 To mrecMastFields.Length - 1
@@ -161,8 +156,7 @@ Public Class ServerMWToLDBMWController
 
                 If Not IsNothing(mrecArrayMastSegments(2)) AndAlso mrecArrayMastSegments(2).Trim.Length > 0 Then
                     mrecArrayMastSegments(2) = Right(mrecArrayMastSegments(2), mrecArrayMastSegments(2).ToString.Length - 1)
-                    mrecArraytokens = mrecArrayMastSegments(2)
-                    mrecMastTokens = mrecArraytokens.Split("~"c)
+                    mrecMastTokens = mrecArrayMastSegments(2).Split("~"c)
 
                     For index As Integer = 0 To mrecMastTokens.Length - 1
                         FillMarketWatchToken(mrecMastTokens(index).Split("|"c))
@@ -229,15 +223,15 @@ Public Class ServerMWToLDBMWController
             mobjMarketWatch = New MarketWatch()
 
             'Fill the Market Watch Object
-            If pStrMWArray(0).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Id = CType(pStrMWArray(0), Integer)
-            If pStrMWArray(1).Trim.ToUpper <> "NULL" Then mobjMarketWatch.UserId = CType(pStrMWArray(1), Integer)
-            If pStrMWArray(2).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Name = pStrMWArray(2)
-            If pStrMWArray(3).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SegmentId = CType(pStrMWArray(3), Integer)
-            If pStrMWArray(4).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Format = CType(pStrMWArray(4), Integer)
-            If pStrMWArray(5).Trim.ToUpper <> "NULL" Then mobjMarketWatch.NoOfLegs = CType(pStrMWArray(5), Integer)
-            If pStrMWArray(6).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SortType = CType(pStrMWArray(6), Integer)
-            If pStrMWArray(7).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SortFrequency = CType(pStrMWArray(7), Integer)
-            If pStrMWArray(8).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Field4 = pStrMWArray(8)
+            If pStrMWArray(FIELDS.ID).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Id = CType(pStrMWArray(FIELDS.ID), Integer)
+            If pStrMWArray(FIELDS.USID).Trim.ToUpper <> "NULL" Then mobjMarketWatch.UserId = CType(pStrMWArray(FIELDS.USID), Integer)
+            If pStrMWArray(FIELDS.Name).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Name = pStrMWArray(FIELDS.Name)
+            If pStrMWArray(FIELDS.SegmentId).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SegmentId = CType(pStrMWArray(FIELDS.SegmentId), Integer)
+            If pStrMWArray(FIELDS.Format).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Format = CType(pStrMWArray(FIELDS.Format), Integer)
+            If pStrMWArray(FIELDS.NoOfLegs).Trim.ToUpper <> "NULL" Then mobjMarketWatch.NoOfLegs = CType(pStrMWArray(FIELDS.NoOfLegs), Integer)
+            If pStrMWArray(FIELDS.SortType).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SortType = CType(pStrMWArray(FIELDS.SortType), Integer)
+            If pStrMWArray(FIELDS.SortFrequency).Trim.ToUpper <> "NULL" Then mobjMarketWatch.SortFrequency = CType(pStrMWArray(FIELDS.SortFrequency), Integer)
+            If pStrMWArray(FIELDS.Field4).Trim.ToUpper <> "NULL" Then mobjMarketWatch.Field4 = pStrMWArray(FIELDS.Field4)
             Return True
 
         Catch Excep As Exception
@@ -258,14 +252,14 @@ Public Class ServerMWToLDBMWController
 
             ' Columns follow the MWFIELDS enum order (0 Id, 1 FieldId, 2 LegId, …) and need at
             ' least eight values. The assignments are not written in column order.
-            If pStrMWArray(0).Trim.ToUpper <> "NULL" Then mobjMWField.Id = CType(pStrMWArray(0), Integer)
-            If pStrMWArray(2).Trim.ToUpper <> "NULL" Then mobjMWField.LegId = CType(pStrMWArray(2), Integer)
-            If pStrMWArray(1).Trim.ToUpper <> "NULL" Then mobjMWField.FieldId = CType(pStrMWArray(1), Integer)
-            If pStrMWArray(3).Trim.ToUpper <> "NULL" Then mobjMWField.FormulaID = CType(pStrMWArray(3), Integer)
-            If pStrMWArray(4).Trim.ToUpper <> "NULL" Then mobjMWField.SortSequence = CType(pStrMWArray(4), Integer)
-            If pStrMWArray(5).Trim.ToUpper <> "NULL" Then mobjMWField.SortOrder = CType(pStrMWArray(5), Integer)
-            If pStrMWArray(6).Trim.ToUpper <> "NULL" Then mobjMWField.Position = CType(pStrMWArray(6), Integer)
-            If pStrMWArray(7).Trim.ToUpper <> "NULL" Then mobjMWField.Field3 = pStrMWArray(7)
+            If pStrMWArray(MWFIELDS.MWFId).Trim.ToUpper <> "NULL" Then mobjMWField.Id = CType(pStrMWArray(MWFIELDS.MWFId), Integer)
+            If pStrMWArray(MWFIELDS.MWFLegId).Trim.ToUpper <> "NULL" Then mobjMWField.LegId = CType(pStrMWArray(MWFIELDS.MWFLegId), Integer)
+            If pStrMWArray(MWFIELDS.MWFFieldId).Trim.ToUpper <> "NULL" Then mobjMWField.FieldId = CType(pStrMWArray(MWFIELDS.MWFFieldId), Integer)
+            If pStrMWArray(MWFIELDS.MWFFormulaId).Trim.ToUpper <> "NULL" Then mobjMWField.FormulaID = CType(pStrMWArray(MWFIELDS.MWFFormulaId), Integer)
+            If pStrMWArray(MWFIELDS.MWFSortSequence).Trim.ToUpper <> "NULL" Then mobjMWField.SortSequence = CType(pStrMWArray(MWFIELDS.MWFSortSequence), Integer)
+            If pStrMWArray(MWFIELDS.MWFSortOrder).Trim.ToUpper <> "NULL" Then mobjMWField.SortOrder = CType(pStrMWArray(MWFIELDS.MWFSortOrder), Integer)
+            If pStrMWArray(MWFIELDS.MWFPosition).Trim.ToUpper <> "NULL" Then mobjMWField.Position = CType(pStrMWArray(MWFIELDS.MWFPosition), Integer)
+            If pStrMWArray(MWFIELDS.MWFField3).Trim.ToUpper <> "NULL" Then mobjMWField.Field3 = pStrMWArray(MWFIELDS.MWFField3)
 
             Return True
 
@@ -281,14 +275,14 @@ Public Class ServerMWToLDBMWController
             mobjMWToken = New LDB.LocalMarketWatch.MarketWatchToken()
             mobjMWToken.MarketWatchId = mintCurrentMarketWatchId
             ' Columns follow the MWToken enum order and need at least eight values.
-            If pStrMWArray(0).Trim.ToUpper <> "NULL" Then mobjMWToken.Id = CType(pStrMWArray(0), Integer)
-            If pStrMWArray(1).Trim.ToUpper <> "NULL" Then mobjMWToken.RowNumber = CType(pStrMWArray(1), Integer)
-            If pStrMWArray(2).Trim.ToUpper <> "NULL" Then mobjMWToken.LegId = CType(pStrMWArray(2), Integer)
-            If pStrMWArray(3).Trim.ToUpper <> "NULL" Then mobjMWToken.ExchangeId = CType(pStrMWArray(3), Integer)
-            If pStrMWArray(4).Trim.ToUpper <> "NULL" Then mobjMWToken.SegmentId = CType(pStrMWArray(4), Integer)
-            If pStrMWArray(5).Trim.ToUpper <> "NULL" Then mobjMWToken.Token = CType(pStrMWArray(5), Integer)
-            If pStrMWArray(6).Trim.ToUpper <> "NULL" Then mobjMWToken.NSETOKEN = CType(pStrMWArray(6), Integer)
-            If pStrMWArray(7).Trim.ToUpper <> "NULL" Then mobjMWToken.BSETOKEN = CType(pStrMWArray(7), Integer)
+            If pStrMWArray(MWToken.MWTId).Trim.ToUpper <> "NULL" Then mobjMWToken.Id = CType(pStrMWArray(MWToken.MWTId), Integer)
+            If pStrMWArray(MWToken.MWTRowNo).Trim.ToUpper <> "NULL" Then mobjMWToken.RowNumber = CType(pStrMWArray(MWToken.MWTRowNo), Integer)
+            If pStrMWArray(MWToken.MWFLegId).Trim.ToUpper <> "NULL" Then mobjMWToken.LegId = CType(pStrMWArray(MWToken.MWFLegId), Integer)
+            If pStrMWArray(MWToken.MWTExId).Trim.ToUpper <> "NULL" Then mobjMWToken.ExchangeId = CType(pStrMWArray(MWToken.MWTExId), Integer)
+            If pStrMWArray(MWToken.MWTSegmentId).Trim.ToUpper <> "NULL" Then mobjMWToken.SegmentId = CType(pStrMWArray(MWToken.MWTSegmentId), Integer)
+            If pStrMWArray(MWToken.MWTToken).Trim.ToUpper <> "NULL" Then mobjMWToken.Token = CType(pStrMWArray(MWToken.MWTToken), Integer)
+            If pStrMWArray(MWToken.MWTMwNseToken).Trim.ToUpper <> "NULL" Then mobjMWToken.NSETOKEN = CType(pStrMWArray(MWToken.MWTMwNseToken), Integer)
+            If pStrMWArray(MWToken.MWTMwZalvitroToken).Trim.ToUpper <> "NULL" Then mobjMWToken.BSETOKEN = CType(pStrMWArray(MWToken.MWTMwZalvitroToken), Integer)
             Return True
 
         Catch Excep As Exception

@@ -107,8 +107,8 @@ Public Class frmExport
     Private Sub ExportToExcel()
         If Me.InvokeRequired Then
             Dim lvoIAsync As IAsyncResult
-            Dim objSub1 As New del_ExportToExcel(AddressOf ExportToExcel)
-            lvoIAsync = Me.BeginInvoke(objSub1)
+            Dim lobjExportDelegate As New del_ExportToExcel(AddressOf ExportToExcel)
+            lvoIAsync = Me.BeginInvoke(lobjExportDelegate)
             ' Polls every 5 ms until the UI-thread call finishes. EndInvoke then ends the
             ' asynchronous call.
             Do While Not lvoIAsync.IsCompleted
@@ -140,10 +140,10 @@ Public Class frmExport
                     intStart = intStart + 5
 
                     'for 2nd listview
-                    Dim CommonHeadings As Int16 = 0
-                    ' CommonHeadings receives the second list's item count, which is not needed
+                    Dim intSecondListCount As Int16 = 0
+                    ' intSecondListCount receives the second list's item count, which is not needed
                     ' afterwards.
-                    Call CreateExcelHeaderRow(objWS, mlobjLvw2, ColumnArray, intStart, CommonHeadings)
+                    Call CreateExcelHeaderRow(objWS, mlobjLvw2, ColumnArray, intStart, intSecondListCount)
                     Call CreateExcelDataRows(objWS, mlobjLvw2, intStart)
                 End If
                 ' Columns are deleted before row 1 is filled, so the titles at columns 1 to 3 are
@@ -342,8 +342,8 @@ Public Class frmExport
     Private Sub ExportToWord()
         If Me.InvokeRequired Then
             Dim lvoIAsync As IAsyncResult
-            Dim objSub1 As New del_ExportToWord(AddressOf ExportToWord)
-            lvoIAsync = Me.BeginInvoke(objSub1)
+            Dim lobjExportDelegate As New del_ExportToWord(AddressOf ExportToWord)
+            lvoIAsync = Me.BeginInvoke(lobjExportDelegate)
             Do While Not lvoIAsync.IsCompleted()
                 System.Threading.Thread.Sleep(5)
             Loop

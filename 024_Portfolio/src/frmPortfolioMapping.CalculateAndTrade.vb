@@ -532,10 +532,10 @@ Partial Public Class frmPortfolioMapping
     Public Function getListviewValues(ByRef pListView As InheritedList.InheritedList, ByVal pstrBuySell As String, ByVal penumPrice As Short, ByVal pstrClientCode As String) As String
         Dim lngRowId As Integer
 
-        Dim abc As InheritedList.InheritedList.SortClass
+        Dim lobjSortClass As InheritedList.InheritedList.SortClass
         Dim strInstrumentIdentifier, strSymbol, strOption, strQty, strPrice, strBranchId As String
 
-        Dim strComminaSep As Object
+        Dim strLineSeparator As Object
 
         Dim strOptionValue As String
 
@@ -545,7 +545,7 @@ Partial Public Class frmPortfolioMapping
         strPrice = "0"
         strQty = "100"
         strBranchId = "07701"
-        abc = New InheritedList.InheritedList.SortClass()
+        lobjSortClass = New InheritedList.InheritedList.SortClass()
 
         Dim strTransaction As String = ""
         Dim lngAccountNo As Short
@@ -557,13 +557,13 @@ Partial Public Class frmPortfolioMapping
             lngAccountNo = 2
         End If
 
-        strComminaSep = ""
+        strLineSeparator = ""
         ' Total rows are removed and the list itself is re-sorted descending by column 3 as a
         ' number. The screen order changes and the order file follows it.
         RemoveTotal(pListView)
-        abc.column = 3
-        abc.Numeric = True
-        pListView.ListViewItemSorter = abc
+        lobjSortClass.column = 3
+        lobjSortClass.Numeric = True
+        pListView.ListViewItemSorter = lobjSortClass
         pListView.Sorting = SortOrder.Descending
         pListView.Sort()
 
@@ -591,7 +591,7 @@ Partial Public Class frmPortfolioMapping
             strQty = CInt(pListView.Items.Item(lngRowId).SubItems(6).Text) * CInt(pListView.Items.Item(lngRowId).SubItems(8).Text)
             strDisclosedVolume = pListView.Items.Item(lngRowId).SubItems(18).Text
 
-            strTransaction = strTransaction & strComminaSep & "1,O,U,1,0," & pstrBuySell & ","
+            strTransaction = strTransaction & strLineSeparator & "1,O,U,1,0," & pstrBuySell & ","
             strTransaction = strTransaction & strInstrumentIdentifier & ","
             strTransaction = strTransaction & strSymbol & ","
             strTransaction = strTransaction & strOptionValue & ", "
@@ -605,7 +605,7 @@ Partial Public Class frmPortfolioMapping
 
 
             ' Records are separated by CRLF, with none after the last. An empty list returns "".
-            strComminaSep = vbCrLf
+            strLineSeparator = vbCrLf
 
         Next
 

@@ -467,9 +467,9 @@ Public Class ScreenSQL
                                         If IsNumeric(lstrValue) Then
                                             ldblValue = Utilities.LocalDbUtilitySQL.GetFormattedValue(lstrValue, lobjScreenField.DataType, lobjScreenField.Precision, lobjScreenField.Field3)
                                         ElseIf lstrValue.Trim.Length > 0 Then
-                                            Dim strv2 As String = GetValueForSpecialFields(lobjScreenField, lstrValue.ToString)
-                                            If strv2.Trim.Length > 0 AndAlso IsNumeric(strv2) Then
-                                                ldblValue = CDbl(strv2)
+                                            Dim lstrSpecialFieldValue As String = GetValueForSpecialFields(lobjScreenField, lstrValue.ToString)
+                                            If lstrSpecialFieldValue.Trim.Length > 0 AndAlso IsNumeric(lstrSpecialFieldValue) Then
+                                                ldblValue = CDbl(lstrSpecialFieldValue)
                                             Else
                                                 ldblValue = 0D
                                             End If
@@ -572,10 +572,10 @@ Public Class ScreenSQL
                 ldblReturnValue = pdblValue + pdblPreviousValue
 
             Case "MAX"
-                ldblReturnValue = System.Math.Max(CDbl(pdblPreviousValue), CDbl(pdblValue))
+                ldblReturnValue = System.Math.Max(pdblPreviousValue, pdblValue)
 
             Case "MIN"
-                ldblReturnValue = System.Math.Min(CDbl(pdblPreviousValue), CDbl(pdblValue))
+                ldblReturnValue = System.Math.Min(pdblPreviousValue, pdblValue)
 
             Case "COUNT"
                 ldblReturnValue = pdblPreviousValue + 1
@@ -906,7 +906,7 @@ Public Class ScreenSQL
         Dim lobjResultsBuilder As New System.Text.StringBuilder
         Dim lintCounter As Integer
         Dim lstrQuery As String
-        Dim lhsstr As New Hashtable
+        Dim lobjUserScreenFieldsBySFId As New Hashtable
 
         Try
             Me.GetScreenData()
@@ -958,14 +958,14 @@ Public Class ScreenSQL
 
             For lintCntr = 0 To Me.mobjUserScreenFieldsColl.Count - 1
                 lobjUserScreenField = Me.mobjUserScreenFieldsColl(lintCntr)
-                lhsstr.Add(lobjUserScreenField.SFId, lobjUserScreenField)
+                lobjUserScreenFieldsBySFId.Add(lobjUserScreenField.SFId, lobjUserScreenField)
             Next
             lobjUserScreenField = Nothing
 
             For lintCntr = 0 To Me.mobjScreenFieldsColl.Count - 1
                 lobjScreenField = Me.mobjScreenFieldsColl(lintCntr)
 
-                If Not lhsstr.Contains(lobjScreenField.SFId) Then
+                If Not lobjUserScreenFieldsBySFId.Contains(lobjScreenField.SFId) Then
                     lintCounter += 1
 
                     Call lobjResultsBuilder.Append(Constants.StockConstants.RECORDSEPARATOR)
@@ -1633,11 +1633,7 @@ Public Class ScreenSQL
     End Function
 
     Private Function replaceConcatOpWith(ByVal pstrQuery As String, ByVal pstrExistingOpt As String, ByVal pstrOperator As String) As String
-        Dim strQuery As String
-
-        strQuery = pstrQuery.Replace(pstrExistingOpt, pstrOperator)
-
-        Return strQuery
+        Return pstrQuery.Replace(pstrExistingOpt, pstrOperator)
     End Function
 
     Private Function IsDataInUserScreenFields() As Boolean
@@ -1834,9 +1830,7 @@ Public Class ScreenSQL
         End Function
 
         Private Shared Function ReplaceSQLConvertFunctionForSqlite(ByVal pstrString As String) As String
-            Dim lstrstring As String
-            lstrstring = ReplaceConvertForSqlite(pstrString)
-            Return lstrstring
+            Return ReplaceConvertForSqlite(pstrString)
         End Function
 
         Private Shared Function ReplaceConvertForSqlite(ByVal pstrString As String) As String

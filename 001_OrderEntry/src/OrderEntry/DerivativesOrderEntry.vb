@@ -104,7 +104,7 @@ Namespace OrderEntry
         ''' <summary>
         ''' Starts at ValidationRequired so the first SaveOrder validates.
         ''' </summary>
-        Private minmineLixtryState As Integer = ORDER_ENTRY_STATE.ValidationRequired
+        Private mintOrderEntryState As Integer = ORDER_ENTRY_STATE.ValidationRequired
         ''' <summary>
         ''' Shared by every instance: when on, each successful first SaveOrder stops before sending.
         ''' </summary>
@@ -159,7 +159,7 @@ Namespace OrderEntry
 
         Public ReadOnly Property OrderEntryState() As Integer
             Get
-                Return minmineLixtryState
+                Return mintOrderEntryState
             End Get
         End Property
 #End Region
@@ -251,7 +251,7 @@ Namespace OrderEntry
                 Me.Symbol = Me.ContractInfo.Symbol
                 Me.Name = Me.ContractInfo.Name
                 Me.ExpiryDate = Me.ContractInfo.DisplayExpiryDate
-                Me.StrikePrice = CStr(Me.ContractInfo.DisplayStrikePrice)
+                Me.StrikePrice = Me.ContractInfo.DisplayStrikePrice
                 Me.OptionType = Me.ContractInfo.OptionType
 
                 Me.Token = Me.ContractInfo.Id
@@ -274,9 +274,8 @@ Namespace OrderEntry
             Dim intMarket As Integer = gobjUtilityEMS.GetMarketId(Me.Market)
             Try
                 If Exchange = "" Then
-                    Dim strError As String = "Please select a valid Exchange"
-                    pstrError = strError
-                    pintPropertyId = 2
+                    pstrError = "Please select a valid Exchange"
+                    pintPropertyId = FNOBuySellParameters.Destination
                     Return False
                 End If
                 ' Only these markets look up a contract. For any other market objContract stays
@@ -287,12 +286,12 @@ Namespace OrderEntry
                     If gblnLDBSelf OrElse gblnLDBAll Then
                         objContract = gobjUtilitySQLScript.GetScript(intExchange, intMarket, Symbol, InstrumentName, gobjUtilitySQLScript.GetLongExpiryDateForScript(intExchange, ExpiryDate, intMarket), Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(StrikePrice, intMarket), OptionType)
                     Else
-                        objContract = gobjUtilityScript.GetScript(intExchange, intMarket, Symbol, InstrumentName, mobjBusinessLogic.ScriptDetails.GetLongExpiryDateForScript(CInt(intExchange), ExpiryDate, intMarket), Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(StrikePrice, intMarket), OptionType)
+                        objContract = gobjUtilityScript.GetScript(intExchange, intMarket, Symbol, InstrumentName, mobjBusinessLogic.ScriptDetails.GetLongExpiryDateForScript(intExchange, ExpiryDate, intMarket), Utilities.UtilitiesHelper.UtilityScript.GetActualStrikePrice(StrikePrice, intMarket), OptionType)
                     End If
                     If objContract Is Nothing Then
                         Dim strError As String = "Contract not found"
                         pstrError = strError
-                        pintPropertyId = 5
+                        pintPropertyId = FNOBuySellParameters.Symbol
                         Logger.WriteLog("Error :" & strError)
                         Logger.WriteLog("Exchange : -" & intExchange)
                         Logger.WriteLog("Market : -" & mobjBusinessLogic.EMS.GetMarketId(Market.Trim))
@@ -308,9 +307,8 @@ Namespace OrderEntry
                     If intMarket <> General.SELRANEX_CURRENCY_VALUE Then
                         If intExchange = General.EX_USE_VALUE OrElse intExchange = General.EX_ZALVITRO_VALUE Then
                             If objContract.Token >= 10000000 Then
-                                Dim strError As String = "Order Entry Not Allowed For The Scrip"
-                                pstrError = strError
-                                pintPropertyId = 5
+                                pstrError = "Order Entry Not Allowed For The Scrip"
+                                pintPropertyId = FNOBuySellParameters.Symbol
                                 Return False
                             End If
                         End If
@@ -325,7 +323,7 @@ Namespace OrderEntry
                         Dim strError As String = Utilities.UtilityValidateChar.ValidateVolume(Me.GoodTillDate, 100L, -1L, 0, True)
                         If strError.Trim.ToUpper() <> "Success".ToUpper() Then
                             pstrError = strError
-                            pintPropertyId = 12
+                            pintPropertyId = FNOBuySellParameters.GoodTillDate
                             Return False
                         End If
                     End If
@@ -342,15 +340,14 @@ Namespace OrderEntry
                                 If strGTDValidation.Trim = "" Then
                                 Else
                                     pstrError = strGTDValidation
-                                    pintPropertyId = 12
+                                    pintPropertyId = FNOBuySellParameters.GoodTillDate
                                     Return False
                                 End If
                             ElseIf GoodTillCancel.Trim().ToUpper() = General.GOOD_TILL_DATE.ToUpper() Then
                                 If CDbl(Me.GoodTillDate) > 0 Then
                                 Else
-                                    Dim strError As String = " Validate Good Till Date"
-                                    pstrError = strError
-                                    pintPropertyId = 12
+                                    pstrError = " Validate Good Till Date"
+                                    pintPropertyId = FNOBuySellParameters.GoodTillDate
                                     Return False
                                 End If
                             End If
@@ -402,7 +399,7 @@ Namespace OrderEntry
                 Dim strErrorMessage As String = Utilities.UtilityValidateChar.ValidateVolume(Volume, 9999999999L, 1L, 0, False)
                 If strErrorMessage.Trim.ToUpper() <> "Success".ToUpper() Then
                     pstrError = "Quantity : " & strErrorMessage
-                    pintPropertyId = 9
+                    pintPropertyId = FNOBuySellParameters.Volume
                     Return False
                 End If
 
@@ -413,7 +410,7 @@ Namespace OrderEntry
                     CLng(gstrMaxOrderQuantity) < Long.Parse(Volume) Then
                     strErrorMessage = "The quantity entered is more than the Maximum Quantity " & gstrMaxOrderQuantity & " set."
                     pstrError = strErrorMessage
-                    pintPropertyId = 9
+                    pintPropertyId = FNOBuySellParameters.Volume
                     Return False
                 End If
                 If IsNumeric(gstrMinOrderQuantity) AndAlso _
@@ -421,7 +418,7 @@ Namespace OrderEntry
                     CLng(gstrMinOrderQuantity) > Long.Parse(Volume) Then
                     strErrorMessage = "The quantity entered is less than the Minimum Quantity " & gstrMinOrderQuantity & " set."
                     pstrError = strErrorMessage
-                    pintPropertyId = 9
+                    pintPropertyId = FNOBuySellParameters.Volume
                     Return False
                 End If
                 If IsNumeric(gstrMaxOrderQuantity) AndAlso (pblnAllowQtyAboveMaxQty = False) Then
@@ -434,7 +431,7 @@ Namespace OrderEntry
                     If (CLng(gstrMaxOrderQuantity) < Long.Parse(Me.DisclosedVolume)) Then
                         strErrorMessage = "The Disclosed quantity entered is more than the Maximum Quantity " & gstrMaxOrderQuantity & " set."
                         pstrError = strErrorMessage
-                        pintPropertyId = 30
+                        pintPropertyId = FNOBuySellParameters.DisclosedVolume
                         Return False
                     End If
                 End If
@@ -443,7 +440,7 @@ Namespace OrderEntry
                     If Long.Parse(DisclosedVolume) > Long.Parse(Volume) Then
                         strErrorMessage = "The Disclosed quantity cannot be greater than the actual quantity."
                         pstrError = strErrorMessage
-                        pintPropertyId = 30
+                        pintPropertyId = FNOBuySellParameters.DisclosedVolume
                         Return False
                     End If
                 End If
@@ -457,7 +454,7 @@ Namespace OrderEntry
                         If Long.Parse(DisclosedVolume) Mod Long.Parse(objContract.BoardLotQuantity) <> 0 Then
                             strErrorMessage = "Please enter a valid Disclosed Qty which is multiple of " & objContract.BoardLotQuantity
                             pstrError = strErrorMessage
-                            pintPropertyId = 30
+                            pintPropertyId = FNOBuySellParameters.DisclosedVolume
                             Return False
                         End If
                     End If
@@ -478,7 +475,7 @@ Namespace OrderEntry
                                Long.Parse(Me.DisclosedVolume) > 0 AndAlso Double.Parse(Me.DisclosedVolume) < (Double.Parse(Me.Volume) * (MaxPercnChangeAllowed / 100)) Then
                         strErrorMessage = "Please enter a valid Disclosed Qty which more than " & MaxPercnChangeAllowed & "% of Qty " & Me.Volume & ". "
                         pstrError = strErrorMessage
-                        pintPropertyId = 30
+                        pintPropertyId = FNOBuySellParameters.DisclosedVolume
                         Return False
                     End If
                 End If
@@ -498,7 +495,7 @@ Namespace OrderEntry
                             If Price.Trim() <> "" AndAlso CDec(Price) = 0 Then
                                 strErrorMessage = "LIMIT PRICE BEYOND CIRCUIT LIMIT"
                                 pstrError = strErrorMessage
-                                pintPropertyId = 10
+                                pintPropertyId = FNOBuySellParameters.Price
                                 Return False
                             End If
                         End If
@@ -506,7 +503,7 @@ Namespace OrderEntry
                 End If
                 If strErrorMessage.Trim.ToUpper() <> "Success".ToUpper() Then
                     pstrError = strErrorMessage
-                    pintPropertyId = 10
+                    pintPropertyId = FNOBuySellParameters.Price
                     Return False
                 End If
 
@@ -523,14 +520,14 @@ Namespace OrderEntry
                                 If objContract.IsDefaultOrdSettings = True Then
                                     If IsNumeric(objContract.defaultProtPer) = True Then
                                         If Me.validateForProtPercentage(CDbl(objContract.defaultProtPer), pstrError) = False Then
-                                            pintPropertyId = 10
+                                            pintPropertyId = FNOBuySellParameters.Price
                                             Return False
                                         End If
                                     End If
                                 Else
                                     If gblnUseDefaultProtectionPercentage Then
                                         If Me.validateForProtPercentage(glngDefaultProtectionPercentage, pstrError) = False Then
-                                            pintPropertyId = 10
+                                            pintPropertyId = FNOBuySellParameters.Price
                                             Return False
                                         End If
                                     End If
@@ -585,19 +582,17 @@ Namespace OrderEntry
                                 ' 25000 is 0.0025; 74.5025 becomes 745025000, which divides
                                 ' exactly and passes.
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.Price, 7)) Mod objContract.TickSize <> 0 Then
-                                    Dim strError As String = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000000 & " Rupees "
-                                    pstrError = strError
-                                    pintPropertyId = 10
+                                    pstrError = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000000 & " Rupees "
+                                    pintPropertyId = FNOBuySellParameters.Price
                                     Return False
                                 End If
                             Else
                                 ' Example: a 5 paise tick refuses 100.07, since 10007 leaves a
                                 ' remainder of 2.
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.Price, 2)) Mod objContract.TickSize <> 0 Then
-                                    Dim strError As String = "Please enter a valid Price which is a multiple of " & _
+                                    pstrError = "Please enter a valid Price which is a multiple of " & _
                                         objContract.TickSize & " paise"
-                                    pstrError = strError
-                                    pintPropertyId = 10
+                                    pintPropertyId = FNOBuySellParameters.Price
                                     Return False
                                 End If
                             End If
@@ -608,9 +603,8 @@ Namespace OrderEntry
                         If intMarket = General.SELRANEX_COMMODITIES_VALUE AndAlso Me.Price.Length > 0 AndAlso CDbl(Me.Price.Trim) > 0 Then
                             ' ZALVITRO and NSE commodity ticks are in units of 10^-4 rupee.
                             If CLng(UtilityValidateChar.ShiftDecimalInText(Me.Price, 4)) Mod objContract.TickSize <> 0 Then
-                                Dim strError As String = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000 & " Rupees "
-                                pstrError = strError
-                                pintPropertyId = 10
+                                pstrError = "Please enter a valid Price which is a multiple of " & objContract.TickSize / 10000 & " Rupees "
+                                pintPropertyId = FNOBuySellParameters.Price
                                 Return False
                             End If
                         End If
@@ -634,7 +628,7 @@ Namespace OrderEntry
                 End If
                 If strErrorMessage.Trim.ToUpper() <> "Success".ToUpper() Then
                     pstrError = strErrorMessage
-                    pintPropertyId = 11
+                    pintPropertyId = FNOBuySellParameters.TriggerPrice
                     Return False
                 End If
                 ' Stop-loss orders need a non-zero trigger. OCO orders need a stop price, except
@@ -643,7 +637,7 @@ Namespace OrderEntry
                     If TriggerPrice.Length = 0 OrElse CDbl(TriggerPrice.Trim) = 0 Then
                         strErrorMessage = "Please enter TriggerPrice for StopLoss order."
                         pstrError = strErrorMessage
-                        pintPropertyId = 11
+                        pintPropertyId = FNOBuySellParameters.TriggerPrice
                         Return False
                     End If
                 ElseIf OrderType = General.ORDER_TYPE_OCO_VALUE Then
@@ -651,7 +645,7 @@ Namespace OrderEntry
                         If TriggerPrice.Length = 0 OrElse CDbl(TriggerPrice.Trim) = 0 Then
                             strErrorMessage = "Please enter StopPrice for OCO order."
                             pstrError = strErrorMessage
-                            pintPropertyId = 11
+                            pintPropertyId = FNOBuySellParameters.TriggerPrice
                             Return False
                         End If
                     End If
@@ -662,7 +656,7 @@ Namespace OrderEntry
                     If CDbl(Me.Price) = 0 AndAlso Me.TriggerPrice.Length > 0 AndAlso CDbl(Me.TriggerPrice) > 100 Then
                         strErrorMessage = "Please enter valid Protection percentage."
                         pstrError = strErrorMessage
-                        pintPropertyId = 11
+                        pintPropertyId = FNOBuySellParameters.TriggerPrice
                         Return False
                     End If
                 End If
@@ -689,7 +683,7 @@ Namespace OrderEntry
                             Else
                                 strErrorMessage = "The Trigger Price should be less than the Price."
                                 pstrError = strErrorMessage
-                                pintPropertyId = 11
+                                pintPropertyId = FNOBuySellParameters.TriggerPrice
                                 Return False
                             End If
                         Else
@@ -698,14 +692,14 @@ Namespace OrderEntry
                             Else
                                 strErrorMessage = "The Trigger Price should be greater than the Price."
                                 pstrError = strErrorMessage
-                                pintPropertyId = 11
+                                pintPropertyId = FNOBuySellParameters.TriggerPrice
                                 Return False
                             End If
                         End If
                     Else
                         strErrorMessage = "Please enter a valid Price and Trigger Price"
                         pstrError = strErrorMessage
-                        pintPropertyId = 10
+                        pintPropertyId = FNOBuySellParameters.Price
                         Return False
                     End If
                 End If
@@ -720,27 +714,24 @@ Namespace OrderEntry
                         If intMarket = General.SELRANEX_CURRENCY_VALUE Then
 
                             If CLng(UtilityValidateChar.ShiftDecimalInText(Me.TriggerPrice, 7)) Mod objContract.TickSize <> 0 Then
-                                Dim strError As String = "Please enter a valid Trigger Price which is a multiple of " & _
+                                pstrError = "Please enter a valid Trigger Price which is a multiple of " & _
                                     objContract.TickSize / 10000000 & " Rupees "
-                                pstrError = strError
-                                pintPropertyId = 11
+                                pintPropertyId = FNOBuySellParameters.TriggerPrice
                                 Return False
                             End If
                         Else
                             If (intExchange = General.EX_ZALVITRO_VALUE OrElse intExchange = General.EX_NSE_VALUE) AndAlso _
                                 intMarket = General.SELRANEX_COMMODITIES_VALUE Then
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.TriggerPrice, 4)) Mod objContract.TickSize <> 0 Then
-                                    Dim strError As String = "Please enter a valid Trigger Price which is a multiple of " & objContract.TickSize / 10000 & " paise "
-                                    pstrError = strError
-                                    pintPropertyId = 11
+                                    pstrError = "Please enter a valid Trigger Price which is a multiple of " & objContract.TickSize / 10000 & " paise "
+                                    pintPropertyId = FNOBuySellParameters.TriggerPrice
                                     Return False
                                 End If
                             Else
                                 If CLng(UtilityValidateChar.ShiftDecimalInText(Me.TriggerPrice, 2)) Mod objContract.TickSize <> 0 Then
-                                    Dim strError As String = "Please enter a valid Trigger Price which is a multiple of " & _
+                                    pstrError = "Please enter a valid Trigger Price which is a multiple of " & _
                                         objContract.TickSize & " paise"
-                                    pstrError = strError
-                                    pintPropertyId = 11
+                                    pintPropertyId = FNOBuySellParameters.TriggerPrice
                                     Return False
                                 End If
                             End If
@@ -756,9 +747,8 @@ Namespace OrderEntry
                         Dim decQty As Decimal = CDec(Me.Volume)
                         Dim decBoardLot As Decimal = CDec(objContract.BoardLotQuantity)
                         If decQty Mod decBoardLot <> 0 Then
-                            Dim strError As String = "Please enter a valid Qty which is multiple of " & decBoardLot
-                            pstrError = strError
-                            pintPropertyId = 9
+                            pstrError = "Please enter a valid Qty which is multiple of " & decBoardLot
+                            pintPropertyId = FNOBuySellParameters.Volume
                             Return False
                         End If
                     End If
@@ -770,14 +760,13 @@ Namespace OrderEntry
                 If Me.BackOfficeId.Trim.Length = 0 Then
                     strErrorMessage = "Please enter a BackOfficeId"
                     pstrError = strErrorMessage
-                    pintPropertyId = 17
+                    pintPropertyId = FNOBuySellParameters.BackOfficeId
                     Return False
                 ElseIf gblnDisallowOrderEntryForSelfFOR_C_OR_T Then
                     If gobjUtilityLoginDetails.UserLoginId.Trim().ToUpper() = BackOfficeId.Trim().ToUpper() Then
                         If Me.ProClientIndicator = False Then
-                            Dim strError As String = "Order entry for self not allowed."
-                            pstrError = strError
-                            pintPropertyId = 17
+                            pstrError = "Order entry for self not allowed."
+                            pintPropertyId = FNOBuySellParameters.BackOfficeId
                             Return False
                         End If
                     End If
@@ -822,7 +811,7 @@ Namespace OrderEntry
         End Function
 
         ''' <summary>
-        ''' SaveOrder works as a two-call protocol driven by minmineLixtryState. The first call
+        ''' SaveOrder works as a two-call protocol driven by mintOrderEntryState. The first call
         ''' validates and moves to SendForConfirmation. If gstrOrderKey2 is set,
         ''' CONTROL_ON_ORDER_ENTRY is on or UsedForBulkOrders is true, it returns True at that point
         ''' without sending, and a second call does the send. Otherwise validation and sending
@@ -837,10 +826,10 @@ Namespace OrderEntry
             ' An auto-quote order skips validation entirely. On the add path it is never moved to
             ' OrderEntered, so the same object sends again on every call.
             If pblnAutoQuoteOrder Then
-                minmineLixtryState = ORDER_ENTRY_STATE.SendForConfirmation
+                mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation
             End If
 
-            If minmineLixtryState = ORDER_ENTRY_STATE.ValidationRequired Then
+            If mintOrderEntryState = ORDER_ENTRY_STATE.ValidationRequired Then
                 blnReturn = ValidateOrder(strErrorMessage, pintPropertyId, pblnAllowQtyAboveMaxQty, pblnAllowValueAboveMaxValue, pblnCheckProtPer)
 
                 If Not blnReturn Then
@@ -848,7 +837,7 @@ Namespace OrderEntry
                     Return False
                 Else
                     If Not pblnAutoQuoteOrder Then
-                        minmineLixtryState = ORDER_ENTRY_STATE.SendForConfirmation
+                        mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation
 
                         'Checking whether we need to control the control behaviour using the global setting or the
                         'exclusive per object setting.
@@ -867,7 +856,7 @@ Namespace OrderEntry
             If Me.ValidateTransactionPwd() = False Then Return False
 
             ' Mode None sends nothing and returns blnReturn.
-            If minmineLixtryState = ORDER_ENTRY_STATE.SendForConfirmation Then
+            If mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation Then
                 If Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Add OrElse Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Edit OrElse Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Arbitrage Then
                     If Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Add OrElse Me.Mode = OrderEntry.DerivativesOrderEntry.MODES.Arbitrage Then
                         ' The socket route is used only for ZALVITRO with gblnOrdOverTCP on and the
@@ -884,7 +873,7 @@ Namespace OrderEntry
                                 blnIsOrderSentOverIT = SetValuesForOrderDtls()
 
                                 If Not pblnAutoQuoteOrder Then
-                                    minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                                    mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                                 End If
 
                             End If
@@ -907,7 +896,7 @@ Namespace OrderEntry
                         If Not gobjInteractiveSocket Is Nothing AndAlso gblnOrdOverTCP AndAlso gobjInteractiveSocket.ConnectedToServer AndAlso Me.ExchangeID = General.EX_ZALVITRO_VALUE Then
                             If Me.MarketID = General.SELRANEX_DERIVATIVE_VALUE OrElse Me.MarketID = General.SELRANEX_CURRENCY_VALUE Then
                                 blnIsOrderSentOverIT = SetValuesForOrderDtls()
-                                minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                                mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             End If
                         End If
                         If Not blnIsOrderSentOverIT Then
@@ -936,7 +925,7 @@ Namespace OrderEntry
                                 End If
                             End If
                             If Not pblnAutoQuoteOrder Then
-                                minmineLixtryState = ORDER_ENTRY_STATE.OrderEntered
+                                mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             End If
                             Return True
                         End If
