@@ -583,7 +583,7 @@ Public Class frmUserExchangeIdentifier
         If cmbExchange.Text = Constants.General.EX_ZALVITRO OrElse cmbExchange.Text = Constants.General.EX_USE Then
             txtBrCode.MaxLength = FIELDLENGTHS.BRCODE
         Else
-            txtBrCode.MaxLength = FIELDLENGTHS.BRCODE - 1
+            txtBrCode.MaxLength = 3
         End If
 
     End Sub
