@@ -390,7 +390,7 @@ EndOfControlCollection:                           'Label to determine start of c
                 ' In this branch a ZALVITRO PF kill order only gets ImmediateOrCancel set, and
                 ' OrderType keeps its current value. The OCO test below reads the order's stored
                 ' BookType, not the combo.
-                If mobjOrderEntry.Exchange = EX_ZALVITRO_VALUE AndAlso cboBookType.Text = Constants.General.ORDER_TYPE_PF_KILL Then
+                If mobjOrderEntry.Exchange = EX_ZALVITRO AndAlso cboBookType.Text = Constants.General.ORDER_TYPE_PF_KILL Then
                     mobjOrderEntry.ImmediateOrCancel = True
                 ElseIf mobjOrderEntry.BookType = Constants.General.ORDER_TYPE_OCO Then
                     mobjOrderEntry.OrderType = Constants.General.ORDER_TYPE_OCO_VALUE
