@@ -72,7 +72,7 @@ SETPROTPERCENT:
             txtTriggerPrice.Enabled = True
             txtPrice.Text = "0.00"
             If gobjUtilityEMS.GetExchangeId(cboExchange.Text) <> EX_ZALVITRO_VALUE AndAlso gobjUtilityEMS.GetExchangeId(cboExchange.Text) <> gobjUtilityEMS.GetExchangeId(EX_USE) AndAlso mobjBusinessLogic.EMS.GetMarketId(mobjOrderEntry.Market) = SELRANEX_CURRENCY_VALUE Then
-                ' The price was set to "0.00" just above, so the length test passes, CInt("0.00")
+                ' The price was set to "0.00" just above, so the length test passes, CDbl("0.00")
                 ' is 0, and control falls through to CURRENCYPROT.
                 If txtPrice.Text.Trim.Length Then
                     If txtPrice.Text.Trim = "/" Then
