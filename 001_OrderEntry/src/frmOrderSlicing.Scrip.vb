@@ -207,15 +207,17 @@ Partial Public Class frmOrderSlicing
         cboMarket.SelectedIndex = 0
     End Sub
 
+    Private mintListExchangeId As Integer
+
     Private Sub cboMarket_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboMarket.SelectedIndexChanged
 
         Dim lintMarketId As Integer
         mstrMarketString = cboMarket.Text
         lintMarketId = gobjUtilityEMS.GetMarketId(mstrMarketString)
 
-        ' Choices are rebuilt only when the market actually changes, so a repeated selection keeps
-        ' the chosen symbol and series.
-        If Not lintMarketId = mintMarketId Then
+        ' Choices are rebuilt only when the market or the exchange actually changes, so a repeated
+        ' selection keeps the chosen symbol and series.
+        If Not lintMarketId = mintMarketId OrElse mintExchangeId <> mintListExchangeId Then
             If lintMarketId = Constants.General.SELRANEX_EQUITY_VALUE Then
                 pnlSecuritySearch.Visible = True
                 pnlContractSearch.Visible = False
@@ -241,8 +243,9 @@ Partial Public Class frmOrderSlicing
             End If
 
             ' The market id is recorded only inside this branch, after the panels are switched. A
-            ' change is detected against the last market that was loaded.
+            ' change is detected against the last market and exchange that were loaded.
             mintMarketId = gobjUtilityEMS.GetMarketId(cboMarket)
+            mintListExchangeId = mintExchangeId
         End If
     End Sub
 
