@@ -80,6 +80,22 @@ Public Class OrderScreenEventsTests
     End Sub
 
     ''' <summary>
+    ''' Order slicing from the ATS menu: changing the exchange on the equity market offers that
+    ''' exchange's symbols (INFY is on ZALVITRO's list, not on NSE's).
+    ''' </summary>
+    <Fact>
+    Public Sub OrderSlicingExchangeChangeOffersThatExchangesSymbols()
+        StartTests.InMainWindow("trader1", "trade123", Sub(lfrmMain)
+                                                           lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "AutoOrderSlicing").PerformClick()
+                                                           Dim lfrmSlicing As frmOrderSlicing = Application.OpenForms.OfType(Of frmOrderSlicing)().First()
+                                                           lfrmSlicing.cboExchange.Text = Constants.General.EX_NSE
+                                                           Assert.DoesNotContain("INFY", lfrmSlicing.ctlSymbol.Choices)
+                                                           lfrmSlicing.cboExchange.Text = Constants.General.EX_ZALVITRO
+                                                           Assert.Contains("INFY", lfrmSlicing.ctlSymbol.Choices)
+                                                       End Sub)
+    End Sub
+
+    ''' <summary>
     ''' Quote entry from the menu: the sell price follows the buy price plus the difference, and pro
     ''' client puts the broker's id in the locked account, unchecking it giving the account back.
     ''' </summary>
