@@ -177,7 +177,7 @@ Public Class frmListAuction
     End Sub
 
     Private Sub cboExchanges_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboExchanges.SelectedIndexChanged
-        mstrExchangeId = gobjUtilityEMS.GetExchangeId(cboExchanges.SelectedText)
+        mstrExchangeId = gobjUtilityEMS.GetExchangeId(cboExchanges.Text)
         SetListViewScreenId()
     End Sub
 
