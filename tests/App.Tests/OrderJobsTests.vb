@@ -25,6 +25,22 @@ Public Class OrderJobsTests
         End Try
     End Sub
 
+    ''' <summary>View > Auction Details > ZALVITRO Auctions: the exchange picked in the combo is the one Find lists the auctions of.</summary>
+    <Fact>
+    Public Sub AuctionBookListsTheAuctionsOfThePickedExchange()
+        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
+        Try
+            OrderEntryTests.ClickMenu(lfrmMain, "ZALVITROAuctions")
+            Dim lfrmBook As frmListAuction = ATSJobsTests.OpenForm(Of frmListAuction)()
+            BooksTests.ListedRows("frmListAuction", "8101")
+            lfrmBook.cboExchanges.SelectedIndex = lfrmBook.cboExchanges.FindStringExact(Constants.General.EX_NSE)
+            lfrmBook.cboFind.PerformClick()
+            Assert.Contains(BooksTests.ListedRows("frmListAuction", "7001"), Function(r) r.Contains("7001"))
+        Finally
+            StartTests.CloseMainWindow(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>File > Order > Basket Order > Create Basket: a new basket of two ZALVITRO equities whose weightages make 100% is saved and offered among the user's baskets.</summary>
     <Fact>
     Public Sub CreateBasketSavesABasketThatUserBasketsOffer()
