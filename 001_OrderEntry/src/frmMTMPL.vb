@@ -280,7 +280,7 @@ Public Class frmMTMPL
         mstrValueParameters(12) = "Y"
         mstrValueParameters(13) = "Y"
         mstrValueParameters(14) = "Y"
-        mstrNameParameters(15) = ""
+        mstrValueParameters(15) = ""
 
     End Sub
 
