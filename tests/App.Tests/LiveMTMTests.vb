@@ -34,6 +34,29 @@ Public Class LiveMTMTests
             pBeforeWindow:=AddressOf DisposeLeftNetPosition)
     End Sub
 
+    ''' <summary>
+    ''' The online MTM/PL window of an administrator, refreshed for a client's trade (trader1, user 2), asks for that
+    ''' client's position: its TCS position is added to the window's positions.
+    ''' </summary>
+    <Fact>
+    Public Sub OnlineMTMRefreshFetchesTheClientsPosition()
+        Dim lstrMessage As String = Nothing
+        Assert.True(StartTests.LoginAs("trader1", "trade123", lstrMessage), lstrMessage)
+        ReportsTests.PlaceOrder("2", "11536", "2", "2", "3300")
+        StartTests.InMainWindow("admin", "admin123",
+            Sub(lfrmMain)
+                Dim lobjHash As FieldInfo = GetType(frmMTMPL).GetField("mobjDataHash", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Using lfrmMTM As New frmMTMPL
+                    lfrmMTM.Show()
+                    ' The load's own request (the administrator's positions) is answered first.
+                    StartTests.WaitFor(Function() lobjHash.GetValue(lfrmMTM) IsNot Nothing, 5000)
+                    lfrmMTM.AutoRefresh("2", "11536", "2", "")
+                    Dim lobjPositions As Hashtable = CType(lobjHash.GetValue(lfrmMTM), Hashtable)
+                    Assert.True(lobjPositions IsNot Nothing AndAlso lobjPositions.Keys.Cast(Of String).Any(Function(k) k.StartsWith("11536^2^1^2^")))
+                End Using
+            End Sub)
+    End Sub
+
     ''' <summary>A net position left by an earlier test's window would be brought forward instead of a new one.</summary>
     Private Shared Sub DisposeLeftNetPosition()
         Dim lfrmLeft As Form = TryCast(modMDI.gfrmPopupWinColl("frmListNetPosition"), Form)
