@@ -1099,7 +1099,7 @@ Public Class frmMaintainArbritrageMarketWatch
     ''' Builds the field rows to send: formulas first, then each leg in order. Rows already saved,
     ''' found in the two dictionaries, keep their stored values, including ID and Position. New rows
     ''' are numbered after them. At least one checked item must already be in a dictionary; with
-    ''' none, indexing Count - 1 below throws.
+    ''' none, Max below throws.
     ''' </summary>
     Private Function setMarketWatchField() As MarketWatchFieldParameter()
         Dim lintCount As Integer
@@ -1153,10 +1153,10 @@ Public Class frmMaintainArbritrageMarketWatch
 
         Next
         lobjInActiveMarketWatchFields.Reverse()
-        ' After Reverse, the last element is the first saved row collected, and its Position is
-        ' the base for new rows. Example: a base of 4 and two new fields gives them positions 5
-        ' and 6. Position is a String and is converted to and from Integer here.
-        Dim lintPosition As Integer = lobjInActiveMarketWatchFields(lobjInActiveMarketWatchFields.Count - 1).Position
+        ' The highest Position among the saved rows is the base for new rows. Example: a base of 4
+        ' and two new fields gives them positions 5 and 6. Position is a String and is converted
+        ' to and from Integer here.
+        Dim lintPosition As Integer = lobjInActiveMarketWatchFields.Max(Function(pobjField) CInt(pobjField.Position))
         Dim lshortControlCount As Short = lobjActiveMarketWatchFields.Count
         For lshortControlInnerLoop = 0 To lshortControlCount - 1
             lobjActiveMarketWatchFields(lshortControlInnerLoop).Position = lintPosition + lshortControlInnerLoop + 1
