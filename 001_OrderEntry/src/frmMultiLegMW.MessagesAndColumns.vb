@@ -71,10 +71,11 @@ Partial Public Class frmMultiLegMW
                     If mstrRowKey IsNot Nothing Then
                         If (e.KeyCode = Keys.C) Then
                             mblnIsCopy = True
+                            mintOldRow = ctlMarketWatchControl.CurRow
                         ElseIf (e.KeyCode = Keys.X) Then
                             mblnIsCopy = False
-                            ' Only cut records the source row. Paste moves the row from this index
-                            ' to the current row.
+                            ' Copy and cut record the source row. Paste moves the row from this
+                            ' index to the current row.
                             mintOldRow = ctlMarketWatchControl.CurRow
                         End If
                         mobjSenderMW = Me 'sender
