@@ -86,6 +86,34 @@ Public Class MarketDataTests
     End Sub
 
     ''' <summary>
+    ''' The Top Gainers watch: ACC's row copied (Ctrl+C) and pasted (Ctrl+V) on the last row moves ACC there (the paste
+    ''' moved the first row, RELIANCE, as only a cut recorded the row to move).
+    ''' </summary>
+    <Fact>
+    Public Sub WatchRowCopiedAndPastedMovesThatRow()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "MyMarketWatch")
+        Try
+            Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
+            CType(GetType(frmListMarketWatch).GetProperty("tbMarketwatch", NON_PUBLIC).GetValue(lfrmList), TabControl).SelectedIndex = 1
+            Dim lbtnTopGainers As Button = CType(GetType(frmListMarketWatch).GetProperty("btnTopGainers", NON_PUBLIC).GetValue(lfrmList), Button)
+            Assert.True(StartTests.WaitFor(Function() lbtnTopGainers.CanSelect, 5000))
+            StartTests.RunAnsweringDialog(Function()
+                                              lbtnTopGainers.PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            Dim lfrmWatch As frmMultiLegMW = Application.OpenForms.OfType(Of frmMultiLegMW).First
+            lfrmWatch.ctlMarketWatchControl.OnItemClicked(2, 0)
+            lfrmWatch.frmMultiLegMW_KeyDown(lfrmWatch, New KeyEventArgs(Keys.Control Or Keys.C))
+            lfrmWatch.ctlMarketWatchControl.OnItemClicked(4, 0)
+            lfrmWatch.frmMultiLegMW_KeyDown(lfrmWatch, New KeyEventArgs(Keys.Control Or Keys.V))
+            Assert.Equal("2^2^1~8^2^2~7^2^2~4^2^2~1^2^1", lfrmWatch.GetAllSecurities)
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' File > Market Watch Formula, Add: the builder, given the list's back-office id, saves the formula, and the
     ''' list shows it under that id.
     ''' </summary>
