@@ -384,8 +384,8 @@ Partial Public Class frmOptionAid
     End Sub
 
     ''' <summary>
-    ''' Each box and slider mirror each other. The loop stops because setting a control to the value
-    ''' it already holds raises no ValueChanged. CInt rounds to the nearest integer, and a value
+    ''' Each box and slider mirror each other. A slider writes back only a whole number that the box
+    ''' does not round to, so a box keeps its decimals. CInt rounds to the nearest integer, and a value
     ''' outside the slider's Minimum to Maximum makes TrackBar.Value throw.
     ''' </summary>
     Private Sub nudIntRate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -395,7 +395,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tkbIntRate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles tkbIntRate.ValueChanged
-        nudIntRate.Value = tkbIntRate.Value
+        If CInt(nudIntRate.Value) <> tkbIntRate.Value Then
+            nudIntRate.Value = tkbIntRate.Value
+        End If
     End Sub
 
     Private Sub nudDivRate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
@@ -405,7 +407,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tkbDivRate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles tkbDivRate.ValueChanged
-        nudDivRate.Value = tkbDivRate.Value
+        If CInt(nudDivRate.Value) <> tkbDivRate.Value Then
+            nudDivRate.Value = tkbDivRate.Value
+        End If
     End Sub
 
     Private Sub nudAssetPrice_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) _
