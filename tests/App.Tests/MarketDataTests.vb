@@ -159,6 +159,21 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>View > Options Aid, Manual: interest and dividend rates of 6.75 and 1.25 stay so (their sliders wrote back 7 and 1).</summary>
+    <Fact>
+    Public Sub OptionsAidKeepsTheRatesDecimals()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "OptionsCalculator")
+        Try
+            modMDI.gfrmOptionAid.rdoManual.Checked = True
+            modMDI.gfrmOptionAid.nudIntRate.Value = 6.75D
+            modMDI.gfrmOptionAid.nudDivRate.Value = 1.25D
+            Assert.Equal({6.75D, 1.25D}, {modMDI.gfrmOptionAid.nudIntRate.Value, modMDI.gfrmOptionAid.nudDivRate.Value})
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' View > Charts starts the chart program beside the program, with BusinessLogic.data written for it; a second
     ''' start ends the first, and the log-out ends the second.
