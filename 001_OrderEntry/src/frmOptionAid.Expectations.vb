@@ -12,17 +12,17 @@ Partial Public Class frmOptionAid
     ''' </summary>
     Private Sub nudExpIntRate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nudExpIntRate.ValueChanged
 
-        ' Convert.ToInt32 rounds halves to even, so 2.5 gives 2 and 3.5 gives 4. When that moves
-        ' the track bar, its handler writes the whole number back here and replaces a typed
-        ' fraction. If the track bar already held that number, no event fires and the fraction
-        ' stays.
+        ' Convert.ToInt32 rounds halves to even, so 2.5 gives 2 and 3.5 gives 4. The track bar's
+        ' handler writes back only a whole number that differs, so a typed fraction stays.
         tkbExpIntRate.Value = Convert.ToInt32(nudExpIntRate.Value)
 
     End Sub
 
     Private Sub tkbExpIntRate_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tkbExpIntRate.ValueChanged
 
-        nudExpIntRate.Value = tkbExpIntRate.Value
+        If Convert.ToInt32(nudExpIntRate.Value) <> tkbExpIntRate.Value Then
+            nudExpIntRate.Value = tkbExpIntRate.Value
+        End If
 
     End Sub
 
@@ -34,7 +34,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tkbExpDivident_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tkbExpDivident.ValueChanged
 
-        nudExpDivident.Value = tkbExpDivident.Value
+        If Convert.ToInt32(nudExpDivident.Value) <> tkbExpDivident.Value Then
+            nudExpDivident.Value = tkbExpDivident.Value
+        End If
 
     End Sub
 
@@ -60,7 +62,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tkbExpFirstTarget_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tkbExpFirstTarget.ValueChanged
 
-        nudExpFirstTarget.Value = tkbExpFirstTarget.Value
+        If Convert.ToInt32(nudExpFirstTarget.Value) <> tkbExpFirstTarget.Value Then
+            nudExpFirstTarget.Value = tkbExpFirstTarget.Value
+        End If
 
     End Sub
 
@@ -72,7 +76,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tkbExpSecondTarget_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tkbExpSecondTarget.ValueChanged
 
-        nudExpSecondTarget.Value = tkbExpSecondTarget.Value
+        If Convert.ToInt32(nudExpSecondTarget.Value) <> tkbExpSecondTarget.Value Then
+            nudExpSecondTarget.Value = tkbExpSecondTarget.Value
+        End If
 
     End Sub
 
@@ -84,7 +90,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tkbExpOptionPrice_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tkbExpOptionPrice.ValueChanged
 
-        nudExpOptionPrice.Value = tkbExpOptionPrice.Value
+        If Convert.ToInt32(nudExpOptionPrice.Value) <> tkbExpOptionPrice.Value Then
+            nudExpOptionPrice.Value = tkbExpOptionPrice.Value
+        End If
 
     End Sub
 
@@ -96,7 +104,9 @@ Partial Public Class frmOptionAid
 
     Private Sub tkbExpOptionPriceGoal_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tkbExpOptionPriceGoal.ValueChanged
 
-        nudExpOptionPriceGoal.Value = tkbExpOptionPriceGoal.Value
+        If Convert.ToInt32(nudExpOptionPriceGoal.Value) <> tkbExpOptionPriceGoal.Value Then
+            nudExpOptionPriceGoal.Value = tkbExpOptionPriceGoal.Value
+        End If
 
     End Sub
 
