@@ -47,4 +47,20 @@ Public Class OptionAidChartTests
         End Using
     End Sub
 
+    ''' <summary>Expectations: targets of 912.50 and 1087.75 and a rate of 6.75 stay so (their track bars wrote back 912, 1088 and 7).</summary>
+    <Fact>
+    Public Sub ExpectationsKeepTheTargetsAndRatesDecimals()
+        Dim lobjEMS = Utilities.BusinessLogic.GetInstance().EMS
+        lobjEMS.InitializeEMS(New Integer() {0, 1}, New Integer(1, 1) {}, New Integer(1, 1, 1) {}, 1, 1)
+        GetType(frmOptionAid).Assembly.GetType("modMDI").GetField("gobjUtilityEMS").SetValue(Nothing, lobjEMS)
+
+        Using lfrmAid As New frmOptionAid()
+            lfrmAid.Show()
+            Find(Of NumericUpDown)(lfrmAid, "nudExpFirstTarget").Value = 912.5D
+            Find(Of NumericUpDown)(lfrmAid, "nudExpSecondTarget").Value = 1087.75D
+            Find(Of NumericUpDown)(lfrmAid, "nudExpIntRate").Value = 6.75D
+            Assert.Equal({912.5D, 1087.75D, 6.75D}, {"nudExpFirstTarget", "nudExpSecondTarget", "nudExpIntRate"}.Select(Function(n) Find(Of NumericUpDown)(lfrmAid, n).Value))
+        End Using
+    End Sub
+
 End Class
