@@ -333,6 +333,7 @@ Partial Public Class frmListOrders
         mstrTradeNameParameters(13) = Constants.SearchConstants.PARAMAGGREGATE
         mstrTradeNameParameters(15) = Constants.SearchConstants.PARAMEXPIRYDATE
         mstrTradeNameParameters(16) = Constants.SearchConstants.PARAMORDERNUMBER
+        mstrTradeNameParameters(17) = Constants.TradeBean.f_Number
         mstrTradeNameParameters(18) = Constants.SearchConstants.PARAMSTRIKEPRICE
 
 

@@ -230,6 +230,7 @@ Partial Public Class frmOFSBulkOrderModificationBook
         mstrTradeNameParameters(13) = PARAMAGGREGATE
         mstrTradeNameParameters(15) = PARAMEXPIRYDATE
         mstrTradeNameParameters(16) = PARAMORDERNUMBER
+        mstrTradeNameParameters(17) = TradeBean.f_Number
         mstrTradeNameParameters(18) = PARAMSTRIKEPRICE
     End Sub
 
