@@ -440,7 +440,7 @@ Public Class ConnectionSettings
             mobjConnSettings.ProxyServer = ""
         End If
         If txtProxyServerPort.Text.Trim.Length > 0 Then
-            mobjConnSettings.ProxyPort = Convert.ToInt16(txtProxyServerPort.Text.Trim)
+            mobjConnSettings.ProxyPort = Convert.ToInt32(txtProxyServerPort.Text.Trim)
         Else
             ' A blank port is saved as 80.
             mobjConnSettings.ProxyPort = 80
