@@ -53,7 +53,7 @@ Public Class DefaultOrderSettings
         Try
             Dim lstrQuery As New System.Text.StringBuilder
             lstrQuery.Append("create table ").Append(TABLE_NAME).Append(" ( ")
-            lstrQuery.Append("tokenkey varchar(10), ")
+            lstrQuery.Append("tokenkey varchar(50), ")
             lstrQuery.Append("symbol varchar(50), ")
             lstrQuery.Append("series varchar(10) null, ")
             lstrQuery.Append("scripname varchar(100) null, ")
