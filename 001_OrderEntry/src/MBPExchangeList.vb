@@ -28,9 +28,9 @@ Public Class MBPExchangeList
         Return MyBase.Contains(pintExchangeId)
     End Function
 
-    Public Overloads ReadOnly Property Values() As MBPMarketList
+    Public Overloads ReadOnly Property Values() As ICollection
         Get
-            Return CType(MyBase.Values, MBPMarketList)
+            Return MyBase.Values
         End Get
     End Property
 

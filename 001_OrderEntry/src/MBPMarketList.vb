@@ -47,9 +47,9 @@ Public Class MBPMarketList
         Return MyBase.Contains(pintMarketId)
     End Function
 
-    Public Overloads ReadOnly Property Values() As MBPFieldDataCollection
+    Public Overloads ReadOnly Property Values() As ICollection
         Get
-            Return CType(MyBase.Values, MBPFieldDataCollection)
+            Return MyBase.Values
         End Get
     End Property
 
