@@ -824,7 +824,7 @@ Public Class frmUserStocks
         ' P/L, are spliced into every remaining record before the list control parses the text.
         Splitarray = strComboValuue.Split(CType("~", Char))
         If Splitarray.Length > 0 Then
-            If (Splitarray(0).Substring(0, 1) = "0") Then
+            If (Splitarray(0).StartsWith("0")) Then
                 strHoldingsAsOn = Splitarray(Splitarray.Length - 1)
                 If strHoldingsAsOn.Trim() <> "" Then
                     ' Replacing "~" plus the date text with a space removes the trailing record,
@@ -882,7 +882,7 @@ Public Class frmUserStocks
 
         ' A positive status in field 0, or an empty field 2, is treated as a server message. In
         ' that case the list stays empty and no chart is drawn.
-        If Convert.ToInt16(objRecHelp.getField(0, 0)) > 0 OrElse objRecHelp.getField(0, 2) = "" Then
+        If Val(objRecHelp.getField(0, 0)) > 0 OrElse objRecHelp.getField(0, 2) = "" Then
             Me.Cursor = Cursors.Default
             MyMessage.Show(objRecHelp.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Information)
         Else
