@@ -308,6 +308,33 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>User Stock's Refresh when the server's reply is empty: the list stays empty and the refresh ends without an error.</summary>
+    <Fact>
+    Public Sub UserStockRefreshWithAnEmptyReplyListsNothing()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
+                Dim lobjPort As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+                lobjPort.Start()
+                Dim lintPort As Integer = CType(lobjPort.LocalEndpoint, Net.IPEndPoint).Port
+                lobjPort.Stop()
+                Dim lstrServer As String = modMDI.gobjUtilityConnParameters.SERVER
+                Dim lobjListener As New Net.HttpListener
+                lobjListener.Prefixes.Add("http://127.0.0.1:" & lintPort & "/stocks/")
+                lobjListener.Start()
+                ' Answers the refresh with an empty body.
+                lobjListener.BeginGetContext(Sub(r) lobjListener.EndGetContext(r).Response.Close(), Nothing)
+                modMDI.gobjUtilityConnParameters.SERVER = "127.0.0.1:" & lintPort & "/stocks"
+                Try
+                    StartTests.RunAnsweringDialog(Function() ATSJobsTests.Click(lfrmStocks.btnFind), Nothing)
+                Finally
+                    modMDI.gobjUtilityConnParameters.SERVER = lstrServer
+                    lobjListener.Close()
+                End Try
+                Assert.Equal(0, lfrmStocks.ctlInheritedList.Items.Count)
+            End Sub)
+    End Sub
+
     ''' <summary>The text the screen's browser control shows (under Mono, the address it was sent to).</summary>
     Private Shared Function BrowserText(ByVal pobjParent As Control) As String
         For Each lobjControl As Control In pobjParent.Controls
