@@ -75,6 +75,43 @@ Public Class SettingsTests
             End Sub, {"NewAlert"})
     End Sub
 
+    ''' <summary>
+    ''' User Settings' connection settings: a proxy with a port above 32767 (the port box takes up to 65535) is written
+    ''' to the profile's file.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionSettingsSaveAProxyPortAbove32767()
+        Dim lobjKept As New Dictionary(Of String, String)
+        ' The files the save writes, kept to be put back (Nothing: there was none).
+        For Each lstrFile As String In {Path.Combine(Application.StartupPath, "Settings.txt"), Path.Combine(Application.StartupPath, "ports.txt"), modMDI.CURRENT_SETTINGS_FILE}
+            lobjKept(lstrFile) = If(File.Exists(lstrFile), File.ReadAllText(lstrFile), Nothing)
+        Next
+        Dim lstrProfile As String = modMDI.gstrCurrSettingsFile
+        Using lfrmHost As New Form
+            Dim lctlConnection As New ConnectionSettings
+            lfrmHost.Controls.Add(lctlConnection)
+            lfrmHost.Show()
+            Try
+                lctlConnection.cboConnType.Text = "LAN"
+                lctlConnection.txtProxyServerIP1.Text = "10"
+                lctlConnection.txtProxyServerIP2.Text = "1"
+                lctlConnection.txtProxyServerIP3.Text = "1"
+                lctlConnection.txtProxyServerIP4.Text = "1"
+                lctlConnection.txtProxyServerPort.Text = "40000"
+                ' The save's writing step, past the checks of the other fields.
+                GetType(ConnectionSettings).GetMethod("SaveToConnSettings", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lctlConnection, Nothing)
+                Dim lobjSaved As New ConnSettings
+                lobjSaved.ReadSettings(modMDI.gstrCurrSettingsFile)
+                Assert.Equal({"10.1.1.1", "40000"}, {lobjSaved.ProxyServer, CStr(lobjSaved.ProxyPort)})
+            Finally
+                For Each lobjFile As KeyValuePair(Of String, String) In lobjKept
+                    If lobjFile.Value Is Nothing Then File.Delete(lobjFile.Key) Else File.WriteAllText(lobjFile.Key, lobjFile.Value)
+                Next
+                modMDI.gstrCurrSettingsFile = lstrProfile
+            End Try
+        End Using
+    End Sub
+
     ''' <summary>Request/response log: the servlet list holds every servlet asked, the latest too.</summary>
     <Fact>
     Public Sub RequestLogListsEveryServletAsked()
