@@ -385,7 +385,7 @@ Public Class frmUserStocks
         End If
         ' Pro orders, and ZALVITRO orders for the OWN institutional client, replace the back-office id
         ' with "BROKER" and send indicator "2". All other orders send "1".
-        If mobjCashOrderInfo.ProClientIndicator = True OrElse (mobjCashOrderInfo.Exchange = EX_ZALVITRO_VALUE AndAlso mobjCashOrderInfo.InstitutionalClient.ToUpper() = OWN.ToUpper()) Then
+        If mobjCashOrderInfo.ProClientIndicator = True OrElse (mobjCashOrderInfo.ExchangeID = EX_ZALVITRO_VALUE AndAlso mobjCashOrderInfo.InstitutionalClient.ToUpper() = OWN.ToUpper()) Then
             strValues(11) = "BROKER"
             strValues(22) = "2"
         Else
@@ -407,7 +407,7 @@ Public Class frmUserStocks
             strValues(21) = ""
         End If
 
-        If mobjCashOrderInfo.Exchange = EX_NSE_VALUE Then
+        If mobjCashOrderInfo.ExchangeID = EX_NSE_VALUE Then
             strValues(25) = CStr(0)
         Else
             strValues(25) = CashOrderEntry.GetRetentionTypeId(mobjCashOrderInfo.OrderRetentionStatus.ToUpper())
@@ -430,7 +430,7 @@ Public Class frmUserStocks
         strValues(31) = CashOrderEntry.GetBookTypeId(mobjCashOrderInfo.BookType)
         strValues(33) = mobjCashOrderInfo.SegmentValue
 
-        If mobjCashOrderInfo.Exchange = EX_ZALVITRO_VALUE Then
+        If mobjCashOrderInfo.ExchangeID = EX_ZALVITRO_VALUE Then
             ' For ZALVITRO, SecurityInfo must be a ZALVITROSecurity, or this cast throws.
             strValues(34) = CType(mobjCashOrderInfo.SecurityInfo, Utilities.ZALVITROSecurity).Group
         Else
@@ -438,7 +438,7 @@ Public Class frmUserStocks
         End If
 
         strValues(37) = mobjCashOrderInfo.ExcelFlag
-        If mobjCashOrderInfo.Exchange = EX_ZALVITRO_VALUE AndAlso mobjCashOrderInfo.Market = SELRANEX_EQUITY_VALUE Then
+        If mobjCashOrderInfo.ExchangeID = EX_ZALVITRO_VALUE AndAlso mobjCashOrderInfo.MarketID = SELRANEX_EQUITY_VALUE Then
             ' The blank-price test comes first so CDec is never given an empty string. A blank or
             ' zero price on ZALVITRO equity is the market case that fills slot 38.
             If mobjCashOrderInfo.Price.Trim.Length = 0 OrElse CDec(mobjCashOrderInfo.Price) = Decimal.Zero Then
