@@ -335,6 +335,24 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
+    ''' <summary>User Stock's sell order, built as its square off builds it: an NSE order sends retention 0, and a ZALVITRO one its security's group.</summary>
+    <Fact>
+    Public Sub UserStockSellOrderCarriesItsExchangesRetentionAndGroup()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
+                Dim SellOrder = Function(pstrExchange As String, pobjSecurity As Utilities.SecurityBase)
+                                    Dim lobjOrder As New OrderEntry.CashOrderInfo With {.BackOfficeId = "CL0001", .BookType = Constants.General.ORDER_TYPE_RL_VALUE, .OrderType = Constants.General.ORDER_TYPE_RL_VALUE, .OrderRetentionStatus = Constants.General.EOTODY_VALUE, .Exchange = pstrExchange, .Market = Constants.General.SELRANEX_EQUITY_VALUE, .Price = "2460", .Volume = "5", .SecurityInfo = pobjSecurity}
+                                    Return lfrmStocks.GetValuesCash(lobjOrder)
+                                End Function
+                Dim Reliance = Function(pintExchange As Integer) CType(modMDI.gobjBusinessLogic.ScriptDetails.GetScript(pintExchange, OrderEntryTests.MastersId(pintExchange, 1, Function(s) CType(s, Utilities.SecurityBase).Symbol = "RELIANCE"), 1), Utilities.SecurityBase)
+                Assert.Equal("0", SellOrder(Constants.General.EX_NSE_VALUE, Reliance(2))(25))
+                Dim lobjSecurity As Utilities.ZALVITROSecurity = CType(Reliance(1), Utilities.ZALVITROSecurity)
+                Assert.Equal(lobjSecurity.Group, SellOrder(Constants.General.EX_ZALVITRO_VALUE, lobjSecurity)(34))
+                Assert.NotEqual("", lobjSecurity.Group)
+            End Sub)
+    End Sub
+
     ''' <summary>The text the screen's browser control shows (under Mono, the address it was sent to).</summary>
     Private Shared Function BrowserText(ByVal pobjParent As Control) As String
         For Each lobjControl As Control In pobjParent.Controls
