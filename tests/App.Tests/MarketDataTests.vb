@@ -61,7 +61,7 @@ Public Class MarketDataTests
 
     ''' <summary>
     ''' File > Market Watch, PreDefined, Top Gainers: a market watch opens with the gainers, RELIANCE as the NSE
-    ''' scrip the list names (not the same security on ZALVITRO).
+    ''' scrip the list names (not the same security on ZALVITRO). A row copied and pasted moves to the row pasted on.
     ''' </summary>
     <Fact>
     Public Sub PreDefinedTopGainersOpensAWatchOfTheListsScrips()
@@ -80,29 +80,7 @@ Public Class MarketDataTests
             Assert.True(lfrmWatch IsNot Nothing, lstrMessage)
             ' Masters' id ^ exchange ^ market: RELIANCE (2) and its future (8), ACC (1) and its future (7) on NSE (2), the NIFTY future (4).
             Assert.Equal("2^2^1~8^2^2~1^2^1~7^2^2~4^2^2", lfrmWatch.GetAllSecurities)
-        Finally
-            CloseMain(lfrmMain)
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' The Top Gainers watch: ACC's row copied (Ctrl+C) and pasted (Ctrl+V) on the last row moves ACC there (the paste
-    ''' moved the first row, RELIANCE, as only a cut recorded the row to move).
-    ''' </summary>
-    <Fact>
-    Public Sub WatchRowCopiedAndPastedMovesThatRow()
-        Dim lstrMessage As String = Nothing
-        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "MyMarketWatch")
-        Try
-            Dim lfrmList As frmListMarketWatch = Application.OpenForms.OfType(Of frmListMarketWatch).First
-            CType(GetType(frmListMarketWatch).GetProperty("tbMarketwatch", NON_PUBLIC).GetValue(lfrmList), TabControl).SelectedIndex = 1
-            Dim lbtnTopGainers As Button = CType(GetType(frmListMarketWatch).GetProperty("btnTopGainers", NON_PUBLIC).GetValue(lfrmList), Button)
-            Assert.True(StartTests.WaitFor(Function() lbtnTopGainers.CanSelect, 5000))
-            StartTests.RunAnsweringDialog(Function()
-                                              lbtnTopGainers.PerformClick()
-                                              Return True
-                                          End Function, lstrMessage)
-            Dim lfrmWatch As frmMultiLegMW = Application.OpenForms.OfType(Of frmMultiLegMW).First
+            ' ACC's row copied (Ctrl+C) and pasted (Ctrl+V) on the last row moves ACC there.
             lfrmWatch.ctlMarketWatchControl.OnItemClicked(2, 0)
             lfrmWatch.frmMultiLegMW_KeyDown(lfrmWatch, New KeyEventArgs(Keys.Control Or Keys.C))
             lfrmWatch.ctlMarketWatchControl.OnItemClicked(4, 0)

@@ -4,7 +4,7 @@ Imports Xunit
 <Collection("TradingServer")>
 Public Class OrderJobsTests
 
-    ''' <summary>View > Auction Details > ZALVITRO Auctions: Sell on the checked auction opens its order screen, which sells into it.</summary>
+    ''' <summary>View > Auction Details > ZALVITRO Auctions: Sell on the checked auction opens its order screen, which sells into it; Find lists the auctions of the exchange picked.</summary>
     <Fact>
     Public Sub AuctionSellOpensTheAuctionOrderAndSellsIntoIt()
         Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
@@ -20,19 +20,7 @@ Public Class OrderJobsTests
             lfrmOrder.txtPriceDisplay.Text = "2470"
             Assert.Contains("Order placed successfully", OrderEntryTests.Answered(Sub() lfrmOrder.btnSave.PerformClick()))
             Assert.Contains("SELL|7|2470.00|ZALVITRO", ATSJobsTests.ListedOrders("RELIANCE"))
-        Finally
-            StartTests.CloseMainWindow(lfrmMain)
-        End Try
-    End Sub
-
-    ''' <summary>View > Auction Details > ZALVITRO Auctions: the exchange picked in the combo is the one Find lists the auctions of.</summary>
-    <Fact>
-    Public Sub AuctionBookListsTheAuctionsOfThePickedExchange()
-        Dim lfrmMain As frmMDI = StartTests.OpenMainWindow("trader2", "trade456")
-        Try
-            OrderEntryTests.ClickMenu(lfrmMain, "ZALVITROAuctions")
-            Dim lfrmBook As frmListAuction = ATSJobsTests.OpenForm(Of frmListAuction)()
-            BooksTests.ListedRows("frmListAuction", "8101")
+            ' The exchange picked in the book's combo is the one Find lists the auctions of.
             lfrmBook.cboExchanges.SelectedIndex = lfrmBook.cboExchanges.FindStringExact(Constants.General.EX_NSE)
             lfrmBook.cboFind.PerformClick()
             Assert.Contains(BooksTests.ListedRows("frmListAuction", "7001"), Function(r) r.Contains("7001"))
