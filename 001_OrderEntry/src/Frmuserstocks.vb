@@ -385,7 +385,7 @@ Public Class frmUserStocks
         End If
         ' Pro orders, and ZALVITRO orders for the OWN institutional client, replace the back-office id
         ' with "BROKER" and send indicator "2". All other orders send "1".
-        If mobjCashOrderInfo.ProClientIndicator = True OrElse (mobjCashOrderInfo.Exchange = EX_ZALVITRO_VALUE AndAlso mobjCashOrderInfo.InstitutionalClient.ToUpper() = OWN.ToUpper()) Then
+        If mobjCashOrderInfo.ProClientIndicator = True OrElse (mobjCashOrderInfo.ExchangeID = EX_ZALVITRO_VALUE AndAlso mobjCashOrderInfo.InstitutionalClient.ToUpper() = OWN.ToUpper()) Then
             strValues(11) = "BROKER"
             strValues(22) = "2"
         Else
@@ -407,7 +407,7 @@ Public Class frmUserStocks
             strValues(21) = ""
         End If
 
-        If mobjCashOrderInfo.Exchange = EX_NSE_VALUE Then
+        If mobjCashOrderInfo.ExchangeID = EX_NSE_VALUE Then
             strValues(25) = CStr(0)
         Else
             strValues(25) = CashOrderEntry.GetRetentionTypeId(mobjCashOrderInfo.OrderRetentionStatus.ToUpper())
@@ -430,7 +430,7 @@ Public Class frmUserStocks
         strValues(31) = CashOrderEntry.GetBookTypeId(mobjCashOrderInfo.BookType)
         strValues(33) = mobjCashOrderInfo.SegmentValue
 
-        If mobjCashOrderInfo.Exchange = EX_ZALVITRO_VALUE Then
+        If mobjCashOrderInfo.ExchangeID = EX_ZALVITRO_VALUE Then
             ' For ZALVITRO, SecurityInfo must be a ZALVITROSecurity, or this cast throws.
             strValues(34) = CType(mobjCashOrderInfo.SecurityInfo, Utilities.ZALVITROSecurity).Group
         Else
@@ -438,7 +438,7 @@ Public Class frmUserStocks
         End If
 
         strValues(37) = mobjCashOrderInfo.ExcelFlag
-        If mobjCashOrderInfo.Exchange = EX_ZALVITRO_VALUE AndAlso mobjCashOrderInfo.Market = SELRANEX_EQUITY_VALUE Then
+        If mobjCashOrderInfo.ExchangeID = EX_ZALVITRO_VALUE AndAlso mobjCashOrderInfo.MarketID = SELRANEX_EQUITY_VALUE Then
             ' The blank-price test comes first so CDec is never given an empty string. A blank or
             ' zero price on ZALVITRO equity is the market case that fills slot 38.
             If mobjCashOrderInfo.Price.Trim.Length = 0 OrElse CDec(mobjCashOrderInfo.Price) = Decimal.Zero Then
@@ -824,7 +824,7 @@ Public Class frmUserStocks
         ' P/L, are spliced into every remaining record before the list control parses the text.
         Splitarray = strComboValuue.Split(CType("~", Char))
         If Splitarray.Length > 0 Then
-            If (Splitarray(0).Substring(0, 1) = "0") Then
+            If (Splitarray(0).StartsWith("0")) Then
                 strHoldingsAsOn = Splitarray(Splitarray.Length - 1)
                 If strHoldingsAsOn.Trim() <> "" Then
                     ' Replacing "~" plus the date text with a space removes the trailing record,
@@ -882,7 +882,7 @@ Public Class frmUserStocks
 
         ' A positive status in field 0, or an empty field 2, is treated as a server message. In
         ' that case the list stays empty and no chart is drawn.
-        If Convert.ToInt16(objRecHelp.getField(0, 0)) > 0 OrElse objRecHelp.getField(0, 2) = "" Then
+        If Val(objRecHelp.getField(0, 0)) > 0 OrElse objRecHelp.getField(0, 2) = "" Then
             Me.Cursor = Cursors.Default
             MyMessage.Show(objRecHelp.getField(0, 1), gstrMyTitle, Text, CustomDialogIcons.Information)
         Else

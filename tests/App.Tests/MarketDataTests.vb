@@ -61,7 +61,7 @@ Public Class MarketDataTests
 
     ''' <summary>
     ''' File > Market Watch, PreDefined, Top Gainers: a market watch opens with the gainers, RELIANCE as the NSE
-    ''' scrip the list names (not the same security on ZALVITRO).
+    ''' scrip the list names (not the same security on ZALVITRO). A row copied and pasted moves to the row pasted on.
     ''' </summary>
     <Fact>
     Public Sub PreDefinedTopGainersOpensAWatchOfTheListsScrips()
@@ -80,6 +80,12 @@ Public Class MarketDataTests
             Assert.True(lfrmWatch IsNot Nothing, lstrMessage)
             ' Masters' id ^ exchange ^ market: RELIANCE (2) and its future (8), ACC (1) and its future (7) on NSE (2), the NIFTY future (4).
             Assert.Equal("2^2^1~8^2^2~1^2^1~7^2^2~4^2^2", lfrmWatch.GetAllSecurities)
+            ' ACC's row copied (Ctrl+C) and pasted (Ctrl+V) on the last row moves ACC there.
+            lfrmWatch.ctlMarketWatchControl.OnItemClicked(2, 0)
+            lfrmWatch.frmMultiLegMW_KeyDown(lfrmWatch, New KeyEventArgs(Keys.Control Or Keys.C))
+            lfrmWatch.ctlMarketWatchControl.OnItemClicked(4, 0)
+            lfrmWatch.frmMultiLegMW_KeyDown(lfrmWatch, New KeyEventArgs(Keys.Control Or Keys.V))
+            Assert.Equal("2^2^1~8^2^2~7^2^2~4^2^2~1^2^1", lfrmWatch.GetAllSecurities)
         Finally
             CloseMain(lfrmMain)
         End Try
@@ -126,6 +132,21 @@ Public Class MarketDataTests
             Dim lobjOption As Utilities.ContractBase = CType(modMDI.gobjUtilityScript.GetScript(2, 5, 2), Utilities.ContractBase)
             modMDI.gfrmOptionAid.setExchangeMarket(lobjOption.Id & "^" & lobjOption.ExchangeId & "^" & lobjOption.MarketId, lobjOption)
             Assert.True(StartTests.WaitFor(Function() modMDI.gfrmOptionAid.lblDispFuturePrice.Text = "19872.40", 15000), modMDI.gfrmOptionAid.lblDispFuturePrice.Text)
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
+    ''' <summary>View > Options Aid, Manual: interest and dividend rates of 6.75 and 1.25 stay so (their sliders wrote back 7 and 1).</summary>
+    <Fact>
+    Public Sub OptionsAidKeepsTheRatesDecimals()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "OptionsCalculator")
+        Try
+            modMDI.gfrmOptionAid.rdoManual.Checked = True
+            modMDI.gfrmOptionAid.nudIntRate.Value = 6.75D
+            modMDI.gfrmOptionAid.nudDivRate.Value = 1.25D
+            Assert.Equal({6.75D, 1.25D}, {modMDI.gfrmOptionAid.nudIntRate.Value, modMDI.gfrmOptionAid.nudDivRate.Value})
         Finally
             CloseMain(lfrmMain)
         End Try
