@@ -122,7 +122,7 @@ Public Class MarketDataTests
         End Try
     End Sub
 
-    ''' <summary>View > Options Aid in real time, given the NIFTY option: the future's quote (19872.40) reaches the aid's future price.</summary>
+    ''' <summary>View > Options Aid in real time, given the NIFTY option: the future's quote (19872.40) reaches the aid's future price; rates typed with decimals keep them.</summary>
     <Fact>
     Public Sub OptionsAidTakesTheQuotesInRealTime()
         Dim lstrMessage As String = Nothing
@@ -132,17 +132,7 @@ Public Class MarketDataTests
             Dim lobjOption As Utilities.ContractBase = CType(modMDI.gobjUtilityScript.GetScript(2, 5, 2), Utilities.ContractBase)
             modMDI.gfrmOptionAid.setExchangeMarket(lobjOption.Id & "^" & lobjOption.ExchangeId & "^" & lobjOption.MarketId, lobjOption)
             Assert.True(StartTests.WaitFor(Function() modMDI.gfrmOptionAid.lblDispFuturePrice.Text = "19872.40", 15000), modMDI.gfrmOptionAid.lblDispFuturePrice.Text)
-        Finally
-            CloseMain(lfrmMain)
-        End Try
-    End Sub
-
-    ''' <summary>View > Options Aid, Manual: interest and dividend rates of 6.75 and 1.25 stay so (their sliders wrote back 7 and 1).</summary>
-    <Fact>
-    Public Sub OptionsAidKeepsTheRatesDecimals()
-        Dim lstrMessage As String = Nothing
-        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "OptionsCalculator")
-        Try
+            ' Manual interest and dividend rates of 6.75 and 1.25 stay so.
             modMDI.gfrmOptionAid.rdoManual.Checked = True
             modMDI.gfrmOptionAid.nudIntRate.Value = 6.75D
             modMDI.gfrmOptionAid.nudDivRate.Value = 1.25D

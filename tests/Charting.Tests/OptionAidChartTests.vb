@@ -44,18 +44,7 @@ Public Class OptionAidChartTests
             Assert.Equal(900, lcrtCurve.Series("seriesDownArea").Points(40).XValue, 6)
             Assert.Equal(1150, lcrtCurve.Series("seriesUpArea").Points(40).XValue, 6)
             Assert.Equal("15.87", Find(Of Control)(lfrmAid, "txtExpProbPriceLessThen").Text)
-        End Using
-    End Sub
-
-    ''' <summary>Expectations: targets of 912.50 and 1087.75 and a rate of 6.75 stay so (their track bars wrote back 912, 1088 and 7).</summary>
-    <Fact>
-    Public Sub ExpectationsKeepTheTargetsAndRatesDecimals()
-        Dim lobjEMS = Utilities.BusinessLogic.GetInstance().EMS
-        lobjEMS.InitializeEMS(New Integer() {0, 1}, New Integer(1, 1) {}, New Integer(1, 1, 1) {}, 1, 1)
-        GetType(frmOptionAid).Assembly.GetType("modMDI").GetField("gobjUtilityEMS").SetValue(Nothing, lobjEMS)
-
-        Using lfrmAid As New frmOptionAid()
-            lfrmAid.Show()
+            ' Targets and a rate typed with decimals keep them.
             Find(Of NumericUpDown)(lfrmAid, "nudExpFirstTarget").Value = 912.5D
             Find(Of NumericUpDown)(lfrmAid, "nudExpSecondTarget").Value = 1087.75D
             Find(Of NumericUpDown)(lfrmAid, "nudExpIntRate").Value = 6.75D
