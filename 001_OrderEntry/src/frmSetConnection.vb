@@ -155,7 +155,7 @@ Public Class frmSetConnection
             mobjConnSettings.ProxyServer = ""
         End If
         If txtProxyServerPort.Text.Trim.Length > 0 Then
-            mobjConnSettings.ProxyPort = Convert.ToInt16(txtProxyServerPort.Text.Trim)
+            mobjConnSettings.ProxyPort = Convert.ToInt32(txtProxyServerPort.Text.Trim)
         Else
             ' Only reached when every proxy field is blank, because validation requires the port
             ' whenever any proxy field is filled.
