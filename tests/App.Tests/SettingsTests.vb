@@ -76,8 +76,8 @@ Public Class SettingsTests
     End Sub
 
     ''' <summary>
-    ''' User Settings' connection settings: a proxy with a port above 32767 (the port box takes up to 65535) is written
-    ''' to the profile's file.
+    ''' User Settings' connection settings, and Tools > Connection Settings: a proxy with a port above 32767 (the port box
+    ''' takes up to 65535) is written to the profile's file.
     ''' </summary>
     <Fact>
     Public Sub ConnectionSettingsSaveAProxyPortAbove32767()
@@ -103,6 +103,14 @@ Public Class SettingsTests
                 Dim lobjSaved As New ConnSettings
                 lobjSaved.ReadSettings(modMDI.gstrCurrSettingsFile)
                 Assert.Equal({"10.1.1.1", "40000"}, {lobjSaved.ProxyServer, CStr(lobjSaved.ProxyPort)})
+                ' Tools > Connection Settings writes the same port.
+                Using lfrmConnection As New frmSetConnection
+                    lfrmConnection.Show()
+                    lfrmConnection.txtProxyServerPort.Text = "40001"
+                    GetType(frmSetConnection).GetMethod("SaveToConnSettings", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lfrmConnection, Nothing)
+                End Using
+                lobjSaved.ReadSettings(modMDI.gstrCurrSettingsFile)
+                Assert.Equal(40001, lobjSaved.ProxyPort)
             Finally
                 For Each lobjFile As KeyValuePair(Of String, String) In lobjKept
                     If lobjFile.Value Is Nothing Then File.Delete(lobjFile.Key) Else File.WriteAllText(lobjFile.Key, lobjFile.Value)
