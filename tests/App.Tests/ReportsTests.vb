@@ -314,10 +314,7 @@ Public Class ReportsTests
         StartTests.InMainWindow("trader1", "trade123",
             Sub(lfrmMain)
                 Dim lfrmStocks As frmUserStocks = OpenFromMenu(Of frmUserStocks)(lfrmMain, "MyDP")
-                Dim lobjPort As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-                lobjPort.Start()
-                Dim lintPort As Integer = CType(lobjPort.LocalEndpoint, Net.IPEndPoint).Port
-                lobjPort.Stop()
+                Dim lintPort As Integer = TradingServerFixture.FreePort()
                 Dim lstrServer As String = modMDI.gobjUtilityConnParameters.SERVER
                 Dim lobjListener As New Net.HttpListener
                 lobjListener.Prefixes.Add("http://127.0.0.1:" & lintPort & "/stocks/")

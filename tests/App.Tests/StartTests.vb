@@ -16,7 +16,7 @@ Public Class TradingServerFixture
     Public ReadOnly SocketPort As Integer
     Private ReadOnly mobjServer As Process
 
-    Private Shared Function FreePort() As Integer
+    Friend Shared Function FreePort() As Integer
         Dim lobjListener As New TcpListener(IPAddress.Loopback, 0)
         lobjListener.Start()
         Dim lintPort As Integer = CType(lobjListener.LocalEndpoint, IPEndPoint).Port
