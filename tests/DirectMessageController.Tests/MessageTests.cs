@@ -57,6 +57,7 @@ namespace DirectMessageController.Tests
             ContractCollection.AddValueInCollection(42, 1);
             ContractCollection.AddValueInCollection(42, 3);
             Assert.Equal(3, ContractCollection.GetValueFromCollection(42));
+            Assert.Equal(1, ContractCollection.GetValueFromCollection(43));
         }
     }
 }

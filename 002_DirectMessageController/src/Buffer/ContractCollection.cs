@@ -43,12 +43,11 @@ namespace DirectMessageController.Buffer
         }
 
         /// <summary>
-        /// Returns 1 when the table was never created. A missing key in an existing table unboxes
-        /// null and throws NullReferenceException.
+        /// Returns 1 when the table was never created or holds no value for the key.
         /// </summary>
         public static int GetValueFromCollection(Int64 pintKey)
         {
-            if (mobjContractCollection != null)
+            if (mobjContractCollection != null && mobjContractCollection.ContainsKey(pintKey))
             {
                 return (int)mobjContractCollection[pintKey];
             }
