@@ -44,9 +44,7 @@ namespace DirectMessageController
                 objStringBulder.Append(Global.gstrMessageSeprator);
                 objStringBulder.Append(Time);
                 objStringBulder.Append(Global.gstrMessageSeprator);
-                // A fixed 99 is written in the slot after the time, and the Source value read in
-                // FillMessage is not sent.
-                objStringBulder.Append(99);
+                objStringBulder.Append(Source);
                 objStringBulder.Append(Global.gstrMessageSeprator);
                 objStringBulder.Append(Market);
                 objStringBulder.Append(Global.gstrMessageSeprator);

@@ -18,7 +18,7 @@ namespace DirectMessageController.Tests
             var time = new DecodedTime { Hour = 9, Minute = 5, Second = 3, MilliSecond = 7, Source = 1, Market = 2 };
             var bean = new TimeMessageBean();
             bean.FillMessage(time, typeof(TimeBCastBase));
-            Assert.Equal("74|9:5:3.7|99|2|", bean.GetMessage());
+            Assert.Equal("74|9:5:3.7|1|2|", bean.GetMessage());
         }
 
         [Fact]
