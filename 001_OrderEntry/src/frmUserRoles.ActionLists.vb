@@ -185,10 +185,12 @@ Partial Public Class frmUserRoles
         lstUserActions.Columns.Add("ACTIONS", 200, HorizontalAlignment.Center)
 
         'Fill list with resoures
-        For Each objActionSource In mobjActionCollection
-            objActionTarget = New Action(objActionSource.ActionId, objActionSource.Text)
-            lstUserActions.Items.Add(objActionTarget)
-        Next
+        If mobjActionCollection IsNot Nothing Then
+            For Each objActionSource In mobjActionCollection
+                objActionTarget = New Action(objActionSource.ActionId, objActionSource.Text)
+                lstUserActions.Items.Add(objActionTarget)
+            Next
+        End If
 
     End Sub
 

@@ -255,4 +255,23 @@ Public Class AdminTests
         End Try
     End Sub
 
+    ''' <summary>With no action catalogue loaded (the server down), a failed user-actions request shows its error and leaves the list empty.</summary>
+    <Fact>
+    Public Sub UserActionsTabWithoutTheCatalogueShowsTheServersError()
+        LoginAsAdmin()
+        Dim lstrServer As String = modMDI.gobjUtilityConnParameters.SERVER
+        modMDI.gobjUtilityConnParameters.SERVER = "127.0.0.1:" & TradingServerFixture.FreePort() & "/stocks"
+        Dim lfrmRoles As New frmUserRoles
+        Try
+            OrderEntryTests.Answered(Sub() lfrmRoles.Show())
+            lfrmRoles.tabUserRolesActions.SelectedTab = lfrmRoles.tapUserActions
+            lfrmRoles.txtUserBackOfficeId.Text = "CL0002"
+            Assert.Contains("Error: Connect", OrderEntryTests.Answered(Sub() lfrmRoles.btnGetUserActionDetails.PerformClick()))
+            Assert.Equal(0, lfrmRoles.lstUserActions.Items.Count)
+        Finally
+            modMDI.gobjUtilityConnParameters.SERVER = lstrServer
+            OrderEntryTests.Answered(Sub() lfrmRoles.Dispose())
+        End Try
+    End Sub
+
 End Class
