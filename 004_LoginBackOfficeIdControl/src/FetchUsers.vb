@@ -45,13 +45,14 @@ Public Class FetchUsers
             Return mobjUsers
         End Get
     End Property
-    Public Sub New(ByVal pstrFilePath As String, ByVal pstrQuery As String)
+    Public Sub New(ByVal pstrFilePath As String, ByVal pstrQuery As String, ByVal pobjHandler As UsersSelectionFinishedEventHandler)
         mstrFilePath = pstrFilePath
         mstrQuery = pstrQuery
         mobjUsersList = New ArrayList
 
-        ' Reading begins here, before the caller has a chance to attach a handler to
-        ' UsersSelectionFinished.
+        ' The caller's handler is attached before reading begins, so a quick read cannot finish
+        ' unheard.
+        AddHandler UsersSelectionFinished, pobjHandler
         mobjThread = New Thread(AddressOf Me.DoWork)
         mobjThread.Name = "FetchUser " + Now.ToString()
         mobjThread.Priority = ThreadPriority.Highest

@@ -513,8 +513,7 @@ Public Class User
 
         ' A blank query still cancels the previous search but starts no new one.
         If pstrQuery.Trim.Length > 0 Then
-            mobjFetchUser = New FetchUsers(mstrFilePath, pstrQuery)
-            AddHandler mobjFetchUser.UsersSelectionFinished, AddressOf HandleUsersSelection
+            mobjFetchUser = New FetchUsers(mstrFilePath, pstrQuery, AddressOf HandleUsersSelection)
         End If
     End Sub
 

@@ -62,6 +62,17 @@ Public Class UsersTests
     End Sub
 
     <Fact>
+    Public Sub EverySmartSearchDeliversItsListHoweverQuickTheRead()
+        User.FilePath = WriteUsersFolder(SampleRows)
+        Dim lobjUser As New User
+
+        ' A read of no matches ends at once; it used to finish before the handler was attached.
+        For i As Integer = 1 To 50
+            Assert.NotNull(Search(lobjUser, "zz", False, False))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub BackOfficeIdOrLoginDetailFindsOneUserWithItsPreTradeCodes()
         User.FilePath = WriteUsersFolder(SampleRows)
         Dim lobjUser As New User
