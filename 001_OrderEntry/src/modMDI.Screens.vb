@@ -758,11 +758,13 @@ Partial Module modMDI
 
         Catch ex As Exception
 
-            ' pobjCallerForm is Object, so Cursor and Text are resolved late-bound. A Nothing
-            ' caller throws here.
-            pobjCallerForm.Cursor = System.Windows.Forms.Cursors.Default
+            ' pobjCallerForm is Object, so Cursor and Text are resolved late-bound; a Nothing
+            ' caller has no cursor to reset and gives the message no heading.
+            If Not pobjCallerForm Is Nothing Then
+                pobjCallerForm.Cursor = System.Windows.Forms.Cursors.Default
+            End If
 
-            CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, pobjCallerForm.Text, 5)
+            CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, If(pobjCallerForm Is Nothing, "", pobjCallerForm.Text), 5)
 
         End Try
 
