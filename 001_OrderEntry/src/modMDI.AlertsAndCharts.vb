@@ -114,13 +114,13 @@ Partial Module modMDI
             ' handler is added, which keeps one handler per picker.
             AddHandler objMarketStatistics.SelectionFinished, New Search.frmMarketStatistics.SelectionDone(AddressOf ReceiveSelectedScript)
         Catch ex As Exception
-            pobjCallerForm.Cursor = Cursors.Default
-            CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, pobjCallerForm.Text, CustomDialogIcons.cdiError)
+            If pobjCallerForm IsNot Nothing Then pobjCallerForm.Cursor = Cursors.Default
+            CommonDialog.MyMessage.Show(ex.Message, gstrMyTitle, If(pobjCallerForm Is Nothing, "", pobjCallerForm.Text), CustomDialogIcons.cdiError)
         End Try
 
         ' Runs on the new-picker path and after an error. The reuse path exits earlier, before
         ' this line.
-        pobjCallerForm.Cursor = Cursors.Default
+        If pobjCallerForm IsNot Nothing Then pobjCallerForm.Cursor = Cursors.Default
     End Sub
 
     Private Sub ReceiveSelectedScript(ByVal sender As Object, ByVal e As Search.ISearchEventArgs)

@@ -15,4 +15,15 @@ Public Class MarketEyeBoardTests
             End Sub, {"TopGainers"})
     End Sub
 
+    ''' <summary>Market Statistics opened with no calling screen shows its picker and returns without an error.</summary>
+    <Fact>
+    Public Sub MarketStatisticsOpensWithNoCallingScreen()
+        StartTests.InMainWindow("trader1", "trade123",
+            Sub(lfrmMain)
+                Dim lobjPicker As Object = Nothing
+                modMDI.ShowMarketStatistics(CInt(Constants.General.EX_NSE_VALUE), CInt(Constants.General.SELRANEX_EQUITY_VALUE), lobjPicker, Nothing, lfrmMain, "")
+                Assert.True(CType(lobjPicker, Form).Visible)
+            End Sub)
+    End Sub
+
 End Class
