@@ -59,12 +59,6 @@ Public Class UsersTests
         Assert.Equal("7", lobjRavi.UserId)
         Assert.Equal("BO7", lobjRavi.BackOfficeId)
         Assert.Equal("KUMAR", lobjRavi.LastName)
-    End Sub
-
-    <Fact>
-    Public Sub EverySmartSearchDeliversItsListHoweverQuickTheRead()
-        User.FilePath = WriteUsersFolder(SampleRows)
-        Dim lobjUser As New User
 
         ' A read of no matches ends at once; it used to finish before the handler was attached.
         For i As Integer = 1 To 50
