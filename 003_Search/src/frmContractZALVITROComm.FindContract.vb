@@ -218,6 +218,7 @@ Partial Public Class frmContractZALVITROComm
                 Me.txtToken.Text = plngToken
             End If
             Me.dockmanger.HideAllContents()
+            Me.lstContract.Items.Clear()
             FillListView()
 
             ' When called from outside, the first match is selected and its details loaded. With

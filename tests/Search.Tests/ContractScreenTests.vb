@@ -2,8 +2,8 @@ Imports System.Windows.Forms
 Imports Xunit
 
 ''' <summary>
-''' The MCX contract screen opened from a market watch row: the row's contract is found in the
-''' masters and its fields shown.
+''' The contract screens opened from a market watch row: the MCX screen finds the row's contract in the
+''' masters and shows its fields; the ZALVITRO commodity screen loads no contract left from an earlier search.
 ''' </summary>
 Public Class ContractScreenTests
     Implements IClassFixture(Of Masters)
@@ -26,6 +26,23 @@ Public Class ContractScreenTests
             Assert.Equal("4002", lobjFields("Token"))
             Assert.Equal("SILVER", lobjFields("Symbol"))
             Assert.Equal("30 KG", lobjFields("Trading Unit"))
+        Finally
+            lfrmContract.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ShowContractsWithNoSymbolLoadsNoContractLeftFromAnEarlierSearch()
+        Dim lfrmContract As New Search.frmContractZALVITROComm
+        lfrmContract.Show()
+        Try
+            Dim lobjRow As Object = Activator.CreateInstance(GetType(Search.frmContractZALVITROComm).Assembly.GetType("Search.modGeneric+ContractItem"), "7", "GOLD", "FUTCOM", "", "", "XX", "4001")
+            Masters.Find(Of ListView)(lfrmContract, "lstContract").Items.Add(CType(lobjRow, ListViewItem))
+
+            Masters.AnswerMessages(Sub() lfrmContract.ShowContracts("", "", "", "", 0))
+
+            Assert.Equal(0L, lfrmContract.Id)
+            Assert.Empty(Masters.Find(Of ListView)(lfrmContract, "lstContract").Items)
         Finally
             lfrmContract.Dispose()
         End Try
