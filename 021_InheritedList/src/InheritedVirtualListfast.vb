@@ -1833,7 +1833,7 @@ Public Class InheritedVirtualListfast
                     If Me.CheckedItems.Count = 1 Then
                         For iCount As Integer = 0 To Me.Columns.Count - 1
                             If pstrColumnHeader = Me.Columns(iCount).Text.Trim.ToUpper Then
-                                Return GetItemAt(CInt(Me.CheckedItems(0)), iCount)
+                                Return GetValueOfObjectAt(MyBase.CheckedObjects(0), iCount)
                             End If
                         Next
                     End If

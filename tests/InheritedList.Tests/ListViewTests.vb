@@ -101,6 +101,8 @@ Public Class ListViewTests
             Assert.Equal(2, lobjChecked.Count)
             Assert.Equal({"TCS", "INFY"}, lobjChecked.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray())
             Assert.Equal({0, 1}, lobjList.CheckedIndices.ToArray())
+            lobjList.UncheckObject(lobjList.GetModelObject(0))
+            Assert.Equal("8", lobjList.GetSelectedValue("Id"))
         Finally
             DisposeForm(lobjForm)
         End Try
