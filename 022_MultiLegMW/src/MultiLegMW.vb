@@ -2749,7 +2749,7 @@ Final:
         ' A move, not a swap: the rows in between shift by one.
         ShuffleRows(pintOldPosition, pintNewPosition)
 
-        RaiseEvent GridRowShifted(mobjMWRows(pintOldPosition).KeysTEM, pintOldPosition, pintNewPosition)
+        RaiseEvent GridRowShifted(mobjMWRows(pintNewPosition).KeysTEM, pintOldPosition, pintNewPosition)
         RaiseEvent RowsShuffled(mobjMWRows)
     End Sub
 

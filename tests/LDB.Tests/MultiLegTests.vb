@@ -96,6 +96,17 @@ Public Class MultiLegTests
         Assert.Throws(Of FormatException)(Function() New clsReadColors("0||"))
     End Sub
 
+    <Fact>
+    Public Sub DraggedRowIsReportedWithItsOwnKeys()
+        Dim lctlGrid As New MultiLegMW.MultiLegMW
+        lctlGrid.MW_Rows_Array = {New MWRow("1|1|2|500|0".Split("|"c)), New MWRow("2|1|2|600|0".Split("|"c)), New MWRow("3|1|2|700|0".Split("|"c))}
+        lctlGrid.MWData_2D_Array = New MWData()() {New MWData() {}, New MWData() {}, New MWData() {}}
+        Dim larrKeys() As String = Nothing
+        AddHandler lctlGrid.GridRowShifted, Sub(k, o, n) larrKeys = k
+        lctlGrid.OnRowShifted(2, 0)
+        Assert.Equal({"700^1^2"}, larrKeys)
+    End Sub
+
     ''' <summary>
     ''' A new cell of a market watch, once the watch has loaded the user's colour settings (MWColors.txt,
     ''' one line as User Settings writes it), is painted in the settings' grid colours.
