@@ -18,7 +18,7 @@ namespace DirectMessageController.Tests
             var time = new DecodedTime { Hour = 9, Minute = 5, Second = 3, MilliSecond = 7, Source = 1, Market = 2 };
             var bean = new TimeMessageBean();
             bean.FillMessage(time, typeof(TimeBCastBase));
-            Assert.Equal("74|9:5:3.7|99|2|", bean.GetMessage());
+            Assert.Equal("74|9:5:3.7|1|2|", bean.GetMessage());
         }
 
         [Fact]
@@ -57,6 +57,7 @@ namespace DirectMessageController.Tests
             ContractCollection.AddValueInCollection(42, 1);
             ContractCollection.AddValueInCollection(42, 3);
             Assert.Equal(3, ContractCollection.GetValueFromCollection(42));
+            Assert.Equal(1, ContractCollection.GetValueFromCollection(43));
         }
     }
 }

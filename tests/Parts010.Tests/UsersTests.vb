@@ -59,6 +59,11 @@ Public Class UsersTests
         Assert.Equal("7", lobjRavi.UserId)
         Assert.Equal("BO7", lobjRavi.BackOfficeId)
         Assert.Equal("KUMAR", lobjRavi.LastName)
+
+        ' A read of no matches ends at once; it used to finish before the handler was attached.
+        For i As Integer = 1 To 50
+            Assert.NotNull(Search(lobjUser, "zz", False, False))
+        Next
     End Sub
 
     <Fact>
