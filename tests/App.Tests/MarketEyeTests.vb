@@ -15,7 +15,7 @@ Public Class MarketEyeBoardTests
             End Sub, {"TopGainers"})
     End Sub
 
-    ''' <summary>Market Statistics opened with no calling screen shows its picker and returns without an error.</summary>
+    ''' <summary>Market Statistics opened with no calling screen shows its picker and returns without an error, and the same request again reuses it.</summary>
     <Fact>
     Public Sub MarketStatisticsOpensWithNoCallingScreen()
         StartTests.InMainWindow("trader1", "trade123",
@@ -23,6 +23,11 @@ Public Class MarketEyeBoardTests
                 Dim lobjPicker As Object = Nothing
                 modMDI.ShowMarketStatistics(CInt(Constants.General.EX_NSE_VALUE), CInt(Constants.General.SELRANEX_EQUITY_VALUE), lobjPicker, Nothing, lfrmMain, "")
                 Assert.True(CType(lobjPicker, Form).Visible)
+
+                ' Asked again for the same exchange, market and caller, the open picker is reused.
+                Dim lobjFirst As Object = lobjPicker
+                modMDI.ShowMarketStatistics(CInt(Constants.General.EX_NSE_VALUE), CInt(Constants.General.SELRANEX_EQUITY_VALUE), lobjPicker, Nothing, lfrmMain, "")
+                Assert.Same(lobjFirst, lobjPicker)
             End Sub)
     End Sub
 
