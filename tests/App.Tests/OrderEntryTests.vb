@@ -326,4 +326,37 @@ Public Class OrderEntryTests
             End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A ZALVITRO cash order's edit with orders over TCP on, from an entry that holds no security, so the socket message
+    ''' can't be built: the edit goes over HTTP instead and the order's quantity changes.
+    ''' </summary>
+    <Fact>
+    Public Sub CashEditTheSocketFailsToSendGoesOverHttp()
+        StartTests.InMainWindow("trader2", "trade456",
+            Sub(lfrmMain)
+                Dim lobjListener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+                lobjListener.Start()
+                Try
+                    modMDI.gstrTransactionPwd = "trade456"
+                    Dim lstrNames() As String = {Constants.OrderBean.f_Exchange, Constants.OrderBean.f_Token, Constants.OrderBean.f_BuySellIndicator, Constants.OrderBean.f_Volume, Constants.OrderBean.f_Price, Nothing, Nothing}
+                    Assert.StartsWith("0|", modMDI.GetDataFromServer(Constants.OrderConstants.URL_ADD_ORDER, lstrNames, {"1", "500209", "1", "7", "1500", Nothing, Nothing}, False, Nothing, False, ""))
+                    Dim lobjOrders As New RecordSplitter.RecordHelper(modMDI.GetDataFromServer(Constants.OrderConstants.URL_LIST_ORDER, New String(6) {}, New String(6) {}, False, Nothing, False, ""))
+                    Dim lintRow As Integer = Enumerable.Range(5, lobjOrders.records.Length - 6).Last(Function(r) lobjOrders.getFieldByName(r, "Symbol", 1) = "INFY")
+                    modMDI.gobjInteractiveSocket = New SocketConnection.SocketHelper("127.0.0.1", CType(lobjListener.LocalEndpoint, Net.IPEndPoint).Port)
+                    Assert.True(modMDI.gobjInteractiveSocket.Connect())
+                    modMDI.gblnOrdOverTCP = True
+                    Dim lobjEdit As New OrderEntry.CashOrderEntry(New OrderEntry.CashOrderInfo With {.Symbol = "INFY", .Exchange = Constants.General.EX_ZALVITRO, .Market = Constants.General.SELRANEX_EQUITY,
+                        .OrderId = lobjOrders.getFieldByName(lintRow, "OEID", 1), .BackOfficeId = "CL0002", .Price = "1500", .Volume = "9"}) With {.Mode = OrderEntry.CashOrderEntry.MODES.Edit,
+                        .BusinessLogic = modMDI.gobjBusinessLogic, .BuySellIndicator = Constants.General.BUY, .OrderType = Constants.General.ORDER_TYPE_RL, .BookType = Constants.General.ORDER_TYPE_RL}
+                    If lobjEdit.SaveOrder() AndAlso lobjEdit.OrderEntryState = OrderEntry.CashOrderEntry.ORDER_ENTRY_STATE.SendForConfirmation Then lobjEdit.SaveOrder()
+                    Assert.True(StartTests.WaitFor(Function() ATSJobsTests.ListedOrders("INFY").Contains("BUY|9|1500.00|ZALVITRO"), 3000), String.Join(";", ATSJobsTests.ListedOrders("INFY")))
+                Finally
+                    modMDI.gblnOrdOverTCP = False
+                    If modMDI.gobjInteractiveSocket IsNot Nothing Then modMDI.gobjInteractiveSocket.Disconnect()
+                    modMDI.gobjInteractiveSocket = Nothing
+                    lobjListener.Stop()
+                End Try
+            End Sub)
+    End Sub
+
 End Class

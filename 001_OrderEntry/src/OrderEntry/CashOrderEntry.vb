@@ -800,8 +800,8 @@ Namespace OrderEntry
             End If
 
             ' ZALVITRO equity goes over the socket when it is connected and gblnOrdOverTCP is set;
-            ' everything else uses HTTP. The state becomes OrderEntered before sending, so a
-            ' repeat call sends nothing.
+            ' everything else, and an order the socket fails to send, uses HTTP. The state becomes
+            ' OrderEntered before sending, so a repeat call sends nothing.
             If mintOrderEntryState = ORDER_ENTRY_STATE.SendForConfirmation Then
                 If Mode = MODES.Add Or Mode = MODES.Edit Or Mode = MODES.Arbitrage Then
                     If Mode = MODES.Add Then
@@ -810,7 +810,8 @@ Namespace OrderEntry
                                 mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             End If
                             blnSentInBatch = sendOrderOverTCP()
-                        Else
+                        End If
+                        If Not blnSentInBatch Then
 
                             If pblnAutoQuoteOrder = False Then
                                 mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
@@ -841,7 +842,8 @@ Namespace OrderEntry
                         If Exchange = Constants.General.EX_ZALVITRO AndAlso Market = Constants.General.SELRANEX_EQUITY AndAlso Not gobjInteractiveSocket Is Nothing AndAlso gblnOrdOverTCP AndAlso gobjInteractiveSocket.ConnectedToServer Then
                             mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
                             blnSentInBatch = sendOrderOverTCP()
-                        Else
+                        End If
+                        If Not blnSentInBatch Then
 
                             If pblnAutoQuoteOrder = False Then
                                 mintOrderEntryState = ORDER_ENTRY_STATE.OrderEntered
@@ -862,8 +864,8 @@ Namespace OrderEntry
                         Return True
                     End If
 
-                    ' blnSentInBatch is False both after an HTTP send and after a TCP send that
-                    ' returned False. In either case Add and Edit raise OrderSent and return True.
+                    ' blnSentInBatch is False after an HTTP send, which also follows a TCP send
+                    ' that returned False. Add and Edit then raise OrderSent and return True.
                     If blnSentInBatch = False Then
                         If Mode = MODES.Add OrElse Mode = MODES.Edit Then
                             ' The message from GetFakeMessage is raised at once, before any server
