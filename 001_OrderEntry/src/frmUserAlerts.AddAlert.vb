@@ -282,6 +282,7 @@ Partial Public Class frmUserAlerts
                 Next
             Catch ex As Exception
                 Logger.WriteLog("Error in AddNewAlert." + ex.Message)
+                Throw
             Finally
                 If lobjCommand IsNot Nothing Then
                     lobjCommand = Nothing

@@ -173,7 +173,7 @@ Partial Public Class frmUserAlerts
             lobjCommand = gobjUserAlertConnection.CreateCommand
             Try
                 lobjCommand.CommandType = Data.CommandType.Text
-                ' The alert row is updated first. If this throws, the outer handler logs it and no
+                ' The alert row is updated first. If this throws, the outer handler logs and rethrows it, and no
                 ' detail row is touched.
                 lobjCommand.CommandText = GetAlertUpdateQuery()
                 lobjCommand.ExecuteNonQuery()
@@ -227,6 +227,7 @@ Partial Public Class frmUserAlerts
                 Next
             Catch ex As Exception
                 Logger.WriteLog("Error in AddNewAlert." & ex.Message)
+                Throw
             Finally
                 If Not lobjCommand Is Nothing Then
                     lobjCommand.Dispose()

@@ -360,6 +360,29 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>File > New Alert whose count is past a Long's range: the alert row can't be written, so the form says so and stays open.</summary>
+    <Fact>
+    Public Sub NewAlertNotStoredStaysOpen()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "NewAlert")
+        Try
+            Dim lfrmAlert As frmUserAlerts = Application.OpenForms.OfType(Of frmUserAlerts).First
+            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboUAEXID").Text = "NSE"
+            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboUASegmentId").Text = "Equity"
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASymbol").Text = "RELIANCE"
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASeries").Text = "EQ"
+            OrderEntryTests.Named(Of CheckBox)(lfrmAlert, "chkLTP").Checked = True
+            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboLTP").Text = "<="
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtLTP").Text = "5000"
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUACount").Text = "99999999999999999999"
+            lstrMessage = OrderEntryTests.Answered(Sub() OrderEntryTests.Named(Of Button)(lfrmAlert, "btnSave").PerformClick())
+            Assert.False(lfrmAlert.IsDisposed, lstrMessage)
+            Assert.NotEqual("", lstrMessage)
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>A user with no saved default indices gets a tile for each of the masters' indices under the menu, and the broadcast's NIFTY 50 value reaches its tile.</summary>
     <Fact>
     Public Sub IndicesStripShowsTheIndices()
