@@ -18,6 +18,7 @@ Public Class frmAdminMessages
     Dim lstrMessage As String
     Private mobjfrmSearchGroups As frmSearchGroups
     Private mobjfrmSearchUsers As Search.frmUserSearch
+    Private mintPrintLine As Integer
 
     Public Enum MessageParameters
         UserName
@@ -240,6 +241,7 @@ Public Class frmAdminMessages
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         mobjPrintDialog.Document = mobjPrintDocument
         If mobjPrintDialog.ShowDialog = DialogResult.OK Then
+            mintPrintLine = 0
             mobjPrintDocument.Print()
         End If
 
@@ -266,14 +268,15 @@ Public Class frmAdminMessages
             ' This is the number of lines that fit the margin height. For example, a height of
             ' 1000 and a line height of 12.5 give 80 lines.
             lfltPrintLines = e.MarginBounds.Height / lfntLines.GetHeight(e.Graphics)
-            lstrLine = Me.lstMessages.Lines(0)
+            lstrLine = Me.lstMessages.Lines(mintPrintLine)
             ' The loop also stops at the first empty line.
             Do While lintIndex < lfltPrintLines And Not vbNullString = lstrLine
                 lfltLineHeight = lfltYPosition + lintIndex * lfntLines.GetHeight(e.Graphics)
                 e.Graphics.DrawString(lstrLine, lfntLines, lBrush, lfltLeftmargin, lfltLineHeight, New StringFormat())
                 lintIndex += 1
-                lstrLine = Me.lstMessages.Lines(lintIndex)
+                lstrLine = Me.lstMessages.Lines(mintPrintLine + lintIndex)
             Loop
+            mintPrintLine += lintIndex
             ' Another page is requested only if the next undrawn line has non-blank text.
             If Not lstrLine Is Nothing AndAlso lstrLine.Trim.Length > 0 Then
                 e.HasMorePages = True

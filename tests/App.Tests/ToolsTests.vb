@@ -295,6 +295,22 @@ Public Class ToolsTests
             End Sub)
     End Sub
 
+    ''' <summary>Send Messages' Print of a log of five lines on pages of three goes on from page to page: two pages, then no more.</summary>
+    <Fact>
+    Public Sub AdminMessagesPrintEndsAfterTheLastLine()
+        Using lfrmSend As New frmAdminMessages, lobjPage As New Drawing.Bitmap(200, 200), lobjGraphics As Drawing.Graphics = Drawing.Graphics.FromImage(lobjPage)
+            lfrmSend.lstMessages.Text = "1" & vbCrLf & "2" & vbCrLf & "3" & vbCrLf & "4" & vbCrLf & "5" & vbCrLf
+            Dim lobjMargins As New Drawing.Rectangle(0, 0, 200, CInt(2.5 * lfrmSend.lstMessages.Font.GetHeight(lobjGraphics)))
+            Dim lobjArgs As Drawing.Printing.PrintPageEventArgs, lintPages As Integer = 0
+            Do
+                lobjArgs = New Drawing.Printing.PrintPageEventArgs(lobjGraphics, lobjMargins, lobjMargins, Nothing)
+                GetType(frmAdminMessages).GetMethod("mobjPrintDocument_PrintPage", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(lfrmSend, {Nothing, lobjArgs})
+                lintPages += 1
+            Loop While lobjArgs.HasMorePages AndAlso lintPages < 10
+            Assert.Equal(2, lintPages)
+        End Using
+    End Sub
+
     ''' <summary>Tools > LDB Summary lists each table of the session's local databases with its rows and the step that last ran on its database.</summary>
     <Fact>
     Public Sub LDBSummaryListsTheLocalTables()
