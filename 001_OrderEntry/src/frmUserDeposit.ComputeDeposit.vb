@@ -111,10 +111,10 @@ Partial Public Class frmUserDeposit
             'do nothing
         End If
 
-        If strControlName.StartsWith("txt") Then
+        If strControlName.StartsWith("txt") AndAlso e IsNot Nothing Then
             ' For a "txt" sender, e must be KeyEventArgs, so text boxes must be wired to a key
-            ' event. Checkbox senders pass plain EventArgs and skip this cast. Releasing Backspace
-            ' does not recompute.
+            ' event; Nothing recomputes the row with no key. Checkbox senders pass plain EventArgs
+            ' and skip this cast. Releasing Backspace does not recompute.
             If CType(e, System.Windows.Forms.KeyEventArgs).KeyValue = Keys.Back Then Exit Sub
         End If
 
@@ -261,7 +261,7 @@ Partial Public Class frmUserDeposit
             'do nothing
         End If
 
-        If strControlName.StartsWith("txt") Then
+        If strControlName.StartsWith("txt") AndAlso e IsNot Nothing Then
             If CType(e, System.Windows.Forms.KeyEventArgs).KeyValue = Keys.Back Then Exit Sub
         End If
 
