@@ -120,8 +120,8 @@ Partial Public Class frmUserDeposit
             mlblUserDepositType(lintcount).Location = New System.Drawing.Point(10, 100 + (lintcount * 30))
             mlblUserDepositType(lintcount).Name = "lblUserDepositType0_" & lintcount
             mlblUserDepositType(lintcount).TabIndex = 0
-            lstrFieldtxt = ""
-            mlblUserDepositType(lintcount).Text = "User Deposit"
+            lstrFieldtxt = "User Deposit"
+            mlblUserDepositType(lintcount).Text = lstrFieldtxt
             mlblUserDepositType(lintcount).Visible = True
 
             If mtxtUserActualDepositAmount(lintcount) Is Nothing Then
@@ -368,11 +368,11 @@ Partial Public Class frmUserDeposit
 
                         If lstrFieldtxt.IndexOf(UCase(deposit)) <> -1 Then
 
-                            ' ComputeDepositAmount runs for the amount and factor fields, with no
+                            ' ComputeUserDepositAmount runs for the amount and factor fields, with no
                             ' event args, before they are disabled. The MTM fields and the check
                             ' boxes in the row stay enabled.
-                            ComputeDepositAmount(mtxtUserActualDepositAmount(lintcount), Nothing)
-                            ComputeDepositAmount(mtxtUserMultiplicationFactor(lintcount), Nothing)
+                            ComputeUserDepositAmount(mtxtUserActualDepositAmount(lintcount), Nothing)
+                            ComputeUserDepositAmount(mtxtUserMultiplicationFactor(lintcount), Nothing)
 
                             mtxtUserDepositAmount(lintcount).Enabled = False
                             mtxtUserMultiplicationFactor(lintcount).Enabled = False

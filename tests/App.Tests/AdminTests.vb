@@ -274,4 +274,23 @@ Public Class AdminTests
         End Try
     End Sub
 
+    ''' <summary>User Deposit for a non-administrator whose AllowUserDeposits blocks "User" and "NSE" opens without an error, the user-level row's amount locked, and so is the NSE row's of an exchange-level deposit.</summary>
+    <Fact>
+    Public Sub UserDepositLocksTheBlockedRows()
+        AdminMenuTests.InMainWindow(
+            Sub(lfrmMain)
+                Using lfrmDeposit As New frmUserDeposit
+                    ' As Load sets them for such a user.
+                    GetType(frmUserDeposit).GetField("mblnAllowUserDeposits", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(lfrmDeposit, False)
+                    GetType(frmUserDeposit).GetField("mblockDeposits", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(lfrmDeposit, {"User", "NSE"})
+                    Assert.Equal("", OrderEntryTests.Answered(Sub() lfrmDeposit.Show()))
+                    Assert.False(lfrmDeposit.Controls.Find("txtUserAmount0_0", True).Single.Enabled)
+                    ' An exchange-level deposit: the NSE row is locked too.
+                    Assert.Equal("", OrderEntryTests.Answered(Sub() lfrmDeposit.cboDepositLevel.SelectedIndex = 2))
+                    Dim lstrRow As String = AllControls(lfrmDeposit).Single(Function(c) c.Name.StartsWith("lblDepositType1_") AndAlso c.Text.StartsWith("NSE")).Name.Split("_"c)(1)
+                    Assert.False(lfrmDeposit.Controls.Find("txtUserAmount1_" & lstrRow, True).Single.Enabled)
+                End Using
+            End Sub)
+    End Sub
+
 End Class
