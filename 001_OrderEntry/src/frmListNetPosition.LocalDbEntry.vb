@@ -250,7 +250,7 @@ Partial Public Class frmListNetPosition
     End Sub
 
     ''' <summary>
-    ''' MTM = (LTP - mdblCfApr) x |CF qty| x lot - booked P&amp;L, and MTM P&amp;L = MTM + booked
+    ''' MTM = (LTP - mdblCfApr) x CF qty x lot - booked P&amp;L, and MTM P&amp;L = MTM + booked
     ''' P&amp;L. For example, with LTP 105, CfApr 100, qty 10, lot 1 and P&amp;L 20, MTM is 30 and
     ''' MTM P&amp;L is 50. The average price and lot come from the form-level fields, not from the
     ''' row. A failed conversion, such as an empty P&amp;L cell, stops the remaining cell updates
@@ -293,20 +293,20 @@ Partial Public Class frmListNetPosition
                     ' non-currency market multiplies by it.
                     If pstrMktid = Constants.General.SELRANEX_DERIVATIVE_VALUE Then
                         If pintCFQTY <> 0 Then
-                            dblMTM = ((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY)) - CDbl(strPL)
+                            dblMTM = ((pdblLTP - mdblCfApr) * pintCFQTY) - CDbl(strPL)
                         Else
                             dblMTM = 0.0
                         End If
                     Else
                         If pintCFQTY <> 0 Then
-                            dblMTM = ((((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY)) * mlngBroadLot) - CDbl(strPL))
+                            dblMTM = ((((pdblLTP - mdblCfApr) * pintCFQTY) * mlngBroadLot) - CDbl(strPL))
                         Else
                             dblMTM = 0.0
                         End If
                     End If
                 Else
                     If pintCFQTY <> 0 Then
-                        dblMTM = ((((pdblLTP - mdblCfApr) * Math.Abs(pintCFQTY)) * mlngBroadLot) - CDbl(strPL))
+                        dblMTM = ((((pdblLTP - mdblCfApr) * pintCFQTY) * mlngBroadLot) - CDbl(strPL))
                     Else
                         dblMTM = 0.0
                     End If

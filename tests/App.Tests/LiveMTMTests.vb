@@ -102,4 +102,30 @@ Public Class LiveMTMTests
         End Try
     End Sub
 
+    ''' <summary>A short equity position of 10 at 100, repriced at 105, loses 50: its MTM+PL is negative.</summary>
+    <Fact>
+    Public Sub NetPositionMTMOfAShortIsALossWhenThePriceRises()
+        DisposeLeftNetPosition()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = MarketDataTests.OpenFromMenu(lstrMessage)
+        Try
+            StartTests.RunAnsweringDialog(Function()
+                                              lfrmMain.FindMenuItem(lfrmMain.Menu.MenuItems, "MyNetPosition").PerformClick()
+                                              Return True
+                                          End Function, lstrMessage)
+            BooksTests.ListedRows("frmListNetPosition")
+            Dim lfrmNet As frmListNetPosition = Application.OpenForms.OfType(Of frmListNetPosition).Last
+            Const NON_PUBLIC As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+            GetType(frmListNetPosition).GetField("mdblCfApr", NON_PUBLIC).SetValue(lfrmNet, 100.0R)
+            GetType(frmListNetPosition).GetField("mlngBroadLot", NON_PUBLIC).SetValue(lfrmNet, 1L)
+            GetType(frmListNetPosition).GetMethod("InitializeColumnIndexes", NON_PUBLIC).Invoke(lfrmNet, Nothing)
+            ' 1050000 is 105.00 in the message's scale; market 1 is equity.
+            GetType(frmListNetPosition).GetMethod("CalculateMTMPL", NON_PUBLIC).Invoke(lfrmNet, {"2", "1", 1050000.0R, 0S, -10})
+            Dim lintMTMPL As Integer = CInt(GetType(frmListNetPosition).GetField("lintMTMPLIndex", NON_PUBLIC).GetValue(lfrmNet))
+            Assert.Equal(-50.0R, CDbl(lfrmNet.ctlInheritedList.GetItemAt(0, lintMTMPL)))
+        Finally
+            MarketDataTests.CloseMain(lfrmMain)
+        End Try
+    End Sub
+
 End Class
