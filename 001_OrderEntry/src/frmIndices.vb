@@ -339,12 +339,12 @@ Public Class frmIndices
                             If objRecordHelper.getField(0, IndicesSequence.PercentageChange) = "" Then
                                 objRecordHelper.setField(0, IndicesSequence.PercentageChange, 0)
                             End If
-                            If CDec(objRecordHelper.getField(0, IndicesSequence.PercentageChange)) = 0 AndAlso CDec(objRecordHelper.getField(0, IndicesSequence.ChangeInValues)) <> 0 AndAlso CDec(objRecordHelper.getField(0, IndicesSequence.Value)) <> 0 Then
+                            If CDec(objRecordHelper.getField(0, IndicesSequence.PercentageChange)) = 0 AndAlso CDec(objRecordHelper.getField(0, IndicesSequence.ChangeInValues)) <> 0 AndAlso CDec(objRecordHelper.getField(0, IndicesSequence.Value)) <> 0 AndAlso CDec(objRecordHelper.getField(0, IndicesSequence.Value)) <> CDec(objRecordHelper.getField(0, IndicesSequence.ChangeInValues)) Then
                                 ' When the server sends a zero percentage but a non-zero change,
-                                ' it is derived as change / (change + value) × 100 and cut to two
-                                ' decimals. For example, change 5 and value 105 give 5 / 110 × 100
-                                ' = 4.545…, stored as 4.54.
-                                strHighLow = CDec(objRecordHelper.getField(0, IndicesSequence.ChangeInValues) / (CDec(objRecordHelper.getField(0, IndicesSequence.ChangeInValues)) + CDec(objRecordHelper.getField(0, IndicesSequence.Value)))) * 100
+                                ' it is derived from the previous close as change / (value - change)
+                                ' × 100 and cut to two decimals. For example, change 5 and value 105
+                                ' give 5 / 100 × 100 = 5. A previous close of 0 keeps the server's 0.
+                                strHighLow = CDec(objRecordHelper.getField(0, IndicesSequence.ChangeInValues) / (CDec(objRecordHelper.getField(0, IndicesSequence.Value)) - CDec(objRecordHelper.getField(0, IndicesSequence.ChangeInValues)))) * 100
                                 objRecordHelper.setField(0, IndicesSequence.PercentageChange, UtilityValidateChar.GetExactPrecisionWithoutRounding(strHighLow, 2))
                             End If
                         End If

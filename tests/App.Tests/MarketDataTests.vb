@@ -432,6 +432,21 @@ Public Class MarketDataTests
         End Try
     End Sub
 
+    ''' <summary>View > Indices Board: an index update whose % change is 0 but whose change is 5 on a value of 105 shows 5% (on the previous close, 100).</summary>
+    <Fact>
+    Public Sub IndicesBoardUpdateWithoutPercentageTakesItOnThePreviousClose()
+        Dim lstrMessage As String = Nothing
+        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "IndicesBoard")
+        Try
+            Dim lobjGrid As MultiLegMW.MultiLegMW = modMDI.gobjfrmIndices.ctlIndices
+            Assert.True(StartTests.WaitFor(Function() lobjGrid.GetKeys() IsNot Nothing, 8000))
+            modMDI.gobjfrmIndices.MessageArrived("72||||" & lobjGrid.GetCellData(0, 0) & "|105|106|104|100|100|5|0|110|90")
+            Assert.Equal("5.00", lobjGrid.GetCellData(0, 7))
+        Finally
+            CloseMain(lfrmMain)
+        End Try
+    End Sub
+
     ''' <summary>An alert on an index's change percentage equal to 5.25 is hit by an index message whose change (105 on 1895) is 5.25%.</summary>
     <Fact>
     Public Sub IndexChangePercentageAlertIsHitAtItsPercentage()
