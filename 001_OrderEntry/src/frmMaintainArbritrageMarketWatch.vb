@@ -1659,12 +1659,13 @@ Public Class frmMaintainArbritrageMarketWatch
         Dim lstrSuffix As String
         Dim charArr() As Char = {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"}
         Dim lstrBtnName As String = CType(sender, Button).Name.Trim.ToUpper
-        lstrSuffix = lstrBtnName.Substring(lstrBtnName.IndexOfAny(charArr), 1)
+        lstrSuffix = If(lstrBtnName.IndexOfAny(charArr) < 0, "", lstrBtnName.Substring(lstrBtnName.IndexOfAny(charArr), 1))
 
         If Not IsNumeric(lstrSuffix) Then
             lobjListView = Me.lvwFormulaColumns
+        Else
+            lobjListView = GetListViewControl(lstrSuffix)
         End If
-        lobjListView = GetListViewControl(lstrSuffix)
         If Not lobjListView Is Nothing Then
             If lstrBtnName.IndexOfAny(CType("UP", Char())) > 0 Then
                 Me.SwapSelection(lobjListView, True)
