@@ -49,6 +49,15 @@ Public Class OptionAidChartTests
             Find(Of NumericUpDown)(lfrmAid, "nudExpSecondTarget").Value = 1087.75D
             Find(Of NumericUpDown)(lfrmAid, "nudExpIntRate").Value = 6.75D
             Assert.Equal({912.5D, 1087.75D, 6.75D}, {"nudExpFirstTarget", "nudExpSecondTarget", "nudExpIntRate"}.Select(Function(n) Find(Of NumericUpDown)(lfrmAid, n).Value))
+            ' So does a volatility, whose slider holds whole numbers only.
+            Find(Of NumericUpDown)(lfrmAid, "nudVolatility").Value = 20.37D
+            Assert.Equal(20.37D, Find(Of NumericUpDown)(lfrmAid, "nudVolatility").Value)
+            ' Reopening the tab with a zero volatility calculates nothing: the curve stays as it was.
+            Find(Of NumericUpDown)(lfrmAid, "nudExpVolatility").Value = 0
+            ltabMain.SelectedIndex = 0
+            ltabMain.SelectedIndex = ltabMain.TabPages.Count - 1
+            Application.DoEvents()
+            Assert.Equal(600, lobjCurve(0).XValue, 6)
         End Using
     End Sub
 
