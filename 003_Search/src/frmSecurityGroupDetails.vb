@@ -364,6 +364,9 @@ Public Class frmSecurityGroupDetails
         If mobjRecordHelper.getField(0, 0) = 0 Then
             mstrGroupName = objSecurityGroup.SecurityGroupName
             txtSGName.Text = objSecurityGroup.SecurityGroupName
+            ' Record 1 is the group (id, name, purpose, limits, row state); an edit sends these two back.
+            txtSGPurpose.Text = mobjRecordHelper.getField(1, 2)
+            txtSGForLimits.Text = mobjRecordHelper.getField(1, 3)
             txtSGName.Enabled = False
             EnableDisableSelectionButtons(False)
             btnSaveSecurityGroupDetails.Enabled = False
@@ -754,10 +757,6 @@ Public Class frmSecurityGroupDetails
         EnableDisableSelectionButtons(True)
 
         lvwSecurityGroup.Enabled = False
-
-        'initializing all parameters to 0 to avoid trailling null
-        txtSGPurpose.Text = 0
-        txtSGForLimits.Text = 0
 
         ' An administrator group may be changed only by an administrator. An employee group may be
         ' changed by an administrator or an employee. When refused, the form stays in edit mode

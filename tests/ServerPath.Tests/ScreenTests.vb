@@ -113,11 +113,11 @@ Public Class ScreenTests
         End Try
     End Sub
 
-    ''' <summary>A group found again, reselected and saved unchanged keeps its members.</summary>
+    ''' <summary>A group found again, reselected and saved unchanged keeps its members, purpose and limits.</summary>
     <Fact>
     Public Sub GroupSavedUnchangedAfterANewSearchKeepsItsMembers()
         Login("admin", "admin123")
-        Assert.Equal("0", Send(Constants.SecurityGroupDetailBean.SERVLET_ADD_SECURITYGROUPDETAILS, {Constants.SecurityGroupBean.f_Name, Constants.SecurityGroupBean.f_Purpose, Constants.SecuritiesConstants.PARAMADDSECURITIES, Constants.SecuritiesConstants.PARAMADDCONTRACTS}, {"Metals", "limits", "2", "4"}).getField(0, 0))
+        Assert.Equal("0", Send(Constants.SecurityGroupDetailBean.SERVLET_ADD_SECURITYGROUPDETAILS, {Constants.SecurityGroupBean.f_Name, Constants.SecurityGroupBean.f_Purpose, Constants.SecurityGroupBean.f_ForLimits, Constants.SecuritiesConstants.PARAMADDSECURITIES, Constants.SecuritiesConstants.PARAMADDCONTRACTS}, {"Metals", "limits", "1", "2", "4"}).getField(0, 0))
         Dim lintMarkets(2, 2) As Integer
         lintMarkets(2, 1) = 1 : lintMarkets(2, 2) = 2
         UtilityEMS.GetInstance.InitializeEMS({0, 1, 2}, lintMarkets, New Integer(2, 2, 2) {}, 2, 2)
@@ -138,6 +138,8 @@ Public Class ScreenTests
             Find(Of Button)(lfrmGroups, "btnEditSecurityGroup").PerformClick()
             Find(Of Button)(lfrmGroups, "btnSaveSecurityGroupDetails").PerformClick()
             Assert.Equal(2, Find(Of ListBox)(lfrmGroups, "lbxAssignedSecurities").Items.Count)
+            Dim lobjGroup As RecordHelper = Send(Constants.SecurityGroupDetailBean.SERVLET_GET_SECURITYGROUPDETAILS, {Constants.SecurityGroupBean.f_Id}, {CType(lobjGroups.Items(0), Search.SecurityGroup).SecurityGroupId})
+            Assert.Equal("limits|1", lobjGroup.getField(1, 2) & "|" & lobjGroup.getField(1, 3))
         Finally
             lobjTimer.Dispose()
             lfrmGroups.Dispose()
