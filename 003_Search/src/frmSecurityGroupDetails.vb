@@ -758,6 +758,10 @@ Public Class frmSecurityGroupDetails
 
         lvwSecurityGroup.Enabled = False
 
+        'initializing empty parameters to 0 to avoid trailling null
+        If txtSGPurpose.Text = "" Then txtSGPurpose.Text = 0
+        If txtSGForLimits.Text = "" Then txtSGForLimits.Text = 0
+
         ' An administrator group may be changed only by an administrator. An employee group may be
         ' changed by an administrator or an employee. When refused, the form stays in edit mode
         ' with Save and the assign buttons disabled.
