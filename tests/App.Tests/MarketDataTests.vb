@@ -275,7 +275,8 @@ Public Class MarketDataTests
 
     ''' <summary>
     ''' File > New Alert for NSE RELIANCE, LTP at most 5000 (it trades at 2461.35): the symbol without its series is
-    ''' refused; with the series it is saved, and the alert path records its hit within seconds (the hit is counted
+    ''' refused, and so is a count that can't be stored; with the series and count 1 it is saved, and the alert path
+    ''' records its hit within seconds (the hit is counted
     ''' in the alert's detail; the alert window itself is WPF and doesn't show under Mono).
     ''' </summary>
     <Fact>
@@ -299,6 +300,12 @@ Public Class MarketDataTests
             Assert.Contains("Please select a valid Security", lstrMessage)
             Assert.False(lfrmAlert.IsDisposed)
             OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASeries").Text = "EQ"
+            ' A count past a Long's range: the alert row can't be written, so the form says so and stays open.
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUACount").Text = "99999999999999999999"
+            lstrMessage = OrderEntryTests.Answered(Sub() lbtnSave.PerformClick())
+            Assert.False(lfrmAlert.IsDisposed, lstrMessage)
+            Assert.NotEqual("", lstrMessage)
+            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUACount").Text = "1"
             StartTests.RunAnsweringDialog(Function()
                                               lbtnSave.PerformClick()
                                               Return True
@@ -360,29 +367,6 @@ Public Class MarketDataTests
         End Try
     End Sub
 
-    ''' <summary>File > New Alert whose count is past a Long's range: the alert row can't be written, so the form says so and stays open.</summary>
-    <Fact>
-    Public Sub NewAlertNotStoredStaysOpen()
-        Dim lstrMessage As String = Nothing
-        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "NewAlert")
-        Try
-            Dim lfrmAlert As frmUserAlerts = Application.OpenForms.OfType(Of frmUserAlerts).First
-            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboUAEXID").Text = "NSE"
-            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboUASegmentId").Text = "Equity"
-            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASymbol").Text = "RELIANCE"
-            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASeries").Text = "EQ"
-            OrderEntryTests.Named(Of CheckBox)(lfrmAlert, "chkLTP").Checked = True
-            OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboLTP").Text = "<="
-            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtLTP").Text = "5000"
-            OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUACount").Text = "99999999999999999999"
-            lstrMessage = OrderEntryTests.Answered(Sub() OrderEntryTests.Named(Of Button)(lfrmAlert, "btnSave").PerformClick())
-            Assert.False(lfrmAlert.IsDisposed, lstrMessage)
-            Assert.NotEqual("", lstrMessage)
-        Finally
-            CloseMain(lfrmMain)
-        End Try
-    End Sub
-
     ''' <summary>A user with no saved default indices gets a tile for each of the masters' indices under the menu, and the broadcast's NIFTY 50 value reaches its tile.</summary>
     <Fact>
     Public Sub IndicesStripShowsTheIndices()
@@ -417,6 +401,7 @@ Public Class MarketDataTests
     ''' <summary>
     ''' View > Indices Board: a row clicked gives its key for the row drag that the left button starts; an index row has no
     ''' contract keys, so its key is empty (the leg-0 key was read past the end of the empty list, and the click failed).
+    ''' An update without a % change gets it from the previous close.
     ''' </summary>
     <Fact>
     Public Sub IndicesBoardRowClickedGivesItsKey()
@@ -427,19 +412,7 @@ Public Class MarketDataTests
             Assert.True(StartTests.WaitFor(Function() lobjGrid.GetKeys() IsNot Nothing, 8000))
             lobjGrid.OnItemClicked(0, 0)
             Assert.Equal("", lobjGrid.GetCurrentKey())
-        Finally
-            CloseMain(lfrmMain)
-        End Try
-    End Sub
-
-    ''' <summary>View > Indices Board: an index update whose % change is 0 but whose change is 5 on a value of 105 shows 5% (on the previous close, 100).</summary>
-    <Fact>
-    Public Sub IndicesBoardUpdateWithoutPercentageTakesItOnThePreviousClose()
-        Dim lstrMessage As String = Nothing
-        Dim lfrmMain As frmMDI = OpenFromMenu(lstrMessage, "IndicesBoard")
-        Try
-            Dim lobjGrid As MultiLegMW.MultiLegMW = modMDI.gobjfrmIndices.ctlIndices
-            Assert.True(StartTests.WaitFor(Function() lobjGrid.GetKeys() IsNot Nothing, 8000))
+            ' An update whose % change is 0, with change 5 on a value of 105, shows 5% (on the previous close, 100).
             modMDI.gobjfrmIndices.MessageArrived("72||||" & lobjGrid.GetCellData(0, 0) & "|105|106|104|100|100|5|0|110|90")
             Assert.Equal("5.00", lobjGrid.GetCellData(0, 7))
         Finally
