@@ -1659,7 +1659,8 @@ Public Class frmMaintainArbritrageMarketWatch
         Dim lstrSuffix As String
         Dim charArr() As Char = {"0", "1", "2", "3", "4", "5", "6", "7", "8", "9"}
         Dim lstrBtnName As String = CType(sender, Button).Name.Trim.ToUpper
-        lstrSuffix = If(lstrBtnName.IndexOfAny(charArr) < 0, "", lstrBtnName.Substring(lstrBtnName.IndexOfAny(charArr), 1))
+        Dim lintDigit As Integer = lstrBtnName.IndexOfAny(charArr)
+        lstrSuffix = If(lintDigit < 0, "", lstrBtnName.Substring(lintDigit, 1))
 
         If Not IsNumeric(lstrSuffix) Then
             lobjListView = Me.lvwFormulaColumns
