@@ -62,12 +62,12 @@ Public Class TradeMessageProcessor
 
     ''' <summary>
     ''' Fields are read by fixed position, so the array needs at least 52 elements, because index 51
-    ''' is read. Only trade confirmations and stop-loss notifications are parsed. Any other code
-    ''' leaves every field as the previous call set it.
+    ''' is read. Only trade confirmations, stop-loss notifications and trade modifications (1111) are
+    ''' parsed. Any other code leaves every field as the previous call set it.
     ''' </summary>
     Public Sub SetTradeMessage(ByVal pstrTradeMsgArr() As String)
 
-        If pstrTradeMsgArr(19) = StockConstants.TRADE_CONFIRMATION Or pstrTradeMsgArr(19) = StockConstants.ON_STOP_NOTIFICATION Then
+        If pstrTradeMsgArr(19) = StockConstants.TRADE_CONFIRMATION Or pstrTradeMsgArr(19) = StockConstants.ON_STOP_NOTIFICATION Or pstrTradeMsgArr(19) = "1111" Then
 
             ' These assignments rely on implicit conversion from String. Non-numeric text in a
             ' numeric field throws InvalidCastException.
