@@ -2360,28 +2360,28 @@ Public Class InheritedVirtualListfast
 
     Public Sub SetModifiedValueToRecord(ByVal lobjRecordHelper As RecordHelper, ByVal pintIndexOfRecord As Integer)
         SyncLock mobjLockObject
-            ' Overwrites every field of the row at pintIndexOfRecord from record 5. The shared
-            ' field array is replaced with this row's fields, which belong to whichever class
-            ' (typed or totals) the row was built from.
+            ' Overwrites every field of the row at pintIndexOfRecord from record 5, through the
+            ' fields of whichever class (typed or totals) the row was built from. The compiled
+            ' field array is left as it is for the rows still to come.
             Dim lobjInstance As Object = Me.GetModelObject(pintIndexOfRecord)  'Here the record index is always 5 as there is only one total record and the 5th record gives the complete total record
 
             If lobjInstance IsNot Nothing Then
-                field = lobjInstance.GetType.GetFields()
-                For i = 0 To field.Length - 1
+                Dim larrOneRow() As System.Reflection.FieldInfo = lobjInstance.GetType.GetFields()
+                For i = 0 To larrOneRow.Length - 1
                     Try
 
                         'Sometimes the total row's format is changed, e.g. displays zero decimal for qty and 2 for price
                         'These formats are changed due to formatting provided at column header
-                        If field(i).FieldType.ToString = lobjRecordHelper.records(5)(i).GetType.ToString Then
+                        If larrOneRow(i).FieldType.ToString = lobjRecordHelper.records(5)(i).GetType.ToString Then
 
-                            field(i).SetValue(lobjInstance, lobjRecordHelper.records(5)(i))
+                            larrOneRow(i).SetValue(lobjInstance, lobjRecordHelper.records(5)(i))
                         Else
                             If lobjRecordHelper.records(5)(i).Trim.Length > 0 Then
-                                field(i).SetValue(lobjInstance, GetTypedObject(MyBase.Columns(i).Text, lobjRecordHelper.records(5)(i)))
+                                larrOneRow(i).SetValue(lobjInstance, GetTypedObject(MyBase.Columns(i).Text, lobjRecordHelper.records(5)(i)))
                             End If
                         End If
                     Catch ex As ArgumentException
-                        field(i).SetValue(lobjInstance, GetTypedObject(MyBase.Columns(i).Text, lobjRecordHelper.records(5)(i)))
+                        larrOneRow(i).SetValue(lobjInstance, GetTypedObject(MyBase.Columns(i).Text, lobjRecordHelper.records(5)(i)))
                     Catch ex As Exception
                         Infrastructure.Logger.WriteLog("Error while casting  in InheritedVirtualListFast." & ex.Message)
                     End Try
@@ -2406,18 +2406,18 @@ Public Class InheritedVirtualListfast
             If lobjInstance IsNot Nothing Then
 
                 If Not pblnIsLastRow Then
-                    field = lobjInstance.GetType.GetFields()
+                    Dim larrOneRow() As System.Reflection.FieldInfo = lobjInstance.GetType.GetFields()
                     Try
-                        Dim ltypname As String = field(pintSubItemIndex).FieldType.ToString().ToUpper
+                        Dim ltypname As String = larrOneRow(pintSubItemIndex).FieldType.ToString().ToUpper
 
                         If ltypname = "INT64" OrElse ltypname = "SYSTEM.INT64" Then
-                            field(pintSubItemIndex).SetValue(lobjInstance, CLng(lstrValue))
+                            larrOneRow(pintSubItemIndex).SetValue(lobjInstance, CLng(lstrValue))
                         ElseIf ltypname = "DATETIME" OrElse ltypname = "SYSTEM.DATETIME" Then
-                            field(pintSubItemIndex).SetValue(lobjInstance, CType(lstrValue, DateTime))
+                            larrOneRow(pintSubItemIndex).SetValue(lobjInstance, CType(lstrValue, DateTime))
                         ElseIf ltypname = "SYSTEM.DOUBLE" OrElse ltypname = "DOUBLE" Then
-                            field(pintSubItemIndex).SetValue(lobjInstance, CDbl(lstrValue))
+                            larrOneRow(pintSubItemIndex).SetValue(lobjInstance, CDbl(lstrValue))
                         Else
-                            field(pintSubItemIndex).SetValue(lobjInstance, lstrValue)
+                            larrOneRow(pintSubItemIndex).SetValue(lobjInstance, lstrValue)
                         End If
                     Catch ex As Exception
                         Infrastructure.Logger.WriteLog("Error while casting  in InheritedVirtualListFast." & ex.Message)
