@@ -111,18 +111,24 @@ Public Class ListViewTests
     <Fact>
     Public Sub StreamedRowGoesOnTopAndAChangedCellIsRedrawn()
         Dim lobjForm As Form = Nothing
-        Dim lobjList = ShowList("0||2|4|-1" & HEADER & "~TCS|10|3400.5|7~INFY|9|1500|8", lobjForm)
+        Dim lobjList = ShowList("0||3|4|2" & HEADER & "~TCS|10|3400.5|7~INFY|9|1500|8~|19||", lobjForm)
         Try
+            ' A totals row updated first, from a record or by one cell, leaves the rows streamed after it typed.
+            lobjList.SetModifiedValueToRecord(New RecordSplitter.RecordHelper("0||1|4|2" & HEADER & "~|24||"), 2)
             Assert.True(lobjList.insertItem(New RecordSplitter.RecordHelper("0||1|4|-1" & HEADER & "~WIPRO|5|450.75|10")))
-            Assert.Equal({"WIPRO", "TCS", "INFY"}, Column(lobjList, 0))
+            Assert.Equal({"WIPRO", "TCS", "INFY", ""}, Column(lobjList, 0))
             Assert.Equal("450.75", lobjList.Items(0).SubItems(2).Text)
+            Assert.Equal("24", lobjList.GetItemAt(3, 1))
 
             lobjList.SetModifiedValueToRecord("12", 1, 1, False)
             lobjList.RefreshRow(1)
             Assert.Equal("12", lobjList.Items(1).SubItems(1).Text)
+            lobjList.SetModifiedValueToRecord("36", 3, 1, False)
+            Assert.True(lobjList.insertItem(New RecordSplitter.RecordHelper("0||1|4|-1" & HEADER & "~SBIN|100|600.25|11")))
 
             lobjList.RemoveObjectAt(0)
-            Assert.Equal({"TCS", "INFY"}, Column(lobjList, 0))
+            Assert.Equal({"WIPRO", "TCS", "INFY", ""}, Column(lobjList, 0))
+            Assert.Equal("36", lobjList.GetItemAt(3, 1))
         Finally
             DisposeForm(lobjForm)
         End Try
