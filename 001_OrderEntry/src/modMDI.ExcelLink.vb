@@ -304,8 +304,7 @@ Partial Module modMDI
         End Try
     End Sub
     Private Sub PumpExcelOrder(ByVal pstrMessage As Object)
-        Dim objExcelOrder As New OrderEntry.ExcelOrderEntry(CStr(pstrMessage))
-        AddHandler objExcelOrder.ForceFullOrderSent, AddressOf ForceFullExcelOrderSentHandler
+        Dim objExcelOrder As New OrderEntry.ExcelOrderEntry(CStr(pstrMessage), AddressOf ForceFullExcelOrderSentHandler)
 
     End Sub
 

@@ -11,7 +11,8 @@ Imports Infrastructure
 Namespace OrderEntry
     ''' <summary>
     ''' Each instance handles one pipe-separated message (ADDORDER, EDITORDER or CANCELORDER)
-    ''' entirely inside its constructor.
+    ''' entirely inside its constructor, so the caller's ForceFullOrderSent handler is passed in
+    ''' and joined before the message is handled.
     ''' </summary>
     Public Class ExcelOrderEntry
         Public Shared lobjLock As New Object()
@@ -77,7 +78,8 @@ Namespace OrderEntry
             Quanity
             Price
         End Enum
-        Public Sub New(ByVal pstrMessage As String)
+        Public Sub New(ByVal pstrMessage As String, ByVal pobjOrderSent As ForceFullOrderSentEventHandler)
+            AddHandler ForceFullOrderSent, pobjOrderSent
             Dim lstrArrMainstr() As String
             Dim lstrMainstr As String
             lstrMainstr = pstrMessage
