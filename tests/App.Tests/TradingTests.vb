@@ -23,4 +23,13 @@ Public Class TradingTests
         Assert.Equal(0, lobjEMS.ValidSegmentIDs(lintNse, lintDerivative, CInt(Constants.General.SGT_EQUITY_VALUE)))
     End Sub
 
+    ''' <summary>An order row from Excel that fails its checks tells the caller why.</summary>
+    <Fact>
+    Public Sub ExcelOrderOnAnUnknownExchangeTellsTheCallerWhy()
+        InitializeValidEMS()
+        Dim lstrMessage As String = Nothing
+        Dim lobjOrder As New OrderEntry.ExcelOrderEntry("ADDORDER|BUY|XXX|Equity|ACC|EQ||||1|1795|ADM001|FALSE", Sub(pstrMessage As String) lstrMessage = pstrMessage)
+        Assert.Equal("Invalid Exchange", lstrMessage)
+    End Sub
+
 End Class
