@@ -364,7 +364,8 @@ Public Class frmCancelUnsentOrders
             mstrListOrderValues(ListOrderParameters.Group) = ctlSearchControl.SelectedGroup
 
 
-            ' The buttons stay disabled until RefreshForm runs.
+            ' The buttons stay disabled until RefreshForm runs, or until the Catch below when the
+            ' request can't be sent.
             Call EnabledDisable(False)
 
             Dim objDelegate As HTTPHelper.ResponseReturned = AddressOf RefreshForm
@@ -377,6 +378,9 @@ Public Class frmCancelUnsentOrders
 
         Catch ex As Exception
             Logger.WriteLog("frmOrderList GetDataByCallingServlet Exception " + ex.Message)
+            Me.Cursor = Cursors.Default
+            EnabledDisable(True)
+            MyMessage.Show(ex.Message, gstrMyTitle, Me.Text, CustomDialogIcons.Error)
             Return False
         End Try
     End Function
@@ -410,8 +414,8 @@ Public Class frmCancelUnsentOrders
             Catch ex As Exception
                 Logger.WriteLog("frmOrderList RefreshForm Exception" + ex.Message)
             End Try
-            ' This runs on success, on server error and on exception alike. It is the only place
-            ' that re-enables the buttons disabled by GetDataByCallingServlet.
+            ' This runs on success, on server error and on exception alike. It re-enables the
+            ' buttons disabled by GetDataByCallingServlet once its request has been sent.
             Me.Cursor = Cursors.Default
             EnabledDisable(True)
         End SyncLock
