@@ -383,6 +383,7 @@ Partial Public Class frmUserAlerts
             lstrSQLQuery.Append("1)")
         Catch ex As Exception
             Logger.WriteLog(" Error in GetInsertQuery ")
+            Throw
         End Try
         Return lstrSQLQuery.ToString
     End Function

@@ -300,11 +300,12 @@ Public Class MarketDataTests
             Assert.Contains("Please select a valid Security", lstrMessage)
             Assert.False(lfrmAlert.IsDisposed)
             OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUASeries").Text = "EQ"
-            ' A count past a Long's range: the alert row can't be written, so the form says so and stays open.
+            ' A count past a Long's range: the alert row can't be written, so the form says why (no cut-off insert is run) and stays open.
             OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUACount").Text = "99999999999999999999"
             lstrMessage = OrderEntryTests.Answered(Sub() lbtnSave.PerformClick())
             Assert.False(lfrmAlert.IsDisposed, lstrMessage)
             Assert.NotEqual("", lstrMessage)
+            Assert.DoesNotContain("SQLite", lstrMessage)
             OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUACount").Text = "1"
             StartTests.RunAnsweringDialog(Function()
                                               lbtnSave.PerformClick()
