@@ -533,8 +533,7 @@ Public Class frmUserStocks
             Array.Resize(dec, ctlInheritedList.GetItemCount)
             Array.Resize(str, ctlInheritedList.GetItemCount)
 
-            ' Here the rows start at 5, so slots 0 to 4 of both arrays keep zero and Nothing.
-            For j = 5 To ctlInheritedList.GetItemCount - 1
+            For j = 0 To ctlInheritedList.GetItemCount - 1
                 intQty = CInt(ctlInheritedList.GetItemAt(j, ctlInheritedList.GetColumnIndex("Net Available")))
                 mintTotalQty += intQty
                 dec(j) = intQty
@@ -609,7 +608,7 @@ Public Class frmUserStocks
                 Array.Resize(decimal1, ctlInheritedList.GetItemCount)
                 Array.Resize(str1, ctlInheritedList.GetItemCount)
 
-                For j = 5 To ctlInheritedList.GetItemCount - 1
+                For j = 0 To ctlInheritedList.GetItemCount - 1
 
                     dec1 = CDec(ctlInheritedList.GetItemAt(j, ctlInheritedList.GetColumnIndex("P/L")))
                     If dec1 > 0 Then
@@ -694,7 +693,7 @@ Public Class frmUserStocks
                 Array.Resize(decimal1, ctlInheritedList.GetItemCount)
                 Array.Resize(str1, ctlInheritedList.GetItemCount)
 
-                For j = 5 To ctlInheritedList.GetItemCount - 1
+                For j = 0 To ctlInheritedList.GetItemCount - 1
                     dec1 = CDec(ctlInheritedList.GetItemAt(j, ctlInheritedList.GetColumnIndex("P/L")))
                     If dec1 < 0 Then
                         mdecLoss += dec1

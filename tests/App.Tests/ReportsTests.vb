@@ -308,7 +308,8 @@ Public Class ReportsTests
             End Sub)
     End Sub
 
-    ''' <summary>User Stock's Refresh when the server's reply is empty: the list stays empty and the refresh ends without an error.</summary>
+    ''' <summary>User Stock's Refresh when the server's reply is empty: the list stays empty and the refresh ends without an error.
+    ''' With two holdings listed and no totals row, Show Profit Loss Chart's quantity chart totals both.</summary>
     <Fact>
     Public Sub UserStockRefreshWithAnEmptyReplyListsNothing()
         StartTests.InMainWindow("trader1", "trade123",
@@ -329,6 +330,11 @@ Public Class ReportsTests
                     lobjListener.Close()
                 End Try
                 Assert.Equal(0, lfrmStocks.ctlInheritedList.Items.Count)
+                lfrmStocks.ctlInheritedList.SetMessage("0||2|11|-1~Token|Stock Name|Qty|Net Available|CMP|CURR. VALUE|User|UserId|Delv/Intra Day|Bought Price|P/L" &
+                    "~SLAO|SLAO|SLAO|SLAO|SLAO|SLAO|SLAO|SLAO|SLAO|SRNO|SRNO~80|80|80|80|80|80|80|80|80|100|100~1|2|3|4|5|6|7|8|9|9|10" &
+                    "~2885|RELIANCE|5|5|2470|12350|CL0001|2|Y|0|0~11536|TCS|3|3|3400|10200|CL0001|2|Y|0|0")
+                lfrmStocks.chkshowProfitLoss.Checked = True
+                Assert.Equal("Net Available (8 )", lfrmStocks.Chart1.Annotations(0).Text)
             End Sub)
     End Sub
 
