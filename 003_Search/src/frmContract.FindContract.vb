@@ -101,6 +101,8 @@ Partial Public Class frmContract
             lstrResult = mobjGetDataForStock.GetDataFromServer(SERVLET_NAME_LIST_NSE_CONTRACT, lstrHeader, lstrHeaderValues, False, Nothing)
         Catch exp As Exception
             Logger.WriteLog("Error in frmContract in FetchAllData" & exp.Message)
+            ResetAllControls()
+            MyMessage.Show(exp.Message, "", Me.Text, CustomDialogIcons.cdiError)
             Return False
 
         Finally
