@@ -90,6 +90,8 @@ Partial Public Class frmContractZALVITROComm
                                                          lstrParams, lstrValues)
         Catch ex As Exception
             Logger.WriteLog("Error in frmContractBSECOMM inside FetchAllData" + ex.Message)
+            ResetAllControls()
+            MyMessage.Show(Text:=ex.Message, Title:=Me.Text, Icon:=CustomDialogIcons.ERR)
             Return False
         Finally
             ' The cursor is reset on every exit path, including the early return after an
