@@ -292,6 +292,8 @@ Public Class MarketDataTests
             OrderEntryTests.Named(Of ComboBox)(lfrmAlert, "cboLTP").Text = "<="
             OrderEntryTests.Named(Of Control)(lfrmAlert, "txtLTP").Text = "5000"
             OrderEntryTests.Named(Of Control)(lfrmAlert, "txtUACount").Text = "1"
+            ' Valid up to tomorrow: an alert is kept only until 23:30 of its day.
+            OrderEntryTests.Named(Of DateTimePicker)(lfrmAlert, "dtpUAValidUpto").Value = Now.AddDays(1)
             Dim lbtnSave As Button = OrderEntryTests.Named(Of Button)(lfrmAlert, "btnSave")
             StartTests.RunAnsweringDialog(Function()
                                               lbtnSave.PerformClick()
